@@ -1,0 +1,257 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPosHotCashier
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim RibbonTab1 As Infragistics.Win.UltraWinToolbars.RibbonTab = New Infragistics.Win.UltraWinToolbars.RibbonTab("Hot Cashier")
+        Dim RibbonGroup1 As Infragistics.Win.UltraWinToolbars.RibbonGroup = New Infragistics.Win.UltraWinToolbars.RibbonGroup("Hot Cashier")
+        Dim ButtonTool1 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Add Hot Cashier")
+        Dim ButtonTool2 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Edit Hot Cashier")
+        Dim ButtonTool3 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Delete Hot Cashier")
+        Dim ButtonTool4 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
+        Dim ButtonTool5 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("MoveUp")
+        Dim ButtonTool6 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("MoveDown")
+        Dim ButtonTool7 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Add Hot Cashier")
+        Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim ButtonTool8 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Edit Hot Cashier")
+        Dim Appearance2 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim ButtonTool9 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Delete Hot Cashier")
+        Dim Appearance3 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim ButtonTool10 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
+        Dim Appearance4 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim ButtonTool11 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("MoveUp")
+        Dim Appearance5 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim ButtonTool12 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("MoveDown")
+        Dim Appearance6 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance0 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim UltraGridBand1 As Infragistics.Win.UltraWinGrid.UltraGridBand = New Infragistics.Win.UltraWinGrid.UltraGridBand("Report", -1)
+        Dim UltraGridColumn1 As Infragistics.Win.UltraWinGrid.UltraGridColumn = New Infragistics.Win.UltraWinGrid.UltraGridColumn("OperatorCode")
+        Dim Appearance7 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance8 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance9 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance10 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance11 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance12 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance13 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance14 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance15 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance16 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Dim Appearance17 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance
+        Me._frmChild_Toolbars_Dock_Area_Left = New Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+        Me.utmManager = New Infragistics.Win.UltraWinToolbars.UltraToolbarsManager(Me.components)
+        Me._frmChild_Toolbars_Dock_Area_Right = New Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+        Me._frmChild_Toolbars_Dock_Area_Top = New Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+        Me._frmChild_Toolbars_Dock_Area_Bottom = New Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+        Me.ugData = New Infragistics.Win.UltraWinGrid.UltraGrid
+        CType(Me.utmManager, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ugData, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        '_frmChild_Toolbars_Dock_Area_Left
+        '
+        Me._frmChild_Toolbars_Dock_Area_Left.AccessibleRole = System.Windows.Forms.AccessibleRole.Grouping
+        Me._frmChild_Toolbars_Dock_Area_Left.BackColor = System.Drawing.Color.FromArgb(CType(CType(191, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me._frmChild_Toolbars_Dock_Area_Left.DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Left
+        Me._frmChild_Toolbars_Dock_Area_Left.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._frmChild_Toolbars_Dock_Area_Left.InitialResizeAreaExtent = 8
+        Me._frmChild_Toolbars_Dock_Area_Left.Location = New System.Drawing.Point(0, 162)
+        Me._frmChild_Toolbars_Dock_Area_Left.Name = "_frmChild_Toolbars_Dock_Area_Left"
+        Me._frmChild_Toolbars_Dock_Area_Left.Size = New System.Drawing.Size(8, 528)
+        Me._frmChild_Toolbars_Dock_Area_Left.ToolbarsManager = Me.utmManager
+        '
+        'utmManager
+        '
+        Me.utmManager.DesignerFlags = 1
+        Me.utmManager.DockWithinContainer = Me
+        Me.utmManager.DockWithinContainerBaseType = GetType(System.Windows.Forms.Form)
+        Me.utmManager.Office2007UICompatibility = False
+        RibbonTab1.Caption = "Hot Cashier"
+        RibbonGroup1.Caption = "Hot Cashier"
+        RibbonGroup1.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, ButtonTool2, ButtonTool3, ButtonTool4, ButtonTool5, ButtonTool6})
+        RibbonTab1.Groups.AddRange(New Infragistics.Win.UltraWinToolbars.RibbonGroup() {RibbonGroup1})
+        Me.utmManager.Ribbon.NonInheritedRibbonTabs.AddRange(New Infragistics.Win.UltraWinToolbars.RibbonTab() {RibbonTab1})
+        Me.utmManager.Ribbon.Visible = True
+        Me.utmManager.ShowFullMenusDelay = 500
+        Appearance1.Image = My.Resources.Resources.Add16
+        ButtonTool7.SharedPropsInternal.AppearancesSmall.Appearance = Appearance1
+        ButtonTool7.SharedPropsInternal.Caption = "Add Hot Cashier"
+        Appearance2.Image = My.Resources.Resources.Edit16
+        ButtonTool8.SharedPropsInternal.AppearancesSmall.Appearance = Appearance2
+        ButtonTool8.SharedPropsInternal.Caption = "Edit Hot Cashier"
+        Appearance3.Image = My.Resources.Resources.Delete16
+        ButtonTool9.SharedPropsInternal.AppearancesSmall.Appearance = Appearance3
+        ButtonTool9.SharedPropsInternal.Caption = "Delete Hot Cashier"
+        Appearance4.Image = My.Resources.Resources.Refresh
+        ButtonTool10.SharedPropsInternal.AppearancesSmall.Appearance = Appearance4
+        ButtonTool10.SharedPropsInternal.Caption = "Refresh"
+        Appearance5.Image = My.Resources.Resources.ArrowUp16
+        ButtonTool11.SharedPropsInternal.AppearancesSmall.Appearance = Appearance5
+        ButtonTool11.SharedPropsInternal.Caption = "Move Up"
+        Appearance6.Image = My.Resources.Resources.ArrowDown16
+        ButtonTool12.SharedPropsInternal.AppearancesSmall.Appearance = Appearance6
+        ButtonTool12.SharedPropsInternal.Caption = "Move Down"
+        Me.utmManager.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool7, ButtonTool8, ButtonTool9, ButtonTool10, ButtonTool11, ButtonTool12})
+        '
+        '_frmChild_Toolbars_Dock_Area_Right
+        '
+        Me._frmChild_Toolbars_Dock_Area_Right.AccessibleRole = System.Windows.Forms.AccessibleRole.Grouping
+        Me._frmChild_Toolbars_Dock_Area_Right.BackColor = System.Drawing.Color.FromArgb(CType(CType(191, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me._frmChild_Toolbars_Dock_Area_Right.DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Right
+        Me._frmChild_Toolbars_Dock_Area_Right.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._frmChild_Toolbars_Dock_Area_Right.InitialResizeAreaExtent = 8
+        Me._frmChild_Toolbars_Dock_Area_Right.Location = New System.Drawing.Point(1392, 162)
+        Me._frmChild_Toolbars_Dock_Area_Right.Name = "_frmChild_Toolbars_Dock_Area_Right"
+        Me._frmChild_Toolbars_Dock_Area_Right.Size = New System.Drawing.Size(8, 528)
+        Me._frmChild_Toolbars_Dock_Area_Right.ToolbarsManager = Me.utmManager
+        '
+        '_frmChild_Toolbars_Dock_Area_Top
+        '
+        Me._frmChild_Toolbars_Dock_Area_Top.AccessibleRole = System.Windows.Forms.AccessibleRole.Grouping
+        Me._frmChild_Toolbars_Dock_Area_Top.BackColor = System.Drawing.Color.FromArgb(CType(CType(191, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me._frmChild_Toolbars_Dock_Area_Top.DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Top
+        Me._frmChild_Toolbars_Dock_Area_Top.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._frmChild_Toolbars_Dock_Area_Top.Location = New System.Drawing.Point(0, 0)
+        Me._frmChild_Toolbars_Dock_Area_Top.Name = "_frmChild_Toolbars_Dock_Area_Top"
+        Me._frmChild_Toolbars_Dock_Area_Top.Size = New System.Drawing.Size(1400, 162)
+        Me._frmChild_Toolbars_Dock_Area_Top.ToolbarsManager = Me.utmManager
+        '
+        '_frmChild_Toolbars_Dock_Area_Bottom
+        '
+        Me._frmChild_Toolbars_Dock_Area_Bottom.AccessibleRole = System.Windows.Forms.AccessibleRole.Grouping
+        Me._frmChild_Toolbars_Dock_Area_Bottom.BackColor = System.Drawing.Color.FromArgb(CType(CType(191, Byte), Integer), CType(CType(219, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me._frmChild_Toolbars_Dock_Area_Bottom.DockedPosition = Infragistics.Win.UltraWinToolbars.DockedPosition.Bottom
+        Me._frmChild_Toolbars_Dock_Area_Bottom.ForeColor = System.Drawing.SystemColors.ControlText
+        Me._frmChild_Toolbars_Dock_Area_Bottom.InitialResizeAreaExtent = 8
+        Me._frmChild_Toolbars_Dock_Area_Bottom.Location = New System.Drawing.Point(0, 690)
+        Me._frmChild_Toolbars_Dock_Area_Bottom.Name = "_frmChild_Toolbars_Dock_Area_Bottom"
+        Me._frmChild_Toolbars_Dock_Area_Bottom.Size = New System.Drawing.Size(1400, 8)
+        Me._frmChild_Toolbars_Dock_Area_Bottom.ToolbarsManager = Me.utmManager
+        '
+        'ugData
+        '
+        Appearance0.BackColor = System.Drawing.SystemColors.Window
+        Appearance0.BorderColor = System.Drawing.SystemColors.InactiveCaption
+        Me.ugData.DisplayLayout.Appearance = Appearance0
+        UltraGridColumn1.Header.Caption = "Operator"
+        UltraGridColumn1.Header.VisiblePosition = 0
+        UltraGridColumn1.Width = 1346
+        UltraGridBand1.Columns.AddRange(New Object() {UltraGridColumn1})
+        Me.ugData.DisplayLayout.BandsSerializer.Add(UltraGridBand1)
+        Me.ugData.DisplayLayout.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Me.ugData.DisplayLayout.CaptionVisible = Infragistics.Win.DefaultableBoolean.[False]
+        Appearance7.BackColor = System.Drawing.SystemColors.ActiveBorder
+        Appearance7.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance7.BackGradientStyle = Infragistics.Win.GradientStyle.ForwardDiagonal
+        Appearance7.BorderColor = System.Drawing.SystemColors.Window
+        Me.ugData.DisplayLayout.GroupByBox.Appearance = Appearance7
+        Appearance8.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.ugData.DisplayLayout.GroupByBox.BandLabelAppearance = Appearance8
+        Me.ugData.DisplayLayout.GroupByBox.BorderStyle = Infragistics.Win.UIElementBorderStyle.Solid
+        Appearance9.BackColor = System.Drawing.SystemColors.ControlLightLight
+        Appearance9.BackColor2 = System.Drawing.SystemColors.Control
+        Appearance9.BackGradientStyle = Infragistics.Win.GradientStyle.Elliptical
+        Appearance9.ForeColor = System.Drawing.SystemColors.GrayText
+        Me.ugData.DisplayLayout.GroupByBox.PromptAppearance = Appearance9
+        Me.ugData.DisplayLayout.MaxColScrollRegions = 1
+        Me.ugData.DisplayLayout.MaxRowScrollRegions = 1
+        Appearance10.BackColor = System.Drawing.SystemColors.Window
+        Appearance10.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.ugData.DisplayLayout.Override.ActiveCellAppearance = Appearance10
+        Appearance11.BackColor = System.Drawing.SystemColors.Highlight
+        Appearance11.ForeColor = System.Drawing.SystemColors.HighlightText
+        Me.ugData.DisplayLayout.Override.ActiveRowAppearance = Appearance11
+        Me.ugData.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.No
+        Me.ugData.DisplayLayout.Override.AllowDelete = Infragistics.Win.DefaultableBoolean.[False]
+        Me.ugData.DisplayLayout.Override.AllowGroupBy = Infragistics.Win.DefaultableBoolean.[False]
+        Me.ugData.DisplayLayout.Override.AllowRowFiltering = Infragistics.Win.DefaultableBoolean.[True]
+        Me.ugData.DisplayLayout.Override.AllowUpdate = Infragistics.Win.DefaultableBoolean.[False]
+        Me.ugData.DisplayLayout.Override.BorderStyleCell = Infragistics.Win.UIElementBorderStyle.Dotted
+        Me.ugData.DisplayLayout.Override.BorderStyleRow = Infragistics.Win.UIElementBorderStyle.Dotted
+        Appearance12.BackColor = System.Drawing.SystemColors.Window
+        Me.ugData.DisplayLayout.Override.CardAreaAppearance = Appearance12
+        Appearance13.BorderColor = System.Drawing.Color.Silver
+        Appearance13.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
+        Me.ugData.DisplayLayout.Override.CellAppearance = Appearance13
+        Me.ugData.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+        Me.ugData.DisplayLayout.Override.CellPadding = 0
+        Appearance14.BackColor = System.Drawing.SystemColors.Control
+        Appearance14.BackColor2 = System.Drawing.SystemColors.ControlDark
+        Appearance14.BackGradientAlignment = Infragistics.Win.GradientAlignment.Element
+        Appearance14.BackGradientStyle = Infragistics.Win.GradientStyle.Elliptical
+        Appearance14.BorderColor = System.Drawing.SystemColors.Window
+        Me.ugData.DisplayLayout.Override.GroupByRowAppearance = Appearance14
+        Appearance15.TextHAlignAsString = "Left"
+        Me.ugData.DisplayLayout.Override.HeaderAppearance = Appearance15
+        Me.ugData.DisplayLayout.Override.HeaderClickAction = Infragistics.Win.UltraWinGrid.HeaderClickAction.SortMulti
+        Me.ugData.DisplayLayout.Override.HeaderStyle = Infragistics.Win.HeaderStyle.WindowsXPCommand
+        Me.ugData.DisplayLayout.Override.NoRowsInDataSourceMessageEnabled = Infragistics.Win.DefaultableBoolean.[True]
+        Me.ugData.DisplayLayout.Override.NoRowsInDataSourceMessageText = "No data"
+        Appearance16.BackColor = System.Drawing.SystemColors.Window
+        Appearance16.BorderColor = System.Drawing.Color.Silver
+        Me.ugData.DisplayLayout.Override.RowAppearance = Appearance16
+        Me.ugData.DisplayLayout.Override.RowSelectorHeaderStyle = Infragistics.Win.UltraWinGrid.RowSelectorHeaderStyle.ColumnChooserButtonFixedSize
+        Me.ugData.DisplayLayout.Override.RowSelectors = Infragistics.Win.DefaultableBoolean.[True]
+        Me.ugData.DisplayLayout.Override.SelectTypeCell = Infragistics.Win.UltraWinGrid.SelectType.None
+        Me.ugData.DisplayLayout.Override.SelectTypeRow = Infragistics.Win.UltraWinGrid.SelectType.Single
+        Appearance17.BackColor = System.Drawing.SystemColors.ControlLight
+        Me.ugData.DisplayLayout.Override.TemplateAddRowAppearance = Appearance17
+        Me.ugData.DisplayLayout.ScrollBounds = Infragistics.Win.UltraWinGrid.ScrollBounds.ScrollToFill
+        Me.ugData.DisplayLayout.ScrollStyle = Infragistics.Win.UltraWinGrid.ScrollStyle.Immediate
+        Me.ugData.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ugData.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ugData.Location = New System.Drawing.Point(8, 162)
+        Me.ugData.Name = "ugData"
+        Me.ugData.Size = New System.Drawing.Size(1384, 528)
+        Me.ugData.TabIndex = 16
+        Me.ugData.Text = "UltraGrid1"
+        '
+        'frmPosHotCashier
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(1400, 698)
+        Me.Controls.Add(Me.ugData)
+        Me.Controls.Add(Me._frmChild_Toolbars_Dock_Area_Left)
+        Me.Controls.Add(Me._frmChild_Toolbars_Dock_Area_Right)
+        Me.Controls.Add(Me._frmChild_Toolbars_Dock_Area_Bottom)
+        Me.Controls.Add(Me._frmChild_Toolbars_Dock_Area_Top)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmPosHotCashier"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.Text = "Vouchers"
+        CType(Me.utmManager, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ugData, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents utmManager As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _frmChild_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmChild_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmChild_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _frmChild_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents ugData As Infragistics.Win.UltraWinGrid.UltraGrid
+End Class
