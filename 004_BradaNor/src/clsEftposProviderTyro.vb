@@ -535,6 +535,7 @@ Public Class clsEftposProviderTyro
 
     Private Sub m_frmSettle_TransactionCancel() Handles m_frmSettle.TransactionCancel
 
+        m_frmSettle.CompleteOperation(New TransactionResult(TransactionStatus.Cancelled))
         m_frmSettle.DialogResult = DialogResult.Cancel
 
     End Sub
@@ -561,12 +562,14 @@ Public Class clsEftposProviderTyro
 
             m_frmSettle.StatusType = StatusType.Fail
             m_frmSettle.StatusText = rtsSettleResult.GetError().GetErrorMessage()
+            m_frmSettle.CompleteOperation(New TransactionResult(TransactionStatus.TransactionError, m_frmSettle.StatusText))
 
         Else
             m_frmSettle.StatusType = StatusType.Success
             m_frmSettle.StatusText = rtsSettleResult.GetMessage()
 
             System.Threading.Thread.Sleep(1000)
+            m_frmSettle.CompleteOperation(New TransactionResult(TransactionStatus.Approved))
             m_frmSettle.DialogResult = DialogResult.OK
 
         End If
