@@ -3,6 +3,8 @@ Imports System.Windows.Forms.Design
 Imports System.ComponentModel
 
 
+Namespace Global.Valtatia.Controls
+
 Public Class FixedHeightDesigner
     Inherits ControlDesigner
 
@@ -20,3 +22,5 @@ Public Class FixedHeightDesigner
     End Property
 
 End Class
+
+End Namespace

@@ -2,6 +2,8 @@ Imports System.Windows.Forms
 Imports System.Windows.Forms.Design
 Imports System.ComponentModel
 
+Namespace Global.Valtatia.Controls
+
 Public Class FixedWidthDesigner
     Inherits ControlDesigner
 
@@ -19,3 +21,5 @@ Public Class FixedWidthDesigner
     End Property
 
 End Class
+
+End Namespace

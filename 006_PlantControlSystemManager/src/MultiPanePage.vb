@@ -1,3 +1,5 @@
+Namespace Global.Valtatia.Controls.MultiPage
+
 ''' <summary>
 ''' This page cannot be picked from the toolbox and never shows in the component tray.
 ''' </summary>
@@ -40,3 +42,5 @@ Public Class MultiPanePage
 #End Region
 
 End Class
+
+End Namespace
