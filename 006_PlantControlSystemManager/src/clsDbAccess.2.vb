@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''   name in the table "Access" in order for the update to 
     '''   succeed.
     ''' </remarks>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
     ByVal scConnection As SqlClient.SqlConnection _
     , ByVal lngfldAccessID As Long _
     , ByVal ParamArray aspParams() As SqlClient.SqlParameter)
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' <param name="scConnection">SqlConnection object used to update the table "Access".</param>
     ''' <param name="stTransaction">SqlTransaction object used during updates.</param>
     ''' <param name="lngfldAccessID">Key value used to find row to be updated.</param>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection _
     , ByVal stTransaction As SqlClient.SqlTransaction _
     , ByVal lngfldAccessID As Long _
     , ByVal strfldAccessDescription As String _
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' <param name="scConnection">SqlConnectionect used to update the table "Access".</param>
     ''' <param name="stTransaction">SqlTransaction object used during updates.</param>
     ''' <param name="drRow">clsDbAccess.clsDrAccess row used to set field values.</param>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
     ByVal scConnection As SqlClient.SqlConnection _
     , ByVal stTransaction As SqlClient.SqlTransaction _
     , ByVal drRow As clsDbAccess.clsDrAccess)
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
     End Sub
 
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
     ByVal scConnection As SqlClient.SqlConnection _
     , ByVal stTransaction As SqlClient.SqlTransaction _
     , ByVal lngfldAccessID As Long _
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''  server, or Nothing if no rows are found.
     ''' </summary>
     ''' <returns>The first row of the table "Access" returned by the server.</returns>
-    Friend Overloads Shared Function GetDataRow() As clsDbAccess.clsDrAccess
+    Friend Shared Function GetDataRow() As clsDbAccess.clsDrAccess
 
         Dim drRow As clsDbAccess.clsDrAccess
         Dim strSql As String
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''  Where clause.  Also provides the parameter values.  Passing no parameters 
     '''  results in a standard "Select" statement.</param>
     ''' <returns>The first row of the table "Access" returned by the server.</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDrAccess
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDrAccess
 
         Dim drRow As clsDbAccess.clsDrAccess
         Dim strSql As String
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''  Where clause.  Also provides the parameter values. Passing no parameters 
     '''  results in a standard "Select" statement.</param>
     ''' <returns>The first row of the table "Access" returned by the server.</returns>
-    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDrAccess
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDrAccess
 
         Dim drRow As clsDbAccess.clsDrAccess
         Dim strSql As String
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' <summary>
     ''' Fetches the record with the given fldAccessID, or Nothing when none exists.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal lngfldAccessID As Long) As clsDbAccess.clsDrAccess
+    Friend Shared Function GetDataRow(ByVal lngfldAccessID As Long) As clsDbAccess.clsDrAccess
 
         Dim drRow As clsDbAccess.clsDrAccess
         Dim strSql As String
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' Returns every row of Access. The result is an empty table, never Nothing, when there are no
     ''' rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable() As clsDbAccess.clsDtAccess
+    Friend Shared Function GetDataTable() As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
         Dim strSql As String
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' it must be a valid ORDER BY list. An empty string leaves a bare ORDER BY and the query
     ''' fails.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbAccess.clsDtAccess
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
         Dim strSql As String
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''  Where clause.  Also provides the parameter values.  Passing no parameters 
     '''  results in a standard "Select" statement.</param>
     ''' <returns>Table "Access" data or empty DataTable.</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
         Dim strSql As String
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' Returns rows filtered by equality as in GetDataTable(ParamArray), sorted by strOrderBy,
     ''' which is taken verbatim as SQL text.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String _
     , ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbAccess
     '''  Where clause.  Also provides the parameter values. Passing no parameters 
     '''  results in a standard "Select" statement.</param>
     ''' <returns>Table "Access" data or empty DataTable.</returns>
-    Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
+    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
         Dim strSql As String
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' Returns rows filtered as in GetDataTableLike, where String values use LIKE and others use
     ''' "=", sorted by strOrderBy taken verbatim as SQL text.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String _
     , ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
@@ -789,7 +789,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' </summary>
     ''' <param name="lngfldAccessID">Sql parameter used to find row.</param>
     ''' <returns>Table "Access" data or empty DataTable.</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal lngfldAccessID As Long) As clsDbAccess.clsDtAccess
+    Friend Shared Function GetDataTable(ByVal lngfldAccessID As Long) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess
         Dim strSql As String
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsDbAccess
     ''' Returns rows whose fldAccessID equals the key, sorted by strOrderBy. The ORDER BY text
     ''' follows the fixed WHERE clause.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String _
     , ByVal lngfldAccessID As Long) As clsDbAccess.clsDtAccess
 
         Dim dt As clsDbAccess.clsDtAccess

@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' </summary>
     ''' <param name="scConnection">Connection to database.</param>
     ''' <param name="stTransaction">Database transaction object.</param>
-    Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Function Insert(ByVal scConnection As SqlConnection, _
                                             ByVal stTransaction As SqlTransaction, _
                                             ByVal strfldAgentCode As String, _
                                             ByVal strfldAgentName As String, _
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' </summary>
     ''' <param name="scConnection">Connection to database.</param>
     ''' <param name="stTransaction">Database transaction object.</param>
-    Friend Overloads Shared Sub Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Sub Insert(ByVal scConnection As SqlConnection, _
                                             ByVal stTransaction As SqlTransaction, _
                                             ByVal lngfldAgentID As Long, _
                                             ByVal strfldAgentCode As String, _

@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a LIKE-ed DataSet; all records.
     ''' </summary>
     ''' <returns>Returns a populated DataSet.</returns>
-    Friend Shared Shadows Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlParameter) As clsDsAgent
 
         ' A shared method with no state: the caller owns the connection and keeps it valid for the
@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a LIKE-ed DataSet; all records; and adds an "ORDER BY" clause.
     ''' </summary>
     ''' <returns>Returns a populated DataSet.</returns>
-    Friend Shared Shadows Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                                    ByVal scConnection As SqlConnection, _
                                                    ByVal ParamArray aspParams() As SqlParameter) As clsDsAgent
 
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Does not add an "ORDER BY" clause.
     ''' </summary>
     ''' <returns>Returns a populated DataSet.</returns>
-    Friend Shared Shadows Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                                                ByVal lngfldAgentID As Long) As clsDsAgent
 
         ' Filters on fldAgentID only. The result holds zero or more rows in the Agent table of a
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Adds an "ORDER BY" clause.
     ''' </summary>
     ''' <returns>Returns a populated DataSet.</returns>
-    Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                ByVal scConnection As SqlConnection, _
                                                ByVal lngfldAgentID As Long) As clsDsAgent
 
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataSet; filtered by primary keys
     ''' </summary>
     ''' <returns>Returns a populated DataSet</returns>
-    Friend Shared Shadows Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                                               ByVal lngfldAgentID As Long) As clsDsAgent
 
         ' Same query as GetDataSet by ID; a missing ID gives an empty table, not an error.
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataSet: can be parameterised.
     ''' </summary>
     ''' <returns>Returns a populated DataSet</returns>
-    Friend Shared Shadows Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                                              ByVal ParamArray aspParams() As SqlParameter) As clsDsAgent
 
         ' Parameterised equality lookup. Any number of parameters may be given, including none.
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a LIKE-ed DataSet; all records; parameterised.
     ''' </summary>
     ''' <returns>Returns a populated DataSet.</returns>
-    Friend Shared Shadows Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlParameter) As clsDsAgent
 
         ' Same LIKE/"=" rules as GetDataSetLike, with errors labelled GetRecord.
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves the first DataRow; all records.
     ''' </summary>
     ''' <returns>Returns the first row, or Nothing if there are no records.</returns>
-    Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                                               ByVal stTransaction As SqlTransaction) As clsDrAgent
 
         ' Starts as Nothing, so Nothing is returned when the query finds no rows.
@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves the first DataRow: can be parameterised.
     ''' </summary>
     ''' <returns>Returns the first row, or Nothing if there are no records.</returns>
-    Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                                               ByVal stTransaction As SqlTransaction, _
                                               ByVal ParamArray aspParams() As SqlParameter) As clsDrAgent
 
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves the first LIKE-ed DataRow; parameterised.
     ''' </summary>
     ''' <returns>Returns the first row, or Nothing if there are no records.</returns>
-    Friend Shared Shadows Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
                                                   ByVal stTransaction As SqlTransaction, _
                                                   ByVal ParamArray aspParams() As SqlParameter) As clsDrAgent
 
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataRow; filtered by primary keys.
     ''' </summary>
     ''' <returns>Returns the row, or Nothing if it does not exist.</returns>
-    Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                                               ByVal stTransaction As SqlTransaction, _
                                               ByVal lngfldAgentID As Long) As clsDrAgent
 
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataTable; all records.
     ''' </summary>
     ''' <returns>Returns a populated DataTable.</returns>
-    Friend Shared Shadows Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
                                                 ByVal stTransaction As SqlTransaction) As clsDtAgent
 
         ' Every Agent row in server order, read within the given transaction if one is passed.
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataTable; all records; and adds an "ORDER BY" clause.
     ''' </summary>
     ''' <returns>Returns a populated DataTable.</returns>
-    Friend Shared Shadows Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlConnection, _
                                                     ByVal stTransaction As SqlTransaction) As clsDtAgent
 
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' Retrieves a DataTable: can be parameterised.
     ''' </summary>
     ''' <returns>Returns a populated DataTable.</returns>
-    Friend Shared Shadows Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
                                                 ByVal stTransaction As SqlTransaction, _
                                                 ByVal ParamArray aspParams() As SqlParameter) As clsDtAgent
 

@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' <summary>
     ''' Insert sql command with "Auto Increment" field. drRow should be type of clsDrAgent.
     ''' </summary>
-    Friend Shared Sub InsertAutoKeys(ByVal drRow As clsDrAgent)
+    Friend Overloads Shared Sub InsertAutoKeys(ByVal drRow As clsDrAgent)
 
         Dim strSQL As String
 
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbAgent
     ''' <summary>
     ''' Insert sql command with manual added keys. drRow should be type of clsDrAgent.
     ''' </summary>
-    Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrAgent)
+    Friend Overloads Shared Sub InsertManualKeys(ByVal drRow As clsDrAgent)
 
         Dim strSQL As String
 

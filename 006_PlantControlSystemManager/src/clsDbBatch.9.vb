@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="aspParams">Parameter column like, value pairs to add to a where clause.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
+	Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
 		' Each parameter adds one condition, and the conditions are joined with AND. For example
 		' "@fldBatchNo" = "B%" and "@fldBatchActive" = True give "WHERE [fldBatchNo] LIKE
 		' @fldBatchNo AND [fldBatchActive] = @fldBatchActive". With no parameters there is no
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="aspParams">Parameter column like, value pairs to add to a where clause.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
+	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
 		' This works like GetDataSetLike, with strOrderBy added after ORDER BY as raw SQL text. It
 		' must be a valid sort list such as "fldBatchDate DESC". An empty string leaves a bare
 		' ORDER BY, and the query then fails to parse.
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="stTransaction">A transaction that exists in scConnection or nothing.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchID As Long) As clsDsBatch
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchID As Long) As clsDsBatch
 		' fldBatchID is matched by equality. The dataset holds the row with that ID, or an empty
 		' Batch table when there is none.
 		Try
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="stTransaction">A transaction that exists in scConnection or nothing.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchID As Long) As clsDsBatch
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchID As Long) As clsDsBatch
 		' This runs the same query as GetDataSet by ID. The caller gets a dataset rather than a
 		' row and has to check Rows.Count before reading the first row.
 		Try
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="stTransaction">A transaction that exists in scConnection or nothing.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
 		' Every parameter is compared with "=", strings included. Wildcard characters in a string
 		' value are therefore matched as literal text. More than one row can come back even though
 		' the method is named for a single record.
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="stTransaction">A transaction that exists in scConnection or nothing.</param>
 	''' <returns>Typed dataset to the "Batch" table.</returns>
 
-	Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
+	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
 		' String values are matched with LIKE and all other values with "=". Several rows can
 		' match, and all of them are returned.
 		Try
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' </summary>
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
 		' This method opens its own connection from Connection.PcsConnectionString. The command is
 		' not part of any caller's SqlTransaction.
 		Try
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 	''' <param name="strOrderBy">An SQL order by clause defining the sort order (example: "col1, col2 DESC").</param>
 
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		' strOrderBy is added as raw SQL text after ORDER BY and must be a valid sort list. With
 		' no WHERE clause, every row of Batch is read.
 		Try
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 	''' <param name="aspParams">Parameter column = value pairs to add to a where clause.</param>
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 		' Every parameter is compared with "=", strings included, and the conditions are joined
 		' with AND. With no parameters every row is read. The connection is opened here and is not
 		' part of any caller's transaction.
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="strOrderBy">An SQL order by clause defining the sort order (example: "col1, col2 DESC").</param>
 	''' <param name="aspParams">Parameter column = value pairs to add to a where clause.</param>
 
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		' The WHERE clause is built first and strOrderBy is then added as raw SQL text. Every
 		' parameter is compared with "=". An empty strOrderBy leaves a bare ORDER BY, and the
 		' query fails.
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 	''' <param name="aspParams">Parameter column = value pairs to add to a where clause.</param>
 
-	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 		' String values are matched with LIKE and other values with "=", so the caller adds
 		' wildcards such as "%" to string values. With no parameters every row is read into
 		' dsDataSet.
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="strOrderBy">An SQL order by clause defining the sort order (example: "col1, col2 DESC").</param>
 	''' <param name="aspParams">Parameter column = value pairs to add to a where clause.</param>
 
-	Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		' This combines the LIKE matching of FillLike with a raw ORDER BY taken from strOrderBy.
 		' The sort text comes after the WHERE clause and must be a valid sort list.
 		Try
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' </summary>
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldBatchID As Long)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldBatchID As Long)
 		' This adds the row with the given fldBatchID to dsDataSet, or nothing when no row has
 		' that ID. Rows already in the dataset are kept.
 		Try
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' <param name="dsDataSet">Datatset to fill, passed by reference.</param>
 	''' <param name="strOrderBy">An SQL order by clause defining the sort order (example: "col1, col2 DESC").</param>
 
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldBatchID As Long)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldBatchID As Long)
 		' The ORDER BY text follows the WHERE on fldBatchID and must still be valid SQL even
 		' though at most the rows with that ID are returned.
 		Try

@@ -10,24 +10,6 @@ Imports PlantControlSystemManager.clsPlant
 Partial Friend NotInheritable Class clsDbBatchDetails
 
 	''' <summary>
-	''' Checks that an order by clause holds only column names, brackets, dots, commas and sort keywords.
-	''' </summary>
-	''' <param name="strOrderBy">Order by clause.</param>
-	Private Shared Function CheckBatchDetailsOrderBy(ByVal strOrderBy As String) As String
-		' The pattern is anchored at both ends, so the whole clause must consist of word
-		' characters, whitespace, square brackets, dots and commas. "[fldKillNumber] DESC,
-		' fldSizeID" passes, while anything with quotes, semicolons, dashes or parentheses is
-		' rejected before any SQL is built. Function calls such as ISNULL(...) therefore cannot
-		' appear in a sort clause.
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
-			Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
-		End If
-		' The clause is returned unchanged and appended directly after "ORDER BY", so column names
-		' in it must match the table's column names.
-		Return strOrderBy
-	End Function
-
-	''' <summary>
 	''' Fill method for the BatchDetails table. Contains the most generic form of the select statement.
 	''' </summary>
 	''' <param name="dsDataSet">Dataset that will contain the selected records.</param>

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDrBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRowLike( _
+	Friend Shared Function GetDataRowLike( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchDetails
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="lngfldBatchDetailsID">Parameter of type long.</param>
 	'''<returns>A clsDbBatchDetails.clsDrBatchDetails object</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal lngfldBatchDetailsID As Long) As clsDrBatchDetails
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="stTransaction">Sql Transaction to be used in processing this request.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction) As clsDtBatchDetails
 
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="stTransaction">Sql Transaction to be used in processing this request.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction) As clsDtBatchDetails
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchDetails
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLike( _
+	Friend Shared Function GetDataTableLike( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchDetails
@@ -536,7 +536,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLikeSort( _
+	Friend Shared Function GetDataTableLikeSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="lngfldBatchDetailsID">Parameter of type long.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal lngfldBatchDetailsID As Long) As clsDtBatchDetails
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="lngfldBatchDetailsID">Parameter of type long.</param>
 	'''<returns>A clsDbBatchDetails.clsDtBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
@@ -726,7 +726,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="stTransaction">Sql Transaction to be used in processing this request.</param>
 	'''<returns>A clsDsBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction) As clsDsBatchDetails
 
@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''<param name="stTransaction">Sql Transaction to be used in processing this request.</param>
 	'''<returns>A clsDsBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction) As clsDsBatchDetails
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDsBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchDetails
@@ -905,7 +905,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 	'''	naming convention: fld<Column Name>.</param>
 	'''<returns>A clsDbBatchDetails.clsDsBatchDetails object.</returns>
 	'''-------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _

@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' Loads every BatchDetails row into the caller's dataset, using a connection of its own built
     ''' from Connection.PcsConnectionString.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' Loads all rows in the order given. The order text is checked while the SQL string is built,
     ''' before the connection opens.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' <summary>
     ''' Filters with equality on every parameter, strings included, on its own connection.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -403,7 +403,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' <summary>
     ''' Equality filtering as in Fill, then ordering by the checked ORDER BY text.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' Strings use LIKE and other values use equality. Results go into the caller's dataset on its
     ''' own connection.
     ''' </summary>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' <summary>
     ''' Same LIKE and equality filtering as FillLike, with ordering appended after the WHERE clause.
     ''' </summary>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' Adds the rows matching the given fldBatchDetailsID to the caller's dataset. No match adds
     ''' nothing.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldBatchDetailsID As Long)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldBatchDetailsID As Long)
         Try
             ' Build SQL Select statement
             Dim strSQL As String
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' <summary>
     ''' Fetches rows by ID with an ORDER BY. The order text is checked before the connection opens.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldBatchDetailsID As Long)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldBatchDetailsID As Long)
         Try
             ' Build SQL Select statement
             Dim strSQL As String

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' matched with LIKE, other values with equality, and the rows go into a new
     ''' clsDsBatchFile.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchFile
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchFile
 
         Try
 
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Returns the first row of the whole table, or Nothing when the table is empty. There is
     ''' no ORDER BY, so which row comes first is up to the server.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsDrBatchFile
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsDrBatchFile
 
         'Initialize the return value
         GetDataRow = Nothing
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' with AND. Returns the first matching row, or Nothing when none match. If several rows
     ''' match, the one returned is whichever the server sends first.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchFile
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchFile
 
         'Initialize the return value
         GetDataRow = Nothing
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' This works like GetDataRow with parameters, except that string values are matched with
     ''' LIKE. The first matching row is returned, or Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchFile
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchFile
 
         'Initialize the return value
         GetDataRowLike = Nothing
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' <summary>
     ''' Looks up one row by fldBatchFileID. Returns Nothing when the ID does not exist.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDrBatchFile
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDrBatchFile
 
         'Initialize the return value
         GetDataRow = Nothing
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Returns every row of BatchFile. The table is empty, never Nothing, when there are no
     ''' rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtBatchFile
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtBatchFile
 
         Try
 
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Returns every row in the order given by strOrderBy, which must pass
     ''' CheckBatchFileOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtBatchFile
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtBatchFile
 
         Try
 
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Every parameter, including strings, is matched with equality and combined with AND. With
     ''' no parameters, the whole table is returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
 
         Try
 
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' This is an exact-match filter followed by sorting. The ORDER BY text is checked before
     ''' any database call is made.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
 
         Try
 
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Strings are matched with LIKE and other values with equality. The rows go into a new
     ''' clsDtBatchFile, which is empty when nothing matches.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
 
         Try
 
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' This is the LIKE filter followed by sorting. Callers supply both the wildcards in the
     ''' values and the ORDER BY text.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
 
         Try
 
@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Returns a table holding the row with the given fldBatchFileID, or an empty table when
     ''' the ID does not exist.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDtBatchFile
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDtBatchFile
 
         Try
 
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Looks up by ID and then sorts. The ORDER BY text is checked while the SQL string is
     ''' being built, before any database call.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDtBatchFile
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchFileID As Int64) As clsDtBatchFile
 
         Try
 
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' <summary>
     ''' Returns every row of BatchFile inside a new clsDsBatchFile.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsBatchFile
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsBatchFile
 
         Try
 
@@ -661,7 +661,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' <summary>
     ''' Returns every row, sorted by the checked strOrderBy, inside a new clsDsBatchFile.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsBatchFile
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsBatchFile
 
         Try
 
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     ''' Every parameter, including strings, is matched with equality. The result is a
     ''' clsDsBatchFile whose BatchFile table holds the matching rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchFile
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchFile
 
         Try
 

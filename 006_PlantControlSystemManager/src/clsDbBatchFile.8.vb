@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	''''Call clsDbBatchFile.Fill(dsData, scnMain, trnTransaction, clsDbBatchFile.ParamfldBatchFileActive(True), clsDbBatchFile.ParamfldBatchID(lngBatchID))
 	''''</code>
 	''''</example>
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 		Try
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	''''Call clsDbBatchFile.FillSort(dsData, "fldBatchFileID ASC", scnMain, trnTransaction, clsDbBatchFile.ParamfldBatchFileActive(True), clsDbBatchFile.ParamfldBatchID(lngBatchID))
 	''''</code>
 	''''</example>
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 		Try
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	''''Call clsDbBatchFile.FillLike(dsData, scnMain, trnTransaction, clsDbBatchFile.LikeParamfldBatchFileName("abc"), clsDbBatchFile.ParamfldBatchID(lngBatchID))
 	''''</code>
 	''''</example>
-	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 		Try
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	''''Call clsDbBatchFile.FillLikeSort(dsData, "fldBatchFileID ASC", scnMain, trnTransaction, clsDbBatchFile.LikeParamfldBatchFileName("abc"), clsDbBatchFile.ParamfldBatchID(lngBatchID))
 	''''</code>
 	''''</example>
-	Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 		Try
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	'''<summary>
 	'''Fills a data table holding records from the [dbo].[BatchFile] table for the given primary key
 	'''</summary>
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal lngfldBatchFileID As Int64)
 		Try

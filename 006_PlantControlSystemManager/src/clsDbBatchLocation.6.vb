@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetDataSetSort([String], [SqlConnection], [SqlTransaction])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 	  ByVal strOrderBy As String, _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction _
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetDataSet([SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetDataSetSort([String], [SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 	  ByVal strOrderBy As String, _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetDataSetLike([SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetLike( _
+	Friend Shared Function GetDataSetLike( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetDataSetLikeSort([String], [SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetLikeSort( _
+	Friend Shared Function GetDataSetLikeSort( _
 	  ByVal strOrderBy As String, _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= PURPOSE:  This function will select existing rows from the given table using the given
 	'            primary key, and then return the rows within the returned value.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal lngfldBatchLocationID As Int64 _
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= PURPOSE:  This function will select existing rows from the given table using the given
 	'            primary key, and then return the rows within the returned value.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecord( _
+	Friend Shared Function GetRecord( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal lngfldBatchLocationID As Int64 _
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetRecord([SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecord( _
+	Friend Shared Function GetRecord( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	'= FUNCTION: clsDbBatchLocation.GetRecordLike([SqlConnection], [SqlTransaction], [SqlParameter()])
 	'= PURPOSE:  This function will select existing rows from the given table.
 	'------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecordLike( _
+	Friend Shared Function GetRecordLike( _
 	  ByVal scConnection As SqlClient.SqlConnection, _
 	  ByVal stTransaction As SqlClient.SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _

@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 #Region "DELETE FUNCTIONS NON TRANSACTIONAL"
 
     'Delete by Column Index
-    Friend Shared Overloads Sub Delete(ByVal lngfldBatchLocationID As Long)
+    Friend Shared Sub Delete(ByVal lngfldBatchLocationID As Long)
 
         ' Runs on its own connection outside any transaction, so the delete is committed
         ' immediately. An ID that does not exist affects zero rows and raises no error.
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     ''' Each parameter becomes an equality test joined with AND. With no parameters, no WHERE is
     ''' added and every row in BatchLocation is deleted.
     ''' </summary>
-    Friend Shared Overloads Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String

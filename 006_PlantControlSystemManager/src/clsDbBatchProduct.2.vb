@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     Inherits Object
 
     '''<summary>Insert record using auto-increment keys and given SqlTransaction</summary>
-    Friend Shared Sub InsertAutoKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrBatchProduct)
+    Friend Overloads Shared Sub InsertAutoKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrBatchProduct)
         ' Insert with a database-generated key. drRow must hold every column except
         ' fldBatchProductID, which is filled in after the insert.
         Try
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     End Sub    ' InsertAutoKeys
 
     '''<summary>Insert record using non auto-increment keys</summary>
-    Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrBatchProduct)
+    Friend Overloads Shared Sub InsertManualKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrBatchProduct)
         ' The key is taken from drRow(fldBatchProductID) and sent as given. Nothing is read back
         ' into the row.
         Try

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     '    Nothing if the SELECT statement produced no results.
     ' Exceptions:
     '    Any exceptions are rethrown as an ApplicationException.
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchProduct
 
         ' This stays Nothing unless a row is found. On any error the method throws before the
         ' Return.
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' and "=" for all others. Returns Nothing if no row matches. Exceptions are rethrown as an
     ''' ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrBatchProduct
 
         Dim qdrBatchProduct As clsDrBatchProduct = Nothing
 
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects the BatchProduct row whose fldBatchProductID equals the given ID. Returns Nothing if
     ''' there is none. Exceptions are rethrown as an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal lngfldBatchProductID As Long) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRow(ByVal lngfldBatchProductID As Long) As clsDrBatchProduct
 
         Dim qdrBatchProduct As clsDrBatchProduct = Nothing
 
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ' Returns: An instance of the clsDtBatchProduct class containing zero or more selected rows.
     ' Exceptions:
     '    Any exceptions are rethrown as an ApplicationException.
-    Friend Shared Function GetDataTable() As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTable() As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects all BatchProduct rows sorted by strOrderBy. Returns an empty table when there are
     ''' none. Exceptions are rethrown as an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects the BatchProduct rows whose columns equal every parameter's value. No parameters
     ''' selects all rows. Exceptions are rethrown as an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same as the parameter overload of GetDataTable, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -538,7 +538,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects the BatchProduct rows matching every parameter, using LIKE for String values and "="
     ''' for all others. No parameters selects all rows.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same as GetDataTableLike, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects the rows whose fldBatchProductID equals the given ID, returned as a table instead of
     ''' a single row. No match gives an empty table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal lngfldBatchProductID As Long) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTable(ByVal lngfldBatchProductID As Long) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -746,7 +746,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same as the ID overload of GetDataTable, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldBatchProductID As Long) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldBatchProductID As Long) As clsDtBatchProduct
 
         Dim dtBatchProduct As clsDtBatchProduct = Nothing
 
@@ -808,7 +808,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects all BatchProduct rows into a new clsDsBatchProduct. Exceptions are rethrown as an
     ''' ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSet() As clsDsBatchProduct
 
         Dim dsBatchProduct As clsDsBatchProduct = Nothing
 
@@ -871,7 +871,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Same as GetDataSet, with the rows sorted by strOrderBy, which is placed into the query text
     ''' as it stands.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsBatchProduct
 
         Dim dsBatchProduct As clsDsBatchProduct = Nothing
 
@@ -929,7 +929,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Selects into a new clsDsBatchProduct the BatchProduct rows whose columns equal every
     ''' parameter's value. No parameters selects all rows.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsBatchProduct
 
         Dim dsBatchProduct As clsDsBatchProduct = Nothing
 

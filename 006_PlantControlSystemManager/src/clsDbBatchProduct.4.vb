@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Returns rows whose columns equal the given parameters, sorted by strOrderBy. Each parameter
     ''' name doubles as the column name. With no parameters every row is returned, still sorted.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
 
         Try
 
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Pattern search: string-valued parameters are compared with LIKE, all others with =. Results
     ''' are unsorted.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
 
         Try
 
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same pattern search as GetDataSetLike, with the validated sort appended.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
 
         Try
 
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Returns the rows whose ID equals the given value, or an empty set if none match.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSet(ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
 
         Try
             Dim strSql As String = "SELECT [fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy] FROM [BatchProduct] WHERE [fldBatchProductID] = @fldBatchProductID"
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' The ID filter is fixed, and the sort is validated by CheckOrderBy while the SQL string is
     ''' built, before any connection is made.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String,
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String,
         ByVal lngfldBatchProductID As Long
         ) As clsDsBatchProduct
 
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same query as GetDataSet by ID. An unknown ID gives an empty set, not an exception.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecord(ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
 
         Try
             Dim strSql As String = "SELECT [fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy] FROM [BatchProduct] WHERE [fldBatchProductID] = @fldBatchProductID"
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Exact match on every given parameter, unsorted. With no parameters the whole table is
     ''' returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
 
         Try
 
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Pattern match: String values use LIKE, all others =, as in GetDataSetLike.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsBatchProduct
 
         Try
 
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' opens a closed connection for the fill and closes it again, and leaves an open one open. The
     ''' caller keeps ownership and disposal.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDrBatchProduct
 
         Dim drDataRow As clsDrBatchProduct = Nothing
 
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Returns the first row matching all parameters exactly, or Nothing when none match. Extra
     ''' matches are dropped.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrBatchProduct
 
         Dim drDataRow As clsDrBatchProduct = Nothing
 
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Returns the first row from a LIKE or = search, built the same way as GetDataSetLike. Returns
     ''' Nothing when nothing matches.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrBatchProduct
 
         Dim drDataRow As clsDrBatchProduct = Nothing
 
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Returns the row with the given ID, or Nothing if it does not exist.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal lngfldBatchProductID As Long) As clsDrBatchProduct
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal lngfldBatchProductID As Long) As clsDrBatchProduct
 
         Dim drDataRow As clsDrBatchProduct = Nothing
 
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Returns the whole table on the caller's connection, unsorted. The caller owns the returned
     ''' table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDtBatchProduct
         Try
 
             Dim strSql As String = "SELECT [fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy] FROM [BatchProduct]"
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Whole table sorted by the validated strOrderBy. The connection is supplied and owned by the
     ''' caller.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDtBatchProduct
         Try
 
             ' CheckOrderBy runs while the string is built, so an invalid sort throws before the
@@ -823,7 +823,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Exact match on every given parameter, on the caller's connection. With no parameters the
     ''' whole table comes back. Parameter objects must not already belong to another command.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtBatchProduct
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtBatchProduct
         Try
 
             Dim lstrCriteria As List(Of String) = New List(Of String)

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Reads BatchProduct rows matching every parameter by equality into a new clsDsBatchProduct,
     ''' using the caller's connection and transaction.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter
@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' As GetDataSet with parameters, followed by an ORDER BY built from strOrderBy. strOrderBy
     ''' must name at least one column.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' As GetDataSet with parameters, but string parameters match with LIKE.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' As GetDataSetLike, sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Reads the row with the given fldBatchProductID. When none exists, the returned dataset's
     ''' table is empty and no error is raised.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
         Try
             Dim sSelect As String
             sSelect = "SELECT [fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy] FROM [BatchProduct] WHERE [fldBatchProductID] = @fldBatchProductID"
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' Same query as GetDataSet by ID. Only the error message text differs.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductID As Long) As clsDsBatchProduct
         Try
             Dim sSelect As String
             sSelect = "SELECT [fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy] FROM [BatchProduct] WHERE [fldBatchProductID] = @fldBatchProductID"
@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' Returns every row that matches all parameters by equality, in a new clsDsBatchProduct.
     ''' Nothing here limits the result to one row.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     ''' <summary>
     ''' As GetRecord with parameters, but string parameters match with LIKE.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
+    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsBatchProduct
         Try
             Dim sSelect As String
             Dim spParam As SqlClient.SqlParameter

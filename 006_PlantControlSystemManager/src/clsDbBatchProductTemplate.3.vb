@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <param name="lngfldBatchProductTemplateID">A value for the fldBatchProductTemplateID field. This value is used to find the record to update.</param>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Update failed. See inner exception for details.</exception>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchProductTemplateID As Long, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchProductTemplateID As Long, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' Only the columns named in aspParams are changed. The caller owns scConnection, which
         ' must already be open and stays open afterwards. The command has no transaction, so this
@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <param name="decBatchProductTemplateTotal">A value for the BatchProductTemplateTotal field.</param>
     ''' <param name="decBatchProductTemplatePerKilo">A value for the BatchProductTemplatePerKilo field.</param>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductTemplateID As Long, ByVal strfldBatchProductTemplateName As String, ByVal blnfldBatchProductTemplateActive As Boolean, ByVal strfldBatchProductTemplateProductCode As String, ByVal intBatchProductTemplateButtonOrder As System.Nullable(Of Int32), ByVal decBatchProductTemplateTotal As System.Nullable(Of Decimal), ByVal decBatchProductTemplatePerKilo As System.Nullable(Of Decimal))
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductTemplateID As Long, ByVal strfldBatchProductTemplateName As String, ByVal blnfldBatchProductTemplateActive As Boolean, ByVal strfldBatchProductTemplateProductCode As String, ByVal intBatchProductTemplateButtonOrder As System.Nullable(Of Int32), ByVal decBatchProductTemplateTotal As System.Nullable(Of Decimal), ByVal decBatchProductTemplatePerKilo As System.Nullable(Of Decimal))
 
         ' Every column is written, so passing Nothing for ButtonOrder, Total or PerKilo clears
         ' that column to NULL. Name and product code are sent as given and must not be Nothing,
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <param name="stTransaction">Database transaction to enrol command in or Nothing if not used</param>
     ''' <param name="drRow">The data row to update from</param>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDbBatchProductTemplate.clsDrBatchProductTemplate)
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDbBatchProductTemplate.clsDrBatchProductTemplate)
 
         ' Values are read from the row's current version. A DBNull in the row is sent as NULL
         ' unchanged. The row's RowState is left as it was after the update. Reading a deleted row
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <param name="lngfldBatchProductTemplateID">A value for the fldBatchProductTemplateID field. This value is used to find the record to update.</param>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Update failed. See inner exception for details.</exception>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductTemplateID As Long, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal lngfldBatchProductTemplateID As Long, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' stTransaction must be the transaction open on scConnection, or Nothing when none is
         ' open; otherwise SqlClient throws on execution. Only the columns named in aspParams are
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>One record as a clsDrBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataRow() As clsDbBatchProductTemplate.clsDrBatchProductTemplate
+    Friend Shared Function GetDataRow() As clsDbBatchProductTemplate.clsDrBatchProductTemplate
         ' No filter and no ORDER BY are used, so the database decides which row comes first. The
         ' whole table is fetched to keep one row. Returns Nothing when the table is empty.
         Dim drBatchProductTemplate As clsDrBatchProductTemplate = Nothing
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>One record as a clsDrBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
         ' Each parameter adds an equality condition, joined with AND. With no parameters, the
         ' first row of the whole table is returned. Returns Nothing when no row matches, and only
         ' the first row when several match.
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>One record as a clsDrBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
         ' Returns Nothing when no row matches, and only the first row when several match. With no
         ' parameters, the first row of the whole table is returned.
         Dim drBatchProductTemplate As clsDrBatchProductTemplate = Nothing
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>One record as a clsDrBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataRow(ByVal lngfldBatchProductTemplateID As Long) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
+    Friend Shared Function GetDataRow(ByVal lngfldBatchProductTemplateID As Long) As clsDbBatchProductTemplate.clsDrBatchProductTemplate
         ' Returns Nothing when no record has this ID.
         Dim drBatchProductTemplate As clsDrBatchProductTemplate = Nothing
 
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns> All records as a clsDtBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataTable() As clsDbBatchProductTemplate.clsDtBatchProductTemplate
+    Friend Shared Function GetDataTable() As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         ' When the table has no records, the result is an empty table, never Nothing.
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate
 
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>All records as a clsDtBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate
 
         ' strOrderBy must not be Nothing. Nothing skips the pattern check but leaves ORDER BY with
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>The specified records as a clsDtBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         ' Each parameter adds an equality condition, joined with AND. With no parameters, every
         ' record is returned. When nothing matches, the result is an empty table.
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <returns>The specified records as a clsDtBatchProductTemplate object</returns>
     ''' <exception cref="System.Threading.ThreadAbortException">Ignore. Called when a thread is aborted.</exception>
     ''' <exception cref="ApplicationException">Data retrieval failed. See inner exception for details.</exception>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         ' The WHERE conditions are built first and ORDER BY is appended last, as SQL requires. The
         ' same parameter rules as GetDataTable apply.
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate

@@ -3,23 +3,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
 
-    ''' <summary>
-    ''' Guards the sort text, which is concatenated into the SQL rather than passed as a parameter.
-    ''' Only word characters, square brackets, dots, commas and whitespace pass. "[fldProductCode]
-    ''' DESC, [fldBatchProductTemplateID]" is accepted, and text holding a quote, semicolon, dash or
-    ''' parenthesis is rejected.
-    ''' </summary>
-    Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Nothing is rejected. An empty string matches the pattern because of the * and is
-        ' returned unchanged.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
-            ' Callers reach this inside their own Try, so the exception arrives wrapped a second
-            ' time with the table error prefix.
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchProductTemplateItems
         Try
             Dim dtData As clsDtBatchProductTemplateItems

@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <param name="lngfldBoningEntryStatusID">[bigint] NULLABLE</param>
     ''' <param name="decfldBoningEntrySize">[money] NULLABLE</param>
     ''' <remarks>Uses its own connection</remarks>
-    Friend Shared Sub Update(ByVal lngfldBoningEntryID As Int64, _
+    Friend Overloads Shared Sub Update(ByVal lngfldBoningEntryID As Int64, _
                                  ByVal dtfldBoningEntryDate As Date, _
                                  ByVal shtfldOperatorCode As Int16, _
                                  ByVal decfldBoningEntryWeight As Decimal, _
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' </summary>
     ''' <param name="drRow">A clsDrBoningEntry representing a single row of the table</param>
     ''' <remarks>Uses its own connection</remarks>
-    Friend Shared Sub Update(ByVal drRow As clsDrBoningEntry)
+    Friend Overloads Shared Sub Update(ByVal drRow As clsDrBoningEntry)
 
         Try
 
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Each parameter name must exactly match its associated field name.
     ''' Each parameter must have a valid SqlDbType and value.
     ''' </remarks>
-    Friend Shared Sub Update(ByVal lngfldBoningEntryID As Int64, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Update(ByVal lngfldBoningEntryID As Int64, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter)
 
         Try
 
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <param name="lngfldBoningEntryStatusID">[bigint] NULLABLE</param>
     ''' <param name="decfldBoningEntrySize">[money] NULLABLE</param>
     ''' <remarks>Uses the connection from the parent function</remarks>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                  ByVal lngfldBoningEntryID As Int64, _
                                  ByVal dtfldBoningEntryDate As Date, _
                                  ByVal shtfldOperatorCode As Int16, _
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <param name="scConnection">A connection already opened by the parent function</param>
     ''' <param name="drRow">A clsDrBoningEntry representing a single row of the table</param>
     ''' <remarks>Uses the connection from the parent function</remarks>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                  ByVal drRow As clsDrBoningEntry)
 
         Try
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Each parameter name must exactly match its associated field name.
     ''' Each parameter must have a valid SqlDbType and value.
     ''' </remarks>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBoningEntryID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBoningEntryID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Try
 
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <param name="lngfldBoningEntryStatusID">[bigint] NULLABLE</param>
     ''' <param name="decfldBoningEntrySize">[money] NULLABLE</param>
     ''' <remarks>Uses the connection and transaction from the parent function</remarks>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                  ByVal stTransaction As SqlClient.SqlTransaction, _
                                  ByVal lngfldBoningEntryID As Int64, _
                                  ByVal dtfldBoningEntryDate As Date, _

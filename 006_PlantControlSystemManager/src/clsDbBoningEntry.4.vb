@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDbBoningEntry.clsDrBoningEntry
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDbBoningEntry.clsDrBoningEntry
         ' Set before the Try so that the function yields Nothing when the query returns no rows.
         GetDataRow = Nothing
         Try
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBoningEntry.clsDrBoningEntry
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBoningEntry.clsDrBoningEntry
         ' Returns the first row matching every supplied value, or Nothing. It runs on the caller's
         ' connection, which is left in the state it was passed in.
         GetDataRow = Nothing
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <remarks>
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBoningEntry.clsDrBoningEntry
+    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbBoningEntry.clsDrBoningEntry
         ' Pattern-match version of GetDataRow. String values use LIKE, other values use "=", and
         ' only the first matching row is returned.
         GetDataRowLike = Nothing

@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Returns the typed row for one id, or Nothing when no row has that id. If several rows match,
     ''' only the first one filled is kept.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                                      ByVal lngfldBoningEntryID As Long) _
      As clsDrBoningEntry
 
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Returns every row of BoningEntry, unfiltered and in no guaranteed order.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) _
      As clsDtBoningEntry
 
         Dim dtData As clsDtBoningEntry
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Same as the unfiltered GetDataTable, with the caller's sort text appended after ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                            ByVal scConnection As SqlConnection) _
      As clsDtBoningEntry
 
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
     End Function
 
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
                                        ByVal ParamArray aspParams _
                                         As SqlParameter()) As clsDtBoningEntry
 
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Combines the exact-match filter of the parameter overload with the caller's sort text.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                            ByVal scConnection As SqlConnection, _
                                            ByVal ParamArray aspParams _
                                             As SqlParameter()) _
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' LIKE. The caller therefore puts the wildcards in the value, e.g. "12%" for values starting
     ''' with 12. Any other value, including DBNull and Nothing, is compared with =.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
                                            ByVal ParamArray aspParams _
                                             As SqlParameter()) _
      As clsDtBoningEntry
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Combines the LIKE filter of GetDataTableLike with the caller's sort text, which is placed
     ''' after the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
                                                ByVal scConnection _
                                                 As SqlConnection, _
                                                ByVal ParamArray aspParams _
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Returns the rows for one id as a table. The table is empty, not Nothing, when the id is
     ''' absent.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
                                       ByVal lngfldBoningEntryID As Long) _
      As clsDtBoningEntry
 
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Same id lookup with sort text appended. The sort only affects order when more than one row
     ''' shares the id.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                            ByVal scConnection As SqlConnection, _
                                            ByVal lngfldBoningEntryID _
                                             As Long) _

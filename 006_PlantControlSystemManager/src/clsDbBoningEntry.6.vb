@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     'GetDataRow()
     '
     'The nex several functions retrieve ROWS from the BoningEntry table in the database.
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDrBoningEntry
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDrBoningEntry
 
         ' Stays Nothing when the query returns no rows, which is what callers receive for "not
         ' found". This overload reads the whole table and keeps only its first row. With no ORDER
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Same AND-of-equalities filter as GetRecord, run inside the given transaction. Only the first
     ''' matching row comes back, or Nothing when none match.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                                       ByVal stTransaction As SqlTransaction, _
                                       ByVal ParamArray aspParams() As SqlParameter) _
                                       As clsDrBoningEntry
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' LIKE variant of the method above. With a wildcard pattern several rows may match, and only
     ''' the first, in unspecified order, is returned.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
                                           ByVal stTransaction As SqlTransaction, _
                                           ByVal ParamArray aspParams() As SqlParameter) _
                                           As clsDrBoningEntry
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Lookup by ID inside the given transaction. Returns Nothing when no row has that ID.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBoningEntryID As Int64) As clsDrBoningEntry
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBoningEntryID As Int64) As clsDrBoningEntry
 
         Dim drDataRow As clsDrBoningEntry = Nothing
 
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     'GetDataTable()
     '
     'The next several functions retrieve DATA TABLES from the BoningEntry table in the database.
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtBoningEntry
 
         ' Returns every row in the table, unfiltered and unsorted.
         Try
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Whole table sorted by strOrderBy, which must pass IsSafeOrderBy before any SQL is built.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
     End Function
 
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' The sort check runs after the WHERE text is built but before the command exists, so a
     ''' rejected sort sends nothing to the server.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Returns every match of the same LIKE/equality filter as GetRecordLike, as a table.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Combines the filter of GetDataTableLike with the sort check. Only parameter names and the
     ''' sort string enter the SQL text.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String
@@ -819,7 +819,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Returns a table holding the row with this ID, or an empty table when there is none.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBoningEntryID As Int64) As clsDtBoningEntry
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBoningEntryID As Int64) As clsDtBoningEntry
 
         Try
             Dim strSelectStatement As String

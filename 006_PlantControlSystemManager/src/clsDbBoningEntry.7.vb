@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' If no ID matches, the table is empty. The command runs on the caller's connection and
     ''' transaction, which this method does not open or close.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                            ByVal scConnection As SqlConnection, _
                            ByVal stTransaction As SqlTransaction, ByVal lngfldBoningEntryID As Long) As clsDtBoningEntry
         Try

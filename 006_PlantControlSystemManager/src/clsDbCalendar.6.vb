@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Fetches Calendar rows matching every supplied parameter exactly, on the caller's connection
     ''' and transaction. It returns a new typed dataset.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
                                          ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
         Try
@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Uses the same exact-match filter as GetDataSet, then sorts by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                        ByVal scConnection As SqlConnection, _
                                        ByVal stTransaction As SqlTransaction, _
                                        ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Works like GetDataSet, except that parameters with String values are matched with LIKE.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
                                          ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
         Try
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Combines the LIKE filter of GetDataSetLike with the raw ORDER BY text of GetDataSetSort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                      ByVal scConnection As SqlConnection, _
                                      ByVal stTransaction As SqlTransaction, _
                                      ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Fetches rows by id. If no row has that id, the Calendar table comes back empty.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
                                          ByVal intCalendarID As Integer) As clsDsCalendar
         Try
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Runs the same query as GetDataSet by id and returns the same result. Only the prefix of the
     ''' error message differs.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
                                          ByVal intCalendarID As Integer) As clsDsCalendar
         Try
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Uses the same exact-match filter as GetDataSet. Its error messages carry the GetRecord
     ''' prefix.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                                              ByVal stTransaction As SqlTransaction, _
                                              ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
         Try
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Uses the same mixed LIKE and "=" filter as GetDataSetLike.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
                                          ByVal ParamArray aspParams() As SqlParameter) As clsDsCalendar
         Try
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Loads every Calendar row into the caller's DataSet. It opens its own connection from the
     ''' global connection string, so it never takes part in a caller's transaction.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet)
         Try
             Dim strSQL As String
 
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Loads all rows in the order given by strOrderBy, which is inserted as raw SQL text.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String)
+    Friend Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String)
         Try
             Dim strSQL As String
 
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Applies the exact-match filter on a connection of its own. With no parameters it loads the
     ''' whole table, like Fill without a filter.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet, _
                                     ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' The exact-match filter and raw ORDER BY text are combined as in GetDataSetSort, but the
     ''' query runs on a connection of its own.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, _
                                         ByVal strOrderBy As String, _
                                         ByVal ParamArray aspParams() As SqlParameter)
         Try
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' String values are matched with LIKE and other values with "=", as in GetDataSetLike, but the
     ''' query runs on a connection of its own.
     ''' </summary>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, _
                                              ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Combines the LIKE filter with the raw ORDER BY text, on a connection of its own.
     ''' </summary>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, _
                                             ByVal strOrderBy As String, _
                                             ByVal ParamArray aspParams() As SqlParameter)
         Try
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>
     ''' Loads rows by id into the caller's DataSet. If no row has that id, nothing is added.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As System.Data.DataSet, _
                                     ByVal intCalendarID As Integer)
         Try
             Dim strSQL As String
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' Loads rows by id and sorts them by strOrderBy. The sort text is appended after the id
     ''' condition.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, _
                                      ByVal strOrderBy As String, _
                                      ByVal intCalendarID As Integer)
         Try

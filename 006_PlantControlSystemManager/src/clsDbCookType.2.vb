@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <returns>clsDrCookType, or NULL if not found</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched. 
 	''' A LIKE condition will be used for String-type columns.</remarks>
-	Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrCookType
+	Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrCookType
 		' Returns only the first row the filters match, or Nothing when none match. With no
 		' parameters every row qualifies.
 		Dim drData As clsDrCookType = Nothing
@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves a single row of CookType data, based on the code provided.
 	''' </summary>
 	''' <returns>clsDrCookType, or NULL if not found</returns>
-	Friend Overloads Shared Function GetDataRow(ByVal strfldCookTypeCode As String) As clsDrCookType
+	Friend Shared Function GetDataRow(ByVal strfldCookTypeCode As String) As clsDrCookType
 		' Nothing when the code is not found. A Nothing code leaves the parameter without a value,
 		' which SqlClient reports as not supplied, and that error comes back wrapped below.
 		Dim drData As clsDrCookType = Nothing
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves all CookType data.
 	''' </summary>
 	''' <returns>clsDtCookType</returns>
-	Friend Overloads Shared Function GetDataTable() As clsDtCookType
+	Friend Shared Function GetDataTable() As clsDtCookType
 		' Assigned only inside the Try. Every failure throws, so the Return is reached only after
 		' Fill succeeded.
 		Dim dtData As clsDtCookType
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' </summary>
 	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
 	''' <returns>clsDtCookType</returns>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCookType
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCookType
 		' strOrderBy is inserted as raw SQL text and must be a valid ORDER BY list, such as
 		' "[fldCookTypeDescription] DESC". An empty value leaves a bare ORDER BY that fails when
 		' executed and comes back wrapped.
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' </summary>
 	''' <returns>clsDtCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
-	Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
+	Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
 		' Unlike the Like variants, strings are compared with "=" here. Empty parameters return
 		' every row.
 		Dim dtData As clsDtCookType
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
 	''' <returns>clsDtCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
 		Dim dtData As clsDtCookType
 
 		Try
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <returns>clsDtCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched. 
 	''' A LIKE condition will be used for String-type columns.</remarks>
-	Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
+	Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
 		' Same filter rules as GetDataRowLike, but every matching row is returned, in no defined
 		' order.
 		Dim dtData As clsDtCookType
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <returns>clsDtCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched. 
 	''' A LIKE condition will be used for String-type columns.</remarks>
-	Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
+	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
 		' Filters follow the Like rules, and the sort text is appended raw as in GetDataTableSort.
 		Dim dtData As clsDtCookType
 
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves a single row of CookType data, based on the code provided.
 	''' </summary>
 	''' <returns>clsDtCookType</returns>
-	Friend Overloads Shared Function GetDataTable(ByVal strfldCookTypeCode As String) As clsDtCookType
+	Friend Shared Function GetDataTable(ByVal strfldCookTypeCode As String) As clsDtCookType
 		' Returns a table rather than a row: zero rows when the code is not found, never Nothing.
 		Dim dtData As clsDtCookType
 
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' </summary>
 	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
 	''' <returns>clsDtCookType</returns>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldCookTypeCode As String) As clsDtCookType
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldCookTypeCode As String) As clsDtCookType
 		' Sorts the rows matching a single code. strOrderBy is required, and its text is placed
 		' after the WHERE clause.
 		Dim dtData As clsDtCookType
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves all CookType data.
 	''' </summary>
 	''' <returns>clsDsCookType</returns>
-	Friend Overloads Shared Function GetDataSet() As clsDsCookType
+	Friend Shared Function GetDataSet() As clsDsCookType
 		' Fill uses the table name "CookType", so rows go into the DataSet table of that name, or
 		' into a new table of that name if the set has none.
 		Dim dsData As clsDsCookType
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' </summary>
 	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
 	''' <returns>clsDsCookType</returns>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsCookType
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsCookType
 		' The sort text is appended raw. An empty strOrderBy fails when the query runs.
 		Dim dsData As clsDsCookType
 
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' </summary>
 	''' <returns>clsDsCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
-	Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
+	Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
 		' Exact "=" matches for every parameter. With no parameters the "CookType" table receives
 		' every row.
 		Dim dsData As clsDsCookType
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
 	''' <returns>clsDsCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
 		Dim dsData As clsDsCookType
 
 		Try
@@ -815,7 +815,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <returns>clsDsCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched. 
 	''' A LIKE condition will be used for String-type columns.</remarks>
-	Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
+	Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
 		' String values use LIKE and other values use "="; all conditions are joined with AND.
 		Dim dsData As clsDsCookType
 

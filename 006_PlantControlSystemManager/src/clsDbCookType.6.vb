@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbCookType
     '       A populated CookType DataSet.
     '
     '*************************************************************
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsCookType
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsCookType
         ' The caller owns the connection and the transaction; nothing here commits, rolls back
         ' or disposes either one. If the connection has a pending local transaction,
         ' stTransaction must be that transaction, or SqlClient refuses to run the command.

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="scConnection">Connection to use for filling</param>
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             ' The sort text is never pasted into the SQL as given. BuildOrderByClause rebuilds
             ' it from the known column names, so only those names and ASC or DESC reach the
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <param name="aspParams">Parameter array of SqlParameter values</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
             Dim sqlParam As SqlParameter
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <param name="aspParams">Parameter array of SqlParameter values</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
             Dim sqlParam As SqlParameter
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <param name="aspParams">Parameter array of SqlParameter values</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
             Dim sqlParam As SqlParameter
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <param name="aspParams">Parameter array of SqlParameter values</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
             Dim sqlParam As SqlParameter
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <param name="scConnection">Connection to use for filling</param>
     ''' <param name="stTransaction">Transaction to use for filling</param>
     ''' <remarks>Requires appropriate SELECT permissions on table "CookType"</remarks>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldCookTypeCode As String)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldCookTypeCode As String)
         Try
             Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                     "FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode"

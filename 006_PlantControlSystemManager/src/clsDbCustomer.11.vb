@@ -3,15 +3,6 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbCustomer
 
     ''' <summary>
-    ''' Checks the caller's sort text before it is concatenated after ORDER BY. Column names
-    ''' cannot be sent as SqlParameters, so in these methods this check is the only screening
-    ''' that text gets.
-    ''' </summary>
-    Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        Return InStr(strOrderBy, ";") = 0 AndAlso InStr(strOrderBy, "--") = 0 AndAlso InStr(strOrderBy, "/*") = 0 AndAlso InStr(strOrderBy, "'") = 0
-    End Function
-
-    ''' <summary>
     ''' Loads every customer row, unfiltered and in whatever order the server returns.
     ''' </summary>
     Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)

@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 	''' 
 	''' <returns>clsDrCustomerOEMProduct if found, otherwise Nothing</returns>
 	''' ----------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow() As clsDrCustomerOEMProduct
+	Friend Shared Function GetDataRow() As clsDrCustomerOEMProduct
 
 		' With no filter the first row the server returns is taken. There is no ORDER BY, so the
 		' query does not fix which row that is.
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 	''' 
 	''' <returns>clsDrCustomerOEMProduct if found, otherwise Nothing</returns>
 	''' ----------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrCustomerOEMProduct
+	Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrCustomerOEMProduct
 
 		' Each parameter becomes an equality test on the column of the same name, joined with AND.
 		' With no parameters there is no WHERE clause and the first row of the whole table is
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 	''' 
 	''' <returns>clsDrCustomerOEMProduct if found, otherwise Nothing</returns>
 	''' ----------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrCustomerOEMProduct
+	Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrCustomerOEMProduct
 
 		' String values are compared with LIKE, so the caller supplies any % or _ wildcards in the
 		' value itself. Other values are compared with "=". Only the first matching row is kept.
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 	''' 
 	''' <returns>clsDrCustomerOEMProduct if found, otherwise Nothing</returns>
 	''' ----------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal lngfldCustomerOEMID As Long, ByVal strfldProductCode As String) As clsDrCustomerOEMProduct
+	Friend Shared Function GetDataRow(ByVal lngfldCustomerOEMID As Long, ByVal strfldProductCode As String) As clsDrCustomerOEMProduct
 
 		' A Nothing product code leaves its parameter without a value. The command then fails and
 		' the caller receives an ApplicationException.
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 	''' 
 	''' <returns>clsDtCustomerOEMProduct with the retrieved records</returns>
 	''' ----------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtCustomerOEMProduct
+	Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtCustomerOEMProduct
 
 		' Uses the LIKE-for-strings rule of GetDataRowLike but returns every matching row.
 		Dim dtData As clsDtCustomerOEMProduct

@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
 #Region " Methods - Public - Get Data Table Using SQL SELECT "
 
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldCustomerOEMID As Long, ByVal strfldProductCode As String) As clsDbCustomerOEMProduct.clsDtCustomerOEMProduct
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldCustomerOEMID As Long, ByVal strfldProductCode As String) As clsDbCustomerOEMProduct.clsDtCustomerOEMProduct
 
         Try
 

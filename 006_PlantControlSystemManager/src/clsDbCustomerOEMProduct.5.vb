@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="scConnection">Database connection to use</param>
     ''' <returns>Matching data table</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection) _
         As clsDtCustomerOEMProduct
 
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="scConnection">Database connection to use</param>
     ''' <returns>Matching data table</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort( _
+    Friend Overloads Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection) _
         As clsDtCustomerOEMProduct
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="aspParams">Key fields to select on</param>
     ''' <returns>Matching data table</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As clsDtCustomerOEMProduct
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="aspParams">Key fields to select on</param>
     ''' <returns>Matching data table</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort( _
+    Friend Overloads Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="aspParams">Key fields to select on</param>
     ''' <returns>Matching data table</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableLikeSort( _
+    Friend Overloads Shared Function GetDataTableLikeSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) _
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="strfldProductCode">fldProductCode key value</param>
     ''' <returns>Matching records</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal lngfldCustomerOEMID As Int64, _
         ByVal strfldProductCode As String) _
@@ -814,7 +814,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <param name="strfldProductCode">fldProductCode key value</param>
     ''' <returns>Matching records</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort( _
+    Friend Overloads Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal lngfldCustomerOEMID As Int64, _

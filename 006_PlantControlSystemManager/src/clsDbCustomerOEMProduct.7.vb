@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' Loads the whole table into the typed data set under the name "CustomerOEMProduct". With no
     ''' rows the data set still comes back, holding an empty table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction _
     ) As clsDsCustomerOEMProduct
         Dim ds As clsDsCustomerOEMProduct
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <summary>
     ''' Whole table into the data set, ordered by strOrderBy, which must be valid ORDER BY text.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction _
     ) As clsDsCustomerOEMProduct
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' Builds the filter as in the filtered GetDataTable, but puts the rows into the typed data
     ''' set.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction _
         , ParamArray ByVal aspParams() As SqlParameter _
     ) As clsDsCustomerOEMProduct
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' Filtered data set with ordering. The parameters follow the same '@' and column-name rules as
     ''' GetDataSet.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction _
         , ParamArray ByVal aspParams() As SqlParameter _

@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' Returns every row, unsorted, in a data set whose rows sit in its DeliveryItems table.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSet() As clsDsDeliveryItems
         Try
             Dim strSql As String
             strSql = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems]"
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' Every row in a data set, sorted by the checked expression.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsDeliveryItems
         Try
             Dim strSql As String
             strSql = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & CheckedOrderBy(strOrderBy)
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' Data set form of the equality filter. Parameter names must start with "@" and match column
     ''' names.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
         Try
             Dim strSql As String
             Dim lstConditions As New List(Of String)
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' Equality filter in a data set, sorted by the checked expression.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
         Try
             Dim strSql As String
             Dim lstConditions As New List(Of String)
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' Data set form of the LIKE filter, where only String values use LIKE.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
         Try
             Dim strSql As String
             Dim lstConditions As New List(Of String)
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' LIKE filter in a data set, sorted by the checked expression.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
         Try
             Dim strSql As String
             Dim lstConditions As New List(Of String)
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <summary>
     ''' Data set holding the rows for one delivery and line.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSet(ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDsDeliveryItems
         Try
             Dim strSql As String
             strSql = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID"

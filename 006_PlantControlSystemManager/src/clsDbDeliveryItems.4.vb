@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
    ''' Returns the rows for one delivery and item key pair in a new data set, ordered by strOrderBy.
    ''' It opens and closes its own connection.
    ''' </summary>
-   Friend Shared Function GetDataSetSort(strOrderBy As String, ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDsDeliveryItems
+   Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDsDeliveryItems
 
       Try
          Dim strSQL As String = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], " & _

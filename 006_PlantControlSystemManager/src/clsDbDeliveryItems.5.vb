@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' This returns a clsDsDeliveryItems (a strongly-typed DataSet containing a collection of DeliveryItems
   ''' records. This function is called with the specified primary key.
   ''' </summary>
-  Friend Overloads Shared Function GetRecord( _
+  Friend Shared Function GetRecord( _
       ByVal scConnection As SqlConnection, _
       ByVal lngfldDeliveryID As Int64, _
       ByVal intID As Int32) As clsDsDeliveryItems
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' Each parameter name must begin with "@"; the column compared is the name without the "@". The
   ''' WHERE clause will be formulated by separating each condition with the "AND" keyword.
   ''' </remarks>
-  Friend Overloads Shared Function GetRecord( _
+  Friend Shared Function GetRecord( _
       ByVal scConnection As SqlConnection, _
       ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
 
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' values are compared with LIKE, all others with "=". The WHERE clause will be formulated by
   ''' separating each condition with the "AND" keyword.
   ''' </remarks>
-  Friend Overloads Shared Function GetRecordLike( _
+  Friend Shared Function GetRecordLike( _
       ByVal scConnection As SqlConnection, _
       ByVal ParamArray aspParams() As SqlParameter) As clsDsDeliveryItems
 
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' This returns a clsDrDeliveryItems (a strongly-typed DataRow containing a single DeliveryItems record. This
   ''' version of the function is called within a transaction and has no parameters.
   ''' </summary>
-  Friend Overloads Shared Function GetDataRow( _
+  Friend Shared Function GetDataRow( _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction) As clsDrDeliveryItems
 
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' This returns a clsDrDeliveryItems (a strongly-typed DataRow containing a single DeliveryItems
   ''' record. This version of the function is called within a transaction and based on the specified parameters.
   ''' </summary>
-  Friend Overloads Shared Function GetDataRow( _
+  Friend Shared Function GetDataRow( _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction, _
     ByVal ParamArray aspParams() As SqlParameter) As clsDrDeliveryItems
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
   ''' This returns a clsDrDeliveryItems (a strongly-typed DataRow containing a single DeliveryItems
   ''' record. This version of the function is called with specified values.
   ''' </summary>
-  Friend Overloads Shared Function GetDataRowLike( _
+  Friend Shared Function GetDataRowLike( _
       ByVal scConnection As SqlConnection, _
       ByVal stTransaction As SqlTransaction, _
       ByVal ParamArray aspParams() As SqlParameter) As clsDrDeliveryItems

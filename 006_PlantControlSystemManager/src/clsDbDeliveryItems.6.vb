@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' <para>The DataTable returned by the this Overload will typecast the DataRow
 	''' to the clsDrDeliveryItems (derived from DataRow).</para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
 	ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDrDeliveryItems
 
 		' Looks up a single row by the pair fldDeliveryID and ID. The caller must test the result
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' Uses the SELECT statement that returns the following columns:
 	''' <para>[fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice]</para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction) As clsDtDeliveryItems
 
 		' Returns the whole table with no filter. An empty table yields an empty
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' Uses the SELECT statement that returns the following columns:
 	''' <para>[fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice]</para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction) As clsDtDeliveryItems
 
 		' Same unfiltered query as GetDataTable, with the caller's ordering appended.
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' </code>
 	''' </para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
 	As clsDtDeliveryItems
 
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' </code>
 	''' </para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
 	As clsDtDeliveryItems
 
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' <para>Use zero-length string in order to pass all rows in the string columns.
 	''' </para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
 	As clsDtDeliveryItems
 
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' <para>Use zero-length string in order to pass all rows in the string columns.
 	''' </para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
 	ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
 	ByVal ParamArray aspParams() As SqlParameter) As clsDtDeliveryItems
 
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' Uses the SELECT statement that returns the following columns:
 	''' <para>[fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice]</para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDtDeliveryItems
 
 		' Runs the same key lookup as GetDataRow but returns a table, possibly empty, instead of a
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' Uses the SELECT statement that returns the following columns:
 	''' <para>[fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice]</para></remarks>
 	''' --------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, ByVal lngfldDeliveryID As Long, ByVal intID As Integer) As clsDtDeliveryItems
 
 		' ORDER BY here reorders only the rows that match both key values.

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <param name="intID">Primary key for table</param>
     ''' <returns>clsDsDeliveryItems</returns>
     ''' <remarks>Will not copy over table/field descriptions</remarks>
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldDeliveryID As Long, ByVal intID As Int32) As clsDsDeliveryItems
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldDeliveryID As Long, ByVal intID As Int32) As clsDsDeliveryItems
 
         Try
             Dim strSQL As String

@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="lngfldDiscountResonID">SQL TYPE is bigint</param>
     ''' <returns>Returns an instance of clsDsDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal lngfldDiscountResonID As Long) _
                                               As clsDsDiscountReason
 
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDsDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlParameter) _
                                               As clsDsDiscountReason
 
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDsDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                    ByVal ParamArray aspParams() As SqlParameter) _
                                                   As clsDsDiscountReason
 
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="stTransaction">SQL transactio</param
     ''' <returns>Returns an instance of clsDrDiscountReason or Nothing</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction) _
                                                As clsDrDiscountReason
 
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDrDiscountReason or Nothing</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction, _
                                                 ByVal ParamArray aspParams() As SqlParameter) _
                                                As clsDrDiscountReason
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDrDiscountReason or Nothing</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal stTransaction As SqlClient.SqlTransaction, _
                                                     ByVal ParamArray aspParams() As SqlParameter) _
                                                As clsDrDiscountReason
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="lngfldDiscountResonID">SQL TYPE is bigint</param>
     ''' <returns>Returns an instance of clsDrDiscountReason or Nothing</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction, _
                                                 ByVal lngfldDiscountResonID As Long) _
                                                As clsDrDiscountReason
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="stTransaction">SQL transactio</param
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                                   ByVal stTransaction As SqlClient.SqlTransaction) _
                                                  As clsDtDiscountReason
 
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="stTransaction">SQL transactio</param
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As SqlClient.SqlConnection, _
                                                       ByVal stTransaction As SqlClient.SqlTransaction) _
                                                      As clsDtDiscountReason
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                                   ByVal stTransaction As SqlClient.SqlTransaction, _
                                                   ByVal ParamArray aspParams() As SqlParameter) _
                                                  As clsDtDiscountReason
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As SqlClient.SqlConnection, _
                                                       ByVal stTransaction As SqlClient.SqlTransaction, _
                                                       ByVal ParamArray aspParams() As SqlParameter) _
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                       ByVal stTransaction As SqlClient.SqlTransaction, _
                                                       ByVal ParamArray aspParams() As SqlParameter) _
                                                      As clsDtDiscountReason
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="aspParams">AndAlso (new SqlParameter("ParamName", ParamValue))</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
                                                           ByVal scConnection As SqlClient.SqlConnection, _
                                                           ByVal stTransaction As SqlClient.SqlTransaction, _
                                                           ByVal ParamArray aspParams() As SqlParameter) _
@@ -741,7 +741,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="lngfldDiscountResonID">SQL TYPE is bigint</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                                   ByVal stTransaction As SqlClient.SqlTransaction, _
                                                   ByVal lngfldDiscountResonID As Long) _
                                                  As clsDtDiscountReason
@@ -783,7 +783,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="lngfldDiscountResonID">SQL TYPE is bigint</param>
     ''' <returns>Returns an instance of clsDtDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As SqlClient.SqlConnection, _
                                                       ByVal stTransaction As SqlClient.SqlTransaction, _
                                                       ByVal lngfldDiscountResonID As Long) _
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' <param name="stTransaction">SQL transactio</param
     ''' <returns>Returns an instance of clsDsDiscountReason</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction) _
                                                As clsDsDiscountReason
 

@@ -699,23 +699,6 @@ Partial Friend NotInheritable Class clsDbDryGoods
     End Function
 
     ''' <summary>
-    ''' Only column names, optionally bracketed or qualified, each with an optional ASC/DESC, may be used to sort
-    ''' </summary>
-    Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' ORDER BY cannot take a parameter, so the sort text is placed straight into the SQL. Only
-        ' names made of letters, digits, underscores, dots and square brackets pass, each with an
-        ' optional ASC or DESC in any case, separated by commas. "fldDryGoodPrice DESC,
-        ' [fldDryGoodCode]" passes. Text with a semicolon, quote, dash or parenthesis throws.
-        ' Nothing, an empty string or only spaces also throw, because at least one name is
-        ' required. The pattern does not check that the column exists, so an unknown name fails on
-        ' the server instead.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
-    ''' <summary>
     ''' A parameter name becomes a column name, so it may only hold word characters after the '@'
     ''' </summary>
     Private Shared Sub ValidateParameterName(ByVal strParameterName As String)

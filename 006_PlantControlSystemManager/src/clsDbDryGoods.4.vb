@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldDryGoodCode As String) As clsDsDryGoods
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldDryGoodCode As String) As clsDsDryGoods
 
         Try
 
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetRecord(ByVal strfldDryGoodCode As String) As clsDsDryGoods
+    Friend Shared Function GetRecord(ByVal strfldDryGoodCode As String) As clsDsDryGoods
 
         Try
 
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsDryGoods
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsDryGoods
 
         Try
 
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsDryGoods
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsDryGoods
 
         Try
 
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrDryGoods
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrDryGoods
 
         ' Stays Nothing when the table has no rows. Callers must test for Nothing before using the
         ' result.
@@ -480,7 +480,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrDryGoods
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrDryGoods
 
         ' Stays Nothing when no row matches the filters.
         GetDataRow = Nothing
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrDryGoods
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrDryGoods
 
         ' Stays Nothing when nothing matches the patterns.
         GetDataRowLike = Nothing
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal strfldDryGoodCode As String) As clsDrDryGoods
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal strfldDryGoodCode As String) As clsDrDryGoods
 
         ' Stays Nothing when no row has this code.
         GetDataRow = Nothing
@@ -713,7 +713,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' <seealso cref="modGlobals.Connection.PcsConnectionString"></seealso>
     ''' <seealso cref="clsDsDryGoods"></seealso>
     ''' <exception cref="ApplicationException">Thrown when error occurs calling method.</exception>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtDryGoods
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtDryGoods
 
         Try
 
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Reads all rows in the order given by strOrderBy. Only column names and directions accepted
     ''' by GetOrderByClause are allowed. The caller's connection is handled as in GetDataTable.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtDryGoods
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtDryGoods
 
         Try
 
@@ -807,7 +807,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' connection. The result is an empty table when nothing matches, and the whole table when no
     ''' parameters are given.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
 
         Try
 
@@ -870,7 +870,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Equality filters as in GetDataTable, followed by the caller's sort order. Both the parameter
     ''' names and the sort terms must name DryGoods columns.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
 
         Try
 
@@ -936,7 +936,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Matches string values with LIKE and other values with =, on the caller's connection.
     ''' Wildcards must be part of the values passed in.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
 
         Try
 
@@ -1006,7 +1006,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Pattern filters as in GetDataTableLike, followed by the caller's sort order from
     ''' GetOrderByClause.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtDryGoods
 
         Try
 

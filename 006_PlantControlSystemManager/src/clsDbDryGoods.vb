@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Finds the row by code and overwrites every other column with the arguments. Values are
     ''' replaced, not merged, so pass the current value for any field that should stay unchanged.
     ''' </summary>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
      ByVal strfldDryGoodCode As String, _
      ByVal strfldDryGoodDescription As String, _
      ByVal decfldDryGoodPrice As Decimal, _
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     ''' Row-based update on its own connection. The code read from the row selects the target, and
     ''' every other column is overwritten with the row's values.
     ''' </summary>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
      ByVal drRow As clsDrDryGoods)
 
         Try

@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' Returns the rows whose columns equal the given parameters, one column per parameter, as a
     ''' typed table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtFreshStock
 
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Works like GetDataTable with parameters, then sorts the rows by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtFreshStock
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Works like GetDataTable with parameters, but String values are matched with LIKE.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike( _
+    Friend Shared Function GetDataTableLike( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtFreshStock
 
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Works like GetDataTableLike, then sorts the rows by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtFreshStock
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Returns the row with this ID, or an empty table when no row has it.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal lngfldFreshStockID As Int64) As clsDtFreshStock
 
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Same ID lookup as above, with strOrderBy checked and applied to the rows found.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal lngfldFreshStockID As Int64) As clsDtFreshStock
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Gets all data from the table "FreshStock", and returns it as a DataSet.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
                 ByVal scConnection As SqlClient.SqlConnection) As clsDsFreshStock
 
         Try
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Returns all rows sorted by strOrderBy, with no filter.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection) As clsDsFreshStock
 
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' DataSet version of GetDataTable with parameters. Parameter names become columns and are
     ''' joined with AND.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsFreshStock
 
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Works like GetDataSet with parameters, then sorts the rows by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsFreshStock
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' DataSet version of GetDataTableLike. Only String values use LIKE.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike( _
+    Friend Shared Function GetDataSetLike( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsFreshStock
 
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Works like GetDataSetLike, then sorts the rows by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort( _
+    Friend Shared Function GetDataSetLikeSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsFreshStock
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' Returns a set whose FreshStock table holds the row with this ID, or no rows when none has
     ''' it.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal lngfldFreshStockID As Int64) As clsDsFreshStock
 
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' <summary>
     ''' Same ID lookup as above, with strOrderBy checked and applied.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                 ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal lngfldFreshStockID As Int64) As clsDsFreshStock
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' Same query and result as GetDataSet by ID. Only the method name in the error message
     ''' differs.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal lngfldFreshStockID As Long) As clsDsFreshStock
 
@@ -735,22 +735,6 @@ Partial Friend NotInheritable Class clsDbFreshStock
             Throw New ApplicationException("clsDbFreshStock.GetRecord: Error retrieving data from table ""FreshStock"": " & ex.Message, ex)
         End Try
 
-    End Function
-
-    ''' <summary>
-    ''' Accepts only column names, brackets, dots, commas, spaces and sort keywords in an ORDER BY list.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The ORDER BY text is pasted into the SQL as is, because SQL Server cannot take column
-        ' names as parameters. This pattern is therefore the only check on it. The pattern needs
-        ' at least one character, so Nothing and "" both throw. "[fldFreshStockDateTime] DESC,
-        ' fldFreshStockID" passes. Any text with a quote, semicolon, parenthesis or hyphen fails.
-        ' A name that passes but is not a column fails at the server instead.
-        If (strOrderBy Is Nothing) OrElse (Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") = False) Then
-            Throw New ArgumentException("Invalid ORDER BY clause.", "strOrderBy")
-        End If
-        ' The text is returned unchanged, so the caller's string is exactly what follows ORDER BY.
-        Return strOrderBy
     End Function
 
 #End Region

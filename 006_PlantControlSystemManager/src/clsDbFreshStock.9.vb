@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     '''</remarks>
     '''<param name="dsDataSet">The DataSet to be filled.</param>
     '''<param name="strOrderBy">The order by clause for the select statement.</param>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' Each parameter's name without its '@' must be a FreshStock column name. It is used
         ' as both the column and the placeholder, so "@fldProductCode" yields
         ' "[fldProductCode] LIKE @fldProductCode".
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     '''</remarks>
     '''<param name="dsDataSet">The DataSet to be filled.</param>
     '''<param name="lngfldFreshStockID">lngfldFreshStockID value from the selection record, used to select the record from the table.</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldFreshStockID As Long)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldFreshStockID As Long)
         ' Loads at most the one row whose key matches. The caller supplies the connection and
         ' transaction, so the read sees that transaction's uncommitted changes.
         Try

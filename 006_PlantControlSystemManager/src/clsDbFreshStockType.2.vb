@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     ''' Returns a clsDrFreshStockType object filled with data read from the database
     ''' </summary>
     ''' <exception cref="System.ApplicationException" />
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrFreshStockType
+    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrFreshStockType
         ' String values are compared with LIKE and all other values with =. All conditions are
         ' combined with AND.
         Dim drRow As clsDrFreshStockType = Nothing
@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTable method (No Parameters)
     '
-    Friend Shared Function GetDataTable() As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTable() As clsDtFreshStockType
         ' Returns a new table on each call. When there are no records it is empty, not Nothing.
         Try
             Dim strSql As String = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType]"
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTableSort method (No Parameters)
     '
-    Friend Shared Function GetDataTableSort(strOrderBy As String) As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String) As clsDtFreshStockType
         Try
             ' The ORDER BY text comes only from BuildOrderBy. An invalid sort expression throws
             ' before the connection is opened and reaches the caller wrapped as
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTable method (Single Parameters)
     '
-    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
         ' Same equality filtering as GetDataRow with parameters, but every matching row is
         ' returned. An empty table means no match.
         Try
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTableSort method (Single Parameters)
     '
-    Friend Shared Function GetDataTableSort(strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
         Try
             Dim strSql As String 
             Dim spParam As SqlParameter
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTableLike method (Single Parameters)
     '
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
         ' Same LIKE rules as GetDataRowLike: String values use LIKE, other values use =, and all
         ' conditions are combined with AND. Returns every matching row.
         Try
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     '
     '*** GetDataTableLikeSort method (Single Parameters)
     '
-    Friend Shared Function GetDataTableLikeSort(strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
+    Friend Overloads Shared Function GetDataTableLikeSort(strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtFreshStockType
         Try
             Dim strSql As String 
             Dim spParam As SqlParameter

@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' </summary>
   ''' <param name="lngfldFreshStockTypeID">The ID of the fresh stock type.</param>
   ''' <returns>Strongly-typed DataTable "clsDtFreshStockType".</returns>
-  Friend Shared Function GetDataTable(ByVal lngfldFreshStockTypeID As Long) As clsDbFreshStockType.clsDtFreshStockType
+  Friend Overloads Shared Function GetDataTable(ByVal lngfldFreshStockTypeID As Long) As clsDbFreshStockType.clsDtFreshStockType
 
     ' Loads the row with the given ID into a new typed table, which is empty when no row matches.
     Try
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <param name="strOrderBy">A string specifying the columns by which data should be ordered, seperated by "ASC, "</param>
   ''' <param name="lngfldFreshStockTypeID">The ID of the fresh stock type.</param>
   ''' <returns>Strongly-typed DataTable "clsDtFreshStockType".</returns>
-  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldFreshStockTypeID As Long) As clsDbFreshStockType.clsDtFreshStockType
+  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldFreshStockTypeID As Long) As clsDbFreshStockType.clsDtFreshStockType
 
     ' Same query as GetDataTable with a caller-supplied sort. With a single-ID filter the sort
     ' only matters if the ID is not unique.
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' Returns a strongly-typed DataSet of "clsDsFreshStockType" with all records in table "FreshStockType".
   ''' </summary>
   ''' <returns>Strongly-typed DataSet "clsDsFreshStockType".</returns>
-  Friend Shared Function GetDataSet() As clsDsFreshStockType
+  Friend Overloads Shared Function GetDataSet() As clsDsFreshStockType
 
     Try
 
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' </summary>
   ''' <param name="strOrderBy">A string specifying the columns by which data should be ordered, seperated by "ASC, "</param>
   ''' <returns>Strongly-typed DataSet "clsDsFreshStockType".</returns>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsFreshStockType
+  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsFreshStockType
 
     Try
 
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetDataSet(
+  Friend Overloads Shared Function GetDataSet(
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Builds an equality filter from the parameters; with none, all rows come back.
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String,
+  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String,
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Equality filter as in GetDataSet, with a validated ORDER BY added last.
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetDataSetLike(
+  Friend Overloads Shared Function GetDataSetLike(
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Like GetDataSet with parameters, except that String values are matched with LIKE.
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String,
+  Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String,
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Same filter as GetDataSetLike, with a validated ORDER BY added last.
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' </summary>
   ''' <param name="lngfldFreshStockTypeID">The ID of the fresh stock type.</param>
   ''' <returns>Strongly-typed DataSet "clsDsFreshStockType".</returns>
-  Friend Shared Function GetDataSet(ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
+  Friend Overloads Shared Function GetDataSet(ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
 
     ' An unknown ID returns a data set whose "FreshStockType" table is empty.
     Try
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <param name="strOrderBy">A string specifying the columns by which data should be ordered, seperated by "ASC, "</param>
   ''' <param name="lngfldFreshStockTypeID">The ID of the fresh stock type.</param>
   ''' <returns>Strongly-typed DataSet "clsDsFreshStockType".</returns>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
+  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
 
     ' ID lookup into a data set, sorted by the validated list.
     Try
@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' </summary>
   ''' <param name="lngfldFreshStockTypeID">The ID of the fresh stock type.</param>
   ''' <returns>Strongly-typed DataSet "clsDsFreshStockType".</returns>
-  Friend Shared Function GetRecord(ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
+  Friend Overloads Shared Function GetRecord(ByVal lngfldFreshStockTypeID As Long) As clsDsFreshStockType
 
     ' Same query and result shape as GetDataSet(Long); only the method name in the error text
     ' differs.
@@ -650,7 +650,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetRecord(
+  Friend Overloads Shared Function GetRecord(
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Same equality filter as GetDataSet with parameters; an empty ParamArray returns every row.
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <remarks>
   ''' A WHERE clause with AND is generated when two or more SqlParameters in the "WHERE condition are supplied.
   ''' </remarks>
-  Friend Shared Function GetRecordLike(
+  Friend Overloads Shared Function GetRecordLike(
     ByVal ParamArray aspParams() As SqlParameter) As clsDsFreshStockType
 
     ' Same filter as GetDataSetLike: String values use LIKE with caller-supplied wildcards, and

@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     End Function
 
     ' Get the row in the table for the specified primary key value.
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
         ByVal scConnection As SqlConnection, _
         ByVal lngfldFreshStockTypeID As Long) As clsDrFreshStockType
 

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' Rows are filled under the name "FreshStockType", which must match the dataset's table name
 	''' or Fill adds a separate table.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
 			ByVal lngfldFreshStockTypeID As Long _
 			) As clsDsFreshStockType
 
@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' Same filter as GetDataSet plus a sort that CheckOrderBy validates while the text is built,
 	''' so a bad sort fails before any database call.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal lngfldFreshStockTypeID As Long _
 			) As clsDsFreshStockType
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' Has no filter, so the result is Nothing on an empty table and otherwise whichever row the
 	''' server returns first.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDrFreshStockType
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDrFreshStockType
 
 		Dim drReturn As clsDrFreshStockType = Nothing
 
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' the server may return matches in any order, so when several match, which one comes back is
 	''' not fixed.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As _
 			SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrFreshStockType
 
 		' Grab one row
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' <summary>
 	''' Returns the row with the given ID, or Nothing when there is none.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal lngfldFreshStockTypeID As Long _
 			) As clsDrFreshStockType

@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' <param name="dsDataSet">An existing dataset that will be filled with new data.</param>
 	''' <exception cref="System.ApplicationException">Thrown when any error occurs retrieving the data. 
 	''' The calling code must handle this.</exception>
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
 
 		' Unlike the GetDataSet and GetRecord methods, the Fill methods take no connection or
 		' transaction. Each opens and disposes its own connection from
@@ -878,7 +878,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' <param name="strOrderBy">An SQL "ORDER BY" clause identifying how the data should be sorted, eg "[Surname], [Firstname] DESC, [StaffID]".</param>
 	''' <exception cref="System.ApplicationException">Thrown when any error occurs retrieving the data. 
 	''' The calling code must handle this.</exception>
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
 
 		' Whole table added to the caller's dataset, sorted by strOrderBy, on a connection this
@@ -941,7 +941,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' <see cref="FillLike">FillLike</see>.</param>
 	''' <exception cref="System.ApplicationException">Thrown when any error occurs retrieving the data. 
 	''' The calling code must handle this.</exception>
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 
 		' Equality filter added to the caller's dataset. The parameters are checked in the loop
 		' before any connection is opened, so a misnamed parameter costs no round trip to the
@@ -1019,7 +1019,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' <see cref="FillLike">FillLike</see>.</param>
 	''' <exception cref="System.ApplicationException">Thrown when any error occurs retrieving the data. 
 	''' The calling code must handle this.</exception>
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 
 
 		' Equality filter plus sort, added to the caller's dataset. The sort is appended only
@@ -1096,7 +1096,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 	''' If the parameter is a string, the condition will use "LIKE", otherwise it will compare for equality.</param>
 	''' <exception cref="System.ApplicationException">Thrown when any error occurs retrieving the data. 
 	''' The calling code must handle this.</exception>
-	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 
 		' Pattern filter added to the caller's dataset. String values use LIKE and all others use
 		' "=". Rows already in the dataset are kept or, where the primary key matches,

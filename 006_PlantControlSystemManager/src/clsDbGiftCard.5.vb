@@ -695,21 +695,4 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
     End Function
 
-    ''' <summary>
-    ''' 	Accepts only column names, brackets, commas, dots and sort keywords in an ORDER BY list.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Only the characters are checked: word characters, whitespace, square brackets, commas
-        ' and dots. "[Created] DESC, Code" passes, and any text containing a quote, semicolon,
-        ' hyphen or parenthesis throws. Names are not checked against the table, so an unknown
-        ' column passes here and fails at the server. Nothing and empty strings skip the check and
-        ' are returned as given.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]+$") Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        ' The text is returned unchanged, not trimmed or rebuilt, so exactly what the caller
-        ' passed lands after ORDER BY.
-        Return strOrderBy
-    End Function
-
 End Class

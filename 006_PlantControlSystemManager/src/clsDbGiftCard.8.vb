@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="dsDataSet">Data set in which to place the data.</param>
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction)
 
@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="strOrderBy">String to append as an "order by" clause or null.</param>
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction)
@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
     ''' <param name="aspParams">Fields to look for in WHERE statement.</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter)
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
     ''' <param name="aspParams">Fields to look for in WHERE statement.</param>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
     ''' <param name="aspParams">Fields to look for in WHERE statement.</param>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
     ''' <param name="aspParams">Fields to look for in WHERE statement.</param>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' <param name="dsDataSet">Data set in which to place the data.</param>
     ''' <param name="scConnection">SqlConnection to use to retrieve data.</param>
     ''' <param name="stTransaction">Pending SqlTransaction or passed null.</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal intGiftCardID As Integer)

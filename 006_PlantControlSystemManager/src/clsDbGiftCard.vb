@@ -6,24 +6,16 @@ Imports System.Data.SqlClient
 
 Partial Friend NotInheritable Class clsDbGiftCard
 
-	' Constants for each field name.
-	Public Const FieldNameGiftCardID = "GiftCardID"
 	''' <summary>
 	''' Each FieldType matches the SqlDbType used for that column's parameter in the inserts below,
 	''' so change both together.
 	''' </summary>
 	Public Const FieldTypeGiftCardID = SqlDbType.Int
-	Public Const FieldNameCode = "Code"
 	Public Const FieldTypeCode = SqlDbType.VarChar
-	Public Const FieldNameCreated = "Created"
 	Public Const FieldTypeCreated = SqlDbType.DateTime2
-	Public Const FieldNameActivated = "Activated"
 	Public Const FieldTypeActivated = SqlDbType.DateTime2
-	Public Const FieldNameInitialValue = "InitialValue"
 	Public Const FieldTypeInitialValue = SqlDbType.Decimal
-	Public Const FieldNameCurrentValue = "CurrentValue"
 	Public Const FieldTypeCurrentValue = SqlDbType.Decimal
-	Public Const FieldNameActive = "Active"
 	Public Const FieldTypeActive = SqlDbType.Bit
 
 	'================================================================================

@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Returns the rows whose GiftCardLogID equals the given id, as a typed table. An id with no
     ''' match gives an empty table rather than Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal guidGiftCardLogID As System.Guid) As clsDtGiftCardLog
+    Friend Shared Function GetDataTable(ByVal guidGiftCardLogID As System.Guid) As clsDtGiftCardLog
         Try
             Dim strSelect As String
 
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Returns every row of GiftCardLog, unfiltered and unsorted, in a typed data set.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet() As clsDsGiftCardLog
+    Friend Shared Function GetDataSet() As clsDsGiftCardLog
         Try
             Dim strSelect As String
 
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Every row of GiftCardLog, sorted by strOrderBy after the same character check as the other
     ''' sorting methods.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsGiftCardLog
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsGiftCardLog
         Try
             Dim strSelect As String
 
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Exact-match variant: every parameter, strings included, is tested with =, so '%' and '_' in
     ''' a string value are compared literally.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
         Try
             Dim aspParam As SqlParameter
             Dim aWhereFields As New List(Of String)
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Exact-match filter as in GetDataSet, plus a sort expression checked like the others.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
         Try
             Dim aspParam As SqlParameter
             Dim aWhereFields As New List(Of String)
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Pattern-match filter with sorting; combines the rules of GetDataSetLike and GetDataSetSort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
         Try
             Dim aspParam As SqlParameter
             Dim aWhereFields As New List(Of String)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Single-id lookup returning a data set. No match leaves the GiftCardLog table empty.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
+    Friend Shared Function GetDataSet(ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
         Try
             Dim strSelect As String
 
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Single-id lookup returning a data set, with strOrderBy checked and appended as in the other
     ''' sorting methods.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
         Try
             Dim strSelect As String
 
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Returns the rows for one id in a data set. The code does not check how many rows came back.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
+    Friend Shared Function GetRecord(ByVal guidGiftCardLogID As System.Guid) As clsDsGiftCardLog
         Try
             Dim strSelect As String
 
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Exact-match filter like GetDataSet(aspParams). No parameters yields every row, and the
     ''' result is not limited to one row.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
         Try
             Dim aspParam As SqlParameter
             Dim aWhereFields As New List(Of String)
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <summary>
     ''' Pattern-match filter like GetDataSetLike, returned as a data set.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGiftCardLog
         Try
             Dim aspParam As SqlParameter
             Dim aWhereFields As New List(Of String)

@@ -817,7 +817,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ' Fill: 
     '      Fill all data in table "GiftCardLog" into the specified data set.  
     ' *************************************************************************************************************************
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
         ' Rows are added to the caller's data set, into its "GiftCardLog" table. If that table has
         ' no primary key, calling Fill twice duplicates the rows. If it has one, rows with
         ' matching keys are refreshed instead.
@@ -863,7 +863,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     '      Fill all data in table "GiftCardLog" into the specified data set.   
     '      Sorted by specified field/order by criteria provided by the user.
     ' *************************************************************************************************************************
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         ' The order expression is checked before the connection is opened, so an invalid one
         ' throws without contacting the database.
         Try

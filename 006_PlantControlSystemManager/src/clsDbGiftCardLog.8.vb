@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     '''  For example: passing ParamGiftCardID(5) will filter records on the Gift Card ID, only returning rows where the Gift Card ID equals 5.
     '''  You never specify all fields, only the ones you want to filter on.</param>
     ''' <remarks>Will return ALL rows in the table if no SqlParameters are passed.</remarks>
-    Friend Shared Sub FillSort( _
+    Friend Overloads Shared Sub FillSort( _
         ByVal dsDataSet As System.Data.DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     '''  For example: passing ParamGiftCardID(5) will filter records on the Gift Card ID, only returning rows where the Gift Card ID equals 5.
     '''  You never specify all fields, only the ones you want to filter on.</param>
     ''' <remarks>Will return ALL rows in the table if no SqlParameters are passed.</remarks>
-    Friend Shared Sub FillLike( _
+    Friend Overloads Shared Sub FillLike( _
         ByVal dsDataSet As System.Data.DataSet, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     '''  For example: passing ParamGiftCardID(5) will filter records on the Gift Card ID, only returning rows where the Gift Card ID equals 5.
     '''  You never specify all fields, only the ones you want to filter on.</param>
     ''' <remarks>Will return ALL rows in the table if no SqlParameters are passed.</remarks>
-    Friend Shared Sub FillLikeSort( _
+    Friend Overloads Shared Sub FillLikeSort( _
         ByVal dsDataSet As System.Data.DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' <param name="stTransaction">This command needs to be executed on an existing open transaction. Pass in the SqlTransaction.</param>
     ''' <param name="guidGiftCardLogID">The value for the [GiftCardLogID] field.</param>
     ''' <remarks>Will return only the one row, or no rows if the row is not found.</remarks>
-    Friend Shared Sub Fill( _
+    Friend Overloads Shared Sub Fill( _
         ByVal dsDataSet As System.Data.DataSet, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _

@@ -579,20 +579,4 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
 	End Function
 
-	''' <summary>Only lets through sort clauses made of column names, brackets, dots, commas and spaces</summary>
-	''' <param name="strOrderBy">Sort clause to check</param>
-	Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-
-		' Nothing and empty text pass unchecked. Any other clause may hold only letters,
-		' digits, underscores, brackets, dots, commas and whitespace. So
-		' "[fldGoodsDespatchedDate] DESC, fldGoodsDespatchedID" passes, while a clause with a
-		' quote, semicolon, dash or parenthesis is refused before it reaches the SQL text.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
-			Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-		End If
-
-		Return strOrderBy
-
-	End Function
-
 End Class

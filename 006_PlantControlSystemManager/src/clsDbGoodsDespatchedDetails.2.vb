@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' Get the first row of data from the GoodsDespatchedDetails table.
     ''' 
     ''' <returns>clsDrGoodsDespatchedDetails (Nothing if the table is empty)</returns>
-    Friend Overloads Shared Function GetDataRow() As clsDrGoodsDespatchedDetails
+    Friend Shared Function GetDataRow() As clsDrGoodsDespatchedDetails
         Dim drResult As clsDrGoodsDespatchedDetails
         drResult = Nothing
 
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' 	WHERE [MyAlias] = @MyAlias
     ''' where "@Field1Name" and "@MyAlias" are the parameter names.</param>
     ''' <returns>clsDrGoodsDespatchedDetails (Nothing if no rows match the parameters)</returns>
-    Friend Overloads Shared Function GetDataRow _
+    Friend Shared Function GetDataRow _
                         (ParamArray aspParams() As SqlClient.SqlParameter) _
                                                                     As clsDrGoodsDespatchedDetails
         Dim drResult As clsDrGoodsDespatchedDetails
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' the rest. Returns Nothing when no row matches. With no parameters it returns the first row
     ''' of the whole table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike _
+    Friend Shared Function GetDataRowLike _
                     (ParamArray aspParams() As SqlClient.SqlParameter) _
                                                                         As clsDrGoodsDespatchedDetails
         Dim drResult As clsDrGoodsDespatchedDetails
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' <param name="lngfldGoodsDespatchedID">Key data for field GoodsDespatchedID</param>
     ''' <param name="strfldProductCode">Key data for field ProductCode</param>
     ''' <returns>Data row containing required data (Nothing if row not found)</returns>
-    Friend Overloads Shared Function GetDataRow _
+    Friend Shared Function GetDataRow _
                             (lngfldGoodsDespatchedID As Long, _
                              strfldProductCode As String) As clsDrGoodsDespatchedDetails
         ' Returns Nothing when no row has this key. If more than one row matched, only the first
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' <returns><see cref="clsDtGoodsDespatchedDetails"/>
     ''' containing the data. Column aliasing should
     ''' ensure that it has the same format as the source table.</returns>
-    Friend Overloads Shared Function GetDataTable() As clsDtGoodsDespatchedDetails
+    Friend Shared Function GetDataTable() As clsDtGoodsDespatchedDetails
         Dim dtResult As clsDtGoodsDespatchedDetails
         dtResult = Nothing
 
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' <returns><see cref="clsDtGoodsDespatchedDetails"/>
     ''' containing the data. Column aliasing should
     ''' ensure that it has the same format as the source table.</returns>
-    Friend Overloads Shared Function GetDataTableSort _
+    Friend Shared Function GetDataTableSort _
                 (strOrderBy As String) As clsDtGoodsDespatchedDetails
         ' Returns every row sorted by strOrderBy. The clause cannot be sent as a parameter, so it
         ' is checked against the table's column names before use.
@@ -762,7 +762,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' 	WHERE [MyAlias] = @MyAlias
     ''' where "@Field1Name" and "@MyAlias" are the parameter names.</param>
     ''' <returns>clsDtGoodsDespatchedDetails (empty if no rows match the parameters)</returns>
-    Friend Overloads Shared Function GetDataTable _
+    Friend Shared Function GetDataTable _
                 (ParamArray aspParams() As SqlClient.SqlParameter) _
                                                             As clsDtGoodsDespatchedDetails
         Dim dtResult As clsDtGoodsDespatchedDetails

@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
         End Try
     End Function
 
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
                              ByVal scConnection As SqlConnection, _
                              ByVal stTransaction As SqlTransaction) As clsDrGoodsDespatchedDetails
         Dim drRow As clsDrGoodsDespatchedDetails = Nothing

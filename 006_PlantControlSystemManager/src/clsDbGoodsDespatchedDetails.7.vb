@@ -4,25 +4,6 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 #Region " Shared Methods "
 
-    ''' <summary>
-    ''' Checks that an ORDER BY clause holds only column names, separators and sort directions
-    ''' </summary>
-    ''' <param name="strOrderBy">Order By Field</param>
-    ''' <returns>The unchanged ORDER BY clause</returns>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Only letters, digits, underscores, square brackets, dots, commas and whitespace pass.
-        ' Quotes, semicolons, hyphens and parentheses are rejected before the text is joined into
-        ' SQL. For example, "[fldProductCode] DESC, fldGoodsDespatchedQty" passes and
-        ' "fldGoodsDespatchedQty;" does not. A null clause is checked as an empty one and passes.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.,\s]*$") Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        ' An empty or null clause is returned unchanged. Callers must give at least one column,
-        ' because the server rejects "ORDER BY " with nothing after it, and that reaches the
-        ' caller as the wrapped ApplicationException.
-        Return strOrderBy
-    End Function
-
 #Region " Get DataSet Methods "
 
     ''' <summary>

@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' Overwrites type, quantity, weight and processed flag on its own connection. The dispatch
     ''' ID and product code only locate the row.
     ''' </summary>
-    Friend Shared Sub Update( _
+    Friend Overloads Shared Sub Update( _
             ByVal lngfldGoodsDespatchedID As Long, _
             ByVal strfldProductCode As String, _
             ByVal strfldGoodsDespatchedType As String, _
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' the product code in the row moves the update to a different row rather than renaming the
     ''' product.
     ''' </summary>
-    Friend Shared Sub Update( _
+    Friend Overloads Shared Sub Update( _
             ByVal drRow As clsDbGoodsDespatchedDetails.clsDrGoodsDespatchedDetails)
 
         Try
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' code, using its own connection. Each parameter name without its leading '@' is taken as
     ''' the column name, so the names must match columns of GoodsDespatchedDetails exactly.
     ''' </summary>
-    Friend Shared Sub Update( _
+    Friend Overloads Shared Sub Update( _
             ByVal lngfldGoodsDespatchedID As Long, _
             ByVal strfldProductCode As String, _
             ByVal ParamArray aspParams() As SqlParameter)
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' Full update on the caller's open connection. The caller owns the connection, and the
     ''' connection must have no active transaction.
     ''' </summary>
-    Friend Shared Sub Update( _
+    Friend Overloads Shared Sub Update( _
             ByVal scConnection As SqlConnection, _
             ByVal lngfldGoodsDespatchedID As Long, _
             ByVal strfldProductCode As String, _

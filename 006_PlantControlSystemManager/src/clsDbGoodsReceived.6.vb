@@ -6,18 +6,6 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
     ' Reject ORDER BY text that could end or comment out the statement.
 
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-        ' Nothing skips the check and is returned unchanged. Any other text lands in the statement
-        ' as is, so only column names with ASC or DESC belong here.
-        If strOrderBy IsNot Nothing AndAlso _
-         (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
-            Throw New ApplicationException("Invalid ORDER BY clause.")
-        End If
-        Return strOrderBy
-
-    End Function
-
     ' SELECT a list of records returning them in a typed DataSet.
 
     Friend Shared Function GetDataSetSort( _

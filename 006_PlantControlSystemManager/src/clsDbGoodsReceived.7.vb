@@ -613,22 +613,6 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
 #Region " Helpers "
 
-    ''' <summary>
-    ''' Rejects an ORDER BY clause that holds anything but column names, brackets, dots, commas and spaces.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Allows only word characters, brackets, dots, whitespace and commas, so
-        ' "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Semicolons, quotes, dashes
-        ' and parentheses are rejected. The pattern does not check that the names are real
-        ' columns; an unknown name passes here and fails at SQL Server, and that error is
-        ' wrapped by the caller's catch.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
-            ' Raised inside the callers' Try, so it reaches them wrapped in a further
-            ' ApplicationException.
-            Throw New System.ApplicationException("Invalid ORDER BY clause.")
-        End If
-    End Sub
-
 #End Region
 
 #End Region

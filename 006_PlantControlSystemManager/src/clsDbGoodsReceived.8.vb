@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                     ex.Message, ex)
         End Try
     End Sub
-    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
             Dim leParams As SqlParameter

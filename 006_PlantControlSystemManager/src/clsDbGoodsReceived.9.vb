@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  Selects data using individual filters and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldGoodsReceivedID As Long)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldGoodsReceivedID As Long)
         Try
             Dim strSQL As String
 
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  Selects data using individual filters, sorts, and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldGoodsReceivedID As Long)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldGoodsReceivedID As Long)
         Try
             Dim strSQL As String
 
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  Selects all data and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
         Try
             Dim strSQL As String
 
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  Selects all data, sorts, and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
         Try
             Dim strSQL As String
 
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  This method takes a collections of parameters, selects data from the table, and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim strSQL As String
             Dim aspParam As SqlClient.SqlParameter
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  This method takes a collections of parameters, selects and sorts data from the table, and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim strSQL As String
             Dim aspParam As SqlClient.SqlParameter
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  This method takes a collections of parameters, selects data from the table, and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim strSQL As String
             Dim aspParam As SqlClient.SqlParameter
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
     ''' <summary>
     ''' Auto-generated stored procedure wrapper for selecting from table "GoodsReceived".  Selects data using individual filters and returns the results in the supplied dataset.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long)
         Try
             Dim strSQL As String
 

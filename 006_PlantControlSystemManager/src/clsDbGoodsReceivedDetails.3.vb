@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Returns a clsDrGoodsReceivedDetails object filled with data taken from the database.
     ''' </summary>
     ''' <returns>clsDrGoodsReceivedDetails object filled with data.</returns>
-    Friend Shared Function GetDataRow() As clsDrGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataRow() As clsDrGoodsReceivedDetails
         ' With no filter this reads the whole table and keeps only its first row.
         GetDataRow = Nothing
 
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' </summary>
     ''' <param name="aspParams">Parameters to add to the SQL WHERE clause to limit the data retrieved.</param>
     ''' <returns>clsDrGoodsReceivedDetails object filled with data.</returns>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrGoodsReceivedDetails
         GetDataRow = Nothing
 
         Try
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="aspParams">Parameters to add to the SQL WHERE clause to limit the data retrieved.</param>
     ''' <returns>clsDrGoodsReceivedDetails object filled with data.</returns>
     ''' <remarks>If any of the parameters is of type string, then use SQL WHERE operator LIKE instead of equality.</remarks>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrGoodsReceivedDetails
         GetDataRowLike = Nothing
 
         Try
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Returns a clsDrGoodsReceivedDetails object filled with data taken from the database for a record selected by its primary keys.
     ''' </summary>
     ''' <returns>clsDrGoodsReceivedDetails object filled with data.</returns>
-    Friend Shared Function GetDataRow(ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDrGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataRow(ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDrGoodsReceivedDetails
         GetDataRow = Nothing
 
         Try

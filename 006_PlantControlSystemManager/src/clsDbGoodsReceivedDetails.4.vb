@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Loads every row of the table, unfiltered and in no fixed order, since the query has neither
     ''' WHERE nor ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataSet() As clsDsGoodsReceivedDetails
         ' Filled into the table named GoodsReceivedDetails. Fill creates a table by that name in
         ' the set if none exists.
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Same as the GetDataSet with no arguments, but sorted. strOrderBy is concatenated into the
     ''' SQL text, so it must hold column names and must not be empty.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
         Try
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     End Function
 
 
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
         Try
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Filters like the GetDataSet that takes parameters, then sorts. strOrderBy goes in as raw SQL
     ''' text and must not be empty.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
 
 
     'Wildcard version
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         ' Wildcard version. A String value is matched with LIKE, so the caller puts the % or _
         ' wildcards in the value itself; for example, "AB%" matches every product code starting
         ' with AB. Without wildcards, LIKE acts as an exact match. Any other value type, including
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
 
 
     'Wildcard version
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         ' Same filter as GetDataSetLike, followed by the raw strOrderBy sort.
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Fills every row matching both keys into the data set's GoodsReceivedDetails table, since no
     ''' TOP clause limits the count. A pair with no match gives an empty table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal lngfldGoodsReceivedID As Long, _
+    Friend Overloads Shared Function GetDataSet(ByVal lngfldGoodsReceivedID As Long, _
                                 ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Same as the two-key GetDataSet, sorted by the raw strOrderBy text.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                 ByVal lngfldGoodsReceivedID As Long, _
                                                 ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Same query as the two-key GetDataSet. Only the method name in its error message differs.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal lngfldGoodsReceivedID As Long, _
+    Friend Overloads Shared Function GetRecord(ByVal lngfldGoodsReceivedID As Long, _
                                 ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Same equality filter as the GetDataSet that takes parameters. With no parameters it returns
     ''' the whole table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
 
         Try
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     End Function
 
     'Wildcard version
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
+    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
         ' Same filter as GetDataSetLike: strings use LIKE and must carry their own wildcards, and
         ' other values use =.
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -806,7 +806,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Reads the first row of the whole table over the caller's connection. The query has no ORDER
     ''' BY, so which row comes first is not fixed. Returns Nothing when the table is empty.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDbGoodsReceivedDetails.clsDrGoodsReceivedDetails
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDbGoodsReceivedDetails.clsDrGoodsReceivedDetails
         Dim drGoodsReceivedDetails As clsDbGoodsReceivedDetails.clsDrGoodsReceivedDetails = Nothing
 
         Try

@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="aspParams">One or more SqlParameters to filter the query</param>
     ''' <returns>clsDrGoodsReceivedDetails</returns>
     ''' <remarks>All parameter names must match column names.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Overloads Shared Function GetDataRow( _
      ByVal scConnection As SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter) _
      As clsDrGoodsReceivedDetails
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="aspParams">One or more SqlParameters to filter the query</param>
     ''' <returns>clsDrGoodsReceivedDetails</returns>
     ''' <remarks>All parameter names must match column names.</remarks>
-    Friend Shared Function GetDataRowLike( _
+    Friend Overloads Shared Function GetDataRowLike( _
      ByVal scConnection As SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter) _
      As clsDrGoodsReceivedDetails
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' </summary>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>clsDrGoodsReceivedDetails</returns>
-    Friend Shared Function GetDataRow( _
+    Friend Overloads Shared Function GetDataRow( _
      ByVal scConnection As SqlConnection, _
      ByVal lngfldGoodsReceivedID As Long, _
      ByVal strfldProductCode As String _
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' </summary>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>A populated instance of clsDsGoodsReceivedDetails</returns>
-    Friend Shared Function GetDataSet( _
+    Friend Overloads Shared Function GetDataSet( _
      ByVal scConnection As SqlConnection _
             ) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strOrderBy">The column (and optionally order) to sort by (ex: "fldColumnName DESC")</param>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>A populated instance of clsDsGoodsReceivedDetails</returns>
-    Friend Shared Function GetDataSetSort( _
+    Friend Overloads Shared Function GetDataSetSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlConnection _
             ) As clsDsGoodsReceivedDetails

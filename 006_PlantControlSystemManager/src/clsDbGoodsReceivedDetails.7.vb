@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Reads the single line for one receipt and product. Returns Nothing when there is none and
     ''' wraps any failure in an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal lngfldGoodsReceivedID As Long, _
         ByVal strfldProductCode As String _
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Returns every line in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
         ) As clsDsGoodsReceivedDetails
 
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Returns every line in a typed data set, sorted by a checked order-by string.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
         ) As clsDsGoodsReceivedDetails
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Exact-match filter, with the result in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter _
         ) As clsDsGoodsReceivedDetails
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <summary>
     ''' Exact-match filter and checked sort, with the result in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter _

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' Reads rows filtered by the given parameters into a new typed dataset, using the caller's
    ''' connection and optional transaction.
    ''' </summary>
-   Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          Dim astrQueryConds As New System.Collections.Generic.List(Of String)
@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' <summary>
    ''' Same filtering as GetDataSetLike, then sorted by strOrderBy.
    ''' </summary>
-   Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          Dim astrQueryConds As New System.Collections.Generic.List(Of String)
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' <summary>
    ''' Both key values must match. No match returns an empty table, not an error.
    ''' </summary>
-   Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          strSQL = "SELECT " & _
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' <summary>
    ''' Same query and result as GetDataSet for the same two key values.
    ''' </summary>
-   Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldGoodsReceivedID As Long, ByVal strfldProductCode As String) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          strSQL = "SELECT " & _
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' <summary>
    ''' Equality-only filter on the caller's connection. With no parameters every row is returned.
    ''' </summary>
-   Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          Dim astrQueryConds As New System.Collections.Generic.List(Of String)
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    ''' <summary>
    ''' Same filtering and result as GetDataSetLike.
    ''' </summary>
-   Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
+   Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsGoodsReceivedDetails
       Try
          Dim strSQL As String
          Dim astrQueryConds As New System.Collections.Generic.List(Of String)

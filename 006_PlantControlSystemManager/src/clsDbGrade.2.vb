@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' </summary>
     ''' <retVal>DataRow with the data</retVal>
     ''--------------------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow() As clsDrGrade
+    Friend Shared Function GetDataRow() As clsDrGrade
         ' Stays Nothing when the table has no rows or when an exception is thrown.
         GetDataRow = Nothing
 
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' <param name="aspParams">Parameter array of selection criteria</param>
     ''' <retVal>DataRow with the data</retVal>
     ''--------------------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrGrade
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrGrade
         ' Returns Nothing when no row matches.
         GetDataRow = Nothing
 

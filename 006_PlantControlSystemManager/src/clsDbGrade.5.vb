@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDtGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort(
+    Friend Shared Function GetDataTableLikeSort(
             ByVal strOrderBy As String,
             ByVal scConnection As SqlConnection,
             ByVal ParamArray aspParams() As SqlParameter
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDtGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
             ByVal strfldGradeCode As String) As clsDtGrade
 
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDtGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal strfldGradeCode As String) As clsDtGrade
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsGrade
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsGrade
 
         ' No criteria and no sort are applied here. The whole Grade table comes back in whatever
         ' order the server returns.
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection) As clsDsGrade
 
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
 
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLike( _
+    Friend Shared Function GetDataSetLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
 
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort( _
+    Friend Shared Function GetDataSetLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
@@ -863,7 +863,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
             ByVal scConnection As SqlConnection, _
             ByVal strfldGradeCode As String) As clsDsGrade
 
@@ -939,7 +939,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal strfldGradeCode As String) As clsDsGrade
@@ -1015,7 +1015,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
             ByVal scConnection As SqlConnection, _
             ByVal strfldGradeCode As String) As clsDsGrade
 
@@ -1086,7 +1086,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
 
@@ -1174,7 +1174,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDsGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecordLike( _
+    Friend Shared Function GetRecordLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGrade
 
@@ -1269,7 +1269,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDrGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction) As clsDrGrade
 
@@ -1356,7 +1356,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' A clsDrGrade containing the data requested.
     ''' </returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDrGrade

@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' Fills the provided DataSet with a result set from the Grade table
 	''' The query used is "SELECT * FROM Grade ORDER BY "strOrderBy".
 	'''</summary>
-	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
+	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
 
 		Try
 
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' "SELECT * FROM Grade WHERE [aspParams[0].ParameterName] = aspParams[0].ParameterValue,
 	''' [aspParams[n].ParameterName] = aspParams[n].ParameterValue ORDER BY strOrderBy"
 	'''</summary>
-	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams() As SqlParameter)
 
 		Try
 
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' Works like the parameter form of Fill, except that String values are matched with LIKE. Runs
 	''' on a connection of its own.
 	''' </summary>
-	Friend Shared Sub FillLike(dsDataSet As DataSet, ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillLike(dsDataSet As DataSet, ParamArray aspParams() As SqlParameter)
 
 		Try
 
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' <summary>
 	''' Works like FillLike, with the rows sorted by the checked strOrderBy.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams() As SqlParameter)
 
 		Try
 
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' Fills the provided DataSet with a single record from the Grade table
 	''' The query uses strfldGradeCode as primary key.
 	'''</summary>
-	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, strfldGradeCode As String)
+	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, strfldGradeCode As String)
 
 		Try
 
@@ -742,7 +742,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	''' Fills the provided DataSet with a result set from the Grade table
 	''' The query used is "SELECT * FROM Grade ORDER BY "strOrderBy".
 	'''</summary>
-	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection)
+	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection)
 
 		Try
 

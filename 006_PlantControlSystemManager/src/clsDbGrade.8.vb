@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' <param name="dsDataSet">DataSet to fill. The table added as "Grade"</param>
     ''' <param name="strfldGradeCode">Parameter field of same name.</param>
     ''' <remarks>Leading "@" need NOT be given in parameter name.</remarks>
-    Friend Overloads Shared Sub Fill( _
+    Friend Shared Sub Fill( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal strfldGradeCode As String)
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' </summary>
     ''' <param name="dsDataSet">DataSet to fill. The table added as "Grade"</param>
     ''' <remarks>No parameters used.</remarks>
-    Friend Overloads Shared Sub Fill( _
+    Friend Shared Sub Fill( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction)
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' <param name="dsDataSet">DataSet to fill. The table added as "Grade"</param>
     ''' <param name="aspParams">Optional parameters for Where clause.</param>
     ''' <remarks>Leading "@" needs to be given in parameter name. Field names are unescaped.</remarks>
-    Friend Overloads Shared Sub Fill( _
+    Friend Shared Sub Fill( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' <param name="dsDataSet">DataSet to fill. The table added as "Grade"</param>
     ''' <param name="strfldGradeCode">Parameter field of same name.</param>
     ''' <remarks>Leading "@" need NOT be given in parameter name.</remarks>
-    Friend Overloads Shared Sub Fill( _
+    Friend Shared Sub Fill( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _

@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbGrade
     ''' Deletes rows from [Grade] that match every parameter given, inside the caller's
     ''' connection and transaction.
     ''' </summary>
-    Friend Shared Sub Delete(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Delete(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
 
         Try
 

@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbGrade
         End Try
     End Sub
 
-    Friend Shared Sub Update(ByVal strfldGradeCode As String, ByVal strfldGradeDescription As String, ByVal blnfldGradeActive As Boolean, ByVal strfldSexCode As String, ByVal shtfldDentition As Nullable(Of Short), ByVal decfldMinWeight As Nullable(Of Decimal), ByVal decfldMaxWeight As Nullable(Of Decimal), ByVal shtfldSpecieCode As Nullable(Of Short), ByVal decfldGradeTare As Nullable(Of Decimal), ByVal strfldGRADEBarcode As String)
+    Friend Overloads Shared Sub Update(ByVal strfldGradeCode As String, ByVal strfldGradeDescription As String, ByVal blnfldGradeActive As Boolean, ByVal strfldSexCode As String, ByVal shtfldDentition As Nullable(Of Short), ByVal decfldMinWeight As Nullable(Of Decimal), ByVal decfldMaxWeight As Nullable(Of Decimal), ByVal shtfldSpecieCode As Nullable(Of Short), ByVal decfldGradeTare As Nullable(Of Decimal), ByVal strfldGRADEBarcode As String)
         ' Updates the grade whose code matches, on a connection of its own. Every column except
         ' the code is overwritten, so callers must pass all current values. Any Nothing or empty
         ' Nullable argument clears that column to NULL.

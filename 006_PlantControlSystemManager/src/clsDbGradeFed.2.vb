@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">aspParams value is "Nothing"</exception>
-    Friend Shared Function GetDataRowLike(ParamArray aspParams As SqlParameter()) As clsDrGradeFed
+    Friend Overloads Shared Function GetDataRowLike(ParamArray aspParams As SqlParameter()) As clsDrGradeFed
 
         ' Initialize
         Dim dr As clsDrGradeFed = Nothing ' No Row Yet
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataRow(ByVal strfldGradeFedCode As String) As clsDrGradeFed
+    Friend Overloads Shared Function GetDataRow(ByVal strfldGradeFedCode As String) As clsDrGradeFed
 
         ' Initialize
         Dim dr As clsDrGradeFed = Nothing ' No Row Yet
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTable() As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable() As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTable(ParamArray aspParams As SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable(ParamArray aspParams As SqlParameter()) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ParamArray aspParams As SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ParamArray aspParams As SqlParameter()) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTableLike(ParamArray aspParams As SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableLike(ParamArray aspParams As SqlParameter()) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTable(ByVal strfldGradeFedCode As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable(ByVal strfldGradeFedCode As String) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <exception cref="ApplicationException">General database exception occurred</exception>
     ''' <exception cref="ArgumentException">Invalid parameter name; bad prefix or has reserved characters</exception>
     ''' <exception cref="ArgumentNullException">Passed in string value is Nothing</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldGradeFedCode As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldGradeFedCode As String) As clsDtGradeFed
 
         ' Initialize
         Dim dt As clsDtGradeFed

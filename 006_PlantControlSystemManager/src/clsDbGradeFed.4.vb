@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <summary>
     ''' Exact match on the grade code. Returns an empty table when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection,
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection,
                                         ByVal strfldGradeFedCode As String) As clsDtGradeFed
         Dim dtReturn As clsDtGradeFed
 
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' Same lookup as GetDataTable, with the result ordered by strOrderBy. A bad sort expression
     ''' fails before the query runs.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldGradeFedCode As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldGradeFedCode As String) As clsDtGradeFed
         Dim dtReturn As clsDtGradeFed
         Try
             Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & GetOrderByClause(strOrderBy)
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' Returns the first row of an unfiltered, unordered query, or Nothing when the table is empty.
     ''' Which row comes first is up to the server.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection,
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection,
                                       ByVal stTransaction As SqlTransaction) As clsDrGradeFed
         Dim drReturn As clsDrGradeFed = Nothing
 
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' Returns the first row matching all "=" conditions, or Nothing. Without ORDER BY, the choice
     ''' among several matches is up to the server.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection,
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection,
                                       ByVal stTransaction As SqlTransaction,
                                       ByVal ParamArray aspParams() As SqlParameter) As clsDrGradeFed
         Dim drReturn As clsDrGradeFed = Nothing

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <param name="aspParams">Parameter name/value pairs for filtering by.</param>
     ''' <returns>An instance of the strongly-typed clsDrGradeFed class containing the first row of data retrieved.</returns>
     ''' <remarks>This method uses the parameter name and type to determine the field to filter on and string values will be filtered using LIKE.</remarks>
-    Friend Shared Function GetDataRowLike(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDrGradeFed
+    Friend Overloads Shared Function GetDataRowLike(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDrGradeFed
         ' Stays Nothing when no row matches, so an empty result reaches the caller as Nothing
         ' rather than as an exception.
         Dim drGradeFed As clsDrGradeFed = Nothing
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <summary>
     ''' Returns the row whose code equals the given value exactly, or Nothing when there is none.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDrGradeFed
+    Friend Overloads Shared Function GetDataRow(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDrGradeFed
         Dim drGradeFed As clsDrGradeFed = Nothing
         Try
             Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode"
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <summary>
     ''' Returns every row of GradeFed, unfiltered and in no guaranteed order.
     ''' </summary>
-    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed]"
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' list such as "[fldGradeFedDescription] DESC". An empty string makes the statement invalid,
     ''' and the resulting error comes back wrapped.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & strOrderBy
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' This is the exact-match filter: every parameter, string or not, is compared with '='. An
     ''' empty array returns the whole table.
     ''' </summary>
-    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <summary>
     ''' Applies the exact-match filter, then the caller's ORDER BY text.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <summary>
     ''' Works like the filtered GetDataTable, except that string values are matched with LIKE.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableLike(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' Returns a table rather than a single row for the given code. The table holds as many rows as
     ''' match, possibly none.
     ''' </summary>
-    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode"
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
         Return dtGradeFed
     End Function
 
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDtGradeFed
+    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, strfldGradeFedCode As String) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             ' The sort only changes the result when the code matches more than one row.

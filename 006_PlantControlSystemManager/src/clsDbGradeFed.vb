@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
   ''' Reads every row of GradeFed and returns the first, or Nothing when the table is empty. Which
   ''' row comes first is not defined.
   ''' </summary>
-  Friend Shared Function GetDataRow() As clsDbGradeFed.clsDrGradeFed
+  Friend Overloads Shared Function GetDataRow() As clsDbGradeFed.clsDrGradeFed
     Dim drResult As clsDbGradeFed.clsDrGradeFed = Nothing
     Try
       Dim strSql As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed]"
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
   ''' Returns the first row whose columns equal all the given parameters, or Nothing when none
   ''' match. Parameter names must carry a leading '@' and otherwise equal column names.
   ''' </summary>
-  Friend Shared Function GetDataRow(ByVal ParamArray aspParams As SqlParameter()) As clsDbGradeFed.clsDrGradeFed
+  Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams As SqlParameter()) As clsDbGradeFed.clsDrGradeFed
     Dim drResult As clsDbGradeFed.clsDrGradeFed = Nothing
     Try
       Dim strSql As String

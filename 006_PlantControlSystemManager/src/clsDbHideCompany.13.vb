@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     ''' </summary>
     ''' <param name="scConnection">Connection to use for the update.</param>
     ''' <remarks>Auto-generated. Any changes to this procedure will be overwritten by the code generator.</remarks>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal drRow As clsDbHideCompany.clsDrHideCompany)
 
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     ''' present in drRow.
     ''' </param>
     ''' <remarks>Auto-generated. Any changes to this procedure will be overwritten by the code generator.</remarks>
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal lngfldHideCompanyID As Long, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter)

@@ -5,25 +5,6 @@ Imports System.Threading
 Partial Friend NotInheritable Class clsDbHideCompany
 #Region " Methods "
 
-    ''' <summary>
-    ''' Sort text cannot be sent as a SQL parameter, so it is spliced into the statement and
-    ''' checked here first. Only letters, digits, underscore, square brackets, whitespace,
-    ''' commas and dots are accepted. For example, "[fldHideCompanyName] DESC,
-    ''' [fldHideCompanyCode]" passes, while any text with quotes, semicolons, hyphens,
-    ''' parentheses or "=" is refused.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern ends in "*", so an empty string also matches and comes back unchanged;
-        ' Nothing is not tested at all.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\s,\.]*$") Then
-            ' Every caller runs this inside its own Try, so this exception reaches them
-            ' wrapped in that method's ApplicationException, with this text appended to its
-            ' message.
-            Throw New ApplicationException("Invalid sort expression.")
-        End If
-        Return strOrderBy
-    End Function
-
 #Region " Get "
 
     ''' <summary>

@@ -18,25 +18,6 @@ Partial Friend NotInheritable Class clsDbIdentity
         "^\s*(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))*(\s+(ASC|DESC))?)*\s*$", _
         RegexOptions.IgnoreCase)
 
-    ''' <summary>
-    ''' Returns the text unchanged when it is a comma-separated list of names, bracketed names,
-    ''' dotted names or ordinals, each with an optional ASC or DESC in any case. Example: "2
-    ''' DESC, [fldIdentityTable] asc" passes, while "NEWID()", "fldIdentityNumber + 1", an empty
-    ''' string and Nothing all throw. The text is concatenated into the SQL, so anything the
-    ''' pattern admits reaches the server as written.
-    ''' </summary>
-    Private Shared Function CheckIdentityOrderBy(ByVal strOrderBy As String) As String
-        ' The Nothing test must come first, because IsMatch throws ArgumentNullException on
-        ' Nothing rather than returning False. A bracketed name cannot contain "]", so a name
-        ' such as "[a]]b]" is rejected. An ordinal such as "3" passes here even though only
-        ' two columns are selected, and it fails only at the server.
-        If strOrderBy Is Nothing OrElse Not rxIdentityOrderBy.IsMatch(strOrderBy) Then Throw New ApplicationException( _
-            "Invalid ORDER BY clause: " & strOrderBy)
-        ' The caller's own text is returned, not a normalized copy, so its spacing and case go
-        ' into the SQL unchanged.
-        Return strOrderBy
-    End Function
-
 #End Region
 
 #Region "Queries"

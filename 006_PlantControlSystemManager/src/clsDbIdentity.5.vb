@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dtIdentity filled with a datarow for each person with lastname "Smith", firstname "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
         ' Builds an equality filter from the parameters, validates the sort expression and fills a
         ' new typed table. No state is kept between calls.
         Dim dtIdentity As clsDtIdentity
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dtIdentity filled with a datarow for each person with lastname which begins with "Smith", firstname which begins with "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
         ' Same as the equality filter, except that String values are matched with LIKE. With no
         ' ORDER BY, SQL Server guarantees no row order.
         Dim dtIdentity As clsDtIdentity
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dtIdentity filled with a datarow for each person with lastname which begins with "Smith", firstname which begins with "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtIdentity
         ' The LIKE filter of GetDataTableLike, followed by the validated sort.
         Dim dtIdentity As clsDtIdentity
 
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dtIdentity As clsDsIdentity.clsDtIdentity = clsDbIdentity.GetDataTable(Connection, Nothing, ...)
     ''' </example>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDtIdentity
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDtIdentity
         ' Filters on fldIdentityTable with =, so wildcard characters in the key are compared
         ' literally.
         Dim dtIdentity As clsDtIdentity
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dtIdentity As clsDsIdentity.clsDtIdentity = clsDbIdentity.GetDataTableSort("fldName", Connection, Nothing, ...)
     ''' </example>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDtIdentity
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDtIdentity
         Dim dtIdentity As clsDtIdentity
 
         Try
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dsIdentity As clsDsIdentity = clsDbIdentity.GetDataSet(Connection, Nothing)
     ''' </example>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsIdentity
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsIdentity
         ' Reads the whole table, with no filter and no parameters.
         Dim dsIdentity As clsDsIdentity
 
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dsIdentity As clsDsIdentity = clsDbIdentity.GetDataSetSort("SomeKey DESC", Connection, Nothing)
     ''' </example>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsIdentity
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsIdentity
         Dim dsIdentity As clsDsIdentity
 
         Try
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname "Smith", firstname "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' The equality filter of GetDataTableSort without a sort, returned as a new typed dataset.
         Dim dsIdentity As clsDsIdentity
 
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname "Smith", firstname "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' Equality filter plus sort, returned as a dataset.
         Dim dsIdentity As clsDsIdentity
 
@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname which begins with "Smith", firstname which begins with "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' LIKE filter for String values and = for all others, unsorted, returned as a dataset.
         Dim dsIdentity As clsDsIdentity
 
@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname which begins with "Smith", firstname which begins with "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' LIKE filter plus sort, returned as a dataset.
         Dim dsIdentity As clsDsIdentity
 
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dsIdentity As clsDsIdentity = clsDbIdentity.GetDataSet(Connection, Nothing, ...)
     ''' </example>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDsIdentity
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDsIdentity
         ' The key lookup of GetDataTable, returned as a dataset.
         Dim dsIdentity As clsDsIdentity
 
@@ -715,7 +715,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' <example>
     ''' Dim dsIdentity As clsDsIdentity = clsDbIdentity.GetRecord(Connection, Nothing, ...)
     ''' </example>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDsIdentity
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String) As clsDsIdentity
         ' Identical query to the key overload of GetDataSet. An unknown key returns an empty
         ' table, not Nothing.
         Dim dsIdentity As clsDsIdentity
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname "Smith", firstname "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' Despite the name, any number of rows can match. With no parameters the whole table is
         ' returned.
         Dim dsIdentity As clsDsIdentity
@@ -827,7 +827,7 @@ Partial Friend NotInheritable Class clsDbIdentity
     ''' )
     ''' Returns dsIdentity filled with a datarow for each person with lastname which begins with "Smith", firstname which begins with "Mary" and null Email
     ''' </example>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsIdentity
         ' LIKE filter for String values; several records can come back.
         Dim dsIdentity As clsDsIdentity
 

@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 
 #Region "Fill"
 
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 		'	Fill the given DataSet with the data from table "Identity" using the given SqlConnection, SqlTransaction and WHERE parameters.
 
 		Try
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 	''' <summary>
 	''' Same as FillLike, with an ORDER BY added after the WHERE.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 		'	Fill the given DataSet with the data from table "Identity" using the given SqlConnection, SqlTransaction and WHERE parameters.
 
 		Try
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 	''' Exact match on the key. AddWithValue infers the type from the .NET String instead of using
 	''' the VarChar type set by ParamfldIdentityTable.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String)
+	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldIdentityTable As String)
 		'	Fill the given DataSet with the data from table "Identity" using the given SqlConnection and SqlTransaction.
 
 		Try

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' count of affected rows is ignored. The connection must already be open, and it stays open
     ''' and owned by the caller.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection,
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection,
                                        ByVal drRow As clsDbKill.clsDrKill)
         Try
 
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbKill
         End Try
     End Sub
 
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection,
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection,
                                        ByVal lngfldKillNumber As Long,
                                        ByVal ParamArray aspParams() As SqlParameter)
 

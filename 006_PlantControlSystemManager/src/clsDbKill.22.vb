@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <param name="scConnection">Connection to database</param>
     ''' <param name="aspParams">Parameters array to add to the command (optional)</param>
     ''' <returns>clsDtKill</returns>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
                             ByVal strOrderBy As String, _
                             ByVal scConnection As SqlClient.SqlConnection, _
                             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <param name="scConnection">Connection to database</param>
     ''' <param name="aspParams">Parameters array to add to the command (optional)</param>
     ''' <returns>clsDtKill</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
                             ByVal strOrderBy As String, _
                             ByVal scConnection As SqlClient.SqlConnection, _
                             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbKill
 
     '---------------------------------------------------------------------------------------------------------------------------------------------------
 
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                              ByVal lngfldKillNumber As Long) As clsDtKill
         ' Filters on fldKillNumber alone. The result is an empty table when no row has that
         ' number, and otherwise holds every row that does.
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' Same query as GetDataTable for one kill number, with the caller's sort applied to the
     ''' matching rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
                                   ByVal strOrderBy As String, _
                                   ByVal scConnection As SqlClient.SqlConnection, _
                                   ByVal lngfldKillNumber As Long) As clsDtKill
@@ -616,7 +616,7 @@ Partial Friend NotInheritable Class clsDbKill
 
     '---------------------------------------------------------------------------------------------------------------------------------------------------
 
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsKill
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsKill
         ' No WHERE clause, so every row of [Kill] is read into memory in one Fill.
         Try
             Dim strSQL As String
@@ -713,7 +713,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <summary>
     ''' Returns every row of [Kill], sorted by the supplied clause.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                                    ByVal strOrderBy As String, _
                                    ByVal scConnection As SqlClient.SqlConnection) As clsDsKill
         Try
@@ -811,7 +811,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' Unlike GetDataTableLike, every value here, including strings, is matched with "=". Text is
     ''' therefore compared exactly and wildcards in a value are not treated as patterns.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
                             ByVal scConnection As SqlClient.SqlConnection, _
                             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKill
         Try
@@ -926,7 +926,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <summary>
     ''' Exact-match filter as in GetDataSet, followed by the supplied sort clause.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                                     ByVal strOrderBy As String, _
                                     ByVal scConnection As SqlClient.SqlConnection, _
                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKill

@@ -2,23 +2,6 @@ Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbKill
-    ''' <summary>
-    ''' The sort expression cannot be sent as a SQL parameter, so it is spliced into the query
-    ''' text. This check limits it to word characters, square brackets, whitespace, commas and
-    ''' dots. For example "[fldKillDate] DESC, fldKillNumber" passes, but anything holding a
-    ''' quote, semicolon, hyphen or parenthesis is rejected.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is tested as an empty string, so both Nothing and "" pass and come back
-        ' unchanged. The ORDER BY clause is then left with no expression and the server
-        ' rejects the query.
-        If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then
-            ' Callers invoke this inside their Try blocks, so they see this as the inner
-            ' exception of an ApplicationException.
-            Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
 
     ''' <summary>
     ''' Returns the rows for one kill number in the given sort order, filled straight into a

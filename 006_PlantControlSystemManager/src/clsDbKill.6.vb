@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' </summary>
     ''' <param name="dtfldKillDate">[IN] New fldKillDate value.</param>
     ''' <returns>The IDENTITY created.</returns>
-    Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Function Insert(ByVal scConnection As SqlConnection, _
           ByVal strfldKillNLISNo As String, _
           ByVal dtfldKillDate As Date, _
           ByVal decfldKillWeight As Decimal, _

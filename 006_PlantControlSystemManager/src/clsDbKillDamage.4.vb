@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="scConnection">Ms Sql Connection Object containing connection to the database</param>
 	''' <returns>Data Table of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtKillDamage
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtKillDamage
 		Try
 			Dim strSql As String
 			strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage]"
@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="scConnection">Ms Sql Connection Object containing connection to the database</param>
     ''' <returns>Data Table of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtKillDamage
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtKillDamage
         Try
             ' This check runs inside the Try, so its ApplicationException is caught below and
             ' wrapped again with the retrieval message. The invalid-clause text survives in
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="aspParams">Parameters to add to the WHERE clause. Will be appended in "AND" fashion.</param>
 	''' <returns>Data Table of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
 		' The WHERE clause is built from the parameter names alone. Values stay in the parameters
 		' and never enter the SQL text.
 		Try
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="aspParams">Parameters to add to the WHERE clause. Will be appended in "AND" fashion.</param>
     ''' <returns>Data Table of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
         ' The same rules as the exact-match overload apply, plus the ORDER BY check, which runs
         ' before any clause is built.
         Try
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <remarks>A "like" condition will be used if the paramater value is a string.
 	''' The percent sign should be embedded in the value by the caller.</remarks>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
+	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
 		' This matches the exact-match overload except that string values are compared with LIKE.
 		Try
 			Dim lststrClauses As New List(Of String)
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <remarks>A "like" condition will be used if the paramater value is a string.
     ''' The percent sign should be embedded in the value by the caller.</remarks>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim lststrClauses As New List(Of String)
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="lngfldKillDamageID">Key field of the record to return.</param>
 	''' <returns>Data Table of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDtKillDamage
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDtKillDamage
 		Try
 			Dim strSql As String
 			' The key travels as a parameter, so no text from the caller enters this statement.
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="lngfldKillDamageID">Key field of the record to return.</param>
     ''' <returns>Data Table of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDtKillDamage
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDtKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim strSql As String
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="scConnection">Ms Sql Connection Object containing connection to the database</param>
 	''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsKillDamage
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsKillDamage
 		Try
 			Dim strSql As String
 			strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage]"
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="scConnection">Ms Sql Connection Object containing connection to the database</param>
     ''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsKillDamage
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim strSql As String
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="aspParams">Parameters to add to the WHERE clause. Will be appended in "AND" fashion.</param>
 	''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
 		Try
 			Dim lststrClauses As New List(Of String)
 			Dim strSql As String
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="aspParams">Parameters to add to the WHERE clause. Will be appended in "AND" fashion.</param>
     ''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim lststrClauses As New List(Of String)
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <remarks>A "like" condition will be used if the paramater value is a string.
 	''' The percent sign should be embedded in the value by the caller.</remarks>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
+	Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
 		Try
 			Dim lststrClauses As New List(Of String)
 			Dim strSql As String
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <remarks>A "like" condition will be used if the paramater value is a string.
     ''' The percent sign should be embedded in the value by the caller.</remarks>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim lststrClauses As New List(Of String)
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="lngfldKillDamageID">Key field of the record to return.</param>
 	''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
 		Try
 			Dim strSql As String
 			strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID"
@@ -638,7 +638,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="lngfldKillDamageID">Key field of the record to return.</param>
     ''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
     ''' -------------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim strSql As String
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	''' <param name="lngfldKillDamageID">Key field of the record to return.</param>
 	''' <returns>DataSet object containing any number of records from table "KillDamage"</returns>
 	''' -------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
+	Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldKillDamageID As Long) As clsDsKillDamage
 		' This runs the same query and returns the same kind of set as GetDataSet with a key. An
 		' id with no record gives a set whose table is empty rather than an exception.
 		Try

@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="dsDataSet">The DataObject to fill with records from the 
     ''' database.</param>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
 
         ' Opens its own connection from modGlobals.Connection.PcsConnectionString with no
         ' transaction, so it takes no part in any transaction the caller holds.
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <summary>
     ''' Loads every row, in a validated order, into the caller's dataset.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                 ByVal strOrderBy As String)
 
         Try
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="dsDataSet">The DataObject to fill with records from the 
     ''' database.</param>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
                            ByVal ParamArray aspParams() As SqlParameter)
 
         ' Equality filter on the caller's parameters, run on a new connection with no transaction.
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <summary>
     ''' Equality filter plus a validated sort, on a new connection.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                         ByVal strOrderBy As String, _
                                         ParamArray aspParams() As SqlParameter)
 
@@ -698,7 +698,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <param name="dsDataSet">The DataObject to fill with records from the 
     ''' database.</param>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
                            ByVal ParamArray aspParams() As SqlParameter)
 
         ' Fills using LIKE for string values and = for everything else, as GetDataSetLike does.
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' <summary>
     ''' FillLike plus a validated sort.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                                             ByVal strOrderBy As String, _
                                             ParamArray aspParams() As SqlParameter)
 
@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' database.</param>
     ''' <param name="lngfldKillDamageID">The key to filter on.</param>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
                            ByVal lngfldKillDamageID As Long)
 
         ' Fills with the rows for one key. With no match nothing is added, and rows already in the
@@ -876,7 +876,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ''' The sort string is checked as in the other Sort methods even though the key filter is
     ''' applied.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                     ByVal strOrderBy As String, _
                                     ByVal lngfldKillDamageID As Long)
 

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	' These functions delete one or more rows from the table
 
 	' This function deletes based on a parameter array - each row that matches all the parameters will be deleted
-	Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
 
 			Dim strSQL As String
@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	End Sub
 
 	' Delete one record based on the primary key
-	Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldKillDamageID As Long)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldKillDamageID As Long)
 		Try
 
 			Dim strSQL As String = "DELETE FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID"
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	End Sub
 
 	' This function deletes based on a parameter array - each row that matches all the parameters will be deleted
-	Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
 
 			Dim strSQL As String

@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(strOrderBy As String) As clsDsKillDestination
+	Friend Overloads Shared Function GetDataSetSort(strOrderBy As String) As clsDsKillDestination
 		Try
 			' Returns every row in the order given by strOrderBy, which must name at least one
 			' column.
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(strOrderBy As String, ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
+	Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
 		Try
 			Dim strQuery As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
 				"FROM [KillDestination]"
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetLike(ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
+	Friend Overloads Shared Function GetDataSetLike(ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
 		Try
 			Dim strQuery As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
 				"FROM [KillDestination]"
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetLikeSort(strOrderBy As String, ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
+	Friend Overloads Shared Function GetDataSetLikeSort(strOrderBy As String, ParamArray aspParams() As SqlClient.SqlParameter) As clsDsKillDestination
 		Try
 			Dim strQuery As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
 				"FROM [KillDestination]"
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetSort( _
+	Friend Overloads Shared Function GetDataSetSort( _
 	strOrderBy As String, _
 	lngfldKillDestinationID As Long _
 	) As clsDsKillDestination
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <summary>
 	''' Returns a strongly-typed DataSet.
 	''' </summary>
-	Friend Shared Function GetRecord( _
+	Friend Overloads Shared Function GetRecord( _
 	lngfldKillDestinationID As Long _
 	) As clsDsKillDestination
 		Try

@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ' parameter must begin with the "at" symbol (@), for
     ' example @fldSomeField.
     ' --------------------------------------------------
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsKillDestination
+    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsKillDestination
 
         ' Each call opens and closes its own connection from Connection.PcsConnectionString and
         ' returns a new data set. All conditions are exact matches.
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ' Each parameter must begin with the "at" symbol (@), for
     ' example @fldSomeField.
     ' --------------------------------------------------
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsKillDestination
+    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsKillDestination
 
         ' Same as GetRecord, except that string values are matched with LIKE.
         Try ' retrieving table data

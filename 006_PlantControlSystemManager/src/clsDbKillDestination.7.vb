@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ''' <summary>
     ''' Returns every row of KillDestination, unfiltered and unsorted.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet _
+    Friend Shared Function GetDataSet _
     ( _
         ByVal scConnection As SqlConnection _
     ) _
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
         End Try
     End Function
 
-    Friend Overloads Shared Function GetDataSet _
+    Friend Shared Function GetDataSet _
     ( _
         ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ''' <summary>
     ''' Returns all rows whose ID equals lngfldKillDestinationID, loaded into a data set.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet _
+    Friend Shared Function GetDataSet _
     ( _
         ByVal scConnection As SqlConnection, _
         ByVal lngfldKillDestinationID As Long _
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ''' <summary>
     ''' Reads the whole table inside the given transaction and keeps only the first row returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow _
+    Friend Shared Function GetDataRow _
     ( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ''' Exact-match filter run inside the given transaction. Only the first matching row is
     ''' returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow _
+    Friend Shared Function GetDataRow _
     ( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _

@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
   ''' in a sorted Data Set.
   ''' </summary>
   ''' --------------------------------------------------------------------------------
-  Friend Shared Function GetDataSetSort( _
+  Friend Overloads Shared Function GetDataSetSort( _
     ByVal strOrderBy As String, _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction _

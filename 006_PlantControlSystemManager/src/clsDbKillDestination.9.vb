@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="lngfldKillDestinationID">The SQL query parameter @fldKillDestinationID</param>
 	''' <returns>clsDsKillDestination</returns>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldKillDestinationID As Long) As clsDsKillDestination
+	Friend Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldKillDestinationID As Long) As clsDsKillDestination
 
 		' Looks up one destination by its ID. An ID with no row gives an empty table rather than
 		' an error.
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' </summary>
 	''' <param name="dsDataSet">The dataset to fill</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub Fill(dsDataSet As DataSet)
+	Friend Shared Sub Fill(dsDataSet As DataSet)
 
 		' The Fill methods open their own connection from Connection.PcsConnectionString and close
 		' it before returning, so they never run inside a caller's transaction. Rows are added to
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="dsDataSet">The dataset to fill</param>
 	''' <param name="strOrderBy">The column to order records by</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
+	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
 
 		Dim strSQL As String
 
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="dsDataSet">The dataset to fill</param>
 	''' <param name="aspParams">The SQL query parameters</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub Fill(dsDataSet As DataSet, ParamArray aspParams As SqlParameter())
+	Friend Shared Sub Fill(dsDataSet As DataSet, ParamArray aspParams As SqlParameter())
 
 		' Exact-match filter on its own connection. No parameters fills every row.
 		Dim strSQL As String
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="strOrderBy">The column to order records by</param>
 	''' <param name="aspParams">The SQL query parameters</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams As SqlParameter())
+	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams As SqlParameter())
 
 		' Exact-match filter plus sort, on its own connection. The sort rules are those of
 		' GetDataSetSort.
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="dsDataSet">The dataset to fill</param>
 	''' <param name="aspParams">The SQL query parameters</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub FillLike(dsDataSet As DataSet, ParamArray aspParams As SqlParameter())
+	Friend Shared Sub FillLike(dsDataSet As DataSet, ParamArray aspParams As SqlParameter())
 
 		' LIKE for String values and "=" for the rest, as in GetDataSetLike, on its own
 		' connection.
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' <param name="strOrderBy">The column to order records by</param>
 	''' <param name="aspParams">The SQL query parameters</param>
 	''' ----------------------------------------------------------------------------------------------------
-	Friend Overloads Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams As SqlParameter())
+	Friend Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ParamArray aspParams As SqlParameter())
 
 		' LIKE filter plus sort, on its own connection. The same sort rules apply as in
 		' GetDataSetSort.

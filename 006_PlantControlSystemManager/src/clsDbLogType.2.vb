@@ -728,22 +728,6 @@ Partial Friend NotInheritable Class clsDbLogType
 
 #Region "Helpers"
 
-    ' Allows only a comma separated list of column names, each with an optional ASC or DESC.
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' One column is an optional "prefix." part, then a name of word characters with optional
-        ' brackets, then an optional ASC or DESC. For example, "[fldLogTypeDescription] DESC,
-        ' fldLogTypeID" passes, while "LEN(fldLogTypeDescription)" fails.
-        Const strColumn As String = "(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?"
-        ' Nothing is rejected here so the caller gets the same ApplicationException as for bad
-        ' text, rather than a Regex argument error. The anchors make the whole string match, not
-        ' just a part of it. IgnoreCase allows "asc" and "desc".
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, _
-                "^\s*" & strColumn & "(\s*,\s*" & strColumn & ")*\s*$", _
-                RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-    End Sub
-
 #End Region
 
 End Class

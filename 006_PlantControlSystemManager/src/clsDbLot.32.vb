@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbLot
         ''' column as DBNull even where AllowDBNull is True. A caller that needs DBNull there must
         ''' clear the column on the returned row, for example with SetfldDeliveryDateNull.
         ''' </summary>
-        Public Function AddLotRow( _
+        Public Overloads Function AddLotRow( _
             ByVal fldLotID As Long, ByVal fldDate As Date, ByVal fldLotNumber As Integer, _
             ByVal fldDeliveryDate As Date, ByVal fldPen As String, ByVal fldProducerID As Long, _
             ByVal fldAgentID As Long, ByVal fldNLISMode As Boolean, ByVal fldSpecieCode As Short, _

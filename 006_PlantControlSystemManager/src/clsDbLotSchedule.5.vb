@@ -3,22 +3,6 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbLotSchedule
 
 	''' <summary>
-	''' Validates caller-supplied sort text before it is appended after ORDER BY, because that part
-	''' of the statement cannot be passed as a parameter.
-	''' </summary>
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' The pattern allows only word characters, square brackets, whitespace, commas and dots,
-		' e.g. "[fldLotScheduleKillDate] DESC, fldLotScheduleID". Quotes, semicolons, parentheses
-		' and dashes fail it. Nothing and the empty string both match and are returned unchanged.
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
-			' Callers build the statement inside their Try, so this exception reaches them wrapped
-			' in an ApplicationException, with this one as the inner exception.
-			Throw New System.ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-		End If
-		Return strOrderBy
-	End Function
-
-	''' <summary>
 	''' Returns the first matching row, or Nothing when no row matches. With no parameters there is
 	''' no WHERE clause and no ORDER BY, so the row returned is whichever one the server yields
 	''' first.
