@@ -29,16 +29,16 @@ Partial Friend NotInheritable Class clsDbBatchProduct
 		Public Event BatchProductRowDeleted As BatchProductRowChangeEventHandler
 		
 		Private Sub InitClass()
-            m_dcfldBatchProductID = New Global.System.Data.DataColumn(clsDbBatchProduct.clsDtBatchProduct.FieldNamefldBatchProductID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            m_dcfldBatchProductID = New Global.System.Data.DataColumn(clsDbBatchProduct.FieldNamefldBatchProductID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             m_dcfldBatchProductID.AllowDBNull = False
             MyBase.Columns.Add(m_dcfldBatchProductID)
-            m_dcfldBatchID = New Global.System.Data.DataColumn(clsDbBatchProduct.clsDtBatchProduct.FieldNamefldBatchID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            m_dcfldBatchID = New Global.System.Data.DataColumn(clsDbBatchProduct.FieldNamefldBatchID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             m_dcfldBatchID.AllowDBNull = False
             MyBase.Columns.Add(m_dcfldBatchID)
-            m_dcfldProductCode = New Global.System.Data.DataColumn(clsDbBatchProduct.clsDtBatchProduct.FieldNamefldProductCode, GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            m_dcfldProductCode = New Global.System.Data.DataColumn(clsDbBatchProduct.FieldNamefldProductCode, GetType(String), Nothing, Global.System.Data.MappingType.Element)
             m_dcfldProductCode.AllowDBNull = False
             MyBase.Columns.Add(m_dcfldProductCode)
-            m_dcfldBatchProductQuantity = New Global.System.Data.DataColumn(clsDbBatchProduct.clsDtBatchProduct.FieldNamefldBatchProductQuantity, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            m_dcfldBatchProductQuantity = New Global.System.Data.DataColumn(clsDbBatchProduct.FieldNamefldBatchProductQuantity, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             m_dcfldBatchProductQuantity.AllowDBNull = False
             MyBase.Columns.Add(m_dcfldBatchProductQuantity)
             m_dcfldBatchProductWeight = New Global.System.Data.DataColumn(FieldNamefldBatchProductWeight, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)

@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports PlantControlSystemManager.modGlobals.Connection
 
 Partial Friend NotInheritable Class clsDbDelivery
 
@@ -409,7 +408,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
                             "FROM [Delivery]"
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 ' The Using block on the connection closes it even when Open or Fill throws; the
@@ -455,7 +454,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
                             "FROM [Delivery] ORDER BY " & strOrderBy
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 ' The sorted rows are added to whatever the Delivery table already holds, so the
@@ -519,7 +518,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 ' The parameters join this command's collection, so the same SqlParameter objects
@@ -589,7 +588,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
 
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSQLCommand, scnConnection)
@@ -658,7 +657,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSQLCommand, scnConnection)
@@ -731,7 +730,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             strSQLCommand += " ORDER BY " & strOrderBy
 
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSQLCommand, scnConnection)
@@ -776,7 +775,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                                 "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
                                 "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID"
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSQLCommand, scnConnection)
@@ -821,7 +820,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                                 "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
                                 "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID" & " ORDER BY " & strOrderBy
             ' Define SQL Connection and Command objects from constructed SQL statement
-            Using scnConnection As New SqlConnection(PcsConnectionString)
+            Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSQLCommand, scnConnection)

@@ -1,6 +1,5 @@
 Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
-Imports PlantControlSystemManager.modGlobals.Connection
 
 Partial Friend NotInheritable Class clsDbDeliveryItems
 
@@ -235,7 +234,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         Try
             Dim strSQL As String
             strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems]"
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 30
@@ -273,7 +272,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ' columns cannot be passed as parameters. ValidateOrderBy has to run before this
             ' string is built.
             strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & strOrderBy
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 30
@@ -325,7 +324,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             End If
 
             '3.   Execute the dynamic SQL
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
                     scCommand.CommandTimeout = 30
@@ -389,7 +388,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             sbSQL.AppendFormat(" ORDER BY {0}", strOrderBy)
 
             '3.   Execute the dynamic SQL
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
                     scCommand.CommandTimeout = 30
@@ -447,7 +446,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             End If
 
             '3.   Execute the dynamic SQL
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
                     scCommand.CommandTimeout = 30
@@ -511,7 +510,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             sbSQL.AppendFormat(" ORDER BY {0}", strOrderBy)
 
             '3.   Execute the dynamic SQL
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
                     scCommand.CommandTimeout = 30
@@ -545,7 +544,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             '1.  Attempt to fill the dataset through a direct query
             Dim strSQL As String
             strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID"
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 30
@@ -582,7 +581,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ' The key filter is parameterised; only the checked sort expression is concatenated
             ' after it.
             strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & strOrderBy
-            Using scConnection As New SqlConnection(PcsConnectionString)
+            Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 30

@@ -35,8 +35,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                         ' Assigning to the function name sets the return value. If Open or Fill
                         ' throws, the exception is rethrown, so callers never receive a half-built
                         ' table.
-                        clsDbDiscountReason.GetDataTableSort = New clsDtDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataTableSort)
+                        GetDataTableSort = New clsDtDiscountReason()
+                        sdaAdapter.Fill(GetDataTableSort)
                     End Using
                 End Using
                 scConnection.Close()
@@ -72,11 +72,11 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                 Using scCommand As New SqlCommand(strSql, scConnection)
                     scCommand.CommandTimeout = 30
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSet = New clsDsDiscountReason()
+                        GetDataSet = New clsDsDiscountReason()
                         ' Fill(DataSet, "DiscountReason") fills the data set table with that name.
                         ' If the typed data set named its table differently, Fill would add a
                         ' separate untyped table and leave the typed one empty.
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSet, "DiscountReason")
+                        sdaAdapter.Fill(GetDataSet, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -110,8 +110,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                 Using scCommand As New SqlCommand(strSql, scConnection)
                     scCommand.CommandTimeout = 30
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSetSort = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSetSort, "DiscountReason")
+                        GetDataSetSort = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSetSort, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -179,8 +179,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     ' earlier query.
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSet = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSet, "DiscountReason")
+                        GetDataSet = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSet, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -234,8 +234,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSetSort = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSetSort, "DiscountReason")
+                        GetDataSetSort = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSetSort, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -296,8 +296,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSetLike = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSetLike, "DiscountReason")
+                        GetDataSetLike = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSetLike, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -355,8 +355,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSetLikeSort = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSetLikeSort, "DiscountReason")
+                        GetDataSetLikeSort = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSetLikeSort, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -395,8 +395,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSet = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSet, "DiscountReason")
+                        GetDataSet = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSet, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -432,8 +432,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetDataSetSort = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetDataSetSort, "DiscountReason")
+                        GetDataSetSort = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetDataSetSort, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -471,8 +471,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetRecord = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetRecord, "DiscountReason")
+                        GetRecord = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetRecord, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -525,8 +525,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetRecord = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetRecord, "DiscountReason")
+                        GetRecord = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetRecord, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()
@@ -585,8 +585,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     scCommand.CommandTimeout = 30
                     scCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scCommand)
-                        clsDbDiscountReason.GetRecordLike = New clsDsDiscountReason()
-                        sdaAdapter.Fill(clsDbDiscountReason.GetRecordLike, "DiscountReason")
+                        GetRecordLike = New clsDsDiscountReason()
+                        sdaAdapter.Fill(GetRecordLike, "DiscountReason")
                     End Using
                 End Using
                 scConnection.Close()

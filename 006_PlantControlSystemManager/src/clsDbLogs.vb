@@ -24,23 +24,23 @@ Partial Friend NotInheritable Class clsDbLog
         Private Sub InitClass()
             ' Columns are added in a fixed order: id, date/time, operator, description, type. That
             ' order is the ItemArray order, so reordering these blocks changes positional access.
-            Me.m_dcfldLogID = New Global.System.Data.DataColumn(Me.FieldNamefldLogID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldLogID = New Global.System.Data.DataColumn(FieldNamefldLogID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldLogID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldLogID)
-            Me.m_dcfldLogDateTime = New Global.System.Data.DataColumn(Me.FieldNamefldLogDateTime, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldLogDateTime = New Global.System.Data.DataColumn(FieldNamefldLogDateTime, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldLogDateTime.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldLogDateTime)
             ' Operator codes are stored as Short, so they are limited to -32768..32767. Wider
             ' values must be range-checked by the caller before conversion.
-            Me.m_dcfldOperatorCode = New Global.System.Data.DataColumn(Me.FieldNamefldOperatorCode, GetType(Short), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldOperatorCode = New Global.System.Data.DataColumn(FieldNamefldOperatorCode, GetType(Short), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldOperatorCode.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldOperatorCode)
-            Me.m_dcfldLogDescription = New Global.System.Data.DataColumn(Me.FieldNamefldLogDescription, GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldLogDescription = New Global.System.Data.DataColumn(FieldNamefldLogDescription, GetType(String), Nothing, Global.System.Data.MappingType.Element)
             ' Description is the only column that may hold DBNull. SetfldLogDescriptionNull and
             ' IsfldLogDescriptionNull exist only for this column.
             Me.m_dcfldLogDescription.AllowDBNull = True
             Me.Columns.Add(Me.m_dcfldLogDescription)
-            Me.m_dcfldLogTypeID = New Global.System.Data.DataColumn(Me.FieldNamefldLogTypeID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldLogTypeID = New Global.System.Data.DataColumn(FieldNamefldLogTypeID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldLogTypeID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldLogTypeID)
         End Sub

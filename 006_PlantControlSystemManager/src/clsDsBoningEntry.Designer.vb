@@ -47,35 +47,35 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         End Function
 
         Friend Sub InitVars()
-            Me.m_dcfldBoningEntryID = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntryID)
-            Me.m_dcfldBoningEntryDate = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntryDate)
-            Me.m_dcfldOperatorCode = MyBase.Columns(clsDtBoningEntry.FieldNamefldOperatorCode)
-            Me.m_dcfldBoningEntryWeight = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntryWeight)
-            Me.m_dcfldBoningEntryBodyNumber = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntryBodyNumber)
-            Me.m_dcfldBoningEntryStatusID = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntryStatusID)
-            Me.m_dcfldBoningEntrySize = MyBase.Columns(clsDtBoningEntry.FieldNamefldBoningEntrySize)
+            Me.m_dcfldBoningEntryID = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntryID)
+            Me.m_dcfldBoningEntryDate = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntryDate)
+            Me.m_dcfldOperatorCode = MyBase.Columns(clsDbBoningEntry.FieldNamefldOperatorCode)
+            Me.m_dcfldBoningEntryWeight = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntryWeight)
+            Me.m_dcfldBoningEntryBodyNumber = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntryBodyNumber)
+            Me.m_dcfldBoningEntryStatusID = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntryStatusID)
+            Me.m_dcfldBoningEntrySize = MyBase.Columns(clsDbBoningEntry.FieldNamefldBoningEntrySize)
         End Sub
 
         Private Sub InitClass()
-            Me.m_dcfldBoningEntryID = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntryID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntryID = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntryID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntryID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcfldBoningEntryID)
-            Me.m_dcfldBoningEntryDate = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntryDate, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntryDate = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntryDate, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntryDate.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcfldBoningEntryDate)
-            Me.m_dcfldOperatorCode = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldOperatorCode, GetType(Short), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldOperatorCode = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldOperatorCode, GetType(Short), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldOperatorCode.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcfldOperatorCode)
-            Me.m_dcfldBoningEntryWeight = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntryWeight, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntryWeight = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntryWeight, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntryWeight.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcfldBoningEntryWeight)
-            Me.m_dcfldBoningEntryBodyNumber = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntryBodyNumber, GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntryBodyNumber = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntryBodyNumber, GetType(String), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntryBodyNumber.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcfldBoningEntryBodyNumber)
-            Me.m_dcfldBoningEntryStatusID = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntryStatusID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntryStatusID = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntryStatusID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntryStatusID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcfldBoningEntryStatusID)
-            Me.m_dcfldBoningEntrySize = New Global.System.Data.DataColumn(clsDtBoningEntry.FieldNamefldBoningEntrySize, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldBoningEntrySize = New Global.System.Data.DataColumn(clsDbBoningEntry.FieldNamefldBoningEntrySize, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldBoningEntrySize.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcfldBoningEntrySize)
         End Sub
