@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' </summary>  
     ''' <returns>dsLogType</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
+    Friend Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
         ' Runs on the caller's connection and transaction and never commits, rolls back or
         ' closes them. SqlDataAdapter.Fill opens a closed connection for the call and closes
         ' it afterwards; an open connection is left open. stTransaction must be the
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' <param name="aspParams">Variable list of SqlParameter objects</param>
     ''' <returns>dsLogType</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
         ' Applies the same filter rules as GetDataSetLike (strings use LIKE, everything else
         ' uses "="), then sorts by strOrderBy. The caller's connection and transaction are
         ' used as they are.
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' <remarks>Retrieves records from the database using the
     ''' Primary Key values as search criteria. Could return more than
     ''' one record if the full primary key is not provided.</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldLogTypeID As System.Int64) As clsDsLogType
+    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldLogTypeID As System.Int64) As clsDsLogType
         ' AddWithValue infers SqlDbType.BigInt from the Int64 argument. When no row has this
         ' key, the result holds an empty LogType table rather than Nothing.
         Try
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' Runs the same query on the same connection and transaction as GetDataSet with a key.
     ''' Only the prefix of the error message differs.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldLogTypeID As System.Int64) As clsDsLogType
+    Friend Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldLogTypeID As System.Int64) As clsDsLogType
         Try
             ' Define the SELECT statement used to fetch records from the database.
             Dim strSql As String
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' </summary>
     ''' <returns>clsDsLogType DataSet</returns>
     ''' <remarks>Retrieves records based on the specified search criteria</remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
+    Friend Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
         ' Unlike GetRecordLike, this method compares every parameter with "=", strings
         ' included. In that case % and _ in a value are matched as plain characters, not as
         ' wildcards.
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' Strings are compared with LIKE and all other values with "=", exactly as in
     ''' GetDataSetLike. With no parameters every row is returned.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
+    Friend Shared Function GetRecordLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsLogType
         Try
             Dim astrWhere As New System.Collections.Generic.List(Of String)
             Dim strSql As String
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' <remarks>Retrieves records from the database using the
     ''' search criteria provided. Could return more than
     ''' one record.</remarks>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, _
+    Friend Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, _
      ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
         ' String values are compared with LIKE, so % and _ act as wildcards, and all other
         ' values are compared with "=". Runs on a new connection with no transaction.
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' Same filters as FillLike, then ORDER BY strOrderBy, which is appended after the WHERE
     ''' clause as given.
     ''' </summary>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
         Try
             Dim astrWhere As New System.Collections.Generic.List(Of String)

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub FillSort( _
+    Friend Overloads Shared Sub FillSort( _
             ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
             ByVal lngfldLogTypeID As Long)
 
         ' Reads only the rows whose ID equals lngfldLogTypeID. No matching row is not an
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal lngfldLogTypeID As Long)
 
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction)
 
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction)
 
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ParamArray ByVal aspParams() As SqlParameter)
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ParamArray ByVal aspParams() As SqlParameter)
@@ -1083,7 +1083,7 @@ Partial Friend NotInheritable Class clsDbLogType
     '''    the <see cref="DataSet" />.
     ''' </remarks>
     ''' -----------------------------------------------------------------------------
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal lngfldLogTypeID As Long)

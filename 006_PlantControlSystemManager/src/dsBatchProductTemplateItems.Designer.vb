@@ -50,36 +50,36 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
         End Function
         
         Friend Sub InitVars()
-            Me.m_dcfldBatchProductTemplateID = Me.Columns(Me.FieldNamefldBatchProductTemplateID)
-            Me.m_dcfldBatchProductTemplateDetailsID = Me.Columns(Me.FieldNamefldBatchProductTemplateDetailsID)
-            Me.m_dcfldProductCode = Me.Columns(Me.FieldNamefldProductCode)
-            Me.m_dcfldBatchProductTemplateQuantity = Me.Columns(Me.FieldNamefldBatchProductTemplateQuantity)
-            Me.m_dcfldBatchProductTemplateWeight = Me.Columns(Me.FieldNamefldBatchProductTemplateWeight)
-            Me.m_dcBatchProductTemplateItemTotal = Me.Columns(Me.FieldNameBatchProductTemplateItemTotal)
+            Me.m_dcfldBatchProductTemplateID = Me.Columns(FieldNamefldBatchProductTemplateID)
+            Me.m_dcfldBatchProductTemplateDetailsID = Me.Columns(FieldNamefldBatchProductTemplateDetailsID)
+            Me.m_dcfldProductCode = Me.Columns(FieldNamefldProductCode)
+            Me.m_dcfldBatchProductTemplateQuantity = Me.Columns(FieldNamefldBatchProductTemplateQuantity)
+            Me.m_dcfldBatchProductTemplateWeight = Me.Columns(FieldNamefldBatchProductTemplateWeight)
+            Me.m_dcBatchProductTemplateItemTotal = Me.Columns(FieldNameBatchProductTemplateItemTotal)
         End Sub
         
         Private Sub InitClass()
-            Me.m_dcfldBatchProductTemplateID = New DataColumn(Me.FieldNamefldBatchProductTemplateID, GetType(Long), Nothing, System.Data.MappingType.Element)
+            Me.m_dcfldBatchProductTemplateID = New DataColumn(FieldNamefldBatchProductTemplateID, GetType(Long), Nothing, System.Data.MappingType.Element)
             Me.m_dcfldBatchProductTemplateID.AllowDBNull = false
             Me.Columns.Add(Me.m_dcfldBatchProductTemplateID)
             
-            Me.m_dcfldBatchProductTemplateDetailsID = New DataColumn(Me.FieldNamefldBatchProductTemplateDetailsID, GetType(Long), Nothing, System.Data.MappingType.Element)
+            Me.m_dcfldBatchProductTemplateDetailsID = New DataColumn(FieldNamefldBatchProductTemplateDetailsID, GetType(Long), Nothing, System.Data.MappingType.Element)
             Me.m_dcfldBatchProductTemplateDetailsID.AllowDBNull = false
             Me.Columns.Add(Me.m_dcfldBatchProductTemplateDetailsID)
             
-            Me.m_dcfldProductCode = New DataColumn(Me.FieldNamefldProductCode, GetType(String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcfldProductCode = New DataColumn(FieldNamefldProductCode, GetType(String), Nothing, System.Data.MappingType.Element)
             Me.m_dcfldProductCode.AllowDBNull = false
             Me.Columns.Add(Me.m_dcfldProductCode)
             
-            Me.m_dcfldBatchProductTemplateQuantity = New DataColumn(Me.FieldNamefldBatchProductTemplateQuantity, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcfldBatchProductTemplateQuantity = New DataColumn(FieldNamefldBatchProductTemplateQuantity, GetType(Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcfldBatchProductTemplateQuantity.AllowDBNull = false
             Me.Columns.Add(Me.m_dcfldBatchProductTemplateQuantity)
             
-            Me.m_dcfldBatchProductTemplateWeight = New DataColumn(Me.FieldNamefldBatchProductTemplateWeight, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcfldBatchProductTemplateWeight = New DataColumn(FieldNamefldBatchProductTemplateWeight, GetType(Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcfldBatchProductTemplateWeight.AllowDBNull = false
             Me.Columns.Add(Me.m_dcfldBatchProductTemplateWeight)
             
-            Me.m_dcBatchProductTemplateItemTotal = New DataColumn(Me.FieldNameBatchProductTemplateItemTotal, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcBatchProductTemplateItemTotal = New DataColumn(FieldNameBatchProductTemplateItemTotal, GetType(Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcBatchProductTemplateItemTotal.AllowDBNull = true
             Me.Columns.Add(Me.m_dcBatchProductTemplateItemTotal)
         End Sub
