@@ -20,6 +20,47 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     End Function
 
     ''' <summary>
+    ''' Runs inside each caller's Try, so the ApplicationException it throws reaches the caller
+    ''' wrapped in a second ApplicationException. Nothing returns without a check. An empty string
+    ''' splits to one empty item with zero parts and throws.
+    ''' </summary>
+    Private Shared Function CheckOrderBy(strOrderBy As String) As String
+        ' Accept only a list of this table's columns, each optionally followed by ASC or DESC
+        If strOrderBy Is Nothing Then Return strOrderBy
+        ' Each comma-separated item is checked on its own. A trailing or doubled comma, as in
+        ' "fldSizeID," or "a,,b", yields an item with no parts, which is rejected.
+        For Each strItem As String In strOrderBy.Split(","c)
+            ' Tabs and line breaks count as separators, so "fldSizeID" followed by a new line and
+            ' "DESC" still gives two parts.
+            Dim astrParts() As String = strItem.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+            ' Only "column" or "column ASC|DESC" is allowed, in any letter case. "fldSizeID desc"
+            ' passes. "fldSizeID DESC NULLS" has three parts and fails.
+            Dim blnValid As Boolean = astrParts.Length = 1 OrElse (astrParts.Length = 2 AndAlso (String.Equals(astrParts(1), "ASC", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(astrParts(1), "DESC", StringComparison.OrdinalIgnoreCase)))
+            If blnValid Then
+                Dim strColumn As String = astrParts(0)
+                ' The last dot splits an optional qualifier from the column.
+                ' "[BatchDetails].[fldKillNumber]" gives qualifier "[BatchDetails]" and column
+                ' "[fldKillNumber]".
+                Dim intDot As Integer = strColumn.LastIndexOf("."c)
+                If intDot >= 0 Then
+                    ' The qualifier must be exactly this table, brackets optional.
+                    ' "dbo.BatchDetails.fldKillNumber" leaves "dbo.BatchDetails" as the qualifier,
+                    ' so it fails.
+                    blnValid = String.Equals(StripBrackets(strColumn.Substring(0, intDot)), "BatchDetails", StringComparison.OrdinalIgnoreCase)
+                    strColumn = strColumn.Substring(intDot + 1)
+                End If
+                strColumn = StripBrackets(strColumn)
+                ' A bad qualifier has already set blnValid to False, and AndAlso keeps it False
+                ' whatever the column is.
+                blnValid = blnValid AndAlso Array.Exists(astrSortColumns, Function(s) String.Equals(s, strColumn, StringComparison.OrdinalIgnoreCase))
+            End If
+            ' The message quotes the whole expression, not just the failing item.
+            If Not blnValid Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+        Next
+        Return strOrderBy
+    End Function
+
+    ''' <summary>
     ''' String-valued parameters become LIKE tests, so the caller supplies any % or _ wildcards. All
     ''' other values become "=" tests. With no parameters there is no WHERE clause and every row is
     ''' returned.

@@ -5,22 +5,6 @@ Imports System.Threading
 Partial Friend NotInheritable Class clsDbBatchDetails
 
     ''' <summary>
-    ''' Checks the text that will be pasted after ORDER BY, because it cannot be sent as a
-    ''' parameter. The text is returned unchanged when it passes.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty text is returned as is, without the pattern check.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
-        ' Only letters, digits, underscore, square brackets, dots, whitespace and commas pass. For
-        ' example "fldKillNumber DESC, [fldBatchID]" is accepted, while any quote, semicolon,
-        ' parenthesis or hyphen makes it throw.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
-    ''' <summary>
     ''' Returns a new typed dataset of BatchDetails rows filtered by the given parameters, with
     ''' string values matched by LIKE and other values by equality, on the caller's connection.
     ''' </summary>

@@ -8,23 +8,6 @@ Partial Friend NotInheritable Class clsDbBatchFile
 #Region "Data Retreival Methods"
 
     ''' <summary>
-    ''' Only these characters are allowed because the text is appended to the SQL as is, not
-    ''' passed as a parameter. Letters, digits, underscores, brackets, whitespace, commas and
-    ''' dots pass, so "[fldBatchFileName] DESC, fldBatchID" is accepted. Semicolons, quotes,
-    ''' parentheses and hyphens are rejected. Nothing is returned unchanged without being
-    ''' checked.
-    ''' </summary>
-    Private Shared Function CheckBatchFileOrderBy(ByVal strOrderBy As String) As String
-        'Only allow column names, brackets, commas, dots and sort directions in the ORDER BY clause
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
-            ' This is raised inside the callers' Try blocks, so it reaches the caller wrapped
-            ' in their ApplicationException, with this exception as the inner one.
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function 'CheckBatchFileOrderBy
-
-    ''' <summary>
     ''' This method opens its own connection from Connection.PcsConnectionString and closes it
     ''' on exit. All other methods here run on the connection the caller passes in. Strings are
     ''' matched with LIKE, other values with equality, and the rows go into a new

@@ -618,4 +618,22 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 #End Region
 
+    ' Accepts only this table's columns, each optionally followed by ASC or DESC.
+    Private Shared Function CheckBatchFileOrderBy(ByVal strOrderBy As String) As String
+        Dim strTerm As String
+        ' Each comma-separated term is trimmed and tested on its own. A trailing or doubled comma
+        ' leaves an empty term, which fails.
+        For Each strTerm In Split(strOrderBy, ",")
+            ' Matching ignores case. An optional BatchFile qualifier is allowed, then one listed
+            ' column, then an optional ASC or DESC. Example: "fldBatchFileName desc,
+            ' [BatchFile].[fldBatchID]" passes, while a term with an expression or a second
+            ' keyword fails.
+            If Not Regex.IsMatch(strTerm.Trim, "^(\[?BatchFile\]?\.)?\[?(fldBatchFileID|fldBatchID|fldBatchFileName|fldBatchFileActive|fldBatchFileDescription)\]?(\s+(ASC|DESC))?$", RegexOptions.IgnoreCase) Then
+                ' The message quotes the whole sort string, not only the failing term.
+                Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
+            End If
+        Next
+        Return strOrderBy
+    End Function
+
 End Class

@@ -5,29 +5,6 @@ Imports PlantControlSystemManager.modGlobals
 Partial Friend NotInheritable Class clsDbGoodsDespatched
 
 	''' <summary>
-	''' Check that the sort order only holds column names, brackets, dots, commas and spaces
-	''' </summary>
-	''' <param name="strOrderBy">
-	''' The data to order by
-	''' </param>
-	Private Shared Function CheckOrderByClause(strOrderBy As String) As String
-
-		' Nothing and the empty string both fail here, because the pattern needs at least one
-		' character. Word characters are letters, digits and underscore, so
-		' "[fldGoodsDespatchedDate] DESC, fldGoodsDespatchedID" passes, while quotes, semicolons,
-		' hyphens and parentheses do not.
-		If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
-			' Every caller builds its SQL inside a Try. This therefore reaches them as the
-			' InnerException of an ApplicationException, never as a bare ArgumentException.
-			Throw New ArgumentException("Invalid sort order: " & strOrderBy)
-		End If
-		' The text goes unchanged straight after ORDER BY. Only its characters are checked, so an
-		' unknown column name still fails when the query runs.
-		Return strOrderBy
-
-	End Function
-
-	''' <summary>
 	''' Get data from the database table [GoodsDespatched] returning one row of data in a Sorted typed data table
 	''' </summary>
 	''' <remarks>

@@ -684,6 +684,25 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
 #End Region
 
+    ' Accepts only column names, optionally qualified and bracketed, each with an optional ASC or DESC
+    Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
+        ' Null or empty passes without error. Callers then append a bare "ORDER BY", so they must
+        ' supply at least one column.
+        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Each item is an optional qualifier and dot, a name of word characters with optional
+        ' brackets, and an optional ASC or DESC, separated by commas. For example,
+        ' "fldGoodsDespatchedDate DESC, [fldOperatorCode]" passes. Function calls, expressions,
+        ' quoted names and names with spaces are rejected.
+        If Not Regex.IsMatch(strOrderBy, _
+                             "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*(,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*)*$", _
+                             RegexOptions.IgnoreCase) Then
+            ' Thrown as ArgumentException, but the calling method's catch wraps it in an
+            ' ApplicationException.
+            Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+        End If
+        Return strOrderBy
+    End Function
+
 #End Region
 
 End Class

@@ -1078,4 +1078,35 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
     End Function
 
+    ''' <summary>
+    ''' Rejects sort criteria that contain anything other than column names, brackets, commas, periods and spaces.
+    ''' </summary>
+    ''' <param name="strOrderBy">The sort criteria.</param>
+    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
+
+        ' Nothing passes without error. An empty string also passes, because the loop below runs
+        ' zero times. In both cases the caller still builds a statement ending in "ORDER BY".
+        If strOrderBy Is Nothing Then Return strOrderBy
+
+        ' Every character is checked, not just the first, because the whole string is pasted into
+        ' the SQL after ORDER BY.
+        For Each ch As Char In strOrderBy
+
+            ' Allowed characters are letters and digits (Unicode letters count), underscore,
+            ' brackets, comma, space and period. For example, "[fldHideCompanyName] DESC,
+            ' fldHideCompanyCode" passes. Quotes, semicolons, parentheses and hyphens are
+            ' rejected, so the string cannot close a literal, start a comment or add a statement.
+            If Not (Char.IsLetterOrDigit(ch) OrElse "_[], .".IndexOf(ch) >= 0) Then
+
+                ' The whole sort string is quoted in the message. Callers of the Get methods
+                ' receive this exception wrapped inside their own ApplicationException.
+                Throw New ApplicationException("Invalid sort criteria: " & strOrderBy)
+
+            End If
+
+        Next
+
+        Return strOrderBy
+    End Function
+
 End Class

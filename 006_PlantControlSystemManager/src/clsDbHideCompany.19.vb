@@ -901,23 +901,4 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
 #End Region
 
-    ''' <summary>
-    ''' Accepts only a comma-separated list of names made of word characters, dots and square
-    ''' brackets, each optionally followed by ASC or DESC in any case. The text is returned
-    ''' unchanged, because it is pasted straight into the SQL.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Only column names, each with an optional sort direction, may be used for sorting.
-        If Not Regex.IsMatch(strOrderBy, "^\s*[\w\.\[\]]+(\s+(ASC|DESC))?(\s*,\s*[\w\.\[\]]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            ' For example, "fldHideCompanyName DESC, fldHideCompanyID" passes.
-            ' "LEN(fldHideCompanyName)" fails because parentheses are not allowed, and an empty
-            ' string fails because at least one name is required. A null value makes Regex.IsMatch
-            ' throw ArgumentNullException instead. Either exception is wrapped by the caller's
-            ' Catch.
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        ' Returned exactly as given, including surrounding spaces, which SQL ignores.
-        Return strOrderBy
-    End Function
-
 End Class
