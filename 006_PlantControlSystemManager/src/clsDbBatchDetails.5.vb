@@ -24,9 +24,9 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' wrapped in a second ApplicationException. Nothing returns without a check. An empty string
     ''' splits to one empty item with zero parts and throws.
     ''' </summary>
-    Private Shared Sub CheckOrderBy(strOrderBy As String)
+    Private Shared Function CheckOrderBy(strOrderBy As String) As String
         ' Accept only a list of this table's columns, each optionally followed by ASC or DESC
-        If strOrderBy Is Nothing Then Exit Sub
+        If strOrderBy Is Nothing Then Return strOrderBy
         ' Each comma-separated item is checked on its own. A trailing or doubled comma, as in
         ' "fldSizeID," or "a,,b", yields an item with no parts, which is rejected.
         For Each strItem As String In strOrderBy.Split(","c)
@@ -57,7 +57,8 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             ' The message quotes the whole expression, not just the failing item.
             If Not blnValid Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         Next
-    End Sub
+        Return strOrderBy
+    End Function
 
     ''' <summary>
     ''' String-valued parameters become LIKE tests, so the caller supplies any % or _ wildcards. All

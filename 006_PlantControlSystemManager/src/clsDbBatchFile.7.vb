@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 #End Region
 
     ' Accepts only this table's columns, each optionally followed by ASC or DESC.
-    Private Shared Sub CheckBatchFileOrderBy(ByVal strOrderBy As String)
+    Private Shared Function CheckBatchFileOrderBy(ByVal strOrderBy As String) As String
         Dim strTerm As String
         ' Each comma-separated term is trimmed and tested on its own. A trailing or doubled comma
         ' leaves an empty term, which fails.
@@ -633,6 +633,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
         Next
-    End Sub
+        Return strOrderBy
+    End Function
 
 End Class

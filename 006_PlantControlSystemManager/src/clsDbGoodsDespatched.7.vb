@@ -685,10 +685,10 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 #End Region
 
     ' Accepts only column names, optionally qualified and bracketed, each with an optional ASC or DESC
-    Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
+    Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
         ' Null or empty passes without error. Callers then append a bare "ORDER BY", so they must
         ' supply at least one column.
-        If String.IsNullOrEmpty(strOrderBy) Then Exit Sub
+        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
         ' Each item is an optional qualifier and dot, a name of word characters with optional
         ' brackets, and an optional ASC or DESC, separated by commas. For example,
         ' "fldGoodsDespatchedDate DESC, [fldOperatorCode]" passes. Function calls, expressions,
@@ -700,7 +700,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             ' ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-    End Sub
+        Return strOrderBy
+    End Function
 
 #End Region
 

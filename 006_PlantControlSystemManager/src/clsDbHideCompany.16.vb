@@ -1082,11 +1082,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
     ''' Rejects sort criteria that contain anything other than column names, brackets, commas, periods and spaces.
     ''' </summary>
     ''' <param name="strOrderBy">The sort criteria.</param>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
+    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
         ' Nothing passes without error. An empty string also passes, because the loop below runs
         ' zero times. In both cases the caller still builds a statement ending in "ORDER BY".
-        If strOrderBy Is Nothing Then Return
+        If strOrderBy Is Nothing Then Return strOrderBy
 
         ' Every character is checked, not just the first, because the whole string is pasted into
         ' the SQL after ORDER BY.
@@ -1106,6 +1106,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
         Next
 
-    End Sub
+        Return strOrderBy
+    End Function
 
 End Class
