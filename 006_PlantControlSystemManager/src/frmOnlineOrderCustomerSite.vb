@@ -84,7 +84,7 @@ Public Class frmOnlineOrderCustomerSite
 
     'Setup the UltraGrid
     Private Sub ugData_InitializeLayout(ByVal sender As Object, ByVal e As InitializeLayoutEventArgs) Handles ugData.InitializeLayout
-        Dim vlList As ValueList
+        Dim vlList As Infragistics.Win.ValueList
 
         'Add value list for Nullable Boolean
         If e.Layout.ValueLists.Exists("NullableBoolean") = False Then

@@ -343,11 +343,6 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             m_Header = New ColumnHeader(Me)
         End Sub
 
-        Public Sub New(key As String, index As Integer, ValueList As Object, SortIndicator As Object, Hidden As Boolean)
-            Me.New(key)
-            m_Hidden = Hidden
-        End Sub
-
         Public ReadOnly Property Key As String
 
         Public ReadOnly Property Header As ColumnHeader

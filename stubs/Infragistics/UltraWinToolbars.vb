@@ -275,6 +275,10 @@ Namespace Global.Infragistics.Win.UltraWinToolbars
             MyBase.New(key)
         End Sub
 
+        Public Sub New(key As String, optionSetKey As String)
+            MyBase.New(key)
+        End Sub
+
         Public Property Checked As Boolean
             Get
                 Return m_Checked
