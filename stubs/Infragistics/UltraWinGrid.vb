@@ -896,7 +896,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                     col.IsBound = False
                 Next
                 If dataSource IsNot Nothing Then
-                    For Each pd As PropertyDescriptor In ListBindingHelper.GetListItemProperties(dataSource, member, Nothing)
+                    For Each pd As PropertyDescriptor In ItemProperties(dataSource, member)
                         If GetType(IList).IsAssignableFrom(pd.PropertyType) Then Continue For
                         If Not band.Columns.Exists(pd.Name) Then
                             Dim col As New UltraGridColumn(pd.Name) With {.Hidden = hideNewColumns}
@@ -925,6 +925,23 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             Grid_CurrentCellChanged(m_Grid, EventArgs.Empty)
             Grid_SelectionChanged(m_Grid, EventArgs.Empty)
         End Sub
+
+        ''' <summary>The properties of the items of the bound list (a table's columns, or an object's properties).</summary>
+        Private Shared Function ItemProperties(dataSource As Object, member As String) As PropertyDescriptorCollection
+            Dim list = dataSource
+            Dim ds = TryCast(list, DataSet)
+            If ds IsNot Nothing Then list = ds.Tables(member)
+            Dim src = TryCast(list, IListSource)
+            If src IsNot Nothing Then list = src.GetList()
+            Dim typed = TryCast(list, ITypedList)
+            If typed IsNot Nothing Then Return typed.GetItemProperties(Nothing)
+            Dim items = TryCast(list, IList)
+            If items Is Nothing Then Return New PropertyDescriptorCollection(Nothing)
+            Dim itemType = list.GetType().GetInterfaces().Where(Function(t) t.IsGenericType AndAlso t.GetGenericTypeDefinition() Is GetType(IList(Of))).Select(Function(t) t.GetGenericArguments()(0)).FirstOrDefault()
+            If itemType IsNot Nothing Then Return TypeDescriptor.GetProperties(itemType)
+            If items.Count > 0 Then Return TypeDescriptor.GetProperties(items(0))
+            Return New PropertyDescriptorCollection(Nothing)
+        End Function
 
         Private Sub BuildColumns(band As UltraGridBand)
             Dim lst = band.Columns.Where(Function(c) c.IsBound).Select(Function(c, i) New With {c, i}) _
@@ -959,7 +976,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 col.GridColumn = dgc
             Next
             If m_Layout.AutoFitStyle = AutoFitStyle.ExtendLastColumn AndAlso m_Grid.Columns.Count > 0 Then
-                Dim last = m_Grid.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None)
+                Dim last = VisibleColumns().LastOrDefault()
                 If last IsNot Nothing Then last.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             End If
         End Sub
@@ -984,11 +1001,15 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 If value Is Nothing Then
                     m_Grid.CurrentCell = Nothing
                 Else
-                    Dim first = m_Grid.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                    Dim first = VisibleColumns().FirstOrDefault()
                     If first IsNot Nothing Then m_Grid.CurrentCell = value.GridRow.Cells(first.Index)
                 End If
             End Set
         End Property
+
+        Private Function VisibleColumns() As IEnumerable(Of DataGridViewColumn)
+            Return m_Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)
+        End Function
 
         ''' <summary>The wrapper of a grid row; one per row, kept in the row's Tag.</summary>
         Friend Function WrapRow(dgr As DataGridViewRow) As UltraGridRow

@@ -246,7 +246,7 @@ Namespace Global.Infragistics.Win.UltraWinToolbars
 
         Protected Friend Overrides Function CreateItem() As ToolStripItem
             Dim btn As New ToolStripButton With {.TextImageRelation = TextImageRelation.ImageAboveText, .ImageScaling = ToolStripItemImageScaling.None}
-            AddHandler btn.Click, Sub(s, e) OnClick()
+            AddHandler btn.Click, Sub(s, e) If SharedProps.Enabled AndAlso SharedProps.Visible Then OnClick()
             Return btn
         End Function
 
