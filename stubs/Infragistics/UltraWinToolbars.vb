@@ -221,19 +221,24 @@ Namespace Global.Infragistics.Win.UltraWinToolbars
             If Manager IsNot Nothing Then Manager.OnToolValueChanged(Me)
         End Sub
 
-        ''' <summary>A labelled host for a control shown in the ribbon.</summary>
+        ''' <summary>A labelled host for a control shown in the ribbon: the caption over the control.</summary>
         Friend Shared Function CaptionHost(control As Control) As ToolStripControlHost
-            Dim pnl As New FlowLayoutPanel With {.FlowDirection = FlowDirection.TopDown, .AutoSize = True, .WrapContents = False, .BackColor = Color.Transparent}
-            pnl.Controls.Add(New Label With {.AutoSize = True, .Margin = New Padding(0, 2, 0, 1)})
-            control.Margin = New Padding(0)
+            Dim pnl As New Panel With {.BackColor = SystemColors.Control}
+            pnl.Controls.Add(New Label With {.AutoSize = True, .Location = New Point(0, 0)})
+            control.Location = New Point(0, 18)
             pnl.Controls.Add(control)
-            Return New ToolStripControlHost(pnl)
+            Return New ToolStripControlHost(pnl) With {.AutoSize = False}
         End Function
 
         Friend Shared Sub SetHostCaption(host As ToolStripControlHost, caption As String, width As Integer)
             Dim pnl = host.Control
-            pnl.Controls(0).Text = If(caption, "").Replace("&", "")
-            If width > 0 AndAlso pnl.Controls.Count > 1 Then pnl.Controls(1).Width = width
+            Dim lbl = pnl.Controls(0)
+            lbl.Text = If(caption, "").Replace("&", "")
+            If pnl.Controls.Count < 2 Then Return
+            Dim ctl = pnl.Controls(1)
+            If width > 0 Then ctl.Width = width
+            ctl.Location = New Point(0, 18)
+            host.Size = New Size(Math.Max(lbl.PreferredSize.Width, ctl.Width) + 4, 18 + ctl.Height)
         End Sub
     End Class
 
@@ -908,7 +913,11 @@ Namespace Global.Infragistics.Win.UltraWinToolbars
                     m_ToolStrip.Items.Add(New ToolStripLabel(grp.Caption) With {.ForeColor = SystemColors.GrayText})
                     For Each inst In grp.Tools
                         Dim tool = manager.FindTool(inst.Key)
-                        If tool IsNot Nothing Then m_ToolStrip.Items.Add(tool.Item)
+                        If tool Is Nothing Then Continue For
+                        Dim item = tool.Item
+                        If item.Owner IsNot Nothing AndAlso item.Owner IsNot m_ToolStrip Then item.Owner.Items.Remove(item)
+                        m_ToolStrip.Items.Add(item)
+                        tool.UpdateItem()
                     Next
                 Next
             End If
