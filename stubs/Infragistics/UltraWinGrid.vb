@@ -1,5 +1,5 @@
 ' Stand-in for the vendor's data grid (namespace Infragistics.Win.UltraWinGrid): UltraGrid built on a
-' DataGridView inside a UserControl. It binds to a DataTable, DataView, DataSet or list, shows the band's
+' DataGridView inside a plain Control (so it shares the form's BindingContext). It binds to a DataTable, DataView, DataSet or list, shows the band's
 ' columns as the designer and the screens set them, lets the user select, activate and edit rows, and raises
 ' the grid events that 006's screens handle.
 Imports System.ComponentModel
@@ -771,7 +771,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
 
     ''' <summary>The grid control.</summary>
     Public Class UltraGrid
-        Inherits UserControl
+        Inherits Control
         Implements ISupportInitialize
 
         Private ReadOnly m_Grid As New DataGridView
@@ -856,16 +856,6 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             End Get
             Set(value As String)
                 SetDataBinding(m_DataSource, value, False)
-            End Set
-        End Property
-
-        <Browsable(True)>
-        Public Overrides Property Text As String
-            Get
-                Return MyBase.Text
-            End Get
-            Set(value As String)
-                MyBase.Text = value
             End Set
         End Property
 
