@@ -876,15 +876,22 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 Dim ds = TryCast(dataSource, DataSet)
                 If ds IsNot Nothing AndAlso member = "" AndAlso ds.Tables.Count > 0 Then member = ds.Tables(0).TableName
 
+                If m_Layout.Bands.Count = 0 Then m_Layout.Bands.Add(New UltraGridBand(member, -1))
+                Dim band = m_Layout.Bands(0)
+                ' Columns keep what the user made of them (order, width, shown) across a new binding.
+                For Each col In band.Columns
+                    If col.GridColumn IsNot Nothing Then
+                        Dim pos = col.Header.VisiblePosition, width = col.Width, hidden = col.Hidden
+                        col.GridColumn = Nothing
+                        col.Header.VisiblePosition = pos
+                        col.Width = width
+                        col.Hidden = hidden
+                    End If
+                    col.IsBound = False
+                Next
                 m_Grid.DataSource = Nothing
                 m_Grid.Columns.Clear()
                 m_ActiveRow = Nothing
-                If m_Layout.Bands.Count = 0 Then m_Layout.Bands.Add(New UltraGridBand(member, -1))
-                Dim band = m_Layout.Bands(0)
-                For Each col In band.Columns
-                    col.GridColumn = Nothing
-                    col.IsBound = False
-                Next
                 If dataSource IsNot Nothing Then
                     For Each pd As PropertyDescriptor In ItemProperties(dataSource, member)
                         If GetType(IList).IsAssignableFrom(pd.PropertyType) Then Continue For
