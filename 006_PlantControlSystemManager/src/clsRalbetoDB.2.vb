@@ -60,16 +60,16 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         End Function
 
         Friend Sub InitVars()
-            Me.m_dcPhotoID = MyBase.Columns(clsRalbetoDtPhotos.FieldNamePhotoID)
-            Me.m_dcVehicleID = MyBase.Columns(clsRalbetoDtPhotos.FieldNameVehicleID)
-            Me.m_dcEmployeeID = MyBase.Columns(clsRalbetoDtPhotos.FieldNameEmployeeID)
-            Me.m_dcSource = MyBase.Columns(clsRalbetoDtPhotos.FieldNameSource)
-            Me.m_dcInvoiceNo = MyBase.Columns(clsRalbetoDtPhotos.FieldNameInvoiceNo)
-            Me.m_dcTimeStamp = MyBase.Columns(clsRalbetoDtPhotos.FieldNameTimeStamp)
-            Me.m_dcImage = MyBase.Columns(clsRalbetoDtPhotos.FieldNameImage)
-            Me.m_dcDeliveryEventID = MyBase.Columns(clsRalbetoDtPhotos.FieldNameDeliveryEventID)
-            Me.m_dcReturnID = MyBase.Columns(clsRalbetoDtPhotos.FieldNameReturnID)
-            Me.m_dcCompanyName = MyBase.Columns(clsRalbetoDtPhotos.FieldNameCompanyName)
+            Me.m_dcPhotoID = MyBase.Columns(FieldNamePhotoID)
+            Me.m_dcVehicleID = MyBase.Columns(FieldNameVehicleID)
+            Me.m_dcEmployeeID = MyBase.Columns(FieldNameEmployeeID)
+            Me.m_dcSource = MyBase.Columns(FieldNameSource)
+            Me.m_dcInvoiceNo = MyBase.Columns(FieldNameInvoiceNo)
+            Me.m_dcTimeStamp = MyBase.Columns(FieldNameTimeStamp)
+            Me.m_dcImage = MyBase.Columns(FieldNameImage)
+            Me.m_dcDeliveryEventID = MyBase.Columns(FieldNameDeliveryEventID)
+            Me.m_dcReturnID = MyBase.Columns(FieldNameReturnID)
+            Me.m_dcCompanyName = MyBase.Columns(FieldNameCompanyName)
         End Sub
 
         ''' <summary>
@@ -78,34 +78,34 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         ''' Add calls fixes the ItemArray order.
         ''' </summary>
         Private Sub InitClass()
-            Me.m_dcPhotoID = New DataColumn(clsRalbetoDtPhotos.FieldNamePhotoID, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcPhotoID = New DataColumn(FieldNamePhotoID, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcPhotoID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcPhotoID)
-            Me.m_dcVehicleID = New DataColumn(clsRalbetoDtPhotos.FieldNameVehicleID, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcVehicleID = New DataColumn(FieldNameVehicleID, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcVehicleID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcVehicleID)
-            Me.m_dcEmployeeID = New DataColumn(clsRalbetoDtPhotos.FieldNameEmployeeID, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcEmployeeID = New DataColumn(FieldNameEmployeeID, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcEmployeeID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcEmployeeID)
-            Me.m_dcSource = New DataColumn(clsRalbetoDtPhotos.FieldNameSource, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcSource = New DataColumn(FieldNameSource, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcSource.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcSource)
-            Me.m_dcInvoiceNo = New DataColumn(clsRalbetoDtPhotos.FieldNameInvoiceNo, GetType(String), Nothing, MappingType.Element)
+            Me.m_dcInvoiceNo = New DataColumn(FieldNameInvoiceNo, GetType(String), Nothing, MappingType.Element)
             Me.m_dcInvoiceNo.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcInvoiceNo)
-            Me.m_dcTimeStamp = New DataColumn(clsRalbetoDtPhotos.FieldNameTimeStamp, GetType(Date), Nothing, MappingType.Element)
+            Me.m_dcTimeStamp = New DataColumn(FieldNameTimeStamp, GetType(Date), Nothing, MappingType.Element)
             Me.m_dcTimeStamp.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcTimeStamp)
-            Me.m_dcImage = New DataColumn(clsRalbetoDtPhotos.FieldNameImage, GetType(Byte()), Nothing, MappingType.Element)
+            Me.m_dcImage = New DataColumn(FieldNameImage, GetType(Byte()), Nothing, MappingType.Element)
             Me.m_dcImage.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcImage)
-            Me.m_dcDeliveryEventID = New DataColumn(clsRalbetoDtPhotos.FieldNameDeliveryEventID, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcDeliveryEventID = New DataColumn(FieldNameDeliveryEventID, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcDeliveryEventID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcDeliveryEventID)
-            Me.m_dcReturnID = New DataColumn(clsRalbetoDtPhotos.FieldNameReturnID, GetType(Integer), Nothing, MappingType.Element)
+            Me.m_dcReturnID = New DataColumn(FieldNameReturnID, GetType(Integer), Nothing, MappingType.Element)
             Me.m_dcReturnID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcReturnID)
-            Me.m_dcCompanyName = New DataColumn(clsRalbetoDtPhotos.FieldNameCompanyName, GetType(String), Nothing, MappingType.Element)
+            Me.m_dcCompanyName = New DataColumn(FieldNameCompanyName, GetType(String), Nothing, MappingType.Element)
             Me.m_dcCompanyName.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyName)
         End Sub

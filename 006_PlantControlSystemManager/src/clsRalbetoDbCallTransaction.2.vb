@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' must already be open. Nothing is closed, committed or rolled back here, so that stays with
     ''' the caller. Row values that are DBNull are written as NULL.
     ''' </summary>
-    Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsRalbetoDrCallTransaction)
+    Friend Overloads Shared Sub InsertManualKeys(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsRalbetoDrCallTransaction)
         Dim strSQL As String
         Dim strSQLFields As String
         Dim strSQLValues As String

@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' String parameters are matched with LIKE and all others with equality, and every condition
     ''' must hold.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams As SqlParameter())
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams As SqlParameter())
         ' Purpose : Retrieves the rows satisfying the LIKE conditions defined by the parameters from the table.
 
         Try
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
     End Sub
 
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
         ' Purpose : Retrieves the rows satisfying the LIKE conditions defined by the parameters from the table.
 
         Try

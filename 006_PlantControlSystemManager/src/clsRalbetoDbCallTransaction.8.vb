@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="dsDataSet">A DataSet to fill with values from the database</param>
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="intCallTransactionID">CallTransactionID value</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                              ByVal scConnection As SqlConnection, _
                              ByVal intCallTransactionID As Int32)
         ' Returns the rows whose CallTransactionID equals the value; if none match, nothing is
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="strOrderBy">Field(s) to sort by, separated by commas</param>
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="intCallTransactionID">CallTransactionID value</param>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                              ByVal strOrderBy As String, _
                              ByVal scConnection As SqlConnection, _
                              ByVal intCallTransactionID As Int32)
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="dsDataSet">A DataSet to fill with values from the database</param>
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="stTransaction">A SqlTransaction object</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                                      ByVal scConnection As SqlConnection, _
                                      ByVal stTransaction As SqlTransaction)
 
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="strOrderBy">Field(s) to sort by, separated by commas</param>
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="stTransaction">A SqlTransaction object</param>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                          ByVal strOrderBy As String, _
                                          ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction)
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="stTransaction">A SqlTransaction object</param>
     ''' <param name="aspParams">A parameter number of SqlParameter objects to be used as selection criteria</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                                      ByVal scConnection As SqlConnection, _
                                      ByVal stTransaction As SqlTransaction, _
                                      ByVal ParamArray aspParams() As SqlParameter)
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="stTransaction">A SqlTransaction object</param>
     ''' <param name="aspParams">A parameter number of SqlParameter objects to be used as selection criteria</param>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                          ByVal strOrderBy As String, _
                                          ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction, _
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     ''' <param name="scConnection">A SqlConnection object</param>
     ''' <param name="stTransaction">A SqlTransaction object</param>
     ''' <param name="intCallTransactionID">CallTransactionID value</param>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                          ByVal scConnection As SqlConnection, _
                          ByVal stTransaction As SqlTransaction, _
                          ByVal intCallTransactionID As Int32)

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <remarks>
     ''' </remarks>
     '**************************************************************************************
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As clsRalbetoDtCaterCareProcessedFile
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <remarks>
     ''' </remarks>
     '**************************************************************************************
-    Friend Overloads Shared Function GetDataTableLike( _
+    Friend Shared Function GetDataTableLike( _
         ByVal ParamArray aspParams() As SqlParameter) _
         As clsRalbetoDtCaterCareProcessedFile
 
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <remarks>
     ''' </remarks>
     '**************************************************************************************
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
         ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter) _
         As clsRalbetoDtCaterCareProcessedFile
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <remarks>
     ''' </remarks>
     '**************************************************************************************
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
          ByVal  intProcessedFileID as int32) _
          As clsRalbetoDtCaterCareProcessedFile
 
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <remarks>
     ''' </remarks>
     '**************************************************************************************
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
          ByVal strOrderBy as String, _
          ByVal  intProcessedFileID as int32) _
           As clsRalbetoDtCaterCareProcessedFile

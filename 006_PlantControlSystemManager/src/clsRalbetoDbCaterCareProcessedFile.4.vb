@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' Fills a data set with every row, using the caller's connection rather than opening one
     ''' as GetRecord does.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim sSql As String
             sSql = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile]"

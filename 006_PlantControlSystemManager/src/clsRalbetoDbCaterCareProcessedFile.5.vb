@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 	End Function
 
 	' Version using strongly typed arguments for a WHERE condition on the Primary Key Column(s), returns a DataSet.
-	Friend Overloads Shared Function GetRecord(scConnection As SqlConnection, intProcessedFileID As Integer) As clsRalbetoDsCaterCareProcessedFile
+	Friend Shared Function GetRecord(scConnection As SqlConnection, intProcessedFileID As Integer) As clsRalbetoDsCaterCareProcessedFile
 
 		' Runs the same query as the key-based GetDataSet and returns the whole data set, not a
 		' single row. GetDataRow returns one row or Nothing instead.
@@ -355,7 +355,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 #Region "Get Data Row with WHERE condition"
 
 	' Version using a ParamArray argument which creates a WHERE clause. All arguments come in pairs with a Column name and a value
-	Friend Overloads Shared Function GetRecord(scConnection As SqlConnection, ParamArray aspParams As SqlParameter()) As clsRalbetoDsCaterCareProcessedFile
+	Friend Shared Function GetRecord(scConnection As SqlConnection, ParamArray aspParams As SqlParameter()) As clsRalbetoDsCaterCareProcessedFile
 
 		' Every matching row is returned in the data set, not only the first.
 		Dim clsDataset As clsRalbetoDsCaterCareProcessedFile
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 	End Function
 
 	' Version using a ParamArray argument which creates a WHERE clause. All arguments come in pairs with a Column name and a value
-	Friend Overloads Shared Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams As SqlParameter()) As clsRalbetoDsCaterCareProcessedFile
+	Friend Shared Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams As SqlParameter()) As clsRalbetoDsCaterCareProcessedFile
 
 		' Matches like GetDataSetLike and returns every matching row, not only the first.
 		Dim clsDataset As clsRalbetoDsCaterCareProcessedFile
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 #Region "Get Data Row without condition"
 
 	' Returns the first record of the table
-	Friend Overloads Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
+	Friend Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
 
 		' With no WHERE and no ORDER BY, the server decides which row comes first, so the row
 		' returned is not tied to any particular record. Returns Nothing when the table has no
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 #Region "Get Data Row with WHERE condition"
 
 	' Version using a ParamArray argument which creates a WHERE clause. All arguments come in pairs with a Column name and a value
-	Friend Overloads Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams As SqlParameter()) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
+	Friend Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams As SqlParameter()) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
 
 		' Only the first matching row is returned, and any further matches are read and discarded.
 		' Nothing means no row matched.
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 	End Function
 
 	' Version using a ParamArray argument which creates a WHERE clause. All arguments come in pairs with a Column name and a value
-	Friend Overloads Shared Function GetDataRowLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams As SqlParameter()) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
+	Friend Shared Function GetDataRowLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams As SqlParameter()) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
 
 		' Matching follows the same LIKE rule as GetDataSetLike. Only the first matching row is
 		' returned, or Nothing when none match.
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 #Region "Get Data Row with Key Condition"
 
 	' Version using strongly typed arguments for a WHERE condition on the Primary Key Column(s), returns a DataRow.
-	Friend Overloads Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction, intProcessedFileID As Integer) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
+	Friend Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction, intProcessedFileID As Integer) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile
 
 		' Returns Nothing rather than throwing when no row has this ProcessedFileID.
 		Dim clsDataRow As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDrCaterCareProcessedFile = Nothing

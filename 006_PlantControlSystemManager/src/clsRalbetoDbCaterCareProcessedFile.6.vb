@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Returns every row as the typed data set instead of a typed table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
                     "FROM [CaterCareProcessedFile]"
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Returns every row as the typed data set, sorted by a validated sort order.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
                     "FROM [CaterCareProcessedFile]" &
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Equality filter as in GetDataTable, returned as the typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim lstParams As New List(Of String)
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Equality filter with a validated sort order, returned as the typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim lstParams As New List(Of String)
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Pattern filter as in GetDataTableLike, returned as the typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim lstParams As New List(Of String)
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Pattern filter with a validated sort order, returned as the typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim lstParams As New List(Of String)
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' <summary>
     ''' Single-id lookup returned as the typed data set. An id with no row leaves the table empty.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProcessedFileID As Integer) As clsRalbetoDsCaterCareProcessedFile
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProcessedFileID As Integer) As clsRalbetoDsCaterCareProcessedFile
         Try
             Dim strSql As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] " &
                     "FROM [CaterCareProcessedFile] WHERE [ProcessedFileID] = @ProcessedFileID"

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' Returns the Company rows whose columns equal every given parameter. Each parameter's name
     ''' without its '@' picks the column to compare.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
         Try
             Dim strSQL As String
             Dim objParam As SqlParameter
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' Works like the exact-match GetDataSet, but the rows are sorted by strOrderBy, which is
     ''' placed after ORDER BY once the WHERE clause is built.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
 
         Try
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' Works like the exact-match GetDataSet, except that string values are matched with LIKE and
     ''' all other values with "=".
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
         Try
             Dim strSQL As String
             Dim objParam As SqlParameter
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' <summary>
     ''' Combines the LIKE matching of GetDataSetLike with the sorting of GetDataSetSort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDSCompany
         Try
             Dim strSQL As String
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' Returns the rows with the given CompanyID. The dataset's Company table is empty if there is
     ''' none.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal intCompanyID As System.Int32) As clsRalbetoDSCompany
+    Friend Shared Function GetDataSet(ByVal intCompanyID As System.Int32) As clsRalbetoDSCompany
         Try
             Dim strSQL As String
 
@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' <summary>
     ''' Returns the rows for one CompanyID, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCompanyID As System.Int32) As clsRalbetoDSCompany
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCompanyID As System.Int32) As clsRalbetoDSCompany
         Try
             Dim strSQL As String
 

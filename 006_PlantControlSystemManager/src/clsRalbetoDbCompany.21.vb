@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' The returned DataSet contains a singe DataTable "Company".
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal intCompanyID As Integer _
                                                     ) As clsRalbetoDsCompany
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' The returned DataRow contains a singe DataTable row "Company".
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                             ByVal stTransaction As SqlClient.SqlTransaction _
                                             ) As clsRalbetoDbCompany.clsRalbetoDrCompany
 
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' The returned DataRow contains a singe DataTable row "Company".
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction, _
                                                 ByVal ParamArray aspParams() As SqlClient.SqlParameter _
                                                 ) As clsRalbetoDbCompany.clsRalbetoDrCompany
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' The returned DataRow contains a singe DataTable row "Company".
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal stTransaction As SqlClient.SqlTransaction, _
                                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
                                                     ) As clsRalbetoDbCompany.clsRalbetoDrCompany
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' The returned DataRow contains a singe DataTable row "Company".
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                             ByVal stTransaction As SqlClient.SqlTransaction, _
                                             ByVal intCompanyID As Integer _
                                             ) As clsRalbetoDbCompany.clsRalbetoDrCompany
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' <param name="stTransaction">SqlTransaction to enrol this select statement in (can be Nothing).</param>
     ''' <returns>DataTable containing records from the Company table.</returns>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                             ByVal stTransaction As SqlClient.SqlTransaction _
                                             ) As clsRalbetoDbCompany.clsRalbetoDtCompany
         '  get all records from the Company table
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' When the strOrderBy string is null or empty a non-ordered DataTable is returned.
     ''' </remarks>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal stTransaction As SqlClient.SqlTransaction _
                                                     ) As clsRalbetoDbCompany.clsRalbetoDtCompany

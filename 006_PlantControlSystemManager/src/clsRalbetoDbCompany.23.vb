@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' <summary>
     ''' Same query and result as GetDataSet with an ID. Only the error message prefix differs.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intCompanyID As Integer) As clsRalbetoDsCompany
+    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intCompanyID As Integer) As clsRalbetoDsCompany
 
         Try
             Dim strSQL As String
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' Every row matching all filters is returned. Nothing limits the result to a single record, so
     ''' callers must handle zero or several rows.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompany
+    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompany
 
         Try
             'Add the where clauses
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     ''' <summary>
     ''' Same filter rules as GetDataSetLike. Any number of matching rows may come back.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompany
+    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompany
 
         Try
             'Add the where clauses

@@ -185,60 +185,60 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         ''' Nothing rather than throwing here.
         ''' </summary>
         Friend Sub InitVars()
-            Me.m_dcCompanyID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyID)
-            Me.m_dcSuburbID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameSuburbID)
-            Me.m_dcCompanyName = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyName)
-            Me.m_dcCompanyAddress = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyAddress)
-            Me.m_dcStateID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameStateID)
-            Me.m_dcCompanyPricingLevel = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPricingLevel)
-            Me.m_dcCompanyInactive = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyInactive)
-            Me.m_dcCompanyWebsite = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyWebsite)
-            Me.m_dcCompanyTruckRunNo = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTruckRunNo)
-            Me.m_dcCompanyDeliveryPriority = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyDeliveryPriority)
-            Me.m_dcCompanyTerminalNo = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTerminalNo)
-            Me.m_dcCompanyTypeID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTypeID)
-            Me.m_dcCompanyCode = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCode)
-            Me.m_dcCompanyPostalAddress = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPostalAddress)
-            Me.m_dcCompanyStatus = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStatus)
-            Me.m_dcCompanyEditDate = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEditDate)
-            Me.m_dcCompanyRebate = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyRebate)
-            Me.m_dcGroupID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameGroupID)
-            Me.m_dcCompanyCreditDays = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCreditDays)
-            Me.m_dcCompanyRequiresOrderNo = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyRequiresOrderNo)
-            Me.m_dcCompanyEmailAddress = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEmailAddress)
-            Me.m_dcCompanyFax = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyFax)
-            Me.m_dcCompanyTel = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTel)
-            Me.m_dcCompanyCustomText3 = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText3)
-            Me.m_dcCompanyCustomText2 = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText2)
-            Me.m_dcCompanyCustomText1 = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText1)
-            Me.m_dcCompanyCustomText5 = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText5)
-            Me.m_dcCompanyCustomText4 = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText4)
-            Me.m_dcCompanyStandingOrderNoDate = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStandingOrderNoDate)
-            Me.m_dcCompanyStandingOrderNo = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStandingOrderNo)
-            Me.m_dcCompanyNote = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyNote)
-            Me.m_dcCompanyIsSynch = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyIsSynch)
-            Me.m_dcCompanyIsEnableCarton = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyIsEnableCarton)
-            Me.m_dcHQID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameHQID)
-            Me.m_dcCompanyReferenceCode = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyReferenceCode)
-            Me.m_dcHooksOnLoan = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameHooksOnLoan)
-            Me.m_dcCompanyDiscount = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyDiscount)
-            Me.m_dcCompanyOrderNote = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyOrderNote)
-            Me.m_dcCompanySalesNote = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanySalesNote)
-            Me.m_dcCompanyEntity = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEntity)
-            Me.m_dcCompanyPostcode = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPostcode)
-            Me.m_dcCompanyContact = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyContact)
-            Me.m_dcCountryID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCountryID)
-            Me.m_dcExcludeExport = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameExcludeExport)
-            Me.m_dcCompanyNotifyBackOrder = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyNotifyBackOrder)
-            Me.m_dcCompanyReqCtnPacking = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyReqCtnPacking)
-            Me.m_dcSiteID = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameSiteID)
-            Me.m_dcCompanyModified = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyModified)
-            Me.m_dcCompanyEmailOnExport = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEmailOnExport)
-            Me.m_dcCompanyMargin = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyMargin)
-            Me.m_dcCompanyExoAccNo = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyExoAccNo)
-            Me.m_dcCompanyConsumerKey = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyConsumerKey)
-            Me.m_dcCompanyConsumerSecret = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyConsumerSecret)
-            Me.m_dcCompanyABN = MyBase.Columns(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyABN)
+            Me.m_dcCompanyID = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyID)
+            Me.m_dcSuburbID = MyBase.Columns(clsRalbetoDbCompany.FieldNameSuburbID)
+            Me.m_dcCompanyName = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyName)
+            Me.m_dcCompanyAddress = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyAddress)
+            Me.m_dcStateID = MyBase.Columns(clsRalbetoDbCompany.FieldNameStateID)
+            Me.m_dcCompanyPricingLevel = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyPricingLevel)
+            Me.m_dcCompanyInactive = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyInactive)
+            Me.m_dcCompanyWebsite = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyWebsite)
+            Me.m_dcCompanyTruckRunNo = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyTruckRunNo)
+            Me.m_dcCompanyDeliveryPriority = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyDeliveryPriority)
+            Me.m_dcCompanyTerminalNo = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyTerminalNo)
+            Me.m_dcCompanyTypeID = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyTypeID)
+            Me.m_dcCompanyCode = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCode)
+            Me.m_dcCompanyPostalAddress = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyPostalAddress)
+            Me.m_dcCompanyStatus = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyStatus)
+            Me.m_dcCompanyEditDate = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyEditDate)
+            Me.m_dcCompanyRebate = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyRebate)
+            Me.m_dcGroupID = MyBase.Columns(clsRalbetoDbCompany.FieldNameGroupID)
+            Me.m_dcCompanyCreditDays = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCreditDays)
+            Me.m_dcCompanyRequiresOrderNo = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyRequiresOrderNo)
+            Me.m_dcCompanyEmailAddress = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyEmailAddress)
+            Me.m_dcCompanyFax = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyFax)
+            Me.m_dcCompanyTel = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyTel)
+            Me.m_dcCompanyCustomText3 = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCustomText3)
+            Me.m_dcCompanyCustomText2 = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCustomText2)
+            Me.m_dcCompanyCustomText1 = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCustomText1)
+            Me.m_dcCompanyCustomText5 = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCustomText5)
+            Me.m_dcCompanyCustomText4 = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyCustomText4)
+            Me.m_dcCompanyStandingOrderNoDate = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyStandingOrderNoDate)
+            Me.m_dcCompanyStandingOrderNo = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyStandingOrderNo)
+            Me.m_dcCompanyNote = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyNote)
+            Me.m_dcCompanyIsSynch = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyIsSynch)
+            Me.m_dcCompanyIsEnableCarton = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyIsEnableCarton)
+            Me.m_dcHQID = MyBase.Columns(clsRalbetoDbCompany.FieldNameHQID)
+            Me.m_dcCompanyReferenceCode = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyReferenceCode)
+            Me.m_dcHooksOnLoan = MyBase.Columns(clsRalbetoDbCompany.FieldNameHooksOnLoan)
+            Me.m_dcCompanyDiscount = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyDiscount)
+            Me.m_dcCompanyOrderNote = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyOrderNote)
+            Me.m_dcCompanySalesNote = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanySalesNote)
+            Me.m_dcCompanyEntity = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyEntity)
+            Me.m_dcCompanyPostcode = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyPostcode)
+            Me.m_dcCompanyContact = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyContact)
+            Me.m_dcCountryID = MyBase.Columns(clsRalbetoDbCompany.FieldNameCountryID)
+            Me.m_dcExcludeExport = MyBase.Columns(clsRalbetoDbCompany.FieldNameExcludeExport)
+            Me.m_dcCompanyNotifyBackOrder = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyNotifyBackOrder)
+            Me.m_dcCompanyReqCtnPacking = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyReqCtnPacking)
+            Me.m_dcSiteID = MyBase.Columns(clsRalbetoDbCompany.FieldNameSiteID)
+            Me.m_dcCompanyModified = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyModified)
+            Me.m_dcCompanyEmailOnExport = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyEmailOnExport)
+            Me.m_dcCompanyMargin = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyMargin)
+            Me.m_dcCompanyExoAccNo = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyExoAccNo)
+            Me.m_dcCompanyConsumerKey = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyConsumerKey)
+            Me.m_dcCompanyConsumerSecret = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyConsumerSecret)
+            Me.m_dcCompanyABN = MyBase.Columns(clsRalbetoDbCompany.FieldNameCompanyABN)
         End Sub
 
         ''' <summary>
@@ -248,176 +248,176 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         ''' serialised.
         ''' </summary>
         Private Sub InitClass()
-            Me.m_dcCompanyID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyID = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             ' With AllowDBNull False, Rows.Add and later edits reject DBNull in this column.
             Me.m_dcCompanyID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyID)
-            Me.m_dcSuburbID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameSuburbID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcSuburbID = New DataColumn(clsRalbetoDbCompany.FieldNameSuburbID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcSuburbID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcSuburbID)
-            Me.m_dcCompanyName = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyName, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyName = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyName, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyName.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyName)
-            Me.m_dcCompanyAddress = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyAddress = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyAddress.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyAddress)
-            Me.m_dcStateID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameStateID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcStateID = New DataColumn(clsRalbetoDbCompany.FieldNameStateID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcStateID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcStateID)
             ' This column is Int16, matching the Short parameter of AddCompanyRow. A value outside
             ' -32768..32767 cannot be stored.
-            Me.m_dcCompanyPricingLevel = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPricingLevel, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyPricingLevel = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyPricingLevel, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyPricingLevel.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyPricingLevel)
-            Me.m_dcCompanyInactive = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyInactive, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyInactive = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyInactive, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyInactive.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyInactive)
-            Me.m_dcCompanyWebsite = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyWebsite, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyWebsite = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyWebsite, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyWebsite.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyWebsite)
-            Me.m_dcCompanyTruckRunNo = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTruckRunNo, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyTruckRunNo = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyTruckRunNo, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyTruckRunNo.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyTruckRunNo)
-            Me.m_dcCompanyDeliveryPriority = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyDeliveryPriority, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyDeliveryPriority = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyDeliveryPriority, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyDeliveryPriority.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyDeliveryPriority)
             ' This column is Int16 as well, so it has the same -32768..32767 limit as
             ' CompanyPricingLevel.
-            Me.m_dcCompanyTerminalNo = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTerminalNo, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyTerminalNo = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyTerminalNo, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyTerminalNo.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyTerminalNo)
-            Me.m_dcCompanyTypeID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTypeID, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyTypeID = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyTypeID, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyTypeID.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyTypeID)
-            Me.m_dcCompanyCode = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCode, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCode = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCode, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCode.AllowDBNull = False
             MyBase.Columns.Add(Me.m_dcCompanyCode)
-            Me.m_dcCompanyPostalAddress = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPostalAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyPostalAddress = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyPostalAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
             ' From here on every column allows DBNull. A row read from the database may therefore
             ' leave any of them unset.
             Me.m_dcCompanyPostalAddress.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyPostalAddress)
-            Me.m_dcCompanyStatus = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStatus, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyStatus = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyStatus, GetType(System.Int16), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyStatus.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyStatus)
-            Me.m_dcCompanyEditDate = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEditDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyEditDate = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyEditDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyEditDate.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyEditDate)
-            Me.m_dcCompanyRebate = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyRebate, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyRebate = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyRebate, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyRebate.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyRebate)
-            Me.m_dcGroupID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameGroupID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcGroupID = New DataColumn(clsRalbetoDbCompany.FieldNameGroupID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcGroupID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcGroupID)
             ' Credit days are kept as text, not as a number. Callers must parse the value before
             ' doing arithmetic with it.
-            Me.m_dcCompanyCreditDays = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCreditDays, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCreditDays = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCreditDays, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCreditDays.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCreditDays)
-            Me.m_dcCompanyRequiresOrderNo = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyRequiresOrderNo, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyRequiresOrderNo = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyRequiresOrderNo, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyRequiresOrderNo.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyRequiresOrderNo)
-            Me.m_dcCompanyEmailAddress = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEmailAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyEmailAddress = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyEmailAddress, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyEmailAddress.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyEmailAddress)
-            Me.m_dcCompanyFax = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyFax, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyFax = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyFax, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyFax.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyFax)
-            Me.m_dcCompanyTel = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyTel, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyTel = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyTel, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyTel.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyTel)
-            Me.m_dcCompanyCustomText3 = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText3, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCustomText3 = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCustomText3, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCustomText3.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCustomText3)
-            Me.m_dcCompanyCustomText2 = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText2, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCustomText2 = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCustomText2, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCustomText2.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCustomText2)
-            Me.m_dcCompanyCustomText1 = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText1, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCustomText1 = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCustomText1, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCustomText1.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCustomText1)
-            Me.m_dcCompanyCustomText5 = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText5, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCustomText5 = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCustomText5, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCustomText5.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCustomText5)
-            Me.m_dcCompanyCustomText4 = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyCustomText4, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyCustomText4 = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyCustomText4, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyCustomText4.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyCustomText4)
-            Me.m_dcCompanyStandingOrderNoDate = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStandingOrderNoDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyStandingOrderNoDate = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyStandingOrderNoDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyStandingOrderNoDate.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyStandingOrderNoDate)
-            Me.m_dcCompanyStandingOrderNo = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyStandingOrderNo, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyStandingOrderNo = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyStandingOrderNo, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyStandingOrderNo.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyStandingOrderNo)
-            Me.m_dcCompanyNote = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyNote = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyNote.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyNote)
-            Me.m_dcCompanyIsSynch = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyIsSynch, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyIsSynch = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyIsSynch, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyIsSynch.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyIsSynch)
-            Me.m_dcCompanyIsEnableCarton = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyIsEnableCarton, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyIsEnableCarton = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyIsEnableCarton, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyIsEnableCarton.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyIsEnableCarton)
-            Me.m_dcHQID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameHQID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcHQID = New DataColumn(clsRalbetoDbCompany.FieldNameHQID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcHQID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcHQID)
-            Me.m_dcCompanyReferenceCode = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyReferenceCode, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyReferenceCode = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyReferenceCode, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyReferenceCode.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyReferenceCode)
-            Me.m_dcHooksOnLoan = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameHooksOnLoan, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcHooksOnLoan = New DataColumn(clsRalbetoDbCompany.FieldNameHooksOnLoan, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcHooksOnLoan.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcHooksOnLoan)
-            Me.m_dcCompanyDiscount = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyDiscount, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyDiscount = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyDiscount, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyDiscount.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyDiscount)
-            Me.m_dcCompanyOrderNote = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyOrderNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyOrderNote = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyOrderNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyOrderNote.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyOrderNote)
-            Me.m_dcCompanySalesNote = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanySalesNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanySalesNote = New DataColumn(clsRalbetoDbCompany.FieldNameCompanySalesNote, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanySalesNote.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanySalesNote)
-            Me.m_dcCompanyEntity = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEntity, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyEntity = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyEntity, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyEntity.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyEntity)
-            Me.m_dcCompanyPostcode = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyPostcode, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyPostcode = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyPostcode, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyPostcode.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyPostcode)
-            Me.m_dcCompanyContact = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyContact, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyContact = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyContact, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyContact.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyContact)
             ' Unlike the other ID columns, which are Int32, CountryID is a Guid.
-            Me.m_dcCountryID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCountryID, GetType(System.Guid), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCountryID = New DataColumn(clsRalbetoDbCompany.FieldNameCountryID, GetType(System.Guid), Nothing, System.Data.MappingType.Element)
             Me.m_dcCountryID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCountryID)
-            Me.m_dcExcludeExport = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameExcludeExport, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcExcludeExport = New DataColumn(clsRalbetoDbCompany.FieldNameExcludeExport, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcExcludeExport.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcExcludeExport)
-            Me.m_dcCompanyNotifyBackOrder = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyNotifyBackOrder, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyNotifyBackOrder = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyNotifyBackOrder, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyNotifyBackOrder.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyNotifyBackOrder)
-            Me.m_dcCompanyReqCtnPacking = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyReqCtnPacking, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyReqCtnPacking = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyReqCtnPacking, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyReqCtnPacking.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyReqCtnPacking)
-            Me.m_dcSiteID = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameSiteID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcSiteID = New DataColumn(clsRalbetoDbCompany.FieldNameSiteID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcSiteID.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcSiteID)
-            Me.m_dcCompanyModified = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyModified, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyModified = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyModified, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyModified.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyModified)
-            Me.m_dcCompanyEmailOnExport = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyEmailOnExport, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyEmailOnExport = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyEmailOnExport, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyEmailOnExport.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyEmailOnExport)
-            Me.m_dcCompanyMargin = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyMargin, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyMargin = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyMargin, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyMargin.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyMargin)
-            Me.m_dcCompanyExoAccNo = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyExoAccNo, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyExoAccNo = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyExoAccNo, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyExoAccNo.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyExoAccNo)
-            Me.m_dcCompanyConsumerKey = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyConsumerKey, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyConsumerKey = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyConsumerKey, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyConsumerKey.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyConsumerKey)
-            Me.m_dcCompanyConsumerSecret = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyConsumerSecret, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyConsumerSecret = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyConsumerSecret, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyConsumerSecret.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyConsumerSecret)
-            Me.m_dcCompanyABN = New DataColumn(clsRalbetoDbCompany.clsRalbetoDtCompany.FieldNameCompanyABN, GetType(System.String), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCompanyABN = New DataColumn(clsRalbetoDbCompany.FieldNameCompanyABN, GetType(System.String), Nothing, System.Data.MappingType.Element)
             Me.m_dcCompanyABN.AllowDBNull = True
             MyBase.Columns.Add(Me.m_dcCompanyABN)
         End Sub

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 	''' <param name="scConnection">Connection to use</param>
 	''' <returns>Value of the ID column for the inserted row</returns>
 	''' <exception cref="ApplicationException">Thrown if an error occurs. Exception message is suitable to display to the user</exception>
-	Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection, _
+	Friend Shared Function Insert(ByVal scConnection As SqlConnection, _
 			ByVal intSuburbID As Integer, ByVal strCompanyName As String, ByVal strCompanyAddress As String, _
 			ByVal intStateID As Integer, ByVal shtCompanyPricingLevel As Short, ByVal blnCompanyInactive As Boolean, _
 			ByVal strCompanyWebsite As String, ByVal intCompanyTruckRunNo As Integer, ByVal intCompanyDeliveryPriority As Integer, _

@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
   ''' <exception cref="System.ApplicationException">
   '''   This exception is thrown if a database error occurs.
   ''' </exception>
-  Friend Overloads Shared Sub Insert( _
+  Friend Shared Sub Insert( _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction, _
     ByVal intCompanyID As Integer, _

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter() _
 	 ) As clsRalbetoDsCompanyContact
 		' This builds a SELECT whose WHERE clause comes from the parameter names, with string
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
 	 ByVal ParamArray aspParams As SqlParameter() _
 	 ) As clsRalbetoDsCompanyContact
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, ByVal intCompanyContactID As Integer _
 		 ) As clsRalbetoDsCompanyContact
 		' This reads by CompanyContactID on the caller's connection. AddWithValue sends the
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, ByVal intCompanyContactID As Integer _
 	 ) As clsRalbetoDsCompanyContact
 		' This runs the same query as GetDataSet(connection, transaction, ID). Only the method
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter() _
 	 ) As clsRalbetoDsCompanyContact
 		' Unlike GetRecordLike, every parameter here is compared with =, strings included, so a
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter() _
 	 ) As clsRalbetoDsCompanyContact
 		' This has the same query building as GetDataSetLike: string values by LIKE and others by
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
 		' This reads the whole table on its own connection from Connection.RalbetoConnectionString, so
 		' it never takes part in a caller's transaction.
 		Dim sSql As String
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' This reads the whole table on its own connection, sorted by strOrderBy. The expression is
 	''' screened before the SQL is built and must name at least one column.
 	''' </summary>
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Dim sSql As String
 
 		Try
@@ -613,7 +613,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal ParamArray aspParams As SqlParameter())
 		' Every value is compared with =, strings included. Use FillLike for pattern matching.
 		' This method opens its own connection, so it stays outside any caller's transaction.
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' This matches with = like Fill(ds, params), then sorts by strOrderBy, which must be a
 	''' non-empty column list.
 	''' </summary>
-	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
+	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
 		Dim sSql As String
 		Dim colParamsList As List(Of String)
 		Dim spParam As SqlParameter
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' 	field values passed as parametes
 	''' </returns>
 	'''============================================================================
-	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
 	 ByVal ParamArray aspParams As SqlParameter())
 		' String values are matched with LIKE and others with =. This runs on its own connection,
 		' outside any caller's transaction.
@@ -842,7 +842,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' Nothing sort expression passes the check but leaves the ORDER BY empty, which SQL Server
 	''' rejects.
 	''' </summary>
-	Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
+	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
 		Dim sSql As String
 		Dim colParamsList As List(Of String)
 		Dim spParam As SqlParameter
@@ -932,7 +932,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' </returns>
 	'''============================================================================
 
-	Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet _
+	Friend Shared Sub Fill(ByVal dsDataSet As DataSet _
    , ByVal intCompanyContactID As Integer)
 		' This merges the row with this CompanyContactID into dsDataSet on its own connection. An
 		' ID with no row adds nothing.

@@ -510,23 +510,4 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         End Try
     End Function
 
-    ''' <summary>
-    ''' Checks that a sort expression has the form "fieldname ASC|DESC [, ...]".
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The sort text is pasted straight into the SQL, so only plain names pass this check. Each
-        ' name may be bracketed and may carry one dotted prefix, with ASC or DESC in any case,
-        ' separated by commas. "CompanyContactLastName desc, [CompanyContactFirstName]" passes.
-        ' "dbo.CompanyContact.CompanyID" (two prefixes), "LEN(CompanyEmail)", a quote or a
-        ' semicolon all throw. Nothing, an empty string and all-blank text throw as well. Whether
-        ' the column exists is not checked here; an unknown name fails at the server.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            ' Every caller invokes this inside its own Try, so this exception reaches the caller
-            ' wrapped in a second ApplicationException with the method prefix.
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-        ' The text is returned exactly as given, spacing included, not a normalised copy.
-        Return strOrderBy
-    End Function
-
 End Class

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' no row matches. With no parameters there is no WHERE clause, so the whole table is read and
     ''' an arbitrary first row is returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection, _
       ByVal ParamArray aspParams() As SqlParameter) _
       As clsRalbetoDrCompanyContact
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' caller must put % or _ wildcards into the value. A string without wildcards behaves as plain
     ''' equality. All other values use "=".
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike( _
+    Friend Shared Function GetDataRowLike( _
       ByVal scConnection As SqlConnection, _
       ByVal ParamArray aspParams() As SqlParameter) _
       As clsRalbetoDrCompanyContact
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Looks up contacts by CompanyContactID and returns the first, or Nothing when no row has that
     ''' ID.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
       ByVal scConnection As SqlConnection, _
       ByVal intCompanyContactID As Integer) _
       As clsRalbetoDrCompanyContact
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Reads every contact, unfiltered and unsorted. An empty table yields an empty typed table,
     ''' not Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
          ByVal scConnection As SqlConnection) _
          As clsRalbetoDtCompanyContact
 
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Returns all contacts sorted by strOrderBy. The sort string is checked while the SQL is
     ''' built, so a rejected value throws before a command is created or the connection is touched.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
           ByVal strOrderBy As String, _
           ByVal scConnection As SqlConnection) _
           As clsRalbetoDtCompanyContact
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Returns every row matching all parameters by equality, following the same naming rules as
     ''' GetDataRow. An empty parameter list returns the whole table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
          ByVal scConnection As SqlConnection, _
          ByVal ParamArray aspParams() As SqlParameter) _
          As clsRalbetoDtCompanyContact
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Equality filter plus sorting. The sort string is checked after the WHERE clause is built,
     ''' and a rejection throws before the command exists.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
     ByVal strOrderBy As String, _
     ByVal scConnection As SqlConnection, _
     ByVal ParamArray aspParams() As SqlParameter) _
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Returns all rows matching the parameters, using LIKE for String values and "=" for others.
     ''' Wildcards must be part of the values.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike( _
+    Friend Shared Function GetDataTableLike( _
           ByVal scConnection As SqlConnection, _
           ByVal ParamArray aspParams() As SqlParameter) _
           As clsRalbetoDtCompanyContact
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' LIKE filtering plus sorting. Both the parameter rules of GetDataTableLike and the sort rules
     ''' of CheckedCompanyContactOrderBy apply.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
           ByVal strOrderBy As String, _
           ByVal scConnection As SqlConnection, _
           ByVal ParamArray aspParams() As SqlParameter) _
@@ -589,7 +589,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' Returns a typed table holding the rows with this CompanyContactID. The table is empty, not
     ''' Nothing, when there is no such row.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
          ByVal scConnection As SqlConnection, _
          ByVal intCompanyContactID As Integer) _
          As clsRalbetoDtCompanyContact
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' The ORDER BY only changes the result when several rows carry the same CompanyContactID, but
     ''' the sort string is still checked and can throw.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
          ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, _
          ByVal intCompanyContactID As Integer) _
@@ -688,7 +688,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' <summary>
     ''' Fills a new typed data set with every contact, unfiltered and unsorted.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
           ByVal scConnection As SqlConnection) _
           As clsRalbetoDsCompanyContact
 
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' <summary>
     ''' Like GetDataSet, but sorted. An invalid or empty strOrderBy throws before any query runs.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
           ByVal strOrderBy As String, _
           ByVal scConnection As SqlConnection) _
           As clsRalbetoDsCompanyContact

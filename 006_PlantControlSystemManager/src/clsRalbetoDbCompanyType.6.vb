@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDsCompanyType
         Try
             ' Only letters, digits, underscore, whitespace, square brackets, commas and periods
@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
         ' Each parameter name doubles as the column to filter. "@CompanyTypeDesc" filters
         ' [CompanyTypeDesc], and several parameters combine with AND. With no parameters, no WHERE
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
         ' String values use LIKE with the caller's wildcards as given; none are added here. "Ind%"
         ' matches descriptions starting with "Ind", while "Ind" alone must match the whole value.
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
         ' LIKE filtering as in GetDataSetLike, with the result sorted by strOrderBy.
         Try
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction, ByVal shtCompanyTypeID As Int16) As clsRalbetoDsCompanyType
         ' Returns at most one row when CompanyTypeID is the key, as the summary states. An unknown
         ' ID gives an empty table.
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction, ByVal shtCompanyTypeID As Int16) As clsRalbetoDsCompanyType
         ' Same query and result as GetDataSet by key; only the error message prefix differs.
         Try
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
           ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
         ' No row limit is applied; every row matching all criteria is returned, combined with AND
         ' and compared with =.
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Underlying tables may be filled if the return value is used to update the
     ''' database (see clsRalbetoDbCompanyType.Update)
     ''' </remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsCompanyType
         ' No row limit is applied. String values are compared with LIKE using only the wildcards
         ' the caller supplies; other values use =.
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
         ' Opens its own connection from Connection.RalbetoConnectionString, so it runs outside any
         ' caller transaction. Rows are added to what the table already holds. If that table has a
         ' primary key, a row with a matching key is overwritten instead of duplicated.
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Fills all rows of CompanyType into dsDataSet sorted by strOrderBy, on its own connection.
     ''' Rows merge into the existing table as in Fill.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String)
         Try
             ' Same sort pattern as the other sort methods; it must run before strOrderBy reaches
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' Equality filter built from the parameter names as in GetDataSet. It uses its own
         ' connection, so it is not part of any caller transaction. With no parameters, every row
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' Equality filter as in Fill with parameters, followed by the checked sort expression.
         Try
@@ -827,7 +827,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' String values use LIKE with caller-supplied wildcards and other values use =, as in
         ' GetDataSetLike. Rows merge into dsDataSet's existing table.
         Try
@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' LIKE filtering as in FillLike, then sorted by the checked expression.
         Try
@@ -973,7 +973,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' Only the table "CompanyType" will be filled, but this DataSet instance
     ''' is used because the data types are specific to this type of DataSet
     ''' </remarks>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
             ByVal shtCompanyTypeID As Int16)
         ' Loads the row with this key into dsDataSet on its own connection. An unknown ID adds
         ' nothing. A row already present with the same key is refreshed when the table has a

@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
 #Region "Methods for returning DataSet"
 	'Returns DataSet with typed DataTable.
-	Friend Shared Function GetDataSet() As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSet() As clsRalbetoDsConfig
 		Try
 			Dim strSQL As String
 			strSQL = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config]"
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 				ex.Message, ex)
 		End Try
 	End Function
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsConfig
 		Try
 			Dim strSQL As String
 			strSQL = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] ORDER BY " & SafeOrderBy(strOrderBy)
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 	''' This uses the same WHERE building as the DataTable overloads: parameter names become
 	''' columns, and conditions are joined with AND. Only the container returned differs.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
 		Try
 			Dim strWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config]"
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 				ex.Message, ex)
 		End Try
 	End Function
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
+  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
     Try
       Dim strWhere As New List(Of String)
       Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config]"
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     End Try
   End Function
 	'Returns DataSet with typed DataTable. Searches using LIKE.
-	Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
 		Try
 			Dim strWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config]"
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 				ex.Message, ex)
 		End Try
 	End Function
-	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsConfig
 		Try
 			Dim strWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config]"
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 		End Try
 	End Function
 	'Returns DataSet with typed DataTable.
-	Friend Shared Function GetDataSet(ByVal strfldConfigKey As String) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSet(ByVal strfldConfigKey As String) As clsRalbetoDsConfig
 		Try
 			Dim strSQL As String
 			strSQL = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] WHERE [fldConfigKey] = @fldConfigKey"
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 				ex.Message, ex)
 		End Try
 	End Function
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldConfigKey As String) As clsRalbetoDsConfig
+  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldConfigKey As String) As clsRalbetoDsConfig
     Try
       Dim strSQL As String
       ' As in the DataTable version, the ORDER BY text must pass SafeOrderBy. A rejection is

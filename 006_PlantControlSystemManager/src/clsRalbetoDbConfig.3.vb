@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 	''' Returns a Config DataSet filled via a query based on a single table
 	''' in the database, with no WHERE clause.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsRalbetoDsConfig
 		Dim dsReturn As clsRalbetoDsConfig
 		Dim strSQL As String
 
@@ -721,7 +721,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 	''' Returns a Config DataSet filled via a query based on a single table
 	''' in the database, with no WHERE clause.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsConfig
+	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsConfig
 		Dim dsReturn As clsRalbetoDsConfig
 		Dim strSQL As String
 

@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="scConnection">SqlConnection object</param>
     ''' <param name="stTransaction">SqlTransaction object</param>
     ''' <returns>Populated Config DataRow on success; otherwise Nothing</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrConfig
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrConfig
 
         ' stTransaction must be the connection's pending transaction, or Nothing when there is
         ' none. SqlClient refuses to run a command on a connection with a pending local
@@ -589,7 +589,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="stTransaction">SqlTransaction object</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>Populated Config DataRow on success; otherwise Nothing</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrConfig
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrConfig
 
         ' Equal-match filters work as in GetDataSet and run inside stTransaction. Only the
         ' first matching row is returned, and Nothing when none match.
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="stTransaction">SqlTransaction object</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>Populated Config DataRow on success, otherwise Nothing</returns>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrConfig
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrConfig
 
         ' LIKE rules are as in GetDataSetLike. A pattern such as "Log%" can match several
         ' keys, and only the first row SQL Server returns is kept.
@@ -725,7 +725,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="stTransaction">SqlTransaction object</param>
     ''' <param name="strfldConfigKey">Field value</param>
     ''' <returns>Populated Config DataRow on success; otherwise Nothing</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDrConfig
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDrConfig
 
         ' This is an exact key lookup inside stTransaction. It returns Nothing when the key
         ' has no row.
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="stTransaction">SqlTransaction object</param>
     ''' <returns>Populated Config DataTable on success</returns>
     ''' <remarks>Strongly-typed DataTable</remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtConfig
 
         ' The whole Config table is returned, read inside stTransaction. The caller owns the
         ' returned table and its disposal.
@@ -808,7 +808,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' There is no WHERE clause, so every row is returned, ordered by the caller's list after
     ''' the same pattern check used elsewhere.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtConfig
 
         Dim dtData As clsRalbetoDtConfig
         Dim strSelect As String
@@ -852,7 +852,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>Populated Config DataTable on success</returns>
     ''' <remarks>Strongly-typed DataTable</remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDtConfig
 
         ' Equal-match filters work as in GetDataSet and run inside stTransaction. With no
         ' parameters the whole table is returned.

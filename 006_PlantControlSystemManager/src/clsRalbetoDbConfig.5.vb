@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <summary>
     ''' Returns the Config rows whose columns equal the given parameters, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
 
         Try
 
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' Like the exact-match lookup, but string parameters are matched as patterns and nothing is
     ''' sorted.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
 
         Try
 
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <summary>
     ''' Pattern match on string parameters, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtConfig
 
         Try
 
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
     ' This constructor is not generated for read-only data tables.
 
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDtConfig
 
         Try
 
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' Key lookup sorted by strOrderBy. Passing a String as the last argument selects this overload
     ''' over the ParamArray one.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDtConfig
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDtConfig
 
         Try
 
@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' Runs the same query as the key overload of GetDataSet. The Config table of the result can
     ''' hold zero or more rows.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDsConfig
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldConfigKey As String) As clsRalbetoDsConfig
 
         Try
 
@@ -695,7 +695,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <summary>
     ''' Exact match on every parameter, returned as a data set.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsConfig
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsConfig
 
         Try
 
@@ -747,7 +747,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <summary>
     ''' Pattern match on string parameters, returned as a data set.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsConfig
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsConfig
 
         Try
 
@@ -808,7 +808,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' Loads every row of Config into the table named "Config" of the given data set, adding that
     ''' table if it is absent.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
 
         Try
 
@@ -862,7 +862,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <summary>
     ''' Same as Fill, with rows sorted by strOrderBy before they are added.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         Try
 

@@ -16,25 +16,25 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         ''' before anything is accepted.
         ''' </summary>
         Private Sub InitClass()
-            Me.m_dcCreditLineID = New DataColumn(clsRalbetoDtCreditLines.FieldNameCreditLineID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCreditLineID = New DataColumn(FieldNameCreditLineID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcCreditLineID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcCreditLineID)
-            Me.m_dcCreditID = New DataColumn(clsRalbetoDtCreditLines.FieldNameCreditID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcCreditID = New DataColumn(FieldNameCreditID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcCreditID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcCreditID)
-            Me.m_dcProductID = New DataColumn(clsRalbetoDtCreditLines.FieldNameProductID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+            Me.m_dcProductID = New DataColumn(FieldNameProductID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
             Me.m_dcProductID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcProductID)
-            Me.m_dcRequestedQuantity = New DataColumn(clsRalbetoDtCreditLines.FieldNameRequestedQuantity, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcRequestedQuantity = New DataColumn(FieldNameRequestedQuantity, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcRequestedQuantity.AllowDBNull = False
             Me.Columns.Add(Me.m_dcRequestedQuantity)
-            Me.m_dcRequestedLineTotalExTax = New DataColumn(clsRalbetoDtCreditLines.FieldNameRequestedLineTotalExTax, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcRequestedLineTotalExTax = New DataColumn(FieldNameRequestedLineTotalExTax, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcRequestedLineTotalExTax.AllowDBNull = False
             Me.Columns.Add(Me.m_dcRequestedLineTotalExTax)
-            Me.m_dcAcceptedQuantity = New DataColumn(clsRalbetoDtCreditLines.FieldNameAcceptedQuantity, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcAcceptedQuantity = New DataColumn(FieldNameAcceptedQuantity, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcAcceptedQuantity.AllowDBNull = True
             Me.Columns.Add(Me.m_dcAcceptedQuantity)
-            Me.m_dcAcceptedLineTotalExTax = New DataColumn(clsRalbetoDtCreditLines.FieldNameAcceptedLineTotalExTax, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
+            Me.m_dcAcceptedLineTotalExTax = New DataColumn(FieldNameAcceptedLineTotalExTax, GetType(System.Decimal), Nothing, System.Data.MappingType.Element)
             Me.m_dcAcceptedLineTotalExTax.AllowDBNull = True
             Me.Columns.Add(Me.m_dcAcceptedLineTotalExTax)
         End Sub

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Leaves CreditLineID out so the database generates it. The caller owns the connection and
     ''' transaction and must have opened the connection; neither is closed or committed here.
     ''' </summary>
-    Friend Shared Sub InsertAutoKeys(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Overloads Shared Sub InsertAutoKeys(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrCreditLines)
 
         Try
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Sends CreditLineID from the row instead of letting the database generate it, and reads
     ''' nothing back.
     ''' </summary>
-    Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Overloads Shared Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrCreditLines)
 
         Try

@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' <summary>
     ''' Data set form of GetDataTableSort, with the same rules for strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsCreditLines
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsCreditLines
         Dim dtsData As clsRalbetoDsCreditLines
         Try
             Dim strSQL As String

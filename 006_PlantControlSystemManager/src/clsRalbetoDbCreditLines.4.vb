@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' <summary>
     ''' Reads by CreditLineID. An unknown key gives an empty data set rather than Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal intCreditLineID As Int32) As clsRalbetoDsCreditLines
+    Friend Shared Function GetDataSet(ByVal intCreditLineID As Int32) As clsRalbetoDsCreditLines
         Dim smdTable As clsRalbetoDsCreditLines
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID"
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' LIKE matching for String values and equality for the rest, with no sort. Errors are labelled
     ''' GetRecord.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
         Dim smdTable As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' SqlDataAdapter.Fill opens a closed connection for the read and closes it again, and leaves
     ''' an open one open; the caller keeps ownership either way.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrCreditLines
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrCreditLines
         Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             ' With no WHERE or ORDER BY, the whole table is read to return one row, and which row
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Returns the first row that matches every parameter exactly, or Nothing if none does. With
     ''' several matches and no ORDER BY, which one comes first is not fixed.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
         Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strbSQL As New List(Of String)
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Same as the parameter overload above, except that String values are matched with LIKE.
     ''' Connection handling is the same as in GetDataRow.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
         Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strbSQL As New List(Of String)
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Looks up a single row by CreditLineID on the caller's connection and returns Nothing when
     ''' the key is not found.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intCreditLineID As Int32) As clsRalbetoDrCreditLines
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intCreditLineID As Int32) As clsRalbetoDrCreditLines
         Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID"
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Reads the whole table unsorted. The returned table is created here and not disposed; the
     ''' caller owns it. Connection handling is the same as in GetDataRow.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtCreditLines
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' The sort order is checked before the command runs. A Nothing or empty order throws, wrapped
     ''' in the GetDataTable error.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtCreditLines
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] ORDER BY " & ValidateOrderBy(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Returns every row matching all parameters by exact equality, with no sort. With no
     ''' parameters, the whole table is returned, as in the overload above.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"

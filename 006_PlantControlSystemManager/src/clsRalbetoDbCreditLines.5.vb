@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
         ' ThreadAbortException is rethrown unchanged so an abort is not reported as a data
         ' error. Every other exception is wrapped in a new ApplicationException with the
         ' original kept as InnerException. This includes the ApplicationExceptions raised
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
         ' Errors are wrapped as in the other overloads. The wrapper message uses the same
         ' "GetDataTable" prefix as the table overloads.
         Try
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtCreditLines
         Try
             ' Add each parameter to a WHERE clause
             Dim astrWhereClause As New List(Of String)
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal intCreditLineID As Integer) _
         As clsRalbetoDtCreditLines
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal intCreditLineID As Integer) _
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsCreditLines
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsCreditLines
         ' There is no filter, so the whole CreditLines table is loaded into a new DataSet and
         ' the result grows with the table.
         Try
@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
         As clsRalbetoDsCreditLines
@@ -926,7 +926,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' with the database.  The actual exception is contained within the 
     ''' new exception.
     ''' </exception>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal intCreditLineID As Integer) _
         As clsRalbetoDsCreditLines

@@ -679,7 +679,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' <para>All records are returned as an ordered result set.</para>
     ''' <para>Use <see cref="GetDataSet(SqlConnection, SqlTransaction)"/> if no sort order is required.</para>
     ''' </remarks>
-    Friend Shared Function GetDataSetSort( _
+    Friend Overloads Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
@@ -704,30 +704,6 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataSet: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-    End Function
-
-    ''' <summary>
-    ''' Checks that a sort order clause names only columns of the <b>CreditLines</b> table, each optionally followed by ASC or DESC.
-    ''' </summary>
-    ''' <param name="strOrderBy">The sort order clause (excluding the ORDER BY keywords).</param>
-    ''' <returns>The unchanged sort order clause.</returns>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The ORDER BY text is joined into the SQL rather than passed as a parameter, so it is
-        ' accepted only when every comma-separated item is one of the seven selected column names.
-        ' Each name may be in square brackets and followed by ASC or DESC, in any letter case. For
-        ' example "productid desc, [CreditLineID]" passes, while "ProductID DESC; x" or
-        ' "LEN(ProductID)" throws.
-        Dim rxSortItem As New Regex("^\s*\[?(CreditLineID|CreditID|ProductID|RequestedQuantity|RequestedLineTotalExTax|AcceptedQuantity|AcceptedLineTotalExTax)\]?(\s+(ASC|DESC))?\s*$", RegexOptions.IgnoreCase)
-        ' An empty or Nothing clause, or a trailing comma as in "ProductID,", gives an empty item
-        ' that the pattern rejects, so at least one sort column is always required.
-        For Each strSortItem As String In Split(strOrderBy, ",")
-            ' Callers run this inside their Try block, so the exception reaches them wrapped in
-            ' their "Error retrieving data" ApplicationException, and no command has been sent.
-            If Not rxSortItem.IsMatch(strSortItem) Then Throw New ApplicationException("Invalid sort order clause: " & strOrderBy)
-        Next
-        ' The clause is returned exactly as given, so the text placed after ORDER BY is the text
-        ' that was checked.
-        Return strOrderBy
     End Function
 
 #End Region

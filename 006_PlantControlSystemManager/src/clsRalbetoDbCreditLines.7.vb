@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 	''' <summary>
 	''' Get a basic data set of all match records.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
+	Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
 		' Same filtering as GetDataSet, with rows sorted by an expression checked against
 		' astrOrderColumns.
 		Try
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 	''' <summary>
 	''' Get a basic data set of all match records.
 	''' </summary>
-	Friend Shared Function GetDataSetLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
+	Friend Overloads Shared Function GetDataSetLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
 		' String values are compared with LIKE, so the caller supplies any % or _ wildcards. A
 		' string without wildcards matches the whole value. Values of other types use
 		' equality.
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 	''' <summary>
 	''' Get a basic data set of all match records.
 	''' </summary>
-	Friend Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
+	Friend Overloads Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
 		' String values filter with LIKE and other values with equality, and the rows are
 		' sorted by the checked expression.
 		Try
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 	''' <summary>
 	''' Select a single record by primary key.
 	''' </summary>
-	Friend Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, intCreditLineID As Int32) As clsRalbetoDsCreditLines
+	Friend Overloads Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, intCreditLineID As Int32) As clsRalbetoDsCreditLines
 		' Same query as GetDataSet by ID. An ID with no record gives an empty table.
 		Try
 			Dim strCmd As String
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 	''' <summary>
 	''' Get a basic data set of all match records.
 	''' </summary>
-	Friend Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
+	Friend Overloads Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
 		' Every row matching all the parameters is returned, not just one. With no parameters
 		' that is the whole table.
 		Try

@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 	''' <param name="blnCreditApproved">The value for the field (Optional)</param>
 	''' <param name="intApprovedByID">The value for the field (Optional)</param>
 	''' <returns>The CreditID of the new record</returns>
-	Friend Shared Function Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intCustomerID As Int32, dtRequestedDate As DateTime, strCustomerReference As String, intOrderID As Int32, intCreditReasonID As Int32?, strComment As String, blnImported As Boolean, intCompanyID As Int32?, blnCreditApproved As Boolean?, intApprovedByID As Int32?) As Int32
+	Friend Overloads Shared Function Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intCustomerID As Int32, dtRequestedDate As DateTime, strCustomerReference As String, intOrderID As Int32, intCreditReasonID As Int32?, strComment As String, blnImported As Boolean, intCompanyID As Int32?, blnCreditApproved As Boolean?, intApprovedByID As Int32?) As Int32
 		Dim intCreditID As Int32
 		Try
 			Const strSqlInsert As String = "INSERT INTO [Credits] ([CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID]) VALUES (@CustomerID, @RequestedDate, @CustomerReference, @OrderID, @CreditReasonID, @Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID)"
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 	''' <param name="intCompanyID">The value for the field (Optional)</param>
 	''' <param name="blnCreditApproved">The value for the field (Optional)</param>
 	''' <param name="intApprovedByID">The value for the field (Optional)</param>
-	Friend Shared Sub Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intCreditID As Int32, intCustomerID As Int32, dtRequestedDate As DateTime, strCustomerReference As String, intOrderID As Int32, intCreditReasonID As Int32?, strComment As String, blnImported As Boolean, intCompanyID As Int32?, blnCreditApproved As Boolean?, intApprovedByID As Int32?)
+	Friend Overloads Shared Sub Insert(scConnection As SqlConnection, stTransaction As SqlTransaction, intCreditID As Int32, intCustomerID As Int32, dtRequestedDate As DateTime, strCustomerReference As String, intOrderID As Int32, intCreditReasonID As Int32?, strComment As String, blnImported As Boolean, intCompanyID As Int32?, blnCreditApproved As Boolean?, intApprovedByID As Int32?)
 		Try
 			Const strSqlInsert As String = "INSERT INTO [Credits] ([CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID]) VALUES (@CreditID, @CustomerID, @RequestedDate, @CustomerReference, @OrderID, @CreditReasonID, @Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID)"
 			Using scCommand As New SqlCommand(strSqlInsert, scConnection, stTransaction)
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 	''' <param name="stTransaction"></param>
 	''' <param name="drRow">A clsRalbetoDrCredits containing the data to insert</param>
 	''' <remarks>Inserts a record to database. Updates the DataRow with new values from insert.</remarks>
-	Friend Shared Sub InsertAutoKeys(scConnection As SqlConnection, stTransaction As SqlTransaction, drRow As clsRalbetoDrCredits)
+	Friend Overloads Shared Sub InsertAutoKeys(scConnection As SqlConnection, stTransaction As SqlTransaction, drRow As clsRalbetoDrCredits)
 		' CreditID is left out of the insert so the database assigns it; the new key is then
 		' copied into drRow.
 		Try

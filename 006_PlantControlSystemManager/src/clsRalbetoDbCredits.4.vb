@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' </summary>
     ''' <returns>A Credits datatable with all records.</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDtCredits
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDtCredits
 
         ' Everything below runs inside this Try, so the missing-'@' ApplicationException from the
         ' loop is caught by the general handler below. It is rethrown wrapped, with its own text
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="intCreditID">CreditID primary key value</param>
     ''' <returns>Credits with CreditID = intCreditID</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal intCreditID As Integer) As clsRalbetoDtCredits
+    Friend Shared Function GetDataTable(ByVal intCreditID As Integer) As clsRalbetoDtCredits
 
         Try
             ' Initialize and fill dataset.
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="intCreditID">CreditID primary key value</param>
     ''' <returns>The Credits record matching the primary key with sort order</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intCreditID As Integer) As clsRalbetoDtCredits
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intCreditID As Integer) As clsRalbetoDtCredits
 
         ' An Integer second argument selects this overload over the ParamArray GetDataTableSort.
         Try
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' </summary>
     ''' <returns>A dataset of all records</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet() As clsRalbetoDsCredits
+    Friend Shared Function GetDataSet() As clsRalbetoDsCredits
 
         ' Called with no arguments, VB picks this overload over the ParamArray GetDataSet; either
         ' way every row is returned.
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="strOrderBy">Sort order for dataset</param>
     ''' <returns>A dataset of all records</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsCredits
 
         ' Called with only a sort string, this overload wins over the ParamArray GetDataSetSort.
         Try
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="aspParams">Variable input of 0 to n SQL Parameters for filtering</param>
     ''' <returns>A dataset filtered by the given parameters</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
 
         ' A missing '@' or a Nothing parameter is reported through the general handler as a
         ' wrapped error.
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="aspParams">Variable input of 0 to n SQL Parameters for filtering</param>
     ''' <returns>Dataset of matching records</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
 
         Try
             ' Initialize and fill dataset.
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="aspParams">Variable input of 0 to n SQL Parameters for filtering</param>
     ''' <returns>A dataset filtered by the given parameters</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
 
         Try
             ' Initialize and fill dataset.
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="aspParams">Variable input of 0 to n SQL Parameters for filtering</param>
     ''' <returns>Dataset of matching records</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
 
         Try
             ' Initialize and fill dataset.
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="intCreditID">CreditID primary key value</param>
     ''' <returns>Credits with CreditID = intCreditID</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal intCreditID As Integer) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSet(ByVal intCreditID As Integer) As clsRalbetoDsCredits
 
         Try
             ' Initialize and fill dataset.
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="intCreditID">CreditID primary key value</param>
     ''' <returns>The Credits record matching the primary key with sort order</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCreditID As Integer) As clsRalbetoDsCredits
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCreditID As Integer) As clsRalbetoDsCredits
 
         ' An Integer second argument selects this overload instead of the ParamArray
         ' GetDataSetSort.
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="intCreditID">CreditID primary key value</param>
     ''' <returns>Credits with CreditID = intCreditID</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal intCreditID As Integer) As clsRalbetoDsCredits
+    Friend Shared Function GetRecord(ByVal intCreditID As Integer) As clsRalbetoDsCredits
 
         ' Same query and result as GetDataSet(intCreditID); only the error message prefix differs.
         Try
@@ -721,7 +721,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' <param name="aspParams">Variable input of 0 to n SQL Parameters for filtering</param>
     ''' <returns>A dataset filtered by the given parameters</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsRalbetoDsCredits
 
         ' Same exact-match filtering as GetDataSet with parameters; only the error message prefix
         ' differs.

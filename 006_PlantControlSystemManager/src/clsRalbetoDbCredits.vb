@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     'Does:      Inserts the row from the given DataRow, using the primary
     '           key value in the DataRow for the new record.
     '************************************************************************
-    Friend Overloads Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbCredits.clsRalbetoDrCredits)
+    Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbCredits.clsRalbetoDrCredits)
 
         Try
             'Create the SQL command text

@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     ''' has no wildcard meaning.
     ''' </summary>
     Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCypher
-        Dim dsDataSet As clSsmsDsCypher
+        Dim dsDataSet As clsRalbetoDsCypher
 
         ' Purpose:	Retrieves data from table Cypher into a DataSet.
         ' To use:	Call this method to obtain a DataSet filled with data retrieved from
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlClient.SqlDataAdapter(cmdSelect)
                     ' Create a DataSet
-                    dsDataSet = New clSsmsDsCypher
+                    dsDataSet = New clsRalbetoDsCypher
 
                     ' Execute the SQL command and fill the DataSet
                     daAdapter.Fill(dsDataSet, "Cypher")
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
                     ' Create a DataTable
-                    Using dtCypher As New clSsmsDtCypher
+                    Using dtCypher As New clsRalbetoDtCypher
 
                         ' Execute the SQL command and fill the DataTable
                         daAdapter.Fill(dtCypher)
@@ -479,8 +479,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     ''' Exact-match filter with "=" for every parameter. Returns the first matching row, or Nothing
     ''' when none match. With no parameters it behaves like the overload without them.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clSsmsDrCypher
-        Dim drCypher As clSsmsDrCypher = Nothing
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCypher
+        Dim drCypher As clsRalbetoDrCypher = Nothing
 
         ' Purpose:	Retrieves data from table Cypher into a DataTable.
         ' To use:	Call this method to obtain a DataTable filled with data retrieved from table "Cypher".
@@ -514,14 +514,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
                     ' Create a DataTable
-                    Using dtCypher As New clSsmsDtCypher
+                    Using dtCypher As New clsRalbetoDtCypher
 
                         ' Execute the SQL command and fill the DataTable
                         daAdapter.Fill(dtCypher)
 
                         ' Did any record got returned?
                         If dtCypher.Rows.Count > 0 Then
-                            drCypher = CType(dtCypher.Rows(0), clSsmsDrCypher)
+                            drCypher = CType(dtCypher.Rows(0), clsRalbetoDrCypher)
                         End If
 
                     End Using
@@ -634,14 +634,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
                     ' Create a DataTable
-                    Using dtCypher As New clSsmsDtCypher
+                    Using dtCypher As New clsRalbetoDtCypher
 
                         ' Execute the SQL command and fill the DataTable
                         daAdapter.Fill(dtCypher)
 
                         ' Did any record got returned?
                         If dtCypher.Rows.Count > 0 Then
-                            drCypher = CType(dtCypher.Rows(0), clSsmsDrCypher)
+                            drCypher = CType(dtCypher.Rows(0), clsRalbetoDrCypher)
                         End If
 
                     End Using
@@ -667,14 +667,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     ''' <summary>
     ''' Returns every row, possibly as an empty table, and never Nothing on success.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clSsmsDtCypher
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtCypher
 
         ' Purpose:	Retrieves data from table Cypher into a DataTable.
         ' To use:	Call this method to obtain a DataTable filled with data retrieved from
         '               table "Cypher".
         ' Comments:	This method retrieves all Cypher records in the table.
 
-        Dim dtCypher As clSsmsDtCypher
+        Dim dtCypher As clsRalbetoDtCypher
         Dim strSQLCommand As String
 
 
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
                     ' Create a DataTable
-                    dtCypher = New clSsmsDtCypher
+                    dtCypher = New clsRalbetoDtCypher
 
                     ' Execute the SQL command and fill the DataTable
                     daAdapter.Fill(dtCypher)
@@ -710,14 +710,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     ''' Returns every row in the order given by strOrderBy. An empty or Nothing strOrderBy reaches
     ''' the server as a bare "ORDER BY".
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clSsmsDtCypher
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtCypher
 
         ' Purpose:	Retrieves data from table Cypher into a DataTable.
         ' To use:	Call this method to obtain a DataTable filled with data retrieved from
         '               table "Cypher".
         ' Comments:	This method retrieves all Cypher records in the table.
 
-        Dim dtCypher As clSsmsDtCypher
+        Dim dtCypher As clsRalbetoDtCypher
         Dim strSQLCommand As String
 
 
@@ -735,7 +735,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ' Create a data adapter
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
                     ' Create a DataTable
-                    dtCypher = New clSsmsDtCypher
+                    dtCypher = New clsRalbetoDtCypher
 
                     ' Execute the SQL command and fill the DataTable
                     daAdapter.Fill(dtCypher)
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
         ' Comments:	This method retrieves one or more Cypher records in the table.
         '               Pass no parameters for an unfiltered list.
 
-        Dim dtCypher As clSsmsDtCypher
+        Dim dtCypher As clsRalbetoDtCypher
         Dim strSQLCommand As String
 
 
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 Using daAdapter As New SqlDataAdapter(cmdSelect)
 
                     ' Create a DataTable
-                    dtCypher = New clSsmsDtCypher
+                    dtCypher = New clsRalbetoDtCypher
 
                     ' Execute the SQL command and fill the DataTable
                     daAdapter.Fill(dtCypher)

@@ -837,28 +837,6 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
 
     End Function
 
-    'Accepts only a comma-separated list of the table's columns, each optionally followed by ASC or DESC
-    Private Shared Function CheckDeliveryOrderBy(ByVal strOrderBy As String) As String
-
-        ' A null sort string is treated as empty. An empty string or a trailing comma yields an
-        ' empty term that fails the pattern, so every sorted query needs at least one valid
-        ' column.
-        For Each strTerm As String In If(strOrderBy, "").Split(","c)
-
-            ' Each term must be one of the five Delivery columns, optionally bracketed or prefixed
-            ' with Delivery., optionally followed by ASC or DESC. For example "DeliveryDate DESC,
-            ' [Delivery].[VehicleID]" passes, while "DeliveryDate DESC;" or an unlisted column
-            ' throws before any SQL is built.
-            If Not Regex.IsMatch(strTerm.Trim, "^(\[?Delivery\]?\.)?\[?(DeliveryID|VehicleID|EmployeeID|DeliveryDate|DeliveryInactive)\]?(\s+(ASC|DESC))?$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-
-        Next
-
-        ' The caller's string is returned as given, untrimmed; spaces around terms are harmless
-        ' inside ORDER BY.
-        Return strOrderBy
-
-    End Function
-
 #End Region
 
 #End Region

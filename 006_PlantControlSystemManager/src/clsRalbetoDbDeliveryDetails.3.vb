@@ -1011,24 +1011,6 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
 #Region " Methods: Helpers "
 
-    ''' <summary>
-    ''' CheckOrderBy: Accepts only column names, brackets, dots, commas and spaces in a sort expression.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-        ' The sort text cannot be passed as a SqlParameter, because SQL Server takes only values
-        ' as parameters, not column names. It is therefore pasted into the SQL, and this pattern
-        ' limits it to word characters, square brackets, dots, whitespace and commas. For example,
-        ' "[OrderID] DESC, DeliveryID" passes, while anything containing a quote, semicolon, dash
-        ' or parenthesis raises an ApplicationException before any connection is opened. Nothing
-        ' skips the check and is returned unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-        Return strOrderBy
-
-    End Function
-
 #End Region
 
 End Class

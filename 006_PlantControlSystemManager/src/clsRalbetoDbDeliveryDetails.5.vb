@@ -563,22 +563,6 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
 #Region "Methods - Validation"
 
-    ' Only column lists with an optional ASC or DESC per column are allowed in a sort order
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' One column reference is an optional bracketed, dot-separated prefix chain, then a word,
-        ' then optionally ASC or DESC, with spaces allowed around it. For example,
-        ' "dbo.[DeliveryDetails].OrderID desc, DeliveryID" passes, while "OrderID + 1" does not.
-        Const strColumn As String = "\s*(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?\s*"
-        ' A Nothing or blank sort order skips the pattern check and is returned as given.
-        If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 AndAlso _
-            Not Regex.IsMatch(strOrderBy, "^" & strColumn & "(," & strColumn & ")*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        ' The input comes back unchanged rather than normalised, so spacing and brackets are kept
-        ' exactly as the caller wrote them.
-        Return strOrderBy
-    End Function
-
     ' Parameter names are used as column names, so only plain names are allowed
     Private Shared Sub CheckParameterName(ByVal strParameterName As String)
         ' This allows one leading '@' followed only by letters, digits or underscores. Trimming

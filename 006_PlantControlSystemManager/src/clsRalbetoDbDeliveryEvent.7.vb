@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					sorted by the given SortOrder.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
         Try
             Dim list As New List(Of String)
             Dim strPkWhere As String
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *                   LIKE condition used for character columns
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
         Try
             Dim list As New List(Of String)
             Dim strPkWhere As String
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					sorted by the given SortOrder.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtDeliveryEvent
         Try
             Dim list As New List(Of String)
             Dim strPkWhere As String
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					given its primary key.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
                         ByVal scConnection As SqlConnection, _
                         ByVal intDeliveryEventID As Integer) As clsRalbetoDtDeliveryEvent
         Try
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					sorted by the given SortOrder.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
                         ByVal strOrderBy As String, _
                         ByVal scConnection As SqlConnection, _
                         ByVal intDeliveryEventID As Integer) As clsRalbetoDtDeliveryEvent
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					in a DataSet.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsRalbetoDsDeliveryEvent
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsRalbetoDsDeliveryEvent
         Try
             Dim strSelect As String
             ' With no WHERE clause, this reads the whole table in one call.
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					sorted by the given SortOrder.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsDeliveryEvent
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsDeliveryEvent
         Try
             Dim strSelect As String
             ' Returns all rows in the validated order. A null or empty order throws instead of
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					to come from the DeliveryEvent table.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                         ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDsDeliveryEvent
         Try
             Dim list As New List(Of String)
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					to come from the DeliveryEvent table.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
                         ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDsDeliveryEvent
         Try
             Dim list As New List(Of String)
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					to come from the DeliveryEvent table.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
                         ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDsDeliveryEvent
         Try
             Dim list As New List(Of String)
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *                  sort order.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
                         ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDsDeliveryEvent
         Try
             Dim list As New List(Of String)
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					given its primary key.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
                         ByVal scConnection As SqlConnection, _
                         ByVal intDeliveryEventID As Integer) As clsRalbetoDsDeliveryEvent
         Try
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ' *					sorted by the given SortOrder.
     ' *
     ' ****************************************************************/
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
                         ByVal strOrderBy As String, _
                         ByVal scConnection As SqlConnection, _
                         ByVal intDeliveryEventID As Integer) As clsRalbetoDsDeliveryEvent

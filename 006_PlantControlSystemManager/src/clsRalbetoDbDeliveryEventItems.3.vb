@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Returns the rows whose DeliveryEventItemID equals the given value as a typed table. When
     ''' nothing matches, the result is an empty table, not Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDtDeliveryEventItems
+    Friend Shared Function GetDataTable(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDtDeliveryEventItems
         Try
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
                 "FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID"
@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' The filter is the same as in GetDataTable, with the checked sort text appended after the
     ''' WHERE clause.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intDeliveryEventItemID As Integer) As clsRalbetoDtDeliveryEventItems
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intDeliveryEventItemID As Integer) As clsRalbetoDtDeliveryEventItems
         Try
             ' This check runs inside Try, so an invalid sort expression reaches the caller wrapped
             ' in the outer ApplicationException, with this one as InnerException.
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Returns every row of the table, unfiltered and unsorted, in a typed data set.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet() As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSet() As clsRalbetoDsDeliveryEventItems
         Try
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems]"
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Returns every row, ordered by the checked sort text.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsDeliveryEventItems
         Try
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] " & _
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Returns the rows that match all the given column = value filters. Each parameter both names
     ''' a column and carries its value.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Same filtering as GetDataSet with parameters, with the checked sort text appended after the
     ''' WHERE clause.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Same as GetDataSet with parameters, except that string values are compared with LIKE.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Combines the LIKE filtering of GetDataSetLike with the checked ORDER BY text.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Data set counterpart of GetDataTable by ID. When nothing matches, the data set comes back
     ''' with an empty table.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSet(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
         Try
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
                 "FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID"
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Data set counterpart of GetDataTableSort. The ORDER BY only arranges rows that share the
     ''' given DeliveryEventItemID.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
         Try
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Returns a data set rather than a single row. It holds every row whose DeliveryEventItemID
     ''' equals the value, or no rows when none match.
     ''' </summary>
-    Friend Shared Overloads Function GetRecord(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetRecord(ByVal intDeliveryEventItemID As Integer) As clsRalbetoDsDeliveryEventItems
         Try
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
                 "FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID"
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Builds the same query as GetDataSet with parameters: column = value filters joined with AND.
     ''' </summary>
-    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <summary>
     ''' Builds the same query as GetDataSetLike: LIKE for string values and = for everything else.
     ''' </summary>
-    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsDeliveryEventItems
         Try
 
             Dim aWhere As New List(Of String)
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' SqlDataAdapter.Fill opens a closed connection for the query and closes it again afterwards,
     ''' and it leaves an already open one open.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDrDeliveryEventItems
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDrDeliveryEventItems
 
         GetDataRow = Nothing
         Try
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' Returns the first row that matches all column = value filters, using the caller's
     ''' connection. Returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrDeliveryEventItems
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrDeliveryEventItems
 
         GetDataRow = Nothing
         Try

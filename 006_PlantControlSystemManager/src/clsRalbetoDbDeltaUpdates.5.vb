@@ -4,22 +4,6 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
     '-------------------------------------------------------------------------------
-    'CheckOrderBy: Allow only column names, brackets, commas and sort directions.
-    '-------------------------------------------------------------------------------
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only letters, digits, underscore, whitespace, square brackets, commas
-        ' and dots, and needs at least one character. "[DeltaID] DESC, [Operation]" passes. An
-        ' empty string, Nothing, or text with quotes, semicolons, parentheses or hyphens is
-        ' rejected.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
-            ' When strOrderBy is Nothing the message ends with nothing after the colon, because
-            ' "&" treats Nothing as an empty string.
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
-    '-------------------------------------------------------------------------------
     'GetDataSetLike: Retrieve record(s) from table "DeltaUpdates".
     '-------------------------------------------------------------------------------
     Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsDeltaUpdates

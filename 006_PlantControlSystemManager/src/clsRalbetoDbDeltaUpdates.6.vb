@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
     ''' Loads the whole table into the caller's dataset over a new connection of its own, so no
     ''' transaction of the caller is involved.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
         Try
             'create the command object
             Const strSQL As String = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates]"
@@ -591,7 +591,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
     ''' Same as Fill with the caller's ORDER BY text; here the dataset argument comes first, unlike
     ''' in the Get methods.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
             'create the command object
             Dim strSQL As String

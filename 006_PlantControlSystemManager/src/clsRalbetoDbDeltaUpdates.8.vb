@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
 #Region "Fill method with SortBy"
 
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 
@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
 #Region "FillLike method"
 
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
 #Region "FillLike method with Sort By"
 
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
 #Region "Fill method with DeltaID"
 
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intDeltaID As Integer)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intDeltaID As Integer)
 
         Try
 

@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <param name="intEmployeeID">The employee ID to match.</param>
     '''-----------------------------------------------------------------------------
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal intEmployeeID As Integer)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal intEmployeeID As Integer)
 
         ' Same connection rules as the other non-transaction fills: Fill opens a closed
         ' connection, and no local transaction may be pending.
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
     ''' <param name="scConnection">The database connection to use.</param>
     ''' <param name="stTransaction">The transaction to use.</param>
     '''-----------------------------------------------------------------------------
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
         ' With no filter this loads every row of [Employee].
         Try
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">The parameters to use to filter the data.</param>
     '''-----------------------------------------------------------------------------
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="intEmployeeID">The employee ID to match.</param>
     '''-----------------------------------------------------------------------------
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intEmployeeID As Integer)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intEmployeeID As Integer)
 
         Try
             Dim strSql As String

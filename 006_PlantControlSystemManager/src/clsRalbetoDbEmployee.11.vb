@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 #End Region  'Field declarations
 #Region "Methods"
 
-	Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intEmployeeID As Integer)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intEmployeeID As Integer)
 
 		Try
 			Dim strCmd As String = "DELETE FROM [Employee]" _
@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' parameter becomes an equality test and the tests are joined by AND, so a row must match all
 	''' of them.
 	''' </summary>
-	Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strCmd As String

@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <param name="abytEmployeePasswordSalt">Value for field "EmployeePasswordSalt". Can be NULL or empty.</param>
 	''' <param name="intEmployeeCode">Value for field "EmployeeCode". Can be NULL or empty.</param>
 	''' <param name="strEmployeePassword">Value for field "EmployeePassword". Can be NULL or empty.</param>
-	Friend Shared Sub Insert(ByVal scConnection As SqlConnection, _
+	Friend Overloads Shared Sub Insert(ByVal scConnection As SqlConnection, _
 			ByVal intEmployeeID As Integer, _
 			ByVal strEmployeeFirstName As String, _
 			ByVal strEmployeeLastName As String, _
@@ -297,7 +297,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <param name="intEmployeeCode">Value for field "EmployeeCode". Can be NULL or empty.</param>
 	''' <param name="strEmployeePassword">Value for field "EmployeePassword". Can be NULL or empty.</param>
 	''' <remarks>Fields with autoincrement are excepted from insert.</remarks>
-	Friend Shared Function Insert(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+	Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
 			ByVal strEmployeeFirstName As String, _
 			ByVal strEmployeeLastName As String, _
 			ByVal strEmployeePhone As String, _
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <param name="abytEmployeePasswordSalt">Value for field "EmployeePasswordSalt". Can be NULL or empty.</param>
 	''' <param name="intEmployeeCode">Value for field "EmployeeCode". Can be NULL or empty.</param>
 	''' <param name="strEmployeePassword">Value for field "EmployeePassword". Can be NULL or empty.</param>
-	Friend Shared Sub Insert(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+	Friend Overloads Shared Sub Insert(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
 			ByVal intEmployeeID As Integer, _
 			ByVal strEmployeeFirstName As String, _
 			ByVal strEmployeeLastName As String, _

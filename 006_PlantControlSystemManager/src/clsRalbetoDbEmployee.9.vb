@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <summary>
 	''' Returns all rows ordered by strOrderBy, which must pass SafeEmployeeOrderBy.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
 
 			Dim cstrSql As String = "SELECT [EmployeeID], " _
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <summary>
 	''' Combines the equality filter with a checked sort list.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		Try
 
 			Dim aList As New List(Of String)
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <summary>
 	''' Filters as GetRecordLike does, with LIKE for String values, but on its own connection.
 	''' </summary>
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 		Try
 
 			Dim aList As New List(Of String)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <summary>
 	''' Same filter as FillLike, followed by a checked sort list.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		Try
 
 			Dim aList As New List(Of String)
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' <summary>
 	''' The sort list is still checked, even though at most one row can match the ID.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intEmployeeID As System.Int32)
+	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intEmployeeID As System.Int32)
 		Try
 
 			Dim cstrSql As String = "SELECT [EmployeeID], " _
@@ -688,7 +688,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' Sorted load on the caller's connection; the same open, close and transaction rules apply as
 	''' for the connection-taking Fill.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
+	Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
 		Try
 
 			Dim cstrSql As String = "SELECT [EmployeeID], " _

@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		End Try
 	End Sub
 
-	Friend Overloads Shared Sub InsertAutoKeys(ByVal drRow As clsRalbetoDbEmployee.clsRalbetoDrEmployee)
+	Friend Shared Sub InsertAutoKeys(ByVal drRow As clsRalbetoDbEmployee.clsRalbetoDrEmployee)
 
 		Try
 			Const strSQL As String = "INSERT INTO [Employee] " & _
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		End Try
 	End Sub
 
-	Friend Overloads Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbEmployee.clsRalbetoDrEmployee)
+	Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbEmployee.clsRalbetoDrEmployee)
 
 		Try
 			Const strSQL As String = "INSERT INTO [Employee] ([EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword]) VALUES (@EmployeeID, @EmployeeFirstName, @EmployeeLastName, @EmployeePhone, @EmployeePositionID, @EmployeeNote, @EmployeeInactive, @EmployeeDomainUser, @EmployeeMaster, @SecurityLevelID, @EmployeePasswordHash, @EmployeePasswordSalt, @EmployeeCode, @EmployeePassword)"

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="intFreightCompanyID">The value of the primary key</param>
     ''' <returns>A clsRalbetoDrFreightCompany object containing the data of the row, or Nothing</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intFreightCompanyID As Integer) As clsRalbetoDrFreightCompany
         ' Starting at Nothing is what lets this overload report a missing key as Nothing,
         ' where the GetDataTable key overload returns an empty table.
@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' Returns the full table of data.
     ''' </summary>
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtFreightCompany
         ' No initial value is needed because every Catch ends in a throw, so Return is reached
         ' only after the assignment inside Try.
         Dim dtTable As clsRalbetoDtFreightCompany
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' </summary>
     ''' <param name="strOrderBy">The column and sort order, ex: [TableColumn] DESC</param>
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
         Try
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
         Try
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
         Try
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
         Try
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
         Try
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="intFreightCompanyID">The value of the FreightCompanyID primary key column.</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing a single row if the record exists in the database. Otherwise, it is empty. Never returns null.</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intFreightCompanyID As Integer) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
 
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="intFreightCompanyID">The value of the FreightCompanyID primary key column.</param>
     ''' <returns>A clsRalbetoDtFreightCompany containing a single row if the record exists in the database. Otherwise, it is empty. Never returns null.</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                 ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intFreightCompanyID As Integer) As clsRalbetoDtFreightCompany
         Dim dtTable As clsRalbetoDtFreightCompany
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' </summary>
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing the entire table.</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' </summary>
     ''' <param name="strOrderBy">The column and sort order, ex: [TableColumn] DESC</param>
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -651,7 +651,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="aspParams">Param array of 1..* SqlParameter objects</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing the resulting rows.</returns>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="intFreightCompanyID">The value of the FreightCompanyID primary key column.</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing a single row if the record exists in the database. Otherwise, it is empty. Never returns null.</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intFreightCompanyID As Integer) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     ''' <param name="scConnection">The SqlConnection to use for retrieval</param>
     ''' <param name="intFreightCompanyID">The value of the FreightCompanyID primary key column.</param>
     ''' <returns>A clsRalbetoDsFreightCompany containing a single row if the record exists in the database. Otherwise, it is empty. Never returns null.</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                 ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intFreightCompanyID As Integer) As clsRalbetoDsFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany

@@ -20,6 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
   Public Const FieldTypeLatitude As SqlDbType = SqlDbType.Float
   Public Const FieldNameLongitude As String = "Longitude"
   Public Const FieldTypeLongitude As SqlDbType = SqlDbType.Float
+  Public Const TableName As String = "Gps"
 
 #Region " Insert methods "
     ''' <summary>

@@ -854,25 +854,6 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
 
     End Sub
 
-    ''' ----------------------------------------------------------------------------------------------
-    ''' <summary>
-    ''' Reject sort expressions holding anything but column names, spaces, commas and brackets.
-    ''' </summary>
-    ''' <param name="strOrderBy">The sort expression.</param>
-    ''' ----------------------------------------------------------------------------------------------
-    Private Shared Sub ValidateGroupOrderBy(ByVal strOrderBy As String)
-
-        ' Only word characters, whitespace, square brackets, commas and periods pass. So
-        ' "[GroupName] DESC, [GroupID]" is accepted, while anything holding a quote, semicolon,
-        ' dash or parenthesis is rejected. Nothing is treated as an empty string. An empty string
-        ' passes this check but leaves "ORDER BY" with no column after it, so the server rejects
-        ' the statement.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],.]*$") Then
-            Throw New ApplicationException("Invalid sort expression.")
-        End If
-
-    End Sub
-
 #End Region
 
 End Class

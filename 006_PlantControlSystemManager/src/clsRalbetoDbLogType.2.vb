@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' without that transaction throws on execute; use the overload that takes the transaction
     ''' instead.
     ''' </summary>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                        ByVal intfldLogTypeID As Integer, _
                                        ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSQL As String
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' scConnection must be open and must be the connection that owns stTransaction, or the command
     ''' throws when executed. Commit and rollback stay with the caller.
     ''' </summary>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
                                        ByVal intfldLogTypeID As Integer, _
                                        ByVal strfldLogTypeDescription As String, _
                                        ByVal blnfldLogTypeActive As Boolean)
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Values are read from drRow by the column-name constants. The row therefore needs all three
     ''' columns, and its fldLogTypeID selects the row to update.
     ''' </summary>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrLogType)
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrLogType)
         Dim strSQL As String
 
         Try
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         End Try
     End Sub
 
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
                                        ByVal intfldLogTypeID As Integer, _
                                        ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSQL As String
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' With no WHERE and no ORDER BY, the result is whichever row SQL Server returns first. Returns
     ''' Nothing when the table is empty.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow() As clsRalbetoDrLogType
+    Friend Shared Function GetDataRow() As clsRalbetoDrLogType
         Dim drFound As clsRalbetoDrLogType = Nothing
 
         Try
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Each parameter adds an equality condition on the column it names, and all conditions are
     ''' joined with AND. Returns the first matching row, or Nothing when none match.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrLogType
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrLogType
         Dim drFound As clsRalbetoDrLogType = Nothing
 
         Try
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Like GetDataRow with parameters, except that String values are matched with LIKE. Returns
     ''' the first match, or Nothing.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrLogType
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrLogType
         Dim drFound As clsRalbetoDrLogType = Nothing
 
         Try
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <summary>
     ''' Returns the row with this ID, or Nothing when no row has it.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal intfldLogTypeID As Integer) As clsRalbetoDrLogType
+    Friend Shared Function GetDataRow(ByVal intfldLogTypeID As Integer) As clsRalbetoDrLogType
         Dim drFound As clsRalbetoDrLogType = Nothing
 
         Try
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Returns every row in server order. Fill leaves the table empty when no rows exist, so
     ''' callers get an empty table, never Nothing.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTable() As clsRalbetoDtLogType
+    Friend Shared Function GetDataTable() As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] " & _
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' list over LogType columns, such as "[fldLogTypeDescription] DESC". Anything else makes the
     ''' query fail, and the failure surfaces as an ApplicationException.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] " & _
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Equality filter on the named columns, joined with AND. An empty aspParams returns the whole
     ''' table. No match gives an empty table.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String
@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' Equality filter as in GetDataTable, then sorted by strOrderBy. The strOrderBy rule from
     ''' GetDataTableSort applies.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' String values are matched with LIKE and all others with '='. All conditions must hold for a
     ''' row to be returned.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' LIKE filter as in GetDataTableLike, then sorted by strOrderBy, which goes into the SQL text
     ''' as given.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <summary>
     ''' Returns a table holding the rows with this ID, or an empty table when there are none.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTable(ByVal intfldLogTypeID As Integer) As clsRalbetoDtLogType
+    Friend Shared Function GetDataTable(ByVal intfldLogTypeID As Integer) As clsRalbetoDtLogType
         Dim dtFound As clsRalbetoDtLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] " & _

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="aspParams">Optional list of parameters used to filter the data in the table.</param>
     ''' <exception cref="ApplicationException">Thrown when the data cannot be retrieved from the database.</exception>
     ''' <returns></returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsLogType
         ' Exact-match query: each parameter filters the column whose name it carries, and all
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="intfldLogTypeID">Value for parameter from field "fldLogTypeID".</param>
     ''' <exception cref="ApplicationException">Thrown when the data cannot be retrieved from the database.</exception>
     ''' <returns></returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal intfldLogTypeID As Integer) As clsRalbetoDsLogType
         ' Integer overload. A call such as GetDataSet(cn, tx, 5) binds here, while a call with no
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="intfldLogTypeID">Value for parameter from field "fldLogTypeID".</param>
     ''' <exception cref="ApplicationException">Thrown when the data cannot be retrieved from the database.</exception>
     ''' <returns></returns>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal intfldLogTypeID As Integer) As clsRalbetoDsLogType
         ' Runs the same query as the id overload of GetDataSet, returning a new dataset.
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="aspParams">Optional list of parameters used to filter the data in the table.</param>
     ''' <exception cref="ApplicationException">Thrown when the data cannot be retrieved from the database.</exception>
     ''' <returns></returns>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsLogType
         ' Same exact-match filtering as the parameter overload of GetDataSet.
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="aspParams">Optional list of parameters used to filter the data in the table.</param>
     ''' <exception cref="ApplicationException">Thrown when the data cannot be retrieved from the database.</exception>
     ''' <returns></returns>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsLogType
         ' Same LIKE filtering as GetDataSetLike.
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' </summary>
     ''' <param name="dsDataSet">The dataset to fill.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
         ' Works on its own connection, built from Connection.RalbetoConnectionString, with no
         ' transaction. It takes no part in any transaction the caller holds.
         Try
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="dsDataSet">The dataset to fill.</param>
     ''' <param name="strOrderBy">Field name(s) to sort the data set by.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String)
         ' The sort text goes straight into the statement, so the same ORDER BY rules as in
         ' GetDataSetSort apply.
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="dsDataSet">The dataset to fill.</param>
     ''' <param name="aspParams">List of search parameters.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
         ByVal ParamArray aspParams() As SqlParameter)
         ' Exact-match filtering as in GetDataSet, but on its own connection and into the caller's
         ' dataset.
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="strOrderBy">Field name(s) to sort the data set by.</param>
     ''' <param name="aspParams">List of search parameters.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter)
         ' Exact-match filtering followed by ORDER BY, on its own connection and into the caller's
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="dsDataSet">The dataset to fill.</param>
     ''' <param name="aspParams">List of search parameters.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
         ByVal ParamArray aspParams() As SqlParameter)
         ' String values filter with LIKE and all others with equality, as in GetDataSetLike, into
         ' the caller's dataset.
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="strOrderBy">Field name(s) to sort the data set by.</param>
     ''' <param name="aspParams">List of search parameters.</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter)
         ' LIKE filtering followed by ORDER BY, on its own connection and into the caller's
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="dsDataSet">The dataset to fill.</param>
     ''' <param name="intfldLogTypeID">Value for parameter from field "fldLogTypeID".</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
         ByVal intfldLogTypeID As Integer)
         ' An id with no matching row adds nothing and leaves the caller's dataset as it was.
         Try
@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     ''' <param name="strOrderBy">Field name(s) to sort the data set by.</param>
     ''' <param name="intfldLogTypeID">Value for parameter from field "fldLogTypeID".</param>
     ''' <exception cref="ApplicationException">Thrown when the dataset cannot be filled properly.</exception>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal intfldLogTypeID As Integer)
         ' The sort only changes the result when more than one row shares the id, but strOrderBy

@@ -787,17 +787,6 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 
 #Region " Private Methods "
 
-	'Only column names, brackets, dots, commas, spaces and ASC/DESC words may form a sort clause
-	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-		' Nothing and the empty string both fail, since the pattern needs at least one character.
-		' "[fldLogTypeDescription] DESC, fldLogTypeID" passes, while anything containing a
-		' semicolon, quote, dash or parenthesis is rejected.
-		If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
-			Throw New ArgumentException("Invalid ORDER BY clause.")
-		End If
-		Return strOrderBy
-	End Function
-
 #End Region
 
 End Class

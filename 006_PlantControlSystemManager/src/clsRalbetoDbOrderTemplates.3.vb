@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Return strOrderBy
     End Function
 
-    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtOrderTemplates
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter()) As clsRalbetoDtOrderTemplates
         Try
 
             Dim strSelect As String
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' Returns the typed table holding the rows with this ID, or an empty table when none match.
     ''' AddWithValue infers the SQL type from the Int32 argument.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTable(ByVal intOrderTemplateID As Int32) As clsRalbetoDtOrderTemplates
+    Friend Shared Function GetDataTable(ByVal intOrderTemplateID As Int32) As clsRalbetoDtOrderTemplates
         Try
 
             Dim strSelect As String
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' Same as GetDataTable by ID, with a checked ORDER BY. SafeOrderBy runs while the SQL text is
     ''' built, so a bad sort fails before the connection opens.
     ''' </summary>
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal intOrderTemplateID As Int32) As clsRalbetoDtOrderTemplates
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intOrderTemplateID As Int32) As clsRalbetoDtOrderTemplates
         Try
 
             Dim strSelect As String
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' "OrderTemplates"; if the typed data set names its table differently, Fill adds a separate
     ''' table under this name instead.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet() As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSet() As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' All rows in a typed data set, sorted by a checked expression.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' '_' are matched literally. The Like overloads switch String values to LIKE. With no
     ''' parameters, every row is returned.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Exact-match filter as in GetDataSet with parameters, followed by a checked ORDER BY.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' Pattern filter: String values use LIKE, and all other values use =. Conditions are combined
     ''' with AND.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Pattern filter as in GetDataSetLike, followed by a checked ORDER BY.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Typed data set holding the rows with this ID, or an empty table when none match.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSet(ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSet(ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' ID filter with a checked ORDER BY. A bad sort throws inside the Try and reaches callers
     ''' wrapped.
     ''' </summary>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' Returns a data set, not a single row; the caller reads the row from the "OrderTemplates"
     ''' table, which is empty when no row has this ID.
     ''' </summary>
-    Friend Shared Overloads Function GetRecord(ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetRecord(ByVal intOrderTemplateID As Int32) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Exact-match filter into a data set, with the same rules as GetDataSet with parameters.
     ''' </summary>
-    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Pattern filter into a data set, with the same rules as GetDataSetLike.
     ''' </summary>
-    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrderTemplates
         Try
 
             Dim strSelect As String
@@ -751,7 +751,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' closed connection for the duration of the read and leaves an open one open. The query has no
     ''' WHERE or ORDER BY, so it reads every row, and which row comes first is up to the server.
     ''' </summary>
-    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrOrderTemplates
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrOrderTemplates
         ' Stays Nothing when the table has no rows.
         GetDataRow = Nothing
 

@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Populates the specified dataset for every record in the table.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
 
         ' This opens its own connection from modGlobals.Connection.RalbetoConnectionString, so it runs
         ' outside any transaction the caller holds.
@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Populates the specified dataset for every record in the table.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         ' This has the same connection and merge rules as Fill. strOrderBy is appended as written
         ' and must be a valid ORDER BY list.

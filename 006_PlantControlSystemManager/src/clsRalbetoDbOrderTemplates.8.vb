@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' Loads template rows matching every parameter by equality, sorted by strOrderBy. With no
     ''' parameters no WHERE clause is added and the whole table is loaded.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' "=". Their wildcards must already be in the value, as LikeParamOrderTemplateDescription
     ''' supplies. Any other type still compares with "=".
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Combines FillLike's LIKE rule for String values with FillSort's verbatim ORDER BY.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Loads the single template with this ID, or nothing if it does not exist.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intOrderTemplateID As Integer)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intOrderTemplateID As Integer)
 
         Try
             Dim strSQL As String

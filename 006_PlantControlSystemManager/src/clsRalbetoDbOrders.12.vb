@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 	''' <exception cref="System.ApplicationException">Thrown when an error occurrs accessing the 
 	''' database.</exception>
 	''' -------------------------------------------------------------------------------------------
-	Friend Shared Overloads Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 	  ByVal intOrderID As Integer) _
 	  As clsRalbetoDsOrders
 
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 	''' <exception cref="System.ApplicationException">Thrown when an error occurrs accessing the 
 	''' database.</exception>
 	''' -------------------------------------------------------------------------------------------
-	Friend Shared Overloads Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 	  ByVal strOrderBy As String, _
 	  ByVal intOrderID As Integer) _
 	  As clsRalbetoDsOrders

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
   ''' <returns>A populated <see cref="clsRalbetoDsOrders"/> matching the specified criteria.</returns>
   ''' <remarks>String values in <paramref name="aspParams"/> are matched with LIKE, all other values
   ''' must exactly match the corresponding field values.</remarks>
-  Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+  Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrders
     ' The caller's SqlParameter objects are attached to the command as they are. A SqlParameter
     ' can belong to only one command's collection, so new objects are needed for each call. Two
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
   ''' <returns>A populated <see cref="clsRalbetoDsOrders"/> matching the specified criteria.</returns>
   ''' <remarks>String values in <paramref name="aspParams"/> are matched with LIKE, all other values
   ''' must exactly match the corresponding field values.</remarks>
-  Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+  Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
            ByVal scConnection As SqlConnection, _
            ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrders
     ' The WHERE clause is built exactly as in GetDataSetLike. Only the ORDER BY text is added.
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
   ''' </summary>
   ''' <param name="scConnection">A valid <see cref="SqlConnection"/> object.</param>
   ''' <param name="intOrderID">The Primary Key value of the record.</param>
-  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal intOrderID As Integer) As clsRalbetoDsOrders
+  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal intOrderID As Integer) As clsRalbetoDsOrders
     ' This runs the same query with the same result as GetDataSet(scConnection, intOrderID). Only
     ' the method name in the error text differs.
     Dim strSQL As String
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
   ''' <returns>A populated <see cref="clsRalbetoDsOrders"/>.</returns>
   ''' <remarks>Results are limited to those records where the values in <paramref name="aspParams"/> exactly match the
   ''' corresponding field values.</remarks>
-  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
           ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrders
     Dim strSQL As String
     Dim lstWhere As New List(Of String)
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
   ''' <returns>A populated <see cref="clsRalbetoDsOrders"/>.</returns>
   ''' <remarks>String values in <paramref name="aspParams"/> are matched with LIKE, all other values
   ''' must exactly match the corresponding field values.</remarks>
-  Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+  Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
           ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrders
     ' This builds the same query as GetDataSetLike and fills the DataSet the same way; only the
     ' error text differs.

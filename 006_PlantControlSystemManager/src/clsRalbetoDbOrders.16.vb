@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing all records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                    ByVal scConnection As SqlClient.SqlConnection, _
                                                    ByVal stTransaction As SqlClient.SqlTransaction, _
                                                    ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsOrders
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing selected records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+   Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal stTransaction As SqlClient.SqlTransaction, _
                                                ByVal intOrderID As Int32) As clsRalbetoDsOrders
       ' Looks up one order by OrderID. An ID with no matching row yields a dataset whose Orders
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing all records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+   Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
       ' Opens its own connection from modGlobals.Connection.RalbetoConnectionString with no
       ' transaction. It therefore runs apart from any transaction the caller holds, and it reads
       ' the whole table.
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing all records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                         ByVal strOrderBy As String)
       Try
          ' Build the SQL SELECT command
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing all records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+   Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                                     ByVal ParamArray aspParams As SqlClient.SqlParameter())
       ' Equality filter on the named columns, filled into the caller's dataset on a connection
       ' opened here. No parameters means every row.
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
    '''    A File_name strongly typed dataset containing all records
    ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-   Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                         ByVal strOrderBy As String, _
                                         ByVal ParamArray aspParams As SqlClient.SqlParameter())
       ' Equality filter plus the caller's ORDER BY, on a connection opened here. Unlike the

@@ -263,48 +263,48 @@ Partial Friend Class clsRalbetoDtOrders
     ''' Nothing, and the matching Column property and row accessors then fail only when used.
     ''' </summary>
     Friend Sub InitVars()
-        Me.m_dcOrderID = MyBase.Columns(Me.FieldNameOrderID)
-        Me.m_dcEmployeeID = MyBase.Columns(Me.FieldNameEmployeeID)
-        Me.m_dcOrderedDate = MyBase.Columns(Me.FieldNameOrderedDate)
-        Me.m_dcOrderInstructions = MyBase.Columns(Me.FieldNameOrderInstructions)
-        Me.m_dcOrderPackaged = MyBase.Columns(Me.FieldNameOrderPackaged)
-        Me.m_dcOrderPickup = MyBase.Columns(Me.FieldNameOrderPickup)
-        Me.m_dcOrderCheckoutDate = MyBase.Columns(Me.FieldNameOrderCheckoutDate)
-        Me.m_dcOrderInactive = MyBase.Columns(Me.FieldNameOrderInactive)
-        Me.m_dcOrderNo = MyBase.Columns(Me.FieldNameOrderNo)
-        Me.m_dcOrderHalfPackaged = MyBase.Columns(Me.FieldNameOrderHalfPackaged)
-        Me.m_dcCompanyID = MyBase.Columns(Me.FieldNameCompanyID)
-        Me.m_dcOrderNote = MyBase.Columns(Me.FieldNameOrderNote)
-        Me.m_dcOrderDelivery = MyBase.Columns(Me.FieldNameOrderDelivery)
-        Me.m_dcOrderAccountID = MyBase.Columns(Me.FieldNameOrderAccountID)
-        Me.m_dcOrderReady = MyBase.Columns(Me.FieldNameOrderReady)
-        Me.m_dcOrderExported = MyBase.Columns(Me.FieldNameOrderExported)
-        Me.m_dcOrderHookCount = MyBase.Columns(Me.FieldNameOrderHookCount)
-        Me.m_dcOrderCartonCount = MyBase.Columns(Me.FieldNameOrderCartonCount)
-        Me.m_dcOrderSlip = MyBase.Columns(Me.FieldNameOrderSlip)
-        Me.m_dcOrderLockDateTime = MyBase.Columns(Me.FieldNameOrderLockDateTime)
-        Me.m_dcOrderLocked = MyBase.Columns(Me.FieldNameOrderLocked)
-        Me.m_dcOrderUploaded = MyBase.Columns(Me.FieldNameOrderUploaded)
-        Me.m_dcOrderUpdatePackedDate = MyBase.Columns(Me.FieldNameOrderUpdatePackedDate)
-        Me.m_dcOrderItemsOrdered = MyBase.Columns(Me.FieldNameOrderItemsOrdered)
-        Me.m_dcOrderItemsPicked = MyBase.Columns(Me.FieldNameOrderItemsPicked)
-        Me.m_dcOrderTotal = MyBase.Columns(Me.FieldNameOrderTotal)
-        Me.m_dcCreditInvoiceNum = MyBase.Columns(Me.FieldNameCreditInvoiceNum)
-        Me.m_dcCreditNote = MyBase.Columns(Me.FieldNameCreditNote)
-        Me.m_dcCreditReasonID = MyBase.Columns(Me.FieldNameCreditReasonID)
-        Me.m_dcSalesRepID = MyBase.Columns(Me.FieldNameSalesRepID)
-        Me.m_dcFreightCompanyID = MyBase.Columns(Me.FieldNameFreightCompanyID)
-        Me.m_dcOrderDiscount = MyBase.Columns(Me.FieldNameOrderDiscount)
-        Me.m_dcOrdersLocationID = MyBase.Columns(Me.FieldNameOrdersLocationID)
-        Me.m_dcOrderPrinted = MyBase.Columns(Me.FieldNameOrderPrinted)
-        Me.m_dcOrderExportedDate = MyBase.Columns(Me.FieldNameOrderExportedDate)
-        Me.m_dcOrderSource = MyBase.Columns(Me.FieldNameOrderSource)
-        Me.m_dcOrderTotalInc = MyBase.Columns(Me.FieldNameOrderTotalInc)
-        Me.m_dcOrderCreditID = MyBase.Columns(Me.FieldNameOrderCreditID)
-        Me.m_dcOrderFreshCarton = MyBase.Columns(Me.FieldNameOrderFreshCarton)
-        Me.m_dcOrderFrozenCarton = MyBase.Columns(Me.FieldNameOrderFrozenCarton)
-        Me.m_dcOrderPalletCount = MyBase.Columns(Me.FieldNameOrderPalletCount)
-        Me.m_dcOrderIsFromStore = MyBase.Columns(Me.FieldNameOrderIsFromStore)
+        Me.m_dcOrderID = MyBase.Columns(FieldNameOrderID)
+        Me.m_dcEmployeeID = MyBase.Columns(FieldNameEmployeeID)
+        Me.m_dcOrderedDate = MyBase.Columns(FieldNameOrderedDate)
+        Me.m_dcOrderInstructions = MyBase.Columns(FieldNameOrderInstructions)
+        Me.m_dcOrderPackaged = MyBase.Columns(FieldNameOrderPackaged)
+        Me.m_dcOrderPickup = MyBase.Columns(FieldNameOrderPickup)
+        Me.m_dcOrderCheckoutDate = MyBase.Columns(FieldNameOrderCheckoutDate)
+        Me.m_dcOrderInactive = MyBase.Columns(FieldNameOrderInactive)
+        Me.m_dcOrderNo = MyBase.Columns(FieldNameOrderNo)
+        Me.m_dcOrderHalfPackaged = MyBase.Columns(FieldNameOrderHalfPackaged)
+        Me.m_dcCompanyID = MyBase.Columns(FieldNameCompanyID)
+        Me.m_dcOrderNote = MyBase.Columns(FieldNameOrderNote)
+        Me.m_dcOrderDelivery = MyBase.Columns(FieldNameOrderDelivery)
+        Me.m_dcOrderAccountID = MyBase.Columns(FieldNameOrderAccountID)
+        Me.m_dcOrderReady = MyBase.Columns(FieldNameOrderReady)
+        Me.m_dcOrderExported = MyBase.Columns(FieldNameOrderExported)
+        Me.m_dcOrderHookCount = MyBase.Columns(FieldNameOrderHookCount)
+        Me.m_dcOrderCartonCount = MyBase.Columns(FieldNameOrderCartonCount)
+        Me.m_dcOrderSlip = MyBase.Columns(FieldNameOrderSlip)
+        Me.m_dcOrderLockDateTime = MyBase.Columns(FieldNameOrderLockDateTime)
+        Me.m_dcOrderLocked = MyBase.Columns(FieldNameOrderLocked)
+        Me.m_dcOrderUploaded = MyBase.Columns(FieldNameOrderUploaded)
+        Me.m_dcOrderUpdatePackedDate = MyBase.Columns(FieldNameOrderUpdatePackedDate)
+        Me.m_dcOrderItemsOrdered = MyBase.Columns(FieldNameOrderItemsOrdered)
+        Me.m_dcOrderItemsPicked = MyBase.Columns(FieldNameOrderItemsPicked)
+        Me.m_dcOrderTotal = MyBase.Columns(FieldNameOrderTotal)
+        Me.m_dcCreditInvoiceNum = MyBase.Columns(FieldNameCreditInvoiceNum)
+        Me.m_dcCreditNote = MyBase.Columns(FieldNameCreditNote)
+        Me.m_dcCreditReasonID = MyBase.Columns(FieldNameCreditReasonID)
+        Me.m_dcSalesRepID = MyBase.Columns(FieldNameSalesRepID)
+        Me.m_dcFreightCompanyID = MyBase.Columns(FieldNameFreightCompanyID)
+        Me.m_dcOrderDiscount = MyBase.Columns(FieldNameOrderDiscount)
+        Me.m_dcOrdersLocationID = MyBase.Columns(FieldNameOrdersLocationID)
+        Me.m_dcOrderPrinted = MyBase.Columns(FieldNameOrderPrinted)
+        Me.m_dcOrderExportedDate = MyBase.Columns(FieldNameOrderExportedDate)
+        Me.m_dcOrderSource = MyBase.Columns(FieldNameOrderSource)
+        Me.m_dcOrderTotalInc = MyBase.Columns(FieldNameOrderTotalInc)
+        Me.m_dcOrderCreditID = MyBase.Columns(FieldNameOrderCreditID)
+        Me.m_dcOrderFreshCarton = MyBase.Columns(FieldNameOrderFreshCarton)
+        Me.m_dcOrderFrozenCarton = MyBase.Columns(FieldNameOrderFrozenCarton)
+        Me.m_dcOrderPalletCount = MyBase.Columns(FieldNameOrderPalletCount)
+        Me.m_dcOrderIsFromStore = MyBase.Columns(FieldNameOrderIsFromStore)
     End Sub
 
     ''' <summary>
@@ -315,132 +315,132 @@ Partial Friend Class clsRalbetoDtOrders
     Private Sub InitClass()
         ' The first ten columns (OrderID through OrderHalfPackaged) and OrderNote reject DBNull.
         ' Rows are checked against this when they are added to the table.
-        Me.m_dcOrderID = New DataColumn(Me.FieldNameOrderID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderID = New DataColumn(FieldNameOrderID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderID.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderID)
-        Me.m_dcEmployeeID = New DataColumn(Me.FieldNameEmployeeID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcEmployeeID = New DataColumn(FieldNameEmployeeID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcEmployeeID.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcEmployeeID)
-        Me.m_dcOrderedDate = New DataColumn(Me.FieldNameOrderedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderedDate = New DataColumn(FieldNameOrderedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderedDate.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderedDate)
-        Me.m_dcOrderInstructions = New DataColumn(Me.FieldNameOrderInstructions, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderInstructions = New DataColumn(FieldNameOrderInstructions, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderInstructions.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderInstructions)
-        Me.m_dcOrderPackaged = New DataColumn(Me.FieldNameOrderPackaged, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderPackaged = New DataColumn(FieldNameOrderPackaged, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderPackaged.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderPackaged)
-        Me.m_dcOrderPickup = New DataColumn(Me.FieldNameOrderPickup, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderPickup = New DataColumn(FieldNameOrderPickup, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderPickup.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderPickup)
-        Me.m_dcOrderCheckoutDate = New DataColumn(Me.FieldNameOrderCheckoutDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderCheckoutDate = New DataColumn(FieldNameOrderCheckoutDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderCheckoutDate.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderCheckoutDate)
-        Me.m_dcOrderInactive = New DataColumn(Me.FieldNameOrderInactive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderInactive = New DataColumn(FieldNameOrderInactive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderInactive.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderInactive)
-        Me.m_dcOrderNo = New DataColumn(Me.FieldNameOrderNo, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderNo = New DataColumn(FieldNameOrderNo, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderNo.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderNo)
-        Me.m_dcOrderHalfPackaged = New DataColumn(Me.FieldNameOrderHalfPackaged, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderHalfPackaged = New DataColumn(FieldNameOrderHalfPackaged, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderHalfPackaged.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderHalfPackaged)
-        Me.m_dcCompanyID = New DataColumn(Me.FieldNameCompanyID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcCompanyID = New DataColumn(FieldNameCompanyID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         ' CompanyID accepts DBNull even though it sits among the required columns.
         Me.m_dcCompanyID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcCompanyID)
-        Me.m_dcOrderNote = New DataColumn(Me.FieldNameOrderNote, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderNote = New DataColumn(FieldNameOrderNote, GetType(String), Nothing, System.Data.MappingType.Element)
         ' OrderNote rejects DBNull although every other column after OrderHalfPackaged accepts it.
         Me.m_dcOrderNote.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderNote)
-        Me.m_dcOrderDelivery = New DataColumn(Me.FieldNameOrderDelivery, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderDelivery = New DataColumn(FieldNameOrderDelivery, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderDelivery.AllowDBNull = False
         MyBase.Columns.Add(Me.m_dcOrderDelivery)
-        Me.m_dcOrderAccountID = New DataColumn(Me.FieldNameOrderAccountID, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderAccountID = New DataColumn(FieldNameOrderAccountID, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderAccountID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderAccountID)
-        Me.m_dcOrderReady = New DataColumn(Me.FieldNameOrderReady, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderReady = New DataColumn(FieldNameOrderReady, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderReady.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderReady)
-        Me.m_dcOrderExported = New DataColumn(Me.FieldNameOrderExported, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderExported = New DataColumn(FieldNameOrderExported, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderExported.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderExported)
-        Me.m_dcOrderHookCount = New DataColumn(Me.FieldNameOrderHookCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderHookCount = New DataColumn(FieldNameOrderHookCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderHookCount.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderHookCount)
-        Me.m_dcOrderCartonCount = New DataColumn(Me.FieldNameOrderCartonCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderCartonCount = New DataColumn(FieldNameOrderCartonCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderCartonCount.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderCartonCount)
-        Me.m_dcOrderSlip = New DataColumn(Me.FieldNameOrderSlip, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderSlip = New DataColumn(FieldNameOrderSlip, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderSlip.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderSlip)
-        Me.m_dcOrderLockDateTime = New DataColumn(Me.FieldNameOrderLockDateTime, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderLockDateTime = New DataColumn(FieldNameOrderLockDateTime, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderLockDateTime.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderLockDateTime)
-        Me.m_dcOrderLocked = New DataColumn(Me.FieldNameOrderLocked, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderLocked = New DataColumn(FieldNameOrderLocked, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderLocked.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderLocked)
-        Me.m_dcOrderUploaded = New DataColumn(Me.FieldNameOrderUploaded, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderUploaded = New DataColumn(FieldNameOrderUploaded, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderUploaded.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderUploaded)
-        Me.m_dcOrderUpdatePackedDate = New DataColumn(Me.FieldNameOrderUpdatePackedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderUpdatePackedDate = New DataColumn(FieldNameOrderUpdatePackedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderUpdatePackedDate.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderUpdatePackedDate)
-        Me.m_dcOrderItemsOrdered = New DataColumn(Me.FieldNameOrderItemsOrdered, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderItemsOrdered = New DataColumn(FieldNameOrderItemsOrdered, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderItemsOrdered.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderItemsOrdered)
-        Me.m_dcOrderItemsPicked = New DataColumn(Me.FieldNameOrderItemsPicked, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderItemsPicked = New DataColumn(FieldNameOrderItemsPicked, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderItemsPicked.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderItemsPicked)
-        Me.m_dcOrderTotal = New DataColumn(Me.FieldNameOrderTotal, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderTotal = New DataColumn(FieldNameOrderTotal, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderTotal.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderTotal)
-        Me.m_dcCreditInvoiceNum = New DataColumn(Me.FieldNameCreditInvoiceNum, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcCreditInvoiceNum = New DataColumn(FieldNameCreditInvoiceNum, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcCreditInvoiceNum.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcCreditInvoiceNum)
-        Me.m_dcCreditNote = New DataColumn(Me.FieldNameCreditNote, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcCreditNote = New DataColumn(FieldNameCreditNote, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcCreditNote.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcCreditNote)
-        Me.m_dcCreditReasonID = New DataColumn(Me.FieldNameCreditReasonID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcCreditReasonID = New DataColumn(FieldNameCreditReasonID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcCreditReasonID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcCreditReasonID)
-        Me.m_dcSalesRepID = New DataColumn(Me.FieldNameSalesRepID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcSalesRepID = New DataColumn(FieldNameSalesRepID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcSalesRepID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcSalesRepID)
-        Me.m_dcFreightCompanyID = New DataColumn(Me.FieldNameFreightCompanyID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcFreightCompanyID = New DataColumn(FieldNameFreightCompanyID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcFreightCompanyID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcFreightCompanyID)
-        Me.m_dcOrderDiscount = New DataColumn(Me.FieldNameOrderDiscount, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderDiscount = New DataColumn(FieldNameOrderDiscount, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderDiscount.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderDiscount)
-        Me.m_dcOrdersLocationID = New DataColumn(Me.FieldNameOrdersLocationID, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrdersLocationID = New DataColumn(FieldNameOrdersLocationID, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrdersLocationID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrdersLocationID)
-        Me.m_dcOrderPrinted = New DataColumn(Me.FieldNameOrderPrinted, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderPrinted = New DataColumn(FieldNameOrderPrinted, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderPrinted.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderPrinted)
-        Me.m_dcOrderExportedDate = New DataColumn(Me.FieldNameOrderExportedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderExportedDate = New DataColumn(FieldNameOrderExportedDate, GetType(System.DateTime), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderExportedDate.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderExportedDate)
-        Me.m_dcOrderSource = New DataColumn(Me.FieldNameOrderSource, GetType(String), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderSource = New DataColumn(FieldNameOrderSource, GetType(String), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderSource.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderSource)
-        Me.m_dcOrderTotalInc = New DataColumn(Me.FieldNameOrderTotalInc, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderTotalInc = New DataColumn(FieldNameOrderTotalInc, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderTotalInc.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderTotalInc)
-        Me.m_dcOrderCreditID = New DataColumn(Me.FieldNameOrderCreditID, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderCreditID = New DataColumn(FieldNameOrderCreditID, GetType(Decimal), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderCreditID.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderCreditID)
-        Me.m_dcOrderFreshCarton = New DataColumn(Me.FieldNameOrderFreshCarton, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderFreshCarton = New DataColumn(FieldNameOrderFreshCarton, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderFreshCarton.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderFreshCarton)
-        Me.m_dcOrderFrozenCarton = New DataColumn(Me.FieldNameOrderFrozenCarton, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderFrozenCarton = New DataColumn(FieldNameOrderFrozenCarton, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderFrozenCarton.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderFrozenCarton)
-        Me.m_dcOrderPalletCount = New DataColumn(Me.FieldNameOrderPalletCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderPalletCount = New DataColumn(FieldNameOrderPalletCount, GetType(Integer), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderPalletCount.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderPalletCount)
-        Me.m_dcOrderIsFromStore = New DataColumn(Me.FieldNameOrderIsFromStore, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+        Me.m_dcOrderIsFromStore = New DataColumn(FieldNameOrderIsFromStore, GetType(Boolean), Nothing, System.Data.MappingType.Element)
         Me.m_dcOrderIsFromStore.AllowDBNull = True
         MyBase.Columns.Add(Me.m_dcOrderIsFromStore)
     End Sub

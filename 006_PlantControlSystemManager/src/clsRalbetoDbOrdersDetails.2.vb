@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
   ''' <param name="drRow">Table row to be inserted.</param>
   ''' <remarks></remarks>
   ''' <exception cref="ApplicationException">Thrown if any errors occured.</exception>
-  Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As PlantControlSystemManager.clsRalbetoDbOrdersDetails.clsRalbetoDrOrdersDetails)
+  Friend Overloads Shared Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As PlantControlSystemManager.clsRalbetoDbOrdersDetails.clsRalbetoDrOrdersDetails)
 
     ' This method runs on the caller's connection and transaction. The connection must already be
     ' open, and nothing here commits, rolls back or closes, so the caller decides whether the new

@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <summary>
     ''' THE WHOLE TABLE SORTED BY STRORDERBY. THERE IS NO FILTER, SO EVERY ROW IS LOADED.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsOrdersDetails
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsOrdersDetails
 
         Try
 
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <summary>
     ''' THE SAME EXACT-MATCH FILTER AS GETDATASET, SORTED BY STRORDERBY.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                           ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrdersDetails
 
         Try
@@ -785,7 +785,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <summary>
     ''' THE SAME ORDER AND PRODUCT FILTER AS GETDATASET, SORTED BY STRORDERBY.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                           ByVal intOrderID As Integer, _
                                           ByVal intProductID As Integer) As clsRalbetoDsOrdersDetails
 

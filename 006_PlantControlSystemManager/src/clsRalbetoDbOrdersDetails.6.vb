@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <param name="intProductID">Value for parameter "ProductID"</param>
     ''' <returns>Filled instance of the clsRalbetoDtOrdersDetails class</returns>
     ''' <remarks>Created by MyGeneration at 7/8/2014, postprocessed at 7/9/2014</remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDtOrdersDetails
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDtOrdersDetails
 
         ' Fill opens the connection if it is closed and closes it again afterwards; a connection
         ' that is already open is left open. When no row matches, the result is an empty table,
@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <param name="intProductID">Value for parameter "ProductID"</param>
     ''' <returns>Filled instance of the clsRalbetoDtOrdersDetails class</returns>
     ''' <remarks>Created by MyGeneration at 7/8/2014, postprocessed at 7/9/2014</remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDtOrdersDetails
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDtOrdersDetails
 
         ' Same filter as GetDataTable, with the rows for this OrderID and ProductID sorted by
         ' strOrderBy.
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     '''<param name="scConnection">SqlConnection to the database</param>
     ''' <returns>Filled instance of the clsRalbetoDsOrdersDetails class</returns>
     ''' <remarks>Created by MyGeneration at 7/8/2014, postprocessed at 7/9/2014</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsOrdersDetails
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsOrdersDetails
 
         ' Returns every row of the table. A call to GetDataSet with only a connection binds here,
         ' not to the ParamArray overload, because Visual Basic prefers the overload that needs no
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' criteria, as well as parameter name, type, and value.</param>
     ''' <returns>Filled instance of the clsRalbetoDsOrdersDetails class</returns>
     ''' <remarks>Created by MyGeneration at 7/8/2014, postprocessed at 7/9/2014</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersDetails
 
         ' The WHERE clause is built from parameter names alone. Values stay in the SqlParameter
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' criteria, as well as parameter name, type, and value.</param>
     ''' <returns>Filled instance of the clsRalbetoDsOrdersDetails class</returns>
     ''' <remarks>Created by MyGeneration at 7/8/2014, postprocessed at 7/9/2014</remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersDetails
 
         ' Same as the ParamArray GetDataSet, except that String values are matched with LIKE.
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' by LIKE and all other values by "=", then sorted by strOrderBy after the sort expression
     ''' passes GetSafeOrderBy. Failures are thrown as an ApplicationException wrapping the original.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                                         ByVal scConnection As SqlClient.SqlConnection, _
                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersDetails
 
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     '* GetDataSet - by Primary Key
     '**************************************************************************
 
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDsOrdersDetails
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDsOrdersDetails
 
         ' Integer arguments bind to this overload because they cannot convert to SqlParameter. The
         ' result is an empty data set when no row has this OrderID and ProductID.
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Despite the name, this returns a data set, not a single row. Read its OrdersDetails table,
     ''' which is empty when nothing matches.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDsOrdersDetails
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intOrderID As Integer, ByVal intProductID As Integer) As clsRalbetoDsOrdersDetails
 
         Try ' Format the sql select statement.
             Dim strSql As String = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderItemQuantity], [OrderDetailsID], [OrderItemPickInfo], [OrderItemStatusCode], [OrderItemReady] FROM [OrdersDetails] WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID"
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Exact-match filter built from parameter names as in GetDataSet. Each name must be "@" plus a
     ''' column name, and all conditions must hold. No parameters returns the whole table.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersDetails
         Try
             ' Declare String to be used to build SELECT command.
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">SqlParameter array containing the filter criteria.</param>
     ''' <returns>A clsRalbetoDsOrdersDetails Instance.</returns>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersDetails
 
         ' Same checks as GetRecord, but String values are matched with LIKE, so the caller's % and
@@ -713,7 +713,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Reads the table with no filter and returns its first row as a clsRalbetoDrOrdersDetails, or
     ''' Nothing when the table is empty. Without ORDER BY, the server decides which row comes first.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrOrdersDetails
 
         ' This stays Nothing when no row is read, and that is what the caller gets for an empty

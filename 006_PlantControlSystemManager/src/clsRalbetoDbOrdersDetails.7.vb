@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' parameters, every row qualifies. Because there is no ORDER BY, SQL Server does not guarantee
 	''' which matching row comes first.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal ParamArray aspParams() As SqlParameter _
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' any pattern characters. Values of every other type, including Nothing and DBNull, are
 	''' compared with "=".
 	''' </summary>
-	Friend Overloads Shared Function GetDataRowLike( _
+	Friend Shared Function GetDataRowLike( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal ParamArray aspParams() As SqlParameter _
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Looks up one line item by its OrderID and ProductID pair. The result is Nothing when the
 	''' pair is absent, and only the first row when several rows share the pair.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal intOrderID As Integer, _
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Returns every row of OrdersDetails in no guaranteed order. When the table is empty the
 	''' result is an empty table, never Nothing, because any failure throws instead of returning.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction _
 	 ) As clsRalbetoDtOrdersDetails
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Returns every row sorted by strOrderBy, which must pass CheckOrderByClause. The check runs
 	''' while the SQL text is built, so rejected sort text sends no query.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction _
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' SqlParameter objects into this command's collection, and a SqlParameter can belong to only
 	''' one collection, so each call needs its own parameter objects.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal ParamArray aspParams() As SqlParameter _
@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Filters as GetDataTable does, then sorts. WHERE must come before ORDER BY in the SQL text,
 	''' which is why the sort is appended only after the conditions.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Returns all matching rows, with String values compared by LIKE and all other values by "=".
 	''' The caller's wildcards decide how broad the match is.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableLike( _
+	Friend Shared Function GetDataTableLike( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal ParamArray aspParams() As SqlParameter _
@@ -742,7 +742,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Uses the LIKE filtering of GetDataTableLike followed by the checked sort. Both @-name and
 	''' sort-text failures surface as a wrapped ApplicationException.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableLikeSort( _
+	Friend Shared Function GetDataTableLikeSort( _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' Returns every row with this OrderID and ProductID pair, keeping all rows that share it,
 	''' unlike the GetDataRow form. The result is an empty table when there is none.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal intOrderID As Integer, _
@@ -911,7 +911,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' This is the same pair lookup as above, with the checked sort text appended after the fixed
 	''' WHERE clause.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
@@ -980,7 +980,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' set's table name; otherwise Fill adds a separate untyped table with that name and leaves the
 	''' typed one empty.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction _
 	 ) As clsRalbetoDsOrdersDetails

@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Same filtering as GetDataSet, with the rows ordered by strOrderBy. The sort text is placed
     ''' into the SQL as it is, so it must name real columns of OrdersDetails.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Overloads Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _

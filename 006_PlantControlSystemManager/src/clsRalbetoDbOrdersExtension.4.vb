@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method uses the primary keys to retrieve one record from the table
     '''  in a strongly-typed DataTable.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
                                                   ByVal intOrderExtensionID As Int32) As clsRalbetoDtOrdersExtension
         Try
             Dim dt As clsRalbetoDtOrdersExtension
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method uses the primary keys to retrieve one record from the table
     '''  in a strongly-typed DataTable, sorted according to specifications.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As SqlClient.SqlConnection, _
                                                       ByVal intOrderExtensionID As Int32) As clsRalbetoDtOrdersExtension
         Try
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' This selection method retrieves a strongly-typed DataSet of all records in the table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsOrdersExtension
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
 
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This selection method retrieves a strongly-typed DataSet of all records in the table,
     '''  sorted according to specifications.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     '''  All records are returned if no parameters are passed. If multiple parameters are used, records are
     '''  returned if they meet ALL of the specified criteria (parameters separated by "AND" SQL keyword).
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method uses the passed parameters to retrieve a DataSet of records from the 'OrdersExtension' table
     '''  in a strongly-typed DataTable, sorted according to specifications.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     '''  If multiple parameters are used, records are returned if they meet ALL of the specified criteria
     '''  (parameters separated by "AND" SQL keyword).
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method uses the 'Like' property to retrieve a DataSet of records from the 'OrdersExtension' table
     '''  in a strongly-typed DataTable, sorted according to specifications.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                                         ByVal scConnection As SqlClient.SqlConnection, _
                                                         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' This method uses the primary keys to retrieve one record from the table in a strongly-typed DataSet.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal intOrderExtensionID As Int32) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method uses the primary keys to retrieve one record from the table in a strongly-typed DataSet,
     '''  sorted according to specifications.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As SqlClient.SqlConnection, _
                                                     ByVal intOrderExtensionID As Int32) As clsRalbetoDsOrdersExtension
         Try
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' This method uses the primary keys to retrieve one record from the table in a strongly-typed DataSet.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal intOrderExtensionID As Int32) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     '''  All records are returned if no parameters are passed. If multiple parameters are used, records are
     '''  returned if they meet ALL of the specified criteria (parameters separated by "AND" SQL keyword).
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     '''  If multiple parameters are used, records are returned if they meet ALL of the specified criteria
     '''  (parameters separated by "AND" SQL keyword).
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                    ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsOrdersExtension
         Try
             Dim dsData As clsRalbetoDsOrdersExtension
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' This method retrieves the first record of the table in a strongly-typed DataRow.
     ''' This call is made within a transaction using the passed in SqlTransaction parameter.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrOrdersExtension
         ' drData is declared outside the Try so that the Return after End Try can hand back
         ' Nothing when no row was found.
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     '''  If multiple parameters are used, records are returned if they meet ALL of the specified
     '''  criteria (parameters separated by "AND" SQL keyword).
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
                                                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrOrdersExtension
         Dim drData As clsRalbetoDrOrdersExtension = Nothing
         Try

@@ -6,20 +6,6 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
 #Region "Methods to get data from table OrdersExtension"
 
-	Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-
-		'**********************************************************************************
-		'Reject sort clauses that carry statement separators, quotes or comments.
-		'**********************************************************************************
-
-		If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-		End If
-
-		Return strOrderBy
-
-	End Function
-
 	''' <summary>
 	''' Builds the filter from the parameters, using LIKE for string values and = for all
 	''' others. Returns the first matching row or Nothing.

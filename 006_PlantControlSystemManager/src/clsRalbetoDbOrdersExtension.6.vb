@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' Reads rows where string parameters match with LIKE and all others with equality, using its
     ''' own connection.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
         Try
 
             Dim strSql As String
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Same filtering as FillLike, plus sorting by the given expression.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
 
             Dim strSql As String

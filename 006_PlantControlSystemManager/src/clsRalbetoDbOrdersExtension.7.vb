@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' Loads the rows whose OrderExtensionID equals the given ID. An ID with no row adds
     ''' nothing to the data set.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                     ByVal scConnection As SqlConnection, _
                     ByVal intOrderExtensionID As Integer)
         Try
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Loads the rows for the given ID, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                     ByVal strOrderBy As String, _
                     ByVal scConnection As SqlConnection, _
                     ByVal intOrderExtensionID As Integer)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Loads the whole table without any filter, inside stTransaction.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction)
         Try
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Loads the whole table inside stTransaction, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                     ByVal strOrderBy As String, _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction)
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' Exact-match filter inside stTransaction. String values also use "=", so '%' and '_' in
     ''' them are compared literally.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction, _
                     ByVal ParamArray aspParams() As SqlParameter)
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Exact-match filter inside stTransaction, sorted by strOrderBy.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                     ByVal strOrderBy As String, _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction, _
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' <summary>
     ''' Loads the rows for one OrderExtensionID inside stTransaction.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
                     ByVal scConnection As SqlConnection, _
                     ByVal stTransaction As SqlTransaction, _
                     ByVal intOrderExtensionID As Integer)

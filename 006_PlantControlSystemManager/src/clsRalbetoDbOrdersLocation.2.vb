@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
     ''' already be open and is left open. If it carries a pending local transaction, SqlClient
     ''' refuses to run the command, so use the overload that takes the transaction.
     ''' </summary>
-    Friend Shared Sub Update(scConnection As SqlClient.SqlConnection, intOrdersLocationID As Integer, ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Update(scConnection As SqlClient.SqlConnection, intOrdersLocationID As Integer, ParamArray aspParams() As SqlClient.SqlParameter)
         Try
 
             Dim strCmd As String
@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
     ''' matches no row changes nothing and raises no error, because the row count from
     ''' ExecuteNonQuery is not checked.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intOrdersLocationID As Integer, ByVal strOrdersLocationDescription As String, ByVal blnOrdersLocationActive As Boolean)
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal intOrdersLocationID As Integer, ByVal strOrdersLocationDescription As String, ByVal blnOrdersLocationActive As Boolean)
         Try
 
             Dim strCmd As String
@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
     ''' Takes the key, description and active flag from the row's fields through the column-name
     ''' constants. A DBNull in a field is sent as NULL.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrOrdersLocation)
+    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsRalbetoDrOrdersLocation)
         Try
 
             Dim strCmd As String
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
     ''' Same as the update without a transaction, but the command is enlisted in stTransaction,
     ''' which must belong to scConnection. Commit and rollback stay with the caller.
     ''' </summary>
-    Friend Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, intOrdersLocationID As Integer, ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Update(scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction, intOrdersLocationID As Integer, ParamArray aspParams() As SqlClient.SqlParameter)
         Try
 
             Dim strCmd As String

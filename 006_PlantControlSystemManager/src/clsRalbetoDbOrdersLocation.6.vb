@@ -7,19 +7,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
-    ''' <summary>
-    ''' Allows only word characters, whitespace, square brackets, commas and periods. For example
-    ''' "[OrdersLocationDescription] DESC, OrdersLocationID" passes, while any quote, semicolon,
-    ''' hyphen or parenthesis is rejected. Nothing skips the check entirely.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' \w also matches underscores and non-ASCII letters and digits, so plain and bracketed
-        ' column names in any script are accepted.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-    End Sub
-
 #Region " Select methods "
 
 #Region " Datatable "

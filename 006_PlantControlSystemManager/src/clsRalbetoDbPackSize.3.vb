@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSet() As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSet() As clsRalbetoDsPackSize
 
 			' Returns every PackSize row in the data set's PackSize table, in no guaranteed order.
 			Dim dsPackSize As clsRalbetoDsPackSize
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsPackSize
 
 			' Returns every PackSize row sorted by strOrderBy. There is no WHERE, so the whole
 			' table is read.
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Exact-match filter built from aspParams. The result is a data set that may hold
 			' zero, one or many rows.
 			Dim dsPackSize As clsRalbetoDsPackSize
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Same filter as GetDataSet(ParamArray), followed by strOrderBy.
 			Dim dsPackSize As clsRalbetoDsPackSize
 
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 		''' <summary>Get the requested data from the PackSize table using the LIKE keyword for applicable parameter. This can be used 
 		''' to return all records containing the parameters given, even though they have other entries in the table as well.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Like GetDataSet(ParamArray), except that String values are compared with LIKE.
 			Dim dsPackSize As clsRalbetoDsPackSize
 
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 		''' <summary>Get the requested data from the PackSize table using the LIKE keyword for applicable parameter. This can be used 
 		''' to return all records containing the parameters given, even though they have other entries in the table as well.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Like GetDataSetLike, followed by strOrderBy after the WHERE clause.
 			Dim dsPackSize As clsRalbetoDsPackSize
 
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSet(ByVal intPackSizeID As Integer) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSet(ByVal intPackSizeID As Integer) As clsRalbetoDsPackSize
 
 			' Rows whose PackSizeID equals intPackSizeID. When nothing matches, the PackSize table
 			' in the data set is empty, not Nothing.
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intPackSizeID As Integer) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intPackSizeID As Integer) As clsRalbetoDsPackSize
 
 			' Same filter as GetDataSet(Integer), sorted by strOrderBy. strOrderBy must be a valid
 			' ORDER BY list.
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetRecord(ByVal intPackSizeID As Integer) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetRecord(ByVal intPackSizeID As Integer) As clsRalbetoDsPackSize
 
 			' Runs the same statement as GetDataSet(Integer). Despite the name, the result is a
 			' whole data set, not a single row, and may hold zero rows.
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 		''' <summary>Get the requested data from the PackSize table.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Same exact-match filter as GetDataSet(ParamArray). With no parameters it returns the
 			' whole table.
 			Dim dsPackSize As clsRalbetoDsPackSize
@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 		''' This can be used 
 		''' to return all records containing the parameters given, even though they have other entries in the table as well.</summary>
 		''' <returns>An instance of clsRalbetoDsPackSize containing the retrieved data.</returns>
-		Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbPackSize.clsRalbetoDsPackSize
+		Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsPackSize
 			' Same LIKE rule as GetDataSetLike: String values use LIKE and all other values use
 			' "=".
 			Dim dsPackSize As clsRalbetoDsPackSize

@@ -861,22 +861,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 #End Region 'GetRecord
 
-  '-----------------------------------------------------------------------------------------------------------------------------------------------------------------
-  Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-  '-----------------------------------------------------------------------------------------------------------------------------------------------------------------
-
-    If strOrderBy Is Nothing Then Exit Sub
-    ' The sort text is pasted into the SQL, so statement separators, quotes and comment starts are
-    ' refused. "PackSizeID;" and "PackSizeID--x" throw, while "PackSizeDescription DESC" passes.
-    If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse
-       strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
-      ' The rejected text is included in the message, and the caller's catch then wraps it with
-      ' the method prefix.
-      Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-    End If
-
-  End Sub 'CheckOrderBy
-
 #End Region 'Methods
 
 End Class 'clsRalbetoDbPackSize

@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     ''' </summary>
     ''' <param name="intPackSizeID">PackSizeID of the record</param>
     ''' <remarks></remarks>
-    Friend Shared Sub Delete(ByVal intPackSizeID As Integer)
+    Friend Overloads Shared Sub Delete(ByVal intPackSizeID As Integer)
 
         Try
             Dim strDelete As String = "DELETE FROM [PackSize] WHERE [PackSizeID] = @PackSizeID"
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     ''' </summary>
     ''' <param name="aspParams">Array of SqlParameters used as a filter</param>
     ''' <remarks></remarks>
-    Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Overloads Shared Sub Delete(ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Try
             Dim lstWhere As New List(Of String)
@@ -803,7 +803,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     ''' <param name="scConnection">Connection to an open server</param>
     ''' <param name="intPackSizeID">PackSizeID of the record</param>
     ''' <remarks></remarks>
-    Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal intPackSizeID As Integer)
+    Friend Overloads Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal intPackSizeID As Integer)
 
         Try
             Dim strDelete As String = "DELETE FROM [PackSize] WHERE [PackSizeID] = @PackSizeID"

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
 #Region " Open DataSet (fByVal aspParams() As SqlParameter) 'DS "
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataSet( _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
     ) _
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
     End Function
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataSetSort( _
     ByVal strOrderBy As String, _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
 #Region " Open DataSet (fByVal aspParams() As SqlParameter) 'Like DS "
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataSetLike( _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
     ) _
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
     End Function
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataSetLikeSort( _
     ByVal strOrderBy As String, _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="intPaymentTypeID">The 'IDENTITY' non changing Key from the Database Table</param>
     ''' <returns>The DataSet (with only one Record if successful)</returns>
     ''' <remarks>DO NOT edit code for this function as all changes will be lost upon re-generation</remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
     ByVal intPaymentTypeID As Int32 _
     ) As clsRalbetoDsPaymentType
 
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="intPaymentTypeID">The 'IDENTITY' non changing Key from the Database Table</param>
     ''' <returns>The DataSet (with only one Record if successful)</returns>
     ''' <remarks>DO NOT edit code for this function as all changes will be lost upon re-generation</remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
     ByVal strOrderBy As String, _
     ByVal intPaymentTypeID As Int32 _
     ) As clsRalbetoDsPaymentType
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="intPaymentTypeID">The 'IDENTITY' non changing Key from the Database Table</param>
     ''' <returns>The DataSet (with only one Record if successful)</returns>
     ''' <remarks>DO NOT edit code for this function as all changes will be lost upon re-generation</remarks>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
     ByVal intPaymentTypeID As Int32 _
     ) As clsRalbetoDsPaymentType
 
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
 #Region " GetRecord (fByVal fByVal aspParams() As SqlParameter) 'DR "
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetRecord( _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
     ) _
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
     End Function
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetRecordLike( _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
     ) _
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
 #Region " Table DataRow (fByVal scConnection As SqlConnection) Return 'DR "
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataRow( _
     ByVal scConnection As SqlClient.SqlConnection _
     ) _
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
 #Region " Table DataRow (fByVal ParamArray aspParams()) Return 'DR "
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataRow( _
     ByVal scConnection As SqlClient.SqlConnection, _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -709,7 +709,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
     End Function
 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataRowLike( _
     ByVal scConnection As SqlClient.SqlConnection, _
     ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="intPaymentTypeID">The 'IDENTITY' non changing Key from the Database Table</param>
     ''' <returns>The DataSet (with only one Record if successful)</returns>
     ''' <remarks>DO NOT edit code for this function as all changes will be lost upon re-generation</remarks>
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataRow( _
     ByVal scConnection As SqlClient.SqlConnection, _
     ByVal intPaymentTypeID As Int32 _
@@ -842,7 +842,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 #End Region
 
     ' GetDataTable (fByVal scConnection As SqlConnection) Return 'DT 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataTable( _
     ByVal scConnection As SqlClient.SqlConnection _
     ) _
@@ -885,7 +885,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     End Function
 
     ' GetDataTableSort (fByVal strOrderBy As String, fByVal scConnection As SqlConnection) Return 'DT 
-    Friend Overloads Shared Function _
+    Friend Shared Function _
     GetDataTableSort( _
     ByVal strOrderBy As String, _
     ByVal scConnection As SqlClient.SqlConnection _

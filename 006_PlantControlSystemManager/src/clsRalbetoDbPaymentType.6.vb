@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' Fills a <see cref="DataSet" /> with records from the [PaymentType] table.
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
 
         Try
             Dim sSQL As String
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="strOrderBy">A <see cref="String" /> containing the ORDER BY clause of the SELECT statement.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                ByVal strOrderBy As String _
                                )
 
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="aspParams">A parameter array of <see cref="SqlParameter" /> objects to use as query parameters.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
                            ByVal ParamArray aspParams() As SqlParameter _
                            )
 
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="strOrderBy">A <see cref="String" /> containing the ORDER BY clause of the SELECT statement.</param>
     ''' <param name="aspParams">A parameter array of <see cref="SqlParameter" /> objects to use as query parameters.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                ByVal strOrderBy As String, _
                                ByVal ParamArray aspParams() As SqlParameter _
                                )
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="aspParams">A parameter array of <see cref="SqlParameter" /> objects to use as query parameters.</param>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
                                ByVal ParamArray aspParams() As SqlParameter _
                                )
 
@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="strOrderBy">A <see cref="String" /> containing the ORDER BY clause of the SELECT statement.</param>
     ''' <param name="aspParams">A parameter array of <see cref="SqlParameter" /> objects to use as query parameters.</param>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                                    ByVal strOrderBy As String, _
                                    ByVal ParamArray aspParams() As SqlParameter _
                                    )
@@ -769,7 +769,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="intPaymentTypeID">The <see cref="Integer" /> containing the matching records.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal intPaymentTypeID As Integer)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal intPaymentTypeID As Integer)
 
         ' Opens its own connection, like Fill(dsDataSet). An unknown ID adds no rows to dsDataSet.
         Try
@@ -808,7 +808,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="strOrderBy">A <see cref="String" /> containing the ORDER BY clause of the SELECT statement.</param>
     ''' <param name="intPaymentTypeID">The <see cref="Integer" /> containing the matching records.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intPaymentTypeID As Integer)
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intPaymentTypeID As Integer)
 
         Try
             Dim sSQL As String
@@ -850,7 +850,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' Fills a <see cref="DataSet" /> with records from the [PaymentType] table.
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, _
                            ByVal scConnection As SqlConnection)
 
         ' The caller owns scConnection. Fill opens it if it is closed and closes it again, and
@@ -887,7 +887,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' </summary>
     ''' <param name="dsDataSet">The <see cref="clsRalbetoDsPaymentType" /> to fill with records.</param>
     ''' <param name="strOrderBy">A <see cref="String" /> containing the ORDER BY clause of the SELECT statement.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                ByVal strOrderBy As String, _
                                ByVal scConnection As SqlConnection)
 

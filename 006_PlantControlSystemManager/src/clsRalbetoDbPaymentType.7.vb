@@ -632,24 +632,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
     #End Region
 
-    ''' -----------------------------------------------------------------------------
-    ''' <summary>
-    ''' Rejects an ORDER BY clause that holds statement separators, comments or
-    ''' string literals.
-    ''' </summary>
-    ''' -----------------------------------------------------------------------------
-    Private Shared Function CheckPaymentTypeOrderBy(ByVal strOrderBy As String) As String
-        ' Only statement separators, comment openers and single quotes are rejected. Any other
-        ' text, such as column names followed by ASC or DESC, is returned unchanged and placed
-        ' verbatim after ORDER BY. A Nothing value passes this check and comes back as Nothing.
-        If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        ' The text is neither quoted nor escaped here. Column names in ORDER BY cannot be sent as
-        ' SqlParameters, which is why the text is checked and then placed in the query as it is.
-        Return strOrderBy
-    End Function
-
     #End Region
 
     #Region "Delete"

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 	''' Delete records from the PaymentType table
 	''' </summary>
 	''' <param name="aspParams">Columns to select by</param>
-	Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Overloads Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
 		' With no parameters the WHERE clause is left off and every row in PaymentType is deleted.
 		Try

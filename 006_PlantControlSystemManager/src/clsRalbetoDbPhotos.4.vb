@@ -11,22 +11,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
 #Region "Sort Check"
 
-    ''' <summary>
-    ''' Returns the sort expression if it only holds column names with an optional ASC or DESC.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' ORDER BY cannot take a SqlParameter, so the sort text is concatenated into the SQL.
-        ' This pattern limits it to a comma-separated list of column names. Each name may be
-        ' bracketed, may have one qualifier, and may end in ASC or DESC. "TimeStamp DESC,
-        ' [PhotoID]" and "Photos.VehicleID ASC" pass. "dbo.Photos.PhotoID", "LEN(Source)", an
-        ' empty string and Nothing all throw. A name that fits the pattern but is not a column
-        ' only fails at the server.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) _
-        Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-        ' The expression is returned unchanged, including any leading or trailing whitespace.
-        Return strOrderBy
-    End Function
-
 #End Region
 
 #Region "Select"

@@ -725,18 +725,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
         Return Text.RegularExpressions.Regex.IsMatch(strParameterName, "^@[\w@$#]+$")
     End Function
 
-    ''' <summary>
-    ''' Rejects an ORDER BY clause that could end or comment out the statement.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing is let through without a check.
-        If strOrderBy Is Nothing Then Return
-        If strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse _
-                strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'") Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-    End Sub
-
 #End Region
 
 End Class

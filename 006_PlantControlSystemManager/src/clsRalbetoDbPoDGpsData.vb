@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    ''' Overwrites all four data columns of the row matching GpsDataID. If no row has that ID,
    ''' nothing changes and no error is raised.
    ''' </summary>
-   Friend Overloads Shared Sub Update(intGpsDataID As Integer,
+   Friend Shared Sub Update(intGpsDataID As Integer,
                                       intDeviceID As Integer, dtTimestampUTC As DateTime, decLongitude As Decimal, decLatitude As Decimal)
 
       Try
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    ''' Row-based update. The WHERE clause takes GpsDataID from drRow, so that field must hold the
    ''' key of an existing row. Otherwise nothing is updated, without error.
    ''' </summary>
-   Friend Overloads Shared Sub Update(drRow As clsRalbetoDrPoDGpsData)
+   Friend Shared Sub Update(drRow As clsRalbetoDrPoDGpsData)
 
       Try
 

@@ -20,7 +20,7 @@ Partial NotInheritable Class clsRalbetoDbProduct
     ''' <param name="scConnection">Connection to the database server with the database opened</param>
     ''' <param name="drRow">Data row with the field values to be updated to the database record.</param>
     ''' -------------------------------------------------------------------------------------------
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
      ByVal scConnection As SqlConnection, _
      ByVal drRow As clsRalbetoDrProduct)
 
@@ -303,7 +303,7 @@ Partial NotInheritable Class clsRalbetoDbProduct
     ''' <param name="aspParams">SqlParameters with the names and values of fields to be updated to 
     ''' database record.</param>
     ''' -------------------------------------------------------------------------------------------
-    Friend Overloads Shared Sub Update( _
+    Friend Shared Sub Update( _
      ByVal scConnection As SqlConnection, _
      ByVal intProductID As Integer, _
      ByVal ParamArray aspParams() As SqlParameter)

@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
     ' scConnection - Open SqlConnection object on which to do retrieval 
     'Return Values
     ' None
-    Friend Overloads Shared Sub FillLike(dsDataSet As DataSet, _
+    Friend Shared Sub FillLike(dsDataSet As DataSet, _
                                          scConnection As SqlConnection, _
                                          ByVal ParamArray aspParams As SqlParameter())
 

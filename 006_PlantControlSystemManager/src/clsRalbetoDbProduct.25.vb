@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
     ''' <summary>
     ''' Same as FillLike, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                                    ByVal strOrderBy As String, _
                                    ByVal scConnection As SqlClient.SqlConnection, _
                                    ByVal stTransaction As SqlClient.SqlTransaction, _

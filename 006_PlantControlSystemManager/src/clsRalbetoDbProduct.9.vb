@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
     ''' Nothing is committed here, so the caller decides whether to commit or roll back. Any failure
     ''' other than a thread abort comes back as an ApplicationException.
     ''' </summary>
-    Friend Overloads Shared Function Insert(ByVal scConnection As SqlConnection,
+    Friend Shared Function Insert(ByVal scConnection As SqlConnection,
                                             ByVal stTransaction As SqlTransaction,
                                             ByVal strProductPLUCode As String,
                                             ByVal intProductTypeID As Integer,

@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
 
   End Sub
 
-  Friend Shared Function GetDataRow() As clsRalbetoDrProductArea
+  Friend Overloads Shared Function GetDataRow() As clsRalbetoDrProductArea
     Dim strSql As String
     Dim dr As clsRalbetoDrProductArea = Nothing
 
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dr
   End Function
 
-  Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrProductArea
+  Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrProductArea
     Dim strSql As String
     Dim dr As clsRalbetoDrProductArea = Nothing
 
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dr
   End Function
 
-  Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrProductArea
+  Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrProductArea
     Dim strSql As String
     Dim dr As clsRalbetoDrProductArea = Nothing
 
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dr
   End Function
 
-  Friend Shared Function GetDataRow(ByVal intProductAreaID As Integer) As clsRalbetoDrProductArea
+  Friend Overloads Shared Function GetDataRow(ByVal intProductAreaID As Integer) As clsRalbetoDrProductArea
     Dim strSql As String
     Dim dr As clsRalbetoDrProductArea = Nothing
 
@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dr
   End Function
 
-  Friend Shared Function GetDataTable() As clsRalbetoDtProductArea
+  Friend Overloads Shared Function GetDataTable() As clsRalbetoDtProductArea
     Dim strSql As String
     Dim dt As clsRalbetoDtProductArea
 
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dt
   End Function
 
-  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductArea
+  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductArea
     Dim strSql As String
     Dim dt As clsRalbetoDtProductArea
 
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dt
   End Function
 
-  Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductArea
+  Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductArea
     Dim strSql As String
     Dim dt As clsRalbetoDtProductArea
 
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Return dt
   End Function
 
-  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductArea
+  Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductArea
     Dim strSql As String
     Dim dt As clsRalbetoDtProductArea
 

@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' Fetches by key. AddWithValue with an Integer binds the value as int. An ID with no row gives
     ''' an empty table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
+    Friend Overloads Shared Function GetDataTable(ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
         Dim recReturnValue As clsRalbetoDtProductArea
         Try
             Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID"
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' The sort order is checked inside the Try, so a rejected one is reported wrapped in this
     ''' method's ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
         Dim recReturnValue As clsRalbetoDtProductArea
         Try
             Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & CheckOrderBy(strOrderBy)

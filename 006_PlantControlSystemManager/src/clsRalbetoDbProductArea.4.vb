@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     End Function
 
     ' Returns a DataTable filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataTableLike( _
+    Friend Shared Function GetDataTableLike( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductArea
 
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     End Function
 
     ' Returns a DataTable filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductArea
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
 
 
     ' Returns a DataSet filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsProductArea
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsProductArea
 
         Try
             ' Build the SQL string
@@ -623,7 +623,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     End Function
 
     ' Returns a DataSet filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDsProductArea
 
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
 
 
     ' Returns a DataSet filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
 
@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     End Function
 
     ' Returns a DataSet filled with the rows from the "ProductArea" table.
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="aspParams">Parameters to search on, if any</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
+  Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
     ' Builds one condition per parameter and joins them with AND. The column name is the
     ' parameter name without its "@", so "@ProductAreaDescription" filters
     ' [ProductAreaDescription]. With no parameters there is no WHERE clause and every row is
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="aspParams">Parameters to search on, if any</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
+  Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
     ' Same filter rules as GetDataSetLike, plus a sort that BuildOrderBy validates.
     Try
       Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea]"
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="intProductAreaID">[ProductAreaID] value to search on</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
+  Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
     ' Returns a data set with zero or more rows for the given ID. No match gives an empty table,
     ' not Nothing.
     Try
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="intProductAreaID">[ProductAreaID] value to search on</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
+  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
     Try
       ' The sort text passes through BuildOrderBy before it is concatenated after the WHERE
       ' clause.
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="intProductAreaID">[ProductAreaID] value to search on</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
+  Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intProductAreaID As Int32) As clsRalbetoDsProductArea
     ' Same query as GetDataSet(scConnection, intProductAreaID). The result is a data set, not a
     ' single row.
     Try
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="aspParams">Parameters to search on</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
+  Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
     ' Unlike the Like variants, every parameter is compared with =, strings included, so % or _
     ' in a string value is matched literally.
     Try
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' <param name="scConnection">SQL Connection object used to access the database</param>
   ''' <param name="aspParams">Parameters to search on, if any</param>
   ''' <returns>clsRalbetoDsProductArea</returns>
-  Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
+  Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductArea
     ' Same filter rules as GetDataSetLike: strings use LIKE, other values use =.
     Try
       Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea]"

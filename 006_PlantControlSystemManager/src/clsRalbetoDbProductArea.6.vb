@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' Looks up one ProductAreaID. An ID with no row gives an empty table rather than an error.
     ''' AddWithValue infers the parameter type from the Integer argument.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
         Try
             Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID"
 
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' <summary>
     ''' Same lookup as GetDataTable, with strOrderBy appended verbatim after the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
         Try
             Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & strOrderBy
 

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' are updated and no error is raised. The Date parameters are not nullable, so this overload
     ''' cannot write NULL to either date column.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal intProductID As Integer, ByVal intCompanyID As Integer, ByVal decExceptionPrice As Decimal, ByVal dtExceptionStartDate As DateTime, _
             ByVal dtExceptionEndDate As DateTime, ByVal blnExceptionDateRequired As Boolean, ByVal blnExceptionActive As Boolean)
         ' The ThreadAbortException catch must stay ahead of the general Exception catch, or the
@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' Values are read by column name, so drRow must carry all seven columns. A DBNull in the row
     ''' is passed through and writes NULL, which the typed overload cannot do.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal drRow As clsRalbetoDrProductException)
         Try
             Dim strSql As String
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
         End Try
     End Sub
 
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal intProductID As Integer, ByVal intCompanyID As Integer, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSql As String
         Dim aList As New List(Of String)
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' error. An empty or Nothing value passes the check, leaving "ORDER BY" with no column, which
     ''' the server rejects.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductException
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductException
         Dim dtTable As clsRalbetoDtProductException
         Try
             Dim strSql As String
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' The filters are applied before the sort, since ORDER BY must follow WHERE in the statement.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductException
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductException
         Dim dtTable As clsRalbetoDtProductException
         Try
             Dim strSql As String

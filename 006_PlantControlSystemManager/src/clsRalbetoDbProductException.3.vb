@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     '''<summary>Get the first record of the table into a typed data row</summary>
     '''<param name="scConnection">Open SqlConnection</param>
     '''<returns>clsRalbetoDrProductException</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDbProductException.clsRalbetoDrProductException
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDbProductException.clsRalbetoDrProductException
 
         ' Stays Nothing when the query returns no rows.
         Dim dr As clsRalbetoDbProductException.clsRalbetoDrProductException = Nothing
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     '''<param name="scConnection">Open SqlConnection</param>
     '''<param name="aspParams">Caller-supplied array of Parameters for the WHERE clause</param>
     '''<returns>clsRalbetoDrProductException</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) _
     As clsRalbetoDbProductException.clsRalbetoDrProductException
 
         ' Stays Nothing when no row meets the conditions.
@@ -865,7 +865,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     '''<param name="scConnection">Open SqlConnection</param>
     '''<param name="aspParams">Caller-supplied array of Parameters for the WHERE clause. Will use "LIKE" for string parameters</param>
     '''<returns>clsRalbetoDrProductException</returns>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) _
     As clsRalbetoDbProductException.clsRalbetoDrProductException
 
         Dim dr As clsRalbetoDbProductException.clsRalbetoDrProductException = Nothing

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <param name="scConnection">The SQL Connection</param>
     ''' <param name="intProductID">ProductException.ProductID</param>
     ''' <param name="intCompanyID">ProductException.CompanyID</param>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intProductID As Integer, ByVal intCompanyID As Integer) As clsRalbetoDrProductException
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intProductID As Integer, ByVal intCompanyID As Integer) As clsRalbetoDrProductException
         ' Data access for the ProductException table. Every query selects the same seven
         ' columns in the same order, and the typed table and dataset rely on those column
         ' names.
@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' Retrieve a set of entries from the "ProductException" table and return them in a "clsRalbetoDtProductException" object.
     ''' </summary>
     ''' <param name="scConnection">The SQL Connection</param>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtProductException
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtProductException
         ' With no filter the result holds every row. It is an empty table, never Nothing, when
         ' the table has no rows.
         Dim dtReturn As clsRalbetoDtProductException
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <remarks>
     ''' Parameters are joined by AND clauses, eg. "WHERE Param1 = x AND Param2 = y"
     ''' </remarks>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
         ' Each parameter becomes one equality test on the column of the same name, and the
         ' tests are joined with AND. For example, @CompanyID = 7 and @ExceptionActive = True
         ' give "WHERE [CompanyID] = @CompanyID AND [ExceptionActive] = @ExceptionActive".
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <remarks>
     ''' Parameters are joined by AND clauses, eg. "WHERE Param1 LIKE x AND Param2 = y"
     ''' </remarks>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
+    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
         ' String parameters become LIKE tests and all other values become equality tests,
         ' joined with AND.
         Dim dtReturn As clsRalbetoDtProductException
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <remarks>
     ''' Parameters are joined by AND clauses, eg. "WHERE Param1 LIKE x AND Param2 = y"
     ''' </remarks>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
+    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
         ' This combines LIKE filtering for strings with a validated sort, and a bad sort
         ' string throws before the query runs.
         Dim dtReturn As clsRalbetoDtProductException
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <param name="scConnection">The SQL Connection</param>
     ''' <param name="intProductID">ProductException.ProductID</param>
     ''' <param name="intCompanyID">ProductException.CompanyID</param>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal intProductID As Integer, ByVal intCompanyID As Integer) As clsRalbetoDtProductException
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal intProductID As Integer, ByVal intCompanyID As Integer) As clsRalbetoDtProductException
         ' This uses the same key filter as GetDataRow but returns the typed table. The table
         ' is empty rather than Nothing when the pair is absent.
         Dim dtReturn As clsRalbetoDtProductException

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' Reads the rows for one ProductID and CompanyID pair, sorted by a validated column list.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intProductID As Int32, ByVal intCompanyID As Int32) As clsRalbetoDsProductException
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intProductID As Int32, ByVal intCompanyID As Int32) As clsRalbetoDsProductException
 
         ' ----------------------------------------------------------------------
         ' Retrieves a specific record by an id or other unique key into a
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' Returns a data set whose "ProductException" table holds zero or more matching rows; it
     ''' is never Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal intProductID As Int32, ByVal intCompanyID As Int32) As clsRalbetoDsProductException
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal intProductID As Int32, ByVal intCompanyID As Int32) As clsRalbetoDsProductException
         ' ----------------------------------------------------------------------
         ' Retrieves a specific record by an id or other unique key into a
         ' clsRalbetoDsProductException object.
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' Exact-match filter built from parameter names, one condition per parameter.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsProductException
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsProductException
         ' ----------------------------------------------------------------------
         ' Retrieves data into a clsRalbetoDsProductException object.
         ' ----------------------------------------------------------------------
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' Same as GetRecord, except that String values are matched with LIKE.
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsProductException
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsProductException
         ' ----------------------------------------------------------------------
         ' Retrieves data into a clsRalbetoDsProductException object.
         ' ----------------------------------------------------------------------
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' Whole table in the caller's transaction, sorted by a validated column list.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtProductException
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtProductException
         ' ----------------------------------------------------------------------
         ' Retrieves all data into a clsRalbetoDtProductException object.
         ' ----------------------------------------------------------------------
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' The filter works as in GetDataTable; the sort text is checked by ValidateOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductException
         ' ----------------------------------------------------------------------
         ' Retrieves data into a clsRalbetoDtProductException object.
         ' ----------------------------------------------------------------------

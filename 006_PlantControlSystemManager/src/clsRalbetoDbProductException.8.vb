@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
          Me.MinimumCapacity = table.MinimumCapacity
       End Sub
 
-      Protected Sub New(info As Serialization.SerializationInfo, context As Serialization.StreamingContext)
+      Protected Sub New(info As System.Runtime.Serialization.SerializationInfo, context As System.Runtime.Serialization.StreamingContext)
          MyBase.New(info, context)
          Me.InitVars()
       End Sub

@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
 #Region " Methods: Delete "
 
-	Friend Shared Sub Delete(ByVal intProductGroupID As Integer)
+	Friend Overloads Shared Sub Delete(ByVal intProductGroupID As Integer)
 		' Deletes the row with the given id on its own connection, outside any caller transaction,
 		' so the delete commits at once. An id with no row affects nothing and raises no error,
 		' because the count from ExecuteNonQuery is ignored.
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 		End Try
 	End Sub
 
-	Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
+	Friend Overloads Shared Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
 		' Deletes rows whose columns equal every given parameter, on its own connection.
 		Try
 			' Add bit fields to list

@@ -979,7 +979,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 	''' <exception cref="ApplicationException">
 	''' Thrown when the data cannot be deleted.
 	''' </exception>
-	Friend Shared Sub Delete(ByVal intProductLocationID As Int32)
+	Friend Overloads Shared Sub Delete(ByVal intProductLocationID As Int32)
 
 		Try
 			Dim strSql As String
@@ -1026,7 +1026,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 	''' <exception cref="ApplicationException">
 	''' Thrown when a required parameter is missing leading '@'.
 	''' </exception>
-	Friend Shared Sub Delete(ParamArray aspParams As SqlClient.SqlParameter())
+	Friend Overloads Shared Sub Delete(ParamArray aspParams As SqlClient.SqlParameter())
 
 		Try
 			Dim strSql As String

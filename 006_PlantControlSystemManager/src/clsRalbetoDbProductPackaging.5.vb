@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]
     ''' If no parameters are passed in, all records will be returned.
     ''' </remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductPackaging
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductPackaging
 
         ' Every failure except a thread abort leaves as an ApplicationException with the
         ' original in InnerException, so callers looking for a SqlException must check
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' the first record retrieved, or a null reference if no records are found.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDbProductPackaging.clsRalbetoDrProductPackaging
 
         ' Stays Nothing when no row comes back, which is how callers detect "not found". The
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]
     ''' If no parameters are passed in, all records will be returned.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDrProductPackaging
 
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]
     ''' If no parameters are passed in, all records will be returned.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDrProductPackaging
 
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <remarks>
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal intProductPackagingID As Integer) As clsRalbetoDbProductPackaging.clsRalbetoDrProductPackaging
 
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' retrieved.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         ' Reads every row of the table with no filter and no order.
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' retrieved.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         Try
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' retrieved.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         ' An empty array means no WHERE clause and the whole table is returned.
@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' retrieved.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY [strOrderBy]</remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         Try
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' retrieved.
     ''' </returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         ' The LIKE rules follow the value's type, so an Integer parameter is always matched
@@ -741,7 +741,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <returns>Returns a clsRalbetoDtProductPackaging object filled with the records
     ''' retrieved.</returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY [strOrderBy]</remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
 
         Try
@@ -819,7 +819,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <remarks>
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal intProductPackagingID As Integer) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
         ' Returns every row whose ID equals intProductPackagingID, in a table that is empty
@@ -881,7 +881,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <remarks>
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID ORDER BY strOrderBy
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal intProductPackagingID As Integer) As clsRalbetoDbProductPackaging.clsRalbetoDtProductPackaging
         ' An ID filter combined with a caller-supplied sort. The sort only matters if several
@@ -942,7 +942,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <param name="stTransaction">The parent <see cref="SqlTransaction">SqlTransaction</see>.</param>
     ''' <returns>Returns a <c>DataSet</c> object containing the data from the retrieved records.</returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDsProductPackaging
 
         ' Reads the whole table into the data set. No rows gives a data set with an empty
@@ -995,7 +995,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <param name="stTransaction">The parent <see cref="SqlTransaction">SqlTransaction</see>.</param>
     ''' <returns>Returns a <c>DataSet</c> object containing the data from the retrieved records.</returns>
     ''' <remarks>SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY strOrderBy</remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDsProductPackaging
 
         ' Same result shape as GetDataSet, with the rows in the order given by strOrderBy.
@@ -1058,7 +1058,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]
     ''' If no parameters are passed in, all records will be returned.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
      ByVal stTransaction As SqlClient.SqlTransaction, _
      ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductPackaging
 

@@ -7,25 +7,6 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 #End Region
 
 #Region " ValidateOrderBy "
-  ''' <summary>
-  ''' Checks a caller-supplied sort clause before it is concatenated into the SQL text, because
-  ''' ORDER BY column names cannot be bound as parameters. Only word characters, square brackets,
-  ''' whitespace, commas and dots are accepted. For example, "[ProductType] DESC, ProductTypeID"
-  ''' passes, but anything containing a quote, semicolon, hyphen or parenthesis is rejected. Column
-  ''' names are not checked against the table, so an unknown column fails only when SQL Server runs
-  ''' the query.
-  ''' </summary>
-  Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-    'allow only column names, brackets, commas and sort directions in the sort clause
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
-      ' Every caller calls this inside its Try block, so this exception reaches the caller wrapped
-      ' in that method's ApplicationException, with this one as InnerException.
-      Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-    End If
-    ' Nothing and an empty string both come back unchanged, and the callers append whatever is
-    ' returned directly after ORDER BY.
-    Return strOrderBy
-  End Function
 #End Region
 
 #Region " GetDataSetSort "
@@ -36,7 +17,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
   ''' collection. A SqlParameter can belong to only one collection at a time, so pass new instances
   ''' on each call rather than reusing them.
   ''' </summary>
-  Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
+  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Return a ProductType DataSet, sorted, limited by the specified parameters
     '
@@ -135,7 +116,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
   ''' Same as the exact-match form, except that string values are compared with LIKE. There is no
   ''' ORDER BY, so row order is left to SQL Server.
   ''' </summary>
-  Friend Shared Shadows Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
+  Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Return a ProductType DataSet, unsorted, limited by the specified parameters
     '
@@ -227,7 +208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
   ''' Combines the LIKE rule of GetDataSetLike with the ORDER BY of GetDataSetSort. The same rule
   ''' about fresh parameter instances applies.
   ''' </summary>
-  Friend Shared Shadows Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
+  Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Return a ProductType DataSet, sorted, limited by the specified parameters
     '
@@ -319,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
   ''' Looks up one ID on a connection that is opened and disposed here. An ID with no match gives a
   ''' data set with no rows, not Nothing.
   ''' </summary>
-  Friend Shared Shadows Function GetDataSet(ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
+  Friend Shared Function GetDataSet(ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Return a  ProductType DataSet using the specified primary key(s)
     '
@@ -389,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 ''' Because the filter is on the ID, the sort only affects the result when more than one row carries
 ''' that ID.
 ''' </summary>
-Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
+Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
   '********************************************************************************************
   'Description:  Return a  ProductType DataSet using the specified primary key(s)
   '
@@ -461,7 +442,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Runs the same query and returns the same result as GetDataSet(Integer); only the method name
   ''' in the error message differs.
   ''' </summary>
-  Friend Shared Shadows Function GetRecord(ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
+  Friend Shared Function GetRecord(ByVal intProductTypeID As Integer) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Return a ProductType DataSet using the specified primary key(s)
     '
@@ -530,7 +511,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Exact-match filter like GetDataSetSort, but unsorted. Despite the name it can return many
   ''' rows, and calling it with no parameters returns the whole table.
   ''' </summary>
-  Friend Shared Shadows Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
+  Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Returns a ProductType DataSet using the specified parameters
     '
@@ -614,7 +595,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Uses LIKE for string values, as in GetDataSetLike. It can return many rows and has no ORDER
   ''' BY.
   ''' </summary>
-  Friend Shared Shadows Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
+  Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsProductType
     '********************************************************************************************
     'Description:  Returns a ProductType DataSet using the specified parameters
     '
@@ -704,7 +685,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' for the duration of the call and closes it again, and leaves an already open connection open.
   ''' The command waits at most 15 seconds.
   ''' </summary>
-  Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDrProductType
+  Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDrProductType
     '********************************************************************************************
     'Description:  Return a ProductType data row, unsorted, using the specified connection
     '
@@ -767,7 +748,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Nothing. Calling GetDataRow(connection) with no parameters selects the overload above, which
   ''' runs the same unfiltered query.
   ''' </summary>
-  Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrProductType
+  Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrProductType
     '********************************************************************************************
     'Description:  Return a ProductType data row, unsorted, limited by the specified parameters,
     '              using the specified connection
@@ -848,7 +829,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' <summary>
   ''' LIKE version of GetDataRow for string values, returning only the first match or Nothing.
   ''' </summary>
-  Friend Shared Shadows Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrProductType
+  Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrProductType
     '********************************************************************************************
     'Description:  Return a ProductType data row, unsorted, limited by the specified parameters,
     '              using the specified connection
@@ -936,7 +917,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' An Integer second argument selects this overload rather than the ParamArray form. The caller's
   ''' connection is left in the state it was in.
   ''' </summary>
-  Friend Shared Shadows Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+  Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
                                 ByVal intProductTypeID As Integer) As clsRalbetoDrProductType
     '********************************************************************************************
     'Description:  Return a ProductType data row using the specified connection and primary key(s)
@@ -1003,7 +984,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Returns the whole table, unsorted, using the caller's connection. The caller owns both the
   ''' connection and the returned table.
   ''' </summary>
-  Friend Shared Shadows Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtProductType
+  Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtProductType
     '********************************************************************************************
     'Description:  Return a ProductType data table, unsorted, using the specified connection
     '
@@ -1056,7 +1037,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Sorted whole-table read on the caller's connection. An invalid sort clause is rejected before
   ''' Fill touches the connection.
   ''' </summary>
-  Friend Shared Shadows Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtProductType
+  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsRalbetoDtProductType
     '********************************************************************************************
     'Description:  Return a ProductType data table, sorted, using the specified connection
     '
@@ -1111,7 +1092,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Exact-match filter on the caller's connection. With no parameters it behaves like the
   ''' unfiltered GetDataTable above.
   ''' </summary>
-  Friend Shared Shadows Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductType
+  Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductType
     '********************************************************************************************
     'Description:  Return a ProductType data table, limited by the specified parameters,
     '              using the specified connection, and unsorted
@@ -1183,7 +1164,7 @@ Friend Shared Shadows Function GetDataSetSort(ByVal strOrderBy As String, ByVal 
   ''' Exact-match filter plus ORDER BY on the caller's connection. Calling it with only a sort
   ''' clause and a connection selects the overload above, which gives the same result.
   ''' </summary>
-  Friend Shared Shadows Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductType
+  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductType
     '********************************************************************************************
     'Description:  Return a ProductType data table, limited by the specified parameters,
     '              using the specified connection, and sorted

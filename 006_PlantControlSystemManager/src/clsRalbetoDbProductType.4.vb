@@ -15,25 +15,6 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 #Region " Get Data Methods "
 
     ''' <summary>
-    ''' Checks that an ORDER BY clause holds only column names, brackets, commas, dots and sort keywords.
-    ''' </summary>
-    ''' <param name="strOrderBy">ORDER BY clause without the keywords.</param>
-    ''' <returns>The clause unchanged.</returns>
-    Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only word characters (letters, digits, underscore), whitespace,
-        ' square brackets, commas and dots. So "[ProductType] DESC, ProductTypeID" passes, while
-        ' anything with a quote, semicolon, dash, equals sign or parenthesis throws. Nothing or an
-        ' empty string passes the check and comes back unchanged.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
-            ' This is thrown before any command is built, so no query runs. Every caller calls
-            ' this inside its Try, so the error reaches the caller wrapped in that method's
-            ' ApplicationException.
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
-    ''' <summary>
     ''' Get records from the ProductType table based on search parameters.
     ''' </summary>
     ''' <param name="scConnection">SqlConnection object.</param>

@@ -662,25 +662,6 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 
 #Region " Private Methods "
 
-    ''' <summary>
-    ''' ORDER BY cannot be passed as a parameter, so every sort string is concatenated into the SQL
-    ''' text and must pass this check first. The pattern accepts only a comma-separated list of
-    ''' column names. Each name may be in brackets and may be followed by ASC or DESC in any case.
-    ''' For example, "[ProductType] desc, ProductTypeID" passes, while "LEN(ProductType)" fails
-    ''' because parentheses are not word characters.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-
-        ' Nothing is tested first because Regex.IsMatch throws ArgumentNullException on a null
-        ' input, and OrElse skips the match in that case. An empty or all-space string does not
-        ' match either, because at least one word character is required, so both cases throw
-        ' ApplicationException.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-
-    End Sub
-
 #End Region
 
 End Class

@@ -528,18 +528,4 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
         Return dsDataSet
     End Function
 
-    ' Only column names with an optional ASC/DESC, separated by commas, are accepted as sort order
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The sort text is pasted into the SQL unchanged, so this pattern alone decides what may
-        ' follow ORDER BY. It accepts one or more names made of word characters, dots and square
-        ' brackets, each with an optional ASC or DESC in any case, separated by commas.
-        ' "ReturnTemplateText DESC, ReturnTemplateID" passes. Nothing, an empty string, a
-        ' semicolon, quotes, parentheses or an expression fail with an ApplicationException.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*[\w\[\]\.]+(\s+(ASC|DESC))?(\s*,\s*[\w\[\]\.]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        ' The accepted text is returned as given, including any surrounding spaces.
-        Return strOrderBy
-    End Function
-
 End Class

@@ -706,21 +706,4 @@ Partial Friend Class clsRalbetoDbReturnTemplates
         End Try
     End Function
 
-    ''' <summary>
-    ''' Allows only column names, brackets, commas and sort keywords in an ORDER BY clause.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only letters, digits, underscore, whitespace, square brackets, commas
-        ' and dots. So "[ReturnTemplateText] DESC, [ReturnTemplateID]" passes, while a quote,
-        ' semicolon, dash or parenthesis raises an ApplicationException before any connection
-        ' opens.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        ' The clause is returned as given, not rebuilt. Nothing and an empty string also pass the
-        ' check, and then the query ends in "ORDER BY " with nothing after it; the server rejects
-        ' that and the caller's catch reports it as an ApplicationException.
-        Return strOrderBy
-    End Function
-
 End Class

@@ -4,24 +4,6 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 
     ''' <summary>
-    ''' ORDER BY cannot take a parameter, so the sort expression is pasted into the SQL text and
-    ''' must pass this check first. Only letters, digits, underscore, whitespace, square brackets,
-    ''' commas and dots are allowed. "[ReturnTemplateText] DESC, [ReturnTemplateID]" passes, while
-    ''' anything holding a quote, semicolon, dash or parenthesis is rejected.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is treated as an empty string, and an empty string matches the pattern, so it is
-        ' returned as is.
-        Dim strValue As String = If(strOrderBy, "")
-        If Not Regex.IsMatch(strValue, "^[\w\s\[\],\.]*$") Then
-            ' Every caller runs this inside its Try, so the caller receives this as the
-            ' InnerException of an ApplicationException.
-            Throw New ArgumentException("Invalid sort expression: " & strValue)
-        End If
-        Return strValue
-    End Function
-
-    ''' <summary>
     ''' Fills a new data set with the rows whose columns equal the given parameters, or with every
     ''' row when none are given. It takes no transaction, so the connection must have no open local
     ''' transaction; SqlCommand refuses to run without the pending transaction assigned.

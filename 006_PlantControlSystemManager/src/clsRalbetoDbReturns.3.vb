@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' pending on scConnection, or Nothing when none is. An unknown ReturnID updates no row and
     ''' raises no error, because the affected-row count from ExecuteNonQuery is ignored.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intReturnID As Integer, ByVal intVehicleID As Integer, ByVal intEmployeeID As Integer, ByVal strInvoiceNo As String, ByVal dtTimeStamp As DateTime, ByVal intCartonCount As Integer, ByVal intHookCount As Integer, ByVal strNotes As String, ByVal blnEmailed As Boolean, ByVal strFailureReason As String, ByVal strCompanyName As String)
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intReturnID As Integer, ByVal intVehicleID As Integer, ByVal intEmployeeID As Integer, ByVal strInvoiceNo As String, ByVal dtTimeStamp As DateTime, ByVal intCartonCount As Integer, ByVal intHookCount As Integer, ByVal strNotes As String, ByVal blnEmailed As Boolean, ByVal strFailureReason As String, ByVal strCompanyName As String)
         Try
             Dim strSqlCommand As String = "UPDATE [Returns] SET [VehicleID] = @VehicleID, [EmployeeID] = @EmployeeID, [InvoiceNo] = @InvoiceNo, [TimeStamp] = @TimeStamp, [CartonCount] = @CartonCount, [HookCount] = @HookCount, [Notes] = @Notes, [Emailed] = @Emailed, [FailureReason] = @FailureReason, [CompanyName] = @CompanyName WHERE [ReturnID] = @ReturnID"
             Using sqlCommand As New SqlClient.SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Same update, taking its values from a typed row. A null column in the row reads back as
     ''' DBNull.Value, so no Nothing check is needed here.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsRalbetoDrReturns)
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsRalbetoDrReturns)
         Try
             Dim strSqlCommand As String = "UPDATE [Returns] SET [VehicleID] = @VehicleID, [EmployeeID] = @EmployeeID, [InvoiceNo] = @InvoiceNo, [TimeStamp] = @TimeStamp, [CartonCount] = @CartonCount, [HookCount] = @HookCount, [Notes] = @Notes, [Emailed] = @Emailed, [FailureReason] = @FailureReason, [CompanyName] = @CompanyName WHERE [ReturnID] = @ReturnID"
             Using sqlCommand As New SqlClient.SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
         End Try
     End Sub
 
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intReturnID As Integer, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intReturnID As Integer, ByVal ParamArray aspParams() As SqlParameter)
         Dim strSqlCommand As String
         Dim listFields As New List(Of String)
         Try
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Returns the first row the server sends from the whole table, or Nothing when the table is
     ''' empty. With no ORDER BY, which row comes first is not fixed.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow() As clsRalbetoDrReturns
+    Friend Shared Function GetDataRow() As clsRalbetoDrReturns
         Dim drResult As clsRalbetoDrReturns = Nothing
         Try
             Dim strSqlCommand As String = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns]"
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' WHERE and the result is the same as GetDataRow(). A DBNull value never matches, since = NULL
     ''' is not true under default ANSI_NULLS.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrReturns
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrReturns
         Dim drResult As clsRalbetoDrReturns = Nothing
         Try
             Dim strSqlCommand As String
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' <summary>
     ''' Lookup by key; returns Nothing when no return has this ID.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal intReturnID As Integer) As clsRalbetoDrReturns
+    Friend Shared Function GetDataRow(ByVal intReturnID As Integer) As clsRalbetoDrReturns
         Dim drResult As clsRalbetoDrReturns = Nothing
         Try
             Dim strSqlCommand As String = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID"
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Returns every return. On success it never returns Nothing, and it returns an empty table
     ''' when there are no rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable() As clsRalbetoDtReturns
+    Friend Shared Function GetDataTable() As clsRalbetoDtReturns
         Dim dtResult As clsRalbetoDtReturns
         Try
             Dim strSqlCommand As String = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns]"
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Returns the whole table sorted by strOrderBy, which is pasted into the SQL text rather than
     ''' passed as a parameter.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtReturns
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtReturns
         Dim dtResult As clsRalbetoDtReturns
         Try
             ' Only letters, digits, underscore, brackets, whitespace, commas and dots pass.
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Returns all rows matching every parameter exactly, joined with AND. No parameters returns
     ''' the whole table, and no match returns an empty table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtReturns
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtReturns
         Dim dtResult As clsRalbetoDtReturns
         Try
             Dim strSqlCommand As String
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' <summary>
     ''' Exact-match filter plus sort. The WHERE text comes before ORDER BY, as SQL requires.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtReturns
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtReturns
         Dim dtResult As clsRalbetoDtReturns
         Try
             Dim strSqlCommand As String

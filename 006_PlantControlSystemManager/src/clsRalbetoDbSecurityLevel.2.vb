@@ -624,21 +624,4 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
         Return dtResults
     End Function
 
-    ''' <summary>
-    ''' Ensures a sort clause holds only column names, brackets, commas and sort directions
-    ''' </summary>
-    ''' <param name="strOrderBy">Sort clause to check</param>
-    ''' <exception cref="ApplicationException">Sort clause holds characters that are not allowed</exception>
-    ''' <remarks></remarks>
-    Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
-        ' Allows only word characters, brackets, whitespace, commas and dots. For example,
-        ' "[SecurityLevelDescription] DESC, SecurityLevelID" passes, while anything with a quote,
-        ' semicolon, dash or parenthesis fails. Nothing and the empty string both fail, because
-        ' the pattern needs at least one character. Column names are not checked here, so an
-        ' unknown name fails only at the server.
-        If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-    End Sub
-
 End Class

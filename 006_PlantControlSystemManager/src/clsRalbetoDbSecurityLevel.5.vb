@@ -1340,28 +1340,4 @@ intSecurityLevelID as Integer _
 
 #End Region
 
-    ''' ---------------------------------------------------------------------------
-    ''' <summary>
-    ''' Checks that an ORDER BY list holds only column names, brackets, dots, 
-    ''' commas and spaces, so that it can be added to a SQL command.
-    ''' </summary>
-    ''' ---------------------------------------------------------------------------
-    Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-
-        ' The pattern accepts only letters, digits, underscores, brackets, dots, commas and
-        ' whitespace, and it accepts the empty string. For example,
-        ' "[SecurityLevelDescription] DESC, SecurityLevelID" passes, because DESC is plain
-        ' word characters. A list containing a semicolon, quote, dash or parenthesis is
-        ' rejected before any SQL is built.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
-            Throw New ArgumentException("Invalid ORDER BY column list: " & strOrderBy)
-        End If
-
-        ' A Nothing list skips the check and is returned unchanged. Callers append the result
-        ' directly after "ORDER BY ", so whatever passes here becomes part of the command
-        ' text.
-        Return strOrderBy
-
-    End Function
-
 End Class

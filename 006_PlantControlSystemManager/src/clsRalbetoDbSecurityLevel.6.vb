@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel]"
             ' The connection is disposed at End Using even when the query throws, so it never
             ' stays open after this call.
-            Using scConnection As New SqlConnection(RalbetoConnectionString)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
                 Using cmdDataAdapter As New SqlCommand(strSQL, scConnection)
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             CheckOrderBy(strOrderBy)
 
             Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & strOrderBy
-            Using scConnection As New SqlConnection(RalbetoConnectionString)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
                 Using cmdDataAdapter As New SqlCommand(strSQL, scConnection)
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
                 strSQL &= " WHERE " & Join(asWhereParameters.ToArray, " AND ")
             End If
 
-            Using scConnection As New SqlConnection(RalbetoConnectionString)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
                 Using cmdDataAdapter As New SqlCommand(strSQL, scConnection)
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' ORDER BY is appended last, after the WHERE clause.
             strSQL &= " ORDER BY " & strOrderBy
 
-            Using scConnection As New SqlConnection(RalbetoConnectionString)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
                 Using cmdDataAdapter As New SqlCommand(strSQL, scConnection)
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
                 strSQL &= " WHERE " & Join(asWhereParameters.ToArray, " AND ")
             End If
 
-            Using scConnection As New SqlConnection(RalbetoConnectionString)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
                 Using cmdDataAdapter As New SqlCommand(strSQL, scConnection)

@@ -779,39 +779,4 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 	End Function
 #End Region
 
-	' Accepts only the table's columns, each optionally followed by ASC or DESC
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' These three names are the only columns the table query selects. Any new column must be
-		' added here before it can be used for sorting.
-		Dim aryColumns() As String = {"SecurityLevelID", "SecurityLevelForm", "SecurityLevelFieldsEnabled"}
-		' Each comma-separated part must be one column name, optionally in brackets, optionally
-		' followed by ASC or DESC. An empty or Nothing argument, or a trailing comma, gives an
-		' empty part and is rejected.
-		For Each strPart As String In Split(strOrderBy, ",")
-			' Only spaces separate words here. A tab between a column and DESC leaves a single
-			' word that matches no column, so the part is rejected.
-			Dim aryWords() As String = Trim(strPart).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-			Dim blnValid As Boolean = aryWords.Length >= 1 AndAlso aryWords.Length <= 2
-			If blnValid Then
-				' Brackets are stripped for the lookup only, and case is ignored.
-				' "[securitylevelid] desc" passes, and the brackets stay in the text that is
-				' returned.
-				blnValid = aryColumns.Contains(aryWords(0).Trim(New Char() {"["c, "]"c}), StringComparer.OrdinalIgnoreCase)
-			End If
-			If blnValid AndAlso aryWords.Length = 2 Then
-				blnValid = aryWords(1).Equals("ASC", StringComparison.OrdinalIgnoreCase) OrElse _
-					aryWords(1).Equals("DESC", StringComparison.OrdinalIgnoreCase)
-			End If
-			If Not blnValid Then
-				' Callers raise this inside their Try blocks. They therefore see it wrapped in a
-				' second ApplicationException that carries this message.
-				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-			End If
-		Next
-		' The input comes back unchanged once every part passes. For example, "SecurityLevelForm
-		' DESC, SecurityLevelID" goes into the query exactly as written. Any other word throws
-		' before a query is built.
-		Return strOrderBy
-	End Function
-
 End Class

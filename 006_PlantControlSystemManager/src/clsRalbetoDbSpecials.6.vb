@@ -590,23 +590,6 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 #End Region
 
 #Region "Private Shared Methods"
-    'Only column names, brackets, dots, commas and sort keywords may be placed after ORDER BY
-    Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is returned before the regex call because Regex.IsMatch throws
-        ' ArgumentNullException on a null input.
-        If strOrderBy Is Nothing Then Return strOrderBy
-        ' The pattern allows only word characters, whitespace, square brackets, dots and commas,
-        ' and the star lets an empty string match as well. "[SpecialStartDate] DESC, [SpecialID]"
-        ' passes, while any text holding a semicolon, quote, dash or parenthesis is rejected
-        ' before it is joined into the SQL. In .NET, \w also accepts underscores and letters or
-        ' digits from any script.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        ' The input comes back unaltered; the check only accepts or rejects and never trims,
-        ' quotes or rewrites names.
-        Return strOrderBy
-    End Function
 #End Region
 
 End Class

@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' GetDataTable
     ''' </summary>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTable() As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTable() As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         ' Assigned only inside the Try, and every path that skips the assignment throws. So this
         ' method never returns Nothing, and an empty table means no rows.
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="strOrderBy">String</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         Dim dtSpecialsCompany As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         ' Each parameter becomes one equality condition whose column is the parameter name without
         ' the '@', so the names must match columns of SpecialsCompany. Called with no parameters,
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="strOrderBy">String</param>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         Dim dtSpecialsCompany As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         ' String values are compared with LIKE, so % and _ inside the value act as wildcards, and
         ' no wildcard is added here. "1%" matches values starting with 1, while "1" behaves much
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="strOrderBy">String</param>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         Dim dtSpecialsCompany As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="intSpecialID">Int32</param>
     ''' <param name="intCompanyID">Int32</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal intSpecialID As Int32, _
+    Friend Shared Function GetDataTable(ByVal intSpecialID As Int32, _
             ByVal intCompanyID As Int32) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
         ' Unlike GetDataRow, this keeps every matching row and returns an empty table rather than
@@ -698,7 +698,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="intSpecialID">Int32</param>
     ''' <param name="intCompanyID">Int32</param>
     ''' <returns>clsRalbetoDtSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
             ByVal intSpecialID As Int32, _
             ByVal intCompanyID As Int32) As clsRalbetoDbSpecialsCompany.clsRalbetoDtSpecialsCompany
 
@@ -764,7 +764,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' GetDataSet
     ''' </summary>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSet() As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSet() As clsRalbetoDsSpecialsCompany
 
         ' The table name "SpecialsCompany" passed to Fill loads rows into the data set's table of
         ' that name when it has one. With any other name, Fill adds a new untyped table and leaves
@@ -827,7 +827,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="strOrderBy">String</param>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSpecialsCompany
 
         Dim dsDocInf As clsRalbetoDsSpecialsCompany
 
@@ -887,7 +887,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
         Dim dsDocInf As clsRalbetoDsSpecialsCompany
 
@@ -974,7 +974,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="strOrderBy">String</param>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
         Dim dsDocInf As clsRalbetoDsSpecialsCompany
 
@@ -1062,7 +1062,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' </summary>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
         Dim dsDocInf As clsRalbetoDsSpecialsCompany
 
@@ -1159,7 +1159,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <param name="strOrderBy">String</param>
     ''' <param name="aspParams">SqlParameter()</param>
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
         Dim dsDocInf As clsRalbetoDsSpecialsCompany
 

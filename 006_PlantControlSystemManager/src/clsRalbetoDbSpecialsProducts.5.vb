@@ -841,23 +841,6 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 #End Region
 
 #Region "CheckOrderBy"
-    ''' <summary>
-    ''' Accepts only column names, brackets, commas, dots, spaces and sort keywords in a sort expression.
-    ''' </summary>
-    ''' <param name="strOrderBy">The sort expression to be checked.</param>
-    ''' <returns>The unchanged sort expression.</returns>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input passes unchanged. Any other input may contain only word characters,
-        ' square brackets, dots, whitespace and commas. "[SpecialPrice] DESC, ProductID" passes,
-        ' while text with quotes, parentheses, semicolons or dashes is rejected. Only characters
-        ' are checked, not whether the names are columns of the table.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
-            Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-        End If
-        ' The expression is returned exactly as given. It is neither trimmed nor quoted, so
-        ' callers must write the column names as the table spells them.
-        Return strOrderBy
-    End Function
 #End Region
 
 #End Region

@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' If the SqlConnection <paramref name="scConnection"/> is open already, it is left open;
     ''' if it is not, the data adapter opens it for the query and closes it again.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrSpecie
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrSpecie
         ' No Open or Close is done here. The state of the caller's connection decides whether the
         ' adapter opens and closes it.
         Try
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' If the SqlConnection <paramref name="scConnection"/> is open already, it is left open;
     ''' if it is not, the data adapter opens it for the query and closes it again.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrSpecie
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrSpecie
         ' This builds the same exact-match filter as GetDataSet(SqlParameter()), then keeps only
         ' the first matching row.
         Try
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' This builds the LIKE/"=" filter of GetDataSetLike through the caller's connection and
     ''' returns only the first matching row, or Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrSpecie
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrSpecie
         Try
             ' create list to store WHERE conditions and parameters
             ' generate SQL statement
@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' If the SqlConnection <paramref name="scConnection"/> is open already, it is left open;
     ''' if it is not, the data adapter opens it for the query and closes it again.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal shtSpecieCode As Int16) As clsRalbetoDrSpecie
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal shtSpecieCode As Int16) As clsRalbetoDrSpecie
         ' This runs through the caller's connection, which is not opened or closed here, and
         ' filters on @SpecieCode as a smallint.
         Try
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' If the SqlConnection <paramref name="scConnection"/> is open already, it is left open;
     ''' if it is not, the data adapter opens it for the query and closes it again.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtSpecie
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsRalbetoDtSpecie
         ' This returns every row through the caller's connection, with no filter and no sort.
         Try
             ' generate SQL statement
@@ -836,7 +836,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     ''' <summary>
     ''' The sort text comes first in this overload and the connection second.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtSpecie
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtSpecie
         Try
             ' The sort text is screened before it reaches the SQL statement.
             CheckOrderBy(strOrderBy)

@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' This method uses a LIKE comparison for string parameters:
     ''' A %-sign represents any string of 0 or more characters.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtSpotlessItems
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtSpotlessItems
         ' Combines the LIKE filtering of GetDataTableLike with the validated sort of
         ' GetDataTableSort.
         Dim tblReturn As clsRalbetoDtSpotlessItems
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     End Function
 
     ''' <summary>Loads the SpotlessItems database table into a DataSet.</summary>
-    Friend Overloads Shared Function GetDataSet() As clsRalbetoDsSpotlessItems
+    Friend Shared Function GetDataSet() As clsRalbetoDsSpotlessItems
         Dim dsReturn As clsRalbetoDsSpotlessItems
 
         Try
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 
 
     ''' <summary>Loads the SpotlessItems database table into a DataSet, sorted by the ORDER BY.</summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSpotlessItems
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSpotlessItems
         ' Same as GetDataSet with the validated sort string appended as ORDER BY.
         Dim dsReturn As clsRalbetoDsSpotlessItems
 

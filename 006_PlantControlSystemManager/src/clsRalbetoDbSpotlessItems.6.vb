@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <summary>
     ''' This method returns a DataTable of all rows from the SpotlessItems table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) _
      As clsRalbetoDtSpotlessItems
         Try
             ' Returns every row with no filter. The result is an empty table, never Nothing, when
@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <summary>
     ''' This method returns a sorted DataTable of all rows from the SpotlessItems table.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As SqlConnection) _
      As clsRalbetoDtSpotlessItems
         Try
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' This method returns a DataTable of the rows from the SpotlessItems table
     ''' that match the given parameters.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter) _
      As clsRalbetoDtSpotlessItems
         ' Builds one condition per parameter, joined with AND, so every given field must match
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' This method returns a sorted DataTable of the rows from the SpotlessItems table
     ''' that match the given parameters.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter) _
      As clsRalbetoDtSpotlessItems
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' This method returns a DataTable of the rows from the SpotlessItems table
     ''' that match the given parameters, using LIKE for string values.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
+    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter) _
      As clsRalbetoDtSpotlessItems
         ' Uses LIKE for String values and "=" for all others, joining every condition with AND.
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <summary>
     ''' This method returns a DataTable of a single row from the SpotlessItems table.
     ''' </summary>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal guidSpotlessItemID As Guid _
     ) As clsRalbetoDtSpotlessItems
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <summary>
     ''' This method returns a DataTable of a single row from the SpotlessItems table.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Overloads Shared Function GetDataTableSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal guidSpotlessItemID As Guid _

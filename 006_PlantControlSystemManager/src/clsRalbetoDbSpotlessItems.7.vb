@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method does not use a transaction so you will not see changes made by other users that are pending within a transaction.  Use the transaction version of this method in order to take part of those pending changes.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
 		Try
 			' The ID is passed as a parameter rather than concatenated. An ID with no matching row
 			' returns an empty data set, not Nothing.
@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method does not use a transaction so you will not see changes made by other users that are pending within a transaction.  Use the transaction version of this method in order to take part of those pending changes.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
 		Try
 			' The sort list is appended verbatim after the WHERE clause. An empty strOrderBy
 			' leaves "ORDER BY " with nothing after it, which fails as a syntax error and reaches
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method does not use a transaction so you will not see changes made by other users that are pending within a transaction.  Use the transaction version of this method in order to take part of those pending changes.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
+	Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
 		Try
 			' This is the same statement as GetDataSet. An unknown ID returns an empty typed data
 			' set rather than Nothing.
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method does not use a transaction so you will not see changes made by other users that are pending within a transaction.  Use the transaction version of this method in order to take part of those pending changes.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsSpotlessItems
+	Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsSpotlessItems
 		Try
 			Dim strSql As String
 			Dim spParameter As SqlClient.SqlParameter
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method does not use a transaction so you will not see changes made by other users that are pending within a transaction.  Use the transaction version of this method in order to take part of those pending changes.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsSpotlessItems
+	Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsSpotlessItems
 		' This builds the same filter as GetRecord, except that String values are matched with
 		' LIKE.
 		Try
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method uses a transaction so you can see changes made by other users that are pending within a transaction which have not yet been committed.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrSpotlessItems
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDrSpotlessItems
 		Dim drDataRow As clsRalbetoDrSpotlessItems = Nothing
 		Try
 			' This statement has no WHERE and no ORDER BY, so the row kept below is whichever one
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method uses a transaction so you can see changes made by other users that are pending within a transaction which have not yet been committed.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrSpotlessItems
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrSpotlessItems
 		Dim drDataRow As clsRalbetoDrSpotlessItems = Nothing
 		Try
 			Dim strSql As String
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method uses a transaction so you can see changes made by other users that are pending within a transaction which have not yet been committed.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrSpotlessItems
+	Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDrSpotlessItems
 		Dim drDataRow As clsRalbetoDrSpotlessItems = Nothing
 		Try
 			Dim strSql As String
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	''' This method uses a transaction so you can see changes made by other users that are pending within a transaction which have not yet been committed.
 	''' </remarks>
 	''' -------------------------------------------------------------------------
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDrSpotlessItems
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDrSpotlessItems
 		Dim drDataRow As clsRalbetoDrSpotlessItems = Nothing
 		Try
 			' The ID is the only filter here, and it is bound as a parameter inside the caller's

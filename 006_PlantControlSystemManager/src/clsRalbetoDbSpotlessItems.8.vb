@@ -123,7 +123,7 @@ End Function
 
 
 #Region " GetDataTable() "
-Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
+Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
                     ByVal guidSpotlessItemID As Guid) _
                     As clsRalbetoDtSpotlessItems
 
@@ -175,7 +175,7 @@ End Function
 ''' <summary>
 ''' Same key lookup as GetDataTable, with the rows sorted by strOrderBy.
 ''' </summary>
-Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                     ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
                     ByVal guidSpotlessItemID As Guid) _
                     As clsRalbetoDtSpotlessItems

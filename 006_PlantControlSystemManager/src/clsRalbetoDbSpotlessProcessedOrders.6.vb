@@ -2,15 +2,6 @@ Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' The sort text is concatenated into the SQL rather than passed as a parameter, so this
-		' pattern is its only check. Only letters, digits, underscore, square brackets,
-		' whitespace, commas and dots pass. For example "[Created] DESC, [OrderID]" is accepted,
-		' while any text containing a semicolon, quote, dash or parenthesis throws before a query
-		' is built. A null value is tested as an empty string.
-		If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-		Return strOrderBy
-	End Function
 	Friend Shared Function GetDataSet() As clsRalbetoDsSpotlessProcessedOrders
 		Try
 			' Execute select query

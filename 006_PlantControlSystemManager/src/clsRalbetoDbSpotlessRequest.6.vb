@@ -827,23 +827,6 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
 #Region "Private Methods (1) "
 
-        ' accepts only column names, brackets, commas, dots and sort keywords
-        Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-            ' Only word characters, whitespace, square brackets, commas and dots pass.
-            ' "[RequestDate] DESC, ShipToName" is accepted, while text containing a quote,
-            ' semicolon, parenthesis or dash is rejected. This check is the only one applied,
-            ' because the value is pasted into the SQL text rather than sent as a parameter.
-            ' Nothing skips the check and is returned unchanged. An empty string also matches,
-            ' because the pattern allows zero characters.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            End If
-
-            Return strOrderBy
-
-        End Function
-
 #End Region ' Private Methods (1)
 
 #End Region ' Methods 

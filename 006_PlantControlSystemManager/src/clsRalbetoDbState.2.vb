@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The requested StateRow.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataRow() As clsRalbetoDrState
+    Friend Shared Function GetDataRow() As clsRalbetoDrState
 
         ' Stays Nothing when the State table is empty, so callers must test the result for
         ' Nothing.
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The requested StateRow.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrState
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrState
 
         ' Stays Nothing when no row matches every filter.
         Dim drState As clsRalbetoDrState = Nothing
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The requested StateRow.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrState
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDrState
 
         ' Stays Nothing when no row matches every filter.
         Dim drState As clsRalbetoDrState = Nothing
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The requested StateRow.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataRow(ByVal intStateID As Integer) As clsRalbetoDrState
+    Friend Shared Function GetDataRow(ByVal intStateID As Integer) As clsRalbetoDrState
 
         ' Stays Nothing when no row has this StateID.
         Dim drState As clsRalbetoDrState = Nothing
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTable() As clsRalbetoDtState
+    Friend Shared Function GetDataTable() As clsRalbetoDtState
 
         ' Not wrapped in Using: the filled table passes to the caller, who then owns it and
         ' disposes it.
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtState
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
         Dim dt As clsRalbetoDtState
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
         Dim dt As clsRalbetoDtState
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
@@ -710,7 +710,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
+    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
         Dim dt As clsRalbetoDtState
@@ -803,7 +803,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
         Dim dt As clsRalbetoDtState
@@ -896,7 +896,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTable(ByVal intStateID As Integer) As clsRalbetoDtState
+    Friend Shared Function GetDataTable(ByVal intStateID As Integer) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller owns the returned table. It is empty, not
         ' Nothing, when no row has this StateID.
@@ -962,7 +962,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataTable of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal intStateID As Integer) As clsRalbetoDtState
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intStateID As Integer) As clsRalbetoDtState
 
         ' Not wrapped in Using, because the caller receives and owns the table.
         Dim dt As clsRalbetoDtState
@@ -1030,7 +1030,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataSet of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataSet() As clsRalbetoDsState
+    Friend Shared Function GetDataSet() As clsRalbetoDsState
 
         ' Not wrapped in Using: the filled data set passes to the caller, who owns and disposes
         ' it.
@@ -1097,7 +1097,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataSet of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsState
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsState
 
         ' Not wrapped in Using, because the caller receives and owns the data set.
         Dim ds As clsRalbetoDsState
@@ -1164,7 +1164,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataSet of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsState
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsState
 
         ' Not wrapped in Using, because the caller receives and owns the data set.
         Dim ds As clsRalbetoDsState
@@ -1252,7 +1252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '* Returns: The StateDataSet of requested rows.
     '*
     '********************************************************************************
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDsState
 
         ' Not wrapped in Using, because the caller receives and owns the data set.

@@ -7,23 +7,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsRalbetoDbState
 
-	''' <summary>
-	''' Checks an ORDER BY text before it is appended to the SQL, because a sort clause cannot be
-	''' passed as a parameter. Only letters, digits, underscore, whitespace, square brackets, dots
-	''' and commas are allowed.
-	''' </summary>
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-		' Nothing and the empty string both fail, since the pattern needs at least one character.
-		' "[StateName] DESC, [StateID]" passes; anything with a semicolon, quote, dash or
-		' parenthesis fails. .NET \w also accepts non-ASCII letters.
-		If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
-			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-		End If
-		Return strOrderBy
-
-	End Function
-
 
 	''' <summary>
 	''' Builds a WHERE from the parameters and sorts by strOrderBy. String values are matched with

@@ -31,15 +31,15 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             Return New clsRalbetoDtState
         End Function
         Friend Sub InitVars()
-            m_dcStateID = Columns.Item(clsRalbetoDbState.clsRalbetoDtState.FieldNameStateID)
-            m_dcStateName = Columns.Item(clsRalbetoDbState.clsRalbetoDtState.FieldNameStateName)
+            m_dcStateID = Columns.Item(clsRalbetoDbState.FieldNameStateID)
+            m_dcStateName = Columns.Item(clsRalbetoDbState.FieldNameStateName)
         End Sub
         Private Sub InitClass()
             ' Both columns reject DBNull, so a row must carry an ID and a name before it is added.
-            m_dcStateID = New DataColumn(clsRalbetoDbState.clsRalbetoDtState.FieldNameStateID, GetType(Integer), Nothing, MappingType.Element)
+            m_dcStateID = New DataColumn(clsRalbetoDbState.FieldNameStateID, GetType(Integer), Nothing, MappingType.Element)
             m_dcStateID.AllowDBNull = False
             Columns.Add(m_dcStateID)
-            m_dcStateName = New DataColumn(clsRalbetoDbState.clsRalbetoDtState.FieldNameStateName, GetType(String), Nothing, MappingType.Element)
+            m_dcStateName = New DataColumn(clsRalbetoDbState.FieldNameStateName, GetType(String), Nothing, MappingType.Element)
             m_dcStateName.AllowDBNull = False
             Columns.Add(m_dcStateName)
         End Sub

@@ -834,20 +834,4 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
 #End Region
 
-	''' <summary>
-	''' Checks that an ORDER BY clause holds only column names, brackets, commas, dots and sort directions
-	''' </summary>
-	''' <param name="strOrderBy">SQL ORDER BY clause</param>
-	''' <returns>the clause unchanged</returns>
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' Null or empty skips the pattern test and comes back as given. Anything else may hold
-		' only letters, digits, underscores, whitespace, square brackets, commas and dots. For
-		' example "[SuburbState], [SuburbName] DESC" passes, while any semicolon, quote, hyphen or
-		' parenthesis raises an ApplicationException before a query is built.
-		If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-		' The clause is returned untrimmed and unquoted, and callers paste it straight after
-		' "ORDER BY ".
-		Return strOrderBy
-	End Function
-
 End Class

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' as shown in the stored procedure, including the leading '@' character. The Value property of each SqlParameter will be used 
     ''' to filter The database on exact match; the value supplied must not be null.
     ''' If a String Value then you can use % chanracters as part of the Value to match substrings </param>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
                                          ByVal scConnection As SqlClient.SqlConnection, _
                                          ByVal stTransaction As SqlClient.SqlTransaction, _
                                          ByVal ParamArray aspParams() As SqlClient.SqlParameter)
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' as shown in the stored procedure, including the leading '@' character. The Value property of each SqlParameter will be used 
     ''' to filter The database on exact match; the value supplied must not be null.
     ''' If a String Value then you can use % chanracters as part of the Value to match substrings </param>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                                              ByVal strOrderBy As String, _
                                              ByVal scConnection As SqlClient.SqlConnection, _
                                              ByVal stTransaction As SqlClient.SqlTransaction, _

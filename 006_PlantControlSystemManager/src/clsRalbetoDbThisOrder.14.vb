@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         ''' Int32, so a row added here never has a null quantity; pass 0 for none. A comment or code
         ''' passed as Nothing is stored as it stands.
         ''' </summary>
-        Public Function AddThisOrderRow(ByVal bfqty As Int32, _
+        Public Overloads Function AddThisOrderRow(ByVal bfqty As Int32, _
                     ByVal bfcomment As String, ByVal bfhalfqty As Int32, _
                     ByVal bfhalfcomment As String, ByVal tloinqty As Int32, _
                     ByVal tloincomment As String, ByVal tloinhalfqty As Int32, _

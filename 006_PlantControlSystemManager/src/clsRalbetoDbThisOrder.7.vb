@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDrThisOrder object populated with the first row returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDrThisOrder
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDrThisOrder
         ' Returns Nothing when no row matches. When several match, only the first is kept, and
         ' with no ORDER BY the server decides which row comes first. Each parameter both filters
         ' and names the column it filters.
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDrThisOrder object populated with the first row returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDrThisOrder
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDrThisOrder
         ' Same as GetDataRow, except that string values are matched with LIKE. The caller supplies
         ' any wildcards: "@plucodes" set to "12%" matches every code starting with 12. A '%' or
         ' '_' inside a value always acts as a wildcard.
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable() As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTable() As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Reads every row, unordered. Returns an empty table, not Nothing, when ThisOrder has no
         ' rows.
         Dim dt As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Reads every row in the order given by strOrderBy. The text is checked by SafeOrderBy
         ' while the SQL is built, before any connection opens.
         Dim dt As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Returns all rows where each named column equals its parameter value. The table is empty
         ' when none match, and it holds the whole table when no parameters are given.
         Dim dt As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Combines the exact-match filter with a validated sort order. An invalid strOrderBy
         ' throws before any connection opens.
         Dim dt As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Returns all rows matching every parameter. String values use LIKE, other values use '='.
         ' The caller adds wildcards; without them a string behaves as an exact match, except where
         ' it contains '%' or '_'.
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDtThisOrder object populated with the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbThisOrder.clsRalbetoDtThisOrder
         ' Pattern filter plus validated sort order. For example, "@bfcomment" set to "%late%" and
         ' strOrderBy "bfqty DESC" returns the rows whose comment contains "late", largest quantity
         ' first.
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDsThisOrder containing the table "ThisOrder" matching the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet() As clsRalbetoDsThisOrder
+    Friend Shared Function GetDataSet() As clsRalbetoDsThisOrder
         ' Fills a new clsRalbetoDsThisOrder with every row, unordered. The data set holds an empty
         ' table rather than Nothing when there are no rows.
         Dim ds As clsRalbetoDsThisOrder
@@ -747,7 +747,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDsThisOrder containing the table "ThisOrder" matching the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsThisOrder
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsThisOrder
         ' Whole table in the order given by strOrderBy, loaded into the table named "ThisOrder" of
         ' a new data set.
         Dim ds As clsRalbetoDsThisOrder
@@ -815,7 +815,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
     ''' <summary>
     ''' Performs a query on the table "ThisOrder". Returns a clsRalbetoDsThisOrder containing the table "ThisOrder" matching the rows returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsThisOrder
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsThisOrder
         ' Exact-match filter loaded into a data set. Parameter names follow the same rule as
         ' GetDataRow, and no parameters means the whole table.
         Dim ds As clsRalbetoDsThisOrder

@@ -717,7 +717,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     ''' therefore never joins a caller's transaction and does not see that transaction's uncommitted
     ''' changes.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
         Try
             Dim strSQL As String
 

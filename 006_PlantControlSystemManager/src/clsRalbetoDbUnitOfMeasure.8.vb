@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 
 Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
-  Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+  Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
     Try
       Dim strSql As String
       Dim spParam As SqlParameter
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     End Try
   End Sub
 
-  Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+  Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
     Try
       Dim strSql As String
       Dim spParam As SqlParameter
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     End Try
   End Sub
 
-  Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+  Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
     Try
       Dim strSql As String
       Dim spParam As SqlParameter
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     End Try
   End Sub
 
-  Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+  Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
     Try
       Dim strSql As String
       Dim spParam As SqlParameter
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     End Try
   End Sub
 
-  Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intUnitOfMeasureID As Integer)
+  Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intUnitOfMeasureID As Integer)
     Try
       ' This is a single-key overload. It reads at most the one row whose ID matches, and nothing
       ' is added when no row matches.

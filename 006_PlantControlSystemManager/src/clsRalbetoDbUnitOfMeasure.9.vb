@@ -31,20 +31,20 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     Friend Sub InitVars()
       ' Columns are looked up by name. A column missing from a loaded schema leaves its field
       ' Nothing, and the row properties then fail.
-      Me.m_dcUnitOfMeasureID = MyBase.Columns(Me.FieldNameUnitOfMeasureID)
-      Me.m_dcUnitOfMeasureDescription = MyBase.Columns(Me.FieldNameUnitOfMeasureDescription)
-      Me.m_dcUnitOfMeasureActive = MyBase.Columns(Me.FieldNameUnitOfMeasureActive)
+      Me.m_dcUnitOfMeasureID = MyBase.Columns(FieldNameUnitOfMeasureID)
+      Me.m_dcUnitOfMeasureDescription = MyBase.Columns(FieldNameUnitOfMeasureDescription)
+      Me.m_dcUnitOfMeasureActive = MyBase.Columns(FieldNameUnitOfMeasureActive)
     End Sub
     
     Private Sub InitClass()
       ' The order in which columns are added here fixes the order ItemArray expects.
-      Me.m_dcUnitOfMeasureID = New DataColumn(Me.FieldNameUnitOfMeasureID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
+      Me.m_dcUnitOfMeasureID = New DataColumn(FieldNameUnitOfMeasureID, GetType(System.Int32), Nothing, System.Data.MappingType.Element)
       Me.m_dcUnitOfMeasureID.AllowDBNull = false
       MyBase.Columns.Add(Me.m_dcUnitOfMeasureID)
-      Me.m_dcUnitOfMeasureDescription = New DataColumn(Me.FieldNameUnitOfMeasureDescription, GetType(System.String), Nothing, System.Data.MappingType.Element)
+      Me.m_dcUnitOfMeasureDescription = New DataColumn(FieldNameUnitOfMeasureDescription, GetType(System.String), Nothing, System.Data.MappingType.Element)
       Me.m_dcUnitOfMeasureDescription.AllowDBNull = false
       MyBase.Columns.Add(Me.m_dcUnitOfMeasureDescription)
-      Me.m_dcUnitOfMeasureActive = New DataColumn(Me.FieldNameUnitOfMeasureActive, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
+      Me.m_dcUnitOfMeasureActive = New DataColumn(FieldNameUnitOfMeasureActive, GetType(System.Boolean), Nothing, System.Data.MappingType.Element)
       Me.m_dcUnitOfMeasureActive.AllowDBNull = false
       MyBase.Columns.Add(Me.m_dcUnitOfMeasureActive)
     End Sub

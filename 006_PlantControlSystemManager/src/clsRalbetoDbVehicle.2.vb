@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 	'	Update (by named parameters)
 
     ' Insert method - With given keys and transaction
-    Friend Overloads Shared Sub InsertManualKeys( _
+    Friend Shared Sub InsertManualKeys( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal drRow As clsRalbetoDrVehicle)
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 	'	GetDataRow by named parameters
 
     ' Returns the first RalbetoDrVehicle of the Table
-    Friend Overloads Shared Function GetDataRow() As clsRalbetoDrVehicle
+    Friend Shared Function GetDataRow() As clsRalbetoDrVehicle
         ' Stays Nothing when the table is empty.
         Dim drRecord As clsRalbetoDrVehicle = Nothing
 
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
     End Function
 
     ' Returns a RalbetoDrVehicle from the Table with the given params
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrVehicle
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrVehicle
         Dim drRecord As clsRalbetoDrVehicle = Nothing
 
         Try
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
     ' Returns a RalbetoDrVehicle from the Table with the given params
     ' Strings will be matched with LIKE instead of =
-    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrVehicle
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrVehicle
         Dim drRecord As clsRalbetoDrVehicle = Nothing
 
         Try

@@ -722,31 +722,6 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 #Region "Helper Methods"
 
-  ''' <summary>
-  ''' Checks a caller-supplied ORDER BY list before it is appended to the SQL text. Each
-  ''' comma-separated item, once trimmed, must be one of the six columns, optionally bracketed and
-  ''' optionally prefixed by the table name, followed by an optional ASC or DESC. Letter case does
-  ''' not matter. For example "EmployeeID desc, [sOperator].[OperatorCreated]" passes, while
-  ''' "EmployeeID, 2" or an empty string throws.
-  ''' </summary>
-  Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    'Allows only columns of the "sOperator" table, each with an optional sort direction
-    Dim strPattern As String = "^(\[?sOperator\]?\.)?\[?(OperatorID|EmployeeID|OperatorPassword|OperatorIsActive|OperatorCreated|OperatorModified)\]?(\s+(ASC|DESC))?$"
-
-    ' Splitting on commas means a trailing comma yields an empty item, and that item fails the
-    ' pattern.
-    For Each strItem As String In strOrderBy.Split(","c)
-      If Not Regex.IsMatch(strItem.Trim, strPattern, RegexOptions.IgnoreCase) Then
-        Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-      End If
-    Next
-
-    ' The input is returned as given rather than rebuilt from the matched items, so its spacing
-    ' reaches the SQL unchanged. A Nothing argument fails at Split with a NullReferenceException,
-    ' which the calling method wraps.
-    Return strOrderBy
-  End Function
-
 #End Region
 
 End Class

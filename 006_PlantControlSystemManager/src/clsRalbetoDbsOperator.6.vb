@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDrsOperator</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrsOperator
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrsOperator
         ' Returns Nothing when no row matches. With no parameters there is no WHERE clause, so the
         ' first row of the whole table comes back. Passing Nothing instead of an array makes the
         ' loop throw a NullReferenceException, which is then wrapped below.
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDrsOperator</returns>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrsOperator
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrsOperator
         ' Same as GetDataRow, except that string values use LIKE. Returns Nothing when no row
         ' matches, and only the first of several matches otherwise.
         Dim ooReturnValue As clsRalbetoDrsOperator = Nothing
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="guidOperatorID">The primary key.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDrsOperator</returns>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDrsOperator
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDrsOperator
         ' Returns Nothing when no row has this OperatorID.
         Dim ooReturnValue As clsRalbetoDrsOperator = Nothing
         Try
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="scConnection">The connection to use.</param>
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtsOperator
         ' Returns every row of the table. Without ORDER BY the row order is whatever the server
         ' chooses.
         Try
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="scConnection">The connection to use.</param>
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtsOperator
         ' strOrderBy is appended as it is after "ORDER BY", so it must be a valid, non-empty
         ' column list such as "[EmployeeID] DESC". An empty string leaves the statement ending in
         ' "ORDER BY" and fails as a syntax error.
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
         ' Exact-match filter over all rows. An empty parameter list returns the whole table, and a
         ' table with no rows is returned when nothing matches.
         Try
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
         ' Same as the filtered GetDataTable, with the sort clause added after the filters.
         Try
             Dim strSelectCommand As String
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
         ' Same as the filtered GetDataTable, except that string values use LIKE. Numeric, Guid and
         ' Boolean values still compare with "=".
         Try
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtsOperator
         ' Pattern filter and sort combined. String values use LIKE, and the ORDER BY is appended
         ' after the WHERE clause.
         Try
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="guidOperatorID">The primary key.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDtsOperator
         ' Returns the table filled with the rows for this OperatorID, which is empty when none
         ' match.
         Try
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="guidOperatorID">The primary key.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDtsOperator
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDtsOperator
         ' strOrderBy goes after the key filter as it is, so it must be a valid, non-empty sort
         ' list.
         Try
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="scConnection">The connection to use.</param>
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDssOperator</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDssOperator
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDssOperator
         ' Fills the data set's "sOperator" table with every row and hands the data set to the
         ' caller to own.
         Try
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="scConnection">The connection to use.</param>
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDssOperator</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDssOperator
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDssOperator
         ' Same as GetDataSet, sorted by strOrderBy, which must be a valid, non-empty sort list.
         Try
             Dim strSelectCommand As String
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDssOperator</returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDssOperator
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDssOperator
         ' Exact-match filter into the data set's "sOperator" table. An empty parameter list
         ' returns all rows.
         Try
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <param name="aspParams">Required filter parameters.</param>
     ''' <returns>clsRalbetoDssOperator</returns>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDssOperator
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDssOperator
         ' Exact-match filter plus sort into the data set's "sOperator" table.
         Try
             Dim strSelectCommand As String

@@ -8,7 +8,7 @@ Option Explicit On
  Global.System.ComponentModel.DesignerCategoryAttribute("code"),  _
  Global.System.ComponentModel.ToolboxItem(true),  _
  Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedDataSetSchema"),  _
- Global.System.Xml.Serialization.XmlRootAttributeAttribute("Vehicle"),  _
+ Global.System.Xml.Serialization.XmlRootAttribute("Vehicle"),  _
  Global.System.ComponentModel.Design.HelpKeywordAttribute("vs.data.DataSet")>  _
 Friend Class clsRalbetoDsVehicle
     Inherits Global.System.Data.DataSet
