@@ -122,15 +122,7 @@ Friend Class SqlEngine
             Next
             Using rdr As SqliteDataReader = cmd.ExecuteReader()
                 If rdr.FieldCount > 0 Then
-                    Dim astrDeclared(rdr.FieldCount - 1) As String
-                    For i As Integer = 0 To rdr.FieldCount - 1
-                        ' A computed column has no declared type; SQLite then names the storage class.
-                        Try
-                            astrDeclared(i) = rdr.GetDataTypeName(i)
-                        Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is SqliteException
-                        End Try
-                        If astrDeclared(i) IsNot Nothing AndAlso Regex.IsMatch(astrDeclared(i), "^(INTEGER|REAL|TEXT|BLOB)$") Then astrDeclared(i) = Nothing
-                    Next
+                    Dim astrDeclared() As String = DeclaredTypes(strSql, rdr.FieldCount)
                     Dim lstRows As New List(Of Object())
                     While rdr.Read()
                         Dim aobjRow(rdr.FieldCount - 1) As Object
@@ -159,9 +151,23 @@ Friend Class SqlEngine
         End If
     End Sub
 
+    ''' <summary>The declared types of a query's columns, with their arguments ("decimal(18, 2)"); Nothing for computed ones.</summary>
+    Private Function DeclaredTypes(ByVal strSql As String, ByVal intCount As Integer) As String()
+        Dim astrDeclared(intCount - 1) As String
+        Dim stmt As SQLitePCL.sqlite3_stmt = Nothing
+        If SQLitePCL.raw.sqlite3_prepare_v2(m_con.Handle, strSql, stmt) = SQLitePCL.raw.SQLITE_OK Then
+            Using stmt
+                For i As Integer = 0 To intCount - 1
+                    astrDeclared(i) = SQLitePCL.raw.sqlite3_column_decltype(stmt, i).utf8_to_string()
+                Next
+            End Using
+        End If
+        Return astrDeclared
+    End Function
+
     Friend Sub BeginTransaction()
         If m_abytTransaction IsNot Nothing Then Return
-        Exec("BEGIN")
+        Exec("BEGIN IMMEDIATE")
         m_abytTransaction = BitConverter.GetBytes(Interlocked.Increment(s_lngTransactionIds))
         m_out.EnvChange(8, m_abytTransaction, New Byte() {})
     End Sub

@@ -24,6 +24,8 @@ Friend Class TdsColumn
     Friend Shared ReadOnly BaseDate As New Date(1900, 1, 1)
     Friend Const DateFormat As String = "yyyy-MM-dd HH:mm:ss.fff"
 
+    Private Shared ReadOnly s_rxDate As New Text.RegularExpressions.Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}\.\d{3}$")
+
     Friend Name As String
     Friend Kind As TdsKind
     Friend Precision As Byte = 18
@@ -69,7 +71,8 @@ Friend Class TdsColumn
             ElseIf TypeOf objValue Is Byte() Then
                 kind = TdsKind.VarBinary
             ElseIf TypeOf objValue Is String Then
-                kind = TdsKind.NVarChar
+                ' Dates are stored as text; a computed date (GETDATE, DATEADD, MAX of a date) goes back as datetime.
+                kind = If(s_rxDate.IsMatch(CStr(objValue)), TdsKind.DateTime, TdsKind.NVarChar)
             Else
                 Continue For
             End If
