@@ -107,7 +107,7 @@ Friend Class SqlEngine
                 m_out.Done(bytDone, TdsWriter.DoneMore Or If(m_blnNoCount, 0S, TdsWriter.DoneCount), 1)
                 Return
             End If
-            For Each strSqlite As String In SqlTranslator.Translate(strStatement)
+            For Each strSqlite As String In SqlTranslator.Translate(strStatement, AddressOf ColumnNames)
                 RunSqlite(strSqlite, lstParams, bytDone)
             Next
             Return
@@ -163,6 +163,17 @@ Friend Class SqlEngine
             End Using
         End If
         Return astrDeclared
+    End Function
+
+    ''' <summary>The names of a query's result columns, from SQLite's prepared statement.</summary>
+    Private Function ColumnNames(ByVal strQuery As String) As String()
+        Dim stmt As SQLitePCL.sqlite3_stmt = Nothing
+        If SQLitePCL.raw.sqlite3_prepare_v2(m_con.Handle, "SELECT * FROM (" & strQuery & ")", stmt) <> SQLitePCL.raw.SQLITE_OK Then
+            Throw New InvalidOperationException(SQLitePCL.raw.sqlite3_errmsg(m_con.Handle).utf8_to_string())
+        End If
+        Using stmt
+            Return Enumerable.Range(0, SQLitePCL.raw.sqlite3_column_count(stmt)).Select(Function(i) SQLitePCL.raw.sqlite3_column_name(stmt, i).utf8_to_string()).ToArray()
+        End Using
     End Function
 
     Friend Sub BeginTransaction()

@@ -1,6 +1,6 @@
 ' Stands in for Microsoft SQL Server: turns the T-SQL that the program and its schema engine send into SQLite's
 ' dialect (only what they use): TOP, table hints, dbo., @@IDENTITY, ISNULL, date parts, IDENTITY columns,
-' CREATE TABLE options, ALTER TABLE ... ADD, INFORMATION_SCHEMA and master..sysdatabases.
+' CREATE TABLE options, ALTER TABLE ... ADD, PIVOT, INFORMATION_SCHEMA and master..sysdatabases.
 Imports System.Text.RegularExpressions
 
 Friend NotInheritable Class SqlTranslator
@@ -8,6 +8,7 @@ Friend NotInheritable Class SqlTranslator
     Private Const Opts As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
     Private Shared ReadOnly s_rxHints As New Regex("\bWITH\s*\(\s*(NOLOCK|TABLOCKX?|HOLDLOCK|UPDLOCK|ROWLOCK|PAGLOCK|READPAST|XLOCK|SERIALIZABLE)(\s*,\s*\w+)*\s*\)", Opts)
     Private Shared ReadOnly s_rxTop As New Regex("^\s*SELECT\s+(DISTINCT\s+)?TOP\s*(?:\(\s*)?(\d+|@\w+)(?:\s*\))?\s", Opts)
+    Private Shared ReadOnly s_rxPivot As New Regex("\(\s*(?<src>SELECT\b(?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!)))\)\s*(?<alias>\w+)\s+PIVOT\s*\(\s*(?<agg>\w+)\s*\(\s*(?<val>[^()]+?)\s*\)\s+FOR\s+(?<col>\S+)\s+IN\s*\((?<list>[^()]*)\)\s*\)", Opts)
     Private Shared ReadOnly s_rxTextType As New Regex("^(n?char|n?varchar|n?text|sysname)$", Opts)
 
     ''' <summary>Splits a batch into statements at semicolons and GO lines (outside strings and comments).</summary>
@@ -17,8 +18,8 @@ Friend NotInheritable Class SqlTranslator
         Return strCode.Split(";"c).Select(Function(s) Restore(s, lstSaved).Trim()).Where(Function(s) s.Length > 0).ToList()
     End Function
 
-    ''' <summary>One T-SQL statement as one or more SQLite statements.</summary>
-    Friend Shared Function Translate(ByVal strStatement As String) As List(Of String)
+    ''' <summary>One T-SQL statement as one or more SQLite statements; fnColumns names the columns of a query (for PIVOT).</summary>
+    Friend Shared Function Translate(ByVal strStatement As String, ByVal fnColumns As Func(Of String, String())) As List(Of String)
         Dim s As String = Regex.Replace(strStatement, "(\[dbo\]|\bdbo)\s*\.\s*(?=[\[\w])", "", Opts)
         s = Regex.Replace(s, "\bmaster\s*\.\s*(dbo)?\s*\.\s*sysdatabases\b", "(SELECT value AS name FROM json_each(__databases()))", Opts)
         s = Regex.Replace(s, "\[?\bINFORMATION_SCHEMA\]?\s*\.\s*\[?(TABLES|COLUMNS)\b\]?", "temp.information_schema_$1", Opts)
@@ -30,6 +31,7 @@ Friend NotInheritable Class SqlTranslator
         s = Regex.Replace(s, "\b(DATEADD|DATEDIFF|DATEPART)\s*\(\s*(\w+)\s*,", "$1('$2',", Opts)
         s = s_rxHints.Replace(s, "")
         s = Regex.Replace(s, "\(\s*MAX\s*\)", "(-1)", Opts)
+        s = s_rxPivot.Replace(s, Function(m) Pivot(m, lstSaved, fnColumns))
         Dim mTop As Match = s_rxTop.Match(s)
         If mTop.Success Then s = "SELECT " & mTop.Groups(1).Value & s.Substring(mTop.Length) & " LIMIT " & mTop.Groups(2).Value
 
@@ -48,6 +50,26 @@ Friend NotInheritable Class SqlTranslator
             End If
         End If
         Return lstOut.Select(Function(x) Restore(x, lstSaved)).ToList()
+    End Function
+
+    ''' <summary>
+    ''' (src) a PIVOT (AGG(val) FOR col IN ([x], [y])) becomes (SELECT other columns, AGG(CASE WHEN col = x THEN val END) AS [x], ...
+    ''' FROM (src) a GROUP BY other columns); the other columns are those of src but col and val.
+    ''' </summary>
+    Private Shared Function Pivot(ByVal m As Match, ByVal lstSaved As List(Of String), ByVal fnColumns As Func(Of String, String())) As String
+        Dim strValue As String = Unquote(Restore(m.Groups("val").Value, lstSaved))
+        Dim strColumn As String = Unquote(Restore(m.Groups("col").Value, lstSaved))
+        Dim astrGroup() As String = fnColumns(Restore(m.Groups("src").Value, lstSaved)).
+            Where(Function(c) Not c.Equals(strValue, StringComparison.OrdinalIgnoreCase) AndAlso Not c.Equals(strColumn, StringComparison.OrdinalIgnoreCase)).
+            Select(Function(c) "[" & c & "]").ToArray()
+        Dim lstColumns As New List(Of String)(astrGroup)
+        For Each strItem As String In SplitList(m.Groups("list").Value)
+            Dim strKey As String = Unquote(Restore(strItem, lstSaved))
+            Dim strLiteral As String = If(Regex.IsMatch(strKey, "^-?\d+(\.\d+)?$"), strKey, "'" & strKey.Replace("'", "''") & "'")
+            lstColumns.Add(m.Groups("agg").Value & "(CASE WHEN [" & strColumn & "] = " & strLiteral & " THEN [" & strValue & "] END) AS " & strItem)
+        Next
+        Return "(SELECT " & String.Join(", ", lstColumns) & " FROM (" & m.Groups("src").Value & ") " & m.Groups("alias").Value &
+            If(astrGroup.Length > 0, " GROUP BY " & String.Join(", ", astrGroup), "") & ")"
     End Function
 
     Private Shared Function CreateTable(ByVal s As String, ByVal lstSaved As List(Of String)) As List(Of String)
