@@ -16,6 +16,7 @@ Friend Class SqlEngine
     Private m_abytTransaction() As Byte
 
     Friend DatabaseName As String
+    Friend LoginDatabase As String
 
     Friend Sub New(ByVal twOut As TdsWriter)
         m_out = twOut
@@ -54,8 +55,13 @@ Friend Class SqlEngine
         End If
     End Sub
 
-    ''' <summary>A pooled connection taken again: session settings start afresh.</summary>
+    ''' <summary>A pooled connection taken again: it starts afresh in its login database.</summary>
     Friend Sub Reset()
+        If m_abytTransaction IsNot Nothing Then
+            Exec("ROLLBACK")
+            m_abytTransaction = Nothing
+        End If
+        If Not String.Equals(DatabaseName, LoginDatabase, StringComparison.OrdinalIgnoreCase) Then Open(LoginDatabase)
         m_objIdentity = DBNull.Value
         m_blnNoCount = False
     End Sub

@@ -9,7 +9,7 @@ Friend NotInheritable Class SqlTranslator
     Private Shared ReadOnly s_rxHints As New Regex("\bWITH\s*\(\s*(NOLOCK|TABLOCKX?|HOLDLOCK|UPDLOCK|ROWLOCK|PAGLOCK|READPAST|XLOCK|SERIALIZABLE)(\s*,\s*\w+)*\s*\)", Opts)
     Private Shared ReadOnly s_rxTop As New Regex("^\s*SELECT\s+(DISTINCT\s+)?TOP\s*(?:\(\s*)?(\d+|@\w+)(?:\s*\))?\s", Opts)
     Private Shared ReadOnly s_rxPivot As New Regex("\(\s*(?<src>SELECT\b(?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!)))\)\s*(?<alias>\w+)\s+PIVOT\s*\(\s*(?<agg>\w+)\s*\(\s*(?<val>[^()]+?)\s*\)\s+FOR\s+(?<col>\S+)\s+IN\s*\((?<list>[^()]*)\)\s*\)", Opts)
-    Private Shared ReadOnly s_rxTextType As New Regex("^(n?char|n?varchar|n?text|sysname)$", Opts)
+    Private Shared ReadOnly s_rxTextType As New Regex("^(n?char|n?varchar|n?text|sysname|uniqueidentifier)$", Opts)
 
     ''' <summary>Splits a batch into statements at semicolons and GO lines (outside strings and comments).</summary>
     Friend Shared Function Split(ByVal strSql As String) As List(Of String)
@@ -113,7 +113,7 @@ Friend NotInheritable Class SqlTranslator
         Return lstOut
     End Function
 
-    ''' <summary>A column definition: IDENTITY becomes INTEGER PRIMARY KEY AUTOINCREMENT, text compares without case.</summary>
+    ''' <summary>A column definition: IDENTITY becomes INTEGER PRIMARY KEY AUTOINCREMENT, text and GUIDs compare without case.</summary>
     Private Shared Function ColumnDefinition(ByVal strDef As String, ByVal lstSaved As List(Of String), ByVal mIdentity As Match) As String
         Dim m As Match = Regex.Match(strDef.Trim(), "^(\S+)\s+([^\s(]+(\s*\([^)]*\))?)(.*)$", Opts)
         If Not m.Success Then Return strDef

@@ -103,6 +103,7 @@ Friend Class TdsSession
         If intPacketSize >= 512 AndAlso intPacketSize <= 32767 Then m_out.PacketSize = intPacketSize
         Try
             m_engine.Open(strDatabase)
+            m_engine.LoginDatabase = strDatabase
         Catch ex As Exception When TypeOf ex Is SqliteException OrElse TypeOf ex Is IOException OrElse TypeOf ex Is InvalidOperationException
             m_out.Error(4060, "Cannot open database """ & strDatabase & """ requested by the login. " & ex.Message)
             m_out.Done(&HFD, TdsWriter.DoneError, 0)
