@@ -76,7 +76,9 @@ Friend Class SqlEngine
                 m_out.Done(bytDone, TdsWriter.DoneMore Or TdsWriter.DoneError, 0)
                 Return False
             Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is OverflowException
-                m_out.Error(50000, ex.Message)
+                ' A parameter the statement names but the command lacks is SQL Server's error 137.
+                Dim m As Match = Regex.Match(ex.Message, "^Must add values for the following parameters: (@\w+)")
+                m_out.Error(If(m.Success, 137, 50000), If(m.Success, "Must declare the scalar variable """ & m.Groups(1).Value & """.", ex.Message))
                 m_out.Done(bytDone, TdsWriter.DoneMore Or TdsWriter.DoneError, 0)
                 Return False
             End Try
