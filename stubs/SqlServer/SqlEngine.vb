@@ -42,7 +42,7 @@ Friend Class SqlEngine
              "__sqllength(p.type) AS CHARACTER_MAXIMUM_LENGTH, __sqlprecision(p.type) AS NUMERIC_PRECISION, __sqlscale(p.type) AS NUMERIC_SCALE " &
              "FROM main.sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%'")
         If blnNew AndAlso Program.Seeds.ContainsKey(strDatabase) Then
-            ' The seed script's results go nowhere; an error in it stops the server's answer to this login.
+            ' The seed script's results go nowhere; an error in it fails the login that made the database.
             Dim twClient As TdsWriter = m_out
             m_out = New TdsWriter(Stream.Null)
             Try
