@@ -33,14 +33,16 @@ Friend Class SqlEngine
         m_con.Open()
         RegisterFunctions()
         Exec("PRAGMA journal_mode=WAL")
+        Exec("CREATE TABLE IF NOT EXISTS __identity (table_name TEXT COLLATE NOCASE, column_name TEXT COLLATE NOCASE, data_type TEXT, PRIMARY KEY (table_name, column_name))")
         Dim strCatalog As String = "'" & strDatabase.Replace("'", "''") & "'"
         Exec("CREATE TEMP VIEW information_schema_tables AS SELECT " & strCatalog & " AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, " &
-             "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM main.sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%'")
+             "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM main.sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite%' AND name <> '__identity'")
         Exec("CREATE TEMP VIEW information_schema_columns AS SELECT " & strCatalog & " AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name AS TABLE_NAME, " &
              "p.name AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, " &
-             "CASE WHEN p.""notnull"" OR p.pk THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, __sqltype(p.type) AS DATA_TYPE, " &
-             "__sqllength(p.type) AS CHARACTER_MAXIMUM_LENGTH, __sqlprecision(p.type) AS NUMERIC_PRECISION, __sqlscale(p.type) AS NUMERIC_SCALE " &
-             "FROM main.sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%'")
+             "CASE WHEN p.""notnull"" OR p.pk THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, __sqltype(IFNULL(i.data_type, p.type)) AS DATA_TYPE, " &
+             "__sqllength(p.type) AS CHARACTER_MAXIMUM_LENGTH, __sqlprecision(IFNULL(i.data_type, p.type)) AS NUMERIC_PRECISION, __sqlscale(IFNULL(i.data_type, p.type)) AS NUMERIC_SCALE " &
+             "FROM main.sqlite_master m JOIN pragma_table_info(m.name) p LEFT JOIN main.__identity i ON i.table_name = m.name AND i.column_name = p.name " &
+             "WHERE m.type = 'table' AND m.name NOT LIKE 'sqlite%' AND m.name <> '__identity'")
         If blnNew AndAlso Program.Seeds.ContainsKey(strDatabase) Then
             ' The seed script's results go nowhere; an error in it fails the login that made the database.
             Dim twClient As TdsWriter = m_out
@@ -115,8 +117,11 @@ Friend Class SqlEngine
                 m_out.Done(bytDone, TdsWriter.DoneMore Or If(m_blnNoCount, 0S, TdsWriter.DoneCount), 1)
                 Return
             End If
-            For Each strSqlite As String In SqlTranslator.Translate(strStatement, AddressOf ColumnNames)
-                RunSqlite(strSqlite, lstParams, bytDone)
+            ' The first statement answers for the T-SQL one; those after it only complete it (identity, further columns).
+            Dim lstSqlite As List(Of String) = SqlTranslator.Translate(strStatement, AddressOf ColumnNames)
+            RunSqlite(lstSqlite(0), lstParams, bytDone)
+            For Each strSqlite As String In lstSqlite.Skip(1)
+                Exec(strSqlite)
             Next
             Return
         End If
@@ -159,7 +164,8 @@ Friend Class SqlEngine
         End If
     End Sub
 
-    ''' <summary>The declared types of a query's columns, with their arguments ("decimal(18, 2)"); Nothing for computed ones.</summary>
+    ''' <summary>The declared types of a query's columns, with their arguments ("decimal(18, 2)"); Nothing for computed ones.
+    ''' An identity column, which SQLite types INTEGER, gets the type its CREATE TABLE gave.</summary>
     Private Function DeclaredTypes(ByVal strSql As String, ByVal intCount As Integer) As String()
         Dim astrDeclared(intCount - 1) As String
         Dim stmt As SQLitePCL.sqlite3_stmt = Nothing
@@ -167,6 +173,13 @@ Friend Class SqlEngine
             Using stmt
                 For i As Integer = 0 To intCount - 1
                     astrDeclared(i) = SQLitePCL.raw.sqlite3_column_decltype(stmt, i).utf8_to_string()
+                    If astrDeclared(i) = "INTEGER" Then
+                        Using cmd As New SqliteCommand("SELECT data_type FROM __identity WHERE table_name = @table AND column_name = @column", m_con)
+                            cmd.Parameters.AddWithValue("@table", SQLitePCL.raw.sqlite3_column_table_name(stmt, i).utf8_to_string())
+                            cmd.Parameters.AddWithValue("@column", SQLitePCL.raw.sqlite3_column_origin_name(stmt, i).utf8_to_string())
+                            astrDeclared(i) = If(CStr(cmd.ExecuteScalar()), astrDeclared(i))
+                        End Using
+                    End If
                 Next
             End Using
         End If

@@ -89,6 +89,10 @@ Friend NotInheritable Class SqlTranslator
                 If mIdentity.Success Then
                     identity = mIdentity
                     strIdentityColumn = Unquote(Restore(strDef.Split(" "c, 2)(0), lstSaved))
+                    ' The rowid column must be typed INTEGER; the declared type (int, bigint...) is kept beside it.
+                    Dim strType As String = Unquote(Restore(Regex.Match(strDef, "^\S+\s+([^\s(]+)", Opts).Groups(1).Value, lstSaved))
+                    lstOut.Add("INSERT OR REPLACE INTO __identity (table_name, column_name, data_type) VALUES ('" &
+                               strTable.Replace("'", "''") & "', '" & strIdentityColumn.Replace("'", "''") & "', '" & strType.Replace("'", "''") & "')")
                 End If
                 lstDefs(i) = ColumnDefinition(strDef, lstSaved, mIdentity)
             End If
@@ -106,7 +110,7 @@ Friend NotInheritable Class SqlTranslator
                 End If
             Next
         End If
-        lstOut.Add(s.Substring(0, intOpen + 1) & String.Join(", ", lstDefs) & ")")
+        lstOut.Insert(0, s.Substring(0, intOpen + 1) & String.Join(", ", lstDefs) & ")")
         If identity IsNot Nothing AndAlso identity.Groups(2).Success AndAlso CLng(identity.Groups(2).Value) <> 1 Then
             lstOut.Add("INSERT INTO sqlite_sequence (name, seq) VALUES ('" & strTable.Replace("'", "''") & "', " & (CLng(identity.Groups(2).Value) - 1) & ")")
         End If
