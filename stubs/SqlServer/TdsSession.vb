@@ -263,7 +263,7 @@ Friend Class TdsSession
         End Select
     End Function
 
-    ''' <summary>Reads the 5-byte collation; gives its code page (Latin1 general: 1252).</summary>
+    ''' <summary>Reads the 5-byte collation; the client sends the one this server announced, so its code page is 1252.</summary>
     Private Shared Function ReadCollation(ByVal r As BinaryReader) As Integer
         r.ReadBytes(5)
         Return 1252
