@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
   ''' <summary>Returns a strongly-typed DataSet of all records from table [ProductLevels]</summary>
   ''' <param name="strOrderBy">The column to sort by.</param>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProductLevels
+  Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProductLevels
     ' strOrderBy is appended as raw SQL text, so it must be a complete ORDER BY list such as
     ' "[fldProductCode], [fldProductLevelsDate] DESC". An empty string leaves a bare ORDER BY and
     ' the query fails.
@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
+  Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     Try
       ' Create collection for storing parameters
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+  Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     ' WHERE is built first and ORDER BY follows it. The result is all rows that match every
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
+  Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     ' Matches rows on every parameter at once. String values use LIKE and all other values use
     ' "=".
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+  Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                             ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     ' Builds the same filter as GetDataSetLike, then appends strOrderBy as raw text.
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
   ''' <summary>Returns a strongly-typed DataSet of records from table [ProductLevels]
   ''' defined by the primary key values.</summary>
-  Friend Shared Function GetDataSet(ByVal dtfldProductLevelsDate As Date, _
+  Friend Shared Overloads Function GetDataSet(ByVal dtfldProductLevelsDate As Date, _
                                  ByVal strfldProductCode As String) As clsDsProductLevels
 
     ' Both columns must equal the arguments. When no row matches, an empty DataSet is returned
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <param name="strOrderBy">The Order By clause of the SELECT statement.</param>
   ''' <param name="dtfldProductLevelsDate">The value to match against the <b>fldProductLevelsDate</b> column.</param>
   ''' <param name="strfldProductCode">The value to match against the <b>fldProductCode</b> column.</param>
-  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+  Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
                                  ByVal dtfldProductLevelsDate As Date, _
                                  ByVal strfldProductCode As String) As clsDsProductLevels
 
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' defined the primary key values.</summary>
   ''' <remarks>If the record identified by the specified primary key values is not found, 
   ''' an empty DataSet is returned.</remarks> 
-  Friend Shared Function GetRecord(ByVal dtfldProductLevelsDate As Date, _
+  Friend Shared Overloads Function GetRecord(ByVal dtfldProductLevelsDate As Date, _
                                     ByVal strfldProductCode As String) As clsDsProductLevels
 
     ' Runs the same query as GetDataSet(Date, String). A missing record gives an empty DataSet,
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
+  Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     ' Builds the same equality filter as GetDataSet, so an empty parameter list loads the whole
     ' table. Every matching row is loaded, and nothing limits the result to one.
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
+  Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductLevels
 
     ' Uses LIKE for String values and "=" for all others. Every matching row is loaded.
     Try
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
   ''' <summary>Returns a strongly-typed data row of records from table [ProductLevels]
   ''' with no filter criteria</summary>
-  Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrProductLevels
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrProductLevels
     ' The result stays Nothing when the query returns no rows, so callers must test for Nothing.
     GetDataRow = Nothing
     Try
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
                                     ByVal ParamArray aspParams() As SqlParameter) As clsDrProductLevels
     ' Nothing is returned when no row matches every parameter.
     GetDataRow = Nothing
@@ -738,7 +738,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' ("@ColumnName", SomeValue),
   ''' ("@ColumnName2", New Byte() {&H30, &H31, &H32})</param>
   ''' <remarks>The SqlParamter name must be the column name prepended with an '@' character.</remarks>
-  Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, _
                                         ByVal ParamArray aspParams() As SqlParameter) As clsDrProductLevels
     ' Nothing is returned when no row matches. String values are matched with LIKE, so "%" and "_"
     ' in them act as wildcards.
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <param name="scConnection">An open connection to Sql Server.</param>
   ''' <param name="dtfldProductLevelsDate">The value to match against the <b>fldProductLevelsDate</b> column.</param>
   ''' <param name="strfldProductCode">The value to match against the <b>fldProductCode</b> column.</param>
-  Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
                                      ByVal dtfldProductLevelsDate As Date, _
                                      ByVal strfldProductCode As String) As clsDrProductLevels
     ' Nothing is returned when no row has this date and product code.
@@ -868,7 +868,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <summary>Returns a strongly-typed data table of all records from table [ProductLevels]
   ''' with no filter criteria</summary>
   ''' <param name="scConnection">An open connection to Sql Server.</param>
-  Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtProductLevels
+  Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtProductLevels
 
     ' Always returns a new table, which is empty when [ProductLevels] has no rows. Nothing is
     ' returned only when an exception is thrown.

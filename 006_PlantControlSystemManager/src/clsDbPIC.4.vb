@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="strfldPICCode">Value for the [fldPICCode] field.</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="strfldPICCode">Value for the [fldPICCode] field.</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="strfldPICCode">Value for the [fldPICCode] field.</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldPICCode As String) As clsDsPIC
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SqlConnection object</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDsPIC DataSet</returns>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SQLConnection object</param>
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <returns>clsDrPIC or null if no rows found</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDrPIC
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDrPIC
 
         ' Starts as Nothing so that an empty result returns Nothing rather than a row.
         GetDataRow = Nothing
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>clsDrPIC or null if no rows found</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDrPIC
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDrPIC
 
         ' Stays Nothing when no row matches.
         GetDataRow = Nothing
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>clsDrPIC or null if no rows found</returns>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDrPIC
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDrPIC
 
         ' Stays Nothing when no row matches.
         GetDataRowLike = Nothing
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <param name="strfldPICCode">Value for the [fldPICCode] field.</param>
     ''' <returns>clsDrPIC or null if no rows found</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldPICCode As String) As clsDbPIC.clsDrPIC
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldPICCode As String) As clsDbPIC.clsDrPIC
 
         ' Stays Nothing when no code matches.
         GetDataRow = Nothing
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SQLConnection object</param>
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <returns>Populated clsDtPIC object</returns>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDtPIC
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDtPIC
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="scConnection">Open SQLConnection object</param>
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <returns>Populated clsDtPIC object</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDtPIC
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPIC.clsDtPIC
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDtPIC object</returns>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDtPIC
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDtPIC
 
         Try
             Dim aryWhere As New List(Of String)
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <param name="stTransaction">Current Transaction or Nothing if no transaction</param>
     ''' <param name="aspParams">One or more SqlParameter objects defining the WHERE clause</param>
     ''' <returns>Populated clsDtPIC object</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDtPIC
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDbPIC.clsDtPIC
 
         Try
             Dim aryWhere As New List(Of String)

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataTable
     ' ***********************************************************************************************
-	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
 										ByVal stTransaction As SqlClient.SqlTransaction, _
 										ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtPIC
 
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' use LIKE and all others use "=". strOrderBy must pass CheckOrderBy, or the routine throws
     ''' before querying.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal stTransaction As SqlClient.SqlTransaction, _
         ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDtPIC
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataTable
     ' ***********************************************************************************************
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
 										ByVal stTransaction As SqlClient.SqlTransaction, _
 										ByVal strfldPICCode As String) As clsDtPIC
 
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' This matches GetDataTable but sorts the rows. Because every row shares the requested code,
     ''' the sort only decides order among duplicates of that code.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal stTransaction As SqlClient.SqlTransaction, _
         ByVal strfldPICCode As String) As clsDtPIC
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction) As clsDsPIC
 
         Try
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' This returns every row of [PIC] in a new DataSet, sorted by strOrderBy after CheckOrderBy
     ''' accepts it.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal stTransaction As SqlClient.SqlTransaction) As clsDsPIC
 
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction, _
                     ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
 
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' This matches the parameterised GetDataSet with "=" for every value, then appends a checked
     ''' ORDER BY. Passing no parameters returns all rows sorted.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
                 ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal stTransaction As SqlClient.SqlTransaction, _
                 ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction, _
                     ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
 
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' This matches GetDataSetLike, so strings use LIKE and other values use "=", then a checked
     ''' ORDER BY is appended.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal stTransaction As SqlClient.SqlTransaction, _
         ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction, _
                     ByVal strfldPICCode As String) As clsDsPIC
 
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction, _
                     ByVal strfldPICCode As String) As clsDsPIC
 
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' This GetRecord overload compares every parameter with "=", strings included. It can return
     ''' several rows if the parameters do not identify one record, and all rows if none are passed.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                 ByVal stTransaction As SqlClient.SqlTransaction, _
                 ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
 
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ' 
     ' Returns:  Pointer to a DataSet
     ' ***********************************************************************************************
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                     ByVal stTransaction As SqlClient.SqlTransaction, _
                     ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsPIC
 

@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbPIC
    ' -- This function is useful in case you want to access a row
    ' -- using information NOT from the primary key.
    ' --
-   Friend Shared Function GetDataRow() As clsDbPIC.clsDrPIC
+   Friend Shared Overloads Function GetDataRow() As clsDbPIC.clsDrPIC
 
       Dim rtnValue As clsDbPIC.clsDrPIC = Nothing
 
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsDbPIC
    ' -- This function is useful in case you want to access a row
    ' -- using information NOT from the primary key.
    ' --
-   Friend Shared Function GetDataRow( _
+   Friend Shared Overloads Function GetDataRow( _
     ByVal ParamArray aspParams As SqlClient.SqlParameter() _
    ) As clsDbPIC.clsDrPIC
 
@@ -731,7 +731,7 @@ Partial Friend NotInheritable Class clsDbPIC
    ' -- This function is useful in case you want to access a row
    ' -- using information NOT from the primary key.
    ' --
-   Friend Shared Function GetDataRowLike( _
+   Friend Shared Overloads Function GetDataRowLike( _
     ByVal ParamArray aspParams As SqlClient.SqlParameter() _
    ) As clsDbPIC.clsDrPIC
 
@@ -792,7 +792,7 @@ Partial Friend NotInheritable Class clsDbPIC
    ' -- directly from this function and you want to return only
    ' -- one record
    ' --
-   Friend Shared Function GetDataRow( _
+   Friend Shared Overloads Function GetDataRow( _
     ByVal strfldPICCode As String _
    ) As clsDbPIC.clsDrPIC
 

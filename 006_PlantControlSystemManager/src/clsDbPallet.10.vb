@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Runs the same query as GetDataSet and returns the same result. Only the text of the error
     ''' message differs.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldPalletID As Int64) As clsDsPallet
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldPalletID As Int64) As clsDsPallet
 
         Try
             Dim sSelect As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Exact-match filter with no ordering. Despite the name, several rows come back when the given
     ''' columns do not identify a single pallet. With no parameters, the whole table is returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPallet
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPallet
 
         Try
             Dim sSelect As String
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' LIKE filter for String values, = for other values, with no ordering. The result can hold any
     ''' number of rows.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPallet
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPallet
 
         Try
             Dim sSelect As String

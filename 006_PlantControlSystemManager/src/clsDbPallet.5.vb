@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <summary>
    ''' Retrieve single row from table "Pallet".
    ''' </summary>
-   Friend Shared Function GetDataRow() As clsDbPallet.clsDrPallet
+   Friend Shared Overloads Function GetDataRow() As clsDbPallet.clsDrPallet
 
       Dim dr As clsDbPallet.clsDrPallet = Nothing
 
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <returns>
    ''' clsDbPallet.clsDrPallet object.
    ''' </returns>
-   Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDrPallet
+   Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDrPallet
 
       Dim dr As clsDbPallet.clsDrPallet = Nothing
 
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <returns>
    ''' clsDbPallet.clsDrPallet object.
    ''' </returns>
-   Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDrPallet
+   Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDrPallet
 
       Dim dr As clsDbPallet.clsDrPallet = Nothing
 
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' Retrieve row from table "Pallet" based on the Primary Key.
    ''' Primary Key: fldPalletID.
    ''' </summary>
-   Friend Shared Function GetDataRow( _
+   Friend Shared Overloads Function GetDataRow( _
          ByVal lngfldPalletID As Long) As clsDbPallet.clsDrPallet
 
       Dim dr As clsDbPallet.clsDrPallet = Nothing
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <summary>
    ''' Retrieve rows from table "Pallet".
    ''' </summary>
-   Friend Shared Function GetDataTable() As clsDbPallet.clsDtPallet
+   Friend Shared Overloads Function GetDataTable() As clsDbPallet.clsDtPallet
 
       Dim dt As clsDbPallet.clsDtPallet
 
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <summary>
    ''' Retrieve rows from table "Pallet" in sorted order.
    ''' </summary>
-   Friend Shared Function GetDataTableSort(strOrderBy As String) As clsDbPallet.clsDtPallet
+   Friend Shared Overloads Function GetDataTableSort(strOrderBy As String) As clsDbPallet.clsDtPallet
 
       Dim dt As clsDbPallet.clsDtPallet
 
@@ -741,7 +741,7 @@ Partial Friend NotInheritable Class clsDbPallet
    ''' <returns>
    ''' clsDbPallet.clsDtPallet object.
    ''' </returns>
-   Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDtPallet
+   Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDbPallet.clsDtPallet
 
       Dim dt As clsDbPallet.clsDtPallet
 

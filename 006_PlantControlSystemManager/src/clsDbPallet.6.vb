@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Returns Pallet rows whose columns equal every given parameter, sorted by strOrderBy. Each
     ''' parameter name, less its '@', must be a column of Pallet.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Same filter as GetDataTableSort, except String parameters match with LIKE. There is no ORDER
     ''' BY, so row order is whatever the server returns.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' <summary>
     ''' LIKE for String parameters and "=" for the rest, joined with AND, then sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' <summary>
     ''' Returns the pallet with the given ID. The table holds no rows when the ID does not exist.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTable(ByVal lngfldPalletID As Long) As clsDtPallet
         Try
             Dim strSQL As String
 
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Same lookup by ID as GetDataTable, with strOrderBy appended after the WHERE. A Long as the
     ''' second argument selects this overload; SqlParameter objects select the filtered one.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long) As clsDtPallet
         Try
             Dim strSQL As String
 

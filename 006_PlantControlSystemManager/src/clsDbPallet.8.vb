@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	'	Returns:		A new clsDtPallet object, filled with the db 
 	'					record(s) returned (if any).
     '    *************************************************************************************
-    Friend Shared Function GetDataTable(scConnection As SqlConnection, lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlConnection, lngfldPalletID As Long) As clsDtPallet
 
         ' This looks up one pallet by id into a typed table, and the result can be empty but is
         ' not Nothing.
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ' and places it into a strongly typed DataTable.
     '  Parameters:     @lngfldPalletID (Type: Long)
     '  *************************************************************************************
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, lngfldPalletID As Long) As clsDtPallet
 
 
         ' This is the same lookup by id as GetDataTable, with the validated sort clause appended
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	'	Returns:		A new clsDsPallet object, filled with the db 
 	'					record(s) returned (if any).
     '    *************************************************************************************
-    Friend Shared Function GetRecord(scConnection As SqlConnection, lngfldPalletID As Long) As clsDsPallet
+    Friend Shared Overloads Function GetRecord(scConnection As SqlConnection, lngfldPalletID As Long) As clsDsPallet
 
         ' This runs the same query with the same result type as GetDataSet by id, and zero rows
         ' return an empty dataset, not Nothing.
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPallet
     '     Returns:		A new clsDsPallet object, filled with the db record(s) returned.
     '    *************************************************************************************
     'mDB806#,mDB867#,mDB868 Tracking
-    Friend Shared Function GetRecord(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
+    Friend Shared Overloads Function GetRecord(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
 
         ' This is an exact-match lookup by parameters under the same rules as the GetDataSet
         ' overload, so passing no parameters returns all rows.
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	'	Returns:		A new clsDsPallet object, filled with the db 
 	'					record(s) returned (if any).
     '    *************************************************************************************
-    Friend Shared Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
+    Friend Shared Overloads Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
 
         ' This is a parameter lookup that uses LIKE for string values, under the same rules as
         ' GetDataSetLike.
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	'	Returns:		A new clsDrPallet object, filled with the db 
 	'					record returned (if any), otherwise Nothing.
     '    *************************************************************************************
-    Friend Shared Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDrPallet
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDrPallet
 
         ' This is preset to Nothing so that an empty result returns Nothing rather than a row.
         GetDataRow = Nothing

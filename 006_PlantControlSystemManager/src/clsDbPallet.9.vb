@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="aspParams">An array of <see cref="SqlParameter"/> objects containing fields used in the query</param>
 	''' <returns>clsDrPallet</returns>
 	''' <remarks>A simple list comparison is based on all the fields in the <paramref name="aspParams"/> array.</remarks>
-        Friend Shared Function GetDataRow( _
+        Friend Shared Overloads Function GetDataRow( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDrPallet
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
 	End Function
 
-        Friend Shared Function GetDataRowLike( _
+        Friend Shared Overloads Function GetDataRowLike( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDrPallet
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="stTransaction">A <see cref="SqlTransaction"/> object to connect with</param>
     ''' <param name="lngfldPalletID">Value to search the fldPalletID field for</param>
     ''' <returns>clsDrPallet</returns>
-        Friend Shared Function GetDataRow( _
+        Friend Shared Overloads Function GetDataRow( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
 		 ByVal lngfldPalletID As Long) As clsDrPallet
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="scConnection">An <see cref="SqlConnection"/> object to the database</param>
 	''' <param name="stTransaction">A <see cref="SqlTransaction"/> object to connect with</param>
     ''' <returns>clsDtPallet</returns>
-        Friend Shared Function GetDataTable( _
+        Friend Shared Overloads Function GetDataTable( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction) As clsDtPallet
 
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="scConnection">An <see cref="SqlConnection"/> object to the database</param>
 	''' <param name="stTransaction">A <see cref="SqlTransaction"/> object to connect with</param>
     ''' <returns>clsDtPallet</returns>
-        Friend Shared Function GetDataTableSort( _
+        Friend Shared Overloads Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction) As clsDtPallet
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ''' This uses the same equality filter as the parameter form of GetDataRow but returns every
         ''' matching row. With no parameters there is no WHERE clause, and the whole table is read.
         ''' </summary>
-        Friend Shared Function GetDataTable( _
+        Friend Shared Overloads Function GetDataTable( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ''' ORDER BY must follow the WHERE clause, so the sort is appended only after all the
         ''' conditions are in place.
         ''' </summary>
-        Friend Shared Function GetDataTableSort( _
+        Friend Shared Overloads Function GetDataTableSort( _
          ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ''' LIKE is chosen for String values as in GetDataRowLike, and every matching row is
         ''' returned. No wildcards are added.
         ''' </summary>
-        Friend Shared Function GetDataTableLike( _
+        Friend Shared Overloads Function GetDataTableLike( _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ''' This combines the LIKE filter of GetDataTableLike with a checked ORDER BY, which is
         ''' appended after the WHERE clause.
         ''' </summary>
-        Friend Shared Function GetDataTableLikeSort( _
+        Friend Shared Overloads Function GetDataTableLikeSort( _
          ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="stTransaction">A <see cref="SqlTransaction"/> object to connect with</param>
     ''' <param name="lngfldPalletID">Value to search the fldPalletID field for</param>
     ''' <returns>clsDtPallet</returns>
-        Friend Shared Function GetDataTable( _
+        Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal lngfldPalletID As Long) As clsDtPallet
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="stTransaction">A <see cref="SqlTransaction"/> object to connect with</param>
     ''' <param name="lngfldPalletID">Value to search the fldPalletID field for</param>
     ''' <returns>clsDtPallet</returns>
-        Friend Shared Function GetDataTableSort( _
+        Friend Shared Overloads Function GetDataTableSort( _
          ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, _

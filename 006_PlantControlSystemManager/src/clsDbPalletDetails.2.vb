@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
     End Function
 
-    Friend Shared Function GetDataSet() As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSet() As clsDsPalletDetails
 
         Dim dsPalletDetails As clsDsPalletDetails
         Dim strSQL As String
@@ -684,7 +684,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
     End Function
 
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPalletDetails
 
         Dim dsPalletDetails As clsDsPalletDetails
         Dim strSQL As String

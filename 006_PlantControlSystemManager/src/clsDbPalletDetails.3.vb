@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' parameter array.
         ''' </summary>
         ''' <param name="aspParams">Array with parameters defining the restriction of the query (WHERE clause)</param>
-        Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Same as GetDataSet with parameters, plus an ORDER BY. strOrderBy is checked before the
         ''' connection is opened, so an invalid clause throws without touching the database.
         ''' </summary>
-        Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Same as GetDataSet with parameters, except that String values are pattern matched with
         ''' LIKE.
         ''' </summary>
-        Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Combines the LIKE matching of GetDataSetLike with the validated ORDER BY of
         ''' GetDataSetSort.
         ''' </summary>
-        Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Pallet ID and transaction ID together select the record. AddWithValue infers bigint from
         ''' the Long arguments. No match gives a data set with an empty table.
         ''' </summary>
-        Friend Shared Function GetDataSet(ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSet(ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
             Try
                 ' Define query string
                 Dim strSql As String = "SELECT " & _
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' <summary>
         ''' The ORDER BY is validated and appended after the two key conditions.
         ''' </summary>
-        Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+        Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
             Try
                 ' Define query string
                 Dim strSql As String = "SELECT " & _
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Runs the same query as GetDataSet(Long, Long) and returns a data set, whose table is
         ''' empty when nothing matches.
         ''' </summary>
-        Friend Shared Function GetRecord(ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+        Friend Shared Overloads Function GetRecord(ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
             Try
                 ' Define query string
                 Dim strSql As String = "SELECT " & _
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' Exact-match filter built from parameter names, as in GetDataSet. An empty parameter
         ''' array returns all rows.
         ''' </summary>
-        Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ''' <summary>
         ''' String values use LIKE and other values use "=", as in GetDataSetLike.
         ''' </summary>
-        Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+        Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
             Try
                 Dim astrSql As New List(Of String)
 

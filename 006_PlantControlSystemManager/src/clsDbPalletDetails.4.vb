@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' Loads every row into the PalletDetails table of a new typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsPalletDetails
         Try
             ' Get table.
             Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails]"
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' Every row, sorted by the caller's ORDER BY text. With no WHERE clause, the text follows FROM
     ''' directly.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsPalletDetails
         Try
             ' Get table.
             Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & strOrderBy
@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' Equality filter as in GetDataTable, returned in a typed data set instead of a table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
         Try
             ' Get table.
             Dim lspParams As New System.Collections.Generic.List(Of String)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' Equality filter and caller sort, returned in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
         Try
             ' Get table.
             Dim lspParams As New System.Collections.Generic.List(Of String)
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' LIKE for string parameters and "=" for the rest, returned in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
         Try
             ' Get table.
             Dim lspParams As New System.Collections.Generic.List(Of String)
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' LIKE filtering plus caller sort, returned in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
         Try
             ' Get table.
             Dim lspParams As New System.Collections.Generic.List(Of String)
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' Key-pair lookup returned in a typed data set. The PalletDetails table is empty when the pair
     ''' is not found.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
         Try
             ' Get table.
             Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID"
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' Key-pair lookup with caller sort, returned in a typed data set.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
         Try
             ' Get table.
             Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & strOrderBy
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' PalletDetails table is empty when nothing matches, so callers check the row count before
     ''' reading it.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
         Try
             ' Get table.
             Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID"
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' Works like the parameter GetDataSet. No parameters returns every row, and all matching rows
     ''' are returned, not only the first.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPalletDetails
         Try
             ' Get table.
             Dim lspParams As New System.Collections.Generic.List(Of String)

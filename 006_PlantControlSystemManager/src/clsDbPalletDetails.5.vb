@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' its connection has a pending local transaction, so inside a transaction the overloads taking
     ''' stTransaction must be used. The matching rows go into a new dataset's "PalletDetails" table.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsDsPalletDetails
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsDsPalletDetails
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' The rows go into the dataset's "PalletDetails" table, the same table name GetRecordLike
     ''' fills.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPalletDetails
         Try
             Dim strSQL As String
 
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
     End Function
 
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPalletDetails
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPalletDetails
         Try
             Dim strSQL As String
 

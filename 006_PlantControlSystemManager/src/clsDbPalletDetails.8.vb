@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' takes part in a caller's transaction. Parameter names must be column names prefixed with
     ''' '@'.
     ''' </summary>
-    Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' The 'delete' sql command
             Dim sql As String = "DELETE FROM [PalletDetails]"
@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' transaction is set on the command, so it fails while a local transaction is pending on
     ''' scConnection; the overload taking stTransaction covers that case.
     ''' </summary>
-    Friend Shared Sub Delete(scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long)
+    Friend Shared Overloads Sub Delete(scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long)
         Try
             ' The 'delete' sql command
             Dim sql As String = "DELETE FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID"
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' Builds the filter the same way as the overload without a connection, but runs on the
     ''' caller's open connection and leaves it open.
     ''' </summary>
-    Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Delete(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' The 'delete' sql command
             Dim sql As String = "DELETE FROM [PalletDetails]"
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' <summary>
     ''' stTransaction must belong to scConnection. Commit and rollback stay with the caller.
     ''' </summary>
-    Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long)
+    Friend Shared Overloads Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long)
         Try
             ' The 'delete' sql command
             Dim sql As String = "DELETE FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID"
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     ''' Parameter-driven delete inside the caller's transaction. With no parameters it empties
     ''' the whole table within that transaction.
     ''' </summary>
-    Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             ' The 'delete' sql command
             Dim sql As String = "DELETE FROM [PalletDetails]"

@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Update a record in table "PalletStock" 
     ''' using the specified values
     ''' </summary>
-    Friend Shared Sub Update(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date, _
+    Friend Shared Overloads Sub Update(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date, _
             ByVal strfldPalletStockProductCode As String, ByVal strfldPalletStockProductDescription As String, _
             ByVal decfldPalletStockQuantity As Decimal, ByVal decfldPalletStockWeight As Decimal, _
             ByVal dtfldPalletStockUsedBy As Date, ByVal strfldPalletStockBatchNo As String, _
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' </summary>
     ''' <param name="drRow">The clsDrPalletStock to update,
     ''' containing the new values</param>
-    Friend Shared Sub Update(ByVal drRow As clsDrPalletStock)
+    Friend Shared Overloads Sub Update(ByVal drRow As clsDrPalletStock)
 
         Try
             ' Same columns as the other full updates, but values come from the row unconverted, so
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="lngfldPalletStockID">Primary Key Field</param>
     ''' <param name="dtfldPalletStockDateTime">Primary Key Field</param>
     ''' <param name="aspParams">Array of SQLParameter Objects to be Updated</param>
-    Friend Shared Sub Update(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date, _
+    Friend Shared Overloads Sub Update(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date, _
                             ByVal ParamArray aspParams() As SqlParameter)
         Dim strSQLFields As String
         Dim alstrFieldValuePairs As New List(Of String)
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' using the specified values
     ''' </summary>
     ''' <param name="scConnection">The SqlConnection to use, within a transaction</param>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date, _
         ByVal strfldPalletStockProductCode As String, ByVal strfldPalletStockProductDescription As String, _
         ByVal decfldPalletStockQuantity As Decimal, ByVal decfldPalletStockWeight As Decimal, _
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="scConnection">The SqlConnection to use, within a transaction</param>
     ''' <param name="drRow">The clsDrPalletStock to update,
     ''' containing the new values</param>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsDrPalletStock)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsDrPalletStock)
         ' Runs on the caller's already open connection, which stays open afterwards. Row values
         ' are sent unconverted, so NULLs must be DBNull.Value in drRow.
         Try
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="lngfldPalletStockID">Primary Key Field</param>
     ''' <param name="dtfldPalletStockDateTime">Primary Key Field</param>
     ''' <param name="aspParams">Array of SQLParameter Objects to be Updated</param>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal lngfldPalletStockID As Long, _
         ByVal dtfldPalletStockDateTime As Date, _
         ByVal ParamArray aspParams() As SqlParameter)

@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="strOrderBy">Fields to order by (without the phrase "ORDER BY")</param>
     ''' <param name="aspParams">An array of parameters used in the WHERE clause</param>
     ''' <returns>A clsDtPalletStock containing the data retrieved</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
 
         ' This filters on exact equality for every parameter, then sorts. With no parameters it
         ' returns every row of PalletStock, sorted.
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="lngfldPalletStockID">lngfldPalletStockID value to find</param>
     ''' <param name="dtfldPalletStockDateTime">dtfldPalletStockDateTime value to find</param>
     ''' <returns>A clsDtPalletStock containing the data retrieved</returns>
-    Friend Shared Function GetDataTable(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTable(ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDtPalletStock
 
         ' This returns the rows whose ID and timestamp both equal the arguments. If none match, an
         ' empty table comes back.
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <param name="lngfldPalletStockID">lngfldPalletStockID value to find</param>
     ''' <param name="dtfldPalletStockDateTime">dtfldPalletStockDateTime value to find</param>
     ''' <returns>A clsDtPalletStock containing the data retrieved</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDtPalletStock
 
         Dim dtPalletStock As clsDtPalletStock
         Dim strSQL As String

@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' and leaves it in the state it found it. Returns the first row, or Nothing when the table is
     ''' empty.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlClient.SqlConnection) As clsDrPalletStock
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlClient.SqlConnection) As clsDrPalletStock
 
         Dim drProduct As clsDrPalletStock = Nothing
 
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Like the parameterless GetDataRow, but restricted by exact-match parameters built as in
     ''' GetRecord. Returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPalletStock
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPalletStock
 
         Dim drProduct As clsDrPalletStock = Nothing
 
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Row lookup with LIKE for String values and = for all others, built as in GetRecordLike.
     ''' Wildcards come from the caller's values.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPalletStock
+    Friend Shared Overloads Function GetDataRowLike(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPalletStock
 
         Dim drProduct As clsDrPalletStock = Nothing
 
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Key lookup on the caller's connection. Returns Nothing when no row has both this ID and this
     ''' exact date/time.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlClient.SqlConnection, lngfldPalletStockID As Long, dtfldPalletStockDateTime As Date) As clsDrPalletStock
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlClient.SqlConnection, lngfldPalletStockID As Long, dtfldPalletStockDateTime As Date) As clsDrPalletStock
 
         Dim drProduct As clsDrPalletStock = Nothing
 
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Whole table on the caller's connection, in whatever order the server returns. The connection
     ''' may be open or closed, because Fill restores its state.
     ''' </summary>
-    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlClient.SqlConnection) As clsDtPalletStock
 
         Try
 
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' therefore be valid ORDER BY text, for example "[fldPalletStockDateTime] DESC". An empty
     ''' string leaves ORDER BY with nothing after it, and the query fails.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtPalletStock
 
         Try
 
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Exact-match filter, built as in GetRecord, on the caller's connection. With no parameters it
     ''' returns the whole table.
     ''' </summary>
-    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
 
         Try
 
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <summary>
     ''' Exact-match filter plus sort. Parameter names follow the same rules as in GetRecord.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPalletStock
 
         Try
 

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' Fills a typed table with the rows whose ID and date-time both equal the given values. A date
     ''' with a different time part matches nothing, and no match gives an empty table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDbPalletStock.clsDtPalletStock
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDbPalletStock.clsDtPalletStock
         Try
             Const strSql As String = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldPalletStockDateTime] = @fldPalletStockDateTime"
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <summary>
     ''' Same lookup as GetDataTable, with strOrderBy appended as raw SQL text after ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDbPalletStock.clsDtPalletStock
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldPalletStockID As Long, ByVal dtfldPalletStockDateTime As Date) As clsDbPalletStock.clsDtPalletStock
         Try
             ' strOrderBy must be a valid ORDER BY list such as "[fldPalletStockDateTime] DESC". An
             ' empty string leaves a bare ORDER BY, which fails at the server and is wrapped below.
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <summary>
     ''' Returns the first row of the table, or Nothing when the table is empty.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDbPalletStock.clsDrPalletStock
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDbPalletStock.clsDrPalletStock
         GetDataRow = Nothing
         Try
             Dim strSql As String = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock]"

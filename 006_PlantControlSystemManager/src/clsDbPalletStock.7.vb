@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This returns the first row whose columns equal every given parameter value. Each
     ''' parameter name must be '@' followed by a column name.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                       ByVal ParamArray aspParams() As SqlParameter) As clsDbPalletStock.clsDrPalletStock
 
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This returns the first row matching the given parameters, using LIKE for string values
     ''' and '=' for everything else. It returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                           ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                           ByVal ParamArray aspParams() As SqlParameter) As clsDbPalletStock.clsDrPalletStock
 
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This reads one record by the pair fldPalletStockID and fldPalletStockDateTime, and both
     ''' must match. It returns Nothing when the pair is not found.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                       ByVal lngfldPalletStockID As Int64, _
                                       ByVal dtfldPalletStockDateTime As System.DateTime) As clsDbPalletStock.clsDrPalletStock
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This reads every row of PalletStock without filter or order. An empty table gives an
     ''' empty typed table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                         ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPalletStock.clsDtPalletStock
 
         Dim dtReturn As clsDbPalletStock.clsDtPalletStock
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' The sort check runs inside the Try, so a rejected sort text reaches the caller as an
     ''' ApplicationException wrapping the "Invalid sort order" one.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                            ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                            ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPalletStock.clsDtPalletStock
 
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This returns all rows whose columns equal every given parameter value. With no
     ''' parameters it behaves like the overload without them.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                         ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                         ByVal ParamArray aspParams() As SqlParameter) As clsDbPalletStock.clsDtPalletStock
 
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This applies the same exact filters as GetDataTable and then the validated sort. Both
     ''' parameter names and sort columns are checked before anything is sent.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                           ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                           ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                           ByVal ParamArray aspParams() As SqlParameter) As clsDbPalletStock.clsDtPalletStock
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' This is the table form of the key lookup. It gives an empty table when the pair is not
     ''' found and can hold more than one row only if the pair repeats in PalletStock.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                         ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                         ByVal lngfldPalletStockID As Int64, _
                                         ByVal dtfldPalletStockDateTime As System.DateTime) As clsDbPalletStock.clsDtPalletStock
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <summary>
     ''' The sort only orders the rows that match both key values.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                           ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                           ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                           ByVal lngfldPalletStockID As Int64, _

@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' Has no filter, so it returns the first row in whatever order the server produces. It returns
 	''' Nothing when the table is empty.
 	''' </summary>
-	Friend Shared Function GetDataRow() As clsDrPayments
+	Friend Shared Overloads Function GetDataRow() As clsDrPayments
 		Dim drRow As clsDrPayments = Nothing
 		Try
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]"
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' no WHERE clause, and the first row of the whole table is returned. Nothing is returned when
 	''' no row matches.
 	''' </summary>
-	Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPayments
+	Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPayments
 		Dim drRow As clsDrPayments = Nothing
 		Try
 			Dim lstParams As New List(Of String)
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' caller supplies any wildcards; for example, a value of "Card%" matches descriptions starting
 	''' with "Card".
 	''' </summary>
-	Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPayments
+	Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPayments
 		Dim drRow As clsDrPayments = Nothing
 		Try
 			Dim lstParams As New List(Of String)
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' A Long passed to AddWithValue is inferred as BigInt, the same type the Update overloads
 	''' declare for the ID. Nothing is returned when the ID does not exist.
 	''' </summary>
-	Friend Shared Function GetDataRow(ByVal lngfldPaymentID As Long) As clsDrPayments
+	Friend Shared Overloads Function GetDataRow(ByVal lngfldPaymentID As Long) As clsDrPayments
 		Dim drRow As clsDrPayments = Nothing
 		Try
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID"
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' The function name serves as the return variable. When an error occurs, the exception is
 	''' rethrown and no partly filled table is returned.
 	''' </summary>
-	Friend Shared Function GetDataTable() As clsDtPayments
+	Friend Shared Overloads Function GetDataTable() As clsDtPayments
 		Try
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]"
 
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' <summary>
 	''' The ORDER BY text cannot be parameterised, so it is spliced in after this check.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPayments
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPayments
 		Try
 			' The pattern allows only word characters, whitespace, square brackets, commas and
 			' dots, as in "[fldPaymentDescription] DESC, fldPaymentID". Quotes, semicolons, dashes
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' Returns every row whose columns equal all the given parameter values. With no parameters,
 	''' the whole table is returned.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPayments
+	Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPayments
 		Try
 			Dim lstParams As New List(Of String)
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]"
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' <summary>
 	''' Builds the WHERE clause from the parameters, then appends the checked ORDER BY.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPayments
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPayments
 		Try
 			Dim lstParams As New List(Of String)
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]"

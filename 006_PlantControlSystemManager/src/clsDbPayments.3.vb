@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbPayments
 #Region "   Table Scope"
 #Region "       Select List"
 
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPayments
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPayments
         Dim dtPayments As clsDtPayments
 
         Try
@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Uses the same filtering as GetDataTableLike, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPayments
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPayments
         Dim dtPayments As clsDtPayments
 
         Try
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' Returns the rows whose fldPaymentID equals the given ID. The table is empty, not Nothing,
     ''' when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal lngfldPaymentID As Long) As clsDtPayments
+    Friend Shared Overloads Function GetDataTable(ByVal lngfldPaymentID As Long) As clsDtPayments
         Dim dtPayments As clsDtPayments
 
         Try
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' Works like GetDataTable for one ID, with strOrderBy appended under the same rule as in
     ''' GetDataTableLikeSort.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPaymentID As Long) As clsDtPayments
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPaymentID As Long) As clsDtPayments
         Dim dtPayments As clsDtPayments
 
         Try
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Loads every row of Payments into a typed data set, unfiltered and in no guaranteed order.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsPayments
+    Friend Shared Overloads Function GetDataSet() As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Returns all rows, sorted by strOrderBy, which is appended to the SQL text unchanged.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPayments
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Return dsPayments
     End Function
 
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Applies the exact-match filter of the ParamArray GetDataSet, then sorts by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' This is the data set counterpart of GetDataTableLike: string values use LIKE, and all others
     ''' use '='.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Works like GetDataSetLike, with the ORDER BY text appended last.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' The data set holds every row with this ID. An unknown ID gives an empty Payments table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal lngfldPaymentID As Long) As clsDsPayments
+    Friend Shared Overloads Function GetDataSet(ByVal lngfldPaymentID As Long) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Filters on one ID and sorts by strOrderBy, which is appended to the SQL text as is.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldPaymentID As Long) As clsDsPayments
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldPaymentID As Long) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' <summary>
     ''' Returns a data set, not a row. The record, if found, is the first row of its Payments table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal lngfldPaymentID As Long) As clsDsPayments
+    Friend Shared Overloads Function GetRecord(ByVal lngfldPaymentID As Long) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' Performs an exact-match lookup: every parameter becomes an '=' condition joined with AND.
     ''' With no parameters, the whole table is returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -565,7 +565,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' Works like the ParamArray GetRecord, but string values are matched with LIKE, so one pattern
     ''' can match several rows.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPayments
         Dim dsPayments As clsDsPayments
 
         Try
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' Returns the first row of the unfiltered Payments query, or Nothing when the table is empty.
     ''' Without ORDER BY, which row comes first is not guaranteed.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPayments
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPayments
         Dim DrPayments As clsDrPayments = Nothing
 
         Try

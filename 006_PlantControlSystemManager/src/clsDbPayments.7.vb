@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database *Exception* that
 	''' was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, lngfldPaymentID As Long)
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, lngfldPaymentID As Long)
 		Try
 			Dim strSelect As String = _
 					"SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] " & _
@@ -198,7 +198,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database *Exception* that
 	''' was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, lngfldPaymentID As Long)
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, lngfldPaymentID As Long)
 		Try
 			' With a single-ID filter the sort matters only when rows share the ID. An empty or
 			' invalid strOrderBy still throws.
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, ByVal scConnection As SqlClient.SqlConnection)
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, ByVal scConnection As SqlClient.SqlConnection)
 		Try
 			Dim strSelect As String = _
 					"SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] " & _
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
 		Try
 			' No WHERE is built here, so every row is loaded in the requested order.
 			Dim strSelect As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] " & _
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillLike(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub FillLike(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal lngfldPaymentID As Long)
 		Try
@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal lngfldPaymentID As Long)
 		Try
@@ -749,7 +749,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
 		Try
 			Dim strSelect As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]"
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
 		Try
 			Dim strSelect As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments]" & _
@@ -853,7 +853,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -926,7 +926,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
+	Friend Shared Overloads Sub FillSort(dsDataSet As System.Data.DataSet, strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -1000,7 +1000,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' database errors, the *InnerException* will contain the specific database
 	''' *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub FillLike(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub FillLike(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ParamArray aspParams() As SqlClient.SqlParameter)
 		Try
@@ -1165,7 +1165,7 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' raised if a generic database error has occurred. The *InnerException* will contain the
 	''' specific database *Exception* that was thrown.
 	''' </exception>
-	Friend Shared Sub Fill(dsDataSet As System.Data.DataSet, _
+	Friend Shared Overloads Sub Fill(dsDataSet As System.Data.DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, _
 			ByVal lngfldPaymentID As Long)
 		Try

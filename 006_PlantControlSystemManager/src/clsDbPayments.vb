@@ -939,7 +939,7 @@ Partial Friend NotInheritable Class clsDbPayments
 
     'Update one record
 
-    Friend Shared Sub Update( _
+    Friend Shared Overloads Sub Update( _
                  ByVal lngfldPaymentID As Long, _
                  ByVal strfldPaymentDescription As String, _
                  ByVal blnfldPaymentActive As Boolean, _
@@ -1021,7 +1021,7 @@ Partial Friend NotInheritable Class clsDbPayments
 
     End Sub
 
-    Friend Shared Sub Update( _
+    Friend Shared Overloads Sub Update( _
                         ByVal drRow As clsDrPayments)
 
         ' The row-based update takes both the key and the new values from drRow through the

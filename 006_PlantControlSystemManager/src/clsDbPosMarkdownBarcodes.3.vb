@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' Returns the typed table filtered on ID. When no row has that ID, the table is empty and no
     ''' error is raised.
     ''' </summary>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal intID As Integer) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
 
         Try
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <summary>
     ''' Same filter on ID as GetDataTable, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal intID As Integer) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
 
@@ -729,7 +729,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' the connection is closed, Fill opens it for the read and closes it again. If it is already
     ''' open, it stays open.
     ''' </summary>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
             ByVal scConnection As SqlClient.SqlConnection) As clsDbPosMarkdownBarcodes.clsDrPosMarkdownBarcodes
 
         ' Set before the Try so that an empty table returns Nothing instead of a row.

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">SqlParameter array containing fields with which to execute a
     ''' WHERE statement, built as follows: "WHERE [field] = @field And [field] = @field..."</param>
     ''' <returns>clsDrPosMarkdownBarcodes strongly typed DataRow or Nothing if no row was found.</returns>
-    Friend Shared Function GetDataRow(
+    Friend Shared Overloads Function GetDataRow(
             ByVal scConnection As SqlConnection,
             ByVal ParamArray aspParams() As SqlParameter
         ) As clsDrPosMarkdownBarcodes
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">SqlParameter array containing fields with which to execute a
     ''' WHERE statement, built as follows: "WHERE [field] LIKE @field And [field] = @field..."</param>
     ''' <returns>clsDrPosMarkdownBarcodes strongly typed DataRow or Nothing if no row was found.</returns>
-    Friend Shared Function GetDataRowLike(
+    Friend Shared Overloads Function GetDataRowLike(
             ByVal scConnection As SqlConnection,
             ByVal ParamArray aspParams() As SqlParameter
         ) As clsDrPosMarkdownBarcodes
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="scConnection">SqlConnection to target database.</param>
     ''' <param name="intID">[Int] Value for [ID] field in WHERE statement.</param>
     ''' <returns>clsDrPosMarkdownBarcodes strongly typed DataRow or Nothing if no row was found.</returns>
-    Friend Shared Function GetDataRow(
+    Friend Shared Overloads Function GetDataRow(
             ByVal scConnection As SqlConnection,
                 ByVal intID As Integer
         ) As clsDrPosMarkdownBarcodes
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' </summary>
     ''' <param name="scConnection">SqlConnection to target database.</param>
     ''' <returns>Strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlConnection _
         ) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
 
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' DataTable object should be sorted, e.g. "LastName DESC, FirstName DESC"</param>
     ''' <param name="scConnection">SqlConnection to target database.</param>
     ''' <returns>Strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection _
         ) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">SqlParameters array containing fields with which to execute a
     ''' WHERE statement, built as follows: "WHERE [field] = @field And [field] = @field..."</param>
     ''' <returns>Strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter _
         ) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">SqlParameters array containing fields with which to execute a
     ''' WHERE statement, built as follows: "WHERE [field] = @field And [field] = @field..."</param>
     ''' <returns>Strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter _
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">SqlParameter array containing fields with which to execute a
     ''' WHERE statement, built as follows: "WHERE [field] LIKE @field And [field] LIKE @field..."</param>
     ''' <returns>Strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTableLike( _
+    Friend Shared Overloads Function GetDataTableLike( _
             ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter _
         ) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="scConnection">SqlConnection to target database.</param>
     ''' <param name="intID">[Int] Value for [ID] field in WHERE statement.</param>
     ''' <returns>clsDtPosMarkdownBarcodes strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTable(
+    Friend Shared Overloads Function GetDataTable(
             ByVal scConnection As SqlConnection,
                 ByVal intID As Integer
         ) As clsDbPosMarkdownBarcodes.clsDtPosMarkdownBarcodes
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="scConnection">SqlConnection to target database.</param>
     ''' <param name="intID">[Int] Value for [ID] field in WHERE statement.</param>
     ''' <returns>clsDtPosMarkdownBarcodes strongly typed DataTable containing queried data.</returns>
-    Friend Shared Function GetDataTableSort(
+    Friend Shared Overloads Function GetDataTableSort(
             ByVal strOrderBy As String,
             ByVal scConnection As SqlConnection,
                 ByVal intID As Integer

@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' Returns the first row of the whole table, or Nothing when the table is empty. With no ORDER
     ''' BY, SQL Server decides which row comes first.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
                                       ByVal stTransaction As SqlTransaction) As clsDrPosMarkdownBarcodes
         Dim drOutput As clsDrPosMarkdownBarcodes = Nothing
         ' If the connection has a local transaction open, stTransaction must be that transaction,
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' Every parameter is an exact match, strings included. When several rows match, only the first
     ''' is returned, in an order SQL Server chooses.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
                                       ByVal stTransaction As SqlTransaction, _
                                       ByVal ParamArray aspParams() As SqlParameter) As clsDrPosMarkdownBarcodes
         Dim drOutput As clsDrPosMarkdownBarcodes = Nothing
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' Strings use LIKE and other values use "=". Only the first matching row is returned, and
     ''' without ORDER BY its choice is up to SQL Server.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, _
                                           ByVal stTransaction As SqlTransaction, _
                                           ByVal ParamArray aspParams() As SqlParameter) As clsDrPosMarkdownBarcodes
         Dim drOutput As clsDrPosMarkdownBarcodes = Nothing
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <summary>
     ''' Returns the row with this ID, or Nothing when none exists.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
                                       ByVal stTransaction As SqlTransaction, _
                                       ByVal intID As Integer) As clsDrPosMarkdownBarcodes
         Dim drOutput As clsDrPosMarkdownBarcodes = Nothing
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <summary>
     ''' Returns the whole table, read inside stTransaction when one is given.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, _
                                         ByVal stTransaction As SqlTransaction) As clsDtPosMarkdownBarcodes
         Try
             ' Declare our SQL query string:
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <summary>
     ''' Returns the whole table sorted by strOrderBy, which is inserted into the SQL as given.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As SqlConnection, _
                                             ByVal stTransaction As SqlTransaction) As clsDtPosMarkdownBarcodes
         Try
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' Every parameter is an exact match, strings included. All matching rows come back as a typed
     ''' table, and the table is empty when none match.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, _
                                         ByVal stTransaction As SqlTransaction, _
                                         ByVal ParamArray aspParams() As SqlParameter) As clsDtPosMarkdownBarcodes
         Try
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <summary>
     ''' Every parameter is an exact match, strings included, and the result is sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As SqlConnection, _
                                             ByVal stTransaction As SqlTransaction, _
                                             ByVal ParamArray aspParams() As SqlParameter) As clsDtPosMarkdownBarcodes

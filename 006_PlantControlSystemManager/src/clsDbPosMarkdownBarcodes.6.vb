@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="aspParams">Series of SqlParameter objects that correspond to the
     ''' parameters and filter for the returned record(s).</param>
     ''' ----------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableLike( _
+    Friend Shared Overloads Function GetDataTableLike( _
     ByVal scConnection As SqlConnection, _
     ByVal stTransaction As SqlTransaction, _
     ByVal ParamArray aspParams() As SqlParameter _
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="stTransaction">SqlTransaction object for database transaction</param>
     ''' <param name="intID">Value of the ID column.</param>
     ''' ----------------------------------------------------------------------------------
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal intID As Integer _
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     ''' <param name="stTransaction">SqlTransaction object for database transaction</param>
     ''' <param name="intID">Value of the ID column.</param>
     ''' ----------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _

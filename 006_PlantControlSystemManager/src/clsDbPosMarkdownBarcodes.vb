@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
   ''' Overwrites all three fields of the record with this ID. If no record matches, no row changes
   ''' and no error is raised, because the affected-row count is ignored.
   ''' </summary>
-  Friend Shared Sub Update(ByVal intID As Integer, ByVal strBarcode As String, ByVal decAmount As Decimal, ByVal blnEnabled As Boolean)
+  Friend Shared Overloads Sub Update(ByVal intID As Integer, ByVal strBarcode As String, ByVal decAmount As Decimal, ByVal blnEnabled As Boolean)
     Try
 
       Dim strSql As String
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
   ''' <summary>
   ''' Same whole-record update, with the key and the values taken from the row.
   ''' </summary>
-  Friend Shared Sub Update(ByVal drRow As clsDrPosMarkdownBarcodes)
+  Friend Shared Overloads Sub Update(ByVal drRow As clsDrPosMarkdownBarcodes)
     Try
 
       Dim strSql As String
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
   ''' Updates only the fields passed in. Each parameter name, minus its "@", is used as the column
   ''' name.
   ''' </summary>
-  Friend Shared Sub Update(ByVal intID As Integer, ByVal ParamArray aspParams() As SqlParameter)
+  Friend Shared Overloads Sub Update(ByVal intID As Integer, ByVal ParamArray aspParams() As SqlParameter)
     Dim strSql As String
     Dim strChanges As New List(Of String)
 
@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
   ''' Shared-connection form of the whole-record update. The connection must already be open and is
   ''' left open.
   ''' </summary>
-  Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal intID As Integer, ByVal strBarcode As String, ByVal decAmount As Decimal, ByVal blnEnabled As Boolean)
+  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, ByVal intID As Integer, ByVal strBarcode As String, ByVal decAmount As Decimal, ByVal blnEnabled As Boolean)
     Try
 
       Dim strSql As String

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     '''<summary>
     '''Inserts a record into the "PosProductMenu" table.
     '''</summary>
-    Friend Shared Sub Insert(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Insert(ByVal scConnection As SqlConnection, _
                             ByVal stTransaction As SqlTransaction, _
                             ByVal guidProductMenuGuid As Guid, _
                             ByVal guidProductMenuParentGuid As Nullable(Of Guid), _
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' and transaction as Insert does. Each field is read by the FieldName constants, so the row
     ''' must have every one of those columns.
     ''' </summary>
-    Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub InsertManualKeys(ByVal scConnection As SqlConnection, _
                                        ByVal stTransaction As SqlTransaction, _
                                         ByVal drRow As clsDrPosProductMenu)
 

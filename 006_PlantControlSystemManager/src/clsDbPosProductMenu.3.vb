@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
   ''' part in a caller's transaction or uses a caller's connection. Any database error comes back
   ''' as an ApplicationException, while an empty table returns Nothing.
   ''' </summary>
-  Friend Shared Function GetDataRow() As clsDrPosProductMenu
+  Friend Shared Overloads Function GetDataRow() As clsDrPosProductMenu
 
     ' This function returns a New row object from table "PosProductMenu".
     ' If the table is empty, Nothing is returned.

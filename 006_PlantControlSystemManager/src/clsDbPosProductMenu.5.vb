@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataSet() to retrieve a data set containing all data from the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
         Try
             Dim strSql As String
             Dim astrParams As New List(Of String)
@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataSetSort() to retrieve a data set in sort order containing all data from the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
         ' This builds the same filtered query as GetDataSet, with the caller's sort text appended
         ' after the WHERE clause.
         Try
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid"> A Guid containing the ProductMenuGuid value used to select the data. </param>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataSet() to retrieve a data set containing the specified row of data in the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataSet(ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSet(ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
         Try
             Dim strSql As String
             ' Build the SQL SELECT statement.
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid"> A Guid containing the ProductMenuGuid value used to select the data. </param>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataSetSort() to retrieve a data set in sort order containing the specified row of data in the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
         Try
             ' The sort text follows the WHERE clause as raw text, under the same rules as the
             ' parameter overload of GetDataSetSort.
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid"> A Guid containing the ProductMenuGuid value used to select the data. </param>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetRecord() to retrieve a data set containing the specified row of data in the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetRecord(ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetRecord(ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
         Try
             Dim strSql As String
             ' Build the SQL SELECT statement.
@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetRecord() to retrieve a data set containing all data from the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
         ' Despite the name, this returns a data set that may hold any number of rows, exactly as
         ' GetDataSet with the same parameters would.
         Try
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <returns> clsDsPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetRecordLike() to retrieve a data set containing data from the table "PosProductMenu" in the database like the parameters supplied. </remarks>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
         ' This follows the LIKE rules of GetDataSetLike. The result is a data set with every
         ' matching row, not a single record.
         Try
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection"> A SqlConnection object containing the connection to database. </param>
     ''' <returns> clsDbPosProductMenu.clsDrPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataRow() to retrieve a data row containing all values from the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataRow(scConnection As SqlConnection) As clsDbPosProductMenu.clsDrPosProductMenu
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection) As clsDbPosProductMenu.clsDrPosProductMenu
         ' This stays Nothing when the table has no rows, so callers must test for Nothing. A
         ' failing query throws instead.
         GetDataRow = Nothing
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection"> A SqlConnection object containing the connection to database. </param>
     ''' <returns> clsDbPosProductMenu.clsDrPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataRow() to retrieve a specific data row in the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataRow(scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbPosProductMenu.clsDrPosProductMenu
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbPosProductMenu.clsDrPosProductMenu
         ' This stays Nothing when no row matches the parameters.
         GetDataRow = Nothing
         Try
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection"> A SqlConnection object containing the connection to database. </param>
     ''' <returns> clsDbPosProductMenu.clsDrPosProductMenu </returns>
     ''' <remarks> Call clsDbPosProductMenu.GetDataRowLike() to retrieve a specific data row in the table "PosProductMenu" in the database. </remarks>
-    Friend Shared Function GetDataRowLike(scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbPosProductMenu.clsDrPosProductMenu
+    Friend Shared Overloads Function GetDataRowLike(scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbPosProductMenu.clsDrPosProductMenu
         GetDataRowLike = Nothing
         Try
             Dim strSql As String

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="guidProductMenuGuid">Key value used in WHERE clause.</param>
     ''' <returns>clsDrPosProductMenu object. Returns Nothing if no records were returned from the query.</returns>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
             ByVal guidProductMenuGuid As System.Guid _
             ) As clsDrPosProductMenu
 
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <returns>DataTable of the table</returns>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPosProductMenu
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPosProductMenu
 
         ' dtReturn is only assigned inside Try. Any failure leaves through a Throw, so the Return
         ' below never sees an unassigned value.
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="strOrderBy">Full ORDER BY clause, without the words ORDER BY.</param>
     ''' <returns>DataTable of the table</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection _
             ) As clsDtPosProductMenu
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name. All comparisons must be ""=""</param>
     ''' <returns>DataTable of the table rows that match the WHERE clause.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _
             ) As clsDtPosProductMenu
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="strOrderBy">Full ORDER BY clause, without the words ORDER BY.</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name. All comparisons must be ""=""</param>
     ''' <returns>DataTable of the table rows that match the WHERE clause.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name.</param>
     ''' <returns>DataTable of the table rows that match the WHERE clause.</returns>
-    Friend Shared Function GetDataTableLike( _
+    Friend Shared Overloads Function GetDataTableLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _
             ) As clsDtPosProductMenu
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="strOrderBy">Full ORDER BY clause, without the words ORDER BY.</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name.</param>
     ''' <returns>DataTable of the table rows that match the WHERE clause.</returns>
-    Friend Shared Function GetDataTableLikeSort( _
+    Friend Shared Overloads Function GetDataTableLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="guidProductMenuGuid">Key value used in WHERE clause.</param>
     ''' <returns>DataTable of the table, with the select DataRow filled in.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
             ByVal guidProductMenuGuid As System.Guid _
             ) As clsDtPosProductMenu
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' Returns the rows whose key equals guidProductMenuGuid, sorted by strOrderBy. An unmatched
     ''' key gives an empty table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
                 ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
                 ByVal guidProductMenuGuid As System.Guid _
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' </summary>
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <returns>DataSet of the table</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsPosProductMenu
 
         Dim dsReturn As clsDsPosProductMenu
 
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="strOrderBy">Full ORDER BY clause, without the words ORDER BY.</param>
     ''' <returns>DataSet of the table</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection) As clsDsPosProductMenu
 
         Dim dsReturn As clsDsPosProductMenu
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name.</param>
     ''' <returns>DataSet of the table.</returns>
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _
             ) As clsDsPosProductMenu
@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="strOrderBy">Full ORDER BY clause, without the words ORDER BY.</param>
     ''' <param name="aspParams">Array of parameters for WHERE clause. Set the parameter name to the column name.</param>
     ''' <returns>DataSet of the table.</returns>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter _

@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <summary>
     ''' Fetches the rows whose ProductMenuGuid equals the given value, returned in a new data set.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal guidProductMenuGuid As System.Guid) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal guidProductMenuGuid As System.Guid) As clsDsPosProductMenu
         Try
             Dim strSql As String
 
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <summary>
     ''' Same as GetDataSet, with the result ordered by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal guidProductMenuGuid As System.Guid) As clsDsPosProductMenu
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal guidProductMenuGuid As System.Guid) As clsDsPosProductMenu
         Try
             Dim strSql As String
 

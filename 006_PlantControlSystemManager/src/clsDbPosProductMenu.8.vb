@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection,
                                         ByVal stTransaction As SqlTransaction,
                                         ByVal ParamArray aspParams() As SqlParameter) As clsDtPosProductMenu
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String,
                                                  ByVal scConnection As SqlConnection,
                                                  ByVal stTransaction As SqlTransaction,
                                                  ByVal ParamArray aspParams() As SqlParameter) As clsDtPosProductMenu
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlConnection,
                                             ByVal stTransaction As SqlTransaction,
                                             ByVal ParamArray aspParams() As SqlParameter) As clsDtPosProductMenu
 
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String,
                                                      ByVal scConnection As SqlConnection,
                                                      ByVal stTransaction As SqlTransaction,
                                                      ByVal ParamArray aspParams() As SqlParameter) As clsDtPosProductMenu
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid">Query parameter</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection,
                                         ByVal stTransaction As SqlTransaction,
                                         ByVal guidProductMenuGuid As Guid) As clsDtPosProductMenu
 
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid">Query parameter</param>
     ''' <returns>Returns a clsDtPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String,
                                                  ByVal scConnection As SqlConnection,
                                                  ByVal stTransaction As SqlTransaction,
                                                  ByVal guidProductMenuGuid As Guid) As clsDtPosProductMenu
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' manager does not have a transaction token.)</param>
     ''' <returns>Returns a clsDsPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection,
                                       ByVal stTransaction As SqlTransaction) As clsDsPosProductMenu
 
         ' With no filter, this returns every row of PosProductMenu. A call with only a connection
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' manager does not have a transaction token.)</param>
     ''' <returns>Returns a clsDsPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String,
                                                ByVal scConnection As SqlConnection,
                                                ByVal stTransaction As SqlTransaction) As clsDsPosProductMenu
 
@@ -637,7 +637,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDsPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection,
                                       ByVal stTransaction As SqlTransaction,
                                       ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
 
@@ -717,7 +717,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="aspParams">SqlParameters array</param>
     ''' <returns>Returns a clsDsPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String,
                                                ByVal scConnection As SqlConnection,
                                                ByVal stTransaction As SqlTransaction,
                                                ByVal ParamArray aspParams() As SqlParameter) As clsDsPosProductMenu
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="guidProductMenuGuid">Query parameter</param>
     ''' <returns>Returns a clsDsPosProductMenu object containing the requested data.</returns>
     ''' -------------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection,
                                       ByVal stTransaction As SqlTransaction,
                                       ByVal guidProductMenuGuid As Guid) As clsDsPosProductMenu
 

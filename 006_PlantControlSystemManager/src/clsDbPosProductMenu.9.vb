@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="stTransaction">SqlTransaction: A transaction (on the connection) where this command should runwithin.</param>
     ''' <param name="guidProductMenuGuid">System.Guid[ , Primary Key]: The records matching this value will be returned.</param>
     ''' <returns>clsDsPosProductMenu: Strongly-typed DataSet with table[s] customized for PosProductMenu.</returns>
-    Friend Shared Function GetRecord( _
+    Friend Shared Overloads Function GetRecord( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal guidProductMenuGuid As System.Guid) _
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="stTransaction">SqlTransaction: A transaction (on the connection) where this command should runwithin.</param>
     ''' <param name="aspParams">SqlParameter(): The records matching these values will be returned.</param>
     ''' <returns>clsDsPosProductMenu: Strongly-typed DataSet with table[s] customized for PosProductMenu.</returns>
-    Friend Shared Function GetRecord( _
+    Friend Shared Overloads Function GetRecord( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal ParamArray aspParams() As SqlParameter) _
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' <param name="stTransaction">SqlTransaction: A transaction (on the connection) where this command should runwithin.</param>
     ''' <param name="aspParams">SqlParameter(): The records with STRING-valued fields matching these values will be returned.</param>
     ''' <returns>clsDsPosProductMenu: Strongly-typed DataSet with table[s] customized for PosProductMenu.</returns>
-    Friend Shared Function GetRecordLike( _
+    Friend Shared Overloads Function GetRecordLike( _
             ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, _
             ByVal ParamArray aspParams() As SqlParameter) _

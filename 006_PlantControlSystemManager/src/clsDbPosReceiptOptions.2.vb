@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDtPosReceiptOptions containing all records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosReceiptOptions
         Dim dtData As clsDtPosReceiptOptions
         Try
             ' strOrderBy is pasted into the SQL text rather than bound as a parameter, so it is
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' WHERE clause uses "equals" criteria for String values.
     ''' Parameter names must correspond to column names.
     ''' </remarks>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosReceiptOptions
         Dim dtData As clsDtPosReceiptOptions
         Try
             Dim strSQL As String
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDtPosReceiptOptions containing all matching records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataTableSort(
+    Friend Shared Overloads Function GetDataTableSort(
      ByVal strOrderBy As String,
      ByVal strReceiptName As String,
      ByVal strReceiptOptionName As String
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDsPosReceiptOptions containing all records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataSet() As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetDataSet() As clsDsPosReceiptOptions
         Dim dsData As clsDsPosReceiptOptions
         Try
             Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' <summary>
    ''' Returns every row of the table, sorted by a whitelisted ORDER BY list.
    ''' </summary>
-   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosReceiptOptions
       Try
          ' CheckOrderBy runs inside the Try, so a rejected sort string throws before any
          ' connection opens and reaches the caller wrapped in the ApplicationException below.
@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' Exact-match filter. Each parameter name, minus its '@', is used as the column name, and all
    ''' conditions are ANDed. With no parameters there is no WHERE clause and every row is returned.
    ''' </summary>
-   Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"
@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' <summary>
    ''' Same filter as the exact-match GetDataSet, plus a whitelisted ORDER BY.
    ''' </summary>
-   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' wildcards in the value itself, and a string without wildcards behaves as an exact match.
    ''' Non-string values, including DBNull, use "=".
    ''' </summary>
-   Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' <summary>
    ''' LIKE filter of GetDataSetLike with a whitelisted ORDER BY.
    ''' </summary>
-   Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' a value, which SQL Server rejects as not supplied, and that error surfaces as the
    ''' ApplicationException below.
    ''' </summary>
-   Friend Shared Function GetDataSet(ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSet(ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] " _
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' <summary>
    ''' Two-name filter of GetDataSet with a whitelisted ORDER BY.
    ''' </summary>
-   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] " _
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' Same query as GetDataSet(String, String). It still returns a whole data set holding every
    ''' matching row, not a single record.
    ''' </summary>
-   Friend Shared Function GetRecord(ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetRecord(ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] " _
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' <summary>
    ''' Returns the full data set of matches, built the same way as the exact-match GetDataSet.
    ''' </summary>
-   Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
             & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
    ''' LIKE-matching counterpart of GetRecord. String values take caller-supplied wildcards, and
    ''' other values use "=".
    ''' </summary>
-   Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+   Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
       Try
          Dim strSQL As String = "" _
          & "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"

@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' strOrderBy is inserted as SQL text after ORDER BY, so it must be a complete sort list
     ''' such as "[ReceiptName], [ReceiptOptionSortOrder] DESC".
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosReceiptOptions
 
         Try
             Dim strCmd As String =
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <param name="aspParams">An array of valid SqlClient.SqlParameter objects for the WHERE filter.</param>
     ''' <returns>clsDtPosReceiptOptions - a strongly-typed DataTable object.</returns>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
                                         ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
                                   As clsDtPosReceiptOptions
 
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strReceiptName">String value for column ReceiptName.</param>
     ''' <param name="strReceiptOptionName">String value for column ReceiptOptionName.</param>
     ''' <returns>clsDtPosReceiptOptions - a strongly-typed DataTable object.</returns>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDtPosReceiptOptions
 
         Try
             ' The fixed filter and the caller's sort list form one statement. An invalid
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' </summary>
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
         ByVal scConnection As SqlClient.SqlConnection) _
         As clsDsPosReceiptOptions
 
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' </summary>
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
         strOrderBy As String,
         ByVal scConnection As SqlClient.SqlConnection) _
         As clsDsPosReceiptOptions
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <param name="aspParams">An array of valid SqlClient.SqlParameter objects for the WHERE filter.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                       ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
                                       As clsDsPosReceiptOptions
 
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <param name="aspParams">An array of valid SqlClient.SqlParameter objects for the WHERE filter.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSetSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSetSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
                                     ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
                                     As clsDsPosReceiptOptions
 
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <param name="aspParams">An array of valid SqlClient.SqlParameter objects for the WHERE filter.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
                                           ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
                                           As clsDsPosReceiptOptions
 
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">A valid SqlClient.SqlConnection object.</param>
     ''' <param name="aspParams">An array of valid SqlClient.SqlParameter objects for the WHERE filter.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSetLikeSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataSetLikeSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
                                           ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
                                           As clsDsPosReceiptOptions
 
@@ -833,7 +833,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strReceiptName">String value for column ReceiptName.</param>
     ''' <param name="strReceiptOptionName">String value for column ReceiptOptionName.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
 
         Try
             Dim strCmd As String =
@@ -878,7 +878,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strReceiptName">String value for column ReceiptName.</param>
     ''' <param name="strReceiptOptionName">String value for column ReceiptOptionName.</param>
     ''' <returns>clsDsPosReceiptOptions - a strongly-typed DataSet object.</returns>
-    Friend Shared Function GetDataSetSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetDataSetSort(strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
 
         Try
             ' Exact match on both keys, then sorted by strOrderBy. When at most one row

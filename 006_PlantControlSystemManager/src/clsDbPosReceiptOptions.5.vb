@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strReceiptName">Required. A <see cref="System.String"/> representing a valid value for the field "ReceiptName" of the target record.</param>
     ''' <param name="strReceiptOptionName">Required. A <see cref="System.String"/> representing a valid value for the field "ReceiptOptionName" of the target record.</param>
     ''' <returns>A clsDsPosReceiptOptions data set object that contains the requested data.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String) As clsDsPosReceiptOptions
         ' The ThreadAbortException clause must stay ahead of the general one, because Catch
         ' clauses are tried in order. Every other failure, including the ones raised inside this
         ' block, reaches the caller as an ApplicationException with the original as
@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">Required. An SqlConnection object to be used to connect to an SQL server database.</param>
     ''' <param name="aspParams">Optional. An SqlParameterSet object that defines the WHERE clause (number of records and selection criteria) for the query. pass Nothing to retrieve all records in the table </param>
     ''' <returns>A clsDsPosReceiptOptions data set object that contains the requested data.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
         Try
             Dim lstWhere As New List(Of String)
             Dim spThis As SqlParameter
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">Required. An SqlConnection object to be used to connect to an SQL server database.</param>
     ''' <param name="aspParams">Optional. An SqlParameterSet object that defines the WHERE clause (number of records and selection criteria) for the query. pass Nothing to retrieve all records in the table </param>
     ''' <returns>A clsDsPosReceiptOptions data set object that contains the requested data.</returns>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
         Try
             Dim lstWhere As New List(Of String)
             Dim spThis As SqlParameter
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">Required. An SqlConnection object to be used to connect to an SQL server database.</param>
     ''' <param name="stTransaction">Required. An SqlTransaction object used to tie the command to a transaction.</param>
     ''' <returns>A clsDtPosReceiptOptions data table object that contains the requested data.</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtPosReceiptOptions
         Try
             Dim strSql As String = "SELECT" _
                     & " [ReceiptName]" _
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="stTransaction">Required. An SqlTransaction object used to tie the command to a transaction.</param>
     ''' <param name="aspParams">Optional. An SqlParameterSet object that defines the WHERE clause (number of records and selection criteria) for the query. Pass Nothing to use all records </param>
     ''' <returns>A clsDtPosReceiptOptions data table object that contains the requested data.</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosReceiptOptions
         Try
             Dim lstWhere As New List(Of String)
             Dim spThis As SqlParameter

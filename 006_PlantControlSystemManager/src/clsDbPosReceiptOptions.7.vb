@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="dsDataSet">The Data Set to put the table into.</param>
     ''' <param name="strReceiptName">The identifier of the PosReceiptOptions to select.</param>
     ''' <param name="strReceiptOptionName">The identifier of the PosReceiptOptions to select.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
         ' Both names are compared with =, so % and _ have no wildcard meaning here.
         Try
             Dim strSelect As String
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strOrderBy">The "ORDER BY" clause of the select.</param>
     ''' <param name="strReceiptName">The identifier of the PosReceiptOptions to select.</param>
     ''' <param name="strReceiptOptionName">The identifier of the PosReceiptOptions to select.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
         Try
             Dim strSelect As String
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' </summary>
     ''' <param name="dsDataSet">The Data Set to put the table into.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
         ' Uses the caller's connection and leaves its state to the caller. The adapter opens a
         ' closed connection and closes it again after filling, and it leaves an open one open. If
         ' the connection has a pending transaction, use the transaction overloads instead, because
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="dsDataSet">The Data Set to put the table into.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="strOrderBy">The "ORDER BY" clause of the select.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection)
         Try
             Dim strSelect As String
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="dsDataSet">The Data Set to put the table into.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="aspParams">Array of SQLParameters representing search criteria field Values.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         ' Unlike FillLike, every parameter here is compared with =, even a String, so % and _ in a
         ' value are not wildcards.
         Try
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strOrderBy">The "ORDER BY" clause of the select.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="aspParams">Array of SQLParameters representing search criteria field Values.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         ' This is the equality filter of Fill, followed by the caller's ORDER BY text.
         Try
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="strReceiptName">The identifier of the PosReceiptOptions to select.</param>
     ''' <param name="strReceiptOptionName">The identifier of the PosReceiptOptions to select.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
         ' Both names are compared with =. A Nothing name makes the command fail rather than
         ' matching NULL rows.
         Try
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="strReceiptName">The identifier of the PosReceiptOptions to select.</param>
     ''' <param name="strReceiptOptionName">The identifier of the PosReceiptOptions to select.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
         ' This is an exact match on both names, sorted by the caller's ORDER BY text, which must
         ' not be empty.
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="dsDataSet">The Data Set to put the table into.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="stTransaction">The Sql Transaction to perform the commands on.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         ' For reads inside a transaction. The transaction must belong to scConnection, and
         ' SqlClient requires it on every command run while it is pending. The read takes part in
         ' that transaction and sees its own uncommitted changes.
@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strOrderBy">The "ORDER BY" clause of the select.</param>
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="stTransaction">The Sql Transaction to perform the commands on.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             Dim strSelect As String
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="stTransaction">The Sql Transaction to perform the commands on.</param>
     ''' <param name="aspParams">Array of SQLParameters representing search criteria field Values.</param>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         ' Every parameter is compared with =, even a String, as in the connection overload. There
         ' are no wildcards.
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="scConnection">The Sql Connection to perform the commands on.</param>
     ''' <param name="stTransaction">The Sql Transaction to perform the commands on.</param>
     ''' <param name="aspParams">Array of SQLParameters representing search criteria field Values.</param>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
             ByVal ParamArray aspParams() As SqlParameter)
         ' This is the equality filter run inside the transaction, followed by the caller's ORDER

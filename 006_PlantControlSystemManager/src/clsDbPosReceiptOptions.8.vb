@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
   ''' Loads the rows whose receipt name and option name both match exactly. The connection must be
   ''' open, and stTransaction must be the transaction active on it, if any.
   ''' </summary>
-  Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
+  Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
     Try
       Dim strSQL As String
       strSQL = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]" &

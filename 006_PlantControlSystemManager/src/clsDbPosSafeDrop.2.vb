@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Reads the whole table and returns its first row, or Nothing when the table is empty. Without
     ''' ORDER BY, which row that is is not defined.
     ''' </summary>
-    Friend Shared Function GetDataRow() As clsDbPosSafeDrop.clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRow() As clsDbPosSafeDrop.clsDrPosSafeDrop
 
         Dim drPosSafeDrop As clsDbPosSafeDrop.clsDrPosSafeDrop = Nothing
 
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns the first matching record, or Nothing when none match. No ORDER BY is used, so when
     ''' several records match, which one comes first is not defined.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDrPosSafeDrop
 
         Dim drPosSafeDrop As clsDbPosSafeDrop.clsDrPosSafeDrop = Nothing
 
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Like GetDataRow with parameters, but string values are matched with LIKE. It also returns
     ''' only the first row, in undefined order, or Nothing when none match.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDrPosSafeDrop
 
         Dim drPosSafeDrop As clsDbPosSafeDrop.clsDrPosSafeDrop = Nothing
 
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Looks up the record with this Guid and returns Nothing when none exists.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal guidSafeDropGuid As System.Guid) As clsDbPosSafeDrop.clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRow(ByVal guidSafeDropGuid As System.Guid) As clsDbPosSafeDrop.clsDrPosSafeDrop
 
         Dim drPosSafeDrop As clsDbPosSafeDrop.clsDrPosSafeDrop = Nothing
 
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Returns every record. When there are none the result is an empty table, never Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable() As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable() As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     End Function
 
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns every record matching all parameters. With no parameters it returns the whole table,
     ''' and with no match an empty table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -623,7 +623,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Filters like GetDataTable with parameters, then sorts by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -697,7 +697,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns all records matching the parameters, with string values matched by LIKE and others
     ''' by equality.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Filters like GetDataTableLike, then sorts by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 
@@ -843,7 +843,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Returns a table holding the record with this Guid, or an empty table when none matches.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal guidSafeDropGuid As System.Guid) As clsDbPosSafeDrop.clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable(ByVal guidSafeDropGuid As System.Guid) As clsDbPosSafeDrop.clsDtPosSafeDrop
 
         Dim dtPosSafeDrop As clsDbPosSafeDrop.clsDtPosSafeDrop
 

@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns the typed table for one SafeDropGuid, sorted by strOrderBy. An unknown Guid gives an
     ''' empty table, not an error.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal guidSafeDropGuid As System.Guid) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal guidSafeDropGuid As System.Guid) As clsDtPosSafeDrop
         Try
             Dim sqlSelectString As String = _
                 "SELECT" & _
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Returns every row, ordered by a sort expression that must pass ValidatePosSafeDropOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSafeDrop
         Try
             Dim sqlSelectString As String = _
                 "SELECT" & _
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Same equality filter as GetDataSet, followed by a checked ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String,
             ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
         Try
             Dim aList As New List(Of String)
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' One-Guid lookup as in GetDataSet, with a checked sort expression appended.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidSafeDropGuid As System.Guid) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidSafeDropGuid As System.Guid) As clsDsPosSafeDrop
         Try
             Dim sqlSelectString As String = _
                 "SELECT" & _
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns a data set for one SafeDropGuid. Callers test the row count, because a missing
     ''' record gives an empty table rather than an exception.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal guidSafeDropGuid As System.Guid) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetRecord(ByVal guidSafeDropGuid As System.Guid) As clsDsPosSafeDrop
         Try
             Dim sqlSelectString As String = _
                 "SELECT" & _
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Equality filter on the given columns. It can return more than one row when the columns do
     ''' not identify a single record.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
         Try
             Dim aList As New List(Of String)
             Dim sqlSelectString As String = _
@@ -525,7 +525,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' LIKE-or-equality filter returning a data set. A pattern can match many rows even though the
     ''' method is named for a record.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
         Try
             Dim aList As New List(Of String)
             Dim sqlSelectString As String = _
@@ -578,7 +578,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Reads from a connection the caller owns and never disposes it. SqlDataAdapter.Fill opens a
     ''' closed connection and closes it again, but an already open connection is left open.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPosSafeDrop
         ' Set first so the function returns Nothing when the query finds no rows.
         GetDataRow = Nothing
         Try
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Single-row lookup on a caller-owned connection, matching every parameter by equality.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection,
             ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSafeDrop
         GetDataRow = Nothing
         Try
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Single-row variant of the LIKE lookup on a caller-owned connection. String values use LIKE,
     ''' other values use "=", and it returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection,
             ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSafeDrop
         GetDataRowLike = Nothing
         Try

@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="guidSafeDropGuid">SafeDropGuid</param>
     ''' <returns>clsDrPosSafeDrop if found, Nothing otherwise</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataRow(scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDrPosSafeDrop
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDrPosSafeDrop
         ' This stays Nothing when no row matches, so callers must test for Nothing; no error is
         ' raised in that case.
         Dim drRow As clsDrPosSafeDrop = Nothing
@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="scConnection">An open SqlConnection to the Database</param>
     ''' <returns>clsDtPosSafeDrop filled with all rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable(scConnection As SqlConnection) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlConnection) As clsDtPosSafeDrop
         ' This is assigned only inside the Try. Any failure throws, so the Return below is reached
         ' only after Fill has run.
         Dim dtDataTable As clsDtPosSafeDrop
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="scConnection">An open SqlConnection to the Database</param>
     ''' <returns>clsDtPosSafeDrop filled with all rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection) As clsDtPosSafeDrop
         ' This is the sort-only variant: it returns all rows in the order given by the caller's
         ' ORDER BY text once that text passes CheckOrderBy.
         Dim dtDataTable As clsDtPosSafeDrop
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="aspParams">An array of SqlParameterObjects to select by e.g. WHERE [F2] = @F2 AND [f3] = @f3</param>
     ''' <returns>clsDtPosSafeDrop filled with rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
         ' This is the exact-match variant. Each parameter becomes one "[column] = @column"
         ' condition, and the same parameter objects are then added to the command.
         Dim dtDataTable As clsDtPosSafeDrop
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="aspParams">An array of SqlParameterObjects to select by e.g. WHERE [F2] = @F2 AND [f3] = @f3</param>
     ''' <returns>clsDtPosSafeDrop filled with rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
         ' This uses the same exact-match filter as the unsorted overload, with a checked ORDER BY
         ' appended after the WHERE clause.
         Dim dtDataTable As clsDtPosSafeDrop
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="aspParams">An array of SqlParameterObjects to select by e.g. WHERE [F2] LIKE @F2 AND [f3] = @f3</param>
     ''' <returns>clsDtPosSafeDrop filled with rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
         ' This is the pattern variant. String parameters become LIKE conditions and every other
         ' value becomes an equality condition.
         Dim dtDataTable As clsDtPosSafeDrop
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="aspParams">An array of SqlParameterObjects to select by e.g. WHERE [F2] LIKE @F2 AND [f3] = @f3</param>
     ''' <returns>clsDtPosSafeDrop filled with rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableLikeSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableLikeSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDtPosSafeDrop
         ' This combines the pattern filter of GetDataTableLike with a checked ORDER BY.
         Dim dtDataTable As clsDtPosSafeDrop
 
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="guidSafeDropGuid">SafeDropGuid</param>
     ''' <returns>clsDtPosSafeDrop filled with the row found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable(scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTable(scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDtPosSafeDrop
         ' Unlike GetDataRow, a key that is not found gives an empty table rather than Nothing.
         Dim dtDataTable As clsDtPosSafeDrop
 
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="guidSafeDropGuid">SafeDropGuid</param>
     ''' <returns>clsDtPosSafeDrop filled with the row found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDtPosSafeDrop
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, guidSafeDropGuid As Guid) As clsDtPosSafeDrop
         ' The sort is still checked and applied even though rows are filtered by the key.
         Dim dtDataTable As clsDtPosSafeDrop
 
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="scConnection">An open SqlConnection to the Database</param>
     ''' <returns>clsDsPosSafeDrop filled with all rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsDsPosSafeDrop
         Dim dsDataSet As clsDsPosSafeDrop
 
         Try
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <param name="aspParams">An array of SqlParameterObjects to select by e.g. WHERE [F2] = @F2 AND [f3] = @f3</param>
     ''' <returns>clsDsPosSafeDrop filled with rows found</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
+    Friend Shared Overloads Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPosSafeDrop
         Dim dsDataSet As clsDsPosSafeDrop
 
         Try

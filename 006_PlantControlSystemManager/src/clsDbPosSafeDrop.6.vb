@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns the rows for one identifier as a bare typed table rather than a dataset, ordered
     ''' by strOrderBy. No match gives an empty table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Returns all rows ordered by strOrderBy, which CheckOrderBy validates before it is put
     ''' into the SQL text.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction _
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Same filter as the unsorted overload; ORDER BY must follow the WHERE clause, so it is
     ''' appended last.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' Looks up one identifier. An unknown Guid returns an empty PosSafeDrop table, so callers
     ''' test the row count rather than test for Nothing.
     ''' </summary>
-    Friend Shared Function GetRecord( _
+    Friend Shared Overloads Function GetRecord( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal guidSafeDropGuid As Guid _
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' <summary>
     ''' Returns every row that matches all the parameters; nothing limits the result to one.
     ''' </summary>
-    Friend Shared Function GetRecord( _
+    Friend Shared Overloads Function GetRecord( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter _
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ''' String values are matched by LIKE, so a loose pattern can return many rows; nothing
     ''' limits the result to one.
     ''' </summary>
-    Friend Shared Function GetRecordLike( _
+    Friend Shared Overloads Function GetRecordLike( _
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction, _
         ByVal ParamArray aspParams() As SqlParameter _

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		'''   Returns filtered, sorted data in a DataTable.
 		''' </summary>
 		''' -----------------------------------------------------------------------------
-		Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
+		Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
 		Try
 			' strOrderBy is appended verbatim and must be a complete ORDER BY list such as
 			' "[SaleNotesTemplateText] DESC". An empty string leaves "ORDER BY " with nothing
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		'''   Returns the first data record in a clsDrPosSaleNotesTemplates object.
 		''' </summary>
 		''' -----------------------------------------------------------------------------
-		Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPosSaleNotesTemplates
+		Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrPosSaleNotesTemplates
 		Try
 			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates]"
 			' Uses the caller's connection and neither opens, closes nor disposes it. If it is
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		'''   Returns the first data record in a clsDrPosSaleNotesTemplates object with the specified filters.
 		''' </summary>
 		''' -----------------------------------------------------------------------------
-		Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ParamArray ByVal aspParams() As SqlParameter) As clsDrPosSaleNotesTemplates
+		Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ParamArray ByVal aspParams() As SqlParameter) As clsDrPosSaleNotesTemplates
 		Try
 			Dim strSQL As String
 			Dim spParam As SqlParameter

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' and = for all others, or Nothing when no row matches. Each parameter name must be '@'
     ''' followed by a column name.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSaleNotesTemplates
         Dim drRow As clsDrPosSaleNotesTemplates
 
         drRow = Nothing
@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Returns the row with the given ID, or Nothing if there is none.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDrPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDrPosSaleNotesTemplates
         Dim drRow As clsDrPosSaleNotesTemplates
 
         drRow = Nothing
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Reads the whole table in whatever order the server returns it. An empty table gives an
     ''' empty result, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
         Dim strSQL As String
 
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Reads the whole table sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
         Dim strSQL As String
 
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Filters by exact match on every parameter; an empty parameter list returns all rows.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Builds the same exact-match filter as GetDataTable and then sorts by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Uses the same LIKE-or-= filter as GetDataRowLike, but returns every match instead of
     ''' only the first.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Uses the LIKE-or-= filter and then sorts by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Returns a table holding the rows with the given ID, or an empty table if there are none.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Runs the ID lookup with strOrderBy appended after the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
         Dim dtTable As clsDtPosSaleNotesTemplates
 
         Try

@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Reads the whole table inside stTransaction and returns only its first row, or Nothing when
     ''' the table is empty.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction) As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
         ' Left as Nothing unless a row is found, so an empty result returns Nothing and not an
         ' error.
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Returns the first row whose columns equal all given parameters, or Nothing when none match.
     ''' With no parameters it reads the whole table.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
         ' Stays Nothing when no row matches.
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Like GetDataRow with parameters, except that string values are matched with LIKE. Only the
     ''' first match is returned.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
         Dim drData As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates = Nothing
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Returns the template with this number inside stTransaction, or Nothing when no row has it.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal intSaleNotesTemplateID As Int32) As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
         Dim drData As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates = Nothing
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Returns every row inside stTransaction. An empty table returns an empty typed table, not
     ''' Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction) As clsDbPosSaleNotesTemplates.clsDtPosSaleNotesTemplates
         Try
             ' Build SQL statement
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' All rows inside stTransaction, ordered by the raw strOrderBy text.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction) _
             As clsDbPosSaleNotesTemplates.clsDtPosSaleNotesTemplates
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Rows whose columns equal all given parameters, inside stTransaction. With no parameters it
     ''' returns the whole table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
             As clsDbPosSaleNotesTemplates.clsDtPosSaleNotesTemplates
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Exact-match filter as in GetDataTable, followed by strOrderBy. The WHERE clause is built
     ''' first because ORDER BY must come last.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Wildcard variant of GetDataTable: string values use LIKE and must hold their own wildcards.
     ''' Other types use "=".
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
             As clsDbPosSaleNotesTemplates.clsDtPosSaleNotesTemplates

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
     ' RACKER START MARKER: GETDATATABLE GETPRIMARYKEY
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSaleNotesTemplates
         ' Returns matching rows in a new typed table, sorted by strOrderBy. Each parameter becomes
         ' one filter on the column of the same name, and all filters are joined with AND. With no
         ' parameters, no WHERE is added and every row is returned.
@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Returns the row with the given ID in a new typed table. An ID with no row gives an empty
     ''' table, not an error.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
         Try
 
             Dim strSelect As String
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Same single-ID query as GetDataTable, with strOrderBy appended. The sort applies to whatever
     ''' rows that ID returns.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
         Try
 
             Dim strSelect As String

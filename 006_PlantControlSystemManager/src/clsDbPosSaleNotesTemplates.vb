@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' ExecuteNonQuery's row count is ignored. An ID with no matching record updates nothing and
     ''' raises no error.
     ''' </summary>
-    Friend Shared Sub Update(intSaleNotesTemplateID As Integer, _
+    Friend Shared Overloads Sub Update(intSaleNotesTemplateID As Integer, _
      strSaleNotesTemplateText As String)
         Try
             Const strSql As String = "UPDATE [PosSaleNotesTemplates] SET " & _
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' The key and the text both come from drRow. The WHERE clause uses the row's current ID, so
     ''' that column must hold the stored key before this call.
     ''' </summary>
-    Friend Shared Sub Update(drRow As clsDrPosSaleNotesTemplates)
+    Friend Shared Overloads Sub Update(drRow As clsDrPosSaleNotesTemplates)
         Try
             Const strSql As String = "UPDATE [PosSaleNotesTemplates] SET " & _
              "[SaleNotesTemplateText] = @SaleNotesTemplateText " & _
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
 #Region "Update Specified Fields By Keys"
 
-    Friend Shared Sub Update(intSaleNotesTemplateID As Integer, _
+    Friend Shared Overloads Sub Update(intSaleNotesTemplateID As Integer, _
      ParamArray aspParams() As SqlParameter)
         Dim strSql As String
         Dim colUpdates As List(Of String)
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' Runs on the caller's open connection without a transaction. As with the other update
     ''' overloads, a missing ID is not reported.
     ''' </summary>
-    Friend Shared Sub Update(scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(scConnection As SqlConnection, _
      intSaleNotesTemplateID As Integer, _
      strSaleNotesTemplateText As String)
         Try
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' <summary>
     ''' Row-based update on the caller's connection. drRow's ID selects the record to change.
     ''' </summary>
-    Friend Shared Sub Update(scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(scConnection As SqlConnection, _
      drRow As clsDrPosSaleNotesTemplates)
         Try
             Const strSql As String = "UPDATE [PosSaleNotesTemplates] SET " & _
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
 #Region "Update Specified Fields By Keys"
 
-    Friend Shared Sub Update(scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(scConnection As SqlConnection, _
      intSaleNotesTemplateID As Integer, _
      ParamArray aspParams() As SqlParameter)
         Dim strSql As String

@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	''' With no filter, this returns the first row the server sends, and that row is not defined
 	''' without ORDER BY. It returns Nothing when the table is empty.
 	''' </summary>
-	Friend Shared Function GetDataRow() As clsDrPosSpecialProducts
+	Friend Shared Overloads Function GetDataRow() As clsDrPosSpecialProducts
 		Dim drRow As clsDrPosSpecialProducts = Nothing
 		Try
 			Dim strSql As String = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts]"
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 		Return drRow
 	End Function
 
-	Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSpecialProducts
+	Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSpecialProducts
 		Dim drRow As clsDrPosSpecialProducts = Nothing
 		Try
 			Dim strSql As String
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	''' String values are compared with LIKE, so the caller supplies any wildcards; for example
 	''' "AB%" matches product codes starting with "AB". Values of any other type use equality.
 	''' </summary>
-	Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSpecialProducts
+	Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrPosSpecialProducts
 		Dim drRow As clsDrPosSpecialProducts = Nothing
 		Try
 			Dim strSql As String
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 		Return drRow
 	End Function
 
-	Friend Shared Function GetDataRow(ByVal guidSpecialProductID As Guid) As clsDrPosSpecialProducts
+	Friend Shared Overloads Function GetDataRow(ByVal guidSpecialProductID As Guid) As clsDrPosSpecialProducts
 		Dim drRow As clsDrPosSpecialProducts = Nothing
 		Try
 			Dim strSql As String = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID"
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	''' <summary>
 	''' When no rows exist, this returns an empty table, not Nothing.
 	''' </summary>
-	Friend Shared Function GetDataTable() As clsDtPosSpecialProducts
+	Friend Shared Overloads Function GetDataTable() As clsDtPosSpecialProducts
 		Dim dtTable As clsDtPosSpecialProducts
 		Try
 			Dim strSql As String = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts]"
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 		Return dtTable
 	End Function
 
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosSpecialProducts
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosSpecialProducts
 		Dim dtTable As clsDtPosSpecialProducts
 		Try
 			' The sort text cannot be sent as a parameter, so it is concatenated into the
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	''' <summary>
 	''' With no parameters, this is the same as GetDataTable() and returns every row.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSpecialProducts
+	Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSpecialProducts
 		Dim dtTable As clsDtPosSpecialProducts
 		Try
 			Dim strSql As String
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	''' Filters are combined with AND as in GetDataTable, and the validated sort expression follows
 	''' the WHERE clause.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSpecialProducts
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPosSpecialProducts
 		Dim dtTable As clsDtPosSpecialProducts
 		Try
 			Dim strSql As String

@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Returns the rows whose SpecialProductID equals the given id.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal guidSpecialProductID As Guid) _
+    Friend Shared Overloads Function GetDataTable(ByVal guidSpecialProductID As Guid) _
       As clsDbPosSpecialProducts.clsDtPosSpecialProducts
         Dim strSql As String
         Dim dt As clsDbPosSpecialProducts.clsDtPosSpecialProducts
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Same as GetDataTable(Guid), sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal guidSpecialProductID As Guid) _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal guidSpecialProductID As Guid) _
       As clsDbPosSpecialProducts.clsDtPosSpecialProducts
         Dim strSql As String
         Dim dt As clsDbPosSpecialProducts.clsDtPosSpecialProducts
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Returns the whole table with no guaranteed row order.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet() As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Returns the whole table, sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Returns rows where each named column equals its parameter's value. No pattern matching
     ''' is done here.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Same exact-match filter as GetDataSet(SqlParameter()), then sorted.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' DataSet form of GetDataTableLike, with the same LIKE rule for string values.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) _
       As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' DataSet form of GetDataTableLikeSort.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) _
       As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Returns the rows for one SpecialProductID in a DataSet, the same query as
     ''' GetRecord(Guid).
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Same as GetDataSet(Guid), sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Returns the rows for one SpecialProductID. An unknown id gives an empty table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecord(ByVal guidSpecialProductID As Guid) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -703,7 +703,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Exact-match filter, the same as GetDataSet(SqlParameter()).
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' LIKE filter for string values, the same as GetDataSetLike.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         Dim strSql As String
         Dim ds As clsDsPosSpecialProducts
 

@@ -4,7 +4,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Reads the table with no WHERE clause and returns its first row, or Nothing when the table is
     ''' empty.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsDrPosSpecialProducts
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection) As clsDrPosSpecialProducts
 
         ' Function returns a single record, using primary key.
 
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Returns the first row that matches every parameter, or Nothing. Each parameter name must
     ''' start with "@" and otherwise be the same as a column name.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPosSpecialProducts
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPosSpecialProducts
 
         ' Function returns a single record, according to parameters passed.
 
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Works like GetDataRow with parameters, except that string values are matched with LIKE.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPosSpecialProducts
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPosSpecialProducts
 
         ' Function returns a single record, according to parameters passed. String parameters use LIKE comparison.
 
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Finds the row by SpecialProductID. AddWithValue takes the uniqueidentifier type from the
     ''' Guid.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDrPosSpecialProducts
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDrPosSpecialProducts
 
         ' Function returns a single record, using primary key.
 
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Returns every row. When there are none, the result is an empty table, never Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDtPosSpecialProducts
 
         ' Function returns all records.
 
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' "[SpecialProductQuantity] DESC". An empty string leaves "ORDER BY" with nothing after it;
     ''' the server rejects that and the error is wrapped below.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosSpecialProducts
 
         ' Function returns all records, sorted by parameters passed.
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Returns every row that matches all parameters with "=". With no parameters, it returns the
     ''' whole table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Filters with "=" on each parameter, then sorts by strOrderBy. With no parameters, only the
     ''' ORDER BY is added.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Runs the same query as the Guid GetDataRow but returns the whole table. An ID with no match
     ''' gives an empty table instead of Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDtPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Filters by SpecialProductID and sorts by strOrderBy. In the SQL text, ORDER BY comes after
     ''' the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpecialProductID As Guid) As clsDtPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 
@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Fills the typed DataSet and returns it with every row of the table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsPosSpecialProducts
 
         ' Function returns all records.
 
@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <summary>
     ''' Same as GetDataSet, but sorted by strOrderBy, which must be a valid ORDER BY list.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsPosSpecialProducts
 
         ' Function returns all records, sorted by parameters passed.
 
@@ -698,7 +698,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Fills the "PosSpecialProducts" table of the DataSet with the rows that match every parameter
     ''' with "=".
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 
@@ -747,7 +747,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' Filters with "=" on each parameter, then sorts by strOrderBy, and fills the named DataSet
     ''' table.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPosSpecialProducts
 
         ' Function returns records according to parameters passed.
 

@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="guidSpecialProductID">[SpecialProductID] value.</param>
     ''' <returns>A clsDtPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDtPosSpecialProducts
         ' Looks up rows by [SpecialProductID]. An unmatched ID returns an empty table, not an
         ' error.
         Dim strSql As String
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="guidSpecialProductID">[SpecialProductID] value.</param>
     ''' <returns>A clsDtPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDtPosSpecialProducts
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDtPosSpecialProducts
         ' Performs the same ID lookup as GetDataTable, sorted by strOrderBy.
         Dim strSql As String
         Dim dtDataTable As clsDtPosSpecialProducts
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="stTransaction">SQLTransaction object to be used when executing the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPosSpecialProducts
         ' Reads the whole table with no filter. A call with only the connection and transaction
         ' resolves to this overload rather than the ParamArray one, and both give the same rows.
         Dim strSql As String
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="stTransaction">SQLTransaction object to be used when executing the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsPosSpecialProducts
         ' Returns the whole table, sorted by strOrderBy.
         Dim strSql As String
         Dim dsDataSet As clsDsPosSpecialProducts
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' Exact-match filter over whichever columns the parameter names give. No parameters
         ' returns every row.
         Dim strSql As String
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' Filters the same way as the exact-match GetDataSet overload, then sorts by strOrderBy.
         Dim strSql As String
         Dim dsDataSet As clsDsPosSpecialProducts
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' Pattern filter into the typed DataSet: strings use LIKE, other values "=".
         Dim strSql As String
         Dim dsDataSet As clsDsPosSpecialProducts
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' Filters the same way as GetDataSetLike, then sorts by strOrderBy.
         Dim strSql As String
         Dim dsDataSet As clsDsPosSpecialProducts
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="guidSpecialProductID">[SpecialProductID] value.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDsPosSpecialProducts
         ' A call with a Guid argument selects this overload, and a call with SqlParameter
         ' arguments selects the ParamArray one.
         Dim strSql As String
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="guidSpecialProductID">[SpecialProductID] value.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidSpecialProductID As System.Guid) As clsDsPosSpecialProducts
         ' Nothing limits the result to one row. Every row with this ID is returned, and an
         ' unmatched ID gives an empty table.
         Dim strSql As String
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' Nothing here restricts the result to a single row. Every row matching all parameters is
         ' returned, and with no parameters the whole table.
         Dim strSql As String
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     ''' <param name="aspParams">Array of SQLParameters for the query.</param>
     ''' <returns>A clsDsPosSpecialProducts instance where the queried records are returned.</returns>
     ''' <remarks></remarks>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosSpecialProducts
         ' The single-record contract is not enforced here either. Strings use LIKE, so a pattern
         ' such as "A%" can return many rows.
         Dim strSql As String

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <summary>
     ''' Matches on DenominationID alone. An ID with no row gives an empty table, not Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(intDenominationID As Integer) As clsDtPosTillCountDenominations
+    Friend Shared Overloads Function GetDataTable(intDenominationID As Integer) As clsDtPosTillCountDenominations
         'Purpose:	Returns a DataTable containing the requested data.
         'Inputs:	Required data argument(s) for retrieving the necessary data.
         'Returns:	A typed DataTable containing all of the matching data
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' inside Try before the connection opens. A rejected sort string therefore never reaches the
     ''' database and comes back wrapped in an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String,
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String,
     intDenominationID As Integer) As clsDtPosTillCountDenominations
         'Purpose:	Returns a DataTable containing the requested data.
         'Inputs:	Required data argument(s) for retrieving the necessary data.
@@ -1032,7 +1032,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' closed, Fill opens it for this query and closes it again. There is no WHERE or ORDER BY, so
     ''' the returned row is whichever row the server sends first.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlConnection) As clsDrPosTillCountDenominations
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection) As clsDrPosTillCountDenominations
         'Purpose:	Returns a DataRow containing the requested data.
         'Inputs:    A valid SQL connection that is used so that the call can be included within
         '           the scope of another transaction.
@@ -1089,7 +1089,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' there is no WHERE clause, and the first row of the whole table comes back. When several rows
     ''' match, only one is returned, and without an ORDER BY which one is not defined.
     ''' </summary>
-    Friend Shared Function GetDataRow(scConnection As SqlConnection,
+    Friend Shared Overloads Function GetDataRow(scConnection As SqlConnection,
     ParamArray aspParams() As SqlParameter) As clsDrPosTillCountDenominations
         'Purpose:	Returns a DataRow containing the requested data.
         'Inputs:    A valid SQL connection that is used so that the call can be included within

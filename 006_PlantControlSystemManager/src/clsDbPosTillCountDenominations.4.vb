@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <param name="intDenominationID">The value to use to to search for and retrieve a record.</param>
     ''' <returns>A filled instance of <see cref="clsDrPosTillCountDenominations"/>, or <c>Nothing</c> if none found.</returns>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal intDenominationID As Integer _
     ) As clsDrPosTillCountDenominations
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <summary>Returns a filled instance of <see cref="clsDtPosTillCountDenominations"/>.</summary>
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
      ByVal scConnection As SqlClient.SqlConnection _
     ) As clsDtPosTillCountDenominations
         Dim datResults As clsDtPosTillCountDenominations
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="strOrderBy">A SQL ORDER BY clause, or <c>Nothing</c> or empty string for no sort order.</param>
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlClient.SqlConnection _
     ) As clsDtPosTillCountDenominations
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <param name="aspParams">SqlParameters specifying search criteria.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter _
     ) As clsDtPosTillCountDenominations
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <param name="aspParams">SqlParameters specifying search criteria.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal ParamArray aspParams() As SqlParameter _
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <param name="intDenominationID">The value to use to to search for and retrieve a record.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal intDenominationID As Integer _
     ) As clsDtPosTillCountDenominations
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="scConnection">A connection to the database to use to retrieve the data.</param>
     ''' <param name="intDenominationID">The value to use to to search for and retrieve a record.</param>
     ''' <returns>A filled instance of <see cref="clsDtPosTillCountDenominations"/>.</returns>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlClient.SqlConnection, _
      ByVal intDenominationID As Integer _

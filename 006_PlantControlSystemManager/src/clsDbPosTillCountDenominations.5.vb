@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <returns>The retrieved clsDrPosTillCountDenominations, or null if not found.</returns>
   ''' <exception cref="System.ApplicationException">if an error occurs</exception>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
     ' This stays Nothing when no row is found. Callers get Nothing rather than an exception for an
     ' empty result.
     Dim drData As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations = Nothing
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <exception type="ApplicationException">if an error occurs.</exception>
   ''' <remarks>The = operator is used in the WHERE clause.</remarks>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
     ' This stays Nothing when no row matches the filter.
     Dim drData As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations = Nothing
 
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <returns>The retrieved clsDrPosTillCountDenominations, or null if not found.</returns>
   ''' <exception cref="System.ApplicationException">if an error occurs</exception>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal intDenominationID As Integer) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
+  Friend Shared Overloads Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal intDenominationID As Integer) As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations
     Dim drData As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations = Nothing
 
     Try
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <returns>A clsDtPosTillCountDenominations containing the data.</returns>
   ''' <exception type="ApplicationException">if an error occurs.</exception>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
+  Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
     Try
       Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] " & _
         "FROM [PosTillCountDenominations]"
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <returns>A populated clsDtPosTillCountDenominations if successful.</returns>
   ''' <exception type="ApplicationException">if an error occurs.</exception>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
+  Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
     Try
       ' A Nothing, empty or non-column clause throws before any SQL is built. The generic Catch
       ' below then wraps that exception.
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <exception type="ApplicationException">if an error occurs.</exception>
   ''' <remarks>The = operator is used in the WHERE clause.</remarks>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
+  Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
     Try
       Dim strSQL As String
       Dim astrWhere As New System.Collections.Generic.List(Of String)
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
   ''' <exception type="ApplicationException">if an error occurs.</exception>
   ''' <remarks>The = operator is used in the WHERE clause.</remarks>
   ''' -----------------------------------------------------------------------------
-  Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
+  Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDbPosTillCountDenominations.clsDtPosTillCountDenominations
     Try
       Dim strSQL As String
       Dim astrWhere As New System.Collections.Generic.List(Of String)

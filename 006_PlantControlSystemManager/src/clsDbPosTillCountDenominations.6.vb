@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="intDenominationID">
     ''' Filter argument for [DenominationID]
     ''' </param>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
      ByVal scConnection As SqlConnection, _
      ByVal stTransaction As SqlTransaction, _
      ByVal intDenominationID As Integer) _
@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
     ''' <param name="strOrderBy">
     ''' The requested sort order of the retrieved records
     ''' </param>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
      ByVal strOrderBy As String, _
      ByVal scConnection As SqlConnection, _
      ByVal stTransaction As SqlTransaction, _

@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	''' Overwrites Name, Value and SortIndex of one row. An ID that matches no row updates nothing
 	''' and raises no error.
 	''' </summary>
-	Friend Shared Sub Update(ByVal intDenominationID As Integer, ByVal strName As String, ByVal decValue As Decimal, ByVal intSortIndex As Integer)
+	Friend Shared Overloads Sub Update(ByVal intDenominationID As Integer, ByVal strName As String, ByVal decValue As Decimal, ByVal intSortIndex As Integer)
 		Try
 			Dim strSql As String = "UPDATE [PosTillCountDenominations] SET [Name] = @Name, [Value] = @Value, [SortIndex] = @SortIndex WHERE [DenominationID] = @DenominationID"
 			Using cnUpdate As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	''' The key and all three fields come from drRow, so a row with a DBNull DenominationID matches
 	''' no row.
 	''' </summary>
-	Friend Shared Sub Update(ByVal drRow As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations)
+	Friend Shared Overloads Sub Update(ByVal drRow As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations)
 		Try
 			Dim strSql As String = "UPDATE [PosTillCountDenominations] SET [Name] = @Name, [Value] = @Value, [SortIndex] = @SortIndex WHERE [DenominationID] = @DenominationID"
 			Using cnUpdate As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 		End Try
 	End Sub
 
-	Friend Shared Sub Update(ByVal intDenominationID As Integer, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+	Friend Shared Overloads Sub Update(ByVal intDenominationID As Integer, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 		Dim strSql As String
 		Dim aList As New List(Of String)
 		Try
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	''' Same full update as above, run on the caller's open connection. The connection is left open
 	''' for the caller.
 	''' </summary>
-	Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal intDenominationID As Integer, ByVal strName As String, ByVal decValue As Decimal, ByVal intSortIndex As Integer)
+	Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal intDenominationID As Integer, ByVal strName As String, ByVal decValue As Decimal, ByVal intSortIndex As Integer)
 		Try
 			Dim strSql As String = "UPDATE [PosTillCountDenominations] SET [Name] = @Name, [Value] = @Value, [SortIndex] = @SortIndex WHERE [DenominationID] = @DenominationID"
 			Using cmdUpdate As New SqlClient.SqlCommand(strSql, scConnection)

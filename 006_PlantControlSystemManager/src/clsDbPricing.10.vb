@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' <param name="decfldPricingWeightPenalty7">Parameter value may be passed as Nothing.</param>
     ''' <param name="decfldPricingMaxWeight7">Parameter value may be passed as Nothing.</param>
     ''' <param name="decfldPricingMaxWeightUnit7">Parameter value may be passed as Nothing.</param>
-    Friend Shared Sub Update(scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(scConnection As SqlConnection, _
                        ByVal strfldPricingCode As String, _
                        ByVal strfldPricingName As String, _
                        ByVal decfldPricingMinWeight As Decimal?, _

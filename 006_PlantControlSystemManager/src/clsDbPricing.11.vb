@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' closes it. If the caller has begun a transaction on it, ExecuteNonQuery throws, because the
     ''' command has no Transaction set.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsDbPricing.clsDrPricing)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsDbPricing.clsDrPricing)
 
         Try
 
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' reads "SET  WHERE", which SQL Server rejects as a syntax error, and that error is reported
     ''' through the catch below.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                              ByVal strfldPricingCode As String, _
                                              ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 

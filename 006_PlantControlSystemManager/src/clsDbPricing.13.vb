@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' the transaction must belong to that connection, and commit or rollback stays with the
     ''' caller.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                              ByVal stTransaction As SqlTransaction, _
                              ByVal drRow As clsDrPricing)
 
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' Only the columns named by the parameters are written. Every other column keeps its
     ''' stored value, whereas the row overload writes every column.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                             ByVal stTransaction As SqlTransaction, _
                             ByVal strfldPricingCode As String, _
                             ByVal ParamArray aspParams() As SqlParameter)

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' MaxWeightUnit before MaxWeight. Callers passing arguments by position must follow this exact
     ''' order, and two Decimal values swapped by position still compile.
     ''' </summary>
-    Friend Shared Sub Update(ByVal strfldPricingCode As String, ByVal strfldPricingName As String, ByVal decfldPricingMinWeight As Nullable(Of Decimal),
+    Friend Shared Overloads Sub Update(ByVal strfldPricingCode As String, ByVal strfldPricingName As String, ByVal decfldPricingMinWeight As Nullable(Of Decimal),
                           ByVal decfldPricingMaxWeightUnit As Nullable(Of Decimal), ByVal intfldPricingMinFat As Nullable(Of Integer),
                           ByVal decfldPricingMinFatPenalty As Nullable(Of Decimal), ByVal decfldPricingMinWeightUnit As Nullable(Of Decimal),
                           ByVal decfldPricingMSAPenalty As Decimal, ByVal decfldPricingDentureThreshold As Decimal,

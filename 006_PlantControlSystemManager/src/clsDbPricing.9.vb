@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' Update a record in data table "Pricing"
     ''' </summary>
     ''' <param name="drRow">DataRow.</param>
-    Friend Shared Sub Update(ByVal drRow As clsDrPricing)
+    Friend Shared Overloads Sub Update(ByVal drRow As clsDrPricing)
         Try
             ' Every @name in this text needs a matching parameter below, and every listed
             ' column is overwritten with the row's value, so a scheme is always saved whole.
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' Update a record in data table "Pricing"
     ''' </summary>
     ''' <param name="aspParams">Array of SQL parameters.</param>
-    Friend Shared Sub Update(ByVal strfldPricingCode As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Update(ByVal strfldPricingCode As String, ByVal ParamArray aspParams() As SqlParameter)
         ' Saves only the columns named by aspParams; columns not named keep their stored
         ' values.
         Dim strSQL As String

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataRow() As clsDrPricingOther
+    Friend Shared Overloads Function GetDataRow() As clsDrPricingOther
         ' This stays Nothing when the query finds no row, and that is what the caller receives.
         Dim drData As clsDrPricingOther = Nothing
 
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPricingOther
+    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPricingOther
         ' Exact-match filter built from the parameter names. A call with no arguments resolves to
         ' the parameterless overload instead.
         Dim drData As clsDrPricingOther = Nothing
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPricingOther
+    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrPricingOther
         ' Same as GetDataRow(ParamArray), except that String values are matched with LIKE. With
         ' wildcards, many rows may match, and only the first one comes back, in no fixed order.
         Dim drData As clsDrPricingOther = Nothing
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataRow(ByVal strfldPricingOtherCode As String) As clsDrPricingOther
+    Friend Shared Overloads Function GetDataRow(ByVal strfldPricingOtherCode As String) As clsDrPricingOther
         ' Lookup by code. A single String argument selects this overload over the ParamArray one,
         ' and the result is Nothing when no row has that code.
         Dim drData As clsDrPricingOther = Nothing
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTable() As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTable() As clsDtPricingOther
         ' Reads every row of PricingOther, unsorted. When the table is empty, the result is an
         ' empty clsDtPricingOther, never Nothing.
         Try
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPricingOther
         ' Same as GetDataTable(), with rows in the order given by strOrderBy, e.g.
         ' "fldPricingOtherDescription DESC".
         Try
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
         ' Every row matching all parameters by equality. With no arguments the parameterless
         ' overload is chosen instead.
         Try
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
         ' A sort string followed by SqlParameter objects lands here. The filter is built exactly
         ' as in GetDataTable(ParamArray), then the sort is applied.
         Try
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
         ' Same filtering rule as GetDataRowLike, but every matching row is returned. An empty
         ' array reads the whole table.
         Try
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricingOther
         ' Pattern filter as in GetDataTableLike, then sorted by the checked sort list.
         Try
             Dim strSQL As String
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTable(ByVal strfldPricingOtherCode As String) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTable(ByVal strfldPricingOtherCode As String) As clsDtPricingOther
         ' All rows sharing the code. The result is an empty table, not Nothing, when none match.
         Try
             Dim strSQL As String = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode"
@@ -714,7 +714,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
         ' A call with two String arguments resolves to this overload, not to the ParamArray one.
         ' The first String is the sort list and the second is the code. Swapping them sends the
         ' code through the sort check, which then throws.
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataSet() As clsDsPricingOther
+    Friend Shared Overloads Function GetDataSet() As clsDsPricingOther
         ' Whole table loaded into a clsDsPricingOther. No rows gives a data set whose PricingOther
         ' table is empty.
         Try
@@ -812,7 +812,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPricingOther
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPricingOther
         ' Whole table, sorted by the checked sort list, loaded into the data set.
         Try
             Dim strSQL As String = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] ORDER BY " & SafeOrderBy(strOrderBy)
@@ -858,7 +858,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <history>
     ''' 	Friday, August 12, 2016	Created
     ''' </history>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPricingOther
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsPricingOther
         ' Exact-match filter as in GetDataTable(ParamArray), with the result loaded into the data
         ' set.
         Try

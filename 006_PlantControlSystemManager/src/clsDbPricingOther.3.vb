@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' list, such as "[fldPricingOtherDescription] DESC". An empty value leaves a bare ORDER BY,
     ''' and the query fails.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Like GetDataSetSort without ORDER BY, except that string values are matched with LIKE. Row
     ''' order is whatever the server returns.
     ''' </summary>
-    Friend Shared Function GetDataSetLike( _
+    Friend Shared Overloads Function GetDataSetLike( _
          ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
             Dim strSQL As String
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <summary>
     ''' Combines the LIKE rules of GetDataSetLike with the ORDER BY rules of GetDataSetSort.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
             Dim strSQL As String
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Selects by code on a connection of its own. The result is a data set, so any number of rows
     ''' with that code all come back.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal strfldPricingOtherCode As String) As clsDsPricingOther
+    Friend Shared Overloads Function GetDataSet(ByVal strfldPricingOtherCode As String) As clsDsPricingOther
         Try
             Dim strSQL As String
             'Build the select statement
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <summary>
     ''' Same as GetDataSet(code), with strOrderBy added as SQL text after the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, _
          ByVal strfldPricingOtherCode As String) As clsDsPricingOther
         Try
             Dim strSQL As String
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <summary>
     ''' Runs the same query as GetDataSet(code) and returns the whole data set, not a single row.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal strfldPricingOtherCode As String) As clsDsPricingOther
+    Friend Shared Overloads Function GetRecord(ByVal strfldPricingOtherCode As String) As clsDsPricingOther
         Try
             Dim strSQL As String
             'Build the select statement
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Runs the same query as GetDataSet with parameters, without ordering. Every matching row is
     ''' returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <summary>
     ''' Same as GetDataSetLike. String values use LIKE, and other values use equality.
     ''' </summary>
-    Friend Shared Function GetRecordLike( _
+    Friend Shared Overloads Function GetRecordLike( _
          ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
             Dim strSQL As String
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' </summary>
     ''' <param name="scConnection">A SqlConnection object.</param>
     ''' <remarks>Returns Nothing if no row is found.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
              ByVal scConnection As SqlConnection) As clsDrPricingOther
         ' The caller owns scConnection, and this method neither opens nor closes it. If the
         ' connection is closed, Fill opens it for the read and closes it again. If it is open, it
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Example: clsDbPricingOther.GetDataRow(scConnection, SqlParameter("@Param1", varValue1), SqlParameter("@Param2", varValue2) _
     '''              , SqlParameter("@Param3", varValue3))
     ''' </remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
              ByVal scConnection As SqlConnection, _
              ByVal ParamArray aspParams() As SqlParameter) As clsDrPricingOther
         ' The WHERE clause is built by equality, as in GetDataSet. With no parameters it reads the
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Example: clsDbPricingOther.GetDataRowLike(scConnection, SqlParameter("@Param1", varValue1), SqlParameter("@Param2", varValue2) _
     '''              , SqlParameter("@Param3", varValue3))
     ''' </remarks>
-    Friend Shared Function GetDataRowLike( _
+    Friend Shared Overloads Function GetDataRowLike( _
              ByVal scConnection As SqlConnection, _
              ByVal ParamArray aspParams() As SqlParameter) As clsDrPricingOther
         ' The first row matching the LIKE or equality rules of GetDataSetLike, or Nothing when no
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     End Function
 
     ''' <remarks>Returns Nothing if no row is found.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
              ByVal scConnection As SqlConnection, _
              ByVal strfldPricingOtherCode As String) As clsDrPricingOther
         ' Reads by code on the caller's connection. Only the first matching row is returned, and
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Returns a data table based on a command object.
     ''' </summary>
     ''' <param name="scConnection">A SqlConnection object.</param>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
              ByVal scConnection As SqlConnection) As clsDtPricingOther
         ' Reads the whole table on the caller's connection. Fill opens a closed connection and
         ' closes it again afterwards, and leaves an open connection open. No rows gives an empty
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Whole table sorted by strOrderBy, which is added as SQL text. Unlike the other sorted
     ''' methods, the sort text comes before the connection in the argument list.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
              ByVal strOrderBy As String, _
              ByVal scConnection As SqlConnection) As clsDtPricingOther
         Try
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Example: clsDbPricingOther.GetDataTable(scConnection, SqlParameter("@Param1", varValue1), SqlParameter("@Param2", varValue2) _
     '''              , SqlParameter("@Param3", varValue3))
     ''' </remarks>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
              ByVal scConnection As SqlConnection, _
              ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
         ' Every matching row, by equality, on the caller's connection. With no parameters, the

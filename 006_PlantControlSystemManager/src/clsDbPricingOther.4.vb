@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <param name="aspParams">A list of query parameters (optional).</param>
     ''' <returns>A clsDtPricingOther object filled with data.</returns>
     '''--------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
         ' Builds an equality filter from the parameters, joined with AND, and sorts by strOrderBy.
         ' With no parameters every row is returned, still sorted.
         Dim strSql As String
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         End Try
     End Function
 
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
         ' Works like the exact filter, except that String values are compared with LIKE, so the
         ' caller supplies the % and _ wildcards. Values of any other type, including Nothing and
         ' DBNull, use =. Rows come back unsorted.
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         End Try
     End Function
 
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtPricingOther
         ' Combines the LIKE filter with a checked ORDER BY. The naming and AND rules are the same
         ' as the exact filter.
         Dim strSql As String
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <param name="strfldPricingOtherCode">The data for the Primary Key parameters of the select command.</param>
     ''' <returns>A clsDtPricingOther object filled with data.</returns>
     '''--------------------------------------------------------------------------------------------
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
 
         ' Looks up rows by fldPricingOtherCode only. A code with no row gives an empty table.
         Dim strSql As String
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Same key lookup with an ORDER BY added. The sort only matters when more than one row shares
     ''' the code.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
+    Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldPricingOtherCode As String) As clsDtPricingOther
 
         Dim strSql As String
         Try

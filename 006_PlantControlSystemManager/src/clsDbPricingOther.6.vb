@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="scConnection">Connection to use</param>
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetDataSetLike( _
+	Friend Shared Overloads Function GetDataSetLike( _
 	ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, _
 	ByVal ParamArray aspParams() As SqlParameter _
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="scConnection">Connection to use</param>
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetDataSetLikeSort( _
+	Friend Shared Overloads Function GetDataSetLikeSort( _
 	ByVal strOrderBy As String, _
 	ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, _
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <param name="strfldPricingOtherCode">fldPricingOtherCode: Primary key</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetDataSet( _
+	Friend Shared Overloads Function GetDataSet( _
 	ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, _
 	ByVal strfldPricingOtherCode As String _
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <param name="strfldPricingOtherCode">fldPricingOtherCode: Primary key</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetRecord( _
+	Friend Shared Overloads Function GetRecord( _
 	ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, _
 	ByVal strfldPricingOtherCode As String _
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <param name="aspParams">Primary key search data</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
 
 
 		Try
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 	''' <param name="stTransaction">The Sql Transaction to be used. Can be Nothing</param>
 	''' <param name="aspParams">Search data</param>
 	''' <returns>PricingOther DataSet</returns>
-	Friend Shared Function GetRecordLike( _
+	Friend Shared Overloads Function GetRecordLike( _
 	ByVal scConnection As SqlConnection, _
 	ByVal stTransaction As SqlTransaction, _
 	ByVal ParamArray aspParams() As SqlParameter _

@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbProducer
    ''' Replaces every column of one producer row with the given values, on a connection opened here
    ''' and disposed when done. No transaction is involved, so the write commits on its own.
    ''' </summary>
-   Friend Shared Sub Update(ByVal lngfldProducerID As Int64, _
+   Friend Shared Overloads Sub Update(ByVal lngfldProducerID As Int64, _
          ByVal strfldProducerCode As String, _
          ByVal strfldProducerName As String, _
          ByVal strfldProducerAddress As String, _
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbProducer
    ''' copied from drRow as they are, so the Nothing-to-DBNull mapping of the field-wise overload
    ''' does not apply here. The row's ID column selects the record that changes.
    ''' </summary>
-   Friend Shared Sub Update(ByVal drRow As clsDrProducer)
+   Friend Shared Overloads Sub Update(ByVal drRow As clsDrProducer)
       ' Update a record in the database.
 
       Try
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsDbProducer
 
    End Sub
 
-   Friend Shared Sub Update(ByVal lngfldProducerID As Int64, _
+   Friend Shared Overloads Sub Update(ByVal lngfldProducerID As Int64, _
          ByVal ParamArray aspParams() As SqlParameter)
 
       Dim strCommand As String
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbProducer
    ''' take part in a SqlTransaction pending on that connection; SqlClient refuses to run a command
    ''' with no Transaction set while the connection has one open.
    ''' </summary>
-   Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+   Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
          ByVal lngfldProducerID As Int64, _
          ByVal strfldProducerCode As String, _
          ByVal strfldProducerName As String, _

@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Looks up one producer by fldProducerID. Returns Nothing when no row has that ID, and
     ''' otherwise the first row returned.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal lngfldProducerID As Long) As clsDrProducer
+    Friend Shared Overloads Function GetDataRow(ByVal lngfldProducerID As Long) As clsDrProducer
         Dim drTemp As clsDrProducer = Nothing
 
         Try
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Returns all matching rows. String values use LIKE with caller-supplied wildcards, and other
     ''' values use =. No parameters returns the whole table.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProducer
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProducer
         Dim dtTemp As clsDtProducer
         Try
             ' Build sql SELECT statement.
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Same matching as GetDataTableLike, with strOrderBy placed verbatim after ORDER BY. It must
     ''' therefore be valid SQL and not empty.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProducer
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProducer
         Dim dtTemp As clsDtProducer
         Try
             ' Build sql SELECT statement.
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' <summary>
     ''' Returns every producer row inside a dataset rather than a bare table.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsProducer
+    Friend Shared Overloads Function GetDataSet() As clsDsProducer
         Dim dsTemp As clsDsProducer
         Try
             ' Build sql SELECT statement.
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Whole table sorted by strOrderBy, inserted verbatim after ORDER BY, so an empty or invalid
     ''' value fails as an ApplicationException.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProducer
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProducer
         Dim dsTemp As clsDsProducer
         Try
             ' Build sql SELECT statement.
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Dataset form of GetDataTable(ParamArray). Every value, strings included, is matched with =.
     ''' No parameters returns all rows.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProducer
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProducer
         Dim dsTemp As clsDsProducer
         Try
             ' Build sql SELECT statement.

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Returns producers whose columns equal every given parameter, ordered by strOrderBy. This
     ''' overload is chosen when SqlParameter objects are passed; a Long goes to the ID overload.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' Filters as GetDataSetSort does, but string values are matched with LIKE, so partial matches
 	''' need wildcards in the value. No ordering is applied.
 	''' </summary>
-	Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
+	Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' <summary>
 	''' Combines the LIKE filtering of GetDataSetLike with the ORDER BY handling of GetDataSetSort.
 	''' </summary>
-	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
+	Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' Returns a data set whose "Producer" table holds the rows with the given ID. An unknown ID
 	''' gives an empty table, not an error.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal lngfldProducerID As Long) As clsDsProducer
+	Friend Shared Overloads Function GetDataSet(ByVal lngfldProducerID As Long) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' Chosen over the ParamArray overload when the second argument is a Long. strOrderBy follows
 	''' the same rules as in the other sort methods.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldProducerID As Long) As clsDsProducer
+	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldProducerID As Long) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' Returns the producer with the given ID in a data set, using the same query and giving the
 	''' same empty result as GetDataSet.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal lngfldProducerID As Long) As clsDsProducer
+	Friend Shared Overloads Function GetRecord(ByVal lngfldProducerID As Long) As clsDsProducer
 
 		Try
 			Dim strSql As String
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Returns the producers whose columns equal every given parameter. With no parameters it
     ''' returns the whole table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProducer
 
         Try
             Dim strSql As String
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsDbProducer
 	''' ownership. Without a filter this returns the first row of the whole table, or Nothing when
 	''' the table is empty.
 	''' </summary>
-	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrProducer
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrProducer
 
 		GetDataRow = Nothing
 
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Builds the same equality filter as GetRecord, but returns only the first matching row
     ''' through the caller's connection, or Nothing when nothing matches.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrProducer
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrProducer
 
         GetDataRow = Nothing
 
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' Chosen over the ParamArray overload when a numeric ID is passed. Returns Nothing when no
     ''' producer has that ID.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal lngfldProducerID As Long) As clsDrProducer
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal lngfldProducerID As Long) As clsDrProducer
 
 		GetDataRow = Nothing
 

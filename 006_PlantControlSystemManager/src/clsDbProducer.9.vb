@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbProducer
   ''' Returns a new typed data set holding at most the rows whose key equals the identifier. When
   ''' nothing matches, the table is empty and no exception is raised.
   ''' </summary>
-  Friend Shared Function GetDataSet(
+  Friend Shared Overloads Function GetDataSet(
   ByVal scConnection As SqlConnection,
   ByVal lngfldProducerID As Int64) As clsDsProducer
 
@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsDbProducer
   ''' This is the same query as GetDataSet with the caller's clause appended verbatim after ORDER
   ''' BY.
   ''' </summary>
-  Friend Shared Function GetDataSetSort(
+  Friend Shared Overloads Function GetDataSetSort(
     ByVal strOrderBy As String, 
     ByVal scConnection As SqlConnection, 
     ByVal lngfldProducerID As Int64) As clsDsProducer
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbProducer
 
   End Function
 
- Friend Shared Function GetRecord(
+ Friend Shared Overloads Function GetRecord(
   ByVal scConnection As SqlConnection,
   ByVal lngfldProducerID As Int64) As clsDsProducer
 
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbProducer
   End Function
 
 
- Friend Shared Function GetRecord(
+ Friend Shared Overloads Function GetRecord(
   ByVal scConnection As SqlConnection,
   ByVal ParamArray aspParams As SqlParameter()) As clsDsProducer
 
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbProducer
   End Function
 
   'DataRow
-  Friend Shared Function GetDataRow(
+  Friend Shared Overloads Function GetDataRow(
     ByVal scConnection As SqlConnection,
     ByVal stTransaction As SqlTransaction) As clsDrProducer
 
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbProducer
   ''' <summary>
   ''' This is the exact-match filter of GetRecord, returning only the first matching row or Nothing.
   ''' </summary>
-  Friend Shared Function GetDataRow(
+  Friend Shared Overloads Function GetDataRow(
       ByVal scConnection As SqlConnection,
       ByVal stTransaction As SqlTransaction, 
       ByVal ParamArray aspParams As SqlParameter()) As clsDrProducer
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbProducer
   ''' The key lookup inside the caller's transaction, so rows written by that transaction but not
   ''' yet committed are visible.
   ''' </summary>
-  Friend Shared Function GetDataRow(
+  Friend Shared Overloads Function GetDataRow(
     ByVal scConnection As SqlConnection,
     ByVal stTransaction As SqlTransaction,
     ByVal lngfldProducerID As Int64) As clsDrProducer

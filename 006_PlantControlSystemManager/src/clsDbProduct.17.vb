@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <param name="strfldProductCode">Value for SQL Parameter @fldProductCode of type NVarChar.</param>
     ''' <returns>Type-strongly typed ProductDataSet.</returns>
     ''' <remarks>Automatically generated.</remarks>
-    Friend Shared Function GetDataSet(ByVal strfldProductCode As String) As clsDsProduct
+    Friend Shared Overloads Function GetDataSet(ByVal strfldProductCode As String) As clsDsProduct
         ' An unknown product code returns an empty dataset, not Nothing.
         Try
             ' The column list is identical in all five queries. A column added or removed must be
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <param name="strOrderBy">The field in Table used to sort the Select statement.</param>
     ''' <returns>Type-strongly typed ProductDataSet.</returns>
     ''' <remarks>Automatically generated.</remarks>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldProductCode As String) As clsDsProduct
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldProductCode As String) As clsDsProduct
         Try
             ' Only letters, digits, underscores, brackets, whitespace, commas and dots pass.
             ' "[fldProductDescription] DESC, fldProductCode" is accepted, while a quote,
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <param name="strfldProductCode">Value for SQL Parameter @fldProductCode of type NVarChar.</param>
     ''' <returns>Type-strongly typed ProductDataSet.</returns>
     ''' <remarks>Automatically generated.</remarks>
-    Friend Shared Function GetRecord(ByVal strfldProductCode As String) As clsDsProduct
+    Friend Shared Overloads Function GetRecord(ByVal strfldProductCode As String) As clsDsProduct
         ' This runs the same query as GetDataSet. An unknown code returns an empty dataset, not
         ' Nothing.
         Try
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <param name="aspParams">Array of SQL Parameters. (Leading '@' always required).</param>
     ''' <returns>Type-strongly typed ProductDataSet.</returns>
     ''' <remarks>Automatically generated.</remarks>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
         ' Each parameter supplies both a column name and the value that column must equal.
         Try
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductEANBarcode], [fldProductGeneralStatement], [fldProductDescription], [fldProductFixWeight], [fldProductMinWeight], [fldProductMaxWeight], [fldProductMSAGrade], [fldProductHungStyle], [fldMSAGrillGradeID], [fldMSACornGradeID], [fldMSARoastGradeID], [fldMSAStirFryGradeID], [fldMSASlowCookGradeID], [fldMSAThinSliceGradeID], [fldProductActive], [fldProductEnterPieces], [fldProductPrice], [fldProductUseExpiry], [fldProductTareWeight], [fldProductTypeID], [fldProductTax], [fldProductWeightBase], [fldSpecieCode], [fldProductPackage], [fldProductGrade], [fldProductAccountingCode], [fldProductMinLevel], [fldProductValue], [fldProductLevel], [fldProductPieces], [fldProductMinLevel2], [fldProductMaxLevel], [fldProductLevelDays], [fldProductLevelDays2], [fldProductLastPrint], [fldProductTriger], [fldProductLastWarning], [fldProductMaxLevel2], [fldProductLevelWeight], [fldProductCounter], [fldProductShelfSize], [fldProductPicked], [fldProductLocationID], [fldProductCustCode], [fldProductNonInventory], [fldProductPackets], [fldProductPacked], [fldProductPackedWeight], [fldProductNutritionAllergens], [fldProductNutritionIngredients], [fldProductNutritionPotassium], [fldProductNutritionSodium], [fldProductNutritionSugars], [fldProductNutritionCarbTotal], [fldProductNutritionFat], [fldProductNutritionFatTotal], [fldProductNutritionProtein], [fldProductNutritionEnergy], [fldProductNutritionSize], [fldProductNutritionServes], [fldProductCategoryID], [fldProductCustom1], [fldProductCustom2], [fldProductCustom3], [fldProductCustomText1], [fldProductCustomText2], [fldProductRetailReadyPackage], [fldPriceRetailCost], [fldPriceRetailPrice1], [fldPriceRetailPrice2], [fldPriceRetailPrice3], [fldPriceRetailPrice4], [fldPriceRetailPrice5], [fldPriceRetailPrice6], [fldProductRetailReadyDescription], [fldProductPickedTarget], [fldProductPickedTargetWeight], [fldProductRetailReadyFixWeight], [fldProductPiecesDependent], [fldPriceRetailPrice7], [fldPriceRetailPrice8], [fldPriceRetailPrice9], [fldPriceRetailPrice10], [fldProductHideReplenishment], [fldProductWarningDays], [fldMSAShabuShabuGradeID], [fldMSAYakinikuGradeID], [fldProductFrozen], [fldProductExport], [fldProductCustom4], [fldProductCustom5], [ProductIsSynch], [ProductLabel], [ProductPrice2], [ProductPosForeColor], [ProductPosBackColor], [ProductPosSortOrder], [ProductMinPrice] FROM [Product]"
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <param name="aspParams">Array Of SQL Parameters.  (Leading '@' always required).</param>
     ''' <returns>Type-strongly typed ProductDataSet.</returns>
     ''' <remarks>Automatically generated.</remarks>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
         ' Each parameter supplies both a column name and a value. Strings are pattern matched and
         ' other values are matched exactly.
         Try

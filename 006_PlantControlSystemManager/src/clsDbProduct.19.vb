@@ -792,7 +792,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <summary>
     ''' Loads every product row into a new data set, unfiltered and in no set order.
     ''' </summary>
-    Friend Shared Function GetDataSet(scConnection As SqlConnection) As clsDsProduct
+    Friend Shared Overloads Function GetDataSet(scConnection As SqlConnection) As clsDsProduct
 
         Dim strSql As String
 
@@ -927,7 +927,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' Loads every product row into a new data set, sorted by strOrderBy, which must pass
     ''' CheckOrderByClause.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsDsProduct
+    Friend Shared Overloads Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsDsProduct
 
         Dim strSql As String
 

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbProduct
     '''	dataset
     ''' </summary>
     ''' <param name="scConnection">Connection to be used to retrieve the data</param>
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
             ) As clsDsProduct
@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' Same filtering as the exact-match GetDataSet, but sorted. strOrderBy cannot be passed as a
     ''' SQL parameter, so CheckProductOrderBy validates it before it is appended.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' supply their own wildcards. For example, "ABC%" matches codes starting with ABC, and a
     ''' string without wildcards behaves like an equality test. Values of other types use =.
     ''' </summary>
-    Friend Shared Function GetDataSetLike( _
+    Friend Shared Overloads Function GetDataSetLike( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
             ) As clsDsProduct
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <summary>
     ''' Combines the LIKE filtering of GetDataSetLike with the validated ORDER BY of GetDataSetSort.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort( _
+    Friend Shared Overloads Function GetDataSetLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbProduct
     '''	dataset
     ''' </summary>
     ''' <param name="scConnection">Connection to be used to retrieve the data</param>
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal strfldProductCode As String _
             ) As clsDsProduct
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' The sort clause comes after the fixed WHERE on fldProductCode and is validated the same way
     ''' as in the other sorted overloads.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal strfldProductCode As String _

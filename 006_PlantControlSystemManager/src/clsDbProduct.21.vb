@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbProduct
 	''' </summary>
 	''' <param name="scConnection">An open database connection.</param>
 	''' <returns>The "Product" data.</returns>
-	Friend Shared Function GetRecord(	ByVal scConnection As SqlConnection, _
+	Friend Shared Overloads Function GetRecord(	ByVal scConnection As SqlConnection, _
 									 	ByVal strfldProductCode As String _
 									) As clsDsProduct
 		' The column list is identical in all six queries of this class. Keep them in step so
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbProduct
 	''' <remarks>The field values and the where clause must be passed in in the form of 
 	''' SqlParameter objects. Specify column values to filter by as plain values, Specify 
 	''' a where clause in the form: <c>@fldProductCode AND @fldProductEANBarcode</c>.</remarks>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
 
 		Try
 
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsDbProduct
 	''' SqlParameter objects. Specify column values to filter by as plain values, Specify 
 	''' a where clause in the form: <c>@fldProductCode AND @fldProductEANBarcode</c>.
 	''' The filter will use the LIKE statement when the value is a string.</remarks>
-	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
 		Try
 			'build the where clause
 			Dim aistrWhere As New List(Of String)

@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <summary>
     ''' Loads every product, unfiltered and in no guaranteed order, into the typed product dataset.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProduct
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProduct
 
         Dim dsReturn As clsDsProduct
         Dim strSQL As String
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' Loads every product sorted by strOrderBy, which is inserted into the SQL text as written and
     ''' must not be empty.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProduct
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProduct
 
         Dim dsReturn As clsDsProduct
         Dim strSQL As String
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' GetDataTableLikeSort, every parameter is compared with =, even a String, so wildcard
     ''' characters are matched literally. With no parameters every product is returned.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
 
         Dim dsReturn As clsDsProduct
         Dim strSQL As String
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' Same equality filter as the parameterised GetDataSet, with strOrderBy appended after the
     ''' WHERE clause. strOrderBy must hold a valid sort list even when no parameters are passed.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProduct
 
         Dim dsReturn As clsDsProduct
         Dim strSQL As String

@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Loads the whole table, unsorted, into a new clsDsProductBarcodes.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet() As clsDsProductBarcodes
         Dim dtsProductBarcodes As clsDsProductBarcodes
         Dim strSql As String
 
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Loads the whole table sorted by strOrderBy, under the same rules for strOrderBy as
     ''' GetDataTableSort.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProductBarcodes
         Dim dtsProductBarcodes As clsDsProductBarcodes
         Dim strSql As String
 

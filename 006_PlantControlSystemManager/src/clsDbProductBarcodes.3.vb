@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' its "ProductBarcodes" table. With no parameters there is no WHERE clause and the whole table
     ''' comes back.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Same as GetDataSet with parameters, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Like GetDataSet with parameters, but string values are matched with LIKE, so the caller
     ''' supplies any wildcards.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Pattern matching as in GetDataSetLike, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Looks up one product code and alternative barcode pair. The result is a dataset holding the
     ''' matching rows, or none.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
         Try
             Dim strSql As String
 
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Pair lookup as in GetDataSet above, sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
         Try
             Dim strSql As String
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Same query as GetDataSet for the pair. Its errors are reported under GetRecord.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecord(ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long) As clsDsProductBarcodes
         Try
             Dim strSql As String
 
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Same as GetDataSet with parameters. Every named column must equal its value, and with no
     ''' parameters all rows are returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Pattern matching as in GetDataSetLike, with errors reported under GetRecord.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductBarcodes
         Try
             Dim strSql As String
             Dim prm As SqlParameter

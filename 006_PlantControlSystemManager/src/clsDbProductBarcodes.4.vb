@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Every row of the table, unfiltered and unsorted, loaded into the typed dataset.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' All rows, ordered by FormatOrderByClause. An invalid sort expression fails before any query
     ''' runs.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Dataset form of the exact-match filter. The parameter naming rules are the same as for
     ''' GetDataTable.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Dataset form of the exact-match filter with ordering.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Dataset form of the pattern filter. String values use LIKE, other values use =.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Dataset form of the pattern filter with ordering.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Dataset form of the keyed lookup on product code and alternate barcode.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Dataset form of the keyed lookup with ordering.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
 
         Try
             Dim strSql As String
@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Runs the same keyed query as the keyed GetDataSet. An empty ProductBarcodes table means no
     ''' match. Nothing here limits the result to one row.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Int64) As clsDsProductBarcodes
 
         Try
             Dim strSql As String

@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbProductBarcodes
 
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
 
@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Same as GetRecord, except that String values are matched with LIKE and all other values with
     ''' "=".
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductBarcodes
 
         Try
 
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ' ******************************************************************************************************************
 
 
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductBarcodes
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductBarcodes
         ' Fills the typed DataSet's ProductBarcodes table with every row of the table.
         Try
 

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Opens and disposes its own connection, and loads only rows that match both the product code
     ''' and the alternate barcode.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes"
 
@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Same key lookup as Fill on its own connection, with the rows ordered by the caller's
     ''' expression.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
                                ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
 
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' The caller owns scConnection and it is never disposed here. If it is closed, the adapter
     ''' opens it for the fill and closes it again.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
 
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Loads the whole table through the caller's connection in the given order.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY "
@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Loads rows whose columns equal the given parameters, all joined with AND, through the
     ''' caller's connection.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
         Dim liConditions As New List(Of String)
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Same as the parameter Fill, but the ORDER BY has to follow the WHERE clause, so it is added
     ''' last.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Like the parameter Fill, except that string values use LIKE instead of "=".
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "FillLike"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
         Dim liConditions As New List(Of String)
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' FillLike with ordering; the ORDER BY is added after the WHERE clause.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "FillLike"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Key lookup by product code and alternate barcode on the caller's connection, with no
     ''' transaction.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes"
 
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Key lookup on the caller's connection, ordered by the checked expression.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
      ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
 
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' When the connection has an open transaction, SqlClient refuses commands not enlisted in it,
     ''' so this overload passes the transaction to the command; it must belong to scConnection.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
 
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Whole table inside the caller's transaction, in the given order.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY "
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Equality lookup by parameter names, run inside the caller's transaction.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' Equality lookup inside the transaction, with ORDER BY placed after the WHERE clause.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' LIKE lookup for string values, run inside the caller's transaction.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "FillLike"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes]"
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' <summary>
     ''' LIKE lookup inside the transaction, with ORDER BY placed after the WHERE clause.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
          ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter)
         Const strPROCEDURE As String = gstrMODULE & "FillLike"
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ''' Key lookup by product code and alternate barcode, run inside the caller's transaction on
     ''' scConnection.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductAltBarcodes As Long)
         Const strPROCEDURE As String = gstrMODULE & "Fill"
         Const strSELECT As String = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes"
 

@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' </summary>
    ''' <returns>A filled typed DataSet containing rows from the ProductCategory table</returns>
    ''' <remarks>No rows or no parameter values filters the rows returned. All rows and all columns are retrieved from the ProductCategory table.</remarks>
-   Friend Shared Function GetDataSet() As clsDsProductCategory
+   Friend Shared Overloads Function GetDataSet() As clsDsProductCategory
 
       Dim objData As clsDsProductCategory = Nothing
       Try
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' </summary>
    ''' <param name="aspParams">Any number of SqlParameters. The values(s) will be used to control which rows are returned.</param>
    ''' <returns>A filled typed DataSet containing rows from the ProductCategory table to the caller. The table columns are filtered by the supplied paramaters.</returns>
-   Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
+   Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
 
       Dim objData As clsDsProductCategory = Nothing
       Try
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' </summary>
    ''' <param name="aspParams">Any number of SqlParameters. The values will be used to control which rows are returned using a SQL "LIKE" operator.</param>
    ''' <returns>A filled typed DataSet containing rows from the ProductCategory table to the caller. The table columns are filtered by the supplied paramaters.</returns>
-   Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
+   Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
 
       Dim objData As clsDsProductCategory = Nothing
       Try
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' <param name="aspParams">Any number of SqlParameters. The values will be used to control which rows are returned using a SQL "LIKE" operator.</param>
    ''' <param name="strOrderBy">The final clause of the ORDER BY statement passed to SQL Server. This will control the order of the rows returned.</param>
    ''' <returns>A filled typed DataSet containing rows from the ProductCategory table to the caller. The table columns are filtered by the supplied paramaters.</returns>
-   Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+   Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                      ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
 
       Dim objData As clsDsProductCategory = Nothing
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' </summary>
    ''' <param name="lngfldProductCategoryID">The primary key value of the row to be returned</param>
    ''' <returns>A filled typed DataSet containing columns from the retrieved row</returns>
-   Friend Shared Function GetDataSet(ByVal lngfldProductCategoryID As Long) As clsDsProductCategory
+   Friend Shared Overloads Function GetDataSet(ByVal lngfldProductCategoryID As Long) As clsDsProductCategory
 
       Dim objData As clsDsProductCategory = Nothing
       Try

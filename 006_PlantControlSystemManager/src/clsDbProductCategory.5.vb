@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
   ''' </summary>
   ''' <returns>clsDsProductCategory</returns>
   ''' --------------------------------------------------------------------------------
-  Friend Shared Function GetRecord(ByVal lngfldProductCategoryID As Long) As clsDsProductCategory
+  Friend Shared Overloads Function GetRecord(ByVal lngfldProductCategoryID As Long) As clsDsProductCategory
 
     ' Opens and disposes its own connection from the global connection string, so the caller holds
     ' no connection.
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
   ''' </summary>
   ''' <returns>clsDsProductCategory</returns>
   ''' --------------------------------------------------------------------------------
-  Friend Shared Function GetRecord(ByVal ParamArray aspParams As SqlParameter()) As clsDsProductCategory
+  Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams As SqlParameter()) As clsDsProductCategory
 
     Try
 
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
   ''' </summary>
   ''' <returns>clsDsProductCategory</returns>
   ''' --------------------------------------------------------------------------------
-  Friend Shared Function GetRecordLike(ByVal ParamArray aspParams As SqlParameter()) As clsDsProductCategory
+  Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams As SqlParameter()) As clsDsProductCategory
 
     Try
 

@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' </summary>
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As _
         SqlConnection) As clsDsProductCategory
 
         ' This returns every row of the table, unfiltered and unsorted.
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">Array of SqlParameter objects that will be used to filter the result set.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As _
         SqlConnection, ByVal ParamArray aspParams As _
         SqlParameter()) As clsDsProductCategory
 
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">Array of SqlParameter objects that will be used to filter the result set.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As _
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As _
         SqlConnection, ByVal ParamArray aspParams As _
         SqlParameter()) As clsDsProductCategory
 
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">Array of SqlParameter objects that will be used to filter the result set.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As _
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As _
         String, ByVal scConnection As SqlConnection, ByVal ParamArray _
         aspParams() As SqlParameter) As clsDsProductCategory
 
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="lngfldProductCategoryID">Key of the record in the ProductCategory table.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As _
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As _
         SqlConnection, ByVal lngfldProductCategoryID As _
         Long) As clsDsProductCategory
 
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="lngfldProductCategoryID">Key of the record in the ProductCategory table.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As _
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As _
         SqlConnection, ByVal lngfldProductCategoryID As _
         Long) As clsDsProductCategory
 
@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">Array of SqlParameter objects that will be used to filter the result set.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As _
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As _
         SqlConnection, ByVal ParamArray aspParams As _
         SqlParameter()) As clsDsProductCategory
 
@@ -816,7 +816,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="scConnection">SqlConnection to the database.</param>
     ''' <param name="aspParams">Array of SqlParameter objects that will be used to filter the result set.</param>
     ''' <returns>clsDsProductCategory DataSet object containing the selected data.</returns>
-    Friend Shared Function GetRecordLike(ByVal scConnection As _
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As _
         SqlConnection, ByVal ParamArray aspParams As _
         SqlParameter()) As clsDsProductCategory
 

@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         ' Overload #1 returns an instance of a populated, strongly typed DataSet 
         ' containing records from table "ProductCategory", using the SqlConnection 
         ' and SqlTransaction passed in along with a SqlCommand and a SqlDataAdapter.
-        Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductCategory
+        Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductCategory
             ' The rows go into the DataSet table named "ProductCategory". An empty table means the
             ' database table has no rows.
             Dim dsData As clsDsProductCategory
@@ -898,7 +898,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         ' Overload #2 returns an instance of a populated, strongly typed DataSet 
         ' containing filtered records from table "ProductCategory", using the 
         ' SqlConnection and SqlTransaction passed in.
-        Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
+        Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductCategory
             ' Every value, strings included, is compared with "=". The DataSet is always returned
             ' populated or not at all, never as Nothing.
             Dim dsData As clsDsProductCategory

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' leaves an already open connection open. This overload has no WHERE clause and returns every
 	''' row.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection) 'AutoFill By Sort With No WhereClause
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection) 'AutoFill By Sort With No WhereClause
 
 		Try
 			' strOrderBy is appended as SQL text, not as a parameter, so it must be a complete
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
 	End Sub
 
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' This is the same filtering as Fill with parameters, but ORDER BY is appended after the WHERE
 	''' clause, because SQL requires that order.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' wildcard, LIKE behaves much like an equality test. Any other value, including Nothing, is
 	''' matched with =.
 	''' </summary>
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' <summary>
 	''' This is the LIKE filtering of FillLike, with ORDER BY appended after the WHERE clause.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' This selects by primary key, so at most one row is expected. An ID that does not exist adds
 	''' no rows and raises no error.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal lngfldProductCategoryID As Int64)
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal lngfldProductCategoryID As Int64)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' Filtering on a single ID usually returns one row, so the sort only matters if the ID matches
 	''' more than one row.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductCategoryID As Int64)
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductCategoryID As Int64)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' local transaction is pending on a connection, SqlClient rejects commands on that connection
 	''' that do not carry the transaction. That is why these separate overloads exist.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
 	End Sub
 
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' Exact-match filtering, run inside the caller's transaction. The rules for parameter names
 	''' are the same as in the overload without a transaction.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' Exact-match filtering with a sort, inside the caller's transaction. ORDER BY follows the
 	''' WHERE clause.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' LIKE filtering for String values, inside the caller's transaction. Wildcards come from the
 	''' caller.
 	''' </summary>
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' <summary>
 	''' LIKE filtering with a sort, inside the caller's transaction.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 	''' Reads by primary key inside the caller's transaction. An ID that does not exist adds no
 	''' rows.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductCategoryID As Int64)
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductCategoryID As Int64)
 
 		Try
 			Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], " & _

@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' <summary>
 	''' Runs the same query as GetDataSet(code, fresh, package); only the error text differs.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String) As clsDsProductExpiry
+	Friend Shared Overloads Function GetRecord(ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String) As clsDsProductExpiry
 		Try
 			Dim strSQL As String
 
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' Equality-only filter built from parameter names, as in GetDataSetSort, with no ORDER BY, so
 	''' row order is whatever the server returns.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductExpiry
+	Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductExpiry
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlClient.SqlParameter
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' <summary>
 	''' LIKE for string-valued parameters and "=" for all others, with no ORDER BY.
 	''' </summary>
-	Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductExpiry
+	Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductExpiry
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlClient.SqlParameter

@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' <summary>
 	''' Same query as the keyed GetDataSet. The data set is empty when no row has all three keys.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String) As clsDsProductExpiry
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String) As clsDsProductExpiry
 		Try
 			Dim strQuery As String
 
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' Exact-match filter by parameter names, returning a data set. With no parameters, this reads
 	''' the whole table.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, _
 			ByVal ParamArray aspParams() As SqlParameter) As clsDsProductExpiry
 		Try
 			Dim strQuery As String

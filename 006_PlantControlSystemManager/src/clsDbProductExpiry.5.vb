@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
     ''' local SqlTransaction, because SqlClient refuses a command whose Transaction is not set in
     ''' that case.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, _
                                     ByVal ParamArray aspParams() As SqlParameter) _
                                     As clsDsProductExpiry
         Try

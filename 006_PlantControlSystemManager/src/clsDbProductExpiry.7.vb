@@ -868,7 +868,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' Deletes the rule matching all three key values. When no row matches, ExecuteNonQuery affects
 	''' nothing, and because its count is discarded the call returns without error.
 	''' </summary>
-	Friend Shared Sub Delete(ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
+	Friend Shared Overloads Sub Delete(ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
 	' Delete fields from the ProductExpiry table where the primary key field(s)
 	' match those specified
         Try

@@ -3,7 +3,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 #Region " Methods - Get A Datatable "
 
     ' Gets A clsDtProductLevels 
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As System.Data.SqlClient.SqlConnection _
                                             ) As clsDtProductLevels
         ' Returns every row, sorted by strOrderBy. That text is added verbatim after ORDER BY, so
@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Exact-match filter. Each parameter's name, without its '@', is used as the column name.
     ''' Conditions are joined with AND, and with no parameters every row comes back.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
                                         ) As clsDtProductLevels
         ' Everything thrown inside this Try is caught by the general catch and wrapped again. That
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Same exact-match filter as GetDataTable, then sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                             ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
                                             ) As clsDtProductLevels
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Pattern filter. String values are compared with LIKE and all other values with "=", all
     ''' joined with AND.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                             ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
                                             ) As clsDtProductLevels
         Try
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Pattern filter as in GetDataTableLike, then sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, _
                                                 ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                 ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
                                                 ) As clsDtProductLevels
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Looks up rows by date and product code. When no record matches, the result is an empty table
     ''' rather than Nothing or an exception.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDtProductLevels
         Try
             Dim strSQL As String = "SELECT " & _
                                     "[fldProductLevelsDate], " & _
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Same date and code lookup, with strOrderBy appended after the key filter. The filter already
     ''' restricts the result to that one date and code.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDtProductLevels
         Try
             Dim strSQL As String = "SELECT " & _
                                     "[fldProductLevelsDate], " & _
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 #Region " Methods - Get A Dataset "
 
     ' Returns All Records
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDsProductLevels
         ' Returns every row of ProductLevels inside a clsDsProductLevels.
         Try
             Dim strSQL As String = "SELECT " & _
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     End Function
 
     ' Returns All Records sorted 
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDsProductLevels
         ' strOrderBy is added verbatim, as in GetDataTableSort; an empty value makes the query
         ' fail.
         Try
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
 
     ' Returns All Records, Dynamic Where Clause
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
         ' Exact-match filter built from parameter names as in GetDataTable. With no parameters all
         ' rows are returned.
         Try
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
 
     ' Returns All Records, Dynamic Where Clause, and sorted 
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
         ' Exact-match filter, then ORDER BY strOrderBy after the WHERE clause.
         Try
             Dim strSQL As String
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
 
     ' Returns All Records, Dynamic Where Clause (using LIKE instead of =) 
-    Friend Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
         ' Pattern filter. Only String values use LIKE, with wildcards supplied by the caller, e.g.
         ' "%1" matches codes ending in 1.
         Try
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
 
     ' Returns All Records, Dynamic Where Clause (using LIKE instead of =), and sorted 
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsProductLevels
         ' Pattern filter plus sorting. The ORDER BY text is appended last, after any WHERE clause.
         Try
             Dim strSQL As String
@@ -574,7 +574,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     End Function
 
     ' Gets A clsDsProductLevels 
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
         ' Key lookup returning a dataset. An absent record leaves the "ProductLevels" table with
         ' zero rows.
         Try
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     End Function
 
     ' Returns All Records with primary key of Param
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
         ' Key lookup with sorting. strOrderBy must still be valid sort syntax even though the key
         ' filter narrows the rows.
         Try
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 #Region " Methods - Get A Record "
 
     ' Gets A clsDsProductLevels 
-    Friend Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String) As clsDsProductLevels
         ' Same query and result as the GetDataSet key lookup. An absent record gives a
         ' "ProductLevels" table with zero rows, so callers must check Rows.Count before reading
         ' the first row.

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>Typed Dataset containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductLevels
 
 
         Try
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>Typed Dataset containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductLevels
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductLevels
 
 
         ' This works like GetRecord, except that string values are matched with LIKE, so the
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="stTransaction">Transaction that this action will be a part of.</param>
     ''' <returns>clsDrProductLevels containing the selected record or nothing if no record found.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDrProductLevels
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDrProductLevels
         ' Returns Nothing when the table is empty and otherwise the first row. There is no WHERE
         ' and no ORDER BY, so the whole table is read and the server decides which row comes
         ' first.
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDrProductLevels containing the selected record or nothing if no record found.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductLevels
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductLevels
         ' Filters by equality on each parameter, following the same naming rule as GetRecord. If
         ' several rows match, only the first is returned, in no defined order. Returns Nothing
         ' when nothing matches.
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDrProductLevels containing the selected record or nothing if no record found.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductLevels
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductLevels
         ' Same as the filtered GetDataRow, but string values use LIKE with caller-supplied
         ' wildcards and other values use equality. Only the first matching row is returned, in no
         ' defined order, or Nothing if none matches.
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="strfldProductCode">Key identifier.</param>
     ''' <returns>clsDrProductLevels containing the selected record or nothing if no record found.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDrProductLevels
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDrProductLevels
         ' Looks up one record by date plus product code and returns Nothing when there is no
         ' match.
         Dim drReturn As clsDrProductLevels = Nothing
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="stTransaction">Transaction that this action will be a part of.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtProductLevels
 
         ' Returns every row and never Nothing. If the table is empty, the result is an empty
         ' table.
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="stTransaction">Transaction that this action will be a part of.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtProductLevels
 
         ' Same as GetDataTable, but sorted. GetOrderByClause runs before any query is sent, so an
         ' invalid sort expression fails without touching the database and comes back wrapped in
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
 
         ' Filters by equality on each parameter, following the same naming rule as GetRecord.
         ' Returns an empty table rather than Nothing when nothing matches.
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
 
         ' Filters by equality, then sorts using the validated ORDER BY.
         Try
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
 
         ' Returns all matching rows, using LIKE for string values and equality for others. The
         ' wildcards come from the caller.
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="aspParams">SQL Parameters to be used as selection criteria.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductLevels
 
         ' Same filtering as GetDataTableLike, followed by the validated sort.
         Try
@@ -726,7 +726,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="strfldProductCode">Key identifier.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDtProductLevels
 
         ' Uses the same key lookup as the key-based GetDataRow but returns a table. When nothing
         ' matches, that table is empty rather than Nothing.
@@ -777,7 +777,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="strfldProductCode">Key identifier.</param>
     ''' <returns>clsDtProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDtProductLevels
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal dtfldProductLevelsDate As DateTime, ByVal strfldProductCode As String) As clsDtProductLevels
 
         ' Key lookup as in GetDataTable, with the rows ordered by the validated sort expression.
         Try
@@ -823,7 +823,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <param name="stTransaction">Transaction that this action will be a part of.</param>
     ''' <returns>clsDsProductLevels containing the selected records.</returns>
     ''' <exception cref="System.ApplicationException">Thrown if any exception occurs.</exception>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsProductLevels
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsProductLevels
 
         ' Returns every row inside the typed dataset, under the table name "ProductLevels", using
         ' the caller's transaction.

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' creates if it is absent. Existing rows stay, and incoming rows are merged by key only if
     ''' that table has a primary key.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Works like the date-and-code Fill above, with a sort added after the WHERE clause.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' transaction, so this overload fails while a local transaction is pending on the
     ''' connection; use the overloads that take a SqlTransaction instead.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]"
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Loads the whole table, sorted, on the caller's connection; the same pending-transaction
     ''' rule applies as for the Fill above.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' name must be a column name with a leading "@". With no parameters the whole table is
     ''' loaded.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Sorted form of the equality filter Fill; the same parameter-name rules apply.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Works like the equality filter Fill above, except that string values are matched with
     ''' LIKE.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Sorted form of FillLike; string values are LIKE patterns and all other values use
     ''' equality.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Looks up by date and code on the caller's connection. The Date matches exactly, time
     ''' part included, and the connection must have no pending transaction.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Sorted form of the date-and-code lookup on the caller's connection.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' the changes already made in it. The transaction must belong to scConnection, which must
     ''' already be open.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]"
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Loads the whole table, sorted, inside stTransaction.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Transaction form of the equality filter Fill; each parameter name must still be a column
     ''' name with a leading "@".
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Sorted transaction form of the equality filter Fill.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Transaction form of FillLike; string values are LIKE patterns as above.
     ''' </summary>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' <summary>
     ''' Sorted transaction form of FillLike.
     ''' </summary>
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim astrWhere As List(Of String) = New List(Of String)
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ''' Transaction form of the date-and-code Fill. The Date matches exactly, time part
     ''' included, and a Nothing code fails as a missing parameter.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal dtfldProductLevelsDate As Date, ByVal strfldProductCode As String)
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _

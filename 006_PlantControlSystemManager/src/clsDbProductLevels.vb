@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' A record is identified by date plus product code. Only quantity, weight and value are changed.
   ''' The date must match the stored value exactly, including any time part.
   ''' </summary>
-  Friend Shared Sub Update(ByVal dtfldProductLevelsDate As Date, _
+  Friend Shared Overloads Sub Update(ByVal dtfldProductLevelsDate As Date, _
                            ByVal strfldProductCode As String, _
                            ByVal decfldProductLevelsQty As Decimal, _
                            ByVal decfldProductLevelsWeight As Decimal, _
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' Key and values are all read from the row. Changing the date or code in the row targets a
   ''' different record rather than rekeying this one.
   ''' </summary>
-  Friend Shared Sub Update(ByVal drRow As clsDbProductLevels.clsDrProductLevels)
+  Friend Shared Overloads Sub Update(ByVal drRow As clsDbProductLevels.clsDrProductLevels)
     Dim strSQL As String
     strSQL = "UPDATE [ProductLevels] SET " & _
                 "[fldProductLevelsQty] = @fldProductLevelsQty, " & _
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' Partial update that sets only the columns passed in. Each parameter name must be "@" followed
   ''' by the exact column name, and its value and type are used as given.
   ''' </summary>
-  Friend Shared Sub Update(ByVal dtfldProductLevelsDate As Date, _
+  Friend Shared Overloads Sub Update(ByVal dtfldProductLevelsDate As Date, _
                            ByVal strfldProductCode As String, _
                            ByVal ParamArray aspParams() As SqlParameter)
     Dim strSQL As String
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' Caller-owned connection: it must be open, stays open, and must not carry a pending
   ''' transaction. Unmatched keys change nothing and raise no error.
   ''' </summary>
-  Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                            ByVal dtfldProductLevelsDate As Date, _
                            ByVal strfldProductCode As String, _
                            ByVal decfldProductLevelsQty As Decimal, _
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <summary>
   ''' Row-based update on the caller's open connection. Key and values are all taken from the row.
   ''' </summary>
-  Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                            ByVal drRow As clsDbProductLevels.clsDrProductLevels)
     Dim strSQL As String
     strSQL = "UPDATE [ProductLevels] SET " & _
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' Partial update on the caller's open connection. It has the same naming rule, empty-list
   ''' failure and parameter-reuse limit as the partial update that opens its own connection.
   ''' </summary>
-  Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                            ByVal dtfldProductLevelsDate As Date, _
                            ByVal strfldProductCode As String, _
                            ByVal ParamArray aspParams() As SqlParameter)
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' Joins the caller's transaction, which must belong to scConnection. A failure is wrapped but
   ''' not rolled back here, and a missing record is not reported.
   ''' </summary>
-  Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                            ByVal stTransaction As SqlTransaction, _
                            ByVal dtfldProductLevelsDate As Date, _
                            ByVal strfldProductCode As String, _

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     ''' connection, which must already be open and is left open. The command has no transaction, so
     ''' it fails if a local transaction is pending on that connection.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldProductLocationID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldProductLocationID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Dim strSQL As String
         Dim strParams As New List(Of String)
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     ''' Overwrites both description and active flag for one ID within the caller's transaction. The
     ''' transaction may be Nothing when none is pending on the connection.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldProductLocationID As Int64, ByVal strfldProductLocationDescription As String, ByVal blnfldProductLocationActive As Boolean)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldProductLocationID As Int64, ByVal strfldProductLocationDescription As String, ByVal blnfldProductLocationActive As Boolean)
 
         Dim strSQL As String
 
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     ''' Same statement as the overload above, with the values taken from the row's current field
     ''' values by name. A DBNull in the row is written as NULL.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrProductLocation)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrProductLocation)
 
         Dim strSQL As String
 
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     ''' Transactional form of the partial update. It follows the same rule: the SET list is derived
     ''' from the parameter names, and the ID parameter is added here.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldProductLocationID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldProductLocationID As Int64, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Dim strSQL As String
         Dim strParams As New List(Of String)

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <param name="strfldProductCode">A string containing the Primary Key (part 1 of 2) of the record to update.</param>
     ''' <param name="strfldProductProductionMachine">A string containing the Primary Key (part 2 of 2) of the record to update.</param>
     ''' <param name="aspParams">An array of 0 or more SqlParameters containing the fields that make up the record to update.</param>
-    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Dim strSQL As String
         Dim aList As New List(Of String)
 
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Returns the first row the server sends from the whole table. With no ORDER BY, the server
     ''' does not guarantee which row that is. Returns Nothing when the table is empty.
     ''' </summary>
-    Friend Shared Function GetDataRow() As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow() As clsDrProductProduction
         Dim strSQL As String
         Dim drTemp As clsDrProductProduction = Nothing
 
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' are ANDed. With no parameters there is no filter, and the first row of the whole table is
     ''' returned. Returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductProduction
         Dim strSQL As String
         Dim drTemp As clsDrProductProduction = Nothing
 
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' String values are matched with LIKE, so any % and _ in the value act as wildcards. All other
     ''' values are compared with "=". Returns the first matching row, or Nothing when none match.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrProductProduction
         Dim strSQL As String
         Dim drTemp As clsDrProductProduction = Nothing
 
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Looks up by both key columns and returns Nothing when no row matches.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow(ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDrProductProduction
         Dim strSQL As String
         Dim drTemp As clsDrProductProduction = Nothing
 
@@ -776,7 +776,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Reads the whole table into a data set. Never returns Nothing: with no rows, the data set's
     ''' table is empty.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSet() As clsDsProductProduction
         Dim strSQL As String
         Dim dsTemp As clsDsProductProduction
 

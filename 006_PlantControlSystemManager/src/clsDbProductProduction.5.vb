@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' several rows match, only the first one the server returns is kept, and the query sets no
     ''' order.
     ''' </summary>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal strfldProductCode As String, _
             ByVal strfldProductProductionMachine As String) _
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Fills the table named "ProductProduction" inside a new clsDsProductProduction with every row
     ''' of the table.
     ''' </summary>
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
             ByVal scConnection As SqlConnection) _
             As clsDsProductProduction
 
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' GetDataSet with rows sorted by the checked strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection) _
             As clsDsProductProduction
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ' Query table with an array of Parameters.
     ' NOTE: SQL is created by joining each parameter name with " AND ".
     '       Thus, operator between each field is always AND.
-    Friend Shared Function GetDataSet( _
+    Friend Shared Overloads Function GetDataSet( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) _
             As clsDsProductProduction
@@ -589,7 +589,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' GetDataSet with exact-match parameters, then sorted. ORDER BY is appended after the WHERE
     ''' clause.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Shared Overloads Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) _
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Data set counterpart of GetDataTableLike. String values use LIKE with caller-supplied
     ''' wildcards.
     ''' </summary>
-    Friend Shared Function GetDataSetLike( _
+    Friend Shared Overloads Function GetDataSetLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) _
             As clsDsProductProduction
@@ -703,7 +703,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' GetDataSetLike with the results sorted by the checked strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort( _
+    Friend Shared Overloads Function GetDataSetLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) _

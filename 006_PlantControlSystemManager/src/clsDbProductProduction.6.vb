@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Gets a typed record from the specified table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Gets a typed record from the specified table.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
 
         Try
             ' The sort order is checked while the SQL string is built, so a bad clause throws
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Gets a typed record from the specified table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
 
         Try
             Dim strSQL As String = "SELECT " & _
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Gets a typed record from the specified table.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
 
         Try
             Dim liParams As New List(Of String)
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Gets a typed record from the specified table.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
 
         Try
             Dim liParams As New List(Of String)
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Get a single record from the ProductProduction table.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDrProductProduction
 
         ' The result starts as Nothing, so an empty result set or a failed query returns no row
         ' rather than a default object.
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Get a single record from the ProductProduction table.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDrProductProduction
 
         GetDataRow = Nothing
         Try
@@ -355,7 +355,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Get a single record from the ProductProduction table.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDrProductProduction
 
         GetDataRowLike = Nothing
         Try
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <summary>
     ''' Get a single record from the ProductProduction table.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDrProductProduction
+    Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDrProductProduction
 
         GetDataRow = Nothing
         Try

@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <param name="stTransaction">SqlTransaction pending for this command; pass Nothing if not applicable</param>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductProduction
         ' A full table scan with no filter, returned as a typed data set.
         Try
             Dim strSQL As String = "SELECT [fldProductCode], " & _
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <param name="stTransaction">SqlTransaction pending for this command; pass Nothing if not applicable</param>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductProduction
         ' A full table scan sorted by strOrderBy, returned as a typed data set.
         Try
             ' Checked before the list is appended to the SQL text below.
@@ -297,7 +297,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Dim dsEmployees As clsDsEmployee = clsDbEmployee.GetDataSet(New SqlParameter("@LastName", "S")</remarks>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Filters with "=" on every parameter, joined with AND. With no parameters, every row is
         ' returned.
         Try
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Dim dsEmployees As clsDsEmployee = clsDbEmployee.GetDataSet("Years DESC", New SqlParameter("@LastName", "S")</remarks>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Filters with "=" on every parameter, joined with AND, then sorts by strOrderBy.
         Try
             ' Checked before the command is built, because the list is appended to the SQL text.
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Dim dsEmployees As clsDsEmployee = clsDbEmployee.GetDataSetLike(New SqlParameter("@LastName", "S"))</remarks>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Filters with LIKE on String parameters and "=" on others, joined with AND. Returns a
         ' typed data set.
         Try
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Dim dsEmployees As clsDsEmployee = clsDbEmployee.GetDataSetLike("Age DESC", New SqlParameter("@LastName", "S"))</remarks>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Same filtering as GetDataSetLike, then sorted by strOrderBy.
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <returns>Strongly-typed DataSet</returns>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
         ' Key lookup on both columns, returned as a typed data set instead of a table.
         Try
             Dim strSQL As String = "SELECT [fldProductCode], " & _
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <returns>Strongly-typed DataSet</returns>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal strfldProductProductionMachine As String) As clsDsProductProduction
         ' Key lookup on both columns, returned as a typed data set. A key passed as Nothing is
         ' reported by the server as a missing parameter.
         Try
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' <returns>Strongly-typed DataSet</returns>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Filters with "=" on every parameter, joined with AND. With no parameters, every row is
         ' returned.
         Try
@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
     ''' Dim dsEmployees As clsDsEmployee = clsDbEmployee.GetDataSetLike(New SqlParameter("@LastName", "S"))</remarks>
     ''' <remarks>Changed from GetDataTable() to GetDataSet() because of VS bugs with nested Datatables</remarks>
     ' --------------------------------------------------------
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductProduction
         ' Filters with LIKE on String parameters and "=" on others, joined with AND.
         Try
             Dim lstOfParams As New List(Of String)

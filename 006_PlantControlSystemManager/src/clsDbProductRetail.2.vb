@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Get the first data row of the table.
     ''' Returns Nothing if the table is empty.
     ''' </summary>
-    Friend Shared Function GetDataRow() As clsDrProductRetail
+    Friend Shared Overloads Function GetDataRow() As clsDrProductRetail
         Dim drRow As clsDrProductRetail
         drRow = Nothing
         Try
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Get a single data row based upon the passed in parameters.
     ''' Returns Nothing if the record does not exist.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetail
+    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetail
         Dim drRow As clsDrProductRetail
         drRow = Nothing
         Try
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' The string parameters will use a "LIKE" comparison.
     ''' Returns Nothing if the record does not exist.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetail
+    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetail
         Dim drRow As clsDrProductRetail
         drRow = Nothing
         Try
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Get a single data row based upon the primary key(s).
     ''' Returns Nothing if the record does not exist.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal lngfldProductRetailCompanyID As Long) As clsDrProductRetail
+    Friend Shared Overloads Function GetDataRow(ByVal lngfldProductRetailCompanyID As Long) As clsDrProductRetail
         Dim drRow As clsDrProductRetail
         drRow = Nothing
         Try
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get all data as a datatable.
     ''' </summary>
-    Friend Shared Function GetDataTable() As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable() As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
 
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get all data as a datatable in a specific order.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
 
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get selected data as a datatable.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
             Dim strSQL As String
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get selected data as a datatable.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
             Dim strSQL As String
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Get selected data as a datatable.
     ''' The string parameters will use a "LIKE" comparison.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
             Dim strSQL As String
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Get selected data as a datatable.
     ''' The string parameters will use a "LIKE" comparison.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
             Dim strSQL As String
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get data as a datatable based upon the primary key(s).
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable(ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
 
@@ -638,7 +638,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get data as a datatable based upon the primary key(s).
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
         Dim dtTable As clsDtProductRetail
         Try
 
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Get all data as a dataset.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSet() As clsDsProductRetail
         Dim dsDataSet As clsDsProductRetail
         Try
 

@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' Runs the same query as GetDataSetLike, with String values tested by LIKE and all others
     ''' by '='. Only the wrapped error message names GetRecord.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 
         'Build SQL SELECT statement
         '	Alternatively, code the SQL statement here as a string constant
@@ -966,7 +966,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' LIKE filter on the caller's connection, returning only the first row. String values are
     ''' tested with LIKE, all others with '='.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbProductRetail.clsDrProductRetail
+    Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDbProductRetail.clsDrProductRetail
 
         'Build SQL SELECT statement
         '	Alternatively, code the SQL statement here as a string constant
@@ -1118,7 +1118,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ' 	Date        Reason
     '   12/24/13    Enforcement of Option Strict
     '*******************************************************************************************
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDbProductRetail.clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection) As clsDbProductRetail.clsDtProductRetail
 
 
         'Build SQL SELECT statement

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="strOrderBy">Sort column name</param>
     ''' <param name="scConnection">SQL Connection</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtProductRetail
         Try
             ' ORDER BY cannot take a column name as a bound parameter, so the sort text goes
             ' into the SQL string. CheckOrderByClause runs first, and its ArgumentException
@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="aspParams">Sql parameters</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Try
             Dim liConditions As New List(Of String)
             Dim strSQL As String = "SELECT " & _
@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="aspParams">Sql parameters</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Try
             Dim liConditions As New List(Of String)
             Dim strSQL As String = "SELECT " & _
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     '''        End Sub
     '''    
     ''' </remarks>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         ' Matching mode is chosen per parameter by the runtime type of its Value, not by its
         ' SqlDbType.
         Try
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="aspParams">Sql parameters</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetail
         Try
             Dim liConditions As New List(Of String)
             Dim strSQL As String = "SELECT " & _
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="lngfldProductRetailCompanyID">Long parameter: fldProductRetailCompanyID</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
         Try
             ' The company ID is always bound as a parameter, never concatenated into the SQL.
             Dim strSQL As String = "SELECT " & _
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="lngfldProductRetailCompanyID">Long parameter: fldProductRetailCompanyID</param>
     ''' <returns>clsDtProductRetail</returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDtProductRetail
         Try
             ' WHERE precedes ORDER BY as SQL requires, and only the sort text is spliced in
             ' after validation.
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' </summary>
     ''' <param name="scConnection">SQL Connection</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsProductRetail
         Try
             ' With no WHERE clause, every row of the table is loaded into memory.
             Dim strSQL As String = "SELECT " & _
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="strOrderBy">Sort column name</param>
     ''' <param name="scConnection">SQL Connection</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsProductRetail
         Try
             Dim strSQL As String = "SELECT " & _
                 "[fldProductRetailCompanyID], " & _
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="aspParams">Sql parameters</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
         Try
             Dim liConditions As New List(Of String)
             Dim strSQL As String = "SELECT " & _
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="aspParams">Sql parameters</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
         Try
             Dim liConditions As New List(Of String)
             Dim strSQL As String = "SELECT " & _
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="lngfldProductRetailCompanyID">Long parameter: fldProductRetailCompanyID</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
         Try
             Dim strSQL As String = "SELECT " & _
                 "[fldProductRetailCompanyID], " & _
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <param name="scConnection">SQL Connection</param>
     ''' <param name="lngfldProductRetailCompanyID">Long parameter: fldProductRetailCompanyID</param>
     ''' <returns>clsDsProductRetail</returns>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
         Try
             Dim strSQL As String = "SELECT " & _
                 "[fldProductRetailCompanyID], " & _
@@ -713,7 +713,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ''' <summary>
     ''' Loads the ProductRetail records of one company
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
         ' This loads every row for the company, not a single record. The dataset may hold zero
         ' or many rows, so callers must not assume exactly one.
         Try

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' so pass new instances each time, because a parameter already held by another command's
 	''' collection is rejected.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+	Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' already be a valid ORDER BY list such as "[fldProductRetailLevel] DESC". An empty string
 	''' leaves a bare ORDER BY and the query fails.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' Filters by company only. AddWithValue with a Long sends the value as bigint. Every row for
 	''' that company is returned, one per level or group if there are several.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
+	Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' limited to one row. Callers that expect a single record must check the row count themselves,
 	''' and an unknown company gives an empty table.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldProductRetailCompanyID As Long) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' Same equality filter as the ParamArray GetDataSet. Despite the name, every row that matches
 	''' all parameters is returned, and with no parameters that is the whole table.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 	''' <summary>
 	''' Same LIKE and "=" rules as GetDataSetLike. More than one row can come back.
 	''' </summary>
-	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
+	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter

@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' Reads the whole table and returns its first row, or Nothing when the table is empty. With no
     ''' ORDER BY, which row comes first is not defined.
     ''' </summary>
-    Friend Shared Function GetDataRow() As clsDrProductRetailSpecial
+    Friend Shared Overloads Function GetDataRow() As clsDrProductRetailSpecial
         Dim drData As clsDrProductRetailSpecial = Nothing
 
         Try
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' row is returned. A DBNull value compared with "=" matches no row under the default
     ''' ANSI_NULLS setting.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetailSpecial
+    Friend Shared Overloads Function GetDataRow(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetailSpecial
         Dim drData As clsDrProductRetailSpecial = Nothing
 
         Try
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' "ABC%" matches codes starting with ABC, while "ABC" alone acts like equality. Other values
     ''' compare with "=". Returns the first match, or Nothing when none match.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetailSpecial
+    Friend Shared Overloads Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrProductRetailSpecial
         Dim drData As clsDrProductRetailSpecial = Nothing
 
         Try
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' Looks up the single row for one product and company. Returns Nothing if no such row exists,
     ''' or the first row if more than one matches.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDrProductRetailSpecial
+    Friend Shared Overloads Function GetDataRow(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDrProductRetailSpecial
         Dim drData As clsDrProductRetailSpecial = Nothing
 
         Try
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' Returns a new table holding every row. It is empty, not Nothing, when the table has no rows.
     ''' The caller owns the returned table and disposes it.
     ''' </summary>
-    Friend Shared Function GetDataTable() As clsDtProductRetailSpecial
+    Friend Shared Overloads Function GetDataTable() As clsDtProductRetailSpecial
         Dim dtData As clsDtProductRetailSpecial
 
         Try
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' <summary>
     ''' Same as GetDataTable, but the rows are sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProductRetailSpecial
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProductRetailSpecial
         Dim dtData As clsDtProductRetailSpecial
 
         Try

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Filters on exact matches. Each parameter's name, without the '@', is taken as the column
 	''' name, and conditions are joined with AND. With no parameters the whole table is returned.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTable(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim asSql As New System.Collections.Generic.List(Of String)
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Same as the exact-match overload, plus an ORDER BY taken from strOrderBy.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim asSql As New System.Collections.Generic.List(Of String)
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Pattern version. String values are compared with LIKE and all other values with =, still
 	''' joined with AND.
 	''' </summary>
-	Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim asSql As New System.Collections.Generic.List(Of String)
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Pattern version with an ORDER BY checked by CheckOrderBy.
 	''' </summary>
-	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim asSql As New System.Collections.Generic.List(Of String)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Fixed overload for the two key columns. AddWithValue infers the SQL types from the
 	''' arguments: nvarchar for the code and bigint for the company ID.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTable(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecial" & _
 			 "StartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductReta" & _
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' The sort is appended after the two-key WHERE clause and is checked by CheckOrderBy like
 	''' every other sort.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecial" & _
 			 "StartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductReta" & _

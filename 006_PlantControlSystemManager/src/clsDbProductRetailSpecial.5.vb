@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Runs the same query as GetDataSet: the rows for one product code and company ID, or an empty
 	''' dataset when none match.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
 
 		Try
 
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Every parameter adds an equality condition on the column of the same name, and the
 	''' conditions are joined with AND.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductRetailSpecial
 
 		Try
 
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Works like the ParamArray GetRecord, except that String values are matched with LIKE instead
 	''' of '='.
 	''' </summary>
-	Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductRetailSpecial
 
 		Try
 

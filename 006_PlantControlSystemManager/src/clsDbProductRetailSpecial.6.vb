@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' Returns typed rows from ProductRetailSpecial, filtered by the given parameters. Strings are
     ''' matched with LIKE and other values with '='.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductRetailSpecial
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductRetailSpecial
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' <summary>
     ''' Same filter rules as GetDataTableLike, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductRetailSpecial
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProductRetailSpecial
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' Looks up one product code for one company ID, with an exact match on both columns. An
     ''' unknown pair gives an empty table.
     ''' </summary>
-    Friend Shared Function GetDataTable( _
+    Friend Shared Overloads Function GetDataTable( _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal strfldProductCode As String, _
             ByVal lngfldProductRetailSpecialCompanyID As Long _
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' <summary>
     ''' Same key lookup as GetDataTable, with the rows sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Shared Overloads Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal strfldProductCode As String, _
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' dataset rather than a single row. The caller reads the row from the "ProductRetailSpecial"
     ''' table and must handle an empty table when the key is not found.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
         Try
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 

@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Reads the rows for one product code and one company into a typed table. With no match the
 	''' table comes back empty, not Nothing.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 			' stTransaction may be Nothing. When scConnection has a pending local transaction,
@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' As GetDataTable, with strOrderBy checked by CheckOrderBy and appended as ORDER BY, e.g.
 	''' "fldProductRetailSpecialStartDate DESC".
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & CheckOrderBy(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Nothing limits the result to one row; a missing key gives an empty table in the dataset.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Exact-match filter built from parameter names, as in the ParamArray GetDataSet. Every row
 	''' matching all criteria is returned, possibly none or several.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Pattern filter as in GetDataSetLike: String values use LIKE, all others '='.
 	''' </summary>
-	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter

@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Data set form of GetDataTable with all rows, filled into the "ProductSelection" table.
     ''' </summary>
-    Friend Shared Function GetDataSet() As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet() As clsDsProductSelection
         Dim odsProductSelection As clsDsProductSelection
 
         Try
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Data set form of the equality-filtered GetDataTable. With no parameters it holds the whole
     ''' table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsProductSelection
         Dim odsProductSelection As clsDsProductSelection
 
         Try

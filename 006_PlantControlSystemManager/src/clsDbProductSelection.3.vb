@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' compared with LIKE, so the caller supplies any wildcards, and other values are compared with
     ''' "=". With no parameters there is no WHERE clause and the whole table is returned.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' written, e.g. "[fldProductSelectionCode] DESC". It must be a valid ORDER BY list, and an
     ''' empty string makes the statement fail.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Looks up by the pair of index and code, and both must match exactly. When no row has that
     ''' pair, the returned data set holds an empty table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal intfldProductSelectionIndex As Integer, ByVal strfldProductSelectionCode As String) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet(ByVal intfldProductSelectionIndex As Integer, ByVal strfldProductSelectionCode As String) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Runs the same query as GetDataSet for the same key and returns the whole data set, not a
     ''' single row. Only the error text differs.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal intfldProductSelectionIndex As Integer, ByVal strfldProductSelectionCode As String) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecord(ByVal intfldProductSelectionIndex As Integer, ByVal strfldProductSelectionCode As String) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Exact-match filter: every parameter, string or not, becomes "=", so "%" and "_" in a value
     ''' are compared literally. With no parameters, all rows are returned.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Filters like GetDataSetLike, with LIKE for string values and "=" otherwise, and returns a
     ''' data set.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
         Dim dsDs As clsDsProductSelection = Nothing
 

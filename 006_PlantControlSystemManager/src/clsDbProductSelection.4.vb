@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Loads the whole table, unfiltered and in no guaranteed order, into the dataset's
     ''' "ProductSelection" table.
     ''' </summary>
-    Friend Shared Function GetDataSet(scConnection As SqlConnection) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet(scConnection As SqlConnection) As clsDsProductSelection
         Try
             Dim strSQL As String
 
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Exact-match filter. Unlike the Like variants, string values use =, so '%' and '_' are
     ''' compared literally.
     ''' </summary>
-    Friend Shared Function GetDataSet(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Dataset counterpart of GetDataTableLike: strings match with LIKE, other values with =.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSetLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Dataset counterpart of GetDataTableLikeSort. The sort is checked before any filter is built.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
         Try
             CheckProductSelectionOrderBy(strOrderBy)
 
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Key lookup loaded into the dataset. It yields zero rows when the pair does not exist.
     ''' </summary>
-    Friend Shared Function GetDataSet(scConnection As SqlConnection, intfldProductSelectionIndex As Integer, strfldProductSelectionCode As String) As clsDsProductSelection
+    Friend Shared Overloads Function GetDataSet(scConnection As SqlConnection, intfldProductSelectionIndex As Integer, strfldProductSelectionCode As String) As clsDsProductSelection
         Try
             Dim strSQL As String
 
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Same query and parameters as the keyed GetDataSet. A Nothing code fails as described there.
     ''' </summary>
-    Friend Shared Function GetRecord(scConnection As SqlConnection, intfldProductSelectionIndex As Integer, strfldProductSelectionCode As String) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecord(scConnection As SqlConnection, intfldProductSelectionIndex As Integer, strfldProductSelectionCode As String) As clsDsProductSelection
         Try
             Dim strSQL As String
 
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' Exact-match filter like the ParamArray GetDataSet. The throw leaves the loop, so a name
     ''' without '@' is never added to the conditions.
     ''' </summary>
-    Friend Shared Function GetRecord(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecord(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' LIKE filter as in GetDataSetLike. The caller supplies any '%' or '_' wildcards inside the
     ''' string values.
     ''' </summary>
-    Friend Shared Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+    Friend Shared Overloads Function GetRecordLike(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsProductSelection
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter

@@ -806,7 +806,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
   ''' <param name="scConnection">SQL Connection</param>
   ''' <param name="stTransaction">SQL Transaction</param>
   ''' <returns>A clsDsProductSelection</returns>
-  Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductSelection
+  Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductSelection
 
     ' The data set is filled into a table named "ProductSelection", which holds every row.
     Dim dsProductSelection As clsDsProductSelection
@@ -897,7 +897,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
   ''' <param name="stTransaction">SQL Transaction</param>
   ''' <param name="aspParams">Array of parameters</param>
   ''' <returns>A clsDsProductSelection</returns>
-  Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
+  Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
     ' The WHERE clause is built the same way as in GetDataTable. The matching rows go into the
     ' data set's "ProductSelection" table.

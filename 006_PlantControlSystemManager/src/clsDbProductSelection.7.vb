@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' filled with the records from the underlying <c>ProductSelection</c>,
 	''' otherwise it will be filtered.
 	''' </remarks>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
 		ByVal scConnection As SqlConnection, _
 		ByVal ParamArray aspParams As SqlParameter())
 		Try
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' filled with the rows from the underlying table, otherwise it will be
 	''' filtered.
 	''' </remarks>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal ParamArray aspParams As SqlParameter())
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like the filtered Fill, except that string-valued parameters are compared with LIKE.
 	''' </summary>
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, _
 		ByVal scConnection As SqlConnection, _
 		ByVal ParamArray aspParams As SqlParameter())
 		' Fills a data set with matching records from the database
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like FillLike, with the checked ORDER BY clause appended after the WHERE clause.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal ParamArray aspParams As SqlParameter())
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Filters on index and code together, both by equality; both values are always bound.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
 		ByVal scConnection As SqlConnection, _
 		ByVal intfldProductSelectionIndex As Integer, _
 		ByVal strfldProductSelectionCode As String)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like the index and code Fill, with the checked ORDER BY clause appended.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal intfldProductSelectionIndex As Integer, _
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Loads the whole table within the supplied transaction, with no filter applied.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction)
 
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' Loads the whole table within the supplied transaction, sorted by the checked ORDER BY
 	''' clause.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
 		ByVal strOrderBy As String, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction)
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like the filtered Fill, but the command runs within the supplied transaction.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal ParamArray aspParams As SqlParameter())
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like the filtered FillSort, but the command runs within the supplied transaction.
 	''' </summary>
-	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like FillLike, but the command runs within the supplied transaction.
 	''' </summary>
-	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal ParamArray aspParams As SqlParameter())
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like FillLikeSort, but the command runs within the supplied transaction.
 	''' </summary>
-	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, _
 		 ByVal strOrderBy As String, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' <summary>
 	''' Works like the index and code Fill, but the command runs within the supplied transaction.
 	''' </summary>
-	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+	Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal stTransaction As SqlTransaction, _
 		 ByVal intfldProductSelectionIndex As Integer, _

@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbProductType
   ''' <summary>
   ''' Deletes a record from the table
   ''' </summary>
-  Friend Shared Sub Delete(ByVal intfldProductTypeID As Integer)
+  Friend Shared Overloads Sub Delete(ByVal intfldProductTypeID As Integer)
     ' Opens and closes its own connection, so it can't join a caller's transaction. The affected
     ' row count is discarded, so deleting an ID that doesn't exist succeeds silently.
     Try
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbProductType
   ''' <summary>
   ''' Deletes a record from the table using a dynamic Where clause
   ''' </summary>
-  Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+  Friend Shared Overloads Sub Delete(ByVal ParamArray aspParams() As SqlClient.SqlParameter)
     ' Parameter names map to columns exactly as in Fill, and several criteria are combined with
     ' AND.
     Try
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbProductType
   ''' <summary>
   ''' Delete a record from the table using an open connection.
   ''' </summary>
-  Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldProductTypeID As Integer)
+  Friend Shared Overloads Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldProductTypeID As Integer)
     ' The caller owns scConnection. It must already be open, because ExecuteNonQuery does not open
     ' it, and it is left open afterwards for further work.
     Try
@@ -661,7 +661,7 @@ Partial Friend NotInheritable Class clsDbProductType
   ''' <summary>
   ''' Delete records from the table using an open connection and a dynamic Where clause.
   ''' </summary>
-  Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+  Friend Shared Overloads Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
     ' Uses the caller's open connection and applies the same name-to-column mapping. An empty
     ' parameter list deletes every row.
     Try
