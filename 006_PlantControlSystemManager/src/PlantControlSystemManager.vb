@@ -16,33 +16,33 @@ Partial Friend NotInheritable Class clsDbProductCategory
     Private Sub InitClass()
       ' Each of these three non-null columns has no default value. A new row must have all three
       ' set before it is added to the table, or the add fails.
-      Me.m_dcfldProductCategoryID = New DataColumn(Me.FieldNamefldProductCategoryID, GetType(Long), Nothing, System.Data.MappingType.Element)
+      Me.m_dcfldProductCategoryID = New DataColumn(FieldNamefldProductCategoryID, GetType(Long), Nothing, System.Data.MappingType.Element)
       Me.m_dcfldProductCategoryID.AllowDBNull = False
       Me.Columns.Add(Me.m_dcfldProductCategoryID)
-      Me.m_dcfldProductCategoryDescription = New DataColumn(Me.FieldNamefldProductCategoryDescription, GetType(String), Nothing, System.Data.MappingType.Element)
+      Me.m_dcfldProductCategoryDescription = New DataColumn(FieldNamefldProductCategoryDescription, GetType(String), Nothing, System.Data.MappingType.Element)
       Me.m_dcfldProductCategoryDescription.AllowDBNull = False
       Me.Columns.Add(Me.m_dcfldProductCategoryDescription)
-      Me.m_dcfldProductCategoryActive = New DataColumn(Me.FieldNamefldProductCategoryActive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+      Me.m_dcfldProductCategoryActive = New DataColumn(FieldNamefldProductCategoryActive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
       Me.m_dcfldProductCategoryActive.AllowDBNull = False
       Me.Columns.Add(Me.m_dcfldProductCategoryActive)
 
-      Me.m_dcProductCategoryForeColor = New DataColumn(Me.FieldNameProductCategoryForeColor, GetType(String), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductCategoryForeColor = New DataColumn(FieldNameProductCategoryForeColor, GetType(String), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductCategoryForeColor.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductCategoryForeColor)
-      Me.m_dcProductCategoryBackColor = New DataColumn(Me.FieldNameProductCategoryBackColor, GetType(String), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductCategoryBackColor = New DataColumn(FieldNameProductCategoryBackColor, GetType(String), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductCategoryBackColor.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductCategoryBackColor)
-      Me.m_dcProductCategorySortOrder = New DataColumn(Me.FieldNameProductCategorySortOrder, GetType(Int32), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductCategorySortOrder = New DataColumn(FieldNameProductCategorySortOrder, GetType(Int32), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductCategorySortOrder.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductCategorySortOrder)
-      Me.m_dcProductCategoryDescription = New DataColumn(Me.FieldNameProductCategoryDescription, GetType(String), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductCategoryDescription = New DataColumn(FieldNameProductCategoryDescription, GetType(String), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductCategoryDescription.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductCategoryDescription)
       ' ProductID is stored as Decimal, while the category ID above is Long.
-      Me.m_dcProductID = New DataColumn(Me.FieldNameProductID, GetType(Decimal), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductID = New DataColumn(FieldNameProductID, GetType(Decimal), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductID.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductID)
-      Me.m_dcProductCategoryActive = New DataColumn(Me.FieldNameProductCategoryActive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
+      Me.m_dcProductCategoryActive = New DataColumn(FieldNameProductCategoryActive, GetType(Boolean), Nothing, System.Data.MappingType.Element)
       Me.m_dcProductCategoryActive.AllowDBNull = True
       Me.Columns.Add(Me.m_dcProductCategoryActive)
     End Sub

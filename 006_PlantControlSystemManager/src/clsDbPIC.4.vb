@@ -666,16 +666,4 @@ Partial Friend NotInheritable Class clsDbPIC
 
 #End Region
 
-    ''' <summary>
-    ''' Rejects an ORDER BY list that holds anything but column names, commas and sort keywords
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The ORDER BY text is pasted into the SQL, so only word characters, square brackets,
-        ' dots, commas and whitespace are accepted. "[fldPICName] DESC, fldPICCode" passes. Any
-        ' semicolon, quote, dash or parenthesis makes the match fail and throws. Nothing skips the
-        ' check and is returned as is, and an empty string also matches.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        Return strOrderBy
-    End Function
-
 End Class

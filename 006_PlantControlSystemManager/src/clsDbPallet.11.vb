@@ -824,28 +824,6 @@ Partial Friend NotInheritable Class clsDbPallet
 
     End Sub
 
-    ''' -----------------------------------------------------------------------------
-    ''' <summary>
-    ''' Checks that an ORDER BY list holds only column names, brackets,
-    ''' commas, periods and sort directions.
-    ''' </summary>
-    ''' -----------------------------------------------------------------------------
-    Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-
-        ' Only letters, digits, underscores, square brackets, periods, commas and whitespace pass.
-        ' "[fldPalletDateTime] DESC, fldPalletID" is accepted, while any quote, semicolon, hyphen
-        ' or parenthesis is rejected. AndAlso keeps Regex.IsMatch from ever receiving Nothing. A
-        ' Nothing or empty string skips the check and is returned unchanged.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\.,\s]*$") Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-
-        ' The string is returned as given, not rebuilt, so the ORDER BY text sent to the server is
-        ' exactly what the caller passed.
-        Return strOrderBy
-
-    End Function
-
 #End Region
 
 End Class

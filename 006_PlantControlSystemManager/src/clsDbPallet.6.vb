@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPallet
             ' nothing after it and the query fails.
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     ' The timeout is 30 seconds. A slower query raises a timeout SqlException,
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet]"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30

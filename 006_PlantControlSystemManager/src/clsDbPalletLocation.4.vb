@@ -9,29 +9,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbPalletLocation
 
-    ''' <summary>
-    ''' strOrderBy is pasted straight into the SQL text, because ORDER BY cannot be sent as a
-    ''' parameter, so every Sort overload calls this first. It throws ApplicationException for
-    ''' Nothing, for an empty or blank string, and for anything that is not a plain list of
-    ''' column names.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' One sort item: an optional qualifier ending in a dot, then a column name of word
-        ' characters with or without square brackets, then an optional ASC or DESC after
-        ' whitespace. "fldPalletLocationDescription DESC" and
-        ' "[PalletLocation].[fldPalletLocationID]" match. "fldPalletLocationID; DELETE" and
-        ' "LEN(fldPalletLocationDescription)" do not, because semicolons, parentheses, quotes
-        ' and spaces inside names are not word characters.
-        Dim strItem As String = "(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?"
-        ' The pattern is anchored at both ends, so the whole string must be items separated by
-        ' commas. A trailing comma or "col ASC ASC" fails. IgnoreCase also lets "asc" and
-        ' "Desc" through. The Nothing test comes first because Regex.IsMatch throws on a null
-        ' input.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*" & strItem & "(\s*,\s*" & strItem & ")*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-    End Sub
-
 #Region "GetDataRow Return clsDrPalletLocation"
 
     ''' <summary>

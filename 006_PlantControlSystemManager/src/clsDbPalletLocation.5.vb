@@ -962,23 +962,4 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 
     End Function ' GetDataSet
 
-    ''' <summary>
-    ''' Reject sort expressions that contain anything but column names, ASC/DESC and separators.
-    ''' </summary>
-    ''' <param name="strOrderBy"></param>
-    ''' <remarks></remarks>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-
-        ' A Nothing or empty expression passes this check. Any other expression may hold only
-        ' letters, digits, underscores, square brackets, dots, commas and whitespace. So
-        ' "[fldPalletLocationDescription] DESC, fldPalletLocationID" is accepted, while
-        ' quotes, semicolons, parentheses and dashes are refused. Column names are not
-        ' compared with the table here, so an unknown name fails only when SQL Server runs the
-        ' query.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\.,\s]+$") Then
-            Throw New ApplicationException("Invalid sort expression: " + strOrderBy)
-        End If
-
-    End Sub ' CheckOrderBy
-
 End Class ' clsDbPalletLocation

@@ -3,27 +3,6 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbPosAdvert
 
-  ''' <summary>
-  ''' Returns the ORDER BY text unchanged once its shape is checked. Every sorted query here
-  ''' splices that text straight into the SQL, so this pattern is the only thing that limits what
-  ''' the text can contain.
-  ''' </summary>
-  Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    ' One sort term is a name, optionally in brackets, optionally preceded by one prefix and a
-    ' dot, and optionally followed by ASC or DESC, with spaces allowed around it.
-    ' "[AdvertLength] DESC, AdvertFileName" matches, but "AdvertLength; DELETE" and
-    ' "LEN(AdvertFileName)" do not.
-    Const strColumn As String = "\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*"
-    ' The anchors make the whole string consist of one or more comma-separated terms. An empty
-    ' string fails because a term needs at least one word character, and Nothing makes
-    ' Regex.IsMatch throw ArgumentNullException. Names are not checked against the table, so an
-    ' unknown column passes here and fails only when SQL Server runs the query.
-    If Not Regex.IsMatch(strOrderBy, "^" & strColumn & "(," & strColumn & ")*$", RegexOptions.IgnoreCase) Then
-      Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-    End If
-    Return strOrderBy
-  End Function
-
 #Region " SELECT (GetDataTable) "
 
   ''' <summary>

@@ -844,21 +844,6 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 #Region " Sort expression check "
 
-    ''' <summary>
-    ''' Throws when the sort text holds any character other than word characters, white space,
-    ''' square brackets, commas and periods. Nothing, and also an empty string, pass unchecked, so
-    ''' the caller must still supply a non-empty sort expression or the ORDER BY that follows is
-    ''' incomplete and the server rejects it.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' For example "[AdvertLength] DESC, AdvertFileName" passes, while "AdvertLength;" fails on
-        ' the semicolon. Parentheses and quotes are also refused, so sort terms are limited to
-        ' plain or bracketed column names with ASC or DESC.
-        If (strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$")) Then
-            Throw New ApplicationException("Invalid sort expression.")
-        End If
-    End Sub
-
 #End Region
 
 #End Region

@@ -2,6 +2,9 @@ Imports System.Data.SqlClient
 Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
+	Private Const PARAM_PREFIX As String = "@"
+	Private Const TABLE_NAME As String = "PosMarkdownBarcodes"
+
 	'**********************************************************************
 	' Parameterized Update for the PosMarkdownBarcodes table.
 	'**********************************************************************

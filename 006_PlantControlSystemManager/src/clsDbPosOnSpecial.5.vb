@@ -654,27 +654,6 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
     End Function
 
-    'Accepts only a list of column names, each optionally followed by ASC or DESC
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-        ' Each item is a bracketed name or a run of word characters, optionally followed by one
-        ' more such name after a dot, and optionally by ASC or DESC. "[DateStart] DESC,
-        ' ProductCode" passes; "ID; x" and "ID ASC DESC" fail because a semicolon or a second
-        ' direction is outside the pattern.
-        Const strColumn As String = "(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))?(\s+(ASC|DESC))?"
-
-        ' The text is spliced straight into the SQL, so the whole string must match from start to
-        ' end. Nothing is refused, and so is an empty or blank string, since at least one name is
-        ' required. The match ignores case, so "desc" is accepted.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*" & strColumn & "(\s*,\s*" & strColumn & ")*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-
-        ' Returned exactly as passed, spacing included, only after the check has passed.
-        Return strOrderBy
-
-    End Function
-
 #End Region
 
 #Region "Row Methods"

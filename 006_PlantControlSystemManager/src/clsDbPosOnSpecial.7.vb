@@ -188,21 +188,6 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 	#Region " Fill DataSet "
 	
 	''' <summary>
-	''' Rejects sort orders that contain anything but column names, brackets, commas, dots and spaces
-	''' </summary>
-	''' <param name="strOrderBy">Column Name(s) to sort by</param>
-	Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-		' The sort text is pasted into the SQL rather than passed as a parameter, so only word
-		' characters, whitespace, square brackets, commas and dots are allowed. "[DateStart] DESC,
-		' [ID]" passes, while text with a semicolon, quote, parenthesis or hyphen is rejected. \w
-		' also accepts the underscore and letters and digits of other scripts. A Nothing value
-		' skips the check.
-		If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
-			Throw New ArgumentException("Invalid sort order: " & strOrderBy)
-		End If
-	End Sub 'CheckOrderBy
-	
-	''' <summary>
 	''' Fill dataset with records from the PosOnSpecial table
 	''' </summary>
 	''' <param name="dsDataSet">Instance of a PosOnSpecial DataSet</param>

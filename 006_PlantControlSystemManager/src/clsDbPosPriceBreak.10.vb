@@ -3,18 +3,6 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
     Partial Friend Class clsDtPosPriceBreak
         Inherits TypedTableBase(Of clsDrPosPriceBreak)
 
-        Private m_dcName As DataColumn
-        Private m_dcCategoryID As DataColumn
-        Private m_dcTypeID As DataColumn
-        Private m_dcLocationID As DataColumn
-        Private m_dcGrade As DataColumn
-        Private m_dcPackage As DataColumn
-        Private m_dcShelfSize As DataColumn
-        Private m_dcStartDate As DataColumn
-        Private m_dcEndDate As DataColumn
-        Private m_dcAvailableDays As DataColumn
-        Private m_dcActive As DataColumn
-
         Public Delegate Sub PosPriceBreakRowChangeEventHandler(ByVal sender As Object, _
             ByVal e As clsDtPosPriceBreakRowChangeEventArgs)
 

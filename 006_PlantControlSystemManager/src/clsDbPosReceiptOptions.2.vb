@@ -76,18 +76,6 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Rejects an ORDER BY description containing anything but column names, separators and sort keywords.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing skips the check, and an empty string also passes. The pattern admits only word
-        ' characters, brackets, dots, commas and whitespace. So "[ReceiptOptionSortOrder] DESC,
-        ' [ReceiptName]" passes, while quotes, semicolons, dashes and parentheses are refused.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
-            Throw New ApplicationException("Invalid ORDER BY description: " & strOrderBy)
-        End If
-    End Sub
-
 #Region "Read Methods"
     ''' <summary>
     ''' Gets a clsDrPosReceiptOptions containing the first row in table "PosReceiptOptions".

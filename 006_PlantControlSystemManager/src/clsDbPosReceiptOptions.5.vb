@@ -669,19 +669,4 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         End Try
     End Function
 
-    ''' <summary>
-    ''' Accepts only column names, brackets, commas, dots and sort keywords in an ORDER BY list.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Rejects Nothing, empty text and any text holding a character other than word characters,
-        ' whitespace, square brackets, commas and dots. Quotes, semicolons, dashes and parentheses
-        ' all fail. "[ReceiptOptionSortOrder] ASC, ReceiptName" passes, while "ReceiptName-1"
-        ' fails on the dash. Column names are not checked against the table here, so an unknown
-        ' name only fails when the server runs the query.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        ' The text is returned unchanged and spliced into the SQL as it stands, so the pattern
-        ' above is the only limit on what follows ORDER BY.
-        Return strOrderBy
-    End Function
-
 End Class

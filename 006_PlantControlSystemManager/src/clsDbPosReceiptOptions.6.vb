@@ -4,23 +4,6 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
     ''' <summary>
-    ''' Each caller runs this first inside its Try. A rejected sort order therefore reaches the
-    ''' caller wrapped in that method's ApplicationException, with this exception as the inner
-    ''' exception.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Rejects Nothing and anything that is not a comma-separated list of column names, each
-        ' optionally bracketed, optionally prefixed by a table name, and optionally followed by
-        ' ASC or DESC. "ReceiptName, [ReceiptOptionSortOrder] DESC" passes. An empty string, a
-        ' semicolon or a call such as LEN(x) fails. The check exists because callers splice this
-        ' text straight into the ORDER BY clause, where a SQL parameter cannot stand in for a
-        ' column name.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-    End Sub 'CheckOrderBy
-
-    ''' <summary>
     ''' Returns the typed table of rows whose two names match exactly, sorted by strOrderBy; it is
     ''' empty when none match. Uses the caller's connection and transaction. stTransaction may be
     ''' Nothing, but if the connection has an open transaction it must be passed or SqlCommand

@@ -901,24 +901,4 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
 #End Region
 
-    ''' <summary>
-    ''' Checks that a sort order holds only column names, commas and ASC/DESC
-    ''' </summary>
-    ''' <param name="strOrderBy">The sort order e.g. "f1, f2 DESC, f3"</param>
-    ''' <remarks></remarks>
-    Private Shared Sub CheckOrderBy(strOrderBy As String)
-        ' The sort text is spliced into the command text instead of being sent as a parameter, so
-        ' this pattern is the only limit on what it can hold. It accepts one or more
-        ' comma-separated names made of letters, digits, underscores, square brackets and dots,
-        ' each optionally followed by ASC or DESC in any letter case. "[SafeDropDate] desc,
-        ' SafeDropUser" passes. Nothing, an empty string, a trailing comma, a semicolon, quotes or
-        ' parentheses all fail. Names are not checked against real columns, so an unknown column
-        ' passes here and fails only at the server.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*[\w\[\]\.]+(\s+(ASC|DESC))?(\s*,\s*[\w\[\]\.]+(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            ' This is thrown inside each caller's Try block, so the caller's general catch wraps
-            ' it in a second ApplicationException carrying the method prefix.
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-    End Sub
-
 End Class

@@ -626,19 +626,4 @@ Partial Friend NotInheritable Class clsDbProducer
 
 #End Region
 
-    ''' <summary>
-    ''' Checks sort text that is concatenated straight into SQL. The pattern allows only word
-    ''' characters, whitespace, square brackets, dots and commas. So "[fldProducerName] DESC,
-    ''' fldProducerCode" passes, while quotes, semicolons, parentheses and hyphens are rejected.
-    ''' </summary>
-    Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        'Allow only column names, brackets, commas, dots and sort directions
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
-            ' Callers run this inside their Try, so this message reaches them wrapped in a second
-            ' ApplicationException.
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
-
 End Class

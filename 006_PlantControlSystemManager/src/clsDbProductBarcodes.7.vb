@@ -3,6 +3,8 @@ Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbProductBarcodes
 
+    Private Const gstrMODULE As String = "clsDbProductBarcodes."
+
 #Region "Filling The Dataset"
 
     ''' <summary>

@@ -677,48 +677,6 @@ Partial Friend NotInheritable Class clsDbProductCategory
    ''' </summary>
    Private Shared ReadOnly mastrSortColumns() As String = {"fldProductCategoryID", "fldProductCategoryDescription", "fldProductCategoryActive", "ProductCategoryForeColor", "ProductCategoryBackColor", "ProductCategorySortOrder", "ProductCategoryDescription", "ProductID", "ProductCategoryActive"}
 
-   ''' <summary>
-   ''' Checks that an ORDER BY clause is a comma separated list of ProductCategory columns (or column ordinals), each optionally followed by ASC or DESC.
-   ''' </summary>
-   Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-      ' Null and "" are rejected before the split, so every Sort method needs a clause; the
-      ' methods without Sort in their name take none.
-      If String.IsNullOrEmpty(strOrderBy) Then
-         Throw New ArgumentException("ORDER BY clause is empty.", "strOrderBy")
-      End If
-      ' Each comma-separated item is checked on its own, and one bad item rejects the whole
-      ' clause. A trailing or doubled comma leaves an empty item with no parts, which fails the
-      ' check below.
-      For Each strItem As String In strOrderBy.Split(","c)
-         ' Only space, tab, CR and LF separate a column from its direction. Any other whitespace
-         ' stays inside the part and makes it fail the name check.
-         Dim astrParts() As String = strItem.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
-         ' An item is either one part, or two parts where the second is ASC or DESC in any case.
-         ' Anything longer, such as "ProductID COLLATE x", has three parts and fails.
-         Dim blnValid As Boolean = astrParts.Length = 1 OrElse _
-            (astrParts.Length = 2 AndAlso (String.Equals(astrParts(1), "ASC", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(astrParts(1), "DESC", StringComparison.OrdinalIgnoreCase)))
-         If blnValid Then
-            ' Splitting on "." happens before brackets are removed, so a two-part name must be
-            ' table.column. A three-part name such as dbo.ProductCategory.ProductID has three
-            ' pieces, is not an ordinal, and fails the one-name check.
-            Dim astrNames() As String = astrParts(0).Split("."c)
-            Dim intOrdinal As Integer
-            If astrNames.Length = 2 Then
-               blnValid = IsName(astrNames(0), "ProductCategory") AndAlso IsName(astrNames(1), mastrSortColumns)
-            ElseIf Integer.TryParse(astrParts(0), Globalization.NumberStyles.None, Globalization.CultureInfo.InvariantCulture, intOrdinal) Then
-               ' Ordinals are 1-based, as in SQL Server, so valid values run from 1 to
-               ' mastrSortColumns.Length, currently 1 to 9. "0" and "10" are rejected.
-               blnValid = intOrdinal >= 1 AndAlso intOrdinal <= mastrSortColumns.Length
-            Else
-               blnValid = astrNames.Length = 1 AndAlso IsName(astrNames(0), mastrSortColumns)
-            End If
-         End If
-         If Not blnValid Then
-            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy, "strOrderBy")
-         End If
-      Next
-   End Sub
-
    Private Shared Function IsName(ByVal strPart As String, ByVal ParamArray astrNames() As String) As Boolean
       ' At most one pair of enclosing brackets is removed, and only when something lies between
       ' them. "[ProductID]" becomes "ProductID", while "[]" stays as it is and matches no name.

@@ -1063,26 +1063,6 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
 #Region " Private methods"
 
-    ''' <summary>
-    ''' ORDER BY cannot take a parameter, so the sort text is pasted straight into the SQL and this
-    ''' pattern is the only check on it. Letters, digits, underscores, whitespace, square brackets,
-    ''' commas and dots pass. That covers "[fldProductLocationDescription] DESC,
-    ''' fldProductLocationID". Semicolons, quotes, hyphens, parentheses and operators are rejected,
-    ''' so expressions and function calls cannot be used for sorting.
-    ''' </summary>
-    Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
-        '# Accepts only column names, brackets, commas, dots and spaces in a sort expression
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
-            ' This is thrown inside each caller's Try, so the caller's generic handler wraps it in
-            ' a second ApplicationException and the sort text appears in the inner message.
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-        ' Nothing and the empty string both pass the pattern and come back unchanged, which leaves
-        ' a bare "ORDER BY " at the end of the query. SQL Server then rejects the statement when
-        ' Fill runs, so callers must supply at least one column.
-        Return strOrderBy
-    End Function
-
 #End Region
 
 End Class

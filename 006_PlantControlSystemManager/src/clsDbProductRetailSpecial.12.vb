@@ -14,45 +14,45 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
         ''' all seven set before it is added to Rows, or the add fails.
         ''' </summary>
         Private Sub InitClass()
-            Me.m_dcfldProductCode = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductCode, GetType(String), Nothing, MappingType.Element)
+            Me.m_dcfldProductCode = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductCode, GetType(String), Nothing, MappingType.Element)
             Me.m_dcfldProductCode.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductCode)
-            Me.m_dcfldProductRetailSpecialCompanyID = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialCompanyID, GetType(Long), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialCompanyID = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialCompanyID, GetType(Long), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialCompanyID.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialCompanyID)
-            Me.m_dcfldProductRetailSpecialStartDate = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialStartDate, GetType(Date), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialStartDate = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialStartDate, GetType(Date), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialStartDate.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialStartDate)
-            Me.m_dcfldProductRetailSpecialEndDate = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialEndDate, GetType(Date), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialEndDate = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialEndDate, GetType(Date), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialEndDate.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialEndDate)
-            Me.m_dcfldProductRetailSpecialPrice = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialPrice, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialPrice = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialPrice, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialPrice.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialPrice)
-            Me.m_dcfldProductRetailSpecialDateDependent = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialDateDependent, GetType(Boolean), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialDateDependent = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialDateDependent, GetType(Boolean), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialDateDependent.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialDateDependent)
-            Me.m_dcfldProductRetailSpecialActive = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialActive, GetType(Boolean), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialActive = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialActive, GetType(Boolean), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialActive.AllowDBNull = False
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialActive)
             ' This is the only fld column that allows DBNull, so callers must check
             ' IsfldProductRetailSpecialCostNull before reading it.
-            Me.m_dcfldProductRetailSpecialCost = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNamefldProductRetailSpecialCost, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcfldProductRetailSpecialCost = New DataColumn(clsDbProductRetailSpecial.FieldNamefldProductRetailSpecialCost, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcfldProductRetailSpecialCost.AllowDBNull = True
             Me.Columns.Add(Me.m_dcfldProductRetailSpecialCost)
-            Me.m_dcProductRetailNormalPrice = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNameProductRetailNormalPrice, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcProductRetailNormalPrice = New DataColumn(clsDbProductRetailSpecial.FieldNameProductRetailNormalPrice, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcProductRetailNormalPrice.AllowDBNull = True
             Me.Columns.Add(Me.m_dcProductRetailNormalPrice)
-            Me.m_dcProductRetailNormalCost = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNameProductRetailNormalCost, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcProductRetailNormalCost = New DataColumn(clsDbProductRetailSpecial.FieldNameProductRetailNormalCost, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcProductRetailNormalCost.AllowDBNull = True
             Me.Columns.Add(Me.m_dcProductRetailNormalCost)
-            Me.m_dcProductRetailSpecialPrice = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNameProductRetailSpecialPrice, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcProductRetailSpecialPrice = New DataColumn(clsDbProductRetailSpecial.FieldNameProductRetailSpecialPrice, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcProductRetailSpecialPrice.AllowDBNull = True
             Me.Columns.Add(Me.m_dcProductRetailSpecialPrice)
-            Me.m_dcProductRetailSpecialCost = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNameProductRetailSpecialCost, GetType(Decimal), Nothing, MappingType.Element)
+            Me.m_dcProductRetailSpecialCost = New DataColumn(clsDbProductRetailSpecial.FieldNameProductRetailSpecialCost, GetType(Decimal), Nothing, MappingType.Element)
             Me.m_dcProductRetailSpecialCost.AllowDBNull = True
             Me.Columns.Add(Me.m_dcProductRetailSpecialCost)
-            Me.m_dcProductRetailSpecialModified = New DataColumn(clsDbProductRetailSpecial.clsDtProductRetailSpecial.FieldNameProductRetailSpecialModified, GetType(Date), Nothing, MappingType.Element)
+            Me.m_dcProductRetailSpecialModified = New DataColumn(clsDbProductRetailSpecial.FieldNameProductRetailSpecialModified, GetType(Date), Nothing, MappingType.Element)
             Me.m_dcProductRetailSpecialModified.AllowDBNull = True
             Me.Columns.Add(Me.m_dcProductRetailSpecialModified)
         End Sub

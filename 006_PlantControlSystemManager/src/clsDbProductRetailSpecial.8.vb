@@ -12,39 +12,6 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' </summary>
 	Private Shared ReadOnly astrSortColumns As String() = {"fldProductCode", "fldProductRetailSpecialCompanyID", "fldProductRetailSpecialStartDate", "fldProductRetailSpecialEndDate", "fldProductRetailSpecialPrice", "fldProductRetailSpecialDateDependent", "fldProductRetailSpecialActive", "fldProductRetailSpecialCost", "ProductRetailNormalPrice", "ProductRetailNormalCost", "ProductRetailSpecialPrice", "ProductRetailSpecialCost", "ProductRetailSpecialModified"}
 
-	''' <summary>Accepts only a list of known columns, each optionally followed by ASC or DESC.</summary>
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' Every comma-separated part must be one or two words. An empty string or a trailing comma
-		' yields an empty part and is rejected. Nothing fails here at Split with a
-		' NullReferenceException instead.
-		For Each strPart As String In strOrderBy.Split(","c)
-			' Words are split on the space character only. A part like "fldProductCode<tab>DESC"
-			' stays one word, is not found in the list and is rejected.
-			Dim astrWords As String() = strPart.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-			Dim blnValid As Boolean = astrWords.Length >= 1 AndAlso astrWords.Length <= 2
-			If blnValid Then
-				Dim strColumn As String = astrWords(0)
-				' A column may be bracketed, as in the SELECT lists. "[]" alone is left as is and
-				' fails the lookup.
-				If strColumn.StartsWith("[") AndAlso strColumn.EndsWith("]") AndAlso strColumn.Length > 2 Then
-					strColumn = strColumn.Substring(1, strColumn.Length - 2)
-				End If
-				' Case is ignored. "[fldProductCode] DESC, fldProductRetailSpecialStartDate"
-				' passes, while "fldProductCode DESC, 1" fails on "1".
-				blnValid = astrSortColumns.Contains(strColumn, StringComparer.OrdinalIgnoreCase)
-			End If
-			If blnValid AndAlso astrWords.Length = 2 Then
-				blnValid = astrWords(1).Equals("ASC", StringComparison.OrdinalIgnoreCase) OrElse astrWords(1).Equals("DESC", StringComparison.OrdinalIgnoreCase)
-			End If
-			If Not blnValid Then
-				Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-			End If
-		Next
-		' The input is returned unchanged, brackets and case included, and is placed straight
-		' after ORDER BY. Any change to the checks above changes what text can reach the SQL.
-		Return strOrderBy
-	End Function
-
 #Region "GetDataTable"
 
 	''' <summary>

@@ -719,30 +719,6 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
 #Region " Methods - Helpers"
 
-    ''' ---------------------------------------------------------------------------------------
-    ''' <summary>
-    ''' Make sure a sort expression holds only column names, brackets, commas and sort keywords.
-    ''' </summary>
-    ''' 
-    ''' <param name="strOrderBy">The ORDER BY expression.</param>
-    ''' 
-    ''' <returns>The unchanged ORDER BY expression.</returns>
-    ''' ---------------------------------------------------------------------------------------
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty skips the pattern test and is returned unchanged, so the query ends in a
-        ' bare "ORDER BY", which the server rejects and the caller's catch turns into an
-        ' ApplicationException. Any other value may hold only word characters, white space, square
-        ' brackets, commas and dots. So "[fldSupplierCode] DESC, ProductSuppliersOrder" passes,
-        ' while a value with a quote, a semicolon, a parenthesis or a minus sign throws. The test
-        ' checks characters only, so a name that is not a column still reaches the server and
-        ' fails there.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
-            Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
-        End If
-        ' The expression is returned unchanged and is not trimmed or quoted.
-        Return strOrderBy
-    End Function
-
 #End Region
 
 End Class

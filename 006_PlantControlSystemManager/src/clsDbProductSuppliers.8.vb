@@ -812,21 +812,6 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
 	#Region " Sort Expression Check "
 
-	''' --------------------------------------------------------------------------------
-	''' <summary>
-	'''   Rejects sort expressions that could end the statement or start a comment.
-	''' </summary>
-	''' --------------------------------------------------------------------------------
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse _
-			strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-			' Each caller's catch wraps this exception, so it reaches the caller as the
-			' InnerException of an "Error retrieving data" ApplicationException.
-			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-		End If
-		Return strOrderBy
-	End Function
-
 	#End Region
 
 End Class

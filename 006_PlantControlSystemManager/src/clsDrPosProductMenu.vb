@@ -2,6 +2,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
     Partial Friend Class clsDtPosProductMenu
 
+        Public Event PosProductMenuRowDeleted As PosProductMenuRowChangeEventHandler
+
         Friend Sub InitVars()
             Me.m_dcProductMenuGuid = MyBase.Columns(FieldNameProductMenuGuid)
             Me.m_dcProductMenuParentGuid = MyBase.Columns(FieldNameProductMenuParentGuid)

@@ -2,6 +2,12 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 
     Partial Friend Class clsDtPosSpecialProducts
 
+        Public Event PosSpecialProductsRowChanged As PosSpecialProductsRowChangeEventHandler
+
+        Public Event PosSpecialProductsRowDeleting As PosSpecialProductsRowChangeEventHandler
+
+        Public Event PosSpecialProductsRowDeleted As PosSpecialProductsRowChangeEventHandler
+
         Friend Sub InitVars()
             Me.m_dcSpecialProductID = MyBase.Columns(FieldNameSpecialProductID)
             Me.m_dcSpecialProductSpecialID = MyBase.Columns(FieldNameSpecialProductSpecialID)
