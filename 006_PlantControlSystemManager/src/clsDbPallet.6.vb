@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Returns Pallet rows whose columns equal every given parameter, sorted by strOrderBy. Each
     ''' parameter name, less its '@', must be a column of Pallet.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPallet
             ' nothing after it and the query fails.
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     ' The timeout is 30 seconds. A slower query raises a timeout SqlException,
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Same filter as GetDataTableSort, except String parameters match with LIKE. There is no ORDER
     ''' BY, so row order is whatever the server returns.
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableLike(ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' <summary>
     ''' LIKE for String parameters and "=" for the rest, joined with AND, then sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -174,13 +174,13 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' <summary>
     ''' Returns the pallet with the given ID. The table holds no rows when the ID does not exist.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTable(ByVal lngfldPalletID As Long) As clsDtPallet
         Try
             Dim strSQL As String
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -204,13 +204,13 @@ Partial Friend NotInheritable Class clsDbPallet
     ''' Same lookup by ID as GetDataTable, with strOrderBy appended after the WHERE. A Long as the
     ''' second argument selects this overload; SqlParameter objects select the filtered one.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long) As clsDtPallet
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldPalletID As Long) As clsDtPallet
         Try
             Dim strSQL As String
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet]"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = strSQL & " ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
 
-            Using sqlConnection As New SqlClient.SqlConnection(PcsConnectionString)
+            Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlCommand(strSQL, sqlConnection)
                     sqlCommand.CommandTimeout = 30

@@ -76,18 +76,6 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Rejects an ORDER BY description containing anything but column names, separators and sort keywords.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing skips the check, and an empty string also passes. The pattern admits only word
-        ' characters, brackets, dots, commas and whitespace. So "[ReceiptOptionSortOrder] DESC,
-        ' [ReceiptName]" passes, while quotes, semicolons, dashes and parentheses are refused.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
-            Throw New ApplicationException("Invalid ORDER BY description: " & strOrderBy)
-        End If
-    End Sub
-
 #Region "Read Methods"
     ''' <summary>
     ''' Gets a clsDrPosReceiptOptions containing the first row in table "PosReceiptOptions".
@@ -354,7 +342,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDtPosReceiptOptions containing all records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPosReceiptOptions
         Dim dtData As clsDtPosReceiptOptions
         Try
             ' strOrderBy is pasted into the SQL text rather than bound as a parameter, so it is
@@ -454,7 +442,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' WHERE clause uses "equals" criteria for String values.
     ''' Parameter names must correspond to column names.
     ''' </remarks>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosReceiptOptions
+    Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPosReceiptOptions
         Dim dtData As clsDtPosReceiptOptions
         Try
             Dim strSQL As String
@@ -676,7 +664,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDtPosReceiptOptions containing all matching records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataTableSort(
+    Friend Shared Overloads Function GetDataTableSort(
      ByVal strOrderBy As String,
      ByVal strReceiptName As String,
      ByVal strReceiptOptionName As String
@@ -718,7 +706,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>
     ''' Returns a clsDsPosReceiptOptions containing all records in table "PosReceiptOptions".
     ''' </returns>
-    Friend Shared Function GetDataSet() As clsDsPosReceiptOptions
+    Friend Shared Overloads Function GetDataSet() As clsDsPosReceiptOptions
         Dim dsData As clsDsPosReceiptOptions
         Try
             Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions]"

@@ -12,46 +12,13 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' </summary>
 	Private Shared ReadOnly astrSortColumns As String() = {"fldProductCode", "fldProductRetailSpecialCompanyID", "fldProductRetailSpecialStartDate", "fldProductRetailSpecialEndDate", "fldProductRetailSpecialPrice", "fldProductRetailSpecialDateDependent", "fldProductRetailSpecialActive", "fldProductRetailSpecialCost", "ProductRetailNormalPrice", "ProductRetailNormalCost", "ProductRetailSpecialPrice", "ProductRetailSpecialCost", "ProductRetailSpecialModified"}
 
-	''' <summary>Accepts only a list of known columns, each optionally followed by ASC or DESC.</summary>
-	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' Every comma-separated part must be one or two words. An empty string or a trailing comma
-		' yields an empty part and is rejected. Nothing fails here at Split with a
-		' NullReferenceException instead.
-		For Each strPart As String In strOrderBy.Split(","c)
-			' Words are split on the space character only. A part like "fldProductCode<tab>DESC"
-			' stays one word, is not found in the list and is rejected.
-			Dim astrWords As String() = strPart.Trim.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
-			Dim blnValid As Boolean = astrWords.Length >= 1 AndAlso astrWords.Length <= 2
-			If blnValid Then
-				Dim strColumn As String = astrWords(0)
-				' A column may be bracketed, as in the SELECT lists. "[]" alone is left as is and
-				' fails the lookup.
-				If strColumn.StartsWith("[") AndAlso strColumn.EndsWith("]") AndAlso strColumn.Length > 2 Then
-					strColumn = strColumn.Substring(1, strColumn.Length - 2)
-				End If
-				' Case is ignored. "[fldProductCode] DESC, fldProductRetailSpecialStartDate"
-				' passes, while "fldProductCode DESC, 1" fails on "1".
-				blnValid = astrSortColumns.Contains(strColumn, StringComparer.OrdinalIgnoreCase)
-			End If
-			If blnValid AndAlso astrWords.Length = 2 Then
-				blnValid = astrWords(1).Equals("ASC", StringComparison.OrdinalIgnoreCase) OrElse astrWords(1).Equals("DESC", StringComparison.OrdinalIgnoreCase)
-			End If
-			If Not blnValid Then
-				Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-			End If
-		Next
-		' The input is returned unchanged, brackets and case included, and is placed straight
-		' after ORDER BY. Any change to the checks above changes what text can reach the SQL.
-		Return strOrderBy
-	End Function
-
 #Region "GetDataTable"
 
 	''' <summary>
 	''' Reads the rows for one product code and one company into a typed table. With no match the
 	''' table comes back empty, not Nothing.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 			' stTransaction may be Nothing. When scConnection has a pending local transaction,
@@ -87,7 +54,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' As GetDataTable, with strOrderBy checked by CheckOrderBy and appended as ORDER BY, e.g.
 	''' "fldProductRetailSpecialStartDate DESC".
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDtProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & CheckOrderBy(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -377,7 +344,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Nothing limits the result to one row; a missing key gives an empty table in the dataset.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -401,7 +368,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' Exact-match filter built from parameter names, as in the ParamArray GetDataSet. Every row
 	''' matching all criteria is returned, possibly none or several.
 	''' </summary>
-	Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
@@ -439,7 +406,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 	''' <summary>
 	''' Pattern filter as in GetDataSetLike: String values use LIKE, all others '='.
 	''' </summary>
-	Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsProductRetailSpecial
 		Try
 			Dim strSQL As String
 			Dim aspParam As SqlParameter
