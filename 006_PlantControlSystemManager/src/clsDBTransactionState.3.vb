@@ -7,32 +7,6 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsDbTransactionState
 #Region "Methods - Get"
 
-  ''' -----------------------------------------------------------------------------
-  ''' <summary>
-  ''' Checks that the given sort order only names columns of table "TransactionState",
-  ''' each optionally followed by ASC or DESC.
-  ''' </summary>
-  ''' <param name="strOrderBy">Sort order in SQL syntax, not including "ORDER BY"</param>
-  ''' -----------------------------------------------------------------------------
-  Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    ' Each sort item must be one of the three columns of the table, with or without square
-    ' brackets, and may be followed by ASC or DESC. Items are separated by commas, and matching
-    ' ignores case.
-    Const strColumn As String = "\[?fldTransactionState(ID|Description|Active)\]?(\s+(ASC|DESC))?"
-    ' The whole string must match from start to end. "fldTransactionStateDescription DESC,
-    ' [fldTransactionStateID]" passes. An empty string, a trailing comma or an expression such as
-    ' "fldTransactionStateID + 1" fails.
-    If strOrderBy Is Nothing OrElse _
-       Not Regex.IsMatch(strOrderBy, "^\s*" & strColumn & "(\s*,\s*" & strColumn & ")*\s*$", RegexOptions.IgnoreCase) Then
-      ' Nothing also ends up here, and the message then stops after the colon. Callers run this
-      ' check inside their Try, so it reaches them wrapped in the "Error retrieving data"
-      ' ApplicationException.
-      Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-    End If
-    ' The text is returned unchanged and is pasted into the SQL as written, so only text that
-    ' matched the pattern above ever follows ORDER BY.
-    Return strOrderBy
-  End Function
 
   ''' -----------------------------------------------------------------------------
   ''' <summary>

@@ -4,21 +4,6 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsDbMSAAdjDays
 
 #Region "Selects"
-    ''' <summary>
-    ''' Checks that a sort expression only holds field names, separators and sort directions
-    ''' </summary>
-    ''' <param name="strOrderBy">Sort expression</param>
-    ''' <returns>The unchanged sort expression</returns>
-    Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' The pattern admits only letters, digits, underscores, square brackets, whitespace,
-        ' commas and dots. So "[fldMSAAdjDay] DESC, fldMSAAdjValue" passes, and any text holding a
-        ' semicolon, quote, dash or parenthesis is rejected. Nothing skips the check, and an empty
-        ' string matches the pattern; both come back unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        ' Returned exactly as given, because the check neither quotes, trims nor reorders the
-        ' names before they are put into the SQL text.
-        Return strOrderBy
-    End Function
 
     ''' <summary>
     ''' Gets a  clsDtMSAAdjDays  object populated with all the records

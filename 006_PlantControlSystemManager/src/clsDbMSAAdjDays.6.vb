@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
     ' Return a dataset containing MSAAdjDays based on a PrimaryKey containing:
     '   (fldMSAAdjDay Int )
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsMSAAdjDays
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsMSAAdjDays
         ' Returns a new clsDsMSAAdjDays on every call, so rows from earlier calls never carry
         ' over. The Fill methods instead add rows to a dataset the caller supplies.
         Try
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
     ' Return a dataset containing MSAAdjDays based on a PrimaryKey containing:
     '   (fldMSAAdjDay Int )
     ' Uses the LIKE statement for all string fields. 
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsMSAAdjDays
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter()) As clsDsMSAAdjDays
         ' Differs from GetRecord only in comparing string values with LIKE; it also returns a new
         ' dataset on each call.
         Try

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 	' ***
 	' **********************************************************************************************************
 
-	Friend Shared Sub FillSort( _
+	Friend Shared Overloads Sub FillSort( _
 			ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, _
 			ByVal scConnection As SqlClient.SqlConnection, _
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
     ''' <summary>
     ''' Loads every row, with no filter and no order, within stTransaction.
     ''' </summary>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
             ByVal dsDataSet As DataSet, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction)
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         End Try
     End Sub
 
-    Friend Shared Sub FillSort( _
+    Friend Shared Overloads Sub FillSort( _
         ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
     ''' <summary>
     ''' Loads only the rows that match every parameter by equality.
     ''' </summary>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal stTransaction As SqlClient.SqlTransaction, _
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         End Try
     End Sub
 
-    Friend Shared Sub FillSort( _
+    Friend Shared Overloads Sub FillSort( _
         ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
     ''' <summary>
     ''' Loads the rows that match every parameter, using LIKE for String values.
     ''' </summary>
-    Friend Shared Sub FillLike( _
+    Friend Shared Overloads Sub FillLike( _
         ByVal dsDataSet As DataSet, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal stTransaction As SqlClient.SqlTransaction, _
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         End Try
     End Sub
 
-    Friend Shared Sub FillLikeSort( _
+    Friend Shared Overloads Sub FillLikeSort( _
         ByVal dsDataSet As DataSet, _
         ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 	''' <summary>
 	''' Loads only the rows whose fldMSAAdjDay equals intfldMSAAdjDay, within stTransaction.
 	''' </summary>
-	Friend Shared Sub Fill( _
+	Friend Shared Overloads Sub Fill( _
 			ByVal dsDataSet As DataSet, _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal stTransaction As SqlClient.SqlTransaction, _

@@ -113,17 +113,17 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         ''' typed row accessors fail.
         ''' </summary>
         Friend Sub InitVars()
-            Me.m_dcfldMSAAdjDay = MyBase.Columns(Me.FieldNamefldMSAAdjDay)
-            Me.m_dcfldMSAAdjValue = MyBase.Columns(Me.FieldNamefldMSAAdjValue)
+            Me.m_dcfldMSAAdjDay = MyBase.Columns(FieldNamefldMSAAdjDay)
+            Me.m_dcfldMSAAdjValue = MyBase.Columns(FieldNamefldMSAAdjValue)
         End Sub
         
         Private Sub InitClass()
             ' Neither column accepts DBNull, so a row needs both a day and a value before it is
             ' added. The typed getters rely on this and do no null check.
-            Me.m_dcfldMSAAdjDay = New Global.System.Data.DataColumn(Me.FieldNamefldMSAAdjDay, GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldMSAAdjDay = New Global.System.Data.DataColumn(FieldNamefldMSAAdjDay, GetType(Integer), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldMSAAdjDay.AllowDBNull = false
             MyBase.Columns.Add(Me.m_dcfldMSAAdjDay)
-            Me.m_dcfldMSAAdjValue = New Global.System.Data.DataColumn(Me.FieldNamefldMSAAdjValue, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldMSAAdjValue = New Global.System.Data.DataColumn(FieldNamefldMSAAdjValue, GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldMSAAdjValue.AllowDBNull = false
             MyBase.Columns.Add(Me.m_dcfldMSAAdjValue)
         End Sub

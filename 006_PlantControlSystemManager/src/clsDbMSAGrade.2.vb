@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' opened nor closed here. If scConnection has a pending local transaction, ADO.NET refuses to
 	''' run the command, so use the overload that takes stTransaction.
 	''' </summary>
-	Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal lngfldMSAGradeID As Long, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal lngfldMSAGradeID As Long, ByVal ParamArray aspParams() As SqlParameter)
 		Dim strSQL As String
 
 		Try
@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' Overwrites both the description and the active flag of the row, as part of stTransaction.
 	''' stTransaction must belong to scConnection, and the caller commits or rolls back.
 	''' </summary>
-	Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, _
+	Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal lngfldMSAGradeID As Long, _
 	 ByVal strfldMSAGradeDescription As String, _
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' Same as the field-by-field overload, but the ID, description and flag come from drRow. A
 	''' DBNull in the row is written as NULL.
 	''' </summary>
-	Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrMSAGrade)
+	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrMSAGrade)
 		Dim strSQL As String
 
 		Try
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' Partial update inside stTransaction. Column names come from the parameter names, as in the
 	''' overload without a transaction.
 	''' </summary>
-	Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldMSAGradeID As Long, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldMSAGradeID As Long, ByVal ParamArray aspParams() As SqlParameter)
 		Dim strSQL As String
 
 		Try

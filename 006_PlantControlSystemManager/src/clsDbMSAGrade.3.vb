@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 		Return strOrderBy
 	End Function
 
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
            ByVal lngfldMSAGradeID As Long) As clsDtMSAGrade
 
 		Dim dt As clsDtMSAGrade
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' The connection is owned by the caller and is neither closed nor disposed here. Fill
 	''' opens a closed connection and closes it again, but leaves an open one open.
 	''' </summary>
-	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrMSAGrade
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrMSAGrade
 
 		Dim drMSAGrade As clsDrMSAGrade = Nothing
 
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	''' First row matching all exact criteria on the caller's connection, or Nothing. With no
 	''' parameters, this is the first row of the whole table.
 	''' </summary>
-	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAGrade
 
 		Dim drMSAGrade As clsDrMSAGrade = Nothing
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	End Function
 
 	' select first record with WHERE clause on multiple criteria using LIKE instead of exact matches
-	Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlConnection, _
         ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAGrade
 
 		' Like GetDataRow(ParamArray), but string values match with LIKE. Error messages name

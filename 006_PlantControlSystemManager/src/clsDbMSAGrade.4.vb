@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldMSAGradeID As Long) As clsDbMSAGrade.clsDrMSAGrade
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldMSAGradeID As Long) As clsDbMSAGrade.clsDrMSAGrade
 		' Returns the row for the key, or Nothing when no row matches.
 		Dim drRow As clsDbMSAGrade.clsDrMSAGrade = Nothing
 		Try
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDbMSAGrade.clsDtMSAGrade
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection) As clsDbMSAGrade.clsDtMSAGrade
 		Try
 			' With no WHERE and no ORDER BY, all rows come back in whatever order the server
 			' chooses.
@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
 																	ByVal scConnection As SqlClient.SqlConnection) As clsDbMSAGrade.clsDtMSAGrade
 		Try
 			' Only checked sort text is appended. An invalid expression throws inside the Try and
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
 																			ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbMSAGrade.clsDtMSAGrade
 		' Exact-match filter. Each parameter name selects the column it is compared with.
 		Try
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
 																	ByVal scConnection As SqlClient.SqlConnection, _
 																	ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbMSAGrade.clsDtMSAGrade
 		Try
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
 																				ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbMSAGrade.clsDtMSAGrade
 		' String parameters become LIKE patterns and all other parameters become exact matches.
 		Try
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+	Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, _
 																							ByVal scConnection As SqlClient.SqlConnection, _
 																							ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbMSAGrade.clsDtMSAGrade
 		Try
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
 																		ByVal lngfldMSAGradeID As Long) As clsDbMSAGrade.clsDtMSAGrade
 		Try
 			' The key lookup returns a table instead of a row, so when nothing matches the caller
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	'**********************************************************************************************
 	'*
 	'**********************************************************************************************
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _
 																		ByVal scConnection As SqlClient.SqlConnection, _
 																		ByVal lngfldMSAGradeID As Long) As clsDbMSAGrade.clsDtMSAGrade
 		Try

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
     ''' Returns a single record (as a .NET DataSet strong type) for the row with the specified unique
     ''' record ID.  If the record is not found, no rows are returned.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal lngfldMSAGradeID As Long) As clsDsMSAGrade
 
         Try
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
     ''' Returns a collection of records (as a .NET DataSet strong type) for the rows matching the given 
     ''' parameter values.  If no records are found, no rows are returned (default .NET DataSet behaviour).
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, _
                                                ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAGrade
 
         Try
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
     ''' Returns a collection of records (as a .NET DataSet strong type) for the rows matching the given 
     ''' parameter values.  If no records are found, no rows are returned (default .NET DataSet behaviour).
     ''' </summary>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
                                                    ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAGrade
 
         Try
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
     ''' <summary cref="clsDbMSAGrade.GetDataSet(SqlClient.SqlConnection, SqlClient.SqlTransaction)">
     ''' Returns all records/rows (as a .NET strong type) in the table, with no set order.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
                                                 ByVal stTransaction As SqlClient.SqlTransaction) As clsDsMSAGrade
 
         Try

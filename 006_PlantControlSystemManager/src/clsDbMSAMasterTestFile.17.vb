@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
 #Region " DataSet "
 	'' <summary>Retrieves all data for the "MSAMasterTestFile" table.</summary>
-	Friend Shared Function GetDataSet() As clsDsMSAMasterTestFile
+	Friend Shared Overloads Function GetDataSet() As clsDsMSAMasterTestFile
 		Dim dsReturnValue As clsDsMSAMasterTestFile
 		Try
 

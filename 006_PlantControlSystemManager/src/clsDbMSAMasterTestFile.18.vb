@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' ApplicationException. This column list is repeated in the other three queries and is matched
     ''' by name to the typed table, so a column change goes into all four.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsMSAMasterTestFile
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsMSAMasterTestFile
 
         Try
 
@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Returns rows whose columns equal the given parameter values. With no parameters there is no
     ''' WHERE clause and the whole table comes back.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
+    Friend Shared Overloads Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         Try
 
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Same filter as GetDataSet plus the sort of GetDataSetSort. The same rules for parameter
     ''' names and for strOrderBy apply.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
+    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         Try
 
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Works like GetDataSet, except that string parameters are matched with LIKE instead of =.
     ''' With no parameters the whole table comes back.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
+    Friend Shared Overloads Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         Try
 

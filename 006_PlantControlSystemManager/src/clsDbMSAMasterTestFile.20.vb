@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Loads every row of MSAMasterTestFile, unfiltered and unsorted, into a new typed table. The
     ''' caller owns the returned table and the connection.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(scConnection As SqlClient.SqlConnection) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection) As clsDtMSAMasterTestFile
 
         Try
             Dim strSelect As String
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Loads every row sorted by strOrderBy, which is a raw ORDER BY expression such as
     ''' "[GradeDate] DESC". The expression is only checked for the characters listed below.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtMSAMasterTestFile
 
         Try
             Dim strSelect As String
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' Loads every row where each parameter equals its column. Unlike GetDataRowLike, String values
     ''' also use '=', so no value is ever treated as a pattern.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTable(scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
 
         Try
             Dim strSelect As String
@@ -1003,7 +1003,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' expression of the other GetDataTableSort overload. The sort text is checked before the
     ''' filter is built.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
 
         Try
             Dim strSelect As String

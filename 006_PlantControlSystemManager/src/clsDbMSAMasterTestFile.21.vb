@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' <returns>A Data Table of type "clsDtMSAMasterTestFile"</returns>
     ''' <remarks>The SqlConnection object is provided by the Business Logic component; therefore, it is that component's
     ''' responsibility to close the connection.</remarks>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
         ' Every failure in this block, including the missing "@" check below, reaches the caller
         ' wrapped in an ApplicationException whose message begins with the method name.
         Try
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' <param name="scConnection">An open SqlConnection object.</param>
     ''' <param name="aspParams">List of acceptable parameters.  The parameter name (@ParamName) should match the column name it represents.</param>
     ''' <returns>A Data Table of type "clsDtMSAMasterTestFile"  The parameters result in a WHERE clause.</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtMSAMasterTestFile
         ' Returns the selected data as a clsDtMSAMasterTestFile object.
         ' The parameters result in a WHERE clause.
         Try

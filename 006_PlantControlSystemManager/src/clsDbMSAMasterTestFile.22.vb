@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     ' Returns the contents of the MSAMasterTestFile table.
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         ' This combines the LIKE and = matching of GetDataSetLike with the raw ORDER BY of
         ' GetDataSetSort. strOrderBy is not checked, so an empty or invalid sort list fails at the
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 #Region " Get Record "
 
     ' Returns the contents of the MSAMasterTestFile table.
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection) As clsDsMSAMasterTestFile
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection) As clsDsMSAMasterTestFile
 
         ' There is no WHERE and no ORDER BY, so every row is loaded in whatever order the server
         ' returns them. Fill opens the connection itself if it is closed and closes it again
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     ' Returns the contents of a single record in the MSAMasterTestFile table.
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         ' Every row matching all parameters exactly is returned. The result is a single row only
         ' when the parameters cover a unique key, and it is empty when nothing matches. With no

@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     '''<param name="intfldMSAMuscleIndex">FieldDisplayName: MO, Limits: , IsUserDefined: False</param>
     '''<param name="decfldMSAMuscleBaseSSB">FieldDisplayName: SSB, Limits: , IsUserDefined: False</param>
     '''<param name="decfldMSAMuscleBaseYAK">FieldDisplayName: YAK, Limits: , IsUserDefined: False</param>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
                                   ByVal stTransaction As SqlTransaction, _
                                   ByVal strfldMSAMuscleCode As String, _
                                   ByVal intfldMSAMuscleHAMNo As Integer, _
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     '''<param name="scConnection">An open database connection for this database transaction.</param>
     '''<param name="stTransaction">An optional transaction or nothing.</param>
     '''<param name="drRow">Data row with the values to update.</param>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
                                   ByVal stTransaction As SqlTransaction, _
                                   ByVal drRow As clsDrMSAMuscle)
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     '''<param name="scConnection">An open database connection for this database transaction.</param>
     '''<param name="stTransaction">An optional transaction or nothing.</param>
     '''<param name="aspParams">An array of parameters to use to update records.</param>
-    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
                                   ByVal stTransaction As SqlTransaction, _
                                   ByVal strfldMSAMuscleCode As String, _
                                   ByVal ParamArray aspParams() As SqlParameter)

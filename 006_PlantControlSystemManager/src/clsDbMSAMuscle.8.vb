@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 
 #Region "Methods: GetRecordLike - Overloaded"
 
-    Friend Overloads Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMuscle
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' Reads the table with no filter and returns only the first row, or Nothing if the table is
     ''' empty. There is no ORDER BY, so SQL Server does not define which row comes first.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrMSAMuscle
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrMSAMuscle
         Try
             Dim strSql As String
             Dim drMSAMuscle As clsDrMSAMuscle = Nothing
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
         End Try
     End Function
 
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAMuscle
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' Same as the exact-match GetDataRow, except that String values use LIKE. Only the first match
     ''' is returned, so a broad pattern can hide other matching rows.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAMuscle
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' <summary>
     ''' Looks up one record by its code and returns Nothing when no row has that code.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal strfldMSAMuscleCode As String) As clsDrMSAMuscle
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal strfldMSAMuscleCode As String) As clsDrMSAMuscle
         Try
             Dim strSql As String
             Dim drMSAMuscle As clsDrMSAMuscle = Nothing
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' ownership with the caller. SqlDataAdapter.Fill opens a closed connection and closes it
     ''' again, and it leaves an open one open.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtMSAMuscle
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtMSAMuscle
         Try
             Dim strSql As String
             Dim dtMSAMuscle As clsDtMSAMuscle
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' <summary>
     ''' strOrderBy is pasted into the SQL text, so it is checked before the statement is built.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtMSAMuscle
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtMSAMuscle
         Try
             Dim strSql As String
             Dim dtMSAMuscle As clsDtMSAMuscle
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' Returns every row that matches all the parameters exactly. With no parameters it returns the
     ''' whole table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' Exact-match filter plus sort. The parameters are still sent as values, and only the ORDER BY
     ''' text is checked against the pattern.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     ''' Table version of the LIKE search. String values use LIKE and all other values use "=". Every
     ''' matching row is returned, in no defined order.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtMSAMuscle
         Try
             Dim strSql As String
             Dim strWhere As New List(Of String)
@@ -381,19 +381,6 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
         End Try
     End Function
 
-    ''' <summary>
-    ''' Accepts only a comma-separated list of column names, each bare or in brackets, each with an
-    ''' optional ASC or DESC, in any letter case. For example, "fldMSAMuscleIndex desc,
-    ''' [fldMSAMuscleCode]" passes. "LEN(fldMSAMuscleCode)" fails because parentheses are not
-    ''' allowed.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing and the empty string both fail, since at least one name is required. \w also
-        ' matches Unicode letters, digits and underscore.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*(\[\w+\]|\w+)(\s+(ASC|DESC))?(\s*,\s*(\[\w+\]|\w+)(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-    End Sub
 
 #End Region
 

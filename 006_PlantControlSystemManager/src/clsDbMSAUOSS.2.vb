@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
   ''' <summary>
   ''' Gets a database row into an clsDrMSAUOSS object
   ''' </summary>
-  Friend Shared Function GetDataRow(ByVal intfldMSAUOSS As Integer) As clsDrMSAUOSS
+  Friend Shared Overloads Function GetDataRow(ByVal intfldMSAUOSS As Integer) As clsDrMSAUOSS
 
     ' Stays Nothing when no row has this key, so callers must test the result for Nothing before
     ' reading its fields.

@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A SqlConnection object that specifies the connection string and instance of SQL Server to connect to.</param>
     ''' <returns>clsDbMSAUOSS.clsDrMSAUOSS</returns>
     ''' <remarks>This version assumes an active SqlConnection is provided.  NOTE: The clsDbMSAUOSS.clsDrMSAUOSS data row object is returned.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
             ByVal scConnection As SqlConnection) As clsDbMSAUOSS.clsDrMSAUOSS
 
         ' This stays Nothing when nothing matches, so callers must test the result for Nothing. An
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="aspParams">Array of SqlParameter objects containing the search criteria.</param>
     ''' <returns>clsDbMSAUOSS.clsDrMSAUOSS</returns>
     ''' <remarks>This version assumes an active SqlConnection is provided.  NOTE: The clsDbMSAUOSS.clsDrMSAUOSS data row object is returned.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDbMSAUOSS.clsDrMSAUOSS
 
@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' String parameters are compared using SQL LIKE rather than an equality comparison.  All non-string (other types as defined using .NET reflection) are
     ''' compared for equality as they are for specific field searches.
     ''' </remarks>
-    Friend Shared Function GetDataRowLike( _
+    Friend Shared Overloads Function GetDataRowLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDbMSAUOSS.clsDrMSAUOSS
 
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="intfldMSAUOSS">Field: fldMSAUOSS - MAILSTORMAUDITINGTABLE.MSAUOSS - Primary Key</param>
     ''' <returns>clsDbMSAUOSS.clsDrMSAUOSS</returns>
     ''' <remarks>This version assumes an active SqlConnection is provided.  NOTE: The clsDbMSAUOSS.clsDrMSAUOSS data row object is returned.</remarks>
-    Friend Shared Function GetDataRow( _
+    Friend Shared Overloads Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal intfldMSAUOSS As Integer) As clsDbMSAUOSS.clsDrMSAUOSS
 

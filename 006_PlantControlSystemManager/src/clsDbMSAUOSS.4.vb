@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' </summary>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsMSAUOSS
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="strOrderBy">Sort the select.</param>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsMSAUOSS
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="aspParams">Where clause parameters</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="aspParams">Where clause parameters</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
        ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="aspParams">Where clause parameters</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, _
          ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="aspParams">Where clause parameters</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
          ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="intfldMSAUOSS">Value for the fldMSAUOSS field.</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="intfldMSAUOSS">Value for the fldMSAUOSS field.</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="intfldMSAUOSS">Value for the fldMSAUOSS field.</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal intfldMSAUOSS As Integer) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' </summary>
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String
 
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     ''' <param name="scConnection">A valid SqlConnection</param>
     ''' <param name="aspParams">Where clause parameters</param>
     ''' <returns>A DataSet which contains the retrieved records</returns>
-    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, _
          ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsMSAUOSS
 
         Dim strSQL As String

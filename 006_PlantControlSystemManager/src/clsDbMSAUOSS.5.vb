@@ -5,21 +5,6 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 
 #Region " Methods "
 
-    ''' <summary>
-    ''' Checks that a sort list holds only column names, sort directions, brackets, dots, commas and spaces.
-    ''' </summary>
-    ''' <param name="strOrderBy">A comma-delimited list of columns to sort by.</param>
-    ''' <returns>The unchanged sort list.</returns>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing passes through unchecked. The pattern allows letters, digits, underscore,
-        ' whitespace, square brackets, dots and commas, so "[fldMSAOSSC] DESC, fldMSAUOSS"
-        ' passes. Quotes, semicolons, hyphens or parentheses raise ApplicationException. An
-        ' empty string also matches, because the pattern allows zero characters.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\].,]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        ' The input is returned as given, not trimmed or rebuilt, so callers put exactly the
-        ' checked text into the SQL.
-        Return strOrderBy
-    End Function
 
 #Region " GetDataTable Methods "
 

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Partial Friend Module clsDbNLISExceptions
+Partial Friend NotInheritable Class clsDbNLISExceptions
 
 
 #Region " Public Methods "
@@ -9,7 +9,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Returns the rows that match every parameter exactly, as a typed data set. It opens and
     ''' closes its own connection from the shared connection string.
     ''' </summary>
-    Friend Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -75,7 +75,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Uses the same exact-match filtering as GetDataSet plus a sort order. If strOrderBy fails
     ''' ValidateNLISExceptionsOrderBy, an exception is thrown before any connection is opened.
     ''' </summary>
-    Friend Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -126,7 +126,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Pattern filter: String parameters use LIKE and all others use equality. A caller's
     ''' connection is not used; this method opens its own.
     ''' </summary>
-    Friend Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -179,7 +179,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Pattern filter with a sort order. The sort text is validated after the WHERE clause is built
     ''' and before the query runs.
     ''' </summary>
-    Friend Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -231,7 +231,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Looks up one fldNLISExceptionID. An unknown ID yields a data set whose table is empty, not
     ''' Nothing.
     ''' </summary>
-    Friend Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
             ByVal lngfldNLISExceptionID As Long) As clsDsNLISExceptions
         Try
             Dim strSql As String = _
@@ -270,7 +270,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' ID lookup with a sort order. The sort text is validated while the SQL string is built, so
     ''' invalid text throws before a connection is opened.
     ''' </summary>
-    Friend Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal lngfldNLISExceptionID As Long) As clsDsNLISExceptions
         Try
@@ -309,7 +309,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' <summary>
     ''' Runs the same query as GetDataSet by ID. An unknown ID gives an empty table, not Nothing.
     ''' </summary>
-    Friend Function GetRecord( _
+    Friend Shared Function GetRecord( _
             ByVal lngfldNLISExceptionID As Long) As clsDsNLISExceptions
         Try
             Dim strSql As String = _
@@ -346,7 +346,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' <summary>
     ''' Exact-match filter. The result holds every matching row, which may be more than one.
     ''' </summary>
-    Friend Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetRecord(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -392,7 +392,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' <summary>
     ''' Pattern version of GetRecord: String parameters use LIKE and all others use equality.
     ''' </summary>
-    Friend Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
+    Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsNLISExceptions
         Try
             Dim astrMatches As New List(Of String)
             Dim strSql As String = _
@@ -443,7 +443,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Uses the caller's connection and never closes or disposes it. Fill opens a closed connection
     ''' and closes it again, and it leaves an open connection open.
     ''' </summary>
-    Friend Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
             ByVal scConnection As SqlConnection) As clsDbNLISExceptions.clsDrNLISExceptions
         ' Returns either NOTHING or just the first datarow
         GetDataRow = Nothing
@@ -485,7 +485,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Exact-match filter on the caller's connection. Returns Nothing when no row matches and the
     ''' first row when several do.
     ''' </summary>
-    Friend Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbNLISExceptions.clsDrNLISExceptions
         ' Returns either NOTHING or just the first datarow
@@ -537,7 +537,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Pattern filter on the caller's connection. String parameters use LIKE, and the result is
     ''' Nothing or the first matching row.
     ''' </summary>
-    Friend Function GetDataRowLike( _
+    Friend Shared Function GetDataRowLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDbNLISExceptions.clsDrNLISExceptions
         ' Returns either NOTHING or just the first datarow
@@ -592,7 +592,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' <summary>
     ''' ID lookup on the caller's connection. Returns Nothing when the ID is not found.
     ''' </summary>
-    Friend Function GetDataRow( _
+    Friend Shared Function GetDataRow( _
             ByVal scConnection As SqlConnection, _
             ByVal lngfldNLISExceptionID As Long) As clsDbNLISExceptions.clsDrNLISExceptions
         ' Returns either NOTHING or just the first datarow
@@ -633,7 +633,7 @@ Partial Friend Module clsDbNLISExceptions
     ''' Reads the whole table on the caller's connection. The connection stays open or closed as it
     ''' was passed in.
     ''' </summary>
-    Friend Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
             ByVal scConnection As SqlConnection) As clsDbNLISExceptions.clsDtNLISExceptions
         Try
             Dim strSql As String = _
@@ -668,7 +668,7 @@ Partial Friend Module clsDbNLISExceptions
 #Region " Private Methods "
 
     ' Accepts only a comma separated list of the table's columns, each optionally followed by ASC or DESC
-    Private Function ValidateNLISExceptionsOrderBy(ByVal strOrderBy As String) As String
+    Private Shared Function ValidateNLISExceptionsOrderBy(ByVal strOrderBy As String) As String
         ' Null or empty text is returned without any check.
         If String.IsNullOrEmpty(strOrderBy) Then
             Return strOrderBy
@@ -718,4 +718,4 @@ Partial Friend Module clsDbNLISExceptions
 
 #End Region
 
-End Module
+End Class

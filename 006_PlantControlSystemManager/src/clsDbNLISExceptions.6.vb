@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
   Friend Shared Function GetDataSet _
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' This applies to every method taking scConnection. If the connection has a pending local
     ' transaction, stTransaction must be that transaction, or SqlClient refuses to run the
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSet = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSet = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal strOrderBy As String, _
                ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' This returns the whole table with no filter. Only the row order is controlled, and it comes
     ' from strOrderBy, which goes into the SQL text verbatim.
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSetSort = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSetSort = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             (ByVal scConnection As SqlConnection, _
              ByVal stTransaction As SqlTransaction, _
              ByVal ParamArray aspParams As SqlParameter()) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' Each parameter name is also the column name. "@fldNLISExceptionType" becomes
     ' "[fldNLISExceptionType] = @fldNLISExceptionType", and two parameters give "WHERE [a] = @a
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSet = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSet = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal ParamArray aspParams As SqlParameter()) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' This is the same equality filter as the parameter version of GetDataSet, followed by the
     ' sort. The WHERE clause is built before ORDER BY is appended, because SQL requires that
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSetSort = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSetSort = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal ParamArray aspParams As SqlParameter()) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' String values are compared with LIKE, but no wildcards are added here, so the caller's value
     ' carries the whole pattern.
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSetLike = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSetLike = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal ParamArray aspParams As SqlParameter()) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' This builds the same LIKE/equality conditions as GetDataSetLike, with the caller's value
     ' supplying any wildcards. The ORDER BY is appended after the WHERE clause, because SQL
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSetLikeSort = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSetLikeSort = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal lngfldNLISExceptionID As Int64) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     Try
 
@@ -695,7 +695,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetDataSet = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetDataSet = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal lngfldNLISExceptionID As Int64) _
-              As clsDbNLISExceptions.clsDsNLISExceptions
+              As clsDsNLISExceptions
 
     ' "Single record" holds only because the filter is on fldNLISExceptionID. Nothing in this
     ' method limits the row count, so a missing ID returns an empty table rather than Nothing or
@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetRecord = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetRecord = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -816,7 +816,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal ParamArray aspParams As SqlParameter()) _
-              As clsDbNLISExceptions.clsDsNLISExceptions
+              As clsDsNLISExceptions
 
     ' Despite the name, this builds exactly the same equality filter as the parameter version of
     ' GetDataSet. Nothing restricts the result to one row, so only a key-based filter yields at
@@ -874,7 +874,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetRecord = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetRecord = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.
@@ -914,7 +914,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
               (ByVal scConnection As SqlConnection, _
                ByVal stTransaction As SqlTransaction, _
                ByVal ParamArray aspParams As SqlParameter()) _
-               As clsDbNLISExceptions.clsDsNLISExceptions
+               As clsDsNLISExceptions
 
     ' This builds the same conditions as GetDataSetLike: strings use LIKE with the caller
     ' supplying any '%' or '_' wildcards, and other values use "=".
@@ -983,7 +983,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 
           ' Instantiate a new data set object.
-          GetRecordLike = New clsDbNLISExceptions.clsDsNLISExceptions()
+          GetRecordLike = New clsDsNLISExceptions()
 
           ' Fill data set with data. Providing a name for the data table
           ' means you can refer to it later by using its name, rather than 0-based index.

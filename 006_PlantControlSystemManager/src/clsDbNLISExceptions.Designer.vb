@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
     ''' This will insert only the editable fields into the database.
     ''' New autofields will be retrieved from the database and returned via the data row.
     ''' </summary>
-    Friend Shared Sub InsertAutoKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrNLISExceptions)
+    Friend Shared Overloads Sub InsertAutoKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrNLISExceptions)
 
         Try
             Dim Sql As String = "INSERT INTO [NLISExceptions] ([fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate]) VALUES (@fldNLISExceptionType, @fldNLISExceptionNLISID, @fldNLISExceptionRFID, @fldNLISExceptionStatusCode, @fldNLISExceptionProgramCode, @fldNLISExceptionDate)"
@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
     ''' This will insert all fields into the database.
     ''' The identity and identity logging must also be turned on.
     ''' </summary>
-    Friend Shared Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrNLISExceptions)
+    Friend Shared Overloads Sub InsertManualKeys(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal drRow As clsDrNLISExceptions)
 
         Try
             Dim Sql As String = "INSERT INTO [NLISExceptions] ([fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate]) VALUES (@fldNLISExceptionID, @fldNLISExceptionType, @fldNLISExceptionNLISID, @fldNLISExceptionRFID, @fldNLISExceptionStatusCode, @fldNLISExceptionProgramCode, @fldNLISExceptionDate)"

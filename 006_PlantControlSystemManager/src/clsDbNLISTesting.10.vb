@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' updated with any values changed by the database, such as ID columns which are autoincrement,
     ''' timestamps or values changed by database triggers. The DataSet gets a new DataTable 
     ''' called 'NLISTesting'.</remarks>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
             ByVal dsDataSet As DataSet, _
             ByVal scConnection As SqlConnection, _
             ByVal lngfldNLISTestingID As Long)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' updated with any values changed by the database, such as ID columns which are autoincrement,
     ''' timestamps or values changed by database triggers. The DataSet gets a new DataTable 
     ''' called 'NLISTesting'.</remarks>
-    Friend Shared Sub FillSort( _
+    Friend Shared Overloads Sub FillSort( _
             ByVal dsDataSet As DataSet, _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' updated with any values changed by the database, such as ID columns which are autoincrement,
     ''' timestamps or values changed by database triggers. The DataSet gets a new DataTable 
     ''' called 'NLISTesting'.</remarks>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
                            ByVal dsDataSet As DataSet, _
                            ByVal scConnection As SqlConnection, _
                            ByVal stTransaction As SqlTransaction)
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' updated with any values changed by the database, such as ID columns which are autoincrement,
     ''' timestamps or values changed by database triggers. The DataSet gets a new DataTable 
     ''' called 'NLISTesting'.</remarks>
-    Friend Shared Sub FillSort( _
+    Friend Shared Overloads Sub FillSort( _
                            ByVal dsDataSet As DataSet, _
                            ByVal strOrderBy As String, _
                            ByVal scConnection As SqlConnection, _
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <exception cref="System.ApplicationException">If any error occurs, 
     ''' such as a database error or an invalid parameter name.
     ''' See inner exception for details.</exception>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
                            ByVal dsDataSet As DataSet, _
                            ByVal scConnection As SqlConnection, _
                            ByVal stTransaction As SqlTransaction, _
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <exception cref="System.ApplicationException">If any error occurs, 
     ''' such as a database error or an invalid parameter name.
     ''' See inner exception for details.</exception>
-    Friend Shared Sub FillSort( _
+    Friend Shared Overloads Sub FillSort( _
                            ByVal dsDataSet As DataSet, _
                            ByVal strOrderBy As String, _
                            ByVal scConnection As SqlConnection, _
@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' updated with any values changed by the database, such as ID columns which are autoincrement,
     ''' timestamps or values changed by database triggers. The DataSet gets a new DataTable 
     ''' called 'NLISTesting'.</remarks>
-    Friend Shared Sub Fill( _
+    Friend Shared Overloads Sub Fill( _
                 ByVal dsDataSet As DataSet, _
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _

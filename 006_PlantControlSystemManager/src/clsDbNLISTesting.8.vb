@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An clsDtNLISTesting object containing the DataTable of results</returns>
-    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
+    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
         ' Exact-match filter: each parameter becomes one "=" condition on the column of the same
         ' name, and the result is sorted by strOrderBy.
         Dim strqry As String                    'SQL statement to execute
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An clsDtNLISTesting object containing the DataTable of results</returns>
-    Friend Overloads Shared Function GetDataTableLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
+    Friend Shared Function GetDataTableLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
         ' Same filtering as the exact-match version, except that string values are matched with
         ' LIKE. No ORDER BY is added, so row order is whatever the server returns.
         Dim strqry As String                    'SQL statement to execute
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An clsDtNLISTesting object containing the DataTable of results</returns>
-    Friend Overloads Shared Function GetDataTableLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
+    Friend Shared Function GetDataTableLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDtNLISTesting
         ' Combines the LIKE filtering of GetDataTableLike with the ORDER BY of GetDataTableSort.
         Dim strqry As String                    'SQL statement to execute
         Dim aspParam As SqlParameter            'An element of aspParams
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="lngfldNLISTestingID">Value for column "fldNLISTestingID"</param>
     ''' <returns>An clsDtNLISTesting object containing the DataTable of results</returns>
-    Friend Overloads Shared Function GetDataTable(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDtNLISTesting
+    Friend Shared Function GetDataTable(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDtNLISTesting
         ' Single-ID lookup. An ID with no row yields an empty table rather than an error.
         Dim strqry As String            'SQL statement to execute
 
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="lngfldNLISTestingID">Value for column "fldNLISTestingID"</param>
     ''' <returns>An clsDtNLISTesting object containing the DataTable of results</returns>
-    Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDtNLISTesting
+    Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDtNLISTesting
         ' Same lookup by ID with an ORDER BY appended. The sort only changes anything when more
         ' than one row carries the ID.
         Dim strqry As String            'SQL statement to execute
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="scConnection">SqlConnection object</param>
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <returns>An DsNLISTesting containing the table as a DataTable named "NLISTesting"</returns>
-    Friend Overloads Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDsNLISTesting
+    Friend Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDsNLISTesting
         ' Reads the whole table with no filter and no ordering; GetDataSetSort gives a fixed row
         ' order.
         Dim strqry As String            'SQL statement to execute
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="scConnection">SqlConnection object</param>
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <returns>An DsNLISTesting containing the table as a DataTable named "NLISTesting"</returns>
-    Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDsNLISTesting
+    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDsNLISTesting
         ' Whole table sorted by strOrderBy, which is appended as text and must be a non-empty
         ' ORDER BY list.
         Dim strqry As String            'SQL statement to execute
@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An DsNLISTesting object containing the DataSet of results</returns>
-    Friend Overloads Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
         ' Data-set form of the exact-match filter. Calling it with no parameters returns the whole
         ' table, the same as the parameterless GetDataSet.
         Dim strqry As String                    'SQL statement to execute
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An DsNLISTesting object containing the DataSet of results</returns>
-    Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
         ' Data-set form of the exact-match filter with sorting by strOrderBy.
         Dim strqry As String                    'SQL statement to execute
         Dim aspParam As SqlParameter            'An element of aspParams
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An DsNLISTesting object containing the DataSet of results</returns>
-    Friend Overloads Shared Function GetDataSetLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetDataSetLike(scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
         ' Data-set form of the LIKE filter. Only String values use LIKE; all others are compared
         ' with "=".
         Dim strqry As String                    'SQL statement to execute
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="aspParams">Array of SqlParameter objects</param>
     ''' <returns>An DsNLISTesting object containing the DataSet of results</returns>
-    Friend Overloads Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
         ' Data-set form of the LIKE filter with sorting by strOrderBy.
         Dim strqry As String                    'SQL statement to execute
         Dim aspParam As SqlParameter            'An element of aspParams
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="lngfldNLISTestingID">Value for column "fldNLISTestingID"</param>
     ''' <returns>An DsNLISTesting containing table as DataTable named "NLISTesting"</returns>
-    Friend Overloads Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDsNLISTesting
+    Friend Shared Function GetDataSet(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDsNLISTesting
         ' Single-ID lookup into a data set. A missing ID leaves the "NLISTesting" table empty
         ' rather than raising an error.
         Dim strqry As String            'SQL statement to execute
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <param name="lngfldNLISTestingID">Value for column "fldNLISTestingID"</param>
     ''' <returns>An DsNLISTesting containing table as DataTable named "NLISTesting"</returns>
-    Friend Overloads Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDsNLISTesting
+    Friend Shared Function GetRecord(scConnection As SqlConnection, stTransaction As SqlTransaction, lngfldNLISTestingID As Int64) As clsDsNLISTesting
         ' Runs the same statement as GetDataSet by ID and fills the same table name; only the
         ' method name in the error message differs.
         Dim strqry As String            'SQL statement to execute

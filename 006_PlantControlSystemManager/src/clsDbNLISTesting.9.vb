@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     '   Returns a Typed DataSet containing data rows identified by 
     '   SqlParameters.
     ' ------------------------------------------------------------------------
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
 
         Try
 
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     '   Returns a Typed DataSet containing data rows identified by like SqlParameters.
     '   Param uses % like procedures.
     ' ------------------------------------------------------------------------
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsNLISTesting
 
         Try
 
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     '   by the SqlParameters.  Parameter values containing strings use LIKE
     '   procedures for Wild Card searching.
     ' ------------------------------------------------------------------------
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     '   procedures for Wild Card searching.
     '   The rows are sorted.
     ' ------------------------------------------------------------------------
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
 

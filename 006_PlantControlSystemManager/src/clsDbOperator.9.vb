@@ -671,19 +671,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="strfldOperatorPassword">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamfldOperatorPassword(ByVal strfldOperatorPassword As String) As SqlParameter
-      Dim paramfldOperatorPassword As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramfldOperatorPassword.ParameterName = "@fldOperatorPassword"
-      paramfldOperatorPassword.SqlDbType = SqlDbType.VarChar
+      spParam.ParameterName = "@fldOperatorPassword"
+      spParam.SqlDbType = SqlDbType.VarChar
       ' Nothing is stored as DBNull.Value because SqlClient treats a parameter whose Value is
       ' Nothing as not supplied rather than as NULL.
       If strfldOperatorPassword Is Nothing Then
-         paramfldOperatorPassword.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       Else
-         paramfldOperatorPassword.Value = strfldOperatorPassword
+         spParam.Value = strfldOperatorPassword
       End If
 
-      Return paramfldOperatorPassword
+      Return spParam
    End Function
 
    ''' <summary>
@@ -720,19 +720,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="strfldOperatorDomainUser">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamfldOperatorDomainUser(ByVal strfldOperatorDomainUser As String) As SqlParameter
-      Dim paramfldOperatorDomainUser As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramfldOperatorDomainUser.ParameterName = "@fldOperatorDomainUser"
-      paramfldOperatorDomainUser.SqlDbType = SqlDbType.VarChar
+      spParam.ParameterName = "@fldOperatorDomainUser"
+      spParam.SqlDbType = SqlDbType.VarChar
       ' Nothing becomes DBNull.Value so the parameter is sent as NULL rather than treated as
       ' missing.
       If strfldOperatorDomainUser Is Nothing Then
-         paramfldOperatorDomainUser.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       Else
-         paramfldOperatorDomainUser.Value = strfldOperatorDomainUser
+         spParam.Value = strfldOperatorDomainUser
       End If
 
-      Return paramfldOperatorDomainUser
+      Return spParam
    End Function
 
    ''' <summary>
@@ -751,19 +751,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="strfldOperatorMSAGraderCode">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamfldOperatorMSAGraderCode(ByVal strfldOperatorMSAGraderCode As String) As SqlParameter
-      Dim paramfldOperatorMSAGraderCode As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramfldOperatorMSAGraderCode.ParameterName = "@fldOperatorMSAGraderCode"
-      paramfldOperatorMSAGraderCode.SqlDbType = SqlDbType.VarChar
+      spParam.ParameterName = "@fldOperatorMSAGraderCode"
+      spParam.SqlDbType = SqlDbType.VarChar
       ' Nothing becomes DBNull.Value so the parameter is sent as NULL rather than treated as
       ' missing.
       If strfldOperatorMSAGraderCode Is Nothing Then
-         paramfldOperatorMSAGraderCode.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       Else
-         paramfldOperatorMSAGraderCode.Value = strfldOperatorMSAGraderCode
+         spParam.Value = strfldOperatorMSAGraderCode
       End If
 
-      Return paramfldOperatorMSAGraderCode
+      Return spParam
    End Function
 
    ''' <summary>
@@ -782,19 +782,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="strfldOperatorDomainIdentifier">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamfldOperatorDomainIdentifier(ByVal strfldOperatorDomainIdentifier As String) As SqlParameter
-      Dim paramfldOperatorDomainIdentifier As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramfldOperatorDomainIdentifier.ParameterName = "@fldOperatorDomainIdentifier"
-      paramfldOperatorDomainIdentifier.SqlDbType = SqlDbType.VarChar
+      spParam.ParameterName = "@fldOperatorDomainIdentifier"
+      spParam.SqlDbType = SqlDbType.VarChar
       ' Nothing becomes DBNull.Value so the parameter is sent as NULL rather than treated as
       ' missing.
       If strfldOperatorDomainIdentifier Is Nothing Then
-         paramfldOperatorDomainIdentifier.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       Else
-         paramfldOperatorDomainIdentifier.Value = strfldOperatorDomainIdentifier
+         spParam.Value = strfldOperatorDomainIdentifier
       End If
 
-      Return paramfldOperatorDomainIdentifier
+      Return spParam
    End Function
 
    ''' <summary>
@@ -813,19 +813,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="intfldOperatorTimeoutMinutes">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamfldOperatorTimeoutMinutes(ByVal intfldOperatorTimeoutMinutes As System.Nullable(Of Integer)) As SqlParameter
-      Dim paramfldOperatorTimeoutMinutes As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramfldOperatorTimeoutMinutes.ParameterName = "@fldOperatorTimeoutMinutes"
-      paramfldOperatorTimeoutMinutes.SqlDbType = SqlDbType.Int
+      spParam.ParameterName = "@fldOperatorTimeoutMinutes"
+      spParam.SqlDbType = SqlDbType.Int
       ' An empty Nullable becomes DBNull.Value so the parameter is sent as NULL rather than
       ' treated as missing.
       If intfldOperatorTimeoutMinutes.HasValue Then
-         paramfldOperatorTimeoutMinutes.Value = intfldOperatorTimeoutMinutes
+         spParam.Value = intfldOperatorTimeoutMinutes
       Else
-         paramfldOperatorTimeoutMinutes.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       End If
 
-      Return paramfldOperatorTimeoutMinutes
+      Return spParam
    End Function
 
    ''' <summary>
@@ -834,19 +834,19 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <param name="guidOperatorPreviledge">Value for parameter.</param>
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function ParamOperatorPreviledge(ByVal guidOperatorPreviledge As System.Nullable(Of Guid)) As SqlParameter
-      Dim paramOperatorPreviledge As New SqlParameter
+      Dim spParam As New SqlParameter
 
-      paramOperatorPreviledge.ParameterName = "@OperatorPreviledge"
-      paramOperatorPreviledge.SqlDbType = SqlDbType.UniqueIdentifier
+      spParam.ParameterName = "@OperatorPreviledge"
+      spParam.SqlDbType = SqlDbType.UniqueIdentifier
       ' An empty Nullable becomes DBNull.Value so the parameter is sent as NULL rather than
       ' treated as missing.
       If guidOperatorPreviledge.HasValue Then
-         paramOperatorPreviledge.Value = guidOperatorPreviledge
+         spParam.Value = guidOperatorPreviledge
       Else
-         paramOperatorPreviledge.Value = System.DBNull.Value
+         spParam.Value = System.DBNull.Value
       End If
 
-      Return paramOperatorPreviledge
+      Return spParam
    End Function
 
 #End Region

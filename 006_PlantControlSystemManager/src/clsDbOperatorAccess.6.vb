@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs retrieving the records, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Function GetDataSetLike( _
+  Friend Shared Function GetDataSetLike( _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
       ParamArray aspParams() As SqlParameter) As clsDsOperatorAccess
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs retrieving the records, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Function GetDataSetLikeSort( _
+  Friend Shared Function GetDataSetLikeSort( _
       strOrderBy As String, _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs retrieving the records, e.g. because the table or 
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Function GetDataSet( _
+  Friend Shared Function GetDataSet( _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
       shtfldOperatorCode As Int16, _
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   ''' <exception cref="ApplicationException">
   '''   Thrown if a database error occurs.
   ''' </exception>
-  Friend Overloads Shared Function GetRecord( _
+  Friend Shared Function GetRecord( _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
       shtfldOperatorCode As Int16, _
@@ -403,7 +403,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs retrieving the records, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Function GetRecord( _
+  Friend Shared Function GetRecord( _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
       ParamArray aspParams() As SqlParameter) As clsDsOperatorAccess
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs retrieving the records, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Function GetRecordLike( _
+  Friend Shared Function GetRecordLike( _
       scConnection As SqlConnection, _
       stTransaction As SqlTransaction, _
       ParamArray aspParams() As SqlParameter) As clsDsOperatorAccess
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs filling the dataset, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Sub Fill(dsDataSet As DataSet)
+  Friend Shared Sub Fill(dsDataSet As DataSet)
 
     ' This overload opens and disposes its own connection from
     ' modGlobals.Connection.PcsConnectionString, so it can never take part in a caller's
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs filling the dataset, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Sub Fill( _
+  Friend Shared Sub Fill( _
     dsDataSet As DataSet, _
     ParamArray aspParams As SqlParameter())
 
@@ -859,7 +859,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs filling the dataset, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Sub FillLike( _
+  Friend Shared Sub FillLike( _
     dsDataSet As DataSet, _
     ParamArray aspParams As SqlParameter())
 
@@ -951,7 +951,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''   If an exception occurs filling the dataset, e.g. because the table or
   '''   column names are incorrect for the version of the class.
   ''' </exception>
-  Friend Overloads Shared Sub FillLikeSort( _
+  Friend Shared Sub FillLikeSort( _
     dsDataSet As DataSet, _
     strOrderBy As String, _
     ParamArray aspParams As SqlParameter())
@@ -1042,7 +1042,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   ''' <param name="dsDataSet">
   '''   The <see cref="DataTable"/> to fill with records.
   ''' </param> 
-  Friend Overloads Shared Sub Fill(
+  Friend Shared Sub Fill(
       dsDataSet As DataSet,
       shtfldOperatorCode As Int16, _
       lngfldAccessID As Int64)
@@ -1162,7 +1162,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
   '''  <param name="scConnection">
   '''    The <see cref="SqlConnection"/> to use.
   '''  </param>
-  Friend Overloads Shared Sub Fill( _
+  Friend Shared Sub Fill( _
       dsDataSet As DataSet, _
       scConnection As SqlConnection)
 

@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
     ''' <summary>
     ''' Same as Fill, followed by ORDER BY strOrderBy.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
     ''' <summary>
     ''' Same as the keyed Fill, with ORDER BY strOrderBy appended.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal shtfldOperatorCode As Short, ByVal lngfldAccessID As Long)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal shtfldOperatorCode As Short, ByVal lngfldAccessID As Long)
 
         Try
             Dim strSQL As String
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
     ''' <summary>
     ''' Whole table, sorted by strOrderBy, inside stTransaction.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
         Try
             Dim strSQL As String
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
     ''' <summary>
     ''' Parameter-filtered, sorted Fill run inside stTransaction.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         Try
             Dim strSQL As String

@@ -11,24 +11,6 @@ Partial Friend NotInheritable Class clsDbOrder
 
 #Region " CheckOrderBy Sub "
 
-  ''' <summary>
-  ''' Screens caller-supplied sort text before it is concatenated into the SQL. A sort expression
-  ''' cannot be sent as a SqlParameter, so it goes into the statement text as is.
-  ''' </summary>
-  Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-
-    ' A Nothing sort expression passes this check. Callers still append " ORDER BY " with
-    ' nothing after it, so the server rejects the statement and the error comes back wrapped.
-    If strOrderBy Is Nothing Then Exit Sub
-    ' Only these four sequences are rejected. Anything else passes through unchanged into the
-    ' ORDER BY clause, including column names, ASC, DESC, commas and brackets.
-    If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
-      ' Callers run this inside their Try block, so their catch wraps this exception in a second
-      ' ApplicationException reading "Error retrieving data from table".
-      Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-    End If
-
-  End Sub
 
 #End Region
 

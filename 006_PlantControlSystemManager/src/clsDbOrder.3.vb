@@ -1,37 +1,5 @@
 Partial Friend NotInheritable Class clsDbOrder
 
-#Region " Constants "
-	''' <summary>
-	''' These strings are the keys used to read values from a row in InsertAutoKeys and
-	''' InsertManualKeys. The SQL text spells the same column names as literals, so renaming a
-	''' column means changing both places.
-	''' </summary>
-	Public Const FieldNameOrderID						As String = "OrderID"
-	Public Const FieldNameOrderDate						As String = "OrderDate"
-	Public Const FieldNameOrderRequiredDate				As String = "OrderRequiredDate"
-	Public Const FieldNameOrderReceivedDate				As String = "OrderReceivedDate"
-	Public Const FieldNameOperatorCode					As String = "OperatorCode"
-	Public Const FieldNameOrderIsCompleted				As String = "OrderIsCompleted"
-	Public Const FieldNameOrderNote						As String = "OrderNote"
-	Public Const FieldNameOrderIsExported				As String = "OrderIsExported"
-	Public Const FieldNameOrderIsLocked					As String = "OrderIsLocked"
-	Public Const FieldNameOrderLockDatetime				As String = "OrderLockDatetime"
-	Public Const FieldNameOrderIsInactive				As String = "OrderIsInactive"
-	Public Const FieldNameSupplierCode					As String = "SupplierCode"
-	Public Const FieldNameOrderNumber					As String = "OrderNumber"
-	Public Const FieldNameOrderInvoiceNumber			As String = "OrderInvoiceNumber"
-	Public Const FieldNameOrderBillTo					As String = "OrderBillTo"
-	Public Const FieldNameOrderShipTo					As String = "OrderShipTo"
-	Public Const FieldNameOrderShippingCost				As String = "OrderShippingCost"
-	Public Const FieldNameOrderOtherCost				As String = "OrderOtherCost"
-	Public Const FieldNameOrderInternalNote				As String = "OrderInternalNote"
-	Public Const FieldNameOrderShipTo1					As String = "OrderShipTo1"
-	Public Const FieldNameOrderShipTo2					As String = "OrderShipTo2"
-	Public Const FieldNameOrderShipTo3					As String = "OrderShipTo3"
-	Public Const FieldNameOrderIsCollect				As String = "OrderIsCollect"
-	Public Const FieldNameOrderTemperature				As String = "OrderTemperature"
-#End Region
-
 #Region " Insert "
 	''' <summary>
 	''' Inserts one order under the key the caller supplies. A Nullable with no value, or a string

@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSet() As clsDsOrderDetails
+    Friend Shared Function GetDataSet() As clsDsOrderDetails
         Try
             Dim strSQL As String
 
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsOrderDetails
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsOrderDetails
         Try
             Dim strSQL As String
 
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
+    Friend Shared Function GetDataSet(ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
         Try
             Dim strSQL As String
             Dim aspListParams As New List(Of String)
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
         Try
             Dim strSQL As String
             Dim aspListParams As New List(Of String)
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'. String parameters are compared with LIKE, all others with =.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
+    Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
         Try
             Dim strSQL As String
             Dim aspListParams As New List(Of String)
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' Combines GetDataSetLike with a sort. String parameters are compared with LIKE and all
     ''' others with =, and the rows are ordered by strOrderBy after it passes CheckOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsDsOrderDetails
         Try
             Dim strSQL As String
             Dim aspListParams As New List(Of String)
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal lngfldOrderID As Long, _
+    Friend Shared Function GetDataSet(ByVal lngfldOrderID As Long, _
                                       ByVal strfldProductCode As String) As clsDsOrderDetails
         Try
             Dim strSQL As String
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <returns>If succesfull, a strongly typed 'OrderDetails' dataset. If unsuccessfull, it will throw an ApplicationException.</returns>
     ''' <remarks>It will attempt first to make a connection, and retrieve a strongly typed DataSet for the given 'OrderDetails'.
     ''' <para>If it cannot establish a connection, it will throw an Exception.</para></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                           ByVal lngfldOrderID As Long, _
                                           ByVal strfldProductCode As String) As clsDsOrderDetails
         Try
@@ -596,21 +596,6 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         End Try
     End Function
 
-    ''' <summary>Makes sure a sort clause holds only column names, separators and sort directions.</summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The whole text must consist of word characters, whitespace, square brackets, dots
-        ' and commas, because the sort text is pasted into the SQL rather than passed as a
-        ' parameter. For example, "fldProductCode DESC, [fldOrderID]" passes, but "fldOrderID;
-        ' DELETE" fails on the semicolon. Quotes, parentheses and hyphens are also rejected,
-        ' so a sort on a function call or expression cannot pass. Nothing skips the check
-        ' entirely.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
-            Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
-        End If
-        ' The text is returned exactly as given, with no quoting or trimming, so the caller's
-        ' column names and directions reach the SQL unchanged.
-        Return strOrderBy
-    End Function
 
 End Class
 #End Region

@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <summary>
     ''' Returns a clsDtOrderDetails filled with the rows specified by the input parameters (LIKE for string values)
     ''' </summary>
-    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtOrderDetails
+    Friend Shared Overloads Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtOrderDetails
         ' String values are matched with LIKE and all other values with equality. An empty
         ' ParamArray returns the whole table.
         Try
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' Like GetDataTableLike, then sorted by the checked ORDER BY text appended after the WHERE
     ''' clause.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtOrderDetails
+    Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtOrderDetails
         Try
 
             Dim strSQL As String
@@ -642,20 +642,6 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return Nothing
     End Function
 
-    ''' <summary>
-    ''' Accepts only column lists (names, brackets, commas, dots, spaces, ASC/DESC) as ORDER BY text.
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only letters, digits, underscore, whitespace, square brackets, commas
-        ' and dots. So "[fldOrderID] DESC, fldProductCode" passes, while any text with a
-        ' semicolon, quote, dash or parenthesis throws. Nothing skips the check and, like an empty
-        ' string, leaves a bare ORDER BY that the server rejects.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        ' The text is returned unchanged, so column names and ASC/DESC are not checked against the
-        ' table; an unknown column fails at the server and comes back wrapped by the caller's
-        ' catch.
-        Return strOrderBy
-    End Function
 
 #End Region
 

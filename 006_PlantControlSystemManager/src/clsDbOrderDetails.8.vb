@@ -550,23 +550,6 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 #End Region
 
 #Region "  Private Functions  "
-    'Only column names, optionally qualified and followed by ASC or DESC, are accepted in an ORDER BY clause
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input skips the pattern check and comes back as is.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
-        ' Each sort item is an optional one-part qualifier, then a column name with or without
-        ' brackets, then an optional ASC or DESC, with items separated by commas.
-        ' "o.[fldProductCode] desc, fldOrderID" passes. Anything with parentheses, quotes,
-        ' semicolons or extra words, such as "fldOrderID DESC NULLS", fails.
-        Dim strItem As String = "(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?"
-        ' The pattern is anchored at both ends, so the whole string must match, not just a prefix.
-        ' Case is ignored, so "asc" and "Desc" are accepted. \w also matches digits, underscores
-        ' and non-Latin letters.
-        If Not Regex.IsMatch(strOrderBy, "^\s*" & strItem & "(\s*,\s*" & strItem & ")*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
 #End Region
 
 

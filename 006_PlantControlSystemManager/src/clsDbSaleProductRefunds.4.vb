@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a single row of data from the database table matching search criteria
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSaleProductRefunds
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSaleProductRefunds
 
         ' Stays Nothing when no row matches, so callers must test the result for Nothing rather
         ' than expect an exception.
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' Returns a single row of data from the database table matching search criteria,
     ''' using LIKE for string parameter values
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSaleProductRefunds
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSaleProductRefunds
 
         Dim drRow As clsDrSaleProductRefunds = Nothing
         Try
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a single row of data from the database table using the primary key
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDrSaleProductRefunds
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDrSaleProductRefunds
 
         ' Stays Nothing when no row has this SaleProductRefundID.
         Dim drRow As clsDrSaleProductRefunds = Nothing
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a table of all rows in the database table
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtSaleProductRefunds
 
         ' Any failure throws before the Return, so Nothing is never returned. A table with no rows
         ' comes back empty.
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted table of all rows in the database table
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtSaleProductRefunds
 
         Dim dtTable As clsDtSaleProductRefunds = Nothing
         Try
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a table of rows matching search criteria
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
 
         ' Every path either assigns this before the Return or throws.
         Dim dtTable As clsDtSaleProductRefunds
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted table of rows matching search criteria
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
 
         Dim dtTable As clsDtSaleProductRefunds
         ' Every path either assigns this before the Return or throws.
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a table of rows matching search criteria, using LIKE for string parameter values
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
 
         Dim dtTable As clsDtSaleProductRefunds
         Try
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted table of rows matching search criteria, using LIKE for string parameter values
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSaleProductRefunds
 
         Dim dtTable As clsDtSaleProductRefunds
         Try
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a table using the primary key for its search
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDtSaleProductRefunds
 
         ' When no row has this ID, the table is returned empty rather than as Nothing.
         Dim dtTable As clsDtSaleProductRefunds
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted table using the primary key for its search
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDtSaleProductRefunds
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDtSaleProductRefunds
 
         Dim dtTable As clsDtSaleProductRefunds
         Try
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a dataset of all rows in the database table
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsSaleProductRefunds
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsDsSaleProductRefunds
 
         ' Fill loads the rows into the table named "SaleProductRefunds" in the dataset, and
         ' creates that table if the dataset has none of that name.
@@ -697,7 +697,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted dataset of all rows in the database table
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsSaleProductRefunds
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsSaleProductRefunds
 
         Dim dsDataSet As clsDsSaleProductRefunds
         Try
@@ -737,7 +737,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a dataset of rows matching search criteria
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSaleProductRefunds
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSaleProductRefunds
 
         ' An empty parameter list gives no WHERE clause, so the dataset holds every row of the
         ' table.
@@ -796,7 +796,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' <summary>
     ''' Returns a sorted dataset of rows matching search criteria
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSaleProductRefunds
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSaleProductRefunds
 
         ' Any failure throws, so the dataset is returned only after Fill has completed.
         Dim dsDataSet As clsDsSaleProductRefunds

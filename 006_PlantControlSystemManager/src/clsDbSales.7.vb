@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' the connection and the transaction: it must open the connection first and commit or roll
     ''' back afterwards. The transaction passed in must be the one pending on that connection.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal drRow As clsDrSales)
+    Friend Shared Sub Update(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal drRow As clsDrSales)
         Try
             Dim strSQL As String = "UPDATE [Sales] SET [fldSaleDateTime] = @fldSaleDateTime, [fldOperatorCode] = @fldOperatorCode, [fldCustomerID] = @fldCustomerID, [fldSaleMoneyReceived] = @fldSaleMoneyReceived, [fldDiscountResonID] = @fldDiscountResonID, [fldDiscountTypeID] = @fldDiscountTypeID, [fldSaleDiscount] = @fldSaleDiscount, [fldSaleInvoiceNumber] = @fldSaleInvoiceNumber, [fldSaleMarkDown] = @fldSaleMarkDown, [fldSaleComputerName] = @fldSaleComputerName, [fldSalesShiftID] = @fldSalesShiftID, [fldSaleGrandTotalEx] = @fldSaleGrandTotalEx, [fldSaleHoldComment] = @fldSaleHoldComment, [fldSaledHold] = @fldSaledHold, [fldSalePostcode] = @fldSalePostcode, [fldSaleComplete] = @fldSaleComplete, [fldSaleInTender] = @fldSaleInTender, [fldSaleTaxTotal] = @fldSaleTaxTotal, [fldSaleExported] = @fldSaleExported, [SaleNotes] = @SaleNotes, [SaleInTenderTimestampUtc] = @SaleInTenderTimestampUtc WHERE [fldSaleID] = @fldSaleID"
 
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' Updates only the columns named by aspParams for one sale, inside the caller's connection and
     ''' transaction.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldSaleID As Long, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
+    Friend Shared Sub Update(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal lngfldSaleID As Long, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
         Dim strSQL As String
         Dim arlParams As New List(Of String)
 

@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Returns a new data set holding the rows that match both IDs. It is empty when nothing
 	''' matches.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSet(ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDsSalesPayments
+	Friend Shared Function GetDataSet(ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDsSalesPayments
 		Dim dsDtl As clsDsSalesPayments
 
 		Dim strSQL As String
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' <summary>
 	''' Same lookup as GetDataSet by IDs, with the rows ordered by the checked sort text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDsSalesPayments
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDsSalesPayments
 		Dim dsDtl As clsDsSalesPayments
 
 		Dim strSQL As String
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Reads the whole table on the caller's connection and returns only the first row, or Nothing
 	''' when the table is empty. There is no ORDER BY, so which row comes first is not fixed.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrSalesPayments
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsDrSalesPayments
 		Dim drNew As clsDrSalesPayments = Nothing
 
 		Dim strSQL As String
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Returns the first row that matches every parameter by =, or Nothing when no row matches. No
 	''' parameters behaves like the overload that takes only a connection.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesPayments
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesPayments
 		Dim drNew As clsDrSalesPayments = Nothing
 
 		Dim strSQL As String
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Like GetDataRow with parameters, except that String values are matched with LIKE, so several
 	''' rows can match and only the first is returned.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesPayments
+	Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesPayments
 		Dim drNew As clsDrSalesPayments = Nothing
 
 		Dim strSQL As String
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Looks up a row by both IDs on the caller's connection and returns Nothing when it is not
 	''' found.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDrSalesPayments
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Int64, ByVal lngfldPaymentID As Int64) As clsDrSalesPayments
 		Dim drNew As clsDrSalesPayments = Nothing
 
 		Dim strSQL As String
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' <summary>
 	''' Returns every row of SalesPayments in a new typed table, using the caller's connection.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtSalesPayments
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection) As clsDtSalesPayments
 		Dim dtDT As clsDtSalesPayments
 
 		Dim strSQL As String
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' <summary>
 	''' Whole table on the caller's connection, sorted by the checked sort text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtSalesPayments
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtSalesPayments
 		Dim dtDT As clsDtSalesPayments
 
 		Dim strSQL As String
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Filters by = on each parameter, using the caller's connection. No parameters returns the
 	''' whole table.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
 		Dim dtDT As clsDtSalesPayments
 
 		Dim strSQL As String
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' Filters by = on each parameter and then sorts by the checked sort text, using the caller's
 	''' connection.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
 		Dim dtDT As clsDtSalesPayments
 
 		Dim strSQL As String
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 	''' String values are matched with LIKE and others with =, using the caller's connection. Rows
 	''' come back unsorted.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
+	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtSalesPayments
 		Dim dtDT As clsDtSalesPayments
 
 		Dim strSQL As String

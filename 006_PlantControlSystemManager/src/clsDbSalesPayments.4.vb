@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' constrain the retrieved rows.</param>
     ''' <returns>A clsDsSalesPayments containing the retrieved data rows.</returns>
     ''' <remarks> In T-Sql a LIKE operator can be ued in a WHERE clause.</remarks>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String,
+    Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String,
  ByVal scConnection As SqlConnection,
  ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesPayments
         ' This follows the same LIKE/= rules as GetDataSetLike, followed by the sort.
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' <param name="lngfldSaleID">Value for column fldSaleID.</param>
     ''' <param name="lngfldPaymentID">Value for column fldPaymentID.</param>
     ''' <returns>A clsDsSalesPayments object containing the retrieved data rows.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long) As clsDsSalesPayments
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long) As clsDsSalesPayments
         ' This uses the same query and result type as the key overload of GetDataSet; only the
         ' error text differs.
         Try
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' <param name="aspParams">An array of zero or more SqlParameter objects used to 
     ''' constrain the retrieved rows.</param>
     ''' <returns>A clsDsSalesPayments object containing the retrieved data rows.</returns>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesPayments
+    Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesPayments
         ' Every parameter is compared with =. With no parameters the whole table is returned, not
         ' a single record.
         Try
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' constrain the retrieved rows.</param>
     ''' <returns>A clsDsSalesPayments object containing the retrieved data rows.</returns>
     ''' <remarks> In T-Sql a LIKE operator can be ued in a WHERE clause.</remarks>
-    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesPayments
+    Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesPayments
         ' String values become LIKE patterns and other values use =. The result can hold any
         ' number of rows.
         Try

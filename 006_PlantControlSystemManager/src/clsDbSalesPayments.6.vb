@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     '''Retrieves data from the SalesPayments table.
     ''' </summary>
     ''' <returns>Returns a clsDsSalesPayments dataset, filled with data </returns>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction, ByVal lngfldSaleID As Long, _
             ByVal lngfldPaymentID As Long) As clsDsSalesPayments
 
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' <param name="aspParams">Parameter value(s) for where condition (passed as an array)</param>
     ''' <returns>Returns a DataSet, filled with the data selected.</returns>
     ''' <remarks>This variant of the method fills the DataSet using a WHERE clause with the LIKE operator</remarks>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
 
         '-- Initialise variables.
         Dim aryWhere As List(Of String)
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     '''Retrieves data from the SalesPayments table using dynamic SQL.
     ''' </summary>
     ''' <param name="aspParams">Parameter value(s) for where condition (passed as an array)</param>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
             ByVal ParamArray aspParams() As SqlParameter)
 
         '-- Initialise variables.

@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' Both keys are sent as bigint parameters, since AddWithValue takes the type from Long. A key
     ''' pair that matches nothing adds no rows and raises no error.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table based on a primary key.
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' strOrderBy is appended after the key criteria with one separating space and is sent as
     ''' written. An empty value leaves a bare ORDER BY, which the server rejects.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table based on a primary key.
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' Without criteria this reads every row of the table. stTransaction must belong to
     ''' scConnection, or the command fails when the adapter runs it.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table.
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' This reads every row of the table in the order given by strOrderBy, which is appended
     ''' verbatim and must not be empty.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table.
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' Unlike FillLike, every criterion here uses '=', even for String values, so % and _ are
     ''' matched as plain characters. Zero parameters read the whole table.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table based on criteria matching the
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' This uses the same '=' criteria as the transactional Fill, followed by strOrderBy appended
     ''' verbatim; an empty strOrderBy leaves a bare ORDER BY.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table based on criteria matching the
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
     ''' This is the transactional key lookup. A key pair that matches nothing adds no rows and
     ''' raises no error.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
 
         ' *************************************************************************************
         ' Fill: Retrieves data from the SalesPayments table based on a primary key.

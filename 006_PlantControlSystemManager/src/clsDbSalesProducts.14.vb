@@ -403,6 +403,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Public Event SalesProductsRowChanged As SalesProductsRowChangeEventHandler
         Public Event SalesProductsRowDeleting As SalesProductsRowChangeEventHandler
         Public Event SalesProductsRowDeleted As SalesProductsRowChangeEventHandler
+        Public Delegate Sub SalesProductsRowChangeEventHandler(ByVal sender As Object, ByVal e As clsDbSalesProducts.clsDtSalesProductsRowChangeEventArgs)
 
         Public Sub New()
             MyBase.New()

@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' Format is: New SqlParameter("@ColumnName", Value)</param>
     ''' <returns>A type safe Dataset</returns>
     ''' <remarks>May throw an aaplication exception</remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String _
             , ByVal scConnection As SqlConnection _
             , ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
 
@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' Format is: New SqlParameter("@ColumnName", Value)</param>
     ''' <returns>A type safe Dataset</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection _
         , ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
 
         ' Same filter rules as GetDataSetSort, except that string values are compared with LIKE
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' Format is: New SqlParameter("@ColumnName", Value)</param>
     ''' <returns>A type safe Dataset</returns>
     ''' <remarks>May throw an aaplication exception</remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String _
             , ByVal scConnection As SqlConnection _
             , ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
 
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <param name="intfldSaleProductID">Search parameter</param>
     ''' <returns>A type safe Dataset</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection _
             , ByVal lngfldSaleID As Int64 _
             , ByVal intfldSaleProductID As Int32) As clsDsSalesProducts
 
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <param name="intfldSaleProductID">Search parameter</param>
     ''' <returns>A type safe Dataset</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String _
             , ByVal scConnection As SqlConnection _
             , ByVal lngfldSaleID As Int64 _
             , ByVal intfldSaleProductID As Int32) As clsDsSalesProducts
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <param name="intfldSaleProductID">Search parameter</param>
     ''' <returns>A list of rows meeting the criteria</returns>
     ''' <remarks></remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection _
             , ByVal lngfldSaleID As Int64 _
             , ByVal intfldSaleProductID As Int32) As clsDsSalesProducts
 
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <remarks>You can supply zero parameters to return an array list of all datarows in all type safe DataSets for the 
     ''' table represented by this business object.
     ''' May throw an exception.</remarks>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
 
         ' Exact-match filter with no sort. Zero parameters return the whole table, and every
         ' matching row is returned, not only the first.
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <remarks>You can supply zero parameters to return an array list of all datarows in all type safe DataSets for the 
     ''' table represented by this business object.  If more than one parameter is supplied the query utilises logical AND: all parameters have to match.
     ''' May throw an exception.</remarks>
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesProducts
 
         ' String values use LIKE, all other values use =, all clauses are ANDed, and there is no
         ' sort. Zero parameters return the whole table.
@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <remarks>The connection and transaction are passed in to allow a series of these calls to 
     ''' take place befor eboth are closed after all are complete.
     ''' May throw an exception.</remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection _
                                                 , ByVal stTransaction As SqlTransaction) As clsDrSalesProducts
 
         ' With no WHERE and no ORDER BY, this reads the whole table and keeps only its first row.
@@ -716,7 +716,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <remarks>The connection and transaction are passed in to allow a series of these calls to 
     ''' take place befor eboth are closed after all are complete.
     ''' May throw an exception.</remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection _
         , ByVal stTransaction As SqlTransaction _
         , ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesProducts
 
@@ -797,7 +797,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' <remarks>The connection and transaction are passed in to allow a series of these calls to 
     ''' take place befor eboth are closed after all are complete.
     ''' May throw an exception.</remarks>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection _
         , ByVal stTransaction As SqlTransaction _
         , ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesProducts
 

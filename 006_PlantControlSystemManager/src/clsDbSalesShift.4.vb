@@ -5,19 +5,6 @@ Partial Friend NotInheritable Class clsDbSalesShift
 
 #Region " Data Access Methods "
 
-    ''' <summary>
-    ''' Ensures an ORDER BY clause holds only column names, separators and sort directions.
-    ''' </summary>
-    Private Shared Function CheckSalesShiftOrderBy(ByVal strOrderBy As String) As String
-        ' Only letters, digits, underscores, whitespace, square brackets, commas and periods are
-        ' allowed. "[fldSalesShiftOpenDate] DESC, [fldSalesShiftID]" passes, while text holding a
-        ' quote, semicolon, parenthesis or dash throws. A null or empty value skips the test and
-        ' comes back unchanged.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        ' Callers splice this text straight into the SQL after "ORDER BY ", so every character
-        ' that reaches the query has passed the pattern above.
-        Return strOrderBy
-    End Function
 
     ''' <summary>
     ''' Retrieve DataSet from SalesShift

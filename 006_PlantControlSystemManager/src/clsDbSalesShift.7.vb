@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' </summary>
     ''' <param name="dsDataSet">DataSet: Values for dataset.</param>
     ''' <remarks>If error occurs, ApplicationException is thrown.</remarks>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet)
         ' Opens its own connection from Connection.PcsConnectionString, so this read runs
         ' outside any transaction a caller holds on another connection.
         Dim sSQL As String
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' <param name="dsDataSet">DataSet: Values for dataset.</param>
     ''' <param name="aspParams">SqlParameter(): Parameter values.</param>
     ''' <remarks>If error occurs, ApplicationException is thrown.</remarks>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
         Dim sSQL As String
         Dim aList As List(Of String)
         Dim spParam As SqlParameter
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' <param name="dsDataSet">DataSet: Values for dataset.</param>
     ''' <param name="aspParams">SqlParameter(): Parameter values.</param>
     ''' <remarks>If error occurs, ApplicationException is thrown.</remarks>
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlParameter)
         Dim sSQL As String
         Dim aList As List(Of String)
         Dim spParam As SqlParameter
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' <param name="dsDataSet">DataSet: Values for dataset.</param>
     ''' <param name="lngfldSalesShiftID">Long: Value for SalesShiftID.</param>
     ''' <remarks>If error occurs, ApplicationException is thrown.</remarks>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldSalesShiftID As Long)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, ByVal lngfldSalesShiftID As Long)
         ' Fills the single matching row. An unknown ID adds nothing and leaves rows already in
         ' the data set in place.
         Dim sSQL As String

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
 
     ' Get all records from table sorted by required field(s)
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection) As clsDsSalesShiftPayments
 
         Try
@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
 
     ' Get only selected records from table (with multiple AND conditions)
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
         Try
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
     ' Get only selected records from table sorted by required field(s)
     ' (with multiple AND conditions)
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                 ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get records from table (with multiple LIKE conditions)
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
         Try
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
     ' Get records from table sorted by required field(s)
     ' (with multiple LIKE conditions)
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                                         ByVal scConnection As SqlConnection, _
                                                         ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     ''' Looks up by the pair fldSalesShiftID and fldPaymentID. Both are Long, so AddWithValue sends
     ''' them as bigint. When nothing matches, the result is an empty table, not Nothing.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
                 ByVal lngfldSalesShiftID As Long, _
                 ByVal lngfldPaymentID As Long) As clsDsSalesShiftPayments
 
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get records from table sorted by required field(s)
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                 ByVal scConnection As SqlConnection, _
                 ByVal lngfldSalesShiftID As Long, _
                 ByVal lngfldPaymentID As Long) As clsDsSalesShiftPayments
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 #End Region
 
     ' Get a single record from table by its primary key
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                 ByVal lngfldSalesShiftID As Long, _
                 ByVal lngfldPaymentID As Long) As clsDsSalesShiftPayments
 
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get selected records from table (with multiple AND conditions)
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
         Try
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get selected records from table (with multiple LIKE conditions)
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As SqlConnection, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDsSalesShiftPayments
 
         Try
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get the first record from table as a data row
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction) As clsDrSalesShiftPayments
 
         ' Returns Nothing when the table is empty.
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get the first selected record from table as a data row (with multiple AND conditions)
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesShiftPayments
 
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get the first selected record from table as a data row (with multiple LIKE conditions)
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal ParamArray aspParams() As SqlParameter) As clsDrSalesShiftPayments
 
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Function
 
     ' Get a single record from table by its primary key as a data row
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal lngfldSalesShiftID As Long, _
                 ByVal lngfldPaymentID As Long) As clsDrSalesShiftPayments

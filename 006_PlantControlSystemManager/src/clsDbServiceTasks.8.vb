@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get records from the database as a DataSet.
     ''' The calling function is responsible for closing the DataSet.
     '''</summary>
-    Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
                                                     stTransaction As SqlClient.SqlTransaction, ByVal ParamArray _
                                                     aspParams() As SqlClient.SqlParameter) As clsDsServiceTasks
 
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get records from the database as a data set.
     ''' The calling function is responsible for closing the data set.
     '''</summary>
-    Friend Overloads Shared Function GetDataSetLike(scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLike(scConnection As SqlClient.SqlConnection, _
                                                     stTransaction As SqlClient.SqlTransaction, ByVal ParamArray _
                                                     aspParams() As SqlClient.SqlParameter) As clsDsServiceTasks
 
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get records from the database as a data set.
     ''' The calling function is responsible for closing the data set.
     '''</summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSetLikeSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
                                                         stTransaction As SqlClient.SqlTransaction, ByVal ParamArray _
                                                         aspParams() As SqlClient.SqlParameter) As clsDsServiceTasks
 
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get a record from the database as a DataSet
     ''' The calling function is responsible for closing the DataSet.
     '''</summary>
-    Friend Overloads Shared Function GetDataSet(scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(scConnection As SqlClient.SqlConnection, _
                                                 stTransaction As SqlClient.SqlTransaction, lngfldServiceTasksID As Long) As  _
                                                 clsDsServiceTasks
 
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get a record from the database as a DataSet.
     ''' The calling function is responsible for closing the DataSet.
     '''</summary>
-    Friend Overloads Shared Function GetRecord(scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(scConnection As SqlClient.SqlConnection, _
                                                stTransaction As SqlClient.SqlTransaction, _
                                                lngfldServiceTasksID As Long) As clsDsServiceTasks
 
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get records from the database dataset.
     ''' The calling function is responsible for closing the dataset.
     '''</summary>
-    Friend Overloads Shared Function GetRecord(scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(scConnection As SqlClient.SqlConnection, _
                                                stTransaction As SqlClient.SqlTransaction, ByVal ParamArray _
                                                aspParams() As SqlClient.SqlParameter) As clsDsServiceTasks
 
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' Get records from the database dataset.
     ''' The calling function is responsible for closing the dataset.
     '''</summary>
-    Friend Overloads Shared Function GetRecordLike(scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(scConnection As SqlClient.SqlConnection, _
                                                    stTransaction As SqlClient.SqlTransaction, ByVal ParamArray _
                                                    aspParams() As SqlClient.SqlParameter) As clsDsServiceTasks
 
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a DataSet from the database
     '''</summary>
-    Friend Overloads Shared Sub Fill(dsDataSet As DataSet)
+    Friend Shared Sub Fill(dsDataSet As DataSet)
 
         ' Opens its own connection from Connection.PcsConnectionString, so it runs outside any
         ' transaction the caller holds. Rows go into the "ServiceTasks" table of the given
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a dataset from the database
     '''</summary>
-    Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
+    Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
 
         ' Loads the whole table into the given DataSet on a separate connection, sorted by the
         ' checked clause. The constant already ends in "ORDER BY ", so the sort text is appended
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a dataset from the database
     '''</summary>
-    Friend Overloads Shared Sub Fill(dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub Fill(dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         ' Exact-match filter into the caller's DataSet on a separate connection. Merge or append
         ' behaviour is the same as the unfiltered Fill.
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a dataset from the database
     '''</summary>
-    Friend Overloads Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         ' Exact-match filter plus checked ORDER BY into the caller's DataSet. The order only
         ' matters for rows newly added to the table.
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a DataSet from the database by comparing the selection criteria for a record using LIKE comparison
     '''</summary>
-    Friend Overloads Shared Sub FillLike(dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLike(dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         ' LIKE for String values and "=" for the rest, into the caller's DataSet on a separate
         ' connection.
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a DataSet from the database by comparing the selection criteria for a record using LIKE comparison
     '''</summary>
-    Friend Overloads Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLikeSort(dsDataSet As DataSet, strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         ' LIKE/= filter and checked ORDER BY, into the caller's DataSet on a separate connection.
         Try
@@ -809,7 +809,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''<summary>
     ''' Fill a DataSet from the database based upon the table's primary key(s)
     '''</summary>
-    Friend Overloads Shared Sub Fill(dsDataSet As DataSet, lngfldServiceTasksID As Long)
+    Friend Shared Sub Fill(dsDataSet As DataSet, lngfldServiceTasksID As Long)
 
         ' Adds the rows with the given fldServiceTasksID to the caller's DataSet. A missing key
         ' adds nothing and raises no error.

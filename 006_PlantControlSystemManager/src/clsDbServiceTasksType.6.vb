@@ -628,7 +628,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     ''' <summary>
     ''' Loads every row into a data set the caller owns, using a connection opened here.
     ''' </summary>
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet)
         Dim strSQLStatement As String
 
         Try
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     ''' <summary>
     ''' Same as Fill, sorted by strOrderBy.
     ''' </summary>
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Dim strSQLStatement As String
 
         Try

@@ -850,18 +850,6 @@ Partial Friend NotInheritable Class clsDbSex
 
     End Function
 
-    ' Only column names, optionally bracketed and followed by ASC or DESC, separated by commas
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' The sort text is pasted into the SQL, so this pattern is its only gate. Each item is one
-        ' word of letters, digits or underscores, optionally in brackets, with an optional ASC or
-        ' DESC, and items are separated by commas. "fldSexDescription DESC, [fldSexCode]" passes.
-        ' "fldSexCode; SELECT 1", "LEN(fldSexCode)" and "[Sex Code]" fail. Nothing is tested as ""
-        ' and fails, so an empty sort always throws. Names are not checked against the table, so
-        ' an unknown column passes here and fails at the server.
-        If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-    End Sub
 
 
 #End Region

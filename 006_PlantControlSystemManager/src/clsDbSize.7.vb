@@ -846,54 +846,5 @@ Partial Friend NotInheritable Class clsDbSize
         End Try
     End Sub
 
-    ''' <summary>
-    '''   Builds the ORDER BY list from the Size table columns named in the given sort order.
-    ''' </summary>
-    ''' <param name="strOrderBy">
-    '''   Comma separated column names, each optionally followed by ASC or DESC.
-    ''' </param>
-    Private Shared Function BuildOrderBy(ByVal strOrderBy As String) As String
-        ' These names must match the columns in the SELECT lists above. A column added to the
-        ' queries cannot be used for sorting until it is also added here.
-        Dim astrColumns() As String = {"fldSizeID", "fldSizeDescription", "fldSizeActive", "fldSizeValue"}
-        Dim lstTerms As New List(Of String)
-        ' The sort text is concatenated into the SQL statement, so each comma-separated term is
-        ' checked against a fixed column list and rebuilt from that list. Any term that does not
-        ' match throws ArgumentException instead of reaching the server.
-        For Each strTerm As String In strOrderBy.Split(","c)
-            ' Spaces, tabs and line breaks all separate words. An empty string, a blank term or a
-            ' trailing comma gives zero parts and throws. A term such as "fldSizeValue DESC X"
-            ' gives three parts and also throws.
-            Dim astrParts() As String = strTerm.Split(New Char() {" "c, ChrW(9), ChrW(13), ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-            If astrParts.Length = 0 OrElse astrParts.Length > 2 Then Throw New ArgumentException("Invalid sort order: " & strOrderBy)
-            ' Brackets are removed before matching, so "[Size].[fldSizeValue]" is accepted as well
-            ' as "Size.fldSizeValue".
-            Dim strColumn As String = astrParts(0).Replace("[", "").Replace("]", "")
-            ' "Size." is five characters long, so Substring(5) turns "Size.fldSizeValue" into
-            ' "fldSizeValue". The prefix check ignores case.
-            If strColumn.StartsWith("Size.", StringComparison.OrdinalIgnoreCase) Then strColumn = strColumn.Substring(5)
-            ' Matching ignores case, and the output uses the list's spelling. For example,
-            ' "FLDSIZEID" becomes "[fldSizeID]".
-            Dim strMatch As String = Array.Find(astrColumns, Function(s As String) String.Equals(s, strColumn, StringComparison.OrdinalIgnoreCase))
-            If strMatch Is Nothing Then Throw New ArgumentException("Invalid sort order: " & strOrderBy)
-            Dim strSortTerm As String = "[" & strMatch & "]"
-            ' With no direction word the term has no ASC or DESC, so the server's default
-            ' ascending order applies.
-            If astrParts.Length = 2 Then
-                If String.Equals(astrParts(1), "ASC", StringComparison.OrdinalIgnoreCase) OrElse _
-                   String.Equals(astrParts(1), "DESC", StringComparison.OrdinalIgnoreCase) Then
-                    ' Only ASC or DESC in any case is accepted, and it is written in upper case:
-                    ' "desc" becomes "DESC".
-                    strSortTerm &= " " & astrParts(1).ToUpperInvariant()
-                Else
-                    Throw New ArgumentException("Invalid sort order: " & strOrderBy)
-                End If
-            End If
-            lstTerms.Add(strSortTerm)
-        Next
-        ' Example: "size.fldSizeValue desc, [fldSizeID]" returns "[fldSizeValue] DESC,
-        ' [fldSizeID]".
-        Return String.Join(", ", lstTerms.ToArray())
-    End Function
 
 End Class

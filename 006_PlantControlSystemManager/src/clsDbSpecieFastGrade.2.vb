@@ -598,24 +598,6 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         Return dsSpecieFastGrade
     End Function
 
-    ' only columns of this table, optionally followed by ASC or DESC, are accepted as sort terms
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        Dim strTerm As String
-        ' An empty or Nothing sort string splits into a single empty term, which the pattern
-        ' rejects. So every Sort overload needs at least one column to sort by.
-        For Each strTerm In Split(strOrderBy, ",")
-            ' Each comma-separated term must be one of the three column names, optionally in
-            ' brackets and optionally followed by ASC or DESC, in any letter case. For example,
-            ' "fldGradeCode DESC, [fldSpecieCode]" passes, while "fldGradeCode," fails because of
-            ' the empty second term.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strTerm, "^\s*\[?(fldSpecieCode|fldSpeciesFastGradeID|fldGradeCode)\]?(\s+(ASC|DESC))?\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
-                Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
-            End If
-        Next
-        ' The input comes back unchanged, including brackets, case and spacing, once every term
-        ' has matched. The SQL therefore gets exactly what the caller wrote.
-        Return strOrderBy
-    End Function
 
 #End Region
 

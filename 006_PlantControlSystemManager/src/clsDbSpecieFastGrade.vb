@@ -2,6 +2,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
 #Region " Fields "
 
+    Public Const TableName As String = "SpecieFastGrade"
+
     Public Const FieldNamefldSpecieCode As String = "fldSpecieCode"
     ''' <summary>
     ''' SmallInt matches the Short arguments for both key columns, so values range from -32768 to

@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 	''' of type [bigint]. </param>
 	''' <param name="strStockTakeScannedCode">The value for column [StockTake].[StockTakeScannedCode] 
 	''' of type [nvarchar]. </param>
-	Friend Shared Sub Update( _
+	Friend Shared Overloads Sub Update( _
 	 ByVal lngfldStockTakeID As Long, _
 	 ByVal strfldStockTakeProductDescription As String, _
 	 ByVal strfldStockTakeProductPackage As String, _
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 	End Sub
 
 	'=====================================================================================================================================================
-	Friend Shared Sub Update(ByVal drRow As clsDbStockTake.clsDrStockTake)
+	Friend Shared Overloads Sub Update(ByVal drRow As clsDbStockTake.clsDrStockTake)
 
 		' Same full update with both values and key read from the row. The key appears only in
 		' WHERE, so no Update here changes fldStockTakeID. Runs on its own connection and ignores
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 	''' </remarks>
 	''' <param name="lngfldStockTakeID">[in] primary key [StockTake].[fldStockTakeID] </param>
 	''' <param name="aspParams">list of fields to be updated</param>
-	Friend Shared Sub Update(ByVal lngfldStockTakeID As Long, ByVal ParamArray aspParams() As SqlParameter)
+	Friend Shared Overloads Sub Update(ByVal lngfldStockTakeID As Long, ByVal ParamArray aspParams() As SqlParameter)
 
 		' Updates only the columns named by the given parameters, in the row whose key is
 		' lngfldStockTakeID. At least one parameter is needed. With none, the SET list is empty,
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 	''' <remarks>
 	''' Source table: <c>dbo.[StockTake]</c>
 	''' </remarks>
-	Friend Shared Sub Update( _
+	Friend Shared Overloads Sub Update( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal lngfldStockTakeID As Long, _
 	 ByVal strfldStockTakeProductDescription As String, _

@@ -12,14 +12,6 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' </summary>
     Private Shared ReadOnly rgxOrderBy As New Regex("^\s*((\[\w+\]|\w+)(\.(\[\w+\]|\w+))?(\s+(ASC|DESC))?)(\s*,\s*(\[\w+\]|\w+)(\.(\[\w+\]|\w+))?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase)
 
-    ''' <summary>
-    ''' A clause that matches is returned unchanged, and null or empty text is returned without any
-    ''' check. Anything else throws. Callers append the result directly after "ORDER BY ".
-    ''' </summary>
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        If String.IsNullOrEmpty(strOrderBy) OrElse rgxOrderBy.IsMatch(strOrderBy) Then Return strOrderBy
-        Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-    End Function
 
     Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlParameter) As clsDrStockTake
         Dim drReturn As clsDrStockTake = Nothing

@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' Looks up one StockTake record by id and returns it as a typed row, or Nothing when no record
     ''' has that id. If several rows came back, only the first would be returned.
     ''' </summary>
-    Friend Overloads Shared Function _
+    Friend Shared Function _
         GetDataRow(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal lngfldStockTakeID As Int64) As clsDBStockTake.clsDrStockTake
 
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' Returns every StockTake row, unfiltered; without ORDER BY the row order is not guaranteed.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection _
         ) As clsDBStockTake.clsDtStockTake
 
         Try
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' As GetDataTable, with the caller's sort text screened by CheckOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection _
         ) As clsDBStockTake.clsDtStockTake
 
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' Exact-match filter: each parameter names a column and the value that column must equal.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDBStockTake.clsDtStockTake
 
         Try
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' The exact-match filter of GetDataTable with parameters, followed by the caller's sort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDBStockTake.clsDtStockTake
 
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' Pattern filter: string parameters are compared with LIKE, all others with "=".
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTableLike(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDBStockTake.clsDtStockTake
 
         Try
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' The pattern filter of GetDataTableLike, followed by the caller's sort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDBStockTake.clsDtStockTake
 
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' Returns the record with the given id as a table: its row when it exists, an empty table
     ''' otherwise.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal lngfldStockTakeID As Int64) As clsDBStockTake.clsDtStockTake
 
         Try
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' As the id lookup above with ORDER BY appended; the sort only changes anything when more than
     ''' one row carries the id.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal lngfldStockTakeID As Int64) As clsDBStockTake.clsDtStockTake
 
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' Returns every StockTake row inside the typed data set rather than as a standalone table.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection _
         ) As clsDsStockTake
 
         Try
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' As GetDataSet, with the caller's sort text screened by CheckOrderBy.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection _
         ) As clsDsStockTake
 
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' Exact-match filter returning the typed data set; parameter names follow the same column-name
     ''' rule as GetDataTable.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsStockTake
 
         Try
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' <summary>
     ''' The exact-match filter of GetDataSet with parameters, followed by the caller's sort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsStockTake
 

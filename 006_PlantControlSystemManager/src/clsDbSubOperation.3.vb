@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' Opens its own connection for this one statement, so the update is never part of a caller's
     ''' transaction. The key is matched by the WHERE clause and is never changed.
     ''' </summary>
-    Friend Shared Sub Update(ByVal lngfldSubOperationID As Long, ByVal dtfldSubOperationDate As DateTime, ByVal decfldSubOperationWeight As Decimal, ByVal shtfldOperatorCode As Short, ByVal intfldProductTypeID As Integer, ByVal lngfldSubOperationTransactionID As System.Nullable(Of Long), ByVal lngfldSubOperationKillNumber As System.Nullable(Of Long), ByVal lngfldSubOperationProductEAN As System.Nullable(Of Long), ByVal blnfldSubOperationProcessed As System.Nullable(Of Boolean), ByVal intfldSubOperationCount As System.Nullable(Of Int32), ByVal blnfldSubOperationExported As System.Nullable(Of Boolean), ByVal strfldSubOperationProductCode As String, ByVal strSubOperationMachineName As String)
+    Friend Shared Overloads Sub Update(ByVal lngfldSubOperationID As Long, ByVal dtfldSubOperationDate As DateTime, ByVal decfldSubOperationWeight As Decimal, ByVal shtfldOperatorCode As Short, ByVal intfldProductTypeID As Integer, ByVal lngfldSubOperationTransactionID As System.Nullable(Of Long), ByVal lngfldSubOperationKillNumber As System.Nullable(Of Long), ByVal lngfldSubOperationProductEAN As System.Nullable(Of Long), ByVal blnfldSubOperationProcessed As System.Nullable(Of Boolean), ByVal intfldSubOperationCount As System.Nullable(Of Int32), ByVal blnfldSubOperationExported As System.Nullable(Of Boolean), ByVal strfldSubOperationProductCode As String, ByVal strSubOperationMachineName As String)
         Try
             Dim Sql As String = "UPDATE [SubOperation] SET [fldSubOperationDate] = @fldSubOperationDate, [fldSubOperationWeight] = @fldSubOperationWeight, [fldOperatorCode] = @fldOperatorCode, [fldProductTypeID] = @fldProductTypeID, [fldSubOperationTransactionID] = @fldSubOperationTransactionID, [fldSubOperationKillNumber] = @fldSubOperationKillNumber, [fldSubOperationProductEAN] = @fldSubOperationProductEAN, [fldSubOperationProcessed] = @fldSubOperationProcessed, [fldSubOperationCount] = @fldSubOperationCount, [fldSubOperationExported] = @fldSubOperationExported, [fldSubOperationProductCode] = @fldSubOperationProductCode, [SubOperationMachineName] = @SubOperationMachineName WHERE [fldSubOperationID] = @fldSubOperationID"
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' Takes every value, including the key, straight from the row, so the row must already hold
     ''' DBNull where a column should be NULL. Opens its own connection.
     ''' </summary>
-    Friend Shared Sub Update(ByVal drRow As clsDrSubOperation)
+    Friend Shared Overloads Sub Update(ByVal drRow As clsDrSubOperation)
         Try
             Dim Sql As String = "UPDATE [SubOperation] SET [fldSubOperationDate] = @fldSubOperationDate, [fldSubOperationWeight] = @fldSubOperationWeight, [fldOperatorCode] = @fldOperatorCode, [fldProductTypeID] = @fldProductTypeID, [fldSubOperationTransactionID] = @fldSubOperationTransactionID, [fldSubOperationKillNumber] = @fldSubOperationKillNumber, [fldSubOperationProductEAN] = @fldSubOperationProductEAN, [fldSubOperationProcessed] = @fldSubOperationProcessed, [fldSubOperationCount] = @fldSubOperationCount, [fldSubOperationExported] = @fldSubOperationExported, [fldSubOperationProductCode] = @fldSubOperationProductCode, [SubOperationMachineName] = @SubOperationMachineName WHERE [fldSubOperationID] = @fldSubOperationID"
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' Updates only the columns named by the given parameters on the row with this key. The
     ''' connection is opened and closed here.
     ''' </summary>
-    Friend Shared Sub Update(ByVal lngfldSubOperationID As Long, ByVal ParamArray aspParams() As SqlParameter)
+    Friend Shared Overloads Sub Update(ByVal lngfldSubOperationID As Long, ByVal ParamArray aspParams() As SqlParameter)
         Dim strSQL As String
         Dim lstSqlClauses As New List(Of String)
         Try
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' is attached, so if the connection has a pending transaction the command throws instead of
     ''' running.
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal lngfldSubOperationID As Long, ByVal dtfldSubOperationDate As DateTime, ByVal decfldSubOperationWeight As Decimal, ByVal shtfldOperatorCode As Short, ByVal intfldProductTypeID As Integer, ByVal lngfldSubOperationTransactionID As System.Nullable(Of Long), ByVal lngfldSubOperationKillNumber As System.Nullable(Of Long), ByVal lngfldSubOperationProductEAN As System.Nullable(Of Long), ByVal blnfldSubOperationProcessed As System.Nullable(Of Boolean), ByVal intfldSubOperationCount As System.Nullable(Of Int32), ByVal blnfldSubOperationExported As System.Nullable(Of Boolean), ByVal strfldSubOperationProductCode As String, ByVal strSubOperationMachineName As String)
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, ByVal lngfldSubOperationID As Long, ByVal dtfldSubOperationDate As DateTime, ByVal decfldSubOperationWeight As Decimal, ByVal shtfldOperatorCode As Short, ByVal intfldProductTypeID As Integer, ByVal lngfldSubOperationTransactionID As System.Nullable(Of Long), ByVal lngfldSubOperationKillNumber As System.Nullable(Of Long), ByVal lngfldSubOperationProductEAN As System.Nullable(Of Long), ByVal blnfldSubOperationProcessed As System.Nullable(Of Boolean), ByVal intfldSubOperationCount As System.Nullable(Of Int32), ByVal blnfldSubOperationExported As System.Nullable(Of Boolean), ByVal strfldSubOperationProductCode As String, ByVal strSubOperationMachineName As String)
         Try
             Dim Sql As String = "UPDATE [SubOperation] SET [fldSubOperationDate] = @fldSubOperationDate, [fldSubOperationWeight] = @fldSubOperationWeight, [fldOperatorCode] = @fldOperatorCode, [fldProductTypeID] = @fldProductTypeID, [fldSubOperationTransactionID] = @fldSubOperationTransactionID, [fldSubOperationKillNumber] = @fldSubOperationKillNumber, [fldSubOperationProductEAN] = @fldSubOperationProductEAN, [fldSubOperationProcessed] = @fldSubOperationProcessed, [fldSubOperationCount] = @fldSubOperationCount, [fldSubOperationExported] = @fldSubOperationExported, [fldSubOperationProductCode] = @fldSubOperationProductCode, [SubOperationMachineName] = @SubOperationMachineName WHERE [fldSubOperationID] = @fldSubOperationID"
             ' No matching key means zero rows are affected, and that outcome is ignored without an

@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' <remarks>
     ''' Automatically generated.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow() As clsDrSubOperation
+    Friend Shared Function GetDataRow() As clsDrSubOperation
 
         Dim drRow As clsDrSubOperation = Nothing
 
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' <remarks>
     ''' Automatically generated.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSubOperation
+    Friend Shared Function GetDataRow(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSubOperation
 
         ' This returns Nothing when no record matches. When several records match, only the first
         ' one the server returns is kept.
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' <remarks>
     ''' Automatically generated.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSubOperation
+    Friend Shared Function GetDataRowLike(ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDrSubOperation
 
         Dim drRow As clsDrSubOperation = Nothing
 
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' <remarks>
     ''' Automatically generated.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataRow(ByVal lngfldSubOperationID As Long) As clsDrSubOperation
+    Friend Shared Function GetDataRow(ByVal lngfldSubOperationID As Long) As clsDrSubOperation
 
         Dim drRow As clsDrSubOperation = Nothing
 
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' <remarks>
     ''' Automatically generated.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable() As clsDtSubOperation
+    Friend Shared Function GetDataTable() As clsDtSubOperation
 
         Dim dtTable As clsDtSubOperation
 

@@ -756,7 +756,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' <returns>A DataSet containing all the records in the table</returns>
     ''' <remarks>This method creates a new SqlCommand & SqlDataAdapter instance for 
     ''' each call</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) _
             As clsDsSupplier
 
         ' This fills the data set with every row, unfiltered and unsorted.
@@ -806,7 +806,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' <returns>A DataSet containing all the records in the table</returns>
     ''' <remarks>This method creates a new SqlCommand & SqlDataAdapter instance for 
     ''' each call</remarks>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) _
             As clsDsSupplier
 
         ' This is GetDataSet with strOrderBy appended after ORDER BY. It is validated inside the
@@ -858,7 +858,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' <returns>A DataSet containing all the records in the table</returns>
     ''' <remarks>This method creates a new SqlCommand & SqlDataAdapter instance for 
     ''' each call</remarks>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsSupplier
 
         ' This uses the same equality filter as the ParamArray GetDataTable, but the result is

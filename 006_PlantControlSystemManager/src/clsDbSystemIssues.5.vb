@@ -825,27 +825,6 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 
 #Region " Private Methods "
 
-    ' Accepts only column names (plain, bracketed or qualified) with optional ASC/DESC, separated by commas
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-
-        ' An identifier is either a bracketed name containing no brackets or a run of word
-        ' characters. It may carry one dot qualifier and be followed by ASC or DESC.
-        ' "[fldSystemIssuesPriority] DESC, fldSystemIssuesDate" passes, and so does
-        ' "SystemIssues.fldSystemIssuesDate ASC". A three-part name, a function call, a semicolon,
-        ' a quote or an empty string does not. A bare number such as 2 matches \w+ and SQL Server
-        ' reads it as a column position, so "2 DESC" sorts by fldSystemIssuesDate descending.
-        Const strPattern As String = "^\s*(\[[^\[\]]+\]|\w+)(\.(\[[^\[\]]+\]|\w+))?(\s+(ASC|DESC))?(\s*,\s*(\[[^\[\]]+\]|\w+)(\.(\[[^\[\]]+\]|\w+))?(\s+(ASC|DESC))?)*\s*$"
-
-        ' IgnoreCase lets asc, Desc and similar spellings pass. Names are not checked against the
-        ' table's columns, so an unknown column passes here and fails when the query runs. A
-        ' Nothing argument makes Regex.IsMatch throw ArgumentNullException rather than this
-        ' ApplicationException.
-        If (Regex.IsMatch(strOrderBy, strPattern, RegexOptions.IgnoreCase) = False) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        ' The text is returned unchanged, with no brackets added and no case or spacing
-        ' normalised.
-        Return strOrderBy
-
-    End Function
 
 #End Region
 

@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' Returns a dataset whose "SystemIssues" table holds the rows with the given ID. The table is
 	''' empty when the ID does not exist.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSet( _
+	Friend Shared Function GetDataSet( _
 		ByVal scConnection As SqlConnection, _
 		ByVal lngfldSystemIssuesID As Long _
 		) As clsDsSystemIssues
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' Same query as GetDataSet by ID, with strOrderBy appended after the WHERE clause. strOrderBy
 	''' must be non-empty.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSetSort( _
+	Friend Shared Function GetDataSetSort( _
 		  ByVal strOrderBy As String, _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal lngfldSystemIssuesID As Long _
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' Returns the whole dataset, not a single row. The matching row, if any, is in its
 	''' "SystemIssues" table.
 	''' </summary>
-	Friend Overloads Shared Function GetRecord( _
+	Friend Shared Function GetRecord( _
 		 ByVal scConnection As SqlConnection, _
 		 ByVal lngfldSystemIssuesID As Long _
 		) As clsDsSystemIssues
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' Exact-match filter. Every parameter is compared with '=' and the conditions are joined with
 	''' AND. With no parameters, all rows are returned.
 	''' </summary>
-	Friend Overloads Shared Function GetRecord( _
+	Friend Shared Function GetRecord( _
 		  ByVal scConnection As SqlConnection, _
 		  ParamArray aspParams() As SqlParameter _
 		  ) As clsDsSystemIssues
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="scConnection">An open database connection</param>
 	''' <param name="aspParams">Zero or more parameters to match records with. Specify pairs of comma-separated field/value pairs.
 	''' Each pair consists of a SqlParameter for the field and a literal value.</param>
-	Friend Overloads Shared Function GetRecordLike( _
+	Friend Shared Function GetRecordLike( _
 		  ByVal scConnection As SqlConnection, _
 		  ParamArray aspParams() As SqlParameter _
 		  ) As clsDsSystemIssues
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' </summary>
 	''' <param name="scConnection">An open database connection</param>
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction _
 		) As clsDrSystemIssues
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' Returns the first row whose fields equal all the parameters, or Nothing when none match.
 	''' With several matches and no ORDER BY, which one comes first is not defined.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal stTransaction As SqlTransaction, _
 		  ParamArray aspParams() As SqlParameter _
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
 	''' <param name="aspParams">Zero or more parameters to match records with. Specify pairs of comma-separated field/value pairs.
 	''' Each pair consists of a SqlParameter for the field and a literal value.</param>
-	Friend Overloads Shared Function GetDataRowLike( _
+	Friend Shared Function GetDataRowLike( _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal stTransaction As SqlTransaction, _
 		  ParamArray aspParams() As SqlParameter _
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="scConnection">An open database connection</param>
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
 	''' <param name="lngfldSystemIssuesID">filter for column [fldSystemIssuesID]</param>
-	Friend Overloads Shared Function GetDataRow( _
+	Friend Shared Function GetDataRow( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal lngfldSystemIssuesID As Long _
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' </summary>
 	''' <param name="scConnection">An open database connection</param>
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction _
 		) As clsDtSystemIssues
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="strOrderBy">The csv field list to sort by</param>
 	''' <param name="scConnection">An open database connection</param>
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		  ByVal strOrderBy As String, _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal stTransaction As SqlTransaction _
@@ -735,7 +735,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
 	''' <param name="aspParams">Zero or more parameters to match records with. Specify pairs of comma-separated field/value pairs.
 	''' Each pair consists of a SqlParameter for the field and a literal value.</param>
-	Friend Overloads Shared Function GetDataTable( _
+	Friend Shared Function GetDataTable( _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal stTransaction As SqlTransaction, _
 		  ParamArray aspParams() As SqlParameter _
@@ -803,7 +803,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 	''' <param name="stTransaction">SqlTransaction being used, or Nothing</param>
 	''' <param name="aspParams">Zero or more parameters to match records with. Specify pairs of comma-separated field/value pairs.
 	''' Each pair consists of a SqlParameter for the field and a literal value.</param>
-	Friend Overloads Shared Function GetDataTableSort( _
+	Friend Shared Function GetDataTableSort( _
 		  ByVal strOrderBy As String, _
 		  ByVal scConnection As SqlConnection, _
 		  ByVal stTransaction As SqlTransaction, _

@@ -627,54 +627,5 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 #End Region
 
-   ''' <summary>
-   ''' Turns the caller's sort text into an ORDER BY list built only from the three known column
-   ''' names and ASC or DESC, so no other caller text reaches the SQL. Example:
-   ''' "fldsystemissuesdetailsdate desc, [fldSystemIssuesID]" becomes "[fldSystemIssuesDetailsDate]
-   ''' DESC, [fldSystemIssuesID]".
-   ''' </summary>
-   Private Shared Function GetOrderByClause(ByVal strOrderBy As String) As String
-      Dim astrColumns() As String = {"fldSystemIssuesID", "fldSystemIssuesDetailsDate", "fldSystemIssuesDetailsComments"}
-      Dim lstTerms As New System.Collections.Generic.List(Of String)
-      ' Nothing is read as an empty string, which still gives one empty term and so throws below.
-      ' Every sort method therefore needs at least one column. A trailing comma or ",," fails the
-      ' same way.
-      For Each strTerm As String In If(strOrderBy, String.Empty).Split(","c)
-         ' A Nothing separator array splits on whitespace, and empty entries are dropped, so extra
-         ' spaces around a column or direction are accepted.
-         Dim astrParts() As String = strTerm.Split(CType(Nothing, Char()), System.StringSplitOptions.RemoveEmptyEntries)
-         ' Each term is one column name, optionally followed by one direction word. "col ASC
-         ' extra" is rejected.
-         If astrParts.Length < 1 OrElse astrParts.Length > 2 Then
-            Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-         End If
-         Dim strColumn As String = astrParts(0)
-         ' One pair of square brackets around the name is allowed and is stripped before the
-         ' lookup. The Length > 1 test keeps a lone "[" from being treated as bracketed.
-         If strColumn.Length > 1 AndAlso strColumn.StartsWith("[") AndAlso strColumn.EndsWith("]") Then
-            strColumn = strColumn.Substring(1, strColumn.Length - 2)
-         End If
-         ' The match ignores case. The output uses the spelling from astrColumns, not the
-         ' caller's.
-         Dim strMatch As String = System.Array.Find(astrColumns, Function(c) String.Equals(c, strColumn, System.StringComparison.OrdinalIgnoreCase))
-         If strMatch Is Nothing Then
-            Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-         End If
-         Dim strDirection As String = String.Empty
-         ' With no direction word nothing is appended, so SQL Server sorts that column ascending
-         ' by default.
-         If astrParts.Length = 2 Then
-            If String.Equals(astrParts(1), "ASC", System.StringComparison.OrdinalIgnoreCase) Then
-               strDirection = " ASC"
-            ElseIf String.Equals(astrParts(1), "DESC", System.StringComparison.OrdinalIgnoreCase) Then
-               strDirection = " DESC"
-            Else
-               Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-            End If
-         End If
-         lstTerms.Add("[" & strMatch & "]" & strDirection)
-      Next
-      Return String.Join(", ", lstTerms.ToArray)
-   End Function
 
 End Class

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
     ''@param stTransaction Active transaction to use or Nothing, if no transaction.
     ''@param aspParams Values for the search criteria.
     ''
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter())
+    Friend Shared Sub FillLike(ByVal dsDataSet As System.Data.DataSet, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter())
         Try
             Dim strSql As String
             Dim aspParam As System.Data.SqlClient.SqlParameter
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
     ''@param stTransaction Active transaction to use or Nothing, if no transaction.
     ''@param aspParams Values for the search criteria.
     ''
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As System.String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter())
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As System.String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter())
         Try
             Dim strSql As String
             Dim aspParam As System.Data.SqlClient.SqlParameter

@@ -41,21 +41,21 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
         ''' leaves its field Nothing.
         ''' </summary>
         Friend Sub InitVars()
-            Me.m_dcfldSystemIssuesID = MyBase.Columns(Me.FieldNamefldSystemIssuesID)
-            Me.m_dcfldSystemIssuesDetailsDate = MyBase.Columns(Me.FieldNamefldSystemIssuesDetailsDate)
-            Me.m_dcfldSystemIssuesDetailsComments = MyBase.Columns(Me.FieldNamefldSystemIssuesDetailsComments)
+            Me.m_dcfldSystemIssuesID = MyBase.Columns(FieldNamefldSystemIssuesID)
+            Me.m_dcfldSystemIssuesDetailsDate = MyBase.Columns(FieldNamefldSystemIssuesDetailsDate)
+            Me.m_dcfldSystemIssuesDetailsComments = MyBase.Columns(FieldNamefldSystemIssuesDetailsComments)
         End Sub
         
         Private Sub InitClass()
             ' The order in which columns are added here is the ItemArray order that
             ' AddSystemIssuesDetailsRow relies on.
-            Me.m_dcfldSystemIssuesID = New Global.System.Data.DataColumn(Me.FieldNamefldSystemIssuesID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldSystemIssuesID = New Global.System.Data.DataColumn(FieldNamefldSystemIssuesID, GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldSystemIssuesID.AllowDBNull = false
             MyBase.Columns.Add(Me.m_dcfldSystemIssuesID)
-            Me.m_dcfldSystemIssuesDetailsDate = New Global.System.Data.DataColumn(Me.FieldNamefldSystemIssuesDetailsDate, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldSystemIssuesDetailsDate = New Global.System.Data.DataColumn(FieldNamefldSystemIssuesDetailsDate, GetType(Date), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldSystemIssuesDetailsDate.AllowDBNull = false
             MyBase.Columns.Add(Me.m_dcfldSystemIssuesDetailsDate)
-            Me.m_dcfldSystemIssuesDetailsComments = New Global.System.Data.DataColumn(Me.FieldNamefldSystemIssuesDetailsComments, GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            Me.m_dcfldSystemIssuesDetailsComments = New Global.System.Data.DataColumn(FieldNamefldSystemIssuesDetailsComments, GetType(String), Nothing, Global.System.Data.MappingType.Element)
             Me.m_dcfldSystemIssuesDetailsComments.AllowDBNull = false
             MyBase.Columns.Add(Me.m_dcfldSystemIssuesDetailsComments)
         End Sub

@@ -714,24 +714,6 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
     End Function
 
-    ''' <summary>
-    ''' Guards the sort text, which is added to the SQL as is because it cannot be passed as a
-    ''' parameter. Only letters, digits, brackets, underscore, period, comma and space pass.
-    ''' "[fldSystemIssuesStateDescription] DESC, fldSystemIssuesStateID" is accepted, but a quote,
-    ''' semicolon or dash throws. Char.IsLetterOrDigit also accepts non-ASCII letters.
-    ''' </summary>
-    Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-
-        ' Nothing returns here without any check.
-        If strOrderBy Is Nothing Then Return
-
-        For Each chChar As Char In strOrderBy
-            If Not (Char.IsLetterOrDigit(chChar) OrElse "[]_., ".IndexOf(chChar) >= 0) Then
-                Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
-            End If
-        Next
-
-    End Sub
 
 #End Region
 

@@ -5,19 +5,6 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
 #Region "Methods"
 
-    'only column names, brackets, commas, dots and sort keywords may be used to sort
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing or an empty string skips the check and is returned unchanged. Anything else
-        ' may hold only word characters, brackets, whitespace, commas and dots.
-        ' "[fldSystemIssuesStateDescription] DESC, fldSystemIssuesStateID" passes, while any
-        ' quote, semicolon, parenthesis or dash is rejected.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
-            ' Callers concatenate the returned text straight into the statement, so this throw
-            ' is the only point where a sort expression is refused.
-            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        End If
-        Return strOrderBy
-    End Function
 
 #Region "GetDataTable"
 

@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
 #Region " Update "
 
   ' Update Method using Individual Fields
-  Friend Shared Overloads Sub Update( _
+  Friend Shared Sub Update( _
    ByVal lngfldSystemIssuesStateID As Long, ByVal strfldSystemIssuesStateDescription As String, ByVal blnfldSystemIssuesStateActive As Boolean)
     ' Overwrites both the description and the active flag of the record selected by the ID.
     Try
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
   End Sub
 
   ' Update Method using DataRow
-  Friend Shared Overloads Sub Update(ByVal drRow As clsDbSystemIssuesState.clsDrSystemIssuesState)
+  Friend Shared Sub Update(ByVal drRow As clsDbSystemIssuesState.clsDrSystemIssuesState)
     ' The ID field of drRow selects the record, and both other columns are overwritten from the
     ' row.
     Try
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
   End Sub
 
   ' Update Method using SqlParameters
-  Friend Shared Overloads Sub Update( _
+  Friend Shared Sub Update( _
    ByVal lngfldSystemIssuesStateID As Long, ByVal ParamArray aspParams() As SqlParameter)
     ' The list is built before the Try, but it is only filled inside it.
     Dim strUpdates As New List(Of String)
@@ -706,7 +706,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
   End Sub
 
   ' Update Method using Individual Fields
-  Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
+  Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
    ByVal lngfldSystemIssuesStateID As Long, ByVal strfldSystemIssuesStateDescription As String, ByVal blnfldSystemIssuesStateActive As Boolean)
     ' Uses the caller's open connection, which is left open. No transaction is set, so SqlClient
     ' rejects this command if the connection has a pending transaction.

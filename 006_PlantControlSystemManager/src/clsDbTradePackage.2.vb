@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
     ''' <summary>
     ''' Update a record in table "TradePackage".
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                              ByVal stTransaction As SqlTransaction, _
                              ByVal drRow As clsDrTradePackage)
         ' All failures reach the caller as an ApplicationException that keeps the original as its
@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
     ''' <summary>
     ''' Update a record in table "TradePackage".
     ''' </summary>
-    Friend Shared Sub Update(ByVal scConnection As SqlConnection, _
+    Friend Shared Overloads Sub Update(ByVal scConnection As SqlConnection, _
                              ByVal stTransaction As SqlTransaction, _
                              ByVal strfldTradePackageCode As String, _
                              ByVal ParamArray aspParams() As SqlParameter)

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' Builds the SELECT on TradePackage with one equality test per parameter and returns the
         ''' rows in the typed table.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTable( _
+        Friend Shared Function GetDataTable( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDtTradePackage
 
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' As GetDataTable with parameters, then sorted by the checked strOrderBy.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTableSort( _
+        Friend Shared Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDtTradePackage
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' As GetDataTable with parameters, except that String values are matched with LIKE.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTableLike( _
+        Friend Shared Function GetDataTableLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDtTradePackage
 
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' The LIKE filter of GetDataTableLike, followed by the checked sort.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTableLikeSort( _
+        Friend Shared Function GetDataTableLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDtTradePackage
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' Lookup by one code. The result is an empty table when no row has that code.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTable( _
+        Friend Shared Function GetDataTable( _
             ByVal scConnection As SqlConnection, ByVal strfldTradePackageCode As String _
         ) As clsDtTradePackage
 
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' The one-code lookup with a checked sort. At most the rows sharing that code are ordered.
         ''' </summary>
-        Friend Overloads Shared Function GetDataTableSort( _
+        Friend Shared Function GetDataTableSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal strfldTradePackageCode As String _
         ) As clsDtTradePackage
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' Returns every row of TradePackage, unfiltered and unsorted, in the typed data set.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSet( _
+        Friend Shared Function GetDataSet( _
             ByVal scConnection As SqlConnection _
         ) As clsDsTradePackage
 
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' Every row of TradePackage, ordered by the checked strOrderBy.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSetSort( _
+        Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection _
         ) As clsDsTradePackage
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' The equality filter of GetDataTable, but the rows land in the data set's TradePackage
         ''' table.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSet( _
+        Friend Shared Function GetDataSet( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsTradePackage
 
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' The equality filter with a checked sort, returned as a data set.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSetSort( _
+        Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsTradePackage
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' The LIKE filter of GetDataTableLike, returned as a data set.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSetLike( _
+        Friend Shared Function GetDataSetLike( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsTradePackage
 
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' The LIKE filter with a checked sort, returned as a data set.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSetLikeSort( _
+        Friend Shared Function GetDataSetLikeSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsTradePackage
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' One-code lookup returned as a data set. No match gives an empty TradePackage table.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSet( _
+        Friend Shared Function GetDataSet( _
             ByVal scConnection As SqlConnection, ByVal strfldTradePackageCode As String _
         ) As clsDsTradePackage
 
@@ -650,7 +650,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' <summary>
         ''' One-code lookup with a checked sort, returned as a data set.
         ''' </summary>
-        Friend Overloads Shared Function GetDataSetSort( _
+        Friend Shared Function GetDataSetSort( _
             ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal strfldTradePackageCode As String _
         ) As clsDsTradePackage
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' Returns the row for one code in a typed data set. A code with no row gives an empty
         ''' TradePackage table rather than an exception, so callers must check the row count.
         ''' </summary>
-        Friend Overloads Shared Function GetRecord( _
+        Friend Shared Function GetRecord( _
             ByVal scConnection As SqlConnection, ByVal strfldTradePackageCode As String _
         ) As clsDsTradePackage
 
@@ -717,7 +717,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' Uses the same equality filter as GetDataSet with parameters. With no parameters every
         ''' row is returned, not one record, so callers must pass at least one.
         ''' </summary>
-        Friend Overloads Shared Function GetRecord( _
+        Friend Shared Function GetRecord( _
             ByVal scConnection As SqlConnection, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsTradePackage
 

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableLikeSort( _
+    Friend Shared Function GetDataTableLikeSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtTransaction
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTable( _
+    Friend Shared Function GetDataTable( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal lngfldTransactionID As Long) As clsDtTransaction
 
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataTableSort( _
+    Friend Shared Function GetDataTableSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal lngfldTransactionID As Long) As clsDtTransaction
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
            ByVal scConnection As SqlClient.SqlConnection) As clsDsTransaction
 
         ' There is no WHERE clause, so every row of the table is loaded into memory in one Fill.
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection) As clsDsTransaction
 
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransaction
 
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransaction
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetLike( _
+    Friend Shared Function GetDataSetLike( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransaction
 
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetLikeSort( _
+    Friend Shared Function GetDataSetLikeSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransaction
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSet( _
+    Friend Shared Function GetDataSet( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal lngfldTransactionID As Long) As clsDsTransaction
 
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetDataSetSort( _
+    Friend Shared Function GetDataSetSort( _
            ByVal strOrderBy As String, _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal lngfldTransactionID As Long) As clsDsTransaction
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal lngfldTransactionID As Long) As clsDsTransaction
 
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <remarks>
     ''' In order to enhance efficiency, this method leaves the SqlConnection object open upon return.
     ''' </remarks>
-    Friend Overloads Shared Function GetRecord( _
+    Friend Shared Function GetRecord( _
            ByVal scConnection As SqlClient.SqlConnection, _
            ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransaction
 

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' column, including the nullable ones. To leave a nullable column as DBNull, use
     ''' NewTransactionRow, set the fields, call the matching Set...Null method and add the row.
     ''' </summary>
-    Public Function AddTransactionRow(ByVal fldTransactionID As Long, _
+    Public Overloads Function AddTransactionRow(ByVal fldTransactionID As Long, _
       ByVal fldProductCode As String, ByVal fldGradeCode As String, _
       ByVal fldTransactionFresh As Boolean, ByVal fldPackageCode As String, _
       ByVal fldTransactionDateTime As Date, ByVal fldTransactionExpiryOffset As Integer, _

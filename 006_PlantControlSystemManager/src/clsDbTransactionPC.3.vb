@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' <summary>
     ''' Runs the same query as GetDataSetLike: LIKE for String values and "=" for the rest.
     ''' </summary>
-    Friend Shared Function GetRecordLike(ParamArray aspParams() As SqlParameter) As clsDsTransactionPC
+    Friend Shared Overloads Function GetRecordLike(ParamArray aspParams() As SqlParameter) As clsDsTransactionPC
         Try
             Dim strSql As String
             Dim aList As New System.Collections.Generic.List(Of String)

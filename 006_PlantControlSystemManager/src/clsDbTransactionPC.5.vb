@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' Returns the first row of the whole table, or Nothing when the table is empty. No ORDER BY is
 	''' sent, so the server decides which row comes first.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction _
 	) As clsDrTransactionPC
 		Try
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' Like the parameterless overload, but every parameter must match exactly. Returns the first
 	''' match, or Nothing when there is none.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
 	) As clsDrTransactionPC
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' First row matching all parameters, strings by LIKE and others by equality; Nothing when none
 	''' match.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
 	) As clsDrTransactionPC
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Looks up one row by its fldTransactionPC key; Nothing when the key is absent.
 	''' </summary>
-	Friend Overloads Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal strfldTransactionPC As String _
 	) As clsDrTransactionPC
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Whole table, in no set order.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction _
 	) As clsDtTransactionPC
 		Try
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Whole table, sorted by the checked ORDER BY text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction _
 	) As clsDtTransactionPC
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' Rows matching every parameter by equality. Returns an empty table, not Nothing, when none
 	''' match.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
 	) As clsDtTransactionPC
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Rows matching every parameter by equality, sorted by the checked ORDER BY text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' LIKE for string values and equality for others, with all conditions joined by AND; an empty
 	''' table when none match.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTableLike(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
 	) As clsDtTransactionPC
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Same filter as GetDataTableLike, then sorted by the checked ORDER BY text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal ParamArray aspParams() As SqlParameter _
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Table holding the row whose key equals strfldTransactionPC, or an empty table.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal strfldTransactionPC As String _
 	) As clsDtTransactionPC
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Key lookup plus sort; ORDER BY is placed after the WHERE clause.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal strfldTransactionPC As String _
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Loads the whole table into the data set's TransactionPC table.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction _
 	) As clsDsTransactionPC
 		Try
@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' <summary>
 	''' Same as GetDataSet, sorted by the checked ORDER BY text.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction _
 	) As clsDsTransactionPC

@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     '   aspParams - a list of query parameters to search for
     '
     '******************************************************************************
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Same equality filter as GetDataSet, plus an ORDER BY built from strOrderBy. An invalid sort
     ''' throws before the command runs and is wrapped like a database error.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Like the ParamArray GetDataSet, except that String-valued parameters are matched with LIKE
     ''' instead of equality.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
+    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' <summary>
     ''' Combines the pattern filter of GetDataSetLike with the validated ORDER BY of GetDataSetSort.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
+    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Fetches rows whose fldTransactionPC equals the key. The test is always by equality, never
     ''' LIKE, even though the key is a String.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldTransactionPC As String) As clsDsTransactionPC
+    Friend Shared Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldTransactionPC As String) As clsDsTransactionPC
         Try
             Dim strSQL As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] FROM [TransactionPC] WHERE [fldTransactionPC] = @fldTransactionPC"
 
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Runs the same query as the keyed GetDataSet; only the error message differs. No match gives
     ''' an empty table.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldTransactionPC As String) As clsDsTransactionPC
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldTransactionPC As String) As clsDsTransactionPC
         Try
             Dim strSQL As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] FROM [TransactionPC] WHERE [fldTransactionPC] = @fldTransactionPC"
 
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Builds the same equality filter as the ParamArray GetDataSet. The data set is returned
     ''' whether no row, one row or several rows match.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
+    Friend Shared Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsTransactionPC
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Where that table has a primary key, rows with the same key are merged; otherwise repeated
     ''' calls add duplicate rows.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet)
         Try
             Dim strSQL As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] FROM [TransactionPC]"
 
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
         End Try
     End Sub
 
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
             ' The sort is checked before the connection is opened, so a bad strOrderBy fails
             ' without reaching the database.
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Counterpart of the ParamArray GetDataSet that opens its own connection and fills the given
     ''' data set instead of a new one.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Equality filter with a validated ORDER BY, run on its own connection. The sort is checked
     ''' before the connection opens.
     ''' </summary>
-    Friend Overloads Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Pattern filter run on its own connection. The rows are added to whatever the "TransactionPC"
     ''' table of dsDataSet already holds.
     ''' </summary>
-    Friend Overloads Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' Pattern filter and validated ORDER BY, run on its own connection outside any caller
     ''' transaction.
     ''' </summary>
-    Friend Overloads Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
+    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
             Dim aspParam As SqlClient.SqlParameter
             Dim strParamTest As List(Of String) = New List(Of String)
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     ''' <summary>
     ''' Keyed fill on its own connection. The key is compared by equality and sent as nvarchar.
     ''' </summary>
-    Friend Overloads Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal strfldTransactionPC As String)
+    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal strfldTransactionPC As String)
         Try
             Dim strSQL As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] FROM [TransactionPC] WHERE [fldTransactionPC] = @fldTransactionPC"
 

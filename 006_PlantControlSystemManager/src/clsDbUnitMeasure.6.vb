@@ -743,25 +743,5 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
 
 #End Region
 
-  ''' =================================================================================================
-  ''' <summary>
-  ''' Rejects a sort expression that holds anything other than field names, separated by commas,
-  ''' each optionally followed by ASC or DESC
-  ''' </summary>
-  ''' <param name="strOrderBy">The sort expression to check</param>
-  ''' =================================================================================================
-  Private Shared Sub CheckUnitMeasureOrderBy(ByVal strOrderBy As String)
-    ' One sort item is an optional qualifier followed by a dot, then a name made of letters,
-    ' digits or underscores, each part optionally in square brackets, then optional ASC or DESC.
-    ' "[fldUnitMeasure] DESC, fldUnitMeasureActive" passes. "fldUnitMeasure; DELETE" fails because
-    ' ';' is not allowed, and a bare word after a name is allowed only if it is ASC or DESC.
-    Dim lstrItem As String = "\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*"
-    ' The "& """ turns Nothing into an empty string, and the whole list is optional in the
-    ' pattern, so Nothing, "" and blank input all pass this check unchanged. IgnoreCase lets "asc"
-    ' or "Desc" through as well as the upper-case forms.
-    If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "^(" & lstrItem & "(," & lstrItem & ")*)?$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
-      Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-    End If
-  End Sub
 
 End Class

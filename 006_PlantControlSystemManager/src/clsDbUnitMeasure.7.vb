@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="scConnection">Required. The SqlConnection to be used for the SELECT query.</param>
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     '''===================================================================================
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction)
 
@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="scConnection">Required. The SqlConnection to be used for the SELECT query.</param>
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     '''===================================================================================
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
                                    ByVal strOrderBy As String, _
                                    ByVal scConnection As SqlConnection, _
                                    ByVal stTransaction As SqlTransaction)
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     ''' <param name="aspParams">Required. An array of SqlParameter to be used as filter.</param>
     '''===================================================================================
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal ParamArray aspParams() As SqlParameter)
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     ''' <param name="aspParams">Required. An array of SqlParameter to be used as filter.</param>
     '''===================================================================================
-    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, _
                    ByVal strOrderBy As String, _
                    ByVal scConnection As SqlConnection, _
                    ByVal stTransaction As SqlTransaction, _
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     ''' <param name="aspParams">Required. An array of SqlParameter to be used as filter.</param>
     '''===================================================================================
-    Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub FillLike(ByVal dsDataSet As DataSet, _
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal ParamArray aspParams() As SqlParameter)
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     ''' <param name="aspParams">Required. An array of SqlParameter to be used as filter.</param>
     '''===================================================================================
-    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                    ByVal strOrderBy As String, _
                    ByVal scConnection As SqlConnection, _
                    ByVal stTransaction As SqlTransaction, _
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="stTransaction">Required. The SqlTransaction to be used for the SELECT query.</param>
     ''' <param name="strfldUnitMeasure">Required. The Primary Key value to be used as filter.</param>
     '''===================================================================================
-    Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
+    Friend Shared Overloads Sub Fill(ByVal dsDataSet As DataSet, _
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction, _
                 ByVal strfldUnitMeasure As String)
@@ -422,25 +422,6 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
 
     End Sub
 
-    '''===================================================================================
-    ''' <summary>
-    ''' Checks that a sort clause holds only column names, brackets, commas and spaces.
-    ''' </summary>
-    ''' 
-    ''' <param name="strOrderBy">Required. The column list on which to sort by</param>
-    '''===================================================================================
-    Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
-        ' Only word characters, brackets, dots, commas and whitespace pass. "[fldUnitMeasure]
-        ' DESC, fldUnitMeasureActive" is accepted, while quotes, semicolons, parentheses and
-        ' hyphens are rejected. Nothing and the empty string are rejected too, because the pattern
-        ' needs at least one character. The text is not checked against the real column names, so
-        ' an unknown column passes here and fails on the server instead.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
-            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-        End If
-        ' The text is returned unchanged, so exactly what was checked goes into the statement.
-        Return strOrderBy
-    End Function
 
 #End Region
 

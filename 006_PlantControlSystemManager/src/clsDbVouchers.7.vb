@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                                     ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                     ByVal intID As Integer) As clsDsVouchers
 
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                ByVal intID As Integer) As clsDsVouchers
 
         ' SqlDataAdapter.Fill opens a closed connection and closes it again afterwards, and it
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' Returns the Vouchers rows where each parameter's column equals its value, filled into the
     ''' "Vouchers" table of a new dataset. It runs without a transaction, like GetDataSetSort.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetRecord(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDsVouchers
 
         ' The caller's SqlParameter objects are added to this command's collection and stay there
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetRecordLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetRecordLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                    ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDsVouchers
 
         Try
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                 ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDrVouchers
 
         ' This stays Nothing when no row matches, so callers must test for Nothing rather than
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' must belong to scConnection, and it may be Nothing only when the connection has no pending
     ''' transaction.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                 ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                 ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDrVouchers
 
@@ -410,7 +410,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' This works like GetDataTableLike, but it returns only the first matching row, or Nothing
     ''' when none match.
     ''' </summary>
-    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                     ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                     ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDrVouchers
 
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                 ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                 ByVal intID As Integer) As clsDrVouchers
 
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                   ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDtVouchers
 
         ' This returns every row in Vouchers, unsorted. An empty table gives an empty result, not
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     '''   A valid, open SqlConnection object.
     ''' </param>
     ''' --------------------------------------------------------------------------------
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDtVouchers
 
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' This is an exact-match table lookup. Each parameter's name must be a Vouchers column
     ''' prefixed with '@', and all criteria are combined with AND.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                   ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                   ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtVouchers
 
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' This is an exact-match table lookup sorted by strOrderBy. An empty strOrderBy leaves the
     ''' order to SQL Server, the same as GetDataTable.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                       ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtVouchers
@@ -764,7 +764,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' Table lookup in which string values are matched with LIKE and all other values with
     ''' equality. No parameters returns every row.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTableLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                       ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtVouchers
 
@@ -825,7 +825,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' This is the LIKE lookup with a sort appended after the criteria. Both the parameter names
     ''' and strOrderBy must pass their checks, or no query is run.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
                                                           ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                           ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                           ByVal ParamArray aspParams As System.Data.SqlClient.SqlParameter()) As clsDtVouchers
@@ -894,7 +894,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' This returns a table holding the row whose [ID] equals intID, or an empty table when there
     ''' is none.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                                   ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                                   ByVal intID As Integer) As clsDtVouchers
 

@@ -394,6 +394,4 @@ Friend Class clsDsSalesProducts
         xs.Add(dsSchema)
         Return type
     End Function
-    
-    Public Delegate Sub SalesProductsRowChangeEventHandler(ByVal sender As Object, ByVal e As clsDbSalesProducts.clsDtSalesProductsRowChangeEventArgs)
 End Class
