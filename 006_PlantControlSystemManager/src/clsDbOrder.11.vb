@@ -9,11 +9,6 @@ Imports System.Threading
 
 Partial Friend NotInheritable Class clsDbOrder
 
-#Region " CheckOrderBy Sub "
-
-
-#End Region
-
 #Region " GetDataSetSort Function "
 
   ''' <summary>

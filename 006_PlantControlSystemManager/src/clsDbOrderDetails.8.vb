@@ -549,8 +549,5 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
 #End Region
 
-#Region "  Private Functions  "
-#End Region
-
 
 End Class

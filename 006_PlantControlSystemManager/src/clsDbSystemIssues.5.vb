@@ -823,11 +823,6 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 
 #End Region
 
-#Region " Private Methods "
-
-
-#End Region
-
 #End Region
 
 End Class
