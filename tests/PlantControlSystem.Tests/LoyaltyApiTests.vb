@@ -1,6 +1,4 @@
-Imports System.IO
 Imports System.Net
-Imports System.Net.Sockets
 Imports LoyaltyAppApi
 
 ''' <summary>
@@ -15,15 +13,8 @@ Public Class LoyaltyServiceFixture
     ReadOnly pService As Process
 
     Public Sub New()
-        Dim tlFree As New TcpListener(IPAddress.Loopback, 0)
-        tlFree.Start()
-        Dim intPort = CType(tlFree.LocalEndpoint, IPEndPoint).Port
-        tlFree.Stop()
-        Dim strRoot = Path.Combine(Path.GetDirectoryName(GetType(LoyaltyServiceFixture).Assembly.Location), "..", "..", "..", "..")
-        Dim strDll = Path.GetFullPath(Path.Combine(strRoot, "stubs", "LoyaltyService", "bin", "Debug", "LoyaltyService.dll"))
-        pService = Process.Start(New ProcessStartInfo("dotnet", $"""{strDll}"" --port {intPort} --staff {Email},{Password},{Pin} --balance 1000 --multiplier 10") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True})
-        pService.StandardOutput.ReadLine() ' "listening on ..." once it accepts calls
+        Dim intPort As Integer = FreeLoopbackPort()
+        pService = StandInProcess.Start("LoyaltyService", $"--port {intPort} --staff {Email},{Password},{Pin} --balance 1000 --multiplier 10")
         BaseUri = $"http://127.0.0.1:{intPort}/"
         Environment.SetEnvironmentVariable("LOYALTY_API_URI", BaseUri)
     End Sub

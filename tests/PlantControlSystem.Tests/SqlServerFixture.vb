@@ -1,6 +1,4 @@
 Imports System.IO
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Data.SqlClient
 
 ''' <summary>
@@ -15,24 +13,9 @@ Public Class SqlServerFixture
     Private ReadOnly m_strDataFolder As String
 
     Public Sub New()
-        Dim tlFree As New TcpListener(IPAddress.Loopback, 0)
-        tlFree.Start()
-        m_intPort = CType(tlFree.LocalEndpoint, IPEndPoint).Port
-        tlFree.Stop()
+        m_intPort = FreeLoopbackPort()
         m_strDataFolder = Path.Combine(Path.GetTempPath(), "pcs-sql-" & Guid.NewGuid().ToString("N"))
-        ' The stand-in builds to stubs/SqlServer/bin/Debug beside this tests/PlantControlSystem.Tests/bin/Debug.
-        Dim strTestFolder As String = Path.GetDirectoryName(GetType(SqlServerFixture).Assembly.Location)
-        Dim strServer As String = Path.GetFullPath(Path.Combine(strTestFolder, "..", "..", "..", "..", "stubs", "SqlServer", "bin", "Debug", "SqlServer.dll"))
-        Dim psi As New ProcessStartInfo("dotnet", """" & strServer & """ --port " & m_intPort & " --data """ & m_strDataFolder & """")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        m_process = Process.Start(psi)
-        ' The stand-in writes one line once it listens.
-        Dim tskLine As Threading.Tasks.Task(Of String) = m_process.StandardOutput.ReadLineAsync()
-        If Not tskLine.Wait(30000) OrElse tskLine.Result Is Nothing Then
-            Dispose()
-            Throw New InvalidOperationException("The SQL Server stand-in did not start: " & strServer)
-        End If
+        m_process = StandInProcess.Start("SqlServer", "--port " & m_intPort & " --data """ & m_strDataFolder & """")
     End Sub
 
     ''' <summary>SQL login to the stand-in; each database name is its own SQLite file, made empty on first use.</summary>
