@@ -94,9 +94,14 @@ Namespace Global.CrystalDecisions.Windows.Forms
                     End If
                 Next
             Next
+            ' Each text column is as wide as its header or its widest value (up to 300 pixels).
             For Each col As DataGridViewColumn In dgv.Columns
                 If TypeOf col IsNot DataGridViewImageColumn Then
-                    col.Width = Math.Min(300, Math.Max(40, col.GetPreferredWidth(DataGridViewAutoSizeColumnMode.AllCells, True)))
+                    Dim intWidth As Integer = TextRenderer.MeasureText(col.HeaderText, dgv.Font).Width
+                    For Each row As DataGridViewRow In dgv.Rows
+                        intWidth = Math.Max(intWidth, TextRenderer.MeasureText(CStr(row.Cells(col.Index).Value), dgv.Font).Width)
+                    Next
+                    col.Width = Math.Min(300, intWidth + 12)
                 End If
             Next
             Return dgv
