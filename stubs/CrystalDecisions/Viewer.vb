@@ -61,7 +61,7 @@ Namespace Global.CrystalDecisions.Windows.Forms
         Private Shared Function CreateGrid(dt As DataTable) As DataGridView
             Dim dgv As New DataGridView With {.ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
                 .RowHeadersVisible = False, .BackgroundColor = Color.White, .ScrollBars = ScrollBars.Horizontal,
-                .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None}
+                .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, .Name = dt.TableName}
 
             For Each dc As DataColumn In dt.Columns
                 Dim col As DataGridViewColumn

@@ -1,0 +1,191 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Data.SqlClient
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>
+''' Issues 10 and 21: the delivery, delivery times, returns and hooks-on-loan screens on a seeded second database,
+''' each report reaching the report window (frmReportViewer on the report engine stand-in) with the screen's rows.
+''' </summary>
+Public Class ReportsTests
+    Implements IClassFixture(Of SqlServerFixture)
+
+    Private Shared s_strSeeded As String
+
+    Public Sub New(ByVal server As SqlServerFixture)
+        modGlobals.Connection = New clsConnectionProfile("Test", server.ConnectionString("PCS"), server.ConnectionString("RALBETO"))
+        modGlobals.Settings = New clsSettings()
+        If s_strSeeded <> modGlobals.Connection.RalbetoConnectionString Then
+            ReportsTestData.CreateRalbetoDatabase(modGlobals.Connection.RalbetoConnectionString)
+            ReportsTestData.SeedReportRows(modGlobals.Connection.RalbetoConnectionString)
+            s_strSeeded = modGlobals.Connection.RalbetoConnectionString
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryReportShowsTheDeliveryAndItsOrderLines()
+        Dim lstTables As List(Of DataTable)
+        Using frm As New frmPodDeliveryReport
+            lstTables = ReportShownBy(frm, "DeliveryReport.rpt")
+        End Using
+
+        Assert.Equal({"Report", "ReportItems"}, lstTables.Select(Function(dt) dt.TableName))
+        Assert.Equal("Sam Shop", lstTables(0).Rows(0)("DeliveryAcceptPerson"))
+        Assert.Equal("Licensed Company", lstTables(0).Rows(0)("LicensedCompany"))
+        Assert.Equal("Lamb leg", lstTables(1).Rows(0)("Product"))
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryTimesReportShowsTheDeliveredLinesWithTheSignature()
+        Dim lstTables As List(Of DataTable)
+        Using frm As New frmPodDeliveryTimingReport
+            lstTables = ReportShownBy(frm, "DeliveryTimingReport.rpt")
+        End Using
+
+        Assert.Equal("ABC123", lstTables(0).Rows(0)("CarPlate"))
+        Assert.IsAssignableFrom(Of Image)(lstTables(0).Rows(0)("DeliveryAcceptSignature"))
+    End Sub
+
+    <Fact>
+    Public Sub ReturnsReportHasOneRowPerPhotoOrOneWithoutImage()
+        Using frm As New frmPodReturns
+            Dim lstWithPhoto As List(Of DataTable) = ReportShownBy(frm, "ReturnReport.rpt")
+            Assert.Equal(1, lstWithPhoto(0).Rows.Count)
+            Assert.IsAssignableFrom(Of Image)(lstWithPhoto(0).Rows(0)("Image"))
+
+            ExecuteRalbeto("DELETE FROM [Photos] WHERE [ReturnID] = 1")
+            Dim lstWithout As List(Of DataTable) = ReportShownBy(frm, "ReturnReport.rpt")
+            Assert.Equal("INV-7", lstWithout(0).Rows(0)("InvoiceNo"))
+            Assert.Equal(DBNull.Value, lstWithout(0).Rows(0)("Image"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MissingReportFileIsTheEnginesError()
+        Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Sub()
+                                                                  Using frm As New frmReportViewer(Path.Combine(Path.GetTempPath(), "NoSuchReport.rpt"), New DataTable)
+                                                                  End Using
+                                                              End Sub)
+        Assert.Equal("LoadSaveReportException", ex.GetType().Name)
+    End Sub
+
+    <Fact>
+    Public Sub AdjustLoanSavesHooksAndShowAllListsCompaniesWithoutHooks()
+        ExecuteRalbeto("UPDATE [Company] SET [HooksOnLoan] = 4 WHERE [CompanyID] = 1")
+        Using frm As New frmPodHardwareReport
+            frm.Show()
+            Application.DoEvents()
+            WhenShown(Of frmPodEditHookLoan)(Sub(dlg)
+                                                 dlg.txtHooksOnLoan.Text = "0"
+                                                 dlg.butOK.PerformClick()
+                                             End Sub)
+            Invoke(frm, "EditLoan")
+            Assert.Equal(0, CInt(ScalarRalbeto("SELECT [HooksOnLoan] FROM [Company] WHERE [CompanyID] = 1")))
+            Assert.Equal(0, frm.ugData.Rows.Count)
+
+            DirectCast(frm.utmManager.Tools("ShowAll"), StateButtonTool).Checked = True
+            Invoke(frm, "PopulateGrid")
+            Assert.Equal(1, frm.ugData.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EditDeliverySavesTheAcceptingPerson()
+        Using frm As New frmPodDeliveryReport
+            frm.Show()
+            Application.DoEvents()
+            WhenShown(Of frmPodDeliveryEdit)(Sub(dlg)
+                                                 dlg.txtAcceptedBy.Text = "Kim Counter"
+                                                 dlg.butOK.PerformClick()
+                                             End Sub)
+            Invoke(frm, "mnuEdit_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal("Kim Counter", ScalarRalbeto("SELECT [DeliveryAcceptPerson] FROM [DeliveryEvent] WHERE [DeliveryEventID] = 1"))
+        ExecuteRalbeto("UPDATE [DeliveryEvent] SET [DeliveryAcceptPerson] = 'Sam Shop'")
+    End Sub
+
+    ''' <summary>
+    ''' Shows the screen, runs its Generate Report on the active row and returns what the report window shows:
+    ''' each table as the viewer's grid has it.
+    ''' </summary>
+    Private Shared Function ReportShownBy(ByVal frm As Form, ByVal strReport As String) As List(Of DataTable)
+        Dim lstTables As New List(Of DataTable)
+        Using New ReportFileBesideExe(strReport)
+            frm.Show()
+            Application.DoEvents()
+            WhenShown(Of frmReportViewer)(Sub(viewer)
+                                              For Each dgv As DataGridView In viewer.crvViewer.Controls(0).Controls.OfType(Of DataGridView)()
+                                                  lstTables.Add(GridTable(dgv))
+                                              Next
+                                              viewer.Close()
+                                          End Sub)
+            Invoke(frm, "GenerateReport")
+        End Using
+        Return lstTables
+    End Function
+
+    Private Shared Function GridTable(ByVal dgv As DataGridView) As DataTable
+        Dim dt As New DataTable(dgv.Name)
+        For Each col As DataGridViewColumn In dgv.Columns
+            dt.Columns.Add(col.Name, GetType(Object))
+        Next
+        For Each row As DataGridViewRow In dgv.Rows
+            dt.Rows.Add(row.Cells.Cast(Of DataGridViewCell)().Select(Function(c) If(c.Value, DBNull.Value)).ToArray())
+        Next
+        Return dt
+    End Function
+
+    ''' <summary>Runs the action on the form of type T once it shows (a modal dialog included).</summary>
+    Private Shared Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 If frm Is Nothing OrElse Not frm.Visible Then Return
+                                 tmr.Stop()
+                                 tmr.Dispose()
+                                 action(frm)
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Private Shared Sub Invoke(ByVal frm As Form, ByVal strMethod As String, ByVal ParamArray aobjArgs As Object())
+        frm.GetType().GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frm, aobjArgs)
+    End Sub
+
+    Private Shared Function ScalarRalbeto(ByVal strSql As String) As Object
+        Using cn As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+            cn.Open()
+            Using cm As New SqlCommand(strSql, cn)
+                Return cm.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Sub ExecuteRalbeto(ByVal strSql As String)
+        ScalarRalbeto(strSql)
+    End Sub
+
+    ''' <summary>
+    ''' The screens read their report files from Reports\ beside the running exe (here the test runner); the file
+    ''' the build puts beside the tests is copied there for the test and removed after it.
+    ''' </summary>
+    Private NotInheritable Class ReportFileBesideExe
+        Implements IDisposable
+        Private ReadOnly m_strCopied As String
+
+        Public Sub New(ByVal strReport As String)
+            Dim strTarget As String = GetReportFile(strReport)
+            If File.Exists(strTarget) Then Return
+            Directory.CreateDirectory(Path.GetDirectoryName(strTarget))
+            File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ReportsTests).Assembly.Location), "Reports", strReport), strTarget)
+            m_strCopied = strTarget
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If m_strCopied Is Nothing Then Return
+            File.Delete(m_strCopied)
+            If Not Directory.EnumerateFileSystemEntries(Path.GetDirectoryName(m_strCopied)).Any() Then Directory.Delete(Path.GetDirectoryName(m_strCopied))
+        End Sub
+    End Class
+
+End Class
