@@ -70,6 +70,11 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub StartUpCheckFindsTheReportEngine()
+        Assert.True(CrystalVersion.CheckAndInstallUpdate(True))
+    End Sub
+
+    <Fact>
     Public Sub AdjustLoanSavesHooksAndShowAllListsCompaniesWithoutHooks()
         ExecuteRalbeto("UPDATE [Company] SET [HooksOnLoan] = 4 WHERE [CompanyID] = 1")
         Using frm As New frmPodHardwareReport
