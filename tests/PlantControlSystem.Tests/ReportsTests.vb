@@ -61,6 +61,20 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub ReturnsFromALaterDateLeaveNothingToReport()
+        Using frm As New frmPodReturns
+            frm.Show()
+            Application.DoEvents()
+            Assert.Equal(1, frm.ugData.Rows.Count)
+
+            frm.dtToDate.Value = Date.Today.AddDays(2)
+            frm.dtFromDate.Value = Date.Today.AddDays(1)
+            Assert.Equal(0, frm.ugData.Rows.Count)
+            Assert.False(frm.utmManager.Tools("GenerateReport").SharedProps.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MissingReportFileIsTheEnginesError()
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Sub()
                                                                   Using frm As New frmReportViewer(Path.Combine(Path.GetTempPath(), "NoSuchReport.rpt"), New DataTable)
