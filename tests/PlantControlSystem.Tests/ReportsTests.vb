@@ -119,8 +119,34 @@ Public Class ReportsTests
                                              End Sub)
             Invoke(frm, "mnuEdit_Click", Nothing, EventArgs.Empty)
         End Using
-        Assert.Equal("Kim Counter", ScalarRalbeto("SELECT [DeliveryAcceptPerson] FROM [DeliveryEvent] WHERE [DeliveryEventID] = 1"))
+        Assert.Equal("Kim Counter", ScalarRalbeto("SELECT [DeliveryAcceptPerson] FROM [DeliveryEvent]"))
         ExecuteRalbeto("UPDATE [DeliveryEvent] SET [DeliveryAcceptPerson] = 'Sam Shop'")
+    End Sub
+
+    <Fact>
+    Public Sub ResetDeliveryDeletesTheEventOnceConfirmed()
+        Dim dtEvent As DataTable = TableRalbeto("SELECT * FROM [DeliveryEvent]")
+        Try
+            Using frm As New frmPodDeliveryReport
+                frm.Show()
+                Application.DoEvents()
+                WhenShown(Of Form)(Sub(dlg) dlg.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick(), "MessageBoxForm")
+                Invoke(frm, "mnuResetDelivery_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal(0, CInt(ScalarRalbeto("SELECT COUNT(*) FROM [DeliveryEvent]")))
+        Finally
+            ' The event goes back as it was, for the other tests.
+            Using cn As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cn.Open()
+                Dim astrColumns As String() = dtEvent.Columns.Cast(Of DataColumn)().Select(Function(dc) dc.ColumnName).ToArray()
+                Using cm As New SqlCommand("DELETE FROM [DeliveryEvent]; INSERT INTO [DeliveryEvent] ([" & String.Join("], [", astrColumns) & "]) VALUES (@" & String.Join(", @", astrColumns) & ")", cn)
+                    For Each strColumn As String In astrColumns
+                        cm.Parameters.AddWithValue("@" & strColumn, dtEvent.Rows(0)(strColumn))
+                    Next
+                    cm.ExecuteNonQuery()
+                End Using
+            End Using
+        End Try
     End Sub
 
     ''' <summary>
@@ -155,10 +181,10 @@ Public Class ReportsTests
     End Function
 
     ''' <summary>Runs the action on the form of type T once it shows (a modal dialog included).</summary>
-    Private Shared Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
+    Private Shared Sub WhenShown(Of T As Form)(ByVal action As Action(Of T), Optional ByVal strTypeName As String = Nothing)
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) strTypeName Is Nothing OrElse f.GetType().Name = strTypeName)
                                  If frm Is Nothing OrElse Not frm.Visible Then Return
                                  tmr.Stop()
                                  tmr.Dispose()
@@ -178,6 +204,14 @@ Public Class ReportsTests
                 Return cm.ExecuteScalar()
             End Using
         End Using
+    End Function
+
+    Private Shared Function TableRalbeto(ByVal strSql As String) As DataTable
+        Dim dt As New DataTable
+        Using da As New SqlDataAdapter(strSql, modGlobals.Connection.RalbetoConnectionString)
+            da.Fill(dt)
+        End Using
+        Return dt
     End Function
 
     Private Shared Sub ExecuteRalbeto(ByVal strSql As String)
