@@ -142,9 +142,8 @@ Public Class frmPodMapCurrentLocations
             ' This is set before Url so the page can reach it once loaded.
             m_wbBrowser.ObjectForScripting = Me
 
-            ' The page path is resolved from the current working directory, not the executable's
-            ' folder.
-            m_wbBrowser.Url = New Uri(String.Format("file:///{0}/HTML/map.html", Directory.GetCurrentDirectory()))
+            ' The page is shipped beside the executable, in its HTML folder.
+            m_wbBrowser.Url = New Uri(Path.Combine(Application.StartupPath, "HTML", "map.html"))
         End Sub
 
         Public Sub InitializeMap()

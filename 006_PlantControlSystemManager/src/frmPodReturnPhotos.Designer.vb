@@ -300,7 +300,7 @@ Partial Class frmPodReturnPhotos
         Appearance5.BackColor = System.Drawing.SystemColors.Highlight
         Appearance5.ForeColor = System.Drawing.SystemColors.HighlightText
         Me.ugData.DisplayLayout.Override.ActiveRowAppearance = Appearance5
-        Me.ugData.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.Yes
+        Me.ugData.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.No
         Me.ugData.DisplayLayout.Override.AllowDelete = Infragistics.Win.DefaultableBoolean.[False]
         Me.ugData.DisplayLayout.Override.AllowGroupBy = Infragistics.Win.DefaultableBoolean.[False]
         Me.ugData.DisplayLayout.Override.AllowRowFiltering = Infragistics.Win.DefaultableBoolean.[True]
