@@ -107,6 +107,17 @@ Public Class PodPhotosAndMapsTests
     End Function
 
     <Fact>
+    Public Sub AllPhotosShowsTheActiveRowsPhotoAndKeepsToTheDateRange()
+        Using frm As frmPodAllPhotos = Shown(New frmPodAllPhotos())
+            Assert.Equal(4, frm.ugData.Rows.Count)
+            frm.ugData.ActiveRow = frm.ugData.Rows(2)
+            Assert.Equal(New Size(1600, 1200), frm.pbImage.Image.Size)
+            frm.dtToDate.Value = Date.Today.AddDays(-1)
+            Assert.Equal(0, frm.ugData.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeliveryPhotosListsDeliveriesWithPhotosAndShowsTheActiveOnesPhotos()
         Using frm As frmPodDeliveryPhotos = Shown(New frmPodDeliveryPhotos())
             Assert.Equal(2, frm.ugData.Rows.Count)
