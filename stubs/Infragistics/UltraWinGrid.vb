@@ -989,6 +989,13 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             m_Grid.EditMode = If(ov.CellClickAction = CellClickAction.EditAndSelectText, DataGridViewEditMode.EditOnEnter, DataGridViewEditMode.EditOnKeystrokeOrF2)
         End Sub
 
+        ''' <summary>Commits the cell being edited and the current row to the data source; an untouched add-row stays out.</summary>
+        Public Sub UpdateData()
+            m_Grid.EndEdit()
+            If m_Grid.DataSource Is Nothing OrElse (m_Grid.CurrentRow IsNot Nothing AndAlso m_Grid.CurrentRow.IsNewRow) Then Return
+            m_Grid.BindingContext(m_Grid.DataSource, m_Grid.DataMember).EndCurrentEdit()
+        End Sub
+
         Public Property ActiveRow As UltraGridRow
             Get
                 If m_Grid.CurrentRow Is Nothing Then Return Nothing
