@@ -155,12 +155,13 @@ Public Class frmPosPriceBreak
         Return strSB.ToString
     End Function
 
+    ''' <summary>The IDs are int columns, keyed here as Integer as the rows hold them.</summary>
     Private Shared Function LoadValueList(ByVal dbConnection As SqlConnection, ByVal strSQL As String) As ValueList
         Dim vlList As New ValueList
         Using dbCommand As New SqlCommand(strSQL, dbConnection)
             Using drReader As SqlDataReader = dbCommand.ExecuteReader()
                 Do While drReader.Read()
-                    vlList.ValueListItems.Add(drReader(0), CStr(drReader(1)))
+                    vlList.ValueListItems.Add(CInt(drReader(0)), CStr(drReader(1)))
                 Loop
             End Using
         End Using
