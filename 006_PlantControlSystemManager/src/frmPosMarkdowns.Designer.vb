@@ -25,16 +25,19 @@ Partial Class frmPosMarkdowns
         Me.components = New System.ComponentModel.Container()
         Dim RibbonTab1 As Infragistics.Win.UltraWinToolbars.RibbonTab = New Infragistics.Win.UltraWinToolbars.RibbonTab("Markdowns")
         Dim RibbonGroup1 As Infragistics.Win.UltraWinToolbars.RibbonGroup = New Infragistics.Win.UltraWinToolbars.RibbonGroup("Markdown Templates")
-        Dim ButtonTool1 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Save")
+        Dim ButtonTool1 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Add Markdown")
         Dim ButtonTool2 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Delete Markdown")
-        Dim ButtonTool3 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
-        Dim ButtonTool4 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Save")
+        Dim ButtonTool3 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Save")
+        Dim ButtonTool4 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
+        Dim ButtonTool5 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Add Markdown")
         Dim Appearance13 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
-        Dim ButtonTool5 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Delete Markdown")
+        Dim ButtonTool6 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Delete Markdown")
         Dim Appearance14 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
-        Dim ButtonTool6 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
+        Dim ButtonTool7 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Save")
         Dim Appearance15 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+        Dim ButtonTool8 As Infragistics.Win.UltraWinToolbars.ButtonTool = New Infragistics.Win.UltraWinToolbars.ButtonTool("Refresh")
         Dim Appearance16 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
+        Dim Appearance17 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
         Dim UltraGridBand1 As Infragistics.Win.UltraWinGrid.UltraGridBand = New Infragistics.Win.UltraWinGrid.UltraGridBand("Report", -1)
         Dim UltraGridColumn1 As Infragistics.Win.UltraWinGrid.UltraGridColumn = New Infragistics.Win.UltraWinGrid.UltraGridColumn("POSMarkdownID")
         Dim UltraGridColumn2 As Infragistics.Win.UltraWinGrid.UltraGridColumn = New Infragistics.Win.UltraWinGrid.UltraGridColumn("POSMarkdownName")
@@ -82,21 +85,24 @@ Partial Class frmPosMarkdowns
         Me.utmManager.Office2007UICompatibility = False
         RibbonTab1.Caption = "Markdowns"
         RibbonGroup1.Caption = "Markdown Templates"
-        RibbonGroup1.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, ButtonTool2, ButtonTool3})
+        RibbonGroup1.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, ButtonTool2, ButtonTool3, ButtonTool4})
         RibbonTab1.Groups.AddRange(New Infragistics.Win.UltraWinToolbars.RibbonGroup() {RibbonGroup1})
         Me.utmManager.Ribbon.NonInheritedRibbonTabs.AddRange(New Infragistics.Win.UltraWinToolbars.RibbonTab() {RibbonTab1})
         Me.utmManager.Ribbon.Visible = True
         Me.utmManager.ShowFullMenusDelay = 500
-        Appearance13.Image = My.Resources.Resources.Edit16
-        ButtonTool4.SharedPropsInternal.AppearancesSmall.Appearance = Appearance13
-        ButtonTool4.SharedPropsInternal.Caption = "Save"
+        Appearance13.Image = My.Resources.Resources.Add16
+        ButtonTool5.SharedPropsInternal.AppearancesSmall.Appearance = Appearance13
+        ButtonTool5.SharedPropsInternal.Caption = "Add Markdown"
         Appearance14.Image = My.Resources.Resources.Delete16
-        ButtonTool5.SharedPropsInternal.AppearancesSmall.Appearance = Appearance14
-        ButtonTool5.SharedPropsInternal.Caption = "Delete Markdown"
-        Appearance15.Image = My.Resources.Resources.Refresh
-        ButtonTool6.SharedPropsInternal.AppearancesSmall.Appearance = Appearance15
-        ButtonTool6.SharedPropsInternal.Caption = "Refresh"
-        Me.utmManager.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool4, ButtonTool5, ButtonTool6})
+        ButtonTool6.SharedPropsInternal.AppearancesSmall.Appearance = Appearance14
+        ButtonTool6.SharedPropsInternal.Caption = "Delete Markdown"
+        Appearance15.Image = My.Resources.Resources.Edit16
+        ButtonTool7.SharedPropsInternal.AppearancesSmall.Appearance = Appearance15
+        ButtonTool7.SharedPropsInternal.Caption = "Save"
+        Appearance16.Image = My.Resources.Resources.Refresh
+        ButtonTool8.SharedPropsInternal.AppearancesSmall.Appearance = Appearance16
+        ButtonTool8.SharedPropsInternal.Caption = "Refresh"
+        Me.utmManager.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool5, ButtonTool6, ButtonTool7, ButtonTool8})
         '
         '_frmChild_Toolbars_Dock_Area_Right
         '
@@ -135,9 +141,9 @@ Partial Class frmPosMarkdowns
         '
         'ugData
         '
-        Appearance16.BackColor = System.Drawing.SystemColors.Window
-        Appearance16.BorderColor = System.Drawing.SystemColors.InactiveCaption
-        Me.ugData.DisplayLayout.Appearance = Appearance16
+        Appearance17.BackColor = System.Drawing.SystemColors.Window
+        Appearance17.BorderColor = System.Drawing.SystemColors.InactiveCaption
+        Me.ugData.DisplayLayout.Appearance = Appearance17
         Me.ugData.DisplayLayout.AutoFitStyle = Infragistics.Win.UltraWinGrid.AutoFitStyle.ExtendLastColumn
         UltraGridColumn1.CellActivation = Infragistics.Win.UltraWinGrid.Activation.NoEdit
         UltraGridColumn1.Header.Caption = "Markdown ID"
@@ -176,7 +182,7 @@ Partial Class frmPosMarkdowns
         Appearance5.BackColor = System.Drawing.SystemColors.Highlight
         Appearance5.ForeColor = System.Drawing.SystemColors.HighlightText
         Me.ugData.DisplayLayout.Override.ActiveRowAppearance = Appearance5
-        Me.ugData.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.Yes
+        Me.ugData.DisplayLayout.Override.AllowAddNew = Infragistics.Win.UltraWinGrid.AllowAddNew.No
         Me.ugData.DisplayLayout.Override.AllowDelete = Infragistics.Win.DefaultableBoolean.[True]
         Me.ugData.DisplayLayout.Override.AllowGroupBy = Infragistics.Win.DefaultableBoolean.[False]
         Me.ugData.DisplayLayout.Override.AllowRowFiltering = Infragistics.Win.DefaultableBoolean.[True]
@@ -188,7 +194,7 @@ Partial Class frmPosMarkdowns
         Appearance7.BorderColor = System.Drawing.Color.Silver
         Appearance7.TextTrimming = Infragistics.Win.TextTrimming.EllipsisCharacter
         Me.ugData.DisplayLayout.Override.CellAppearance = Appearance7
-        Me.ugData.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.EditAndSelectText
+        Me.ugData.DisplayLayout.Override.CellClickAction = Infragistics.Win.UltraWinGrid.CellClickAction.Edit
         Me.ugData.DisplayLayout.Override.CellPadding = 0
         Appearance8.BackColor = System.Drawing.SystemColors.Control
         Appearance8.BackColor2 = System.Drawing.SystemColors.ControlDark

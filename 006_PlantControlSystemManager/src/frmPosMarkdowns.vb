@@ -36,6 +36,9 @@ Public Class frmPosMarkdowns
 
         Select Case e.Tool.Key
 
+            Case "Add Markdown"
+                AddMarkdown()
+
             Case "Save"
                 SaveGrid()
 
@@ -54,7 +57,7 @@ Public Class frmPosMarkdowns
 #Region " Methods "
 
     ''' <summary>
-    ''' Every column of the table refuses nulls, so a row added in the grid starts from these
+    ''' Every column of the table refuses nulls, so a row added starts from these
     ''' defaults; its ID counts down from -1 until the save gives it the database's own.
     ''' </summary>
     Private Sub PopulateGrid()
@@ -72,6 +75,13 @@ Public Class frmPosMarkdowns
         m_dtData.Columns(clsDbPosMarkdowns.FieldNamePOSMarkdownEnabled).DefaultValue = True
 
         ugData.SetDataBinding(m_dtData, Nothing, True)
+
+    End Sub
+
+    Private Sub AddMarkdown()
+
+        m_dtData.Rows.Add(m_dtData.NewRow())
+        ugData.ActiveRow = ugData.Rows(ugData.Rows.Count - 1)
 
     End Sub
 
