@@ -478,7 +478,7 @@ Public Class frmPosAddEditPriceBreak
                 If (Not Equals(m_decPriceTotalIncTax, decValue)) Then
                     m_decPriceTotalIncTax = decValue
                     Me.IsDirty = True
-                    Me.NotifyChanged("PriceEachIncTax")
+                    Me.NotifyChanged("PriceTotalIncTax")
 
                     ' With a quantity of 0 the new total is kept and price each is left unchanged,
                     ' which avoids a division by zero.

@@ -894,7 +894,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 m_ActiveRow = Nothing
                 If dataSource IsNot Nothing Then
                     For Each pd As PropertyDescriptor In ItemProperties(dataSource, member)
-                        If GetType(IList).IsAssignableFrom(pd.PropertyType) Then Continue For
+                        If GetType(IList).IsAssignableFrom(pd.PropertyType) OrElse Not pd.IsBrowsable Then Continue For
                         If Not band.Columns.Exists(pd.Name) Then
                             Dim col As New UltraGridColumn(pd.Name) With {.Hidden = hideNewColumns}
                             col.Header.VisiblePosition = band.Columns.Count
