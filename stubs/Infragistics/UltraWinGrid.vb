@@ -894,7 +894,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 m_ActiveRow = Nothing
                 If dataSource IsNot Nothing Then
                     For Each pd As PropertyDescriptor In ItemProperties(dataSource, member)
-                        If GetType(IList).IsAssignableFrom(pd.PropertyType) Then Continue For
+                        If GetType(IList).IsAssignableFrom(pd.PropertyType) OrElse Not pd.IsBrowsable Then Continue For
                         If Not band.Columns.Exists(pd.Name) Then
                             Dim col As New UltraGridColumn(pd.Name) With {.Hidden = hideNewColumns}
                             col.Header.VisiblePosition = band.Columns.Count
@@ -987,6 +987,13 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             m_Grid.RowHeadersVisible = ov.RowSelectors <> DefaultableBoolean.False
             If ov.DefaultRowHeight > 0 Then m_Grid.RowTemplate.Height = ov.DefaultRowHeight
             m_Grid.EditMode = If(ov.CellClickAction = CellClickAction.EditAndSelectText, DataGridViewEditMode.EditOnEnter, DataGridViewEditMode.EditOnKeystrokeOrF2)
+        End Sub
+
+        ''' <summary>Commits the cell being edited and the current row to the data source; an untouched add-row stays out.</summary>
+        Public Sub UpdateData()
+            m_Grid.EndEdit()
+            If m_Grid.DataSource Is Nothing OrElse (m_Grid.CurrentRow IsNot Nothing AndAlso m_Grid.CurrentRow.IsNewRow) Then Return
+            m_Grid.BindingContext(m_Grid.DataSource, m_Grid.DataMember).EndCurrentEdit()
         End Sub
 
         Public Property ActiveRow As UltraGridRow
