@@ -1,0 +1,85 @@
+Imports System.Data.SqlClient
+Imports Infragistics.Win.UltraWinToolbars
+
+''' <summary>Maintenance > Point of Sale > Receipts (frmPosReceipts, frmPosConfigureReceipt) and the receipt templates.</summary>
+Public Class ReceiptsTests
+    Implements IClassFixture(Of SqlServerFixture)
+
+    ' Prints the header centred, each item's description and, with the option ticked, its barcode.
+    Private Const TEMPLATE As String = "<xsl:stylesheet version=""1.0"" xmlns:xsl=""http://www.w3.org/1999/XSL/Transform"" xmlns:ext=""urn:XsltTextExtensions"">" &
+        "<xsl:output method=""text""/><xsl:template match=""/docket"">" &
+        "<xsl:value-of select=""ext:CenterAlignText(config/value[@name='POSReceiptHeader'])""/><xsl:text>&#13;</xsl:text>" &
+        "<xsl:for-each select=""saleitems/item""><xsl:value-of select=""description""/><xsl:text>&#13;</xsl:text>" &
+        "<xsl:if test=""/docket/options/value[@name='Show Barcodes'] = '1'""><xsl:value-of select=""barcode""/><xsl:text>&#13;</xsl:text></xsl:if>" &
+        "</xsl:for-each></xsl:template></xsl:stylesheet>"
+
+    Public Sub New(ByVal server As SqlServerFixture)
+        modGlobals.Connection = New clsConnectionProfile("Test", server.ConnectionString("PCS"), server.ConnectionString("RALBETO"))
+        If Settings Is Nothing Then Settings = New clsSettings()
+        PcsTestTables.CreateTables(Connection.PcsConnectionString, "PosReceipts", "PosReceiptOptions", "Config")
+        Using cn As New SqlConnection(Connection.PcsConnectionString)
+            cn.Open()
+            PcsTestTables.Execute(cn, "DELETE FROM [PosReceipts]")
+            PcsTestTables.Execute(cn, "DELETE FROM [PosReceiptOptions]")
+            PcsTestTables.Execute(cn, "DELETE FROM [Config]")
+            For Each objReceipt In {({"Safe Drop", 2}), ({"Sale Receipt", 1})}
+                PcsTestTables.Execute(cn, "INSERT INTO [PosReceipts] ([ReceiptName], [ReceiptSortOrder], [ReceiptXslt]) VALUES (@n, @s, @x)",
+                                      New SqlParameter("@n", objReceipt(0)), New SqlParameter("@s", objReceipt(1)), New SqlParameter("@x", TEMPLATE))
+            Next
+            For Each objOption In {({"Show Tax", 2, False}), ({"Show Barcodes", 1, True})}
+                PcsTestTables.Execute(cn, "INSERT INTO [PosReceiptOptions] ([ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue]) VALUES ('Sale Receipt', @n, @s, @v)",
+                                      New SqlParameter("@n", objOption(0)), New SqlParameter("@s", objOption(1)), New SqlParameter("@v", objOption(2)))
+            Next
+            PcsTestTables.Execute(cn, "INSERT INTO [Config] ([fldConfigKey], [fldConfigValue]) VALUES ('POSReceiptHeader', 'Smith & Sons')")
+        End Using
+    End Sub
+
+    Private Shared Function ListedNames(ByVal frmReceipts As frmPosReceipts) As String()
+        Return Enumerable.Range(0, frmReceipts.ugData.Rows.Count).Select(Function(i) CStr(CType(frmReceipts.ugData.Rows(i).ListObject, DataRowView)("ReceiptName"))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ReceiptsAreListedInSortOrderAndRefreshShowsNewOnes()
+        Using frmReceipts As New frmPosReceipts()
+            frmReceipts.Show()
+            Assert.Equal({"Sale Receipt", "Safe Drop"}, ListedNames(frmReceipts))
+
+            clsDbPosReceipts.Insert("Shift Receipt", 3, TEMPLATE)
+            CType(frmReceipts.utmManager.Tools("Refresh"), ButtonTool).PerformClick()
+            Assert.Equal({"Sale Receipt", "Safe Drop", "Shift Receipt"}, ListedNames(frmReceipts))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreviewFollowsTheTickedOptionsAndOkSavesThem()
+        Using frmConfigure As New frmPosConfigureReceipt() With {.ReceiptName = "Sale Receipt"}
+            frmConfigure.Show()
+            Assert.Equal({"Show Barcodes", "Show Tax"}, frmConfigure.clbOptions.Items.Cast(Of String)())
+            Assert.Equal({New String(" "c, 16) & "Smith & Sons", "HEART ATTACK MEAT PACK", "9310075001842", "MEAT TUB 5KG", "9310075001828", ""}, frmConfigure.rpReceipt.ReceiptLines)
+
+            frmConfigure.clbOptions.SetItemChecked(0, False)
+            Assert.Equal({"HEART ATTACK MEAT PACK", "MEAT TUB 5KG", ""}, frmConfigure.rpReceipt.ReceiptLines.Skip(1))
+            frmConfigure.butOK.PerformClick()
+        End Using
+
+        Dim dtOptions = clsDbPosReceiptOptions.GetDataTable(New SqlParameter("@ReceiptName", "Sale Receipt"))
+        Assert.False(dtOptions.Cast(Of clsDbPosReceiptOptions.clsDrPosReceiptOptions).Single(Function(r) r.ReceiptOptionName = "Show Barcodes").ReceiptOptionValue)
+    End Sub
+
+    <Fact>
+    Public Sub TemplateTextIsAlignedAndCutToItsWidth()
+        Dim xteText As New clsXsltTextExtensions(20, 3)
+        Assert.Equal("ab  ", xteText.FixAlignText("ab", 4, Enums.TextAlignment.Left))
+        Assert.Equal("cdef", xteText.FixAlignText("abcdef", 4, Enums.TextAlignment.Right))
+        Assert.Equal("   abc    ", xteText.FixAlignText("abc", 10, Enums.TextAlignment.Centre))
+        Assert.Equal("    ", xteText.FixAlignText("abc", 4, 9))
+        Assert.Equal("Total includi $12.50", xteText.LeftRightAlignText("Total including GST", "$12.50"))
+    End Sub
+
+    <Fact>
+    Public Sub BlockTextWrapsByWordsAndCutsAWordTooLong()
+        Assert.Equal("the quick" & vbCr & "brown fox" & vbCr, New clsXsltTextExtensions(10, 3).DisplayBlockText("the quick brown fox"))
+        Assert.Equal("ABCDE" & vbCr & "xy" & vbCr, New clsXsltTextExtensions(5, 3).DisplayBlockText("ABCDEFGH xy"))
+    End Sub
+
+End Class
