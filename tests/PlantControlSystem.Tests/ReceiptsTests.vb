@@ -67,6 +67,25 @@ Public Class ReceiptsTests
     End Sub
 
     <Fact>
+    Public Sub UpgradeAcross2910CopiesTheSaleReceiptTemplateWithItsOptionsOnce()
+        Dim miUpgrade = GetType(PlantControlSystemManager.DatabaseUpgrade).GetMethod("PerformDataUpgradePCS", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Using cn As New SqlConnection(Connection.PcsConnectionString)
+            cn.Open()
+            For Each astrVersions In {({"2.9.1.0", "3.0.0.0"}), ({"2.9.0.0", "2.9.1.0"}), ({"2.8.0.0", "3.0.0.0"})}
+                Using stTransaction As SqlTransaction = cn.BeginTransaction()
+                    miUpgrade.Invoke(Nothing, {cn, stTransaction, New List(Of String), New Version(astrVersions(0)), New Version(astrVersions(1))})
+                    stTransaction.Commit()
+                End Using
+            Next
+        End Using
+
+        Dim dtReceipts = clsDbPosReceipts.GetDataTableSort("ReceiptSortOrder ASC")
+        Assert.Equal({"Sale Receipt", "Safe Drop", "Sale Receipt 2", "Serial Receipt"}, dtReceipts.Select(Function(r) r.ReceiptName))
+        Assert.Equal({TEMPLATE, TEMPLATE}, dtReceipts.Skip(2).Select(Function(r) r.ReceiptXslt))
+        Assert.Equal(2, clsDbPosReceiptOptions.GetDataTable(New SqlParameter("@ReceiptName", "Serial Receipt")).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub TemplateTextIsAlignedAndCutToItsWidth()
         Dim xteText As New clsXsltTextExtensions(20, 3)
         Assert.Equal("ab  ", xteText.FixAlignText("ab", 4, Enums.TextAlignment.Left))
