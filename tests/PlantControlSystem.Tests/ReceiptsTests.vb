@@ -50,6 +50,57 @@ Public Class ReceiptsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Clicks and answers the dialogs it opens as a user would: a file dialog gets the path and its Open or
+    ''' Save button, a message box its OK button.
+    ''' </summary>
+    Private Shared Sub ClickAnsweringDialogs(ByVal frmScreen As Form, ByVal actClick As Action, ByVal strPath As String)
+        Using tmrAnswer As New Timer() With {.Interval = 200}
+            AddHandler tmrAnswer.Tick,
+                Sub()
+                    For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        If frmOpen Is frmScreen Then Continue For
+                        Dim lstControls = AllControls(frmOpen)
+                        Dim btnAnswer = lstControls.OfType(Of Button).FirstOrDefault(Function(b) {"Open", "Save", "OK"}.Contains(b.Text.Replace("&", "")))
+                        If btnAnswer Is Nothing Then Continue For
+                        Dim cbFileName = lstControls.OfType(Of ComboBox).FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                        If cbFileName IsNot Nothing Then cbFileName.Text = strPath
+                        btnAnswer.PerformClick()
+                    Next
+                End Sub
+            tmrAnswer.Start()
+            actClick()
+        End Using
+    End Sub
+
+    Private Shared Function AllControls(ByVal ctlParent As Control) As List(Of Control)
+        Dim lstControls As New List(Of Control)
+        For Each ctlChild As Control In ctlParent.Controls
+            lstControls.Add(ctlChild)
+            lstControls.AddRange(AllControls(ctlChild))
+        Next
+        Return lstControls
+    End Function
+
+    <Fact>
+    Public Sub UploadedFileBecomesTheTemplateAndDownloadWritesItBack()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "receipt-" & Guid.NewGuid().ToString("N") & ".xslt")
+        IO.File.WriteAllText(strFile, TEMPLATE.Replace("description", "code"))
+        Try
+            Using frmReceipts As New frmPosReceipts()
+                frmReceipts.Show()
+                ClickAnsweringDialogs(frmReceipts, Sub() CType(frmReceipts.utmManager.Tools("Upload Receipt"), ButtonTool).PerformClick(), strFile)
+                Assert.Equal(TEMPLATE.Replace("description", "code"), clsDbPosReceipts.GetDataRow(New SqlParameter("@ReceiptName", "Sale Receipt")).ReceiptXslt)
+
+                IO.File.Delete(strFile)
+                ClickAnsweringDialogs(frmReceipts, Sub() CType(frmReceipts.utmManager.Tools("Download Receipt"), ButtonTool).PerformClick(), strFile)
+                Assert.Equal(TEMPLATE.Replace("description", "code"), IO.File.ReadAllText(strFile))
+            End Using
+        Finally
+            IO.File.Delete(strFile)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PreviewFollowsTheTickedOptionsAndOkSavesThem()
         Using frmConfigure As New frmPosConfigureReceipt() With {.ReceiptName = "Sale Receipt"}
@@ -64,6 +115,23 @@ Public Class ReceiptsTests
 
         Dim dtOptions = clsDbPosReceiptOptions.GetDataTable(New SqlParameter("@ReceiptName", "Sale Receipt"))
         Assert.False(dtOptions.Cast(Of clsDbPosReceiptOptions.clsDrPosReceiptOptions).Single(Function(r) r.ReceiptOptionName = "Show Barcodes").ReceiptOptionValue)
+    End Sub
+
+    <Fact>
+    Public Sub ExportImageSavesThePreviewAsPng()
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "receipt-" & Guid.NewGuid().ToString("N") & ".png")
+        Try
+            Using frmConfigure As New frmPosConfigureReceipt() With {.ReceiptName = "Sale Receipt"}
+                frmConfigure.Show()
+                ClickAnsweringDialogs(frmConfigure, Sub() frmConfigure.butExportImage.PerformClick(), strFile)
+            End Using
+            Using imgReceipt As Image = Image.FromFile(strFile)
+                Assert.Equal(Imaging.ImageFormat.Png.Guid, imgReceipt.RawFormat.Guid)
+                Assert.True(imgReceipt.Height > imgReceipt.Width \ 4)
+            End Using
+        Finally
+            IO.File.Delete(strFile)
+        End Try
     End Sub
 
     <Fact>
