@@ -6,9 +6,15 @@ Imports System.Data.SqlClient
 Public Class frmCalendarAutoSet
     ''' <summary>
     ''' The {0} sits inside a single-quoted SQL literal within the query string, so callers must
-    ''' pass a value that is already quote-doubled and URL-encoded.
+    ''' pass a value that is already quote-doubled and URL-encoded. The service's address is the
+    ''' HOLIDAY_API_URI environment variable, else the holiday service stand-in on loopback port 5081
+    ''' (README: Stand-ins).
     ''' </summary>
-    Private Const API_URL As String = "https://data.gov.au/data/api/3/action/datastore_search_sql?sql=SELECT%20*%20from%20%2231eec35e-1de6-4f04-9703-9be1d43d405b%22%20WHERE%20%22Jurisdiction%22=%27{0}%27"
+    Private Shared ReadOnly Property API_URL As String
+        Get
+            Return If(Environment.GetEnvironmentVariable("HOLIDAY_API_URI"), "http://127.0.0.1:5081/") & "data/api/3/action/datastore_search_sql?sql=SELECT%20*%20from%20%2231eec35e-1de6-4f04-9703-9be1d43d405b%22%20WHERE%20%22Jurisdiction%22=%27{0}%27"
+        End Get
+    End Property
 
     Private WithEvents m_bwLoading As New BackgroundWorker
 
