@@ -90,7 +90,7 @@ Public Class frmCalendar
                     If MsgBox("Are you sure you want to delete this holiday? This action cannot be undone.", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Delete Holiday") = MsgBoxResult.Yes Then
                         ' The database row goes first. Only this holiday is removed from the view,
                         ' without a full reload.
-                        clsDbCalendar.Delete(objHoliday.Tag)
+                        clsDbCalendar.Delete(CInt(objHoliday.Tag))
                         Me.uciCalendar.Holidays.Remove(objHoliday)
                     End If
                 End If
