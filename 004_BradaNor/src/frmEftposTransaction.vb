@@ -270,8 +270,9 @@ Friend Class frmEftposTransaction
 
         RaiseEvent TransactionCancel()
 
-        ' The result is set after the event is raised, so handlers still see the previous result.
-        Me.m_trResult = New TransactionResult(TransactionStatus.Cancelled)
+        ' A result already recorded (declined, cancelled or an error) is kept; otherwise the
+        ' operator cancelled.
+        If Me.m_trResult Is Nothing Then Me.m_trResult = New TransactionResult(TransactionStatus.Cancelled)
 
     End Sub
 
