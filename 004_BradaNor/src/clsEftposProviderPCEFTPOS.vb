@@ -132,9 +132,11 @@ Public Class clsEftposProviderPCEFTPOS
 
     Public Sub New()
         m_objPCEFTPOS = New frmPCEFTPOS()
-        ' CreateControl creates the form's handle and controls without showing the form, so the
-        ' terminal form can raise events before any dialog is open.
+        ' The form's handle is made without showing the form (CreateControl alone makes none for a
+        ' form that is not visible), so the terminal form can raise events and BeginInvoke before
+        ' any dialog is open.
         m_objPCEFTPOS.CreateControl()
+        Dim hWnd As IntPtr = m_objPCEFTPOS.Handle
     End Sub
 
     ''' <summary>

@@ -79,4 +79,19 @@ Public Class EftposTests
         CType(pProvider, IDisposable).Dispose()
     End Sub
 
+    ''' <summary>A reference the terminal did not finish last makes PC-EFTPOS fetch and report its last transaction.</summary>
+    <Fact>
+    Public Sub PowerFailRecoversTheTerminalsLastTransaction()
+        Dim lstReceipts As New List(Of String)
+        Dim pProvider As IEftposProvider = NewProvider(GetType(clsEftposProviderPCEFTPOS), lstReceipts, New List(Of Boolean))
+        Using Operate(Function() False)
+            Assert.Equal(TransactionStatus.Approved, pProvider.PerformSale(Nothing, 30D, 0D).Result)
+            Dim strReference As String = pProvider.TransactionReference
+            lstReceipts.Clear()
+            Assert.Equal(TransactionStatus.Approved, pProvider.PerformPowerFail(Nothing, "an earlier one").Result)
+            Assert.Contains(lstReceipts, Function(r) r.Contains("CUSTOMER COPY") AndAlso r.Contains(strReference))
+        End Using
+        CType(pProvider, IDisposable).Dispose()
+    End Sub
+
 End Class
