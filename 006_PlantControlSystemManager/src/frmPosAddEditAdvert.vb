@@ -53,7 +53,7 @@ Public Class frmPosAddEditAdvert
     Private Sub SaveForm()
         If (m_guidAdvertID.Equals(System.Guid.Empty) = False) Then 'Update mode
             clsDbPosAdvert.Update(m_guidAdvertID, _
-                                   CreateSqlParameter("@AdvertLength", SqlDbType.DateTime, DateTime.Now + Me.dtpLength.Value.TimeOfDay), _
+                                   CreateSqlParameter("@AdvertLength", SqlDbType.DateTime, DateTime.Today + Me.dtpLength.Value.TimeOfDay), _
                             CreateSqlParameter("@AdvertFrequency", SqlDbType.Float, Me.nudFrequency.Value), _
                             CreateSqlParameter("@AdvertFileName", SqlDbType.VarChar, Me.txtFileName.Text), _
                             CreateSqlParameter("@AdvertEnabled", SqlDbType.Bit, Me.chkEnabled.Checked))
@@ -61,7 +61,7 @@ Public Class frmPosAddEditAdvert
             ' Keeping the new ID lets the caller read AdvertID for the inserted record once the
             ' dialog closes.
             m_guidAdvertID = System.Guid.NewGuid
-            clsDbPosAdvert.Insert(m_guidAdvertID, DateTime.Now + Me.dtpLength.Value.TimeOfDay, Convert.ToDouble(Me.nudFrequency.Value), 0, Me.txtFileName.Text, Me.chkEnabled.Checked)
+            clsDbPosAdvert.Insert(m_guidAdvertID, DateTime.Today + Me.dtpLength.Value.TimeOfDay, Convert.ToDouble(Me.nudFrequency.Value), 0, Me.txtFileName.Text, Me.chkEnabled.Checked)
         End If
     End Sub
 #End Region

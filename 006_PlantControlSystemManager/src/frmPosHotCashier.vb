@@ -60,7 +60,7 @@ Public Class frmPosHotCashier
 
         For Each dr As clsDbOperator.clsDrOperator In dtAll.Rows
             ' Item value is the operator code and the display text is the name.
-            m_vlOperators.ValueListItems.Add(dr.fldOperatorCode, dr.fldOperatorName)
+            m_vlOperators.ValueListItems.Add(CInt(dr.fldOperatorCode), dr.fldOperatorName)
         Next
     End Sub
 
@@ -68,7 +68,7 @@ Public Class frmPosHotCashier
         ' The table name matches the designer band "Report", so the column layout applies.
         m_dtData = New DataTable("Report")
         m_dtData.Columns.Add("OperatorCode", GetType(Int32))
-        Dim dt As clsDbConfig.clsDtConfig = clsDbConfig.GetDataTableLikeSort("fldConfigValue", _
+        Dim dt As clsDbConfig.clsDtConfig = clsDbConfig.GetDataTableLikeSort("fldConfigKey", _
             CreateSqlParameter("@fldConfigKey", SqlDbType.VarChar, "DefaultCounterServiceOperator%"))
 
         For Each dr As clsDbConfig.clsDrConfig In dt.Rows

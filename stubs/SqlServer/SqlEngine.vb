@@ -199,7 +199,9 @@ Friend Class SqlEngine
 
     Friend Sub BeginTransaction()
         If m_abytTransaction IsNot Nothing Then Return
-        Exec("BEGIN IMMEDIATE")
+        ' Deferred, as under SQL Server's read committed: a transaction that has only read holds no lock, so
+        ' other connections may write meanwhile (WAL keeps its reads apart); it takes the write lock at its first write.
+        Exec("BEGIN")
         m_abytTransaction = BitConverter.GetBytes(Interlocked.Increment(s_lngTransactionIds))
         m_out.EnvChange(8, m_abytTransaction, New Byte() {})
     End Sub
