@@ -91,7 +91,7 @@ Partial Class frmPodPaymentTypes
         RibbonGroup1.Caption = "Display"
         RibbonGroup1.MergeOrder = 1
         RibbonGroup1.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool7})
-        RibbonGroup2.Caption = "Return Template"
+        RibbonGroup2.Caption = "Payment Type"
         RibbonGroup2.MergeOrder = 2
         RibbonGroup2.Tools.AddRange(New Infragistics.Win.UltraWinToolbars.ToolBase() {ButtonTool1, ButtonTool2, ButtonTool3})
         Tab1.Groups.AddRange(New Infragistics.Win.UltraWinToolbars.RibbonGroup() {RibbonGroup1, RibbonGroup2})
