@@ -30,6 +30,12 @@ Public Class frmConfigDatabase
 
 		txtProfile.DataBindings.Add("Text", m_blBinding, "ProfileName")
 
+		' Mono cannot bind the nested Pcs./Ralbeto. members while the list is empty, so on a first run
+		' they are bound when the first profile is added.
+		If m_blBinding.Count > 0 Then BindConnectionFields()
+	End Sub
+
+	Private Sub BindConnectionFields()
 		cmbPcsServer.DataBindings.Add("Text", m_blBinding, "Pcs.Server")
 		' The bound value is used as an item index: 0 selects Windows Authentication and 1 selects
 		' SQL Server Authentication, following the item order set in the designer.
@@ -75,6 +81,7 @@ Public Class frmConfigDatabase
 			' Selecting the new row moves the bindings onto it so the editor shows the new
 			' profile.
 			lbProfiles.SelectedIndex = m_blBinding.Count - 1
+			If cmbPcsServer.DataBindings.Count = 0 Then BindConnectionFields()
 
 			tcDatabase.Enabled = True
 			txtProfile.Enabled = True
