@@ -109,6 +109,8 @@ Public Class frmMain
     Private Sub SetDisplayedForm(ByVal objChild As Form)
 
         If m_objDisplayedForm IsNot Nothing Then
+            ' Hidden first: Mono re-creates the window of a visible child whose MdiParent is cleared, and fails.
+            m_objDisplayedForm.Hide()
             m_objDisplayedForm.Parent = Nothing
             m_objDisplayedForm.MdiParent = Nothing
             m_objDisplayedForm.Close()
