@@ -436,12 +436,12 @@ Public Class frmPosSaleSearch
         If e.RowIndex < 0 Then Return
 
         ' Retrieve relevant sale ID
-        Dim drSelected As DataRow = CType(dgvResults.DataSource, DataTable).Rows(e.RowIndex)
+        Dim drSelected As DataRow = CType(dgvResults.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
 
         ' Display the selected sale view form
         Using frmPosViewSale As New frmPosViewSale
-            ' Reads the row by index from the bound DataTable and opens the sale view modally; the
-            ' form is disposed when the dialog closes.
+            ' Opens the sale view modally for the row clicked (also after sorting); the form is
+            ' disposed when the dialog closes.
             frmPosViewSale.SaleID = CType(drSelected.Item("Sale ID"), Long)
             frmPosViewSale.ShowDialog(Me)
         End Using
