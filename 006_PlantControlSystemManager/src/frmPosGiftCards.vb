@@ -119,7 +119,7 @@ Public Class frmPosGiftCards
                             Using cnTemp As New SqlConnection(Connection.PcsConnectionString)
                                 cnTemp.Open()
                                 Using tnTemp As SqlTransaction = cnTemp.BeginTransaction
-                                    clsDbGiftCard.Update(dlg.GiftCard)
+                                    clsDbGiftCard.Update(cnTemp, tnTemp, dlg.GiftCard)
                                     ' The change goes to the added or the deducted column, never
                                     ' both. For example, 20.00 to 35.00 logs AmountAdded 15.00 and
                                     ' 20.00 to 12.50 logs AmountDeducted 7.50; both have
