@@ -197,7 +197,7 @@ Public Class frmPosGiftCards
                             ' Puts the card back in the unsold state: no activation date, value
                             ' back to its initial value, not active. The row is changed in memory
                             ' before the database update.
-                            drGiftCard.Activated = Nothing
+                            drGiftCard.SetActivatedNull()
                             drGiftCard.CurrentValue = drGiftCard.InitialValue
                             drGiftCard.Active = False
                             Using tn As SqlTransaction = cn.BeginTransaction
