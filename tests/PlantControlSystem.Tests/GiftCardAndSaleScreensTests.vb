@@ -126,6 +126,53 @@ Public Class GiftCardAndSaleScreensTests
     End Sub
 
     <Fact>
+    Public Sub DeleteRemovesTheSelectedCardsAndLogsEach()
+        Dim intID As Integer = AddCard("8200000000000001", 15, False)
+        Using frm As New frmPosGiftCards
+            frm.Show()
+            frm.ugData.Selected.Rows.Clear()
+            frm.ugData.Selected.Rows.Add(frm.ugData.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CInt(r.Cells("GiftCardID").Value) = intID))
+            CallAnswering(AddressOf AnswerYes, frm, "DeleteGiftCards")
+            Assert.DoesNotContain(CType(GetPrivate(frm, "m_dtGiftCards"), DataTable).Rows.Cast(Of DataRow)(), Function(r) CInt(r("GiftCardID")) = intID)
+        End Using
+        Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
+            cn.Open()
+            Assert.Equal(0, Scalar(cn, "SELECT COUNT(*) FROM [GiftCard] WHERE [GiftCardID] = " & intID))
+            Assert.Equal(1, Scalar(cn, "SELECT COUNT(*) FROM [GiftCardLog] WHERE [Operation] = 'Delete' AND [NewBalance] = 15 AND [GiftCardID] = " & intID))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportWizardInsertsTheMappedCardsWithAnImportLogRowEach()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "giftcards-" & Guid.NewGuid().ToString("N") & ".csv")
+        File.WriteAllText(strFile, "Code,Value" & vbCrLf & "5500000000000001,30" & vbCrLf & "5500000000000002,45" & vbCrLf)
+        Using frm As New frmPosImportGiftCards
+            frm.Show()
+            RunAnswering(Nothing, Sub()
+                                      frm.butNext.PerformClick()
+                                      frm.txtOpenFilename.Text = strFile
+                                      frm.butNext.PerformClick()
+                                      WaitFor(Function() frm.mpcWizard.SelectedPage Is frm.mppMapData)
+                                      frm.cmbMapCode.SelectedIndex = 0
+                                      frm.cmbMapValue.SelectedIndex = 2
+                                      frm.cmbMapActive.SelectedIndex = 1
+                                      frm.cmbMapCreated.SelectedIndex = 0
+                                      frm.cmbMapActivated.SelectedIndex = 0
+                                      frm.butNext.PerformClick()
+                                      WaitFor(Function() frm.mpcWizard.SelectedPage Is frm.mppReviewData)
+                                      frm.butNext.PerformClick()
+                                      WaitFor(Function() frm.mpcWizard.SelectedPage Is frm.mppResults)
+                                  End Sub)
+        End Using
+        File.Delete(strFile)
+        Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
+            cn.Open()
+            Assert.Equal(45D, CDec(Scalar(cn, "SELECT [CurrentValue] FROM [GiftCard] WHERE [Active] = 0 AND [Code] = '5500000000000002'")))
+            Assert.Equal(2, Scalar(cn, "SELECT COUNT(*) FROM [GiftCardLog] l INNER JOIN [GiftCard] c ON c.[GiftCardID] = l.[GiftCardID] WHERE l.[Operation] = 'Import' AND c.[Code] LIKE '55%'"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TransactionsListNewestFirstForTheCardNumberWithinTheDates()
         Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cn.Open()
@@ -185,6 +232,16 @@ Public Class GiftCardAndSaleScreensTests
     ''' An unexpected dialog or message box (the screens report errors so) is closed and fails the test.
     ''' </summary>
     Private Shared Sub CallAnswering(ByVal fnAnswer As Func(Of Form, Boolean), ByVal obj As Object, ByVal strName As String, ByVal ParamArray aobjArgs() As Object)
+        RunAnswering(fnAnswer, Sub()
+                                   Try
+                                       obj.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(obj, aobjArgs)
+                                   Catch ex As TargetInvocationException
+                                       Throw ex.InnerException
+                                   End Try
+                               End Sub)
+    End Sub
+
+    Private Shared Sub RunAnswering(ByVal fnAnswer As Func(Of Form, Boolean), ByVal actSteps As Action)
         Dim strShown As String = Nothing
         Using tmrClose As New Windows.Forms.Timer With {.Interval = 500}
             AddHandler tmrClose.Tick, Sub()
@@ -195,13 +252,19 @@ Public Class GiftCardAndSaleScreensTests
                                           Next
                                       End Sub
             tmrClose.Start()
-            Try
-                obj.GetType().GetMethod(strName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(obj, aobjArgs)
-            Catch ex As TargetInvocationException
-                Throw ex.InnerException
-            End Try
+            actSteps()
         End Using
         If strShown IsNot Nothing Then Throw New Xunit.Sdk.XunitException("The screen showed a message: " & strShown)
+    End Sub
+
+    ''' <summary>Lets the screen's background work finish (its completion runs on this thread).</summary>
+    Private Shared Sub WaitFor(ByVal fnDone As Func(Of Boolean))
+        Dim dtUntil As DateTime = Now.AddSeconds(30)
+        Do Until fnDone()
+            If Now > dtUntil Then Throw New Xunit.Sdk.XunitException("The screen did not reach the expected page.")
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
     End Sub
 
     ''' <summary>Answers Yes to the screen's question.</summary>
