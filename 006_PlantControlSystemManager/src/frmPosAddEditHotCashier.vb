@@ -56,8 +56,10 @@ Public Class frmPosAddEditHotCashier
 
   Private Sub Populate()
     ' A negative code means nothing is preselected.
+    ' The operator code column is a smallint (Int16): Mono's combo matches the value by Equals, so
+    ' an Integer matches no item.
     If m_intOperatorCode >= 0 Then
-      cmbOperator.SelectedValue = m_intOperatorCode
+      cmbOperator.SelectedValue = CShort(m_intOperatorCode)
     End If
   End Sub
 

@@ -207,7 +207,10 @@ Public Class SimpleScreensTests
         clsDbConfig.Insert("DefaultCounterServiceOperator2", "2", "")
         Using frm = Shown(New frmPosHotCashier)
             Activate(frm.ugData, 1)
-            Click(frm, "Edit Hot Cashier", Fill("butOK", "cmbOperator", CShort(3)))
+            Click(frm, "Edit Hot Cashier", Sub(f)
+                                               Assert.Equal(CShort(2), CType(f.Controls.Find("cmbOperator", True)(0), ComboBox).SelectedValue)
+                                               Fill("butOK", "cmbOperator", CShort(3))(f)
+                                           End Sub)
         End Using
         Assert.Equal("1=1 2=3", HotCashierKeys())
     End Sub
