@@ -982,7 +982,9 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             Dim ov = m_Layout.Override
             m_Grid.ReadOnly = ov.AllowUpdate = DefaultableBoolean.False OrElse ov.CellClickAction = CellClickAction.RowSelect
             m_Grid.MultiSelect = ov.SelectTypeRow <> SelectType.Single
-            m_Grid.AllowUserToAddRows = ov.AllowAddNew = AllowAddNew.Yes
+            ' The vendor's AllowAddNew.Yes shows no add-row (only its template settings do, which no screen
+            ' uses): rows come from the screens' dialogs.
+            m_Grid.AllowUserToAddRows = False
             m_Grid.AllowUserToDeleteRows = ov.AllowDelete = DefaultableBoolean.True
             m_Grid.RowHeadersVisible = ov.RowSelectors <> DefaultableBoolean.False
             If ov.DefaultRowHeight > 0 Then m_Grid.RowTemplate.Height = ov.DefaultRowHeight

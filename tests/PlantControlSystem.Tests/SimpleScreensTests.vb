@@ -145,6 +145,19 @@ Public Class SimpleScreensTests
     End Sub
 
     <Fact>
+    Public Sub ClickingTheLastLineOfTheAdvertsListEditsThatAdvert()
+        clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "a.mp4", True)
+        Using frm = Shown(New frmPosAdverts)
+            Dim dgvGrid As DataGridView = frm.ugData.Controls.OfType(Of DataGridView).Single()
+            dgvGrid.CurrentCell = dgvGrid.Rows(dgvGrid.Rows.Count - 1).Cells(0)
+            Click(frm, "Edit Advert", Sub(f)
+                                          Assert.Equal("a.mp4", f.Controls.Find("txtFileName", True)(0).Text)
+                                          Fill("butCancel")(f)
+                                      End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeleteAdvertRemovesTheSelectedRowsAfterYesAndRefreshShowsNewRows()
         clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "a.mp4", True)
         clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "b.mp4", True)
