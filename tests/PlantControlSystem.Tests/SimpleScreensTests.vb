@@ -145,6 +145,19 @@ Public Class SimpleScreensTests
     End Sub
 
     <Fact>
+    Public Sub ClickingTheLastLineOfTheAdvertsListEditsThatAdvert()
+        clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "a.mp4", True)
+        Using frm = Shown(New frmPosAdverts)
+            Dim dgvGrid As DataGridView = frm.ugData.Controls.OfType(Of DataGridView).Single()
+            dgvGrid.CurrentCell = dgvGrid.Rows(dgvGrid.Rows.Count - 1).Cells(0)
+            Click(frm, "Edit Advert", Sub(f)
+                                          Assert.Equal("a.mp4", f.Controls.Find("txtFileName", True)(0).Text)
+                                          Fill("butCancel")(f)
+                                      End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeleteAdvertRemovesTheSelectedRowsAfterYesAndRefreshShowsNewRows()
         clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "a.mp4", True)
         clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "b.mp4", True)
@@ -207,7 +220,10 @@ Public Class SimpleScreensTests
         clsDbConfig.Insert("DefaultCounterServiceOperator2", "2", "")
         Using frm = Shown(New frmPosHotCashier)
             Activate(frm.ugData, 1)
-            Click(frm, "Edit Hot Cashier", Fill("butOK", "cmbOperator", CShort(3)))
+            Click(frm, "Edit Hot Cashier", Sub(f)
+                                               Assert.Equal(CShort(2), CType(f.Controls.Find("cmbOperator", True)(0), ComboBox).SelectedValue)
+                                               Fill("butOK", "cmbOperator", CShort(3))(f)
+                                           End Sub)
         End Using
         Assert.Equal("1=1 2=3", HotCashierKeys())
     End Sub
