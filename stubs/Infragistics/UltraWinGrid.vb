@@ -1068,6 +1068,12 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             Dim band = If(m_Layout.Bands.Count > 0, m_Layout.Bands(0), Nothing)
             Dim key = m_Grid.Columns(e.ColumnIndex).Name
             If band Is Nothing OrElse Not band.Columns.Exists(key) Then Return
+            ' Mono's grid draws an empty cell for DBNull, not the style's NullValue; the column's NullText is shown here.
+            If (e.Value Is Nothing OrElse TypeOf e.Value Is DBNull) AndAlso band.Columns(key).NullText IsNot Nothing Then
+                e.Value = band.Columns(key).NullText
+                e.FormattingApplied = True
+                Return
+            End If
             Dim vl = band.Columns(key).ValueList
             If vl Is Nothing Then Return
             Dim text = vl.FindText(If(e.Value, DBNull.Value))
