@@ -49,6 +49,8 @@ Namespace Global.Infragistics.Win.UltraWinStatusBar
             End Get
             Set(value As Boolean)
                 Label.Available = value
+                ' Mono lays a strip out again only when asked: an item shown later would stay hidden.
+                If Label.Owner IsNot Nothing Then Label.Owner.PerformLayout()
             End Set
         End Property
 
