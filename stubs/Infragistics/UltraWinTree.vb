@@ -211,6 +211,15 @@ Namespace Global.Infragistics.Win.UltraWinTree
         Friend SelectingInCode As Boolean
 
         ''' <summary>
+        ''' The vendor's tree selects nothing when it gets the focus; a TreeView picks a node then, and a click on
+        ''' that node would change nothing and raise no AfterSelect.
+        ''' </summary>
+        Protected Overrides Sub OnBeforeSelect(e As TreeViewCancelEventArgs)
+            If e.Action = TreeViewAction.Unknown AndAlso Not SelectingInCode AndAlso SelectedNode Is Nothing Then e.Cancel = True
+            MyBase.OnBeforeSelect(e)
+        End Sub
+
+        ''' <summary>
         ''' Raises AfterSelect for a node that the user selects or that the code selects through the node's
         ''' Selected; not when a selection is cleared, nor for the TreeView's own pick of a node on focus.
         ''' </summary>

@@ -57,20 +57,27 @@ Public Class FrameMenuAndRibbonTests
     <Fact>
     Public Sub TreeNodeOpensItsScreenAndLogOutClosesIt()
         Using frm As frmMain = ShowMain(Path.GetTempPath())
+            Dim utMain As UltraTree = Part(Of UltraTree)(frm, "utMain"), utmManager As UltraToolbarsManager = Part(Of UltraToolbarsManager)(frm, "utmManager")
             Assert.False(Part(Of UltraExplorerBar)(frm, "uebMenu").Enabled)
-            Assert.False(Part(Of UltraTree)(frm, "utMain").Visible)
+            Assert.False(utMain.Visible)
 
+            ' Enabled and shown as a login leaves it; the user's first click gives the tree the focus, which must select nothing itself.
+            Part(Of UltraExplorerBar)(frm, "uebMenu").Enabled = True
+            utMain.Visible = True
+            utMain.Focus()
+            Application.DoEvents()
             ' "Point of Sale" has no key: its first keyed child, Gift Cards, is selected and its screen opens.
-            DirectCast(Part(Of UltraTree)(frm, "utMain").Nodes(0), UltraTreeNode).Selected = True
-            Assert.Equal("POSGiftCards", Part(Of UltraTree)(frm, "utMain").SelectedNodes(0).Key)
+            DirectCast(utMain.Nodes(0), UltraTreeNode).Selected = True
+            Assert.Equal("POSGiftCards", utMain.SelectedNodes(0).Key)
             Assert.IsType(Of frmPosGiftCards)(frm.ActiveMdiChild)
-            Assert.Equal("Gift Cards", Part(Of UltraToolbarsManager)(frm, "utmManager").Ribbon.SelectedTab.Caption)
+            Assert.Equal("Gift Cards", utmManager.Ribbon.SelectedTab.Caption)
 
             Assert.True(g_objCurrentUser.Login(CShort(1), "admin"))
-            DirectCast(Part(Of UltraToolbarsManager)(frm, "utmManager").Tools("Log Out"), ButtonTool).PerformClick()
+            DirectCast(utmManager.Tools("Log Out"), ButtonTool).PerformClick()
             Assert.Empty(frm.MdiChildren)
+            Assert.False(utMain.Visible)
             Assert.Equal("", modGlobals.Settings.LoginOperatorPassword)
-            Assert.True(Part(Of UltraToolbarsManager)(frm, "utmManager").Tools("Log In").SharedProps.Visible)
+            Assert.True(utmManager.Tools("Log In").SharedProps.Visible)
             Assert.False(Part(Of UltraStatusBar)(frm, "usbMain").Panels("User").Visible)
         End Using
     End Sub
