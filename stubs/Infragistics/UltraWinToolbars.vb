@@ -227,7 +227,10 @@ Namespace Global.Infragistics.Win.UltraWinToolbars
             pnl.Controls.Add(New Label With {.AutoSize = True, .Location = New Point(0, 0)})
             control.Location = New Point(0, 18)
             pnl.Controls.Add(control)
-            Return New ToolStripControlHost(pnl) With {.AutoSize = False}
+            Dim host As New ToolStripControlHost(pnl) With {.AutoSize = False}
+            ' Mono's host disposes its control when it is finalized, on the finalizer thread, where X11 fails and ends the program.
+            GC.SuppressFinalize(host)
+            Return host
         End Function
 
         Friend Shared Sub SetHostCaption(host As ToolStripControlHost, caption As String, width As Integer)
