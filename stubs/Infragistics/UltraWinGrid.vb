@@ -809,7 +809,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             AddHandler m_Grid.SelectionChanged, AddressOf Grid_SelectionChanged
             AddHandler m_Grid.RowsAdded, AddressOf Grid_RowsAdded
             AddHandler m_Grid.CellFormatting, AddressOf Grid_CellFormatting
-            AddHandler m_Grid.CellMouseClick, AddressOf Grid_CellMouseClick
+            AddHandler m_Grid.MouseClick, AddressOf Grid_MouseClick
             AddHandler m_Grid.MouseDown, Sub(s, e) OnMouseDown(e)
             AddHandler m_Grid.MouseUp, Sub(s, e) OnMouseUp(e)
             AddHandler m_Grid.Click, Sub(s, e) OnClick(e)
@@ -982,7 +982,8 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             Dim ov = m_Layout.Override
             m_Grid.ReadOnly = ov.AllowUpdate = DefaultableBoolean.False OrElse ov.CellClickAction = CellClickAction.RowSelect
             m_Grid.MultiSelect = ov.SelectTypeRow <> SelectType.Single
-            m_Grid.AllowUserToAddRows = ov.AllowAddNew = AllowAddNew.Yes
+            ' Yes lets rows be added through the add-new box or code; the vendor shows an add-row only in its template modes.
+            m_Grid.AllowUserToAddRows = False
             m_Grid.AllowUserToDeleteRows = ov.AllowDelete = DefaultableBoolean.True
             m_Grid.RowHeadersVisible = ov.RowSelectors <> DefaultableBoolean.False
             If ov.DefaultRowHeight > 0 Then m_Grid.RowTemplate.Height = ov.DefaultRowHeight
@@ -1077,9 +1078,10 @@ Namespace Global.Infragistics.Win.UltraWinGrid
             End If
         End Sub
 
-        ''' <summary>A click on the row selector header opens the column chooser.</summary>
-        Private Sub Grid_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
-            If e.RowIndex <> -1 OrElse e.ColumnIndex <> -1 OrElse e.Button <> MouseButtons.Left Then Return
+        ''' <summary>A click on the row selector header opens the column chooser (hit-tested: Mono raises
+        ''' no CellMouseClick for that header).</summary>
+        Private Sub Grid_MouseClick(sender As Object, e As MouseEventArgs)
+            If m_Grid.HitTest(e.X, e.Y).Type <> DataGridViewHitTestType.TopLeftHeader OrElse e.Button <> MouseButtons.Left Then Return
             If m_Layout.Override.RowSelectorHeaderStyle = RowSelectorHeaderStyle.Default OrElse m_Layout.Bands.Count = 0 Then Return
             Dim dlg As New ColumnChooserDialog(m_Layout.Bands(0))
             Dim args As New BeforeColumnChooserDisplayedEventArgs(dlg)
@@ -1089,7 +1091,7 @@ Namespace Global.Infragistics.Win.UltraWinGrid
                 Return
             End If
             dlg.StartPosition = FormStartPosition.Manual
-            dlg.Location = PointToScreen(e.Location)
+            dlg.Location = m_Grid.PointToScreen(e.Location)
             AddHandler dlg.FormClosed, Sub() dlg.Dispose()
             dlg.Show(FindForm())
         End Sub
