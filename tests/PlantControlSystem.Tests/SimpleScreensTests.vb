@@ -313,8 +313,8 @@ Public Class SimpleScreensTests
             Click(frm, "Delete", Yes)
             Ralbeto("INSERT INTO ReturnTemplates (ReturnTemplateText) VALUES ('Short')")
             Click(frm, "Refresh Display")
-            ' The grid's blank row for adding in place is left out.
-            Assert.Equal({"Wrong product sent", "Short"}, Texts(frm.ugData, "ReturnTemplateText").Where(Function(t) t <> ""))
+            ' No blank add-row: AllowAddNew.Yes shows none, and Edit on one would end the program.
+            Assert.Equal({"Wrong product sent", "Short"}, Texts(frm.ugData, "ReturnTemplateText"))
         End Using
     End Sub
 
