@@ -13,7 +13,7 @@ Public Class CalendarTests
 
     Public Sub New(ByVal server As SqlServerFixture)
         modGlobals.Connection = New clsConnectionProfile("Test", server.ConnectionString("PCS"), server.ConnectionString("RALBETO"))
-        Execute("CREATE TABLE IF NOT EXISTS [Calendar] ([CalendarID] int IDENTITY(1,1) NOT NULL PRIMARY KEY, [CalendarDate] date NULL, [Name] nvarchar(255) NULL, [IsPublicHoliday] bit NULL)")
+        SchemaTables.CreateTables(modGlobals.Connection.PcsConnectionString, "PCS", "Calendar")
         Execute("DELETE FROM [Calendar]")
     End Sub
 

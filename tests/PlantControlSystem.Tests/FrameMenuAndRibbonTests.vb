@@ -23,12 +23,7 @@ Public Class FrameMenuAndRibbonTests
             Using cmd As New SqlCommand(File.ReadAllText(Path.Combine(strFolder, "Seed", "PCS Seed.sql")), cn)
                 cmd.ExecuteNonQuery()
             End Using
-            For Each strScript As String In DatabaseUpgrade.Schema.GenerateUpgradeScripts(DatabaseUpgrade.Schema.GetDatabaseSchema(cn, Nothing),
-                                                                                           DatabaseUpgrade.Schema.LoadSchemaFromFile(Path.Combine(strFolder, "PCS Database.xml")), New List(Of String))
-                Using cmd As New SqlCommand(strScript, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
+            SchemaTables.CreateTables(modGlobals.Connection.PcsConnectionString, "PCS")
         End Using
     End Sub
 

@@ -16,16 +16,7 @@ Public Class GiftCardAndSaleScreensTests
         Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cn.Open()
             If Scalar(cn, "SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = 'GiftCard'") > 0 Then Return
-            Dim strSchema As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PCS Database.xml")
-            If Not File.Exists(strSchema) Then strSchema = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "006_PlantControlSystemManager", "src", "PCS Database.xml")
-            Dim dbCurrent As DatabaseUpgrade.Database
-            Using tn As SqlTransaction = cn.BeginTransaction()
-                dbCurrent = DatabaseUpgrade.Schema.GetDatabaseSchema(cn, tn)
-                tn.Commit()
-            End Using
-            For Each strScript As String In DatabaseUpgrade.Schema.GenerateUpgradeScripts(dbCurrent, DatabaseUpgrade.Schema.LoadSchemaFromFile(strSchema), New List(Of String))
-                Execute(cn, strScript)
-            Next
+            SchemaTables.CreateTables(modGlobals.Connection.PcsConnectionString, "PCS")
             ' Sales come from the point-of-sale program: sale 1 is paid in cash and by card and has a line with a child line.
             Execute(cn, "INSERT INTO [Payments] ([fldPaymentDescription], [fldPaymentActive]) VALUES ('Cash', 1); " &
                         "INSERT INTO [Payments] ([fldPaymentDescription], [fldPaymentActive]) VALUES ('Card', 1); " &

@@ -16,16 +16,7 @@ Public Class PodRalbetoFixture
     Public Sub New()
         Using scConnection As New SqlConnection(Server.ConnectionString("RALBETO"))
             scConnection.Open()
-            Dim dbTarget As DatabaseUpgrade.Database = DatabaseUpgrade.Schema.LoadSchemaFromFile(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RALBETO Database.xml"))
-            Using stTransaction As SqlTransaction = scConnection.BeginTransaction()
-                Dim dbCurrent As DatabaseUpgrade.Database = DatabaseUpgrade.Schema.GetDatabaseSchema(scConnection, stTransaction)
-                For Each strScript As String In DatabaseUpgrade.Schema.GenerateUpgradeScripts(dbCurrent, dbTarget, New List(Of String))
-                    Using scCommand As New SqlCommand(strScript, scConnection, stTransaction)
-                        scCommand.ExecuteNonQuery()
-                    End Using
-                Next
-                stTransaction.Commit()
-            End Using
+            Dim dbTarget As DatabaseUpgrade.Database = SchemaTables.CreateTables(Server.ConnectionString("RALBETO"), "RALBETO")
 
             Dim dtToday As Date = Date.Today
             Dim abytPhoto As Byte() = Jpeg()

@@ -4,58 +4,16 @@ Imports System.Reflection
 Imports System.Windows.Forms.Design
 Imports Infragistics.Win.UltraWinToolbars
 
-''' <summary>
-''' Tables of the program's PCS schema file, made by its own upgrade engine, and rows that fill every column their
-''' typed table requires.
-''' </summary>
-Friend Module PcsTestTables
-
-    Public Sub CreateTables(ByVal strConnection As String, ByVal ParamArray astrTables() As String)
-        Dim dbTarget = Global.DatabaseUpgrade.Schema.LoadSchemaFromFile(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PCS Database.xml"))
-        dbTarget.Tables.RemoveAll(Function(t) Not astrTables.Contains(t.Name))
-        Using cn As New SqlConnection(strConnection)
-            cn.Open()
-            For Each strScript As String In Global.DatabaseUpgrade.Schema.GenerateUpgradeScripts(Global.DatabaseUpgrade.Schema.GetDatabaseSchema(cn, Nothing), dbTarget, New List(Of String))
-                Execute(cn, strScript)
-            Next
-        End Using
-    End Sub
-
-    Public Sub Execute(ByVal cn As SqlConnection, ByVal strSql As String, ByVal ParamArray aspParams() As SqlParameter)
-        Using cmd As New SqlCommand(strSql, cn)
-            cmd.Parameters.AddRange(aspParams)
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    ''' <summary>Inserts a row: the values given (name, value, name, value ...), defaults for the other required columns.</summary>
-    Public Sub InsertRow(ByVal strConnection As String, ByVal dtTyped As DataTable, ByVal ParamArray aobjValues() As Object)
-        Dim dicValues As New Dictionary(Of String, Object)
-        For Each dcColumn As DataColumn In dtTyped.Columns
-            If Not dcColumn.AllowDBNull Then dicValues(dcColumn.ColumnName) = If(dcColumn.DataType Is GetType(String), "", Activator.CreateInstance(dcColumn.DataType))
-        Next
-        For intValue As Integer = 0 To aobjValues.Length - 1 Step 2
-            dicValues(CStr(aobjValues(intValue))) = aobjValues(intValue + 1)
-        Next
-        Using cn As New SqlConnection(strConnection)
-            cn.Open()
-            Execute(cn, "INSERT INTO [" & dtTyped.TableName & "] ([" & String.Join("], [", dicValues.Keys) & "]) VALUES (@p" & String.Join(", @p", Enumerable.Range(0, dicValues.Count)) & ")",
-                    dicValues.Values.Select(Function(v, i) New SqlParameter("@p" & i, v)).ToArray())
-        End Using
-    End Sub
-
-End Module
-
 ''' <summary>Maintenance > Point of Sale > Product Menu (frmPosProductMenu) on the SQL Server stand-in.</summary>
 Public Class ProductMenuTests
     Implements IClassFixture(Of SqlServerFixture)
 
     Public Sub New(ByVal server As SqlServerFixture)
         modGlobals.Connection = New clsConnectionProfile("Test", server.ConnectionString("PCS"), server.ConnectionString("RALBETO"))
-        PcsTestTables.CreateTables(Connection.PcsConnectionString, "PosProductMenu", "Product", "ProductSuppliers", "Supplier")
+        SchemaTables.CreateTables(Connection.PcsConnectionString, "PCS", "PosProductMenu", "Product", "ProductSuppliers", "Supplier")
         Using cn As New SqlConnection(Connection.PcsConnectionString)
             cn.Open()
-            PcsTestTables.Execute(cn, "DELETE FROM [PosProductMenu]")
+            SchemaTables.Execute(cn, "DELETE FROM [PosProductMenu]")
         End Using
     End Sub
 
@@ -229,10 +187,10 @@ Public Class ProductMenuTests
     Public Sub ProductCodeEditorOpensSelectorOnTheCodeAndTakesThePickedOne()
         Using cn As New SqlConnection(Connection.PcsConnectionString)
             cn.Open()
-            PcsTestTables.Execute(cn, "DELETE FROM [Product]")
+            SchemaTables.Execute(cn, "DELETE FROM [Product]")
         End Using
         For Each strCode As String In {"0184", "0182"}
-            PcsTestTables.InsertRow(Connection.PcsConnectionString, New clsDsProduct().Product, "fldProductCode", strCode, "fldProductEANBarcode", 9310075000000L + CLng(strCode), "fldProductDescription", "Product " & strCode, "fldProductWeightBase", False, "fldProductPrice", 9.5D, "fldProductTax", True)
+            SchemaTables.InsertRow(Connection.PcsConnectionString, New clsDsProduct().Product, "fldProductCode", strCode, "fldProductEANBarcode", 9310075000000L + CLng(strCode), "fldProductDescription", "Product " & strCode, "fldProductWeightBase", False, "fldProductPrice", 9.5D, "fldProductTax", True)
         Next
         ProductCache.ClearCache()
 

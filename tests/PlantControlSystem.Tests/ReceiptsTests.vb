@@ -16,21 +16,21 @@ Public Class ReceiptsTests
     Public Sub New(ByVal server As SqlServerFixture)
         modGlobals.Connection = New clsConnectionProfile("Test", server.ConnectionString("PCS"), server.ConnectionString("RALBETO"))
         If Settings Is Nothing Then Settings = New clsSettings()
-        PcsTestTables.CreateTables(Connection.PcsConnectionString, "PosReceipts", "PosReceiptOptions", "Config")
+        SchemaTables.CreateTables(Connection.PcsConnectionString, "PCS", "PosReceipts", "PosReceiptOptions", "Config")
         Using cn As New SqlConnection(Connection.PcsConnectionString)
             cn.Open()
-            PcsTestTables.Execute(cn, "DELETE FROM [PosReceipts]")
-            PcsTestTables.Execute(cn, "DELETE FROM [PosReceiptOptions]")
-            PcsTestTables.Execute(cn, "DELETE FROM [Config]")
+            SchemaTables.Execute(cn, "DELETE FROM [PosReceipts]")
+            SchemaTables.Execute(cn, "DELETE FROM [PosReceiptOptions]")
+            SchemaTables.Execute(cn, "DELETE FROM [Config]")
             For Each objReceipt In {({"Safe Drop", 2}), ({"Sale Receipt", 1})}
-                PcsTestTables.Execute(cn, "INSERT INTO [PosReceipts] ([ReceiptName], [ReceiptSortOrder], [ReceiptXslt]) VALUES (@n, @s, @x)",
+                SchemaTables.Execute(cn, "INSERT INTO [PosReceipts] ([ReceiptName], [ReceiptSortOrder], [ReceiptXslt]) VALUES (@n, @s, @x)",
                                       New SqlParameter("@n", objReceipt(0)), New SqlParameter("@s", objReceipt(1)), New SqlParameter("@x", TEMPLATE))
             Next
             For Each objOption In {({"Show Tax", 2, False}), ({"Show Barcodes", 1, True})}
-                PcsTestTables.Execute(cn, "INSERT INTO [PosReceiptOptions] ([ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue]) VALUES ('Sale Receipt', @n, @s, @v)",
+                SchemaTables.Execute(cn, "INSERT INTO [PosReceiptOptions] ([ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue]) VALUES ('Sale Receipt', @n, @s, @v)",
                                       New SqlParameter("@n", objOption(0)), New SqlParameter("@s", objOption(1)), New SqlParameter("@v", objOption(2)))
             Next
-            PcsTestTables.Execute(cn, "INSERT INTO [Config] ([fldConfigKey], [fldConfigValue]) VALUES ('POSReceiptHeader', 'Smith & Sons')")
+            SchemaTables.Execute(cn, "INSERT INTO [Config] ([fldConfigKey], [fldConfigValue]) VALUES ('POSReceiptHeader', 'Smith & Sons')")
         End Using
     End Sub
 

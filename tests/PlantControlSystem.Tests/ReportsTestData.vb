@@ -12,16 +12,7 @@ Friend Module ReportsTestData
     Private m_dbSchema As Database
 
     Public Sub CreateRalbetoDatabase(ByVal strConnectionString As String)
-        m_dbSchema = Schema.LoadSchemaFromFile(Path.Combine(Path.GetDirectoryName(GetType(modGlobals).Assembly.Location), "RALBETO Database.xml"))
-        Using cn As New SqlConnection(strConnectionString)
-            cn.Open()
-            Using tn As SqlTransaction = cn.BeginTransaction()
-                For Each strSql As String In Schema.GenerateUpgradeScripts(Schema.GetDatabaseSchema(cn, tn), m_dbSchema, New List(Of String))
-                    Execute(cn, tn, strSql)
-                Next
-                tn.Commit()
-            End Using
-        End Using
+        m_dbSchema = SchemaTables.CreateTables(strConnectionString, "RALBETO")
     End Sub
 
     Public Sub SeedReportRows(ByVal strConnectionString As String)
@@ -89,12 +80,6 @@ Friend Module ReportsTestData
                 cm.Parameters.AddWithValue("@p" & i, kv.Value)
                 i += 1
             Next
-            cm.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Sub Execute(ByVal cn As SqlConnection, ByVal tn As SqlTransaction, ByVal strSql As String)
-        Using cm As New SqlCommand(strSql, cn, tn)
             cm.ExecuteNonQuery()
         End Using
     End Sub

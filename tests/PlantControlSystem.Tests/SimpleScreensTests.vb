@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Data.SqlClient
-Imports System.Xml.Linq
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
@@ -22,16 +21,10 @@ Public Class SimpleScreensTests
 
     ''' <summary>Makes each named table of the program's schema file that the database lacks, and empties it.</summary>
     Private Shared Sub MakeTables(ByVal strDatabase As String, ByVal astrTables() As String)
-        Dim strXml As String = Path.Combine(Path.GetDirectoryName(GetType(SimpleScreensTests).Assembly.Location), "..", "..", "..", "..",
-                                            "006_PlantControlSystemManager", "src", strDatabase & " Database.xml")
         Dim strConnection As String = If(strDatabase = "PCS", Connection.PcsConnectionString, Connection.RalbetoConnectionString)
-        For Each xeTable In XDocument.Load(strXml).Root.Elements("Table").Where(Function(t) astrTables.Contains(t.@Name))
-            Dim astrColumns = xeTable.Elements("Column").Select(Function(c) "[" & c.@Name & "] " & c.@Type &
-                If(c.@Identity = "true", " IDENTITY(1,1)", "") & If(c.@PrimaryKey = "true", " NOT NULL PRIMARY KEY", " NULL"))
-            If CInt(Execute(strConnection, "SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = '" & xeTable.@Name & "'")) = 0 Then
-                Execute(strConnection, "CREATE TABLE [" & xeTable.@Name & "] (" & String.Join(", ", astrColumns) & ")")
-            End If
-            Execute(strConnection, "DELETE FROM [" & xeTable.@Name & "]")
+        SchemaTables.CreateTables(strConnection, strDatabase, astrTables)
+        For Each strTable As String In astrTables
+            Execute(strConnection, "DELETE FROM [" & strTable & "]")
         Next
     End Sub
 
