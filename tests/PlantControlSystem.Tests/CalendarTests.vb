@@ -38,13 +38,6 @@ Public Class CalendarTests
         Return tTimer
     End Function
 
-    Private Shared Function ClickButton(ByVal f As Form, ByVal strText As String) As Boolean
-        Dim butFound As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = strText)
-        If butFound Is Nothing Then Return False
-        butFound.PerformClick()
-        Return True
-    End Function
-
     Private Shared Sub ClickTool(ByVal frm As frmCalendar, ByVal strCaption As String)
         frm.Controls.OfType(Of UltraToolbarsDockArea).SelectMany(Function(d) d.Controls.OfType(Of ToolStrip)) _
            .SelectMany(Function(ts) ts.Items.OfType(Of ToolStripButton)).First(Function(b) b.Text = strCaption).PerformClick()

@@ -106,7 +106,7 @@ Public Class GiftCardAndSaleScreensTests
             For Each ugrRow In frm.ugData.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().Where(Function(r) CStr(r.Cells("Code").Value).StartsWith("81"))
                 frm.ugData.Selected.Rows.Add(ugrRow)
             Next
-            CallAnswering(AddressOf AnswerYes, frm, "DeactivateGiftCards")
+            CallAnswering(Function(f) ClickButton(f, "Yes"), frm, "DeactivateGiftCards")
         End Using
         Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cn.Open()
@@ -123,7 +123,7 @@ Public Class GiftCardAndSaleScreensTests
             frm.Show()
             frm.ugData.Selected.Rows.Clear()
             frm.ugData.Selected.Rows.Add(frm.ugData.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow)().First(Function(r) CInt(r.Cells("GiftCardID").Value) = intID))
-            CallAnswering(AddressOf AnswerYes, frm, "DeleteGiftCards")
+            CallAnswering(Function(f) ClickButton(f, "Yes"), frm, "DeleteGiftCards")
             Assert.DoesNotContain(CType(GetPrivate(frm, "m_dtGiftCards"), DataTable).Rows.Cast(Of DataRow)(), Function(r) CInt(r("GiftCardID")) = intID)
         End Using
         Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -257,14 +257,6 @@ Public Class GiftCardAndSaleScreensTests
             Threading.Thread.Sleep(20)
         Loop
     End Sub
-
-    ''' <summary>Answers Yes to the screen's question.</summary>
-    Private Shared Function AnswerYes(ByVal frmOpen As Form) As Boolean
-        Dim butYes As Button = frmOpen.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-        If butYes Is Nothing Then Return False
-        butYes.PerformClick()
-        Return True
-    End Function
 
     Private Shared Function AddCard(ByVal strCode As String, ByVal decValue As Decimal, ByVal blnActive As Boolean) As Integer
         Return clsDbGiftCard.Insert(strCode, Now, Nothing, decValue, decValue, blnActive)

@@ -130,7 +130,7 @@ Public Class ReportsTests
             Using frm As New frmPodDeliveryReport
                 frm.Show()
                 Application.DoEvents()
-                WhenShown(Of Form)(Sub(dlg) dlg.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Yes").PerformClick(), "MessageBoxForm")
+                WhenShown(Of Form)(Sub(dlg) ClickButton(dlg, "Yes"), Function(dlg) dlg.GetType().Name = "MessageBoxForm")
                 Invoke(frm, "mnuResetDelivery_Click", Nothing, EventArgs.Empty)
             End Using
             Assert.Equal(0, CInt(ScalarRalbeto("SELECT COUNT(*) FROM [DeliveryEvent]")))
@@ -179,19 +179,6 @@ Public Class ReportsTests
         Next
         Return dt
     End Function
-
-    ''' <summary>Runs the action on the form of type T once it shows (a modal dialog included).</summary>
-    Private Shared Sub WhenShown(Of T As Form)(ByVal action As Action(Of T), Optional ByVal strTypeName As String = Nothing)
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) strTypeName Is Nothing OrElse f.GetType().Name = strTypeName)
-                                 If frm Is Nothing OrElse Not frm.Visible Then Return
-                                 tmr.Stop()
-                                 tmr.Dispose()
-                                 action(frm)
-                             End Sub
-        tmr.Start()
-    End Sub
 
     Private Shared Sub Invoke(ByVal frm As Form, ByVal strMethod As String, ByVal ParamArray aobjArgs As Object())
         frm.GetType().GetMethod(strMethod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(frm, aobjArgs)
