@@ -164,7 +164,8 @@ Friend Class SqlEngine
         End If
     End Sub
 
-    ''' <summary>The declared types of a query's columns, with their arguments ("decimal(18, 2)"); Nothing for computed ones.
+    ''' <summary>The declared types of a query's columns, with their arguments ("decimal(18, 2)"); for computed ones the type
+    ''' SQL Server gives them over money, decimal or float columns, else Nothing.
     ''' An identity column, which SQLite types INTEGER, gets the type its CREATE TABLE gave.</summary>
     Private Function DeclaredTypes(ByVal strSql As String, ByVal intCount As Integer) As String()
         Dim astrDeclared(intCount - 1) As String
@@ -179,11 +180,58 @@ Friend Class SqlEngine
                             cmd.Parameters.AddWithValue("@column", SQLitePCL.raw.sqlite3_column_origin_name(stmt, i).utf8_to_string())
                             astrDeclared(i) = If(CStr(cmd.ExecuteScalar()), astrDeclared(i))
                         End Using
+                    ElseIf astrDeclared(i) Is Nothing Then
+                        Dim strName As String = SQLitePCL.raw.sqlite3_column_name(stmt, i).utf8_to_string()
+                        astrDeclared(i) = ComputedType(strSql, If(AliasedExpression(strSql, strName), strName), 0)
                     End If
                 Next
             End Using
         End If
         Return astrDeclared
+    End Function
+
+    ''' <summary>
+    ''' The type SQL Server gives an expression over money, decimal or float columns, as SUM, ISNULL, CASE and arithmetic
+    ''' keep it: float over any float, else money over any money, else decimal(38, its source's scale); Nothing over none.
+    ''' A name that the query gives to an expression (a subquery's column) stands for that expression.
+    ''' </summary>
+    Private Function ComputedType(ByVal strSql As String, ByVal strExpression As String, ByVal intDepth As Integer) As String
+        Dim lstTypes As New List(Of String)
+        For Each m As Match In Regex.Matches(strExpression, "'[^']*'|\[([^\]]+)\]|\b([A-Za-z_]\w*)\b(?!\s*[.(])")
+            Dim strName As String = m.Groups(1).Value & m.Groups(2).Value
+            Dim strAliased As String = AliasedExpression(strSql, strName)
+            If strAliased IsNot Nothing AndAlso intDepth < 8 Then
+                lstTypes.Add(ComputedType(strSql, strAliased, intDepth + 1))
+            ElseIf strName.Length > 0 Then
+                Using cmd As New SqliteCommand("SELECT p.type FROM main.sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND p.name = @name", m_con)
+                    cmd.Parameters.AddWithValue("@name", strName)
+                    Using rdr As SqliteDataReader = cmd.ExecuteReader()
+                        While rdr.Read()
+                            lstTypes.Add(rdr.GetString(0))
+                        End While
+                    End Using
+                End Using
+            End If
+        Next
+        Dim astrNames() As String = lstTypes.Select(Function(s) TdsColumn.SqlTypeName(s)).ToArray()
+        If astrNames.Contains("float") OrElse astrNames.Contains("real") Then Return "float"
+        If astrNames.Contains("money") OrElse astrNames.Contains("smallmoney") Then Return "money"
+        Dim lstDecimals As List(Of String) = lstTypes.Where(Function(s) TdsColumn.SqlTypeName(s) = "decimal" OrElse TdsColumn.SqlTypeName(s) = "numeric").ToList()
+        Return If(lstDecimals.Count > 0, "decimal(38, " & lstDecimals.Max(Function(s) CInt(NumericScale(s))) & ")", Nothing)
+    End Function
+
+    ''' <summary>The expression that a query names strName (expression AS strName); Nothing when it names none so.</summary>
+    Private Shared Function AliasedExpression(ByVal strSql As String, ByVal strName As String) As String
+        Dim m As Match = Regex.Match(strSql, "\sAS\s+['""\[]?" & Regex.Escape(strName) & "(['""\]]|\b)", RegexOptions.IgnoreCase)
+        If Not m.Success Then Return Nothing
+        ' It starts after the comma or the opening parenthesis before it at its own depth, or at the statement's start.
+        Dim intDepth As Integer = 0
+        For i As Integer = m.Index - 1 To 0 Step -1
+            If strSql(i) = ")"c Then intDepth += 1
+            If strSql(i) = "("c Then intDepth -= 1
+            If intDepth < 0 OrElse (intDepth = 0 AndAlso strSql(i) = ","c) Then Return strSql.Substring(i + 1, m.Index - i - 1)
+        Next
+        Return strSql.Substring(0, m.Index)
     End Function
 
     ''' <summary>The names of a query's result columns, from SQLite's prepared statement.</summary>

@@ -199,7 +199,8 @@ Public Class GiftCardAndSaleScreensTests
             CallPrivate(frm, "butSearch_Click", Nothing, EventArgs.Empty)
             Dim drSale As DataRow = Assert.Single(CType(frm.dgvResults.DataSource, DataTable).Rows.Cast(Of DataRow)())
             Assert.Equal(1L, CLng(drSale("Sale ID")))
-            Assert.Equal(20D, CDec(drSale("Cash")))
+            ' SQL Server sums a decimal column as decimal: the grid shows it as money.
+            Assert.Equal(20D, Assert.IsType(Of Decimal)(drSale("Cash")))
             Assert.Equal(25.5D, CDec(drSale("Card")))
         End Using
     End Sub
