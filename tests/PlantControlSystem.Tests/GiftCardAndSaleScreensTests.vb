@@ -134,6 +134,24 @@ Public Class GiftCardAndSaleScreensTests
     End Sub
 
     <Fact>
+    Public Sub GiftCardsOpenWithTheColumnLayoutTheyWereClosedWith()
+        Dim fnLayout = Function(frm As frmPosGiftCards) frm.ugData.DisplayLayout.Bands(0).Columns.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridColumn)().
+                           OrderBy(Function(c) c.Header.VisiblePosition).Select(Function(c) c.Key & If(c.Hidden, " hidden", "")).ToArray()
+        Dim astrClosed() As String
+        Using frm As New frmPosGiftCards
+            frm.Show()
+            frm.ugData.DisplayLayout.Bands(0).Columns("CurrentValue").Header.VisiblePosition = 1
+            frm.ugData.DisplayLayout.Bands(0).Columns("Created").Hidden = True
+            astrClosed = fnLayout(frm)
+            frm.Close()
+        End Using
+        Using frm As New frmPosGiftCards
+            frm.Show()
+            Assert.Equal(astrClosed, fnLayout(frm))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImportWizardInsertsTheMappedCardsWithAnImportLogRowEach()
         Dim strFile As String = Path.Combine(Path.GetTempPath(), "giftcards-" & Guid.NewGuid().ToString("N") & ".csv")
         File.WriteAllText(strFile, "Code,Value" & vbCrLf & "5500000000000001,30" & vbCrLf & "5500000000000002,45" & vbCrLf)
