@@ -199,10 +199,11 @@ Friend Class SqlEngine
         Dim lstTypes As New List(Of String)
         For Each m As Match In Regex.Matches(strExpression, "'[^']*'|\[([^\]]+)\]|\b([A-Za-z_]\w*)\b(?!\s*[.(])")
             Dim strName As String = m.Groups(1).Value & m.Groups(2).Value
+            If strName.Length = 0 Then Continue For
             Dim strAliased As String = AliasedExpression(strSql, strName)
             If strAliased IsNot Nothing AndAlso intDepth < 8 Then
                 lstTypes.Add(ComputedType(strSql, strAliased, intDepth + 1))
-            ElseIf strName.Length > 0 Then
+            Else
                 Using cmd As New SqliteCommand("SELECT p.type FROM main.sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table' AND p.name = @name", m_con)
                     cmd.Parameters.AddWithValue("@name", strName)
                     Using rdr As SqliteDataReader = cmd.ExecuteReader()
