@@ -67,6 +67,12 @@ Public Class frmPodImageViewer
         Me.pbImage.Image = Me.m_iImage
     End Sub
 
+    Private Sub pbImage_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pbImage.Paint
+        ' Mono copies the picture box's back buffer to the screen before flushing it; a photo
+        ' that fills the box would otherwise not be drawn.
+        e.Graphics.Flush()
+    End Sub
+
     Private Sub butExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butExport.Click
         If Me.sfdSave.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim ifFile As Imaging.ImageFormat

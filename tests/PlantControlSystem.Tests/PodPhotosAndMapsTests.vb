@@ -54,8 +54,8 @@ Public Class PodRalbetoFixture
         End Using
     End Sub
 
-    Public Shared Function Jpeg() As Byte()
-        Using bmpPhoto As New Bitmap(1600, 1200)
+    Public Shared Function Jpeg(Optional ByVal intWidth As Integer = 1600, Optional ByVal intHeight As Integer = 1200) As Byte()
+        Using bmpPhoto As New Bitmap(intWidth, intHeight)
             Using gPhoto As Graphics = Graphics.FromImage(bmpPhoto)
                 gPhoto.Clear(Color.Teal)
             End Using
@@ -149,6 +149,24 @@ Public Class PodPhotosAndMapsTests
                 Assert.Same(bmpPhoto, frm.pbImage.Image)
                 Assert.True(frm.Width <= szScreen.Width AndAlso frm.Height <= szScreen.Height)
                 Assert.InRange(frm.pbImage.Width, 1, 1599)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImageViewerShowsAPhotoThatFitsTheScreenAtItsOwnSize()
+        Using bmpPhoto As New Bitmap(New MemoryStream(PodRalbetoFixture.Jpeg(640, 480)))
+            Using frm As New frmPodImageViewer()
+                frm.Image = bmpPhoto
+                Shown(frm)
+                Assert.Equal(bmpPhoto.Size, frm.pbImage.Size)
+                ' The photo must reach the screen, not only the picture box.
+                Using bmpScreen As New Bitmap(1, 1)
+                    Using gScreen As Graphics = Graphics.FromImage(bmpScreen)
+                        gScreen.CopyFromScreen(frm.pbImage.PointToScreen(New Point(320, 240)), Point.Empty, New Size(1, 1))
+                    End Using
+                    Assert.Equal(bmpPhoto.GetPixel(320, 240), bmpScreen.GetPixel(0, 0))
+                End Using
             End Using
         End Using
     End Sub
