@@ -130,7 +130,6 @@ Partial Class frmPosAddEditPriceBreak
         'butOK
         '
         Me.butOK.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.butOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.butOK.Location = New System.Drawing.Point(729, 503)
         Me.butOK.Name = "butOK"
         Me.butOK.Size = New System.Drawing.Size(75, 23)

@@ -11,7 +11,7 @@ Public Class frmPosAddEditPriceBreak
 
 #Region " Member Variables "
 
-    Private m_blBreaks As BindingList(Of PriceBreakQuantity)
+    Private WithEvents m_blBreaks As BindingList(Of PriceBreakQuantity)
     ''' <summary>
     ''' Tiers removed in the grid wait here until SavePriceBreaks deletes them from the database.
     ''' The list is cleared after each save so a second save does not delete them again.
@@ -109,12 +109,26 @@ Public Class frmPosAddEditPriceBreak
         m_blBreaks.Remove(ugBreaks.BindingContext(m_blBreaks).Current)
     End Sub
     Private Sub butOK_Click(sender As Object, e As EventArgs) Handles butOK.Click
-        ' The designer gives butOK DialogResult OK. Resetting it to None keeps the dialog open
-        ' when validation fails. Database exceptions from SaveForm are not caught here.
-        If SaveForm() Then
-            Me.DialogResult = System.Windows.Forms.DialogResult.OK
-        Else
-            Me.DialogResult = System.Windows.Forms.DialogResult.None
+        ' butOK has no DialogResult of its own: under Mono a button's DialogResult closes the dialog
+        ' before this handler runs. DialogResult is set only when SaveForm succeeds, so a failed
+        ' check keeps the dialog open. Database exceptions from SaveForm are not caught here.
+        If SaveForm() Then Me.DialogResult = System.Windows.Forms.DialogResult.OK
+    End Sub
+    Private Sub nudBreak_Validating(sender As Object, e As CancelEventArgs) Handles nudBreakQuantity.Validating, nudBreakPriceEach.Validating, nudBreakPriceTotal.Validating
+        ' After Mono's NumericUpDown rewrites its text unchanged, it takes the next typed change for
+        ' its own and does not parse it, so a one-key entry such as 3 keeps the old Value. The text
+        ' is parsed here, within Minimum and Maximum, before the binding writes Value to the tier.
+        Dim nudBreak As NumericUpDown = sender
+        Dim decValue As Decimal
+        If (Decimal.TryParse(nudBreak.Text, decValue)) Then nudBreak.Value = Math.Min(Math.Max(decValue, nudBreak.Minimum), nudBreak.Maximum)
+    End Sub
+    Private Sub m_blBreaks_ListChanged(sender As Object, e As ListChangedEventArgs) Handles m_blBreaks.ListChanged
+        ' Mono's CurrencyManager passes a changed tier on to the grid only, so the NumericUpDowns
+        ' read the current tier again here, e.g. the total after price each is set.
+        If (e.ListChangedType = ListChangedType.ItemChanged) Then
+            nudBreakQuantity.DataBindings("Value").ReadValue()
+            nudBreakPriceEach.DataBindings("Value").ReadValue()
+            nudBreakPriceTotal.DataBindings("Value").ReadValue()
         End If
     End Sub
 
