@@ -136,7 +136,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 
             // Any other loss of capture puts the appointment back to the times it had before the
             // drag.
-            if (uctl != null)
+            if (uctl != null && uctl.allDayEventResizeInfo != null)
                 uctl.allDayEventResizeInfo.RestoreOriginalAppointmentInfo();
         }
 
@@ -484,9 +484,9 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                         // mouse is released.
                         enterEditMode = arg2.EnterEditMode;
                     }
-
-                    uctl.allDayEventResizeInfo = null;
                 }
+
+                uctl.allDayEventResizeInfo = null;
 
                 // Enter edit mode after releasing the mouse, because entering edit mode will capture the mouse.
                 if (enterEditMode)
