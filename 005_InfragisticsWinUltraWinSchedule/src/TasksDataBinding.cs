@@ -773,9 +773,9 @@ namespace Infragistics.Win.UltraWinSchedule
 				{
 					// EndEdit runs even when SetValue throws, so the row is not left in edit mode.
 					DataBindingsBase.EndEdit( listObj );
-				}
 
-				this.WireDataSource( true );
+					this.WireDataSource( true );
+				}
 
 				return true;
 			}
@@ -922,9 +922,30 @@ namespace Infragistics.Win.UltraWinSchedule
 
 			public override void RemoveAt( int index )
 			{
+				Task target = this.FlatList[ index ];
+
 				this.flatList = null;
 
-				this.tasks.RemoveHelper( index, TasksCollection.Notification.All, false, false );
+				RemoveFromTree( this.tasks, target );
+			}
+
+			private static bool RemoveFromTree( TasksCollection tasks, Task target )
+			{
+				for ( int i = 0; i < tasks.Count; i++ )
+				{
+					Task task = tasks[ i ];
+
+					if ( task == target )
+					{
+						tasks.RemoveHelper( i, TasksCollection.Notification.All, false, false );
+						return true;
+					}
+
+					if ( task.IsSummary && RemoveFromTree( task.Tasks, target ) )
+						return true;
+				}
+
+				return false;
 			}
 
 			public override object this[ int index ]
