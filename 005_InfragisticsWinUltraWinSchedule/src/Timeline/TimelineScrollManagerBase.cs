@@ -520,7 +520,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 							{
 								synchMonth = synchDate.Value.Month;
 								
-								int daysInMonth = System.Globalization.CultureInfo.CurrentCulture.Calendar.GetDaysInMonth(scrollDate.Year, synchMonth);
+								int daysInMonth = DateTime.DaysInMonth(scrollDate.Year, synchMonth);
 								
 								synchDay = Math.Min(synchDate.Value.Day, daysInMonth);
 							}
