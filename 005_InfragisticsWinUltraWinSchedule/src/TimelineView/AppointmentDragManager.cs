@@ -24,6 +24,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 
             private bool wasUnmodifiedOccurrence;
 
+            private Owner originalOwner;
+
             private System.DateTime initialStart = System.DateTime.MinValue;
             private System.DateTime initialEnd   = System.DateTime.MinValue;
 
@@ -33,6 +35,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 
                 this.initialStart = appointment.StartDateTime;
                 this.initialEnd = appointment.EndDateTime;
+                this.originalOwner = appointment.Owner;
 
                 // An occurrence that is not yet a variance becomes one when it is first moved (see
                 // AppointmentsDraggingHelper), so Revert must undo that variance.
@@ -51,7 +54,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
                 // The owner is restored only when owners are shown separately, because only in
                 // that mode can a drag change the owner.
                 if ( revertOwner )
-                    this.appointment.Owner = initialOwner;
+                    this.appointment.Owner = this.originalOwner;
 
                 if (this.wasUnmodifiedOccurrence)
                 {
@@ -299,6 +302,9 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
             {
                 foreach (AppointmentDescriptor descriptor in this.appointments)
                     descriptor.Revert( this.initialOwner, resolveOwners );
+
+                if (null != this.copiedAppointments)
+                    this.AddRemoveCopiedAppointments(false);
                 
 
                 UltraCalendarInfo info = this.control.CalendarInfo;
