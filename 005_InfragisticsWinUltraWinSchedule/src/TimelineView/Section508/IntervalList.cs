@@ -99,12 +99,11 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView.Section508
 
                         // If the element intersects our element rectangle, it's a match
                         if (rectElement.IntersectsWith(rect))
-                            // Exit the loop
-                            break;
+                            // Return the match
+                            return element;
                     }
 
-                    // A match only ends the loop and is not returned, so Up and Down always yield
-                    // null here.
+                    // Without a match, Up and Down yield null here.
                     break;
                 }
             }
