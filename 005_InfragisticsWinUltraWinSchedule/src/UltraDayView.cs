@@ -628,6 +628,9 @@ namespace Infragistics.Win.UltraWinSchedule
 					if ( dateOffsetSpan.Days != 0 && null != this.timeSlotPivot )
 						this.timeSlotPivot.OffsetTimeSlot( dateOffsetSpan.Days );
 
+					if ( dateOffsetSpan.Days != 0 )
+						newSelectedTimeSlotRange.SetSelectionDate( curSelectedDate.AddDays( dateOffsetSpan.Days ) );
+
 					this.selectedTimeSlotRange = newSelectedTimeSlotRange;
 
 					// alert any listeners that we've changed this value
@@ -657,7 +660,7 @@ namespace Infragistics.Win.UltraWinSchedule
 
 		/// <summary>
 		/// This mirrors PerformActionSameTimeSlotNextColumn, moving one column left. It also moves
-		/// the selection date by the day offset, which the next-column version does not do.
+		/// the selection date by the day offset, as the next-column version does.
 		/// </summary>
 		private bool PerformActionSameTimeSlotPreviousColumn(bool shift, bool control)
 		{
