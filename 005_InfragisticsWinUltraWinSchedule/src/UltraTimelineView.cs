@@ -555,7 +555,7 @@ int ownersInView = 0;
 					// example, a 300-pixel area with 70-pixel rows gives 4 owners in view. A
 					// height under the minimum has already returned, so the divisor is positive as
 					// long as that minimum is positive.
-					int ownersInViewResized = ownersArea.Height / ownerWidth;
+					int ownersInViewResized = Math.Max(ownersArea.Height / ownerWidth, 1);
 
 					// compare against the last resized count if there is one
 					int lastOwnersInView = resizeInfo.LastOwnersInView != null ? resizeInfo.LastOwnersInView.Value : ownersInView;
