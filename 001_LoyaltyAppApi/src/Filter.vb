@@ -41,8 +41,7 @@ Public Class Filter
         ' passes during the call.
         Dim dtNow As Date = DateTime.Now
         ' .Date drops the time of day. Both ends are local midnights one day apart.
-        Dim f As New Filter() With {.StartTimestamp = dtNow.Date, .EndTimestamp = dtNow.Date.AddDays(1)}
-        Return f
+        Return New Filter() With {.StartTimestamp = dtNow.Date, .EndTimestamp = dtNow.Date.AddDays(1)}
     End Function
 
     ''' <summary>
@@ -61,8 +60,7 @@ Public Class Filter
         dtNow = dtNow.Date.AddDays(-dtDiffDays)
         ' The range always spans the full seven days from the week's first day, including days not
         ' yet reached.
-        Dim f As New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
-        Return f
+        Return New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
     End Function
 
     ''' <summary>
@@ -75,8 +73,7 @@ Public Class Filter
         Dim dtDiffDays As Integer = dtNow.Date.DayOfWeek - dowFirstDayOfWeek
         If dtDiffDays < 0 Then dtDiffDays += 7
         dtNow = dtNow.Date.AddDays(-dtDiffDays)
-        Dim f As New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
-        Return f
+        Return New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
     End Function
 
     ''' <summary>
@@ -88,7 +85,6 @@ Public Class Filter
         dtNow = New Date(dtNow.Year, dtNow.Month, 1)
         ' AddMonths rolls over the year, so a start of 1 December ends on 1 January of the next
         ' year.
-        Dim f As New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddMonths(1)}
-        Return f
+        Return New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddMonths(1)}
     End Function
 End Class
