@@ -53,11 +53,11 @@ Public Class Filter
         Dim dowFirstDayOfWeek As DayOfWeek = System.Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.FirstDayOfWeek
         ' Subtracting DayOfWeek values gives -6 to 6. Wednesday (3) minus Monday (1) is 2, so the
         ' start moves back two days.
-        Dim dtDiffDays As Integer = dtNow.Date.DayOfWeek - dowFirstDayOfWeek
+        Dim intDiffDays As Integer = dtNow.Date.DayOfWeek - dowFirstDayOfWeek
         ' A negative difference means the first day of the week is later in the enum than today.
         ' Sunday (0) minus Monday (1) is -1, plus 7 is 6, which lands on the previous Monday.
-        If dtDiffDays < 0 Then dtDiffDays += 7
-        dtNow = dtNow.Date.AddDays(-dtDiffDays)
+        If intDiffDays < 0 Then intDiffDays += 7
+        dtNow = dtNow.Date.AddDays(-intDiffDays)
         ' The range always spans the full seven days from the week's first day, including days not
         ' yet reached.
         Return New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
@@ -70,9 +70,9 @@ Public Class Filter
         Dim dtNow As Date = DateTime.Now
         ' This uses the same arithmetic as the culture-based overload, with the caller choosing
         ' the first day of the week.
-        Dim dtDiffDays As Integer = dtNow.Date.DayOfWeek - dowFirstDayOfWeek
-        If dtDiffDays < 0 Then dtDiffDays += 7
-        dtNow = dtNow.Date.AddDays(-dtDiffDays)
+        Dim intDiffDays As Integer = dtNow.Date.DayOfWeek - dowFirstDayOfWeek
+        If intDiffDays < 0 Then intDiffDays += 7
+        dtNow = dtNow.Date.AddDays(-intDiffDays)
         Return New Filter() With {.StartTimestamp = dtNow, .EndTimestamp = dtNow.AddDays(7)}
     End Function
 
