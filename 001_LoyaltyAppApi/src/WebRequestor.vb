@@ -113,13 +113,13 @@ Friend Class WebRequestor
     ''' </summary>
     Private Shared Function ReadStream(ByVal sSource As Stream) As Byte()
 
-        Dim strBuffer(255) As Byte
+        Dim bytBuffer(255) As Byte
         Dim bytMoved As Int32
 
         Using memSource As New MemoryStream
             Do
-                bytMoved = sSource.Read(strBuffer, 0, strBuffer.Length)
-                memSource.Write(strBuffer, 0, bytMoved)
+                bytMoved = sSource.Read(bytBuffer, 0, bytBuffer.Length)
+                memSource.Write(bytBuffer, 0, bytMoved)
             Loop While bytMoved <> 0
             Return memSource.ToArray
         End Using
