@@ -1,5 +1,5 @@
 ''' <summary>
-''' a Filter class, used by <see cref="ApiCallDelegate.GetOrders"/>.  All fields are optional but are really intended to narrow down your result set becuase there may be a lot of orders.
+''' a Filter class, used by <see cref="ILoyaltyApi.GetTransactions"/>.  All fields are optional but are really intended to narrow down your result set becuase there may be a lot of orders.
 ''' </summary>
 Public Class Filter
     ''' <summary>
