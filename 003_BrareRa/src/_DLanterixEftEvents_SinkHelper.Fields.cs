@@ -24,7 +24,7 @@ namespace BrareRa
     public delegate void _DLanterixEftEvents_SoftwareDownloadEventEventHandler();
     public delegate void _DLanterixEftEvents_LanterixReserved4EventHandler();
     public delegate void _DLanterixEftEvents_SettlementReconcileEventEventHandler();
-    public delegate void _DLanterixEftEvents_RequestCommsEventEventHandler(string request, bool flag);
+    public delegate void _DLanterixEftEvents_RequestCommsEventEventHandler(string port, bool requested);
     public delegate void _DLanterixEftEvents_InvokeAppletEventEventHandler();
     public delegate void _DLanterixEftEvents_GetLastReceiptEventEventHandler();
     public delegate void _DLanterixEftEvents_ControlPanelEventEventHandler();

@@ -281,14 +281,14 @@ namespace BrareRa
         }
 
         /// <summary>
-        /// The request text and the flag are passed on together in one call, so the handler sees
+        /// The port and the requested flag are passed on together in one call, so the handler sees
         /// both values from the same notification.
         /// </summary>
-        public void RequestCommsEvent(string request, bool flag)
+        public void RequestCommsEvent(string port, bool requested)
         {
             if (m_RequestCommsEventDelegate != null)
             {
-                m_RequestCommsEventDelegate(request, flag);
+                m_RequestCommsEventDelegate(port, requested);
                 return;
             }
         }
