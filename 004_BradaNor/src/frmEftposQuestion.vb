@@ -27,7 +27,7 @@ Friend Class frmEftposQuestion
         End Get
     End Property
 
-    Private Sub frmPopupEftpos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEftposQuestion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         m_abutResponses = New Button() {Me.butResponse1, Me.butResponse2, Me.butResponse3, Me.butResponse4}
 
         Me.lblQuestion.Text = m_strQuestion

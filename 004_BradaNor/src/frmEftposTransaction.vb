@@ -34,7 +34,7 @@ Friend Class frmEftposTransaction
 
     Private m_trResult As TransactionResult
 
-    Private Sub frmPopupEftpos_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmEftposTransaction_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         UpdateDisplayAmounts()
 

@@ -37,7 +37,7 @@ Friend Class frmEftposTransactionManual
 
 #Region "Form Control"
     '' Set up the form's initial control settings.
-    Private Sub frmPopupEftpos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmEftposTransactionManual_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Empty all the amount textboxes
         UpdateDisplayAmounts()
 
