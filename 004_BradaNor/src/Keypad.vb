@@ -56,8 +56,7 @@ Friend Class Keypad
     ''' and the decimal key as "."; changing a button's Text changes what the host receives.
     ''' </summary>
     Private Sub butKeypad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPickAmount1.Click, butPickAmount3.Click, butPickAmount6.Click, butPickAmount9.Click, butPickAmountDecimal.Click, butPickAmount00.Click, butPickAmount0.Click, butPickAmount8.Click, butPickAmount5.Click, butPickAmount2.Click, butPickAmount7.Click, butPickAmount4.Click
-        Dim local_Button As Button = CType(sender, Button)
-        RaiseEvent Input(local_Button.Text)
+        RaiseEvent Input(CType(sender, Button).Text)
     End Sub
     ''' <summary>
     ''' These let code outside the control raise the same events as a tap, with any string.
