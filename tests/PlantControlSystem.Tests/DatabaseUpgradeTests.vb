@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 
-''' <summary>Issue 13: the database upgrade run at login, on new databases made by the seed scripts.</summary>
+''' <summary>The database upgrade run at login, on new databases made by the seed scripts.</summary>
 Public Class DatabaseUpgradeTests
     Implements IClassFixture(Of SqlServerFixture)
 

@@ -6,7 +6,7 @@ Imports Infragistics.Win.UltraWinToolbars
 Imports Infragistics.Win.UltraWinTree
 
 ''' <summary>
-''' Issue 4 as the program joins it: frmMain's menu tree and ribbon driven through the events frmMain handles,
+''' frmMain's menu tree and ribbon driven through the events frmMain handles,
 ''' and its status bar. frmMain opens as at the start: its Load asks for the login, which is cancelled here.
 ''' </summary>
 Public Class FrameMenuAndRibbonTests

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
-''' The Gift Cards, Gift Card Transactions, Sale Search and View Sale screens (issues 16-18), each job through the
+''' The Gift Cards, Gift Card Transactions, Sale Search and View Sale screens, each job through the
 ''' screen's own code against the SQL Server stand-in with the program's PCS schema.
 ''' </summary>
 Public Class GiftCardAndSaleScreensTests

@@ -81,7 +81,7 @@ Public Class PodRalbetoFixture
 
 End Class
 
-''' <summary>Issues 19 and 20: the Proof of Delivery photo screens, the image viewer and the map screens.</summary>
+''' <summary>The Proof of Delivery photo screens, the image viewer and the map screens.</summary>
 Public Class PodPhotosAndMapsTests
     Implements IClassFixture(Of PodRalbetoFixture)
 

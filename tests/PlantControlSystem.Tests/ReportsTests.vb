@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
-''' Issues 10 and 21: the delivery, delivery times, returns and hooks-on-loan screens on a seeded second database,
+''' The delivery, delivery times, returns and hooks-on-loan screens on a seeded second database,
 ''' each report reaching the report window (frmReportViewer on the report engine stand-in) with the screen's rows.
 ''' </summary>
 Public Class ReportsTests

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 
-''' <summary>Issue 12: log in against the [Operator] table of a new database made by the seed script, and the database profiles kept in the settings file.</summary>
+''' <summary>Log in against the [Operator] table of a new database made by the seed script, and the database profiles kept in the settings file.</summary>
 Public Class StartupLoginTests
     Implements IClassFixture(Of SqlServerFixture)
 
