@@ -131,7 +131,7 @@ Public Class CalendarTests
             clsDbCalendar.Insert(#3/1/2027#, "Stocktake", False)
             Using frmWizard As New frmCalendarAutoSet
                 Using Operate(Function(f) f Is frmWizard AndAlso frmWizard.butNext.Enabled AndAlso frmWizard.butNext.Text = "&Finish" AndAlso ClickButton(f, "Finish"))
-                    Using Operate(Function(f) f Is frmWizard AndAlso CStr(frmWizard.cbRegion.Text) = "Western Australia" AndAlso ClickButton(f, "Next >>"))
+                    Using Operate(Function(f) f Is frmWizard AndAlso frmWizard.cbRegion.Text = "Western Australia" AndAlso ClickButton(f, "Next >>"))
                         Assert.Equal(DialogResult.OK, frmWizard.ShowDialog())
                     End Using
                 End Using
