@@ -126,9 +126,9 @@ namespace Infragistics.Win.UltraWinSchedule
 			gr.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality;
 			gr.FillEllipse(hoursBrush, 0, 0, (int)(xsize * 2), (int)(xsize * 2) );
 
-            Pen aa = Utilities.CreatePen(colorAmHands, 1);
-            gr.DrawEllipse(aa, 0, 0, (int)(xsize * 2), (int)(xsize * 2));
-            aa.Dispose();
+            Pen outlinePen = Utilities.CreatePen(colorAmHands, 1);
+            gr.DrawEllipse(outlinePen, 0, 0, (int)(xsize * 2), (int)(xsize * 2));
+            outlinePen.Dispose();
 
 			int xmid, ymid;
 			xmid = ymid = (int)(xsize );
