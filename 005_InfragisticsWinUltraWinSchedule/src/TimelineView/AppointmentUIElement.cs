@@ -336,8 +336,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 			// positioning helper.
 			bool isApptInEditMode = control.EmbeddableEditorManager.IsInEditMode(appointment);
 
-			bool subVisible = this.StartTimeVisible,
-				topVisible  = this.EndTimeVisible;
+			bool startTimeVisible = this.StartTimeVisible,
+				endTimeVisible   = this.EndTimeVisible;
 
 			AppearanceData appearance = new AppearanceData();
 			// Only measurement and font properties are resolved, which is what the layout needs,
@@ -347,7 +347,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 			this.InitAppearance(ref appearance, ref requestedProps);
 
 			AppointmentElementInfo elementInfo = new AppointmentElementInfo(control,
-				appointment, rectInsideBorders, subVisible, topVisible, isApptInEditMode,
+				appointment, rectInsideBorders, startTimeVisible, endTimeVisible, isApptInEditMode,
 				ref appearance);
 
 			// Position appointment and its child elements.
@@ -356,8 +356,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 				control,
 				oldElements,
 				this,
-				subVisible,
-				topVisible,
+				startTimeVisible,
+				endTimeVisible,
 				control.AppointmentEditorResolved,
 				control.EmbeddableEditorOwner,
 				elementInfo,

@@ -117,8 +117,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 			UIElementsCollection oldElements,
 			Rectangle rectInsideBorders)
 		{
-			bool subVisible = this.StartTimeVisible,
-				topVisible  = this.EndTimeVisible;
+			bool startTimeVisible = this.StartTimeVisible,
+				endTimeVisible   = this.EndTimeVisible;
 
 			AppearanceData appearance = new AppearanceData();
 			AppearancePropFlags requestedProps =
@@ -131,8 +131,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 				control,
 				oldElements,
 				this,
-				subVisible,
-				topVisible,
+				startTimeVisible,
+				endTimeVisible,
 				ref appearance);
 		}
 		#endregion PositionChildElements
