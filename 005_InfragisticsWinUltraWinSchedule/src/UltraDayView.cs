@@ -239,20 +239,19 @@ namespace Infragistics.Win.UltraWinSchedule
 			Appointment[] appts = new Appointment[ this.CalendarInfo.SelectedAppointments.Count ];
 			this.CalendarInfo.SelectedAppointments.CopyTo( appts, 0 );
 
-			// Despite its name, this counts the appointments that are not locked, meaning the ones
-			// that can actually be deleted. That count is also the number shown in the
-			// confirmation message.
-			int lockedCount = 0;
+			// Counts the appointments that are not locked, meaning the ones that can actually be
+			// deleted. That count is also the number shown in the confirmation message.
+			int unlockedCount = 0;
 
 			for ( int i = 0; i < appts.GetLength(0); i++ )
 			{
 				if ( false == appts[i].LockedResolved )
-					lockedCount ++;
+					unlockedCount ++;
 			}
 
 			// If every selected appointment is locked, there is nothing to delete and the
 			// before-event is never raised.
-			if ( 0 == lockedCount )
+			if ( 0 == unlockedCount )
 				return false;
 
 			BeforeAppointmentsDeletedEventArgs  e = new BeforeAppointmentsDeletedEventArgs( appts, true );
@@ -288,7 +287,7 @@ namespace Infragistics.Win.UltraWinSchedule
 					// AfterAppointmentsDeleted.
 					DialogResult result = DialogResult.No;
 
-					string dialogMessage = SR.GetString("DeleteSelectedDay", lockedCount.ToString( ));
+					string dialogMessage = SR.GetString("DeleteSelectedDay", unlockedCount.ToString( ));
 					string dialogCaption = SR.GetString("LDR_UltraDayView_DeleteAppointmentsCaption");
 
 					NativeWindowMethods.Beep();
