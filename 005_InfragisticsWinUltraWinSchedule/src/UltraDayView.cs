@@ -58,17 +58,17 @@ namespace Infragistics.Win.UltraWinSchedule
 							// The indexes are captured before scrolling because scrolling shifts
 							// the visible days by one. Each stored day is then re-read one index
 							// earlier, so it keeps pointing at the same date after the scroll.
-							int index1 = this.VisibleDays.GetIndexOf( this.visibleDayPivot );
-							int index2 = this.VisibleDays.GetIndexOf( this.firstVisibleDaySelected );
-							int index3 = this.VisibleDays.GetIndexOf( this.lastVisibleDaySelected );
+							int pivotIndex = this.VisibleDays.GetIndexOf( this.visibleDayPivot );
+							int firstSelectedIndex = this.VisibleDays.GetIndexOf( this.firstVisibleDaySelected );
+							int lastSelectedIndex = this.VisibleDays.GetIndexOf( this.lastVisibleDaySelected );
 
 							this.ScrollVisibleDays( true, false, false );
 
 							// For example, if the pivot was at index 3 before the scroll, the same
 							// date sits at index 2 afterwards.
-							this.visibleDayPivot = this.VisibleDays[ index1 - 1 ];
-							this.firstVisibleDaySelected = this.VisibleDays[ index2 - 1 ];
-							this.lastVisibleDaySelected = this.VisibleDays[ index3 - 1 ];
+							this.visibleDayPivot = this.VisibleDays[ pivotIndex - 1 ];
+							this.firstVisibleDaySelected = this.VisibleDays[ firstSelectedIndex - 1 ];
+							this.lastVisibleDaySelected = this.VisibleDays[ lastSelectedIndex - 1 ];
 
 							// right after the scrolling all day events may not be correctly initialized
 							// (tree might not know about that), so invalidate the allday element once
@@ -158,15 +158,15 @@ namespace Infragistics.Win.UltraWinSchedule
 						{
 							// The indexes are captured before scrolling back. After the scroll
 							// each date sits one index later, so index + 1 re-reads the same date.
-							int index1 = this.VisibleDays.GetIndexOf( this.visibleDayPivot );
-							int index2 = this.VisibleDays.GetIndexOf( this.firstVisibleDaySelected );
-							int index3 = this.VisibleDays.GetIndexOf( this.lastVisibleDaySelected );
+							int pivotIndex = this.VisibleDays.GetIndexOf( this.visibleDayPivot );
+							int firstSelectedIndex = this.VisibleDays.GetIndexOf( this.firstVisibleDaySelected );
+							int lastSelectedIndex = this.VisibleDays.GetIndexOf( this.lastVisibleDaySelected );
 
 							this.ScrollVisibleDays( false, false, false );
 
-							this.visibleDayPivot = this.VisibleDays[ index1 + 1 ];
-							this.firstVisibleDaySelected = this.VisibleDays[ index2 + 1 ];
-							this.lastVisibleDaySelected = this.VisibleDays[ index3 + 1 ];
+							this.visibleDayPivot = this.VisibleDays[ pivotIndex + 1 ];
+							this.firstVisibleDaySelected = this.VisibleDays[ firstSelectedIndex + 1 ];
+							this.lastVisibleDaySelected = this.VisibleDays[ lastSelectedIndex + 1 ];
 
 							// right after the scrolling all day events may not be correctly initialized
 							// (tree might not know about that), so invalidate the allday element once
