@@ -508,11 +508,11 @@ namespace Infragistics.Win.UltraWinSchedule
 
 				if ( dirty && this.OwnerCalendarInfo != null )
 				{
-					TasksCollection appts = this.OwnerCalendarInfo.Tasks;
-					for ( int i = 0; i < appts.Count; i++ )
+					TasksCollection tasks = this.OwnerCalendarInfo.Tasks;
+					for ( int i = 0; i < tasks.Count; i++ )
 					{
-						Task appt = appts[ i ];
-						appt.DirtyBoundPropertyValue( propId );
+						Task task = tasks[ i ];
+						task.DirtyBoundPropertyValue( propId );
 					}
 				}
 
