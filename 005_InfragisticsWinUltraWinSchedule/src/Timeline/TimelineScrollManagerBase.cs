@@ -124,9 +124,9 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 		{
 			UltraScheduleControlBase control = this.timelineControl.Control;
 
-			// addDays tracks whether we had to modify the value
+			// positionChanged tracks whether we had to modify the value
 			//
-			bool addDays = false;
+			bool positionChanged = false;
 			System.Windows.Forms.ScrollEventType newScrollEventType = args.Type;
 
 			// Only the sign of the thumb movement matters for small and large steps. The size is
@@ -141,9 +141,9 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// calendar arithmetic. The minute arithmetic below is skipped for them.
 			if ( this.GetHorizontalScrollValue( this.valueInMinutes, newScrollEventType, out value ) )
 			{
-				// addDays records whether the position really moved, so the range-changed event is
-				// raised only on a real change.
-				addDays = this.valueInMinutes != value;
+				// positionChanged records whether the position really moved, so the range-changed
+				// event is raised only on a real change.
+				positionChanged = this.valueInMinutes != value;
 				SetValueInMinutes(value);
 			}
 			else
@@ -212,7 +212,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 						break;
 				}
 
-				addDays =
+				positionChanged =
                     SetValueInMinutes(atBegining ? valueInMinutes - newValue : valueInMinutes + newValue);
 
 				DateTime value2 = this.FromScrollUnits(this.valueInMinutes);
@@ -226,7 +226,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 
 					// We need to track if the value was modified.
 					//
-					addDays = addDays || modifiedMinutes;
+					positionChanged = positionChanged || modifiedMinutes;
 				}
 
 				if (args.Type == System.Windows.Forms.ScrollEventType.ThumbPosition)
@@ -246,7 +246,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				}
 			}
 
-            if (addDays)
+            if (positionChanged)
                 this.RaiseVisibleDateTimeRangeChanged(VisibleDateTimeRangeChangedReason.ScrollPosition, 
                     Infragistics.Win.UIActionNotification.UIAction.ScrollBar);
 		}
@@ -376,7 +376,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// decides both the bias and the thumb offset below.
 			ulong valueInMinutes = this.valueInMinutes;
 
-            bool addDays =
+            bool positionChanged =
                 this.SetValueInMinutes(this.ToScrollUnits(dateTime));
 
 			LogicalDayScrollDirectionBias bias = this.valueInMinutes < valueInMinutes ? LogicalDayScrollDirectionBias.Backward : LogicalDayScrollDirectionBias.Forward;
@@ -411,7 +411,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// The event is raised only when asked for and only if the minute position actually
 			// changed.
 			if ( fireEvent )
-				if (addDays)
+				if (positionChanged)
                     this.RaiseVisibleDateTimeRangeChanged(VisibleDateTimeRangeChangedReason.ScrollPosition, uiAction);
 		}
 
