@@ -374,12 +374,12 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 		{
 			// The previous position is captured before SetValueInMinutes overwrites the field. It
 			// decides both the bias and the thumb offset below.
-			ulong valueInMinutes = this.valueInMinutes;
+			ulong previousValueInMinutes = this.valueInMinutes;
 
             bool positionChanged =
                 this.SetValueInMinutes(this.ToScrollUnits(dateTime));
 
-			LogicalDayScrollDirectionBias bias = this.valueInMinutes < valueInMinutes ? LogicalDayScrollDirectionBias.Backward : LogicalDayScrollDirectionBias.Forward;
+			LogicalDayScrollDirectionBias bias = this.valueInMinutes < previousValueInMinutes ? LogicalDayScrollDirectionBias.Backward : LogicalDayScrollDirectionBias.Forward;
 			this.VerifyForLogicalDay(ref this.valueInMinutes, bias);
 
 			this.DirtyView();
@@ -395,7 +395,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// how far the date being scrolled to is from it.
 			if (!centerScrollThumb)
 			{
-				DateTime startValueDateTime = DateTime.MinValue.AddMinutes((double)valueInMinutes);
+				DateTime startValueDateTime = DateTime.MinValue.AddMinutes((double)previousValueInMinutes);
 				int currentValue = sbInfo.Value;
 				// The thumb moves by the number of minutes travelled. For example, a value of 500
 				// with a target 30 minutes later gives 530, clamped to min..max.
