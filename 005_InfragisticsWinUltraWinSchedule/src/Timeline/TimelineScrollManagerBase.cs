@@ -215,14 +215,14 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				positionChanged =
                     SetValueInMinutes(atBegining ? valueInMinutes - newValue : valueInMinutes + newValue);
 
-				DateTime value2 = this.FromScrollUnits(this.valueInMinutes);
-				DateTime tmp = value2;
+				DateTime newDate = this.FromScrollUnits(this.valueInMinutes);
+				DateTime adjustedDate = newDate;
 
 				// If the new date is not enabled on the control, the position snaps to the
 				// adjusted date that comes back. That snap counts as a change too.
-				if (!ElementUtilities.EnabledStateFromDateRange(control, value2, value2, false, out tmp))
+				if (!ElementUtilities.EnabledStateFromDateRange(control, newDate, newDate, false, out adjustedDate))
 				{
-					bool modifiedMinutes = SetValueInMinutes(ToScrollUnits(tmp));
+					bool modifiedMinutes = SetValueInMinutes(ToScrollUnits(adjustedDate));
 
 					// We need to track if the value was modified.
 					//
@@ -432,9 +432,9 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				HorizontalScrollSettings settings = null;
 				bool hasSettings = this.timelineControl.GetHorizontalScrollSettings(out settings);
 				TimeSpan smallChange = hasSettings ? settings.SmallChange : TimeSpan.Zero;
-				TimeSpan tmp = smallChange > TimeSpan.Zero ? smallChange : interval.NormalSpan;
+				TimeSpan step = smallChange > TimeSpan.Zero ? smallChange : interval.NormalSpan;
 
-				minutesPerTick = Math.Max((uint)tmp.TotalMinutes, (uint)1);
+				minutesPerTick = Math.Max((uint)step.TotalMinutes, (uint)1);
 
 				return (int)this.minutesPerTick;
 			}
@@ -560,9 +560,9 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				if (largeChange != TimeSpan.Zero)
 					return (int)largeChange.TotalMinutes;
 
-				int tmp = 0;
+				int firstColumnOffset = 0;
 				int lastColAmt = 0;
-				int visibleCols = this.timelineControl.Metrics.GetVisibleColumnCount(TimeSpan.Zero, out tmp, out lastColAmt);
+				int visibleCols = this.timelineControl.Metrics.GetVisibleColumnCount(TimeSpan.Zero, out firstColumnOffset, out lastColAmt);
 
 				// A partially visible last column is not counted, so a page step keeps the last
 				// partial column in view.
@@ -693,22 +693,22 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			TimeSpan logicalOffset = TimeSpan.Zero;
 			TimeSpan logicalDuration = TimeSpan.Zero;
 
-			DateTime range1 = interval.Floor(scrollPos, out logicalDuration, out logicalOffset);
+			DateTime rangeStart = interval.Floor(scrollPos, out logicalDuration, out logicalOffset);
 
 			columnsInView = this.timelineControl.Metrics.GetVisibleColumnCount(logicalOffset, out firstColumnOffset, out lastColumnRemainder, out pixelsPerMinute);
 
-			DateTime range2 = this.timelineControl.PrimaryInterval.GetNextDate(range1, columnsInView);
+			DateTime rangeEnd = this.timelineControl.PrimaryInterval.GetNextDate(rangeStart, columnsInView);
 
 			// Makes the end inclusive, so that the next column's start does not fall inside the
 			// range.
-			range2 = range2.AddSeconds(-1);
+			rangeEnd = rangeEnd.AddSeconds(-1);
 
 			if (this.visibleDateTimeRange == null)
-				this.visibleDateTimeRange = new DateTimeRange(range1, range2);
+				this.visibleDateTimeRange = new DateTimeRange(rangeStart, rangeEnd);
 			else
-				this.visibleDateTimeRange.Modify(range1, range2, false);
+				this.visibleDateTimeRange.Modify(rangeStart, rangeEnd, false);
 
-			lastVisibleDateTime = range2;
+			lastVisibleDateTime = rangeEnd;
 
 			// The last visible date drops the minutes of the partial last column. For example, a
 			// 30 px remainder at 0.5 px/min removes 60 minutes.
@@ -1077,26 +1077,26 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			double pixelsPerMinute;
 			int numColumns = metrics.GetVisibleColumnCount(tsNormal , out offset, out lastColWidth, out pixelsPerMinute);
 			
-			Rectangle column1 = dateTimesBounds;
-			List<ColumnPositioningHelper> columns1 = new List<ColumnPositioningHelper>(numColumns);
+			Rectangle remainingBounds = dateTimesBounds;
+			List<ColumnPositioningHelper> primaryColumns = new List<ColumnPositioningHelper>(numColumns);
 
 			// adjust to account for the partially visible first column
-			column1.X -= offset;
-			column1.Width += offset;
+			remainingBounds.X -= offset;
+			remainingBounds.Width += offset;
 
 			DateTime nextDate = rangeToDisplay.StartDateTime;
 
 			for (int i = 0; i < numColumns; i++)
 			{
-				Rectangle colRect = column1;
+				Rectangle colRect = remainingBounds;
 				colRect.Width = columnWidth;
 				
 				int headerHeight = metrics.ColumnMetrics[primaryInterval].HeaderHeight;
 				colRect.Height = headerHeight ;
 
 				// The primary header row sits at the bottom of the container. Other intervals
-				// stack downward from the top, see column1.Y below.
-				colRect.Y = column1.Bottom - colRect.Height;
+				// stack downward from the top, see remainingBounds.Y below.
+				colRect.Y = remainingBounds.Bottom - colRect.Height;
 
 				DateTime next = primaryInterval.GetNextDate(nextDate, true);
 				
@@ -1105,16 +1105,16 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				DateTime end = supportsLogicalDay ? nextDate.Add(normalMinutesInPrimaryIntervals) : next;
 				end = end.AddSeconds(-1);
 
-				columns1.Add(new ColumnPositioningHelper(colRect, nextDate, end));
+				primaryColumns.Add(new ColumnPositioningHelper(colRect, nextDate, end));
 
 				nextDate = next;
-				column1.X += columnWidth;
+				remainingBounds.X += columnWidth;
 				
-				column1.Width -= columnWidth;
+				remainingBounds.Width -= columnWidth;
 			}
 
 			// Reset so the other interval rows stack from the top of the container.
-			column1 = dateTimesBounds;
+			remainingBounds = dateTimesBounds;
 
 			// now get the rest of them
 			foreach (DateTimeInterval interval in intervals)
@@ -1128,20 +1128,20 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				DateTime endDate = rangeToDisplay.EndDateTime;
 
 				bool hasUtcOffset = interval.HasUtcOffset;
-				DateTime tmpstart = scrollPos;
-				DateTime tmpend = endDate;
+				DateTime rangeStart = scrollPos;
+				DateTime rangeEnd = endDate;
 
 				if (hasUtcOffset)
 				{
-					tmpstart = tmpstart.ToUniversalTime();
-					tmpend = tmpend.ToUniversalTime();
-					interval.TranslateRangeForTimeZone(ref tmpstart, ref tmpend);
+					rangeStart = rangeStart.ToUniversalTime();
+					rangeEnd = rangeEnd.ToUniversalTime();
+					interval.TranslateRangeForTimeZone(ref rangeStart, ref rangeEnd);
 				}
 
 				TimeSpan logOffset = TimeSpan.Zero;
-				DateTime start = interval.Floor(tmpstart, out logOffset, out tsNormal);
+				DateTime start = interval.Floor(rangeStart, out logOffset, out tsNormal);
 				
-				List<ColumnPositioningHelper> columns2= new List<ColumnPositioningHelper>();
+				List<ColumnPositioningHelper> intervalColumns= new List<ColumnPositioningHelper>();
 
 				// We need accurate ranges for positioning purposes so the start and end are
 				// adjusted to account for the logical day.
@@ -1158,18 +1158,18 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 					{
 						// extend the end so that the whole range of the last unit is covered
 						//
-						tmpend = tmpend.Add(logicalDayOffset.Duration());
+						rangeEnd = rangeEnd.Add(logicalDayOffset.Duration());
 					}
 				}
 
 				// Walks this interval's units across the visible range, taking each rectangle from
 				// the primary columns.
-				while (start < tmpend)
+				while (start < rangeEnd)
 				{
 					DateTime next = interval.GetNextDate(start, true);
 					DateTime end = next.AddSeconds(-1);
 					
-					Rectangle rect = GetAdditionalIntervalRect(containerBounds, column1.Top, headerHeight, interval, columns1, start, end, pixelsPerMinute, logicalDaySet, logicalDayOffset, logicalDayDuration, hasUtcOffset);
+					Rectangle rect = GetAdditionalIntervalRect(containerBounds, remainingBounds.Top, headerHeight, interval, primaryColumns, start, end, pixelsPerMinute, logicalDaySet, logicalDayOffset, logicalDayDuration, hasUtcOffset);
 					
 					// The start may actually have moved to a position after the end for this case so we need to check for 
 					// that.
@@ -1177,21 +1177,21 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 					if(rect.Width < 0)
 						break;
 					else if(rect.Width > 0)
-						columns2.Add(new ColumnPositioningHelper(rect, start, end));
+						intervalColumns.Add(new ColumnPositioningHelper(rect, start, end));
 					
 					start = next;
 				}
 
-				this.columnPositioningHelpers.Add(interval, columns2);
+				this.columnPositioningHelpers.Add(interval, intervalColumns);
 
 				// Each interval row takes the next band of header height below the previous one.
-				column1.Y += headerHeight ;
-				column1.Height -= headerHeight ;
+				remainingBounds.Y += headerHeight ;
+				remainingBounds.Height -= headerHeight ;
 			}
 
 			// The primary list is added last because the loop above skips the primary interval. It
 			// is still one key per interval.
-			this.columnPositioningHelpers.Add(primaryInterval, columns1);
+			this.columnPositioningHelpers.Add(primaryInterval, primaryColumns);
 		}
 
 		#endregion // CalculateColumnPositions
