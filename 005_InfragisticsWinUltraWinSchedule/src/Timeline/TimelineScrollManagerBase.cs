@@ -572,8 +572,8 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				visibleCols = Math.Max(visibleCols, 1);
 
 				
-				int min = (int)this.timelineControl.PrimaryInterval.NormalSpan.TotalMinutes;
-				return visibleCols * min;
+				int intervalMinutes = (int)this.timelineControl.PrimaryInterval.NormalSpan.TotalMinutes;
+				return visibleCols * intervalMinutes;
 			}
 		}
 
@@ -614,9 +614,9 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 				DateTime scrollDate = DateTime.MinValue;
 				DateTimeRange range = this.GetVisibleDateTimeRange(out scrollDate);
 
-				int columns = (int)range.Range.TotalMinutes;
+				int rangeMinutes = (int)range.Range.TotalMinutes;
 
-				return columns * 10;
+				return rangeMinutes * 10;
 			}
 		}
 
@@ -911,11 +911,11 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 
 			DateTime start = range.StartDateTime, end = range.EndDateTime;
 
-			int dragInterval = this.timelineControl.ColumnWidthResolved;
+			int columnWidth = this.timelineControl.ColumnWidthResolved;
 
 			// Pixels of the first column that are hidden. The visible window shrinks by partial
 			// columns at both ends, so a partially shown date counts as not visible.
-			int preOffset = firstOffset > 0 ? dragInterval - firstOffset : 0;
+			int preOffset = firstOffset > 0 ? columnWidth - firstOffset : 0;
 
 			if ( lastOffset > 0 )
 			{
