@@ -543,19 +543,19 @@ namespace Infragistics.Win.UltraWinSchedule
 
 					Rectangle ownersArea = Rectangle.Empty;
 int ownersInView = 0;
-                    // The method is named for width, but the value is compared with the row height
-                    // minimum and divided into the area height, so it acts as the row height.
-                    int ownerWidth = metrics.GetOwnerWidth(out ownersArea, out ownersInView);
+                    // GetOwnerWidth is named for width, but its value is compared with the row height
+                    // minimum and divided into the area height, so it is the row height.
+                    int ownerHeight = metrics.GetOwnerWidth(out ownersArea, out ownersInView);
 
-					ownerWidth = ownerWidth + delta.Value;
-					if ( ownerWidth < this.MinimumRowResizeHeightResolved )
+					ownerHeight = ownerHeight + delta.Value;
+					if ( ownerHeight < this.MinimumRowResizeHeightResolved )
 						return true;
 
 					// Integer division turns the dragged height into a whole owner count. For
 					// example, a 300-pixel area with 70-pixel rows gives 4 owners in view. A
 					// height under the minimum has already returned, so the divisor is positive as
 					// long as that minimum is positive.
-					int ownersInViewResized = Math.Max(ownersArea.Height / ownerWidth, 1);
+					int ownersInViewResized = Math.Max(ownersArea.Height / ownerHeight, 1);
 
 					// compare against the last resized count if there is one
 					int lastOwnersInView = resizeInfo.LastOwnersInView != null ? resizeInfo.LastOwnersInView.Value : ownersInView;
@@ -580,7 +580,7 @@ int ownersInView = 0;
 
 						// Rows are snapped to equal heights for the new count, e.g. 300 / 4 = 75,
 						// so the guide lines fill the area evenly.
-						ownerWidth = ownersArea.Height / ownersInViewResized;
+						ownerHeight = ownersArea.Height / ownersInViewResized;
 
 						resizeInfo.LastOwnersInView = ownersInViewResized;
 
@@ -588,15 +588,15 @@ int ownersInView = 0;
 						// is built, and the new set is inverted to show it.
 						resizeInfo.InvertRects( invertRectImpl, true );
 
-						int element2Distance = ownersArea.Top;
+						int lineTop = ownersArea.Top;
 
 						// The loop is inclusive, so count + 1 two-pixel lines are drawn, covering
 						// both the top and bottom edges of every row.
 						for(int i=0; i <= ownersInViewResized; i++)
 						{
-							Rectangle rect = new Rectangle(ownersArea.Left, element2Distance, ownersArea.Width, 2);
+							Rectangle rect = new Rectangle(ownersArea.Left, lineTop, ownersArea.Width, 2);
 
-							element2Distance += ownerWidth;
+							lineTop += ownerHeight;
 
 							resizeInfo.InvertedRects.Add(rect);
 						}
