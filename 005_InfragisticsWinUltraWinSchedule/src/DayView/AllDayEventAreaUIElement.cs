@@ -135,13 +135,13 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
             // Inside a group, layout starts at the group's first column and stops at the first
             // column outside the group. Without a group it covers every in-view column from index
             // 0.
-            GroupUIElement modelAncestor = this.GetAncestor(typeof(GroupUIElement)) as GroupUIElement;
+            GroupUIElement groupElement = this.GetAncestor(typeof(GroupUIElement)) as GroupUIElement;
 
-            if (modelAncestor != null)
+            if (groupElement != null)
             {
-                firstColDate = modelAncestor.FirstColumnDate;
-                firstColOwner = modelAncestor.FirstColumnOwner;
-                firstColumn = modelAncestor.FirstColumn;
+                firstColDate = groupElement.FirstColumnDate;
+                firstColOwner = groupElement.FirstColumnOwner;
+                firstColumn = groupElement.FirstColumn;
 
                 // A group with no first column has nothing to lay out, so no day cells are added
                 // at all.
@@ -258,7 +258,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                             // Only the first contiguous run of columns gets a bar. Once the run
                             // ends, the loop breaks, so a later run for the same event gets no
                             // element here.
-                            AddAllDayEventElement(allDayEventChildElements, evt, multiRect, modelAncestor, isOffice2007);
+                            AddAllDayEventElement(allDayEventChildElements, evt, multiRect, groupElement, isOffice2007);
                             multiRect = Rectangle.Empty;
                             break;
                         }
@@ -292,7 +292,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                     // A run that reaches the last column never hits the break above, so it is
                     // added here.
                     if (!multiRect.IsEmpty)
-                        AddAllDayEventElement(allDayEventChildElements, evt, multiRect, modelAncestor, isOffice2007);
+                        AddAllDayEventElement(allDayEventChildElements, evt, multiRect, groupElement, isOffice2007);
                 }
             }
 
