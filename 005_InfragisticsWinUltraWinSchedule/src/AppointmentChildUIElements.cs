@@ -151,14 +151,14 @@ namespace Infragistics.Win.UltraWinSchedule
                 if (null == appt)
                     return this.EndTime;
 
-                // The values assigned to temp1 and temp2 are overwritten by the out call, which
-                // alone decides the result.
-                DateTime temp1, temp2;
-                temp1 = appt.Start;
-                temp2 = appt.EndDateTime.Subtract(ActivityBase.OneSecond);
-                appt.GetAllDayEventTimes(out temp1, out temp2);
+                // The values assigned to allDayStart and allDayEnd are overwritten by the out call,
+                // which alone decides the result.
+                DateTime allDayStart, allDayEnd;
+                allDayStart = appt.Start;
+                allDayEnd = appt.EndDateTime.Subtract(ActivityBase.OneSecond);
+                appt.GetAllDayEventTimes(out allDayStart, out allDayEnd);
 
-                return temp2;
+                return allDayEnd;
             }
         }
 
