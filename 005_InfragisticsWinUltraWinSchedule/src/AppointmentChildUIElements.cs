@@ -88,8 +88,8 @@ namespace Infragistics.Win.UltraWinSchedule
                     // All-day appointments are pinned to the start of their first day; timed
                     // appointments keep their exact start.
                     return appt.AllDayEvent == true ?
-                        UltraCalendarInfo.ForceEarliestTimeOfDay( ( (Appointment)this.allDayEvent ).StartDateTime ) :
-                        ( (Appointment)this.allDayEvent ).StartDateTime;
+                        UltraCalendarInfo.ForceEarliestTimeOfDay( appt.StartDateTime ) :
+                        appt.StartDateTime;
                        
                 }
                 else if ( this.allDayEvent is Holiday )
@@ -125,10 +125,10 @@ namespace Infragistics.Win.UltraWinSchedule
                         if (appt.EndDateTime == appt.EndDateTime.Date && appt.StartDateTime != appt.EndDateTime)
                             return appt.EndDateTime;
 
-                        return UltraCalendarInfo.ForceLatestTimeOfDay(((Appointment)this.allDayEvent).EndDateTime);
+                        return UltraCalendarInfo.ForceLatestTimeOfDay(appt.EndDateTime);
                     }
 
-                    return ((Appointment)this.allDayEvent).EndDateTime;
+                    return appt.EndDateTime;
                 }
                 else if (this.allDayEvent is Holiday)
                     return UltraCalendarInfo.ForceLatestTimeOfDay(((Holiday)this.allDayEvent).EndDate);

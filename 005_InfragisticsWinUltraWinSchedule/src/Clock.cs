@@ -148,8 +148,8 @@ namespace Infragistics.Win.UltraWinSchedule
 				if (scale > 1.5)
 				{
 					// Each tick runs inward from the rim by scale pixels.
-					dxu = (int) ((double) (xsize - scale) * System.Math.Sin(t * System.Math.PI));
-					dyu = (int) ((double) (xsize - scale) * System.Math.Cos(t * System.Math.PI));				
+					dxu = (int) ((xsize - scale) * System.Math.Sin(t * System.Math.PI));
+					dyu = (int) ((xsize - scale) * System.Math.Cos(t * System.Math.PI));				
 					gr.DrawLine(penHands, xmid + dxu, ymid - dyu, xmid + dx, ymid - dy);
 				}
 				else img.SetPixel(xmid + dx, ymid - dy, penHands.Color);

@@ -241,7 +241,7 @@ namespace Infragistics.Win.UltraWinSchedule
             {
                 get
                 {
-                    return ((UIElement)this.dayView.ControlUIElement).GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.MainUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.MainUIElement;
+                    return this.dayView.ControlUIElement.GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.MainUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.MainUIElement;
                 }
             }
 
@@ -249,7 +249,7 @@ namespace Infragistics.Win.UltraWinSchedule
             {
                 get
                 {
-                    return ((UIElement)this.dayView.ControlUIElement).GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.HeadingAreaUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.HeadingAreaUIElement;
+                    return this.dayView.ControlUIElement.GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.HeadingAreaUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.HeadingAreaUIElement;
                 }
             }
 
@@ -257,7 +257,7 @@ namespace Infragistics.Win.UltraWinSchedule
             {
                 get
                 {
-                    return ((UIElement)this.dayView.ControlUIElement).GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.DayAreaUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.DayAreaUIElement;
+                    return this.dayView.ControlUIElement.GetDescendant(typeof(Infragistics.Win.UltraWinSchedule.DayView.DayAreaUIElement)) as Infragistics.Win.UltraWinSchedule.DayView.DayAreaUIElement;
                 }
             }
 

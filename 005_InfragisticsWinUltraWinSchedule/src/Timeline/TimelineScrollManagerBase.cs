@@ -395,7 +395,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// how far the date being scrolled to is from it.
 			if (!centerScrollThumb)
 			{
-				DateTime startValueDateTime = DateTime.MinValue.AddMinutes((double)previousValueInMinutes);
+				DateTime startValueDateTime = DateTime.MinValue.AddMinutes(previousValueInMinutes);
 				int currentValue = sbInfo.Value;
 				// The thumb moves by the number of minutes travelled. For example, a value of 500
 				// with a target 30 minutes later gives 530, clamped to min..max.
@@ -689,7 +689,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			
 			DateTimeInterval interval = this.timelineControl.PrimaryInterval;			
 
-			scrollPos = DateTime.MinValue.AddMinutes((double)this.valueInMinutes);
+			scrollPos = DateTime.MinValue.AddMinutes(this.valueInMinutes);
 			TimeSpan logicalOffset = TimeSpan.Zero;
 			TimeSpan logicalDuration = TimeSpan.Zero;
 
@@ -865,7 +865,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 		{
 			DateTime result = DateTime.MinValue;
 
-			return result.AddMinutes( (double)value );
+			return result.AddMinutes( value );
 		}
 
 		#endregion //FromScrollUnits	

@@ -59,7 +59,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 		{
 			// Register this element as its own tooltip provider before base initialization, so
 			// IToolTipItem.GetToolTipInfo below supplies the tooltip text.
-			this.ToolTipItem = (IToolTipItem)this;
+			this.ToolTipItem = this;
 
 			base.Initialize(activity, startTimeVisible, endTimeVisible);
 		}

@@ -47,7 +47,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 		{
 			// Register this element as its own tooltip provider before base initialization, so
 			// GetToolTipInfo below supplies holiday tooltips.
-			this.ToolTipItem = (IToolTipItem)this;
+			this.ToolTipItem = this;
 
 			base.Initialize(activity, startTimeVisible, endTimeVisible);
 		}

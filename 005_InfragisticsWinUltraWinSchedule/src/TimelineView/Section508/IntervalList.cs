@@ -213,7 +213,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView.Section508
                         {
                             // If we were able to get it, add it, 
                             // but don't add its children elements
-                            this.flatList.Add((UIElement)dtElement);
+                            this.flatList.Add(dtElement);
                         }
                     }
                 }
