@@ -101,8 +101,7 @@ namespace Infragistics.Win.UltraWinSchedule
                     string displayName = SR.GetString("DayViewAccessibleObject_DisplayName");
                     // Description combines the localized display name with Name, as "DisplayName
                     // (Name)".
-                    string description = string.Format("{0} ({1})", displayName, this.Name);
-                    return description;
+                    return string.Format("{0} ({1})", displayName, this.Name);
                 }
             }
 

@@ -268,16 +268,14 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                     if (this.PointInRightAdjustableArea(pt))
                     {
                         resizeDirection = ResizeDirection.Right;
-                        DateTime apptEndDateTime = this.Appointment.EndDateTime;
                         // The tooltip date for a right resize is the date part of EndDateTime. A
                         // midnight end therefore shows the day after the last visible day.
-                        tooltipDate = apptEndDateTime.Date;
+                        tooltipDate = this.Appointment.EndDateTime.Date;
                     }
                     else
                     {
                         resizeDirection = ResizeDirection.Left;
-                        DateTime apptStartDateTime = this.Appointment.StartDateTime;
-                        tooltipDate = apptStartDateTime.Date;
+                        tooltipDate = this.Appointment.StartDateTime.Date;
                     }
 
                     // make sure that there is a day here
@@ -337,8 +335,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
             if (null == day)
                 return;
 
-            DateTime dateTime = day.Date;
-            DateTime date = dateTime.Date;
+            DateTime date = day.Date.Date;
 
             // if we are in grouping, make sure it is the same owner
             if (uctl.GroupingStyle != DayViewGroupingStyle.None)

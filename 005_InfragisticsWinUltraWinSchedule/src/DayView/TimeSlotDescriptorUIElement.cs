@@ -555,8 +555,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
         {
             get
             {
-                TimeSlotDescriptorAreaUIElement ret = this.GetAncestor(typeof(TimeSlotDescriptorAreaUIElement)) as TimeSlotDescriptorAreaUIElement;
-                return ret;
+                return this.GetAncestor(typeof(TimeSlotDescriptorAreaUIElement)) as TimeSlotDescriptorAreaUIElement;
             }
         }
         #endregion // TimeSlotDescriptorAreaUIElement

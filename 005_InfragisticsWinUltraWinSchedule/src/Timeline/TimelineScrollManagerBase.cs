@@ -852,9 +852,8 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 		public ulong ToScrollUnits( DateTime dateTime )
 		{
 			TimeSpan ts = dateTime.Subtract( DateTime.MinValue );
-			ulong value = (ulong)ts.TotalMinutes;
 
-			return value;
+			return (ulong)ts.TotalMinutes;
 		}
 
 		#endregion //ToScrollUnits	
@@ -863,9 +862,7 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 
 		public DateTime FromScrollUnits( ulong value )
 		{
-			DateTime result = DateTime.MinValue;
-
-			return result.AddMinutes( value );
+			return DateTime.MinValue.AddMinutes( value );
 		}
 
 		#endregion //FromScrollUnits	

@@ -678,8 +678,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
                         itemsToAdd.Add(appointment);
                 }
 
-                Appointment[] array = itemsToAdd.ToArray();
-                info.Appointments.AddRange(array);
+                info.Appointments.AddRange(itemsToAdd.ToArray());
             }
             #endregion //Add Appointments
 

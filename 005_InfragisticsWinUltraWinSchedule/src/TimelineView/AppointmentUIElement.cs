@@ -188,8 +188,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 				// Finds the editor's element by the element type the editor reports. It is null
 				// when no control or no resolved editor is present, or when the editor element has
 				// not been positioned yet.
-				EmbeddableUIElementBase elem = appointmentEditor != null ? this.GetDescendant(appointmentEditor.GetEmbeddableElementType()) as EmbeddableUIElementBase : null;
-				return elem;
+				return appointmentEditor != null ? this.GetDescendant(appointmentEditor.GetEmbeddableElementType()) as EmbeddableUIElementBase : null;
 			}
 		}
 
@@ -458,11 +457,9 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 				}
 			}
 
-			AppointmentHitTestArea hitTestArea = (context != null && context is AppointmentHitTestArea)
+			return (context != null && context is AppointmentHitTestArea)
 				? (AppointmentHitTestArea)context
 				: AppointmentHitTestArea.Appointment;
-
-			return hitTestArea;
 		}
 		#endregion HitTest
 

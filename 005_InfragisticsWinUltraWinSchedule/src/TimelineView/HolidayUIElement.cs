@@ -205,11 +205,9 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 				}
 			}
 
-			HolidayHitTestArea hitTestArea = (context != null && context is HolidayHitTestArea)
+			return (context != null && context is HolidayHitTestArea)
 				? (HolidayHitTestArea)context
 				: HolidayHitTestArea.Holiday;
-
-			return hitTestArea;
 		}
 		#endregion HitTest
 
