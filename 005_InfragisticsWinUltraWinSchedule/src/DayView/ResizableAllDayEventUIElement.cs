@@ -399,7 +399,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 					AppointmentEventArgs afterResize = new AppointmentEventArgs(appt);
 					uctl.FireEvent(DayViewEventIds.AfterAppointmentResized, afterResize);
 
-					// 7/9/04 - Redraw all elements in case one resolves to the
+					// Redraw all elements in case one resolves to the
 					// owner's colors
 					uctl.UIElement.DirtyChildElements(true);
 				}
@@ -409,7 +409,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 				}
 			}
 
-			// 7/26/04 - Keep updating the last resize date.
+			// Keep updating the last resize date.
 			if (this.DayView.allDayEventResizeInfo != null)
 				this.DayView.allDayEventResizeInfo.LastResizeDate = day.Date.Date;			
 		}

@@ -306,8 +306,6 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
             Rectangle insideBorders = this.RectInsideBorders;
             Color dividerColor = SystemColors.ControlDark;
 
-            // BR20043
-            // Added code to get the DividerColor from the day view itself
             if (dayView.ViewStyleResolved == ViewStyle.Office2007)
             {
                 // Office2007 takes the divider color from the resolved border appearance; other
@@ -320,10 +318,8 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 
             Pen pen = drawParams.GetPen(DrawCache.PenType.Solid, dividerColor);
 
-            // BR16999
-            // Changed to use a single call to draw the two lines instead of three calls
-            // as this was creating a dotted line appearance when the scaling was not a 
-            // whole number like 3 inches.
+            // Each line is drawn with one DrawLine call; drawing it in pieces gave a dotted
+            // look when the scaling was not a whole number.
             //
             drawParams.Graphics.DrawLine(pen,
                 new Point(insideBorders.X + dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding, insideBorders.Y), 
@@ -339,10 +335,8 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                 // right edge, so the line continues between the two areas.
                 if (lineYCoord == this.ControlElement.GetDescendant(typeof(TimeSlotDescriptorAreaUIElement)).Rect.Top)
                 {
-                    // BR16999
-                    // Changed to use a single call to draw the two lines instead of three calls
-                    // as this was creating a dotted line appearance when the scaling was not a 
-                    // whole number like 3 inches.
+                    // Each line is drawn with one DrawLine call; drawing it in pieces gave a dotted
+                    // look when the scaling was not a whole number.
                     //
                     int leftOffset = dayView.AdditionalTimeZoneVisible ? 0 : dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding;
                     int rightOffset = (dayView.AdditionalTimeZoneVisible && !this.TimeSlotDescriptorAreaUIElement.IsMainTimeSlotDescriptorAreaElement) ? 0 : dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding;
@@ -363,10 +357,8 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                 }
             }
 
-            // BR16999
-            // Changed to use a single call to draw the two lines instead of three calls
-            // as this was creating a dotted line appearance when the scaling was not a 
-            // whole number like 3 inches.
+            // Each line is drawn with one DrawLine call; drawing it in pieces gave a dotted
+            // look when the scaling was not a whole number.
             //
             if (this.IsLastDescriptor)
             {
@@ -577,7 +569,6 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
         {
             get
             {
-                // BR07694
                 // Draw the current time indicator only in the main panel's time slot descriptor.
                 //
                 if (IsInAdditionalTimeZone)
@@ -652,12 +643,10 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 
                 width = rectInsideBorders.Width - dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding;
 
-                // BR08590
                 // The divider line EdgePadding needs to be accounted for.
                 //
                 int x = rectInsideBorders.X + dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding;
 
-                // BR24403
                 // Use the percent of minutes in an hour to calculate the height.
                 //
                 int y;
