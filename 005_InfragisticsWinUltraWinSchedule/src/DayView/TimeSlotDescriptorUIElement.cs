@@ -108,7 +108,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                 // with 2 pixels added to its width.
                 rect.X = insideBorders.Right - areaMetrics.DividerLineEdgePadding - areaMetrics.ShortDividerLineLength - (areaMetrics.HourSize.Width + 2);
 
-                // It looks a bit too far to the right in office2003 mode.
+                // The hour cell is then moved 8 pixels to the right, in every view style.
                 //
                 rect.X += 8;
                 rect.Width = areaMetrics.HourSize.Width + 2;
@@ -128,7 +128,8 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                 if (null == timeSlotMinuteElement)
                     timeSlotMinuteElement = new MinuteUIElement(this);
 
-                // Ensure 24hr time format
+                // On a 12-hour clock, the first fully visible descriptor and noon or midnight on the
+                // hour show the am/pm designator instead of the minutes.
                 if (!is24Hour && (isFirstCompletelyVisibleDescriptor || (hour == 12 || hour == 0) && slot.StartTime.Minute == 0))
                 {
                     // Determine if this is AM or PM for the 12-hour clock
@@ -647,7 +648,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
                 //
                 int x = rectInsideBorders.X + dayView.Metrics.TimeSlotDescriptorAreaMetrics.DividerLineEdgePadding;
 
-                // Use the percent of minutes in an hour to calculate the height.
+                // Use the percent of minutes in an hour to calculate the vertical position.
                 //
                 int y;
                 {

@@ -502,11 +502,11 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 						bool isAlwaysToolTipVisibility = toolTipVisibility == TimelineViewActivityToolTipVisibility.Always;
 
 
-						// Only concerned with showing tool tip when mouse is over this POI. However even
-						// if mouse is not over this POI, we still need to check if we need to show tooltip
-						// because of indicator, location etc... because GetToolTipInfo method gets called
-						// when the mouse is over the element's surrounding area and not necessarily over
-						// this POI.
+						// Only concerned with showing tool tip when mouse is over this appointment. However
+						// even if mouse is not over this appointment, we still need to check if we need to
+						// show tooltip because of indicator, location etc... because GetToolTipInfo method
+						// gets called when the mouse is over the element's surrounding area and not
+						// necessarily over this appointment.
 						AppointmentHitTestArea hitTest = this.HitTest(point);
 						switch (hitTest)
 						{
@@ -853,7 +853,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 
 			if (manager != null)
 			{
-				// Since the data is modified real-time we need to do the auto picking
+				// Since the data is modified real-time we need to do the drag scrolling
 				//
 				manager.DoDragScrollIfNeeded();
 

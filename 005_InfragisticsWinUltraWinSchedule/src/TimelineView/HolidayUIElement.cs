@@ -243,10 +243,10 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
 
 						bool isAlwaysToolTipVisibility = toolTipVisibility == TimelineViewActivityToolTipVisibility.Always;
 
-						// Only concerned with showing tool tip when mouse is over this POI. However even
-						// if mouse is not over this POI, we still need to check if we need to show tooltip
-						// because GetToolTipInfo method gets called when the mouse is over the element's
-						// surrounding area and not necessarily over this POI.
+						// Only concerned with showing tool tip when mouse is over this holiday. However even
+						// if mouse is not over this holiday, we still need to check if we need to show
+						// tooltip because GetToolTipInfo method gets called when the mouse is over the
+						// element's surrounding area and not necessarily over this holiday.
 						HolidayHitTestArea hitTest = this.HitTest(point);
 						
 						switch (hitTest)

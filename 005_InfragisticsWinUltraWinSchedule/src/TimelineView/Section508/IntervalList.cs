@@ -69,9 +69,8 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView.Section508
                     // Get the bounds for the item
                     System.Drawing.Rectangle rect = item.Rect;
 
-                    // Abort iteration when we reach either the
-                    // end of the list, or the last one in the
-                    // @ column group
+                    // Abort iteration when we reach the end of the
+                    // list in the direction of navigation
                     int abortIteration = previous ? -1 : this.flatList.Count;
                     // The search starts at the item itself, which is skipped, and moves toward the
                     // list end in the navigation direction.
