@@ -102,7 +102,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
 
             // Display a prompt in the all day event when there is no grouping.
             //
-            if (dayView.IsDesignMode && dayView.GroupingStyle == DayViewGroupingStyle.None)
+            if (dayView.IsDesignMode && dayView.GroupingStyle == DayViewGroupingStyle.NoGrouping)
             {
                 // At design time with no grouping, only the prompt is shown and no day cells,
                 // events or scroll buttons are laid out.

@@ -338,7 +338,7 @@ namespace Infragistics.Win.UltraWinSchedule.DayView
             DateTime date = day.Date.Date;
 
             // if we are in grouping, make sure it is the same owner
-            if (uctl.GroupingStyle != DayViewGroupingStyle.None)
+            if (uctl.GroupingStyle != DayViewGroupingStyle.NoGrouping)
             {
                 Owner owner = uctl.GetOwnerFromPoint(args.X, args.Y);
 
