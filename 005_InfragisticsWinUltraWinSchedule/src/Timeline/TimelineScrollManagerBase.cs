@@ -832,12 +832,12 @@ namespace Infragistics.Win.UltraWinSchedule.Timeline
 			// baseInterval / minInterval is integer division, 100, so logK = ln 100.
 			double logK = Math.Log( baseInterval / minInterval );
 
-			double tmpInterval = (double)distanceFromOrigin / (double)zoneSize;
+			double exponent = (double)distanceFromOrigin / (double)zoneSize;
 
-			tmpInterval = Math.Abs( tmpInterval * logK );
+			exponent = Math.Abs( exponent * logK );
 
 			// 500 / e^(d/zone * ln 100). For example, half the zone gives 500/10 = 50 ms.
-			int result = (int)( baseInterval / Math.Pow(Math.E, tmpInterval) );
+			int result = (int)( baseInterval / Math.Pow(Math.E, exponent) );
 
 			return Math.Max( result, 1 );
 		}
