@@ -446,8 +446,6 @@ Public Class ImageGallery
 
     Private Sub DrawControl(ByVal gCanvas As System.Drawing.Graphics)
 
-        Dim rcContentBoundWindow As Rectangle = Me.GetContentBoundWindow()
-
         gCanvas.Clear(Me.BackColor)
 
         With Me.m_gCanvas

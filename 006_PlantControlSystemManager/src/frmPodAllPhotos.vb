@@ -152,7 +152,6 @@ Public Class frmPodAllPhotos
     End Sub
 
     Private Sub PopulateGrid()
-        Dim ds As New DataSet
         ' A value of 0 is the "(all)" entry added in PopulateEmployees/PopulateVehicles. Only IDs
         ' above 0 add a WHERE clause.
         Dim intEmployeeID As Integer = CInt(CType(utmManager.Tools("Employee"), ComboBoxTool).Value)

@@ -278,8 +278,6 @@ Public Class frmPodDeliveryPhotos
 
     Private Sub PopulateGrid()
 
-        Dim ds As New DataSet
-
         ' Get the selected employee
         Dim intEmployeeID As Integer
         intEmployeeID = CInt(CType(utmManager.Tools("Employee"), ComboBoxTool).Value)

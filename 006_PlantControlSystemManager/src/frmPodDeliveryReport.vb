@@ -226,8 +226,6 @@ Public Class frmPodDeliveryReport
     End Sub
 
     Private Sub PopulateGrid()
-        Dim ds As New DataSet
-
         Dim intEmployeeID As Integer = CInt(DirectCast(utmManager.Tools("Employee"), ComboBoxTool).Value)
         Dim intVehicleID As Integer = CInt(DirectCast(utmManager.Tools("Vehicle"), ComboBoxTool).Value)
         Dim intCustomerID As Integer = CInt(DirectCast(utmManager.Tools("Customer"), ComboBoxTool).Value)

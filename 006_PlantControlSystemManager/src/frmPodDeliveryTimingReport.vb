@@ -237,8 +237,6 @@ Public Class frmPodDeliveryTimingReport
     ''' is enabled only when rows come back.
     ''' </summary>
     Private Sub PopulateGrid()
-        Dim dsData As DataSet = New DataSet
-
         ' Get values
         Dim intEmployeeID As Integer = CType(CType(utmManager.Tools("Employee"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value, Integer)
         Dim intVehicleID As Integer = CType(CType(utmManager.Tools("Vehicle"), Infragistics.Win.UltraWinToolbars.ComboBoxTool).Value, Integer)

@@ -98,7 +98,6 @@ Public Class frmPodEmployees
                 Call AddEmployee()
             Case "EditEmployee"
                 If Not Me.ugData.ActiveRow Is Nothing AndAlso Not TypeOf Me.ugData.ActiveRow Is UltraWinGrid.UltraGridEmptyMessageRow Then
-                    Dim dr As DataRow = DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row
                     Call EditEmployee(CInt(DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row.Item("EmployeeID")))
                 End If
             Case "DeleteEmployee"
@@ -118,7 +117,6 @@ Public Class frmPodEmployees
 
     Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click
         If Not Me.ugData.ActiveRow Is Nothing AndAlso Not TypeOf Me.ugData.ActiveRow Is UltraWinGrid.UltraGridEmptyMessageRow Then
-            Dim dr As DataRow = DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row
             Call EditEmployee(CInt(DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row.Item("EmployeeID")))
         End If
     End Sub
@@ -129,7 +127,6 @@ Public Class frmPodEmployees
 
     Private Sub mnuSetPassword_Click(sender As Object, e As EventArgs) Handles mnuSetPassword.Click
         If Not Me.ugData.ActiveRow Is Nothing AndAlso Not TypeOf Me.ugData.ActiveRow Is UltraWinGrid.UltraGridEmptyMessageRow Then
-            Dim dr As DataRow = DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row
             Call SetPassword(CInt(DirectCast(Me.ugData.ActiveRow.ListObject, DataRowView).Row.Item("EmployeeID")))
         End If
     End Sub

@@ -139,7 +139,6 @@ Public Class frmPodHardwareReport
     End Sub
 
     Private Sub PopulateGrid()
-        Dim ds = New System.Data.DataSet()
         Dim iCustomerId = CInt(DirectCast(utmManager.Tools("Customer"), ComboBoxTool).Value)
         Dim blnShowAll = DirectCast(utmManager.Tools("ShowAll"), StateButtonTool).Checked
         Dim astrWhere As New List(Of String)

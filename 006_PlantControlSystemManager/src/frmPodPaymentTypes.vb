@@ -79,7 +79,6 @@ Public Class frmPodPaymentTypes
 
             Case "EditPaymentType"
                 If (ugData.ActiveRow IsNot Nothing) AndAlso (Not TypeOf ugData.ActiveRow Is UltraWinGrid.UltraGridEmptyMessageRow) Then
-                    Dim oDataRow As DataRow = DirectCast(ugData.ActiveRow.ListObject, DataRowView).Row
                     EditPaymentType(CInt(DirectCast(ugData.ActiveRow.ListObject, DataRowView).Row("PaymentTypeID")))
                 End If
 
@@ -100,7 +99,6 @@ Public Class frmPodPaymentTypes
     Private Sub mnuEdit_Click(sender As Object, e As EventArgs) Handles mnuEdit.Click
         'Show the edit form to edit the payment type
         If (ugData.ActiveRow IsNot Nothing) AndAlso (Not TypeOf ugData.ActiveRow Is UltraWinGrid.UltraGridEmptyMessageRow) Then
-            Dim oDataRow As DataRow = DirectCast(ugData.ActiveRow.ListObject, DataRowView).Row
             EditPaymentType(CInt(DirectCast(ugData.ActiveRow.ListObject, DataRowView).Row("PaymentTypeID")))
         End If
     End Sub

@@ -182,7 +182,6 @@ Public Class frmPodReturnPhotos
     Private Sub PopulateGrid()
 
         ' Declare variables
-        Dim dtData As New DataSet
         Dim intEmployeeID As Integer
         Dim intVehicleID As Integer
         Dim arrFilter As List(Of String)

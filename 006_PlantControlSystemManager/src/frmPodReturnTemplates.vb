@@ -73,7 +73,6 @@ Public Class frmPodReturnTemplates
                 AddTemplate()
             Case "EditTemplate"
                 If ugData.ActiveRow Is Nothing OrElse TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow Then Exit Sub
-                Dim dr As DataRow = CType(ugData.ActiveRow.ListObject, DataRowView).Row
                 EditTemplate(CInt(CType(ugData.ActiveRow.ListObject, DataRowView).Row.Item("ReturnTemplateID")))
             Case "DeleteTemplate"
                 DeleteTemplate()
@@ -93,7 +92,6 @@ Public Class frmPodReturnTemplates
 
     Private Sub mnuEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.Click
         If ugData.ActiveRow Is Nothing OrElse TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow Then Exit Sub
-        Dim dr As DataRow = CType(ugData.ActiveRow.ListObject, DataRowView).Row
         EditTemplate(CInt(CType(ugData.ActiveRow.ListObject, DataRowView).Row.Item("ReturnTemplateID")))
     End Sub
 

@@ -187,8 +187,6 @@ Public Class frmPodReturns
     End Sub
 
     Private Sub PopulateGrid()
-        Dim dsData As New DataSet
-
         ' The combo value is the ValueList data value, where 0 is "(all)". With no selection,
         ' CInt(Nothing) also yields 0, so no filter is applied.
         Dim intEmployeeID As Integer = CInt(DirectCast(utmManager.Tools("Employee"), ComboBoxTool).Value)
@@ -291,8 +289,6 @@ Public Class frmPodReturns
 
     Private Sub GenerateReport()
         Dim dicConfig As Dictionary(Of String, String) = clsRalbetoDbConfig.GetConfigDictionary
-
-        Dim dtReportData As New dsPodReturns.ReportDataTable
 
         Dim args As Object()
         Dim returnID As Integer

@@ -347,7 +347,6 @@ Public Class frmPosProductMenu
     End Sub
 
     Private Sub abButton_DragStart(ByVal sender As Object, ByVal e As Valtatia.Controls.DragStartEventArgs) Handles abButton30.DragStart, abButton29.DragStart, abButton28.DragStart, abButton27.DragStart, abButton26.DragStart, abButton25.DragStart, abButton24.DragStart, abButton23.DragStart, abButton22.DragStart, abButton21.DragStart, abButton20.DragStart, abButton19.DragStart, abButton18.DragStart, abButton17.DragStart, abButton16.DragStart, abButton15.DragStart, abButton14.DragStart, abButton13.DragStart, abButton12.DragStart, abButton11.DragStart, abButton10.DragStart, abButton9.DragStart, abButton8.DragStart, abButton7.DragStart, abButton6.DragStart, abButton5.DragStart, abButton4.DragStart, abButton3.DragStart, abButton2.DragStart, abButton1.DragStart
-        Dim abSource As Valtatia.Controls.ProductMenuButton = DirectCast(sender, Valtatia.Controls.ProductMenuButton)
         Dim meSource As MenuEntry = Nothing
         Dim intItemPosition As Integer
         Dim intPosX, intPosY As Integer
@@ -369,9 +368,7 @@ Public Class frmPosProductMenu
     End Sub
 
     Private Sub abButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abButton30.Click, abButton29.Click, abButton28.Click, abButton27.Click, abButton26.Click, abButton25.Click, abButton24.Click, abButton23.Click, abButton22.Click, abButton21.Click, abButton20.Click, abButton19.Click, abButton18.Click, abButton17.Click, abButton16.Click, abButton15.Click, abButton14.Click, abButton13.Click, abButton12.Click, abButton11.Click, abButton10.Click, abButton9.Click, abButton8.Click, abButton7.Click, abButton6.Click, abButton5.Click, abButton4.Click, abButton3.Click, abButton2.Click, abButton1.Click
-        Dim intButtonNumber As Integer
         Dim intPosX, intPosY As Integer
-        intButtonNumber = m_intCurrentPage
 
         intPosX = Array.IndexOf(m_aabButtons, sender) Mod 6
         intPosY = Int(Array.IndexOf(m_aabButtons, sender) / 6)
@@ -396,10 +393,8 @@ Public Class frmPosProductMenu
     End Sub
 
     Private Sub abButton_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abButton30.DoubleClick, abButton29.DoubleClick, abButton28.DoubleClick, abButton27.DoubleClick, abButton26.DoubleClick, abButton25.DoubleClick, abButton24.DoubleClick, abButton23.DoubleClick, abButton22.DoubleClick, abButton21.DoubleClick, abButton20.DoubleClick, abButton19.DoubleClick, abButton18.DoubleClick, abButton17.DoubleClick, abButton16.DoubleClick, abButton15.DoubleClick, abButton14.DoubleClick, abButton13.DoubleClick, abButton12.DoubleClick, abButton11.DoubleClick, abButton10.DoubleClick, abButton9.DoubleClick, abButton8.DoubleClick, abButton7.DoubleClick, abButton6.DoubleClick, abButton5.DoubleClick, abButton4.DoubleClick, abButton3.DoubleClick, abButton2.DoubleClick, abButton1.DoubleClick
-        Dim intButtonNumber As Integer
         Dim intPosX, intPosY As Integer
 
-        intButtonNumber = m_intCurrentPage
         intPosX = Array.IndexOf(m_aabButtons, sender) Mod 6
         intPosY = Int(Array.IndexOf(m_aabButtons, sender) / 6)
 
