@@ -27,7 +27,7 @@ Public Class frmPodAddEditReturnTemplate
 
     End Sub
 
-    Private Sub frmPodAddEditEmployee_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPodAddEditReturnTemplate_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Populate()
     End Sub
 

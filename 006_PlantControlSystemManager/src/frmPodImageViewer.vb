@@ -32,7 +32,7 @@ Public Class frmPodImageViewer
 #End Region
 
 #Region "Form Events"
-    Private Sub frmImageViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPodImageViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim stpScreen As Size
         Dim pntCentre As Point
         Dim szeAddon As Size

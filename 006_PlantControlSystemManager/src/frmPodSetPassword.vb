@@ -30,7 +30,7 @@ Public Class frmPodSetPassword
 #End Region
 
 #Region "Form Events"
-    Private Sub frmRalbetoSetPassword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPodSetPassword_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim drUser As clsRalbetoDrEmployee
 
         drUser = clsRalbetoDbEmployee.GetDataRow(Me.m_intEmployeeID)

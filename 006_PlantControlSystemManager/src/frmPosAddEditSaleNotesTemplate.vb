@@ -18,7 +18,7 @@ Public Class frmPosAddEditSaleNotesTemplate
   '----------------------------
   '--- Form Functions
   '----------------------------
-  Private Sub frmPosAddEditAdvert_Load(ByVal sender As Object, _
+  Private Sub frmPosAddEditSaleNotesTemplate_Load(ByVal sender As Object, _
                                            ByVal e As System.EventArgs) Handles MyBase.Load
     Populate()
   End Sub

@@ -15,7 +15,7 @@ Public Class frmPosGiftCards
         PopulateGrid()
     End Sub
 
-    Private Sub frmPodDeliveryReport_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmPosGiftCards_FormClosing(ByVal sender As System.Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Saves the user's column order. ApplyOrder in InitializeLayout restores it.
         Settings.PosGiftCardColumns.ReadOrder(ugData)
         Settings.SaveSettings()

@@ -322,7 +322,7 @@ Public Class frmPosProductMenu
 
     End Class
 
-    Private Sub frmProdMenuEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPosProductMenu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The product cache is refilled on a background thread so the form can load while it
         ' fills.
         m_bwProductLoader.RunWorkerAsync()

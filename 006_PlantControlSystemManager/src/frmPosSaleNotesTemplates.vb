@@ -7,13 +7,13 @@ Public Class frmPosSaleNotesTemplates
 
 #Region " Events "
 
-    Private Sub frmPosAdverts_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPosSaleNotesTemplates_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         PopulateGrid()
 
     End Sub
 
-    Private Sub frmPosAdverts_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmPosSaleNotesTemplates_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' Read the layout into the settings object
         Settings.PosSaleNotesColumns.ReadOrder(ugData)
