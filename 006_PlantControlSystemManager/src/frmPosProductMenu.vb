@@ -564,13 +564,13 @@ Public Class frmPosProductMenu
         Dim blnSourceContainsDest As Boolean
 
         If meSource.Width > 1 OrElse meSource.Height > 1 Then
-            ' intCY walks columns and intCX walks rows, whatever the names suggest. This counts
-            ' other entries under the source's footprint at the drop cell, skipping the drop cell
-            ' itself. A 2x2 source dropped at (3,1) checks (4,1), (3,2) and (4,2).
-            For intCY As Integer = intPosX To intPosX + meSource.Width - 1
-                For intCX As Integer = intPosY To intPosY + meSource.Height - 1
-                    If (intCY <> intPosX OrElse intCX <> intPosY) Then
-                        meOverlapItem = GetMenuEntryByPosition(intCY, intCX)
+            ' intCX walks columns and intCY walks rows. This counts other entries under the
+            ' source's footprint at the drop cell, skipping the drop cell itself. A 2x2 source
+            ' dropped at (3,1) checks (4,1), (3,2) and (4,2).
+            For intCX As Integer = intPosX To intPosX + meSource.Width - 1
+                For intCY As Integer = intPosY To intPosY + meSource.Height - 1
+                    If (intCX <> intPosX OrElse intCY <> intPosY) Then
+                        meOverlapItem = GetMenuEntryByPosition(intCX, intCY)
                         If Not meOverlapItem Is Nothing AndAlso meOverlapItem IsNot meSource Then
                             intOverlaps += 1
                         End If
@@ -628,12 +628,12 @@ Public Class frmPosProductMenu
 
         If blnOperationOK Then
             If meSource.Width > 1 OrElse meSource.Height > 1 Then
-                For intCY As Integer = intPosX To intPosX + meSource.Width - 1
-                    For intCX As Integer = intPosY To intPosY + meSource.Height - 1
-                        If (intCY <> intPosX OrElse intCX <> intPosY) Then
-                            meOverlapItem = GetMenuEntryByPosition(intCY, intCX)
+                For intCX As Integer = intPosX To intPosX + meSource.Width - 1
+                    For intCY As Integer = intPosY To intPosY + meSource.Height - 1
+                        If (intCX <> intPosX OrElse intCY <> intPosY) Then
+                            meOverlapItem = GetMenuEntryByPosition(intCX, intCY)
                             If Not meOverlapItem Is Nothing AndAlso meOverlapItem IsNot meSource Then
-                                SetButton(m_aabButtons(intCY + (intCX * 6)), Nothing)
+                                SetButton(m_aabButtons(intCX + (intCY * 6)), Nothing)
                                 DeleteMenuEntry(meOverlapItem)
                             End If
                         End If
