@@ -295,12 +295,12 @@ Public Class frmPodReturns
 
         ' The active grid row is imported into a typed report table so the licence fields can be
         ' set by name.
-        Using dtFuelReceipt As New dsPodReturns.ReportDataTable
+        Using dtActiveReturn As New dsPodReturns.ReportDataTable
             ' Copy everything to report
-            dtFuelReceipt.ImportRow(DirectCast(DirectCast(ugData.ActiveRow.ListObject, System.Data.DataRowView).Row, System.Data.DataRow))
+            dtActiveReturn.ImportRow(DirectCast(DirectCast(ugData.ActiveRow.ListObject, System.Data.DataRowView).Row, System.Data.DataRow))
 
             ' The table was empty before the import, so this is the imported row.
-            Dim drNewRow As dsPodReturns.ReportRow = dtFuelReceipt.Rows(dtFuelReceipt.Rows.Count - 1)
+            Dim drNewRow As dsPodReturns.ReportRow = dtActiveReturn.Rows(dtActiveReturn.Rows.Count - 1)
 
             With drNewRow
                 ' Each key must exist in the config table, or the dictionary lookup throws.
@@ -320,7 +320,7 @@ Public Class frmPodReturns
             End With
         End Using
 
-        Using dtN As New dsPodReturns.ReportDataTable
+        Using dtReport As New dsPodReturns.ReportDataTable
 
             Using dtPhotos As clsRalbetoDbPhotos.clsRalbetoDtPhotos = clsRalbetoDbPhotos.GetDataTable(New SqlParameter() {
                 CreateSqlParameter("@ReturnID", SqlDbType.Int, returnID)
@@ -328,26 +328,26 @@ Public Class frmPodReturns
                 ' The report gets one row per photo, each repeating the return details.
                 If dtPhotos.Rows.Count > 0 Then
                     For Each drPhoto As clsRalbetoDbPhotos.clsRalbetoDrPhotos In dtPhotos.Rows
-                        Dim drCell As dsPodReturns.ReportRow
+                        Dim drReport As dsPodReturns.ReportRow
 
-                        drCell = dtN.Rows.Add(args)
+                        drReport = dtReport.Rows.Add(args)
                         ' Each photo is redrawn at a 1128x480 target size, in 24-bit colour with
                         ' white as the background colour, and stored as JPEG.
-                        drCell.Image = GetByteArrayFromBitmap(ResizeBitmapFixAspectRatio(GetBitmapFromByteArray(drPhoto.Image),
+                        drReport.Image = GetByteArrayFromBitmap(ResizeBitmapFixAspectRatio(GetBitmapFromByteArray(drPhoto.Image),
                                                               New Size(1128, 480), Drawing.Imaging.PixelFormat.Format24bppRgb, Color.White), Drawing.Imaging.ImageFormat.Jpeg)
                     Next
                 Else
                     ' With no photos, a single row with a null image still prints the return
                     ' details.
-                    Dim drCell As dsPodReturns.ReportRow
+                    Dim drReport As dsPodReturns.ReportRow
 
-                    drCell = dtN.Rows.Add(args)
-                    drCell.SetImageNull()
+                    drReport = dtReport.Rows.Add(args)
+                    drReport.SetImageNull()
                 End If
             End Using
 
             ' The viewer is modal and is disposed when it closes.
-            Using frmReport As New frmReportViewer(GetReportFile("ReturnReport.rpt"), dtN)
+            Using frmReport As New frmReportViewer(GetReportFile("ReturnReport.rpt"), dtReport)
                 ' Show the report
                 frmReport.ShowDialog()
             End Using
