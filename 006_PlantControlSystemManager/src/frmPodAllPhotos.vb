@@ -142,8 +142,8 @@ Public Class frmPodAllPhotos
         m_vlVehicles.ValueListItems.Add(0, "(all)")
 
         'Get all of the vehicles and put them in the value list
-        For Each drEmp As clsRalbetoDbVehicle.clsRalbetoDrVehicle In clsRalbetoDbVehicle.GetDataTable()
-            m_vlVehicles.ValueListItems.Add(CInt(drEmp("VehicleID")), CStr(drEmp("CarPlate")))
+        For Each drVehicle As clsRalbetoDbVehicle.clsRalbetoDrVehicle In clsRalbetoDbVehicle.GetDataTable()
+            m_vlVehicles.ValueListItems.Add(CInt(drVehicle("VehicleID")), CStr(drVehicle("CarPlate")))
         Next
 
         'Add the value list to the toolbar tool
