@@ -104,17 +104,17 @@ Public Class frmPosReceipts
         Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts), clsDbPosReceipts.clsDrPosReceipts)
         If drCurrent Is Nothing Then Exit Sub
 
-        Using docFolderBrowserDialog As New SaveFileDialog()
-            docFolderBrowserDialog.Title = "Download Receipt"
-            docFolderBrowserDialog.Filter = "XSLT Receipt Files|*.xslt|All Files (*.*)|*.*"
-            docFolderBrowserDialog.DefaultExt = ".xslt"
+        Using docSaveFileDialog As New SaveFileDialog()
+            docSaveFileDialog.Title = "Download Receipt"
+            docSaveFileDialog.Filter = "XSLT Receipt Files|*.xslt|All Files (*.*)|*.*"
+            docSaveFileDialog.DefaultExt = ".xslt"
 
-            docFolderBrowserDialog.FileName = drCurrent.ReceiptName & ".xslt"
+            docSaveFileDialog.FileName = drCurrent.ReceiptName & ".xslt"
 
-            If docFolderBrowserDialog.ShowDialog() = DialogResult.OK Then
+            If docSaveFileDialog.ShowDialog() = DialogResult.OK Then
                 ' This writes the XSLT held in the grid's table, so it is the content as of the
                 ' last refresh.
-                IO.File.WriteAllText(docFolderBrowserDialog.FileName, drCurrent.ReceiptXslt)
+                IO.File.WriteAllText(docSaveFileDialog.FileName, drCurrent.ReceiptXslt)
                 MsgBox("Receipt download successful.", MsgBoxStyle.Information, "Receipt Download")
             End If
         End Using
