@@ -56,7 +56,7 @@ Public Class frmPosViewSale
     End Sub
 
     Private Sub PopulateSaleLines(scConnection As SqlConnection)
-        Dim sqlList As New List(Of SaleLine)
+        Dim lstSaleLines As New List(Of SaleLine)
         Dim dicParentItems As New Dictionary(Of Integer, SaleLine)
         lvSaleLines.Items.Clear()
         ' The LEFT JOIN keeps lines whose barcode has no matching product. If two products share a
@@ -76,7 +76,7 @@ Public Class frmPosViewSale
             Using drReader As SqlDataReader = scCommand.ExecuteReader
                 Try
                     While drReader.Read
-                        sqlList.Add(New SaleLine(drReader))
+                        lstSaleLines.Add(New SaleLine(drReader))
                     End While
                 Finally
                     drReader.Close()
@@ -86,26 +86,26 @@ Public Class frmPosViewSale
 
         ' Every line goes into the dictionary before any links are made. A parent can itself be a
         ' child, so its lookup must still succeed until all links exist.
-        For Each cpLine In sqlList
-            dicParentItems.Add(cpLine.LineNumber, cpLine)
+        For Each slLine In lstSaleLines
+            dicParentItems.Add(slLine.LineNumber, slLine)
         Next
         'Add the child items to the parents in their new list
-        For Each cpLine In sqlList
-            If cpLine.ParentLineNumber IsNot Nothing Then
+        For Each slLine In lstSaleLines
+            If slLine.ParentLineNumber IsNot Nothing Then
                 ' ChildItems fills in ascending line order, because the query sorts by
                 ' fldSaleProductID.
-                dicParentItems(cpLine.ParentLineNumber.Value).ChildItems.Add(cpLine)
+                dicParentItems(slLine.ParentLineNumber.Value).ChildItems.Add(slLine)
             End If
         Next
         'Remove non-parents from the parent list
-        For Each cpLine In sqlList
-            If cpLine.ParentLineNumber IsNot Nothing Then
-                dicParentItems.Remove(cpLine.LineNumber)
+        For Each slLine In lstSaleLines
+            If slLine.ParentLineNumber IsNot Nothing Then
+                dicParentItems.Remove(slLine.LineNumber)
             End If
         Next
         'Add to the listview
-        For Each piPair In dicParentItems
-            AddSaleLine(piPair.Value, 0)
+        For Each kvpParent In dicParentItems
+            AddSaleLine(kvpParent.Value, 0)
         Next
     End Sub
 
@@ -126,8 +126,8 @@ Public Class frmPosViewSale
                                 If(slLine.Notes Is Nothing, String.Empty, slLine.Notes)})
         End If
         lvSaleLines.Items.Add(lviItem)
-        For Each piItem In slLine.ChildItems
-            AddSaleLine(piItem, intLevel + 1)
+        For Each slChild In slLine.ChildItems
+            AddSaleLine(slChild, intLevel + 1)
         Next
     End Sub
 
