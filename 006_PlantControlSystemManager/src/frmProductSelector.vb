@@ -205,13 +205,13 @@ Public Class frmProductSelector
         ' wins. With no match, OK is disabled.
         If strPlu IsNot Nothing OrElse strBarcode IsNot Nothing Then
             For i As Integer = 0 To dgvSale.Rows.Count - 1
-                Dim intRowPlu As Product = m_lstFilteredProducts.Item(i)
+                Dim pRowProduct As Product = m_lstFilteredProducts.Item(i)
 
-                If strPlu IsNot Nothing AndAlso intRowPlu.PluLower = strPlu Then
+                If strPlu IsNot Nothing AndAlso pRowProduct.PluLower = strPlu Then
 
                     intRowIndex = i
                     Exit For
-                ElseIf strBarcode IsNot Nothing AndAlso intRowPlu.Barcode = strBarcode Then
+                ElseIf strBarcode IsNot Nothing AndAlso pRowProduct.Barcode = strBarcode Then
                     intRowIndex = i
                     Exit For
                 End If
