@@ -53,16 +53,16 @@ Public Class frmPodHardwareReport
     End Sub
 
     Private Sub ugData_InitializeLayout(sender As Object, e As InitializeLayoutEventArgs) Handles ugData.InitializeLayout
-        Dim oVlShowHide As New ValueList()
-        oVlShowHide.ValueListItems.Add(True, "Yes")
-        oVlShowHide.ValueListItems.Add(False, "No")
+        Dim vlBoolean As New ValueList()
+        vlBoolean.ValueListItems.Add(True, "Yes")
+        vlBoolean.ValueListItems.Add(False, "No")
         ' Shows null booleans as "(null)" rather than leaving them blank.
-        oVlShowHide.ValueListItems.Add(DBNull.Value, "(null)")
+        vlBoolean.ValueListItems.Add(DBNull.Value, "(null)")
 
         For Each oColumn As UltraGridColumn In e.Layout.Bands(0).Columns
 
             If oColumn.DataType Is GetType(Boolean) Then
-                oColumn.ValueList = oVlShowHide
+                oColumn.ValueList = vlBoolean
             End If
         Next
 
