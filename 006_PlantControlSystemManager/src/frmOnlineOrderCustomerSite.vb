@@ -99,12 +99,12 @@ Public Class frmOnlineOrderCustomerSite
         'Cycle through the boolean columns and assign the value list
         Dim clmCurrent As UltraGridColumn
         ' The grid has a single band, so only Bands(0) is checked.
-        Dim cleAny = e.Layout.Bands(0).Columns.GetEnumerator
+        Dim cleColumns = e.Layout.Bands(0).Columns.GetEnumerator
 
         'For every column set the properties
-        Do While cleAny.MoveNext
+        Do While cleColumns.MoveNext
             'Get the current column
-            clmCurrent = cleAny.Current
+            clmCurrent = cleColumns.Current
 
             'Check data type
             If clmCurrent.DataType Is GetType(Boolean) Then
@@ -201,9 +201,9 @@ Public Class frmOnlineOrderCustomerSite
 
         ' This must run once per form. A second call would add the DBNull key again, and
         ' Dictionary.Add throws on a duplicate key.
-        Using cmdGetType As New SqlCommand(strSQL, scConnection)
+        Using cmdGetSites As New SqlCommand(strSQL, scConnection)
             'Get the details
-            Using drdReader As SqlDataReader = cmdGetType.ExecuteReader()
+            Using drdReader As SqlDataReader = cmdGetSites.ExecuteReader()
                 Try
                     While drdReader.Read
                         'Add the site
