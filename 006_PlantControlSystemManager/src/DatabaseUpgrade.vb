@@ -242,14 +242,14 @@ Friend Class DatabaseUpgrade
     ''' </summary>
     Private Shared Sub SetCurrentDatabaseVersion(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal vVersion As Version)
         Dim strSQL As String = "UPDATE [Config] SET [fldConfigValue] = @Value WHERE [fldConfigKey] = 'PCSManagerVersion'"
-        Dim intRowSize As Integer
+        Dim intRowsAffected As Integer
 
         Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scCommand.Parameters.Add("@Value", SqlDbType.VarChar).Value = vVersion.ToString()
-            intRowSize = scCommand.ExecuteNonQuery()
+            intRowsAffected = scCommand.ExecuteNonQuery()
         End Using
 
-        If intRowSize = 0 Then
+        If intRowsAffected = 0 Then
             strSQL = "INSERT INTO [Config] ([fldConfigKey], [fldConfigValue]) VALUES ('PCSManagerVersion', @Value)"
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.Parameters.Add("@Value", SqlDbType.VarChar).Value = vVersion.ToString()
