@@ -129,14 +129,14 @@ Public Class frmDatabaseUpgrade
     Private Sub m_bwUpgrade_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles m_bwUpgrade.ProgressChanged
         ' The ReportProgress percentage is always 0. The bar is driven by the Status counts
         ' instead.
-        Dim Value As Status = CType(e.UserState, Status)
+        Dim objStatus As Status = CType(e.UserState, Status)
 
-        Me.lblStatus.Text = Value.Text
+        Me.lblStatus.Text = objStatus.Text
 
         ' Maximum is set before Value so that Value is never above the current Maximum, which
         ' ProgressBar rejects.
-        Me.pbProgress.Maximum = Value.TotalStatements
-        Me.pbProgress.Value = Value.CurrStatement
+        Me.pbProgress.Maximum = objStatus.TotalStatements
+        Me.pbProgress.Value = objStatus.CurrStatement
     End Sub
 
     Private Sub m_bwUpgrade_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles m_bwUpgrade.RunWorkerCompleted
@@ -145,9 +145,9 @@ Public Class frmDatabaseUpgrade
             ' be read before it returns OK.
             Me.timCloseTimer.Enabled = True
 
-            Dim Value As Tuple(Of List(Of String), List(Of String)) = CType(e.Result, Tuple(Of List(Of String), List(Of String)))
-            Me.m_lstChangeLogPCS = Value.Item1
-            Me.m_lstChangeLogRALBETO = Value.Item2
+            Dim tplChangeLogs As Tuple(Of List(Of String), List(Of String)) = CType(e.Result, Tuple(Of List(Of String), List(Of String)))
+            Me.m_lstChangeLogPCS = tplChangeLogs.Item1
+            Me.m_lstChangeLogRALBETO = tplChangeLogs.Item2
         Else
             ' Setting DialogResult on the modal form closes it. Callers then return False and skip
             ' the data upgrade and the version update.
