@@ -195,18 +195,18 @@ Imports System.Data.SqlClient
     ''' text changes.
     ''' </summary>
     Private Sub SaveConnectionString(ByVal strServer As String, ByVal blnIntegratedSecurity As Boolean, ByVal strUsername As String, ByVal strPassword As String, ByVal strDataStore As String)
-        Dim ConnectionString As New System.Data.SqlClient.SqlConnectionStringBuilder
-        ConnectionString.DataSource = strServer
-        ConnectionString.IntegratedSecurity = blnIntegratedSecurity
-        ConnectionString.UserID = strUsername
-        ConnectionString.Password = strPassword
-        ConnectionString.InitialCatalog = strDataStore
+        Dim SqlBuilder As New System.Data.SqlClient.SqlConnectionStringBuilder
+        SqlBuilder.DataSource = strServer
+        SqlBuilder.IntegratedSecurity = blnIntegratedSecurity
+        SqlBuilder.UserID = strUsername
+        SqlBuilder.Password = strPassword
+        SqlBuilder.InitialCatalog = strDataStore
         ' Every rebuilt string carries a connect timeout of 15 seconds, whatever the loaded string
         ' held.
-        ConnectionString.ConnectTimeout = 15 'Always save connect timeout, though it is currently not saved or loaded by this class
+        SqlBuilder.ConnectTimeout = 15 'Always save connect timeout, though it is currently not saved or loaded by this class
         'Save new connection string
-        If ConnectionString.ConnectionString <> m_strConnectionString Then
-            m_strConnectionString = ConnectionString.ConnectionString
+        If SqlBuilder.ConnectionString <> m_strConnectionString Then
+            m_strConnectionString = SqlBuilder.ConnectionString
             'Raise Event
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("ConnectionString"))
         End If
