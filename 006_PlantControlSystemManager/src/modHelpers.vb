@@ -126,7 +126,7 @@ Module modHelpers
 
     Public Function CreateCrystalReportsSignatureBitmap(ByVal abytBitmapIn As Byte()) As Byte()
 
-        Dim bmpOutput As Byte() = Nothing
+        Dim abytOutput As Byte() = Nothing
 
         ' A Nothing input returns Nothing.
         If abytBitmapIn IsNot Nothing Then
@@ -144,10 +144,10 @@ Module modHelpers
                 End Using
             End Using
 
-            bmpOutput = GetByteArrayFromBitmap(bmpOutTemp)
+            abytOutput = GetByteArrayFromBitmap(bmpOutTemp)
         End If
 
-        Return bmpOutput
+        Return abytOutput
 
     End Function
 #End Region
