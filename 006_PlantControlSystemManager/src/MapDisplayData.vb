@@ -12,8 +12,8 @@ Public Class MapDisplayData
 
         lstPathJson = New List(Of String)
 
-        For Each lstThisPath As MapDisplayPath In lstPaths
-            lstPathJson.Add(lstThisPath.CompileJson())
+        For Each mdpThisPath As MapDisplayPath In lstPaths
+            lstPathJson.Add(mdpThisPath.CompileJson())
         Next
 
         Return "[" & String.Join(",", lstPathJson.ToArray()) & "]"
@@ -24,13 +24,13 @@ Public Class MapDisplayData
 
         mdbBounds = New MapDisplayBounds()
 
-        For Each lstThisPath As MapDisplayPath In lstPaths
-            For Each trpThisPoint As MapDisplayPoint In lstThisPath.Points
-                mdbBounds.Extend(trpThisPoint)
+        For Each mdpThisPath As MapDisplayPath In lstPaths
+            For Each mdpThisPoint As MapDisplayPoint In mdpThisPath.Points
+                mdbBounds.Extend(mdpThisPoint)
             Next
 
-            For Each trpThisPoint As MapDisplayPoint In lstThisPath.Markers
-                mdbBounds.Extend(trpThisPoint)
+            For Each mdpThisPoint As MapDisplayPoint In mdpThisPath.Markers
+                mdbBounds.Extend(mdpThisPoint)
             Next
         Next
 

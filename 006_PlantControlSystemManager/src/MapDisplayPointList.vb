@@ -9,8 +9,8 @@ Public Class MapDisplayPointList
 
         lstPointJson = New List(Of String)
 
-        For Each trpThisPoint As MapDisplayPoint In Me
-            lstPointJson.Add(trpThisPoint.CompileJson())
+        For Each mdpThisPoint As MapDisplayPoint In Me
+            lstPointJson.Add(mdpThisPoint.CompileJson())
         Next
 
         Return "[" & String.Join(",", lstPointJson.ToArray()) & "]"
