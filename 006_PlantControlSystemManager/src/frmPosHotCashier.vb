@@ -172,20 +172,20 @@ Public Class frmPosHotCashier
         ' Codes are collected first because removing table rows changes the grid's selected rows.
         Dim codeList As New List(Of Integer)
         For Each row As UltraGridRow In ugData.Selected.Rows
-            Dim ng As Integer = CInt(CType(row.ListObject, DataRowView).Row("OperatorCode"))
-            codeList.Add(ng)
+            Dim intOperatorCode As Integer = CInt(CType(row.ListObject, DataRowView).Row("OperatorCode"))
+            codeList.Add(intOperatorCode)
         Next
 
-        For Each ng As Integer In codeList
+        For Each intOperatorCode As Integer In codeList
             For Each row As DataRow In m_dtData.Rows
-                If CInt(row("OperatorCode")) = ng Then
+                If CInt(row("OperatorCode")) = intOperatorCode Then
                     ' Exit For is needed: removing from Rows while enumerating it would throw. Add
                     ' and edit keep codes unique, so the first match is the only one.
                     m_dtData.Rows.Remove(row)
                     Exit For
                 End If
             Next row
-        Next ng
+        Next intOperatorCode
 
         SaveGrid()
         ' Rebinds the grid and reselects the first row after the removed rows are saved.
@@ -196,7 +196,7 @@ Public Class frmPosHotCashier
         If Not ugData.ActiveRow Is Nothing Then
             If ugData.ActiveRow.Index > 0 Then
                 Dim index As Integer = ugData.ActiveRow.Index
-                Dim i2 As Integer = index - 1
+                Dim intNewIndex As Integer = index - 1
                 ' Read the value before RemoveAt, because the row is gone afterwards. The grid
                 ' index is used as the table position, so grid rows must be in table order.
                 Dim val As Integer = CInt(m_dtData.Rows(index)("OperatorCode"))
@@ -204,13 +204,13 @@ Public Class frmPosHotCashier
                 m_dtData.Rows.RemoveAt(index)
                 Dim row As DataRow = m_dtData.NewRow()
                 row("OperatorCode") = val
-                m_dtData.Rows.InsertAt(row, i2)
-                ugData.ActiveRow = ugData.Rows(i2)
+                m_dtData.Rows.InsertAt(row, intNewIndex)
+                ugData.ActiveRow = ugData.Rows(intNewIndex)
 
                 ugData.Selected.Cells.Clear()
                 ugData.Selected.Columns.Clear()
                 ugData.Selected.Rows.Clear()
-                ugData.Selected.Rows.Add(ugData.Rows(i2))
+                ugData.Selected.Rows.Add(ugData.Rows(intNewIndex))
                 SaveGrid()
             End If
         End If
@@ -221,19 +221,19 @@ Public Class frmPosHotCashier
             ' The last row cannot move down, and the first row cannot move up.
             If ugData.ActiveRow.Index < m_dtData.Rows.Count - 1 Then
                 Dim index As Integer = ugData.ActiveRow.Index
-                Dim i2 As Integer = index + 1
+                Dim intNewIndex As Integer = index + 1
                 Dim val As Integer = CInt(m_dtData.Rows(index)("OperatorCode"))
 
                 m_dtData.Rows.RemoveAt(index)
                 Dim row As DataRow = m_dtData.NewRow()
                 row("OperatorCode") = val
-                m_dtData.Rows.InsertAt(row, i2)
-                ugData.ActiveRow = ugData.Rows(i2)
+                m_dtData.Rows.InsertAt(row, intNewIndex)
+                ugData.ActiveRow = ugData.Rows(intNewIndex)
 
                 ugData.Selected.Cells.Clear()
                 ugData.Selected.Columns.Clear()
                 ugData.Selected.Rows.Clear()
-                ugData.Selected.Rows.Add(ugData.Rows(i2))
+                ugData.Selected.Rows.Add(ugData.Rows(intNewIndex))
                 SaveGrid()
             End If
         End If
