@@ -395,11 +395,11 @@ Public Class frmPosSaleSearch
                     "ORDER BY s.[fldSaleDateTime] DESC"
 
         ' Build and return command object
-        Dim scCmd_ As New SqlCommand(strQuery, scConnection)
+        Dim scFilteredCommand As New SqlCommand(strQuery, scConnection)
         ' Only filter parameters go on this command; the @Code parameters were used by the EAN
         ' lookup alone.
-        scCmd_.Parameters.AddRange(listParams.ToArray)
-        Return scCmd_
+        scFilteredCommand.Parameters.AddRange(listParams.ToArray)
+        Return scFilteredCommand
 
     End Function
 
