@@ -21,15 +21,15 @@ Public Class ProductCodePropertyEditor
             edsService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
         End If
 
-        Using fthis As New frmProductSelector
-            If Not String.IsNullOrEmpty(CStr(value)) Then fthis.ProductPlu = CStr(value)
+        Using frmSelector As New frmProductSelector
+            If Not String.IsNullOrEmpty(CStr(value)) Then frmSelector.ProductPlu = CStr(value)
             If edsService IsNot Nothing Then
-                drResult = edsService.ShowDialog(fthis)
+                drResult = edsService.ShowDialog(frmSelector)
             Else
-                drResult = fthis.ShowDialog()
+                drResult = frmSelector.ShowDialog()
             End If
             If drResult = DialogResult.OK Then
-                Return fthis.ProductPlu
+                Return frmSelector.ProductPlu
             End If
         End Using
         Return value

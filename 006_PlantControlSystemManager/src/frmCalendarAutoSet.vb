@@ -249,16 +249,16 @@ Public Class frmCalendarAutoSet
         strUrl = String.Format(API_URL, Uri.EscapeDataString(params.StateAbbrev.Replace("'", "''")))
 
         ' Get the result from the internet
-        Dim holResults As String
+        Dim strResponse As String
         Using client As New WebClient
-            holResults = client.DownloadString(strUrl)
+            strResponse = client.DownloadString(strUrl)
         End Using
 
         ' Parse it
         Dim parsedData As ApiData
         ' An empty or non-JSON body leaves parsedData as Nothing or throws. Either way the failure
         ' reaches RunWorkerCompleted as an error.
-        parsedData = JsonConvert.DeserializeObject(Of ApiData)(holResults)
+        parsedData = JsonConvert.DeserializeObject(Of ApiData)(strResponse)
 
         ' Add the results up
         If parsedData.Success Then

@@ -33,14 +33,14 @@ Public Class frmPodImageViewer
 
 #Region "Form Events"
     Private Sub frmPodImageViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim stpScreen As Size
+        Dim szeScreen As Size
         Dim pntCentre As Point
         Dim szeAddon As Size
         Dim intZoom As Single
         Dim szeImage As Size
 
         ' Determine the size of the screen and the centre of the form
-        stpScreen = Screen.FromRectangle(New Rectangle(Me.Location, Me.Size)).WorkingArea.Size
+        szeScreen = Screen.FromRectangle(New Rectangle(Me.Location, Me.Size)).WorkingArea.Size
         ' The centre is taken before resizing so the smaller form can be placed back around the
         ' same point.
         pntCentre = New Point(Me.Left + Me.Width / 2, Me.Top + Me.Height / 2)
@@ -52,7 +52,7 @@ Public Class frmPodImageViewer
         intZoom = 1
         ' Zoom steps by whole numbers. E.g. a 3000x2000 image, 24x61 add-ons, 1920x1040 area: zoom
         ' 2 gives 1524x1061, too tall; zoom 3 gives about 1024x728, which fits.
-        Do While Me.m_iImage.Width / intZoom + szeAddon.Width > stpScreen.Width OrElse Me.m_iImage.Height / intZoom + szeAddon.Height > stpScreen.Height
+        Do While Me.m_iImage.Width / intZoom + szeAddon.Width > szeScreen.Width OrElse Me.m_iImage.Height / intZoom + szeAddon.Height > szeScreen.Height
             intZoom += 1
         Loop
         szeImage = New Size(Me.m_iImage.Width / intZoom, Me.m_iImage.Height / intZoom)

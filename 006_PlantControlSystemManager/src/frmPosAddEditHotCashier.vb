@@ -41,15 +41,15 @@ Public Class frmPosAddEditHotCashier
   '----------------------------
   '--- Functions
   Private Sub PopulateOperators()
-    Dim mytbl As clsDbOperator.clsDtOperator
+    Dim dtOperators As clsDbOperator.clsDtOperator
 
     ' Only active operators are offered.
-    mytbl = clsDbOperator.GetDataTable(New SqlParameter() _
+    dtOperators = clsDbOperator.GetDataTable(New SqlParameter() _
     {CreateSqlParameter("@fldOperatorActive", SqlDbType.Bit, True)})
 
     cmbOperator.DisplayMember = "fldOperatorName"
     cmbOperator.ValueMember = "fldOperatorCode"
-    cmbOperator.DataSource = mytbl
+    cmbOperator.DataSource = dtOperators
   End Sub
 
   '----------------------------

@@ -36,11 +36,11 @@ Public Class frmPosAddEditSaleNotesTemplate
   Private Sub Populate()
     ' No ID means add mode, so the box starts empty.
     If m_intSaleNotesTemplateID.HasValue Then
-      Dim myDr As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
+      Dim drTemplate As clsDbPosSaleNotesTemplates.clsDrPosSaleNotesTemplates
 
-      myDr = clsDbPosSaleNotesTemplates.GetDataRow(m_intSaleNotesTemplateID.Value)
+      drTemplate = clsDbPosSaleNotesTemplates.GetDataRow(m_intSaleNotesTemplateID.Value)
 
-      txtSaleNotesTemplateText.Text = myDr.SaleNotesTemplateText
+      txtSaleNotesTemplateText.Text = drTemplate.SaleNotesTemplateText
 
     Else
       txtSaleNotesTemplateText.Text = ""

@@ -14,13 +14,13 @@ Public Class frmPosAddEditSpecial
     End Sub
 
     Private Sub butProductChoose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles butProductChoose.Click
-        Using fthis As New frmProductSelector
+        Using frmSelector As New frmProductSelector
             ' The selector is pre-filled with the current PLU so it opens on that product.
-            If txtProductCode.Text.Length > 0 Then fthis.ProductPlu = txtProductCode.Text
-            If fthis.ShowDialog(Me) = DialogResult.OK Then
-                txtProductCode.Text = fthis.ProductPlu
+            If txtProductCode.Text.Length > 0 Then frmSelector.ProductPlu = txtProductCode.Text
+            If frmSelector.ShowDialog(Me) = DialogResult.OK Then
+                txtProductCode.Text = frmSelector.ProductPlu
 
-                m_pProduct = fthis.ProductRow
+                m_pProduct = frmSelector.ProductRow
 
                 If m_pProduct IsNot Nothing Then
                     lblProductDescription.Text = m_pProduct.Description
@@ -145,11 +145,11 @@ Public Class frmPosAddEditSpecial
             End Using
         Else
             'new
-            Using fthis As New frmProductSelector
+            Using frmSelector As New frmProductSelector
                 ' For a new special the picker opens during Load, before the form is shown.
                 ' Cancelling it closes the form with Cancel.
-                If fthis.ShowDialog(Me) = DialogResult.OK Then
-                    m_pProduct = fthis.ProductRow
+                If frmSelector.ShowDialog(Me) = DialogResult.OK Then
+                    m_pProduct = frmSelector.ProductRow
 
                     If m_pProduct Is Nothing Then Exit Sub
 
@@ -160,7 +160,7 @@ Public Class frmPosAddEditSpecial
                     ' example 3.456 becomes 3.46.
                     nudSpecialPrice.Value = Math.Round(m_pProduct.Price, 2)
 
-                    m_pProduct = fthis.ProductRow
+                    m_pProduct = frmSelector.ProductRow
 
                     ValidateInputs()
                     Return

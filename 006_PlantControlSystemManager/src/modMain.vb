@@ -37,8 +37,8 @@ Friend Module modMain
         End Try
 
         Try
-            Using fmt = New frmMain
-                Application.Run(fmt)
+            Using frm = New frmMain
+                Application.Run(frm)
             End Using
         Catch er As Exception
             MsgBox("Application caused an error and will close" & vbCrLf & vbCrLf & er.GetType.ToString & vbCrLf & er.Message,
