@@ -301,18 +301,18 @@ Imports System.ComponentModel
         If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing AndAlso Me.m_blnEnterKeyBehaviour AndAlso Me.m_lstEnrolledTextboxes.Contains(Me.m_txtActiveTextbox) Then
             ' Runs only while the active box is enrolled. If Enter finds no box to move to, the
             ' active box stays as it is and only the event fires.
-            Dim intInput As Integer = Me.m_lstEnrolledTextboxes.IndexOf(Me.m_txtActiveTextbox)
-            If intInput < Me.m_lstEnrolledTextboxes.Count - 1 Then
+            Dim intActiveIndex As Integer = Me.m_lstEnrolledTextboxes.IndexOf(Me.m_txtActiveTextbox)
+            If intActiveIndex < Me.m_lstEnrolledTextboxes.Count - 1 Then
                 'Cerca la prima textbox abilitata e modificabile.
-                While intInput < Me.m_lstEnrolledTextboxes.Count - 1
+                While intActiveIndex < Me.m_lstEnrolledTextboxes.Count - 1
                     ' Disabled or read-only boxes are skipped. Example: with A, B (read-only) and
                     ' C, Enter on A activates C. With B and C both read-only, it raises
                     ' EnterChainEndReached instead.
-                    If (Me.m_lstEnrolledTextboxes(intInput + 1).Enabled) AndAlso Not Me.m_lstEnrolledTextboxes(intInput + 1).ReadOnly Then
-                        Me.ActiveTextbox = Me.m_lstEnrolledTextboxes(intInput + 1)
+                    If (Me.m_lstEnrolledTextboxes(intActiveIndex + 1).Enabled) AndAlso Not Me.m_lstEnrolledTextboxes(intActiveIndex + 1).ReadOnly Then
+                        Me.ActiveTextbox = Me.m_lstEnrolledTextboxes(intActiveIndex + 1)
                         Exit Sub
                     End If
-                    intInput += 1
+                    intActiveIndex += 1
                 End While
                 'Raggiunto l'ultimo elemento in elenco, non c'è più nessuna textbox attiva.
                 RaiseEvent EnterChainEndReached()
