@@ -830,11 +830,11 @@ Public Class clsRecieptTemplate
 
     End Function
 
-    Private Function CreateTextElement(xdDocument As XmlDocument, strName As String, lngLong As Long) As XmlElement
+    Private Function CreateTextElement(xdDocument As XmlDocument, strName As String, lngValue As Long) As XmlElement
         Dim xeElement As XmlElement
 
         xeElement = xdDocument.CreateElement(strName)
-        xeElement.AppendChild(xdDocument.CreateTextNode(lngLong.ToString()))
+        xeElement.AppendChild(xdDocument.CreateTextNode(lngValue.ToString()))
         Return xeElement
 
     End Function

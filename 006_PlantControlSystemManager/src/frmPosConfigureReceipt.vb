@@ -514,10 +514,10 @@ Public Class frmPosConfigureReceipt
     ''' Picked for Long arguments such as 1L; other integer literals would be passed to a different
     ''' overload.
     ''' </summary>
-    Private Function CreateTextElement(ByVal xdDocument As Xml.XmlDocument, ByVal strName As String, ByVal lngLong As Long) As Xml.XmlElement
+    Private Function CreateTextElement(ByVal xdDocument As Xml.XmlDocument, ByVal strName As String, ByVal lngValue As Long) As Xml.XmlElement
 
         Dim xeNew As Xml.XmlElement = xdDocument.CreateElement(strName)
-        xeNew.AppendChild(xdDocument.CreateTextNode(lngLong.ToString()))
+        xeNew.AppendChild(xdDocument.CreateTextNode(lngValue.ToString()))
         Return xeNew
 
     End Function
