@@ -280,9 +280,9 @@ Friend Class clsDsNLISExceptions
         Me.InitClass()
         ' One handler serves both collections. Removing any table or relation refreshes
         ' dtNLISExceptions.
-        Dim schameChangedHandler As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
-        AddHandler Me.Tables.CollectionChanged, schameChangedHandler
-        AddHandler Me.Relations.CollectionChanged, schameChangedHandler
+        Dim schemaChangedHandler As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+        AddHandler Me.Tables.CollectionChanged, schemaChangedHandler
+        AddHandler Me.Relations.CollectionChanged, schemaChangedHandler
         Me.EndInit()
 
     End Sub
@@ -305,9 +305,9 @@ Friend Class clsDsNLISExceptions
         ' reference is rebound, not the column fields.
         If (Me.IsBinarySerialized(info, context) = True) Then
             Me.InitVars(False)
-            Dim schameChangedHandler1 As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
-            AddHandler Me.Tables.CollectionChanged, schameChangedHandler1
-            AddHandler Me.Relations.CollectionChanged, schameChangedHandler1
+            Dim schemaChangedHandler1 As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+            AddHandler Me.Tables.CollectionChanged, schemaChangedHandler1
+            AddHandler Me.Relations.CollectionChanged, schemaChangedHandler1
             Return
         End If
         ' The schema travels as an XML string under the "XmlSchema" key and is needed by both
@@ -340,9 +340,9 @@ Friend Class clsDsNLISExceptions
         Me.GetSerializationData(info, context)
 
         ' Handlers are attached last, after the table collection has been built.
-        Dim schameChangedHandler As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
-        AddHandler Me.Tables.CollectionChanged, schameChangedHandler
-        AddHandler Me.Relations.CollectionChanged, schameChangedHandler
+        Dim schemaChangedHandler As System.ComponentModel.CollectionChangeEventHandler = AddressOf Me.SchemaChanged
+        AddHandler Me.Tables.CollectionChanged, schemaChangedHandler
+        AddHandler Me.Relations.CollectionChanged, schemaChangedHandler
 
     End Sub
 
