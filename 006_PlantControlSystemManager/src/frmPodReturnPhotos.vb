@@ -246,8 +246,8 @@ Public Class frmPodReturnPhotos
             ' Create a command to get the data.
             Using sqlCmd As New SqlCommand(strSQL, sqlCnn)
                 sqlCmd.CommandTimeout = 30
-                sqlCmd.Parameters.AddWithValue("@FromDate", CDate(dtFromDate.Value))
-                sqlCmd.Parameters.AddWithValue("@ToDate", CDate(dtToDate.Value))
+                sqlCmd.Parameters.AddWithValue("@FromDate", dtFromDate.Value)
+                sqlCmd.Parameters.AddWithValue("@ToDate", dtToDate.Value)
                 ' Both IDs are always passed. The query only refers to them when a specific
                 ' employee or vehicle is chosen, and 0 is the "(all)" choice.
                 sqlCmd.Parameters.AddWithValue("@EmployeeID", intEmployeeID)

@@ -297,7 +297,7 @@ Public Class frmPodReturns
         ' set by name.
         Using dtActiveReturn As New dsPodReturns.ReportDataTable
             ' Copy everything to report
-            dtActiveReturn.ImportRow(DirectCast(DirectCast(ugData.ActiveRow.ListObject, System.Data.DataRowView).Row, System.Data.DataRow))
+            dtActiveReturn.ImportRow(DirectCast(ugData.ActiveRow.ListObject, System.Data.DataRowView).Row)
 
             ' The table was empty before the import, so this is the imported row.
             Dim drNewRow As dsPodReturns.ReportRow = dtActiveReturn.Rows(dtActiveReturn.Rows.Count - 1)

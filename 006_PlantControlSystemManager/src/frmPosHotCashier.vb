@@ -146,7 +146,7 @@ Public Class frmPosHotCashier
 
     Private Sub EditHotCashier()
         If Not ugData.ActiveRow Is Nothing Then
-            Dim row As DataRow = CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, DataRow)
+            Dim row As DataRow = CType(ugData.ActiveRow.ListObject, DataRowView).Row
 
             Using dlg As New frmPosAddEditHotCashier
                 dlg.OperatorCode = CInt(row("OperatorCode"))

@@ -77,7 +77,7 @@ Public Class frmPosReceipts
     ' ------------------------------------------------------------------------------
     Private Sub UploadReceipt()
         If ugData.ActiveRow Is Nothing OrElse ugData.ActiveRow.ListObject Is Nothing Then Exit Sub
-        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts), clsDbPosReceipts.clsDrPosReceipts)
+        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts)
         If drCurrent Is Nothing Then Exit Sub
 
         Using docFileDialog As New OpenFileDialog()
@@ -101,7 +101,7 @@ Public Class frmPosReceipts
     ' ------------------------------------------------------------------------------
     Private Sub DownloadReceipt()
         If ugData.ActiveRow Is Nothing OrElse ugData.ActiveRow.ListObject Is Nothing Then Exit Sub
-        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts), clsDbPosReceipts.clsDrPosReceipts)
+        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts)
         If drCurrent Is Nothing Then Exit Sub
 
         Using docSaveFileDialog As New SaveFileDialog()
@@ -123,7 +123,7 @@ Public Class frmPosReceipts
     ' ------------------------------------------------------------------------------
     Private Sub ConfigureReceipt()
         If ugData.ActiveRow Is Nothing OrElse ugData.ActiveRow.ListObject Is Nothing Then Exit Sub
-        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts), clsDbPosReceipts.clsDrPosReceipts)
+        Dim drCurrent As clsDbPosReceipts.clsDrPosReceipts = CType(CType(ugData.ActiveRow.ListObject, DataRowView).Row, clsDbPosReceipts.clsDrPosReceipts)
         If drCurrent Is Nothing Then Exit Sub
 
         Using frmConfigure As New frmPosConfigureReceipt()

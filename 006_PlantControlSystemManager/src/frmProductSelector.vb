@@ -167,7 +167,7 @@ Public Class frmProductSelector
     Private Sub dgvSale_SelectionChanged(sender As Object, e As System.EventArgs) Handles dgvSale.SelectionChanged
         If dgvSale.SelectedRows.Count > 0 Then
             ' Grid row i always shows m_lstFilteredProducts(i).
-            m_pProduct = DirectCast(m_lstFilteredProducts(dgvSale.SelectedRows(0).Index), Product)
+            m_pProduct = m_lstFilteredProducts(dgvSale.SelectedRows(0).Index)
 
             ProductPlu = m_pProduct.Plu
             ProductBarcode = m_pProduct.Barcode
