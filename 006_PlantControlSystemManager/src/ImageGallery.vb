@@ -422,8 +422,7 @@ Public Class ImageGallery
 
         ' Only the left button changes the selection.
         If CBool(e.Button And System.Windows.Forms.MouseButtons.Left) Then
-            Dim slviSelected As ImageGalleryItem = Me.GetItemFromHitPoint(e.X, e.Y)
-            Me.SelectedItem = slviSelected
+            Me.SelectedItem = Me.GetItemFromHitPoint(e.X, e.Y)
         End If
 
     End Sub

@@ -158,7 +158,6 @@ Public Class Keyboard
                                                                           but25.Click, but26.Click
 
         Dim butCurrent As Button
-        Dim strOutput As String
         Dim kkCurrentKey As KeyboardKey
 
         butCurrent = CType(sender, Button)
@@ -181,8 +180,7 @@ Public Class Keyboard
         If kkCurrentKey.blnOutputsChar = True Then
             ' Only the left Shift is read, and the sync handlers keep it equal to the right one.
             ' Nothing here clears Shift after a key, so it stays on until pressed again.
-            strOutput = kkCurrentKey.GetChar(chkLShift.Checked, chkCaps.Checked)
-            OnInput(strOutput)
+            OnInput(kkCurrentKey.GetChar(chkLShift.Checked, chkCaps.Checked))
         End If
     End Sub
 

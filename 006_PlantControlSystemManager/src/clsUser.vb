@@ -159,11 +159,7 @@ Public Class clsUser
     ''' </summary>
     ''' <returns>The converted string.</returns>
     Public Function CompilePermissionListString() As String
-        Dim strPermissions As String
-
-        strPermissions = String.Join(", ", m_lstPermissions.ToArray())
-
-        Return strPermissions
+        Return String.Join(", ", m_lstPermissions.ToArray())
     End Function
 
     ''' <summary>

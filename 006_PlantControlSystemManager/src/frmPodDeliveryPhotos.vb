@@ -175,8 +175,7 @@ Public Class frmPodDeliveryPhotos
 
     Private Sub cmsPhotoMenu_Opening(ByVal sender As Object, ByVal e As CancelEventArgs) Handles cmsPhotoMenu.Opening
 
-        Dim blnActiveRow As Boolean = (ugData.ActiveRow IsNot Nothing AndAlso Not TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow)
-        mnuGenerateReport.Enabled = blnActiveRow
+        mnuGenerateReport.Enabled = (ugData.ActiveRow IsNot Nothing AndAlso Not TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow)
         mnuRefresh.Enabled = True
 
     End Sub

@@ -81,8 +81,7 @@ Public Class frmPodReturnPhotos
         ' With no rows, the grid shows its "No data" message row, which has no ReturnID cell to
         ' read.
         If ugData.ActiveRow Is Nothing OrElse TypeOf ugData.ActiveRow Is Infragistics.Win.UltraWinGrid.UltraGridEmptyMessageRow Then Exit Sub
-        Dim intReturnID As Integer = CInt(ugData.ActiveRow.Cells("ReturnID").Value)
-        ShowPhotos(intReturnID)
+        ShowPhotos(CInt(ugData.ActiveRow.Cells("ReturnID").Value))
     End Sub
     ''' <summary>
     ''' Photos are cleared before the active row changes. AfterRowActivate then loads the photos for

@@ -130,8 +130,7 @@ Public Class frmPodReturns
 #Region "Subs/Functions"
 
     Private Sub cmsDeliveryMenu_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsDeliveryMenu.Opening
-        Dim enabled As Boolean = (ugData.ActiveRow IsNot Nothing AndAlso TypeOf ugData.ActiveRow IsNot UltraGridEmptyMessageRow)
-        mnuGenerateReport.Enabled = enabled
+        mnuGenerateReport.Enabled = (ugData.ActiveRow IsNot Nothing AndAlso TypeOf ugData.ActiveRow IsNot UltraGridEmptyMessageRow)
         mnuRefresh.Enabled = True
     End Sub
 

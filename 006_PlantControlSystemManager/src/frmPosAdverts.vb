@@ -88,14 +88,12 @@ Public Class frmPosAdverts
     End Sub
 
     Private Sub DeleteAdvert()
-        Dim objKeyId As Guid
         Dim guidAdvertId As Guid
         Dim slistDeleteAdverts As New List(Of Guid)
 
         ' get values that are to be deleted
         For Each urRow As Infragistics.Win.UltraWinGrid.UltraGridRow In ugData.Selected.Rows
-            objKeyId = CType(urRow.ListObject, DataRowView).Row("AdvertGuid")
-            guidAdvertId = objKeyId
+            guidAdvertId = CType(urRow.ListObject, DataRowView).Row("AdvertGuid")
             slistDeleteAdverts.Add(guidAdvertId)
         Next
 

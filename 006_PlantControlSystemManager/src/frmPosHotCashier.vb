@@ -172,8 +172,7 @@ Public Class frmPosHotCashier
         ' Codes are collected first because removing table rows changes the grid's selected rows.
         Dim codeList As New List(Of Integer)
         For Each row As UltraGridRow In ugData.Selected.Rows
-            Dim intOperatorCode As Integer = CInt(CType(row.ListObject, DataRowView).Row("OperatorCode"))
-            codeList.Add(intOperatorCode)
+            codeList.Add(CInt(CType(row.ListObject, DataRowView).Row("OperatorCode")))
         Next
 
         For Each intOperatorCode As Integer In codeList

@@ -363,8 +363,7 @@ Public Class frmPosProductMenu
     End Sub
 
     Private Sub abButton_DataDropped(ByVal sender As Object, ByVal e As Valtatia.Controls.DataDroppedEventArgs) Handles abButton30.DataDropped, abButton29.DataDropped, abButton28.DataDropped, abButton27.DataDropped, abButton26.DataDropped, abButton25.DataDropped, abButton24.DataDropped, abButton23.DataDropped, abButton22.DataDropped, abButton21.DataDropped, abButton20.DataDropped, abButton19.DataDropped, abButton18.DataDropped, abButton17.DataDropped, abButton16.DataDropped, abButton15.DataDropped, abButton14.DataDropped, abButton13.DataDropped, abButton12.DataDropped, abButton11.DataDropped, abButton10.DataDropped, abButton9.DataDropped, abButton8.DataDropped, abButton7.DataDropped, abButton6.DataDropped, abButton5.DataDropped, abButton4.DataDropped, abButton3.DataDropped, abButton2.DataDropped, abButton1.DataDropped
-        Dim abDest As Valtatia.Controls.ProductMenuButton = DirectCast(sender, Valtatia.Controls.ProductMenuButton)
-        Me.PerformSwap(DirectCast(e.Data, MenuEntry), abDest)
+        Me.PerformSwap(DirectCast(e.Data, MenuEntry), DirectCast(sender, Valtatia.Controls.ProductMenuButton))
     End Sub
 
     Private Sub abButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles abButton30.Click, abButton29.Click, abButton28.Click, abButton27.Click, abButton26.Click, abButton25.Click, abButton24.Click, abButton23.Click, abButton22.Click, abButton21.Click, abButton20.Click, abButton19.Click, abButton18.Click, abButton17.Click, abButton16.Click, abButton15.Click, abButton14.Click, abButton13.Click, abButton12.Click, abButton11.Click, abButton10.Click, abButton9.Click, abButton8.Click, abButton7.Click, abButton6.Click, abButton5.Click, abButton4.Click, abButton3.Click, abButton2.Click, abButton1.Click
@@ -742,8 +741,7 @@ Public Class frmPosProductMenu
 
     Private Sub PopulateMenu()
         If m_stParents.Count > 0 Then
-            Dim gCurrentParent As Guid = m_stParents.Peek
-            PopulateMenu(gCurrentParent, m_intCurrentPage)
+            PopulateMenu(m_stParents.Peek, m_intCurrentPage)
         Else
             PopulateMenu(Nothing, m_intCurrentPage)
         End If
