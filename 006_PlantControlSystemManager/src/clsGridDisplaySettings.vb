@@ -122,14 +122,14 @@ Imports System.Xml.Serialization
 
             reader.MoveToAttribute("width")
             ' Integer.Parse throws on a missing or non-numeric width.
-            Dim strWidth As String = Integer.Parse(reader.Value)
+            Dim intWidth As Integer = Integer.Parse(reader.Value)
 
             reader.MoveToAttribute("visible")
             ' Only "1" means visible; any other integer reads as hidden.
-            Dim strVisible As String = (Integer.Parse(reader.Value) = 1)
+            Dim blnVisible As Boolean = (Integer.Parse(reader.Value) = 1)
 
             reader.Read()
-            m_lstColumns.Add(New Column(strKey, strWidth, strVisible))
+            m_lstColumns.Add(New Column(strKey, intWidth, blnVisible))
         Loop
 
         reader.ReadEndElement()
