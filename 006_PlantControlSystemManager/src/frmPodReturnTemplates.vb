@@ -82,12 +82,12 @@ Public Class frmPodReturnTemplates
     Private Sub cmsDeliveryMenu_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsDeliveryMenu.Opening
         ' This relies on ugData_MouseDown having set or cleared ActiveRow for the right-click that
         ' opened the menu.
-        Dim rowClicked As Boolean = ugData.ActiveRow IsNot Nothing AndAlso Not (TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow)
+        Dim blnRowSelected As Boolean = ugData.ActiveRow IsNot Nothing AndAlso Not (TypeOf ugData.ActiveRow Is UltraGridEmptyMessageRow)
 
-        mnuEdit.Enabled = rowClicked
+        mnuEdit.Enabled = blnRowSelected
         mnuAdd.Enabled = True
         mnuRefresh.Enabled = True
-        mnuDelete.Enabled = rowClicked
+        mnuDelete.Enabled = blnRowSelected
     End Sub
 
     Private Sub mnuEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEdit.Click
