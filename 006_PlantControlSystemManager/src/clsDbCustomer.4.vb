@@ -21,68 +21,68 @@ Partial Friend NotInheritable Class clsDbCustomer
 					' If 30 seconds pass, ExecuteNonQuery gives up with a SqlException, which
 					' reaches the caller wrapped like any other error.
 					scCommand.CommandTimeout = 30
-					scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = CType(lngfldCustomerID, Int64)
+					scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = lngfldCustomerID
 					' Code and name must not be Nothing. Unlike the fields below, they are not
 					' turned into DBNull, and SQL Server reports a parameter whose value is
 					' Nothing as not supplied.
-					scCommand.Parameters.Add("@fldCustomerCode", SqlDbType.VarChar).Value = CType(strfldCustomerCode, String)
-					scCommand.Parameters.Add("@fldCustomerName", SqlDbType.VarChar).Value = CType(strfldCustomerName, String)
+					scCommand.Parameters.Add("@fldCustomerCode", SqlDbType.VarChar).Value = strfldCustomerCode
+					scCommand.Parameters.Add("@fldCustomerName", SqlDbType.VarChar).Value = strfldCustomerName
 					' Nothing stores NULL. An empty string is stored as an empty string, not
 					' as NULL.
 					If (strfldCustomerAddress Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = CType(strfldCustomerAddress, String)
+						scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = strfldCustomerAddress
 					End If
 					If (strfldCustomerCity Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = CType(strfldCustomerCity, String)
+						scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = strfldCustomerCity
 					End If
 					If (strfldCustomerState Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = CType(strfldCustomerState, String)
+						scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = strfldCustomerState
 					End If
 					If (strfldCustomerPostcode Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = CType(strfldCustomerPostcode, String)
+						scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = strfldCustomerPostcode
 					End If
 					If (strfldCustomerTel Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = CType(strfldCustomerTel, String)
+						scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = strfldCustomerTel
 					End If
 					If (strfldCustomerFax Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = CType(strfldCustomerFax, String)
+						scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = strfldCustomerFax
 					End If
 					If (strfldCustomerEmail Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = CType(strfldCustomerEmail, String)
+						scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = strfldCustomerEmail
 					End If
 					If (strfldCustomerWeb Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = CType(strfldCustomerWeb, String)
+						scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = strfldCustomerWeb
 					End If
 					If (strfldCustomerABN Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = CType(strfldCustomerABN, String)
+						scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = strfldCustomerABN
 					End If
 					If (strfldCustomerContact1 Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = CType(strfldCustomerContact1, String)
+						scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = strfldCustomerContact1
 					End If
 					If (strfldCustomerContact2 Is Nothing) Then
 						scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = DBNull.Value
 					Else
-						scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = CType(strfldCustomerContact2, String)
+						scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = strfldCustomerContact2
 					End If
 					' A Nullable without a value stores NULL in the column. Otherwise its
 					' Boolean is written as a bit.
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 					' @fldCustomerID is always added here, so callers must not pass a
 					' parameter with that name. A second parameter with the same name makes
 					' the command fail.
-					scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = CType(lngfldCustomerID, Int64)
+					scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = lngfldCustomerID
 					' A SqlParameter can belong to only one command's collection. Pass new
 					' SqlParameter objects on each call, because objects already added to
 					' another command make AddRange throw.
@@ -232,65 +232,65 @@ Partial Friend NotInheritable Class clsDbCustomer
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 30
-				scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = CType(lngfldCustomerID, Int64)
+				scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = lngfldCustomerID
 				' As in the first overload, code and name must not be Nothing, while the other
 				' text fields turn Nothing into NULL.
-				scCommand.Parameters.Add("@fldCustomerCode", SqlDbType.VarChar).Value = CType(strfldCustomerCode, String)
-				scCommand.Parameters.Add("@fldCustomerName", SqlDbType.VarChar).Value = CType(strfldCustomerName, String)
+				scCommand.Parameters.Add("@fldCustomerCode", SqlDbType.VarChar).Value = strfldCustomerCode
+				scCommand.Parameters.Add("@fldCustomerName", SqlDbType.VarChar).Value = strfldCustomerName
 				If (strfldCustomerAddress Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = CType(strfldCustomerAddress, String)
+					scCommand.Parameters.Add("@fldCustomerAddress", SqlDbType.VarChar).Value = strfldCustomerAddress
 				End If
 				If (strfldCustomerCity Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = CType(strfldCustomerCity, String)
+					scCommand.Parameters.Add("@fldCustomerCity", SqlDbType.VarChar).Value = strfldCustomerCity
 				End If
 				If (strfldCustomerState Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = CType(strfldCustomerState, String)
+					scCommand.Parameters.Add("@fldCustomerState", SqlDbType.VarChar).Value = strfldCustomerState
 				End If
 				If (strfldCustomerPostcode Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = CType(strfldCustomerPostcode, String)
+					scCommand.Parameters.Add("@fldCustomerPostcode", SqlDbType.VarChar).Value = strfldCustomerPostcode
 				End If
 				If (strfldCustomerTel Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = CType(strfldCustomerTel, String)
+					scCommand.Parameters.Add("@fldCustomerTel", SqlDbType.VarChar).Value = strfldCustomerTel
 				End If
 				If (strfldCustomerFax Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = CType(strfldCustomerFax, String)
+					scCommand.Parameters.Add("@fldCustomerFax", SqlDbType.VarChar).Value = strfldCustomerFax
 				End If
 				If (strfldCustomerEmail Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = CType(strfldCustomerEmail, String)
+					scCommand.Parameters.Add("@fldCustomerEmail", SqlDbType.VarChar).Value = strfldCustomerEmail
 				End If
 				If (strfldCustomerWeb Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = CType(strfldCustomerWeb, String)
+					scCommand.Parameters.Add("@fldCustomerWeb", SqlDbType.VarChar).Value = strfldCustomerWeb
 				End If
 				If (strfldCustomerABN Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = CType(strfldCustomerABN, String)
+					scCommand.Parameters.Add("@fldCustomerABN", SqlDbType.VarChar).Value = strfldCustomerABN
 				End If
 				If (strfldCustomerContact1 Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = CType(strfldCustomerContact1, String)
+					scCommand.Parameters.Add("@fldCustomerContact1", SqlDbType.VarChar).Value = strfldCustomerContact1
 				End If
 				If (strfldCustomerContact2 Is Nothing) Then
 					scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = DBNull.Value
 				Else
-					scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = CType(strfldCustomerContact2, String)
+					scCommand.Parameters.Add("@fldCustomerContact2", SqlDbType.VarChar).Value = strfldCustomerContact2
 				End If
 				If (blnfldCustomerActive.HasValue = False) Then
 					scCommand.Parameters.Add("@fldCustomerActive", SqlDbType.Bit).Value = DBNull.Value
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 				scCommand.CommandTimeout = 30
 				' Callers must not pass @fldCustomerID themselves, because it is always added
 				' here.
-				scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = CType(lngfldCustomerID, Int64)
+				scCommand.Parameters.Add("@fldCustomerID", SqlDbType.BigInt).Value = lngfldCustomerID
 				' Parameters already held by another command make AddRange throw, so use new
 				' objects on each call.
 				scCommand.Parameters.AddRange(aspParams)

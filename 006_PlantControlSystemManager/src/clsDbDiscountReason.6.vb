@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 				sqlCommand.CommandTimeout = 30
 				' AddWithValue infers the parameter type from the Long value, which maps to
 				' BigInt.
-				sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", CType(lngfldDiscountResonID, Long))
+				sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
 				Using sdaAdapter As New SqlDataAdapter(sqlCommand)
 					GetDataSet = New clsDsDiscountReason
 					sdaAdapter.Fill(GetDataSet, "DiscountReason")
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Dim strSql As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID"
 			Using sqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				sqlCommand.CommandTimeout = 30
-				sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", CType(lngfldDiscountResonID, Long))
+				sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
 				Using sdaAdapter As New SqlDataAdapter(sqlCommand)
 					GetRecord = New clsDsDiscountReason
 					sdaAdapter.Fill(GetRecord, "DiscountReason")
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 				sqlConnection.Open()
 				Using sqlCommand As New SqlCommand(strSql, sqlConnection)
 					sqlCommand.CommandTimeout = 30
-					sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", CType(lngfldDiscountResonID, Long))
+					sqlCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
 					Using sdaAdapter As New SqlDataAdapter(sqlCommand)
 						sdaAdapter.Fill(dsDataSet, "DiscountReason")
 					End Using

@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldKillNLISNo Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillNLISNo", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillNLISNo", SqlDbType.VarChar).Value = CType(strfldKillNLISNo, String)
+                    cmdUpdate.Parameters.Add("@fldKillNLISNo", SqlDbType.VarChar).Value = strfldKillNLISNo
                 End If
                 ' Date, weight, fat score and operator code have no Nothing branch, so these
                 ' columns always receive a value and cannot be cleared through this method.
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldRFID Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = CType(strfldRFID, String)
+                    cmdUpdate.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = strfldRFID
                 End If
                 cmdUpdate.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
                 cmdUpdate.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
@@ -217,12 +217,12 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMSADNABarcode Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSADNABarcode", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSADNABarcode", SqlDbType.VarChar).Value = CType(strfldMSADNABarcode, String)
+                    cmdUpdate.Parameters.Add("@fldMSADNABarcode", SqlDbType.VarChar).Value = strfldMSADNABarcode
                 End If
                 If strfldMSAMeatColour Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAMeatColour", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSAMeatColour", SqlDbType.VarChar).Value = CType(strfldMSAMeatColour, String)
+                    cmdUpdate.Parameters.Add("@fldMSAMeatColour", SqlDbType.VarChar).Value = strfldMSAMeatColour
                 End If
                 If decfldMSAPHU Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAPHU", SqlDbType.Money).Value = DBNull.Value
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldKillNote Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillNote", SqlDbType.NVarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillNote", SqlDbType.NVarChar).Value = CType(strfldKillNote, String)
+                    cmdUpdate.Parameters.Add("@fldKillNote", SqlDbType.NVarChar).Value = strfldKillNote
                 End If
                 If decfldPriceAdjust Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldPriceAdjust", SqlDbType.Money).Value = DBNull.Value
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMuscleScore Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMuscleScore", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMuscleScore", SqlDbType.VarChar).Value = CType(strfldMuscleScore, String)
+                    cmdUpdate.Parameters.Add("@fldMuscleScore", SqlDbType.VarChar).Value = strfldMuscleScore
                 End If
                 If lngfldLotID Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldLotID", SqlDbType.BigInt).Value = DBNull.Value
@@ -287,42 +287,42 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMSABoningGroup Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSABoningGroup", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSABoningGroup", SqlDbType.VarChar).Value = CType(strfldMSABoningGroup, String)
+                    cmdUpdate.Parameters.Add("@fldMSABoningGroup", SqlDbType.VarChar).Value = strfldMSABoningGroup
                 End If
                 If strfldEarTag Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldEarTag", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldEarTag", SqlDbType.VarChar).Value = CType(strfldEarTag, String)
+                    cmdUpdate.Parameters.Add("@fldEarTag", SqlDbType.VarChar).Value = strfldEarTag
                 End If
                 If strfldKillNLISUploadNo Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillNLISUploadNo", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillNLISUploadNo", SqlDbType.VarChar).Value = CType(strfldKillNLISUploadNo, String)
+                    cmdUpdate.Parameters.Add("@fldKillNLISUploadNo", SqlDbType.VarChar).Value = strfldKillNLISUploadNo
                 End If
                 If strfldKillLeftCondemedReason Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillLeftCondemedReason", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillLeftCondemedReason", SqlDbType.VarChar).Value = CType(strfldKillLeftCondemedReason, String)
+                    cmdUpdate.Parameters.Add("@fldKillLeftCondemedReason", SqlDbType.VarChar).Value = strfldKillLeftCondemedReason
                 End If
                 If strfldKillLeftCondemed Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillLeftCondemed", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillLeftCondemed", SqlDbType.VarChar).Value = CType(strfldKillLeftCondemed, String)
+                    cmdUpdate.Parameters.Add("@fldKillLeftCondemed", SqlDbType.VarChar).Value = strfldKillLeftCondemed
                 End If
                 If strfldKillRightCondemedReason Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillRightCondemedReason", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillRightCondemedReason", SqlDbType.VarChar).Value = CType(strfldKillRightCondemedReason, String)
+                    cmdUpdate.Parameters.Add("@fldKillRightCondemedReason", SqlDbType.VarChar).Value = strfldKillRightCondemedReason
                 End If
                 If strfldKillRightCondemed Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillRightCondemed", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillRightCondemed", SqlDbType.VarChar).Value = CType(strfldKillRightCondemed, String)
+                    cmdUpdate.Parameters.Add("@fldKillRightCondemed", SqlDbType.VarChar).Value = strfldKillRightCondemed
                 End If
                 If strfldKillTailtag Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillTailtag", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillTailtag", SqlDbType.VarChar).Value = CType(strfldKillTailtag, String)
+                    cmdUpdate.Parameters.Add("@fldKillTailtag", SqlDbType.VarChar).Value = strfldKillTailtag
                 End If
                 If decfldKillTareWeight Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillTareWeight", SqlDbType.Money).Value = DBNull.Value
@@ -369,12 +369,12 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMSAGrader Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAGrader", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSAGrader", SqlDbType.VarChar).Value = CType(strfldMSAGrader, String)
+                    cmdUpdate.Parameters.Add("@fldMSAGrader", SqlDbType.VarChar).Value = strfldMSAGrader
                 End If
                 If strfldKillSex Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillSex", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillSex", SqlDbType.VarChar).Value = CType(strfldKillSex, String)
+                    cmdUpdate.Parameters.Add("@fldKillSex", SqlDbType.VarChar).Value = strfldKillSex
                 End If
                 If intfldMSAChainNo Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAChainNo", SqlDbType.Int).Value = DBNull.Value
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMSAButtShape Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAButtShape", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSAButtShape", SqlDbType.VarChar).Value = CType(strfldMSAButtShape, String)
+                    cmdUpdate.Parameters.Add("@fldMSAButtShape", SqlDbType.VarChar).Value = strfldMSAButtShape
                 End If
                 If intfldMSAWeightClass Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAWeightClass", SqlDbType.Int).Value = DBNull.Value
@@ -409,12 +409,12 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldMSAFatClass Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldMSAFatClass", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldMSAFatClass", SqlDbType.VarChar).Value = CType(strfldMSAFatClass, String)
+                    cmdUpdate.Parameters.Add("@fldMSAFatClass", SqlDbType.VarChar).Value = strfldMSAFatClass
                 End If
                 If strfldKillDamageNote Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillDamageNote", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillDamageNote", SqlDbType.VarChar).Value = CType(strfldKillDamageNote, String)
+                    cmdUpdate.Parameters.Add("@fldKillDamageNote", SqlDbType.VarChar).Value = strfldKillDamageNote
                 End If
                 If lngfldKillDestinationID Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillDestinationID", SqlDbType.BigInt).Value = DBNull.Value
@@ -431,12 +431,12 @@ Partial Friend NotInheritable Class clsDbKill
                 If strKillRFIDRight Is Nothing Then
                     cmdUpdate.Parameters.Add("@KillRFIDRight", SqlDbType.NVarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@KillRFIDRight", SqlDbType.NVarChar).Value = CType(strKillRFIDRight, String)
+                    cmdUpdate.Parameters.Add("@KillRFIDRight", SqlDbType.NVarChar).Value = strKillRFIDRight
                 End If
                 If strKillRFIDLeft Is Nothing Then
                     cmdUpdate.Parameters.Add("@KillRFIDLeft", SqlDbType.NVarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@KillRFIDLeft", SqlDbType.NVarChar).Value = CType(strKillRFIDLeft, String)
+                    cmdUpdate.Parameters.Add("@KillRFIDLeft", SqlDbType.NVarChar).Value = strKillRFIDLeft
                 End If
                 If blnfldKillStampHalal Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillStampHalal", SqlDbType.Bit).Value = DBNull.Value
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbKill
                 If strfldKillGroupCode Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldKillGroupCode", SqlDbType.NVarChar).Value = DBNull.Value
                 Else
-                    cmdUpdate.Parameters.Add("@fldKillGroupCode", SqlDbType.NVarChar).Value = CType(strfldKillGroupCode, String)
+                    cmdUpdate.Parameters.Add("@fldKillGroupCode", SqlDbType.NVarChar).Value = strfldKillGroupCode
                 End If
                 ' The affected-row count is discarded. A kill number that matches no row changes
                 ' nothing and raises no error.

@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 scCommand.CommandTimeout = 30
 
                 ' The Long argument is sent as a SQL bigint.
-                scCommand.Parameters.AddWithValue("@fldLogTypeID", CType(lngfldLogTypeID, Long))
+                scCommand.Parameters.AddWithValue("@fldLogTypeID", lngfldLogTypeID)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
                     Dim dtData As New clsDtLogType()
                     sdaAdapter.Fill(dtData)
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
 
-                scCommand.Parameters.AddWithValue("@fldLogTypeID", CType(lngfldLogTypeID, Long))
+                scCommand.Parameters.AddWithValue("@fldLogTypeID", lngfldLogTypeID)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
                     Dim dtData As New clsDtLogType()
                     sdaAdapter.Fill(dtData)
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
 
-                scCommand.Parameters.AddWithValue("@fldLogTypeID", CType(lngfldLogTypeID, Long))
+                scCommand.Parameters.AddWithValue("@fldLogTypeID", lngfldLogTypeID)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
                     Dim dsData As New clsDsLogType
                     sdaAdapter.Fill(dsData, "LogType")
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
 
-                scCommand.Parameters.AddWithValue("@fldLogTypeID", CType(lngfldLogTypeID, Long))
+                scCommand.Parameters.AddWithValue("@fldLogTypeID", lngfldLogTypeID)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
                     Dim dsData As New clsDsLogType
                     sdaAdapter.Fill(dsData, "LogType")
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
 
-                scCommand.Parameters.AddWithValue("@fldLogTypeID", CType(lngfldLogTypeID, Long))
+                scCommand.Parameters.AddWithValue("@fldLogTypeID", lngfldLogTypeID)
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
                     Dim dsData As New clsDsLogType
                     sdaAdapter.Fill(dsData, "LogType")

@@ -121,27 +121,27 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                 ' If the code is Nothing, the parameter has no value and SqlClient rejects the
                 ' command as missing @fldMSAMuscleCode. With no size given, the VarChar length is
                 ' taken from the value.
-                cmdToExecute.Parameters.Add("@fldMSAMuscleCode", SqlDbType.VarChar).Value = CType(strfldMSAMuscleCode, String)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleHAMNo", SqlDbType.Int).Value = CType(intfldMSAMuscleHAMNo, Integer)
+                cmdToExecute.Parameters.Add("@fldMSAMuscleCode", SqlDbType.VarChar).Value = strfldMSAMuscleCode
+                cmdToExecute.Parameters.Add("@fldMSAMuscleHAMNo", SqlDbType.Int).Value = intfldMSAMuscleHAMNo
                 ' Money keeps four decimal places and holds roughly ±922,337,203,685,477. A value
                 ' outside that range fails the command and reaches the caller as an
                 ' ApplicationException.
-                cmdToExecute.Parameters.Add("@fldMSAMuscleATH", SqlDbType.Money).Value = CType(decfldMSAMuscleATH, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTCH", SqlDbType.Money).Value = CType(decfldMSAMuscleTCH, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTSH", SqlDbType.Money).Value = CType(decfldMSAMuscleTSH, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTLH", SqlDbType.Money).Value = CType(decfldMSAMuscleTLH, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTXH", SqlDbType.Money).Value = CType(decfldMSAMuscleTXH, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleATA", SqlDbType.Money).Value = CType(decfldMSAMuscleATA, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTCA", SqlDbType.Money).Value = CType(decfldMSAMuscleTCA, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTSA", SqlDbType.Money).Value = CType(decfldMSAMuscleTSA, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTLA", SqlDbType.Money).Value = CType(decfldMSAMuscleTLA, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleTXA", SqlDbType.Money).Value = CType(decfldMSAMuscleTXA, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleEPBI", SqlDbType.Money).Value = CType(decfldMSAMuscleEPBI, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleUOSS", SqlDbType.Money).Value = CType(decfldMSAMuscleUOSS, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleUMB", SqlDbType.Money).Value = CType(decfldMSAMuscleUMB, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleSEX", SqlDbType.Money).Value = CType(decfldMSAMuscleSEX, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleMFV", SqlDbType.Money).Value = CType(decfldMSAMuscleMFV, Decimal)
-                cmdToExecute.Parameters.Add("@fldMSAMuscleHGPC", SqlDbType.Money).Value = CType(decfldMSAMuscleHGPC, Decimal)
+                cmdToExecute.Parameters.Add("@fldMSAMuscleATH", SqlDbType.Money).Value = decfldMSAMuscleATH
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTCH", SqlDbType.Money).Value = decfldMSAMuscleTCH
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTSH", SqlDbType.Money).Value = decfldMSAMuscleTSH
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTLH", SqlDbType.Money).Value = decfldMSAMuscleTLH
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTXH", SqlDbType.Money).Value = decfldMSAMuscleTXH
+                cmdToExecute.Parameters.Add("@fldMSAMuscleATA", SqlDbType.Money).Value = decfldMSAMuscleATA
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTCA", SqlDbType.Money).Value = decfldMSAMuscleTCA
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTSA", SqlDbType.Money).Value = decfldMSAMuscleTSA
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTLA", SqlDbType.Money).Value = decfldMSAMuscleTLA
+                cmdToExecute.Parameters.Add("@fldMSAMuscleTXA", SqlDbType.Money).Value = decfldMSAMuscleTXA
+                cmdToExecute.Parameters.Add("@fldMSAMuscleEPBI", SqlDbType.Money).Value = decfldMSAMuscleEPBI
+                cmdToExecute.Parameters.Add("@fldMSAMuscleUOSS", SqlDbType.Money).Value = decfldMSAMuscleUOSS
+                cmdToExecute.Parameters.Add("@fldMSAMuscleUMB", SqlDbType.Money).Value = decfldMSAMuscleUMB
+                cmdToExecute.Parameters.Add("@fldMSAMuscleSEX", SqlDbType.Money).Value = decfldMSAMuscleSEX
+                cmdToExecute.Parameters.Add("@fldMSAMuscleMFV", SqlDbType.Money).Value = decfldMSAMuscleMFV
+                cmdToExecute.Parameters.Add("@fldMSAMuscleHGPC", SqlDbType.Money).Value = decfldMSAMuscleHGPC
 
                 ' This field should be nullable in database, so set value to DbNull
                 If Not decfldMSAMuscleBaseGRL.HasValue Then
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                 cmdToExecute.CommandTimeout = 30
                 ' Parameters bind by name, so the key parameter can be added before or after the
                 ' SET parameters.
-                cmdToExecute.Parameters.Add("@fldMSAMuscleCode", SqlDbType.VarChar).Value = CType(strfldMSAMuscleCode, String)
+                cmdToExecute.Parameters.Add("@fldMSAMuscleCode", SqlDbType.VarChar).Value = strfldMSAMuscleCode
                 ' A SqlParameter can belong to only one SqlParameterCollection. Passing the same
                 ' instances to a second call fails with an ArgumentException, so callers must
                 ' build fresh parameters for each update.

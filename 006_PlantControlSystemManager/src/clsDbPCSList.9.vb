@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerCode Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerCode, String)
+			prmParameter.Value = strfldProducerCode
 		End If
 
 		Return prmParameter
@@ -825,7 +825,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerName Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerName, String)
+			prmParameter.Value = strfldProducerName
 		End If
 
 		Return prmParameter
@@ -891,7 +891,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerAddress Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerAddress, String)
+			prmParameter.Value = strfldProducerAddress
 		End If
 
 		Return prmParameter
@@ -955,7 +955,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerCity Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerCity, String)
+			prmParameter.Value = strfldProducerCity
 		End If
 
 		Return prmParameter
@@ -1019,7 +1019,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerState Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerState, String)
+			prmParameter.Value = strfldProducerState
 		End If
 
 		Return prmParameter
@@ -1085,7 +1085,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProcucerPostcode Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProcucerPostcode, String)
+			prmParameter.Value = strfldProcucerPostcode
 		End If
 
 		Return prmParameter
@@ -1151,7 +1151,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerTel Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerTel, String)
+			prmParameter.Value = strfldProducerTel
 		End If
 
 		Return prmParameter
@@ -1215,7 +1215,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerFax Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerFax, String)
+			prmParameter.Value = strfldProducerFax
 		End If
 
 		Return prmParameter
@@ -1281,7 +1281,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldPRoducerEmail Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldPRoducerEmail, String)
+			prmParameter.Value = strfldPRoducerEmail
 		End If
 
 		Return prmParameter
@@ -1347,7 +1347,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerWeb Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerWeb, String)
+			prmParameter.Value = strfldProducerWeb
 		End If
 
 		Return prmParameter
@@ -1411,7 +1411,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerContact1 Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerContact1, String)
+			prmParameter.Value = strfldProducerContact1
 		End If
 
 		Return prmParameter
@@ -1475,7 +1475,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerContact2 Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerContact2, String)
+			prmParameter.Value = strfldProducerContact2
 		End If
 
 		Return prmParameter
@@ -1541,7 +1541,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.SqlDbType = SqlDbType.Bit
 		' The argument is a plain Boolean, so this parameter is never DBNull. A filter built from
 		' it always tests True or False.
-		prmParameter.Value = CType(blnfldProducerActive, Boolean)
+		prmParameter.Value = blnfldProducerActive
 
 		Return prmParameter
 	End Function
@@ -1578,7 +1578,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		If strfldProducerABN Is Nothing Then
 			prmParameter.Value = DBNull.Value
 		Else
-			prmParameter.Value = CType(strfldProducerABN, String)
+			prmParameter.Value = strfldProducerABN
 		End If
 
 		Return prmParameter

@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbPIC
 			Throw New ApplicationException("clsDbPIC.GetDataTable: Error retrieving data from table ""PIC"": " & ex.Message, ex)
 		End Try
 
-		Return CType(dtOutput, clsDtPIC)
+		Return dtOutput
 	End Function
 
 	''' <summary>
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbPIC
 			Throw New ApplicationException("clsDbPIC.GetDataTable: Error retrieving data from table ""PIC"": " & ex.Message, ex)
 		End Try
 
-		Return CType(dtOutput, clsDtPIC)
+		Return dtOutput
 	End Function
 	''' <summary>
 	''' Returns an instance of clsDtPIC containing any records returned from the PIC table.
@@ -822,7 +822,7 @@ Partial Friend NotInheritable Class clsDbPIC
 			Throw New ApplicationException("clsDbPIC.GetDataSet: Error retrieving data from table ""PIC"": " & ex.Message, ex)
 		End Try
 
-		Return CType(dsOutput, clsDsPIC)
+		Return dsOutput
 	End Function
 
 

@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     cmdToExecute.CommandTimeout = 30
 
                     ' Add parameters and set values.
-                    cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                    cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                     ' A missing date is sent as DBNull.Value, which stores SQL NULL. A Value of
                     ' Nothing would instead count as an unsupplied parameter and make the INSERT
                     ' fail.
@@ -112,9 +112,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     Else
                         cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                     End If
-                    cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                    cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                    cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                    cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                    cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                    cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                     ' Execute the query.
                     cmdToExecute.ExecuteNonQuery()
@@ -196,10 +196,10 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     cmdToExecute.CommandTimeout = 30
 
                     ' Add parameters and set values.
-                    cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = CType(intID, Integer)
+                    cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = intID
                     ' A Nothing product code is passed through as Nothing, so the INSERT fails as
                     ' an unsupplied parameter rather than storing NULL.
-                    cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                    cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                     If dtDateStart Is Nothing Then
                         cmdToExecute.Parameters.Add("@DateStart", SqlDbType.Date).Value = DBNull.Value
                     Else
@@ -210,9 +210,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     Else
                         cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                     End If
-                    cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                    cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                    cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                    cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                    cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                    cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                     ' Execute the query.
                     cmdToExecute.ExecuteNonQuery()
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 cmdToExecute.CommandTimeout = 30
 
                 ' Add parameters and set values.
-                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                 ' Nothing dates become DBNull.Value for the same reason as in the other overloads.
                 If dtDateStart Is Nothing Then
                     cmdToExecute.Parameters.Add("@DateStart", SqlDbType.Date).Value = DBNull.Value
@@ -438,9 +438,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 Else
                     cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                 End If
-                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                 ' Execute the query.
                 cmdToExecute.ExecuteNonQuery()
@@ -509,10 +509,10 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 cmdToExecute.CommandTimeout = 30
 
                 ' Add parameters and set values.
-                cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = CType(intID, Integer)
+                cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = intID
                 ' A Nothing product code is not converted to DBNull, so the INSERT fails as an
                 ' unsupplied parameter.
-                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                 If dtDateStart Is Nothing Then
                     cmdToExecute.Parameters.Add("@DateStart", SqlDbType.Date).Value = DBNull.Value
                 Else
@@ -523,9 +523,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 Else
                     cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                 End If
-                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                 ' Execute the query.
                 cmdToExecute.ExecuteNonQuery()
@@ -720,7 +720,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 cmdToExecute.CommandTimeout = 30
 
                 ' Add parameters and set values.
-                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                 ' A Nothing date is stored as SQL NULL through DBNull.Value.
                 If dtDateStart Is Nothing Then
                     cmdToExecute.Parameters.Add("@DateStart", SqlDbType.Date).Value = DBNull.Value
@@ -732,9 +732,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 Else
                     cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                 End If
-                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                 ' Execute the query.
                 cmdToExecute.ExecuteNonQuery()
@@ -804,9 +804,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 cmdToExecute.CommandTimeout = 30
 
                 ' Add parameters and set values.
-                cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = CType(intID, Integer)
+                cmdToExecute.Parameters.Add("@ID", SqlDbType.Int).Value = intID
                 ' A Nothing product code fails as an unsupplied parameter instead of storing NULL.
-                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = CType(strProductCode, String)
+                cmdToExecute.Parameters.Add("@ProductCode", SqlDbType.VarChar).Value = strProductCode
                 If dtDateStart Is Nothing Then
                     cmdToExecute.Parameters.Add("@DateStart", SqlDbType.Date).Value = DBNull.Value
                 Else
@@ -817,9 +817,9 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 Else
                     cmdToExecute.Parameters.Add("@DateEnd", SqlDbType.Date).Value = CType(dtDateEnd, Date)
                 End If
-                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = CType(decPriceIncTax, Decimal)
-                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = CType(blnEnabled, Boolean)
-                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = CType(blnIsDeleted, Boolean)
+                cmdToExecute.Parameters.Add("@PriceIncTax", SqlDbType.Decimal).Value = decPriceIncTax
+                cmdToExecute.Parameters.Add("@Enabled", SqlDbType.Bit).Value = blnEnabled
+                cmdToExecute.Parameters.Add("@IsDeleted", SqlDbType.Bit).Value = blnIsDeleted
 
                 ' Execute the query.
                 cmdToExecute.ExecuteNonQuery()

@@ -207,10 +207,10 @@ Partial Friend NotInheritable Class clsDbPricing
                 ' without a value and the server rejects the statement for a missing parameter; no
                 ' NULL is stored. No size is given, so the length sent is taken from the string
                 ' itself.
-                cmdToExecute.Parameters.Add("@fldPricingCode", SqlDbType.VarChar).Value = CStr(strfldPricingCode)
+                cmdToExecute.Parameters.Add("@fldPricingCode", SqlDbType.VarChar).Value = strfldPricingCode
                 ' The name is stored as passed, including an empty string, which is stored as
                 ' empty, not as NULL.
-                cmdToExecute.Parameters.Add("@fldPricingName", SqlDbType.VarChar).Value = CStr(strfldPricingName)
+                cmdToExecute.Parameters.Add("@fldPricingName", SqlDbType.VarChar).Value = strfldPricingName
 
                 ' A nullable that is Nothing must be replaced by DBNull.Value, because SqlClient
                 ' does not send a Nothing value as SQL NULL. The CType in the Else branch unwraps
@@ -254,16 +254,16 @@ Partial Friend NotInheritable Class clsDbPricing
                 ' The MSA and denture values are not nullable, so this method never writes NULL
                 ' into these eight columns. A caller without a value still has to pass a number,
                 ' and 0 is stored as 0, not as blank.
-                cmdToExecute.Parameters.Add("@fldPricingMSAPenalty", SqlDbType.Money).Value = CType(decfldPricingMSAPenalty, Decimal)
-                cmdToExecute.Parameters.Add("@fldPricingDentureThreshold", SqlDbType.Money).Value = CType(decfldPricingDentureThreshold, Decimal)
-                cmdToExecute.Parameters.Add("@fldPricingDentureThersholdPenalty", SqlDbType.Money).Value = CType(decfldPricingDentureThersholdPenalty, Decimal)
+                cmdToExecute.Parameters.Add("@fldPricingMSAPenalty", SqlDbType.Money).Value = decfldPricingMSAPenalty
+                cmdToExecute.Parameters.Add("@fldPricingDentureThreshold", SqlDbType.Money).Value = decfldPricingDentureThreshold
+                cmdToExecute.Parameters.Add("@fldPricingDentureThersholdPenalty", SqlDbType.Money).Value = decfldPricingDentureThersholdPenalty
                 ' The denture unit and the two levels go as Int, so they are whole numbers. The
                 ' threshold and the penalties go as Money.
-                cmdToExecute.Parameters.Add("@fldPricingDentureThresholdUnit", SqlDbType.Int).Value = CType(intfldPricingDentureThresholdUnit, Integer)
-                cmdToExecute.Parameters.Add("@fldPricingDentureLevel1", SqlDbType.Int).Value = CType(intfldPricingDentureLevel1, Integer)
-                cmdToExecute.Parameters.Add("@fldPricingDentureLevel1Penalty", SqlDbType.Money).Value = CType(decfldPricingDentureLevel1Penalty, Decimal)
-                cmdToExecute.Parameters.Add("@fldPricingDentureLevel2", SqlDbType.Int).Value = CType(intfldPricingDentureLevel2, Integer)
-                cmdToExecute.Parameters.Add("@fldPricingDentureLevel2Penalty", SqlDbType.Money).Value = CType(decfldPricingDentureLevel2Penalty, Decimal)
+                cmdToExecute.Parameters.Add("@fldPricingDentureThresholdUnit", SqlDbType.Int).Value = intfldPricingDentureThresholdUnit
+                cmdToExecute.Parameters.Add("@fldPricingDentureLevel1", SqlDbType.Int).Value = intfldPricingDentureLevel1
+                cmdToExecute.Parameters.Add("@fldPricingDentureLevel1Penalty", SqlDbType.Money).Value = decfldPricingDentureLevel1Penalty
+                cmdToExecute.Parameters.Add("@fldPricingDentureLevel2", SqlDbType.Int).Value = intfldPricingDentureLevel2
+                cmdToExecute.Parameters.Add("@fldPricingDentureLevel2Penalty", SqlDbType.Money).Value = decfldPricingDentureLevel2Penalty
 
                 ' Weight bands 2 to 4 follow the same Nothing-to-NULL rule. Their min and max are
                 ' not compared, so a max below its min is stored as given.

@@ -39,12 +39,12 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                     ' Thirty seconds per statement before SqlClient gives up and the call fails.
                     scCommand.CommandTimeout = 30
-                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
+                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
                     ' A Nothing string leaves Value unset, and SqlClient then does not send the
                     ' parameter, so the server reports it as missing instead of storing NULL. Only
                     ' the row-based overloads can write NULL.
-                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                    scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                    scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                     scCommand.ExecuteNonQuery()
                 End Using
 
@@ -119,9 +119,9 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                 scCommand.ExecuteNonQuery()
             End Using
 
@@ -178,9 +178,9 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                 scCommand.ExecuteNonQuery()
             End Using
 
@@ -247,9 +247,9 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                     scCommand.CommandTimeout = 30
-                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                    scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                    scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                     scCommand.ExecuteNonQuery()
                 End Using
 
@@ -336,8 +336,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                     scCommand.CommandTimeout = 30
-                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
+                    scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                    scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
                     ' A SqlParameter can belong to only one command's collection, so every call
                     ' needs new parameter objects; passing the same ones to a second call throws.
                     ' A parameter named @fldProductSelectionIndex or @fldProductSelectionCode
@@ -374,9 +374,9 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                 scCommand.ExecuteNonQuery()
             End Using
 
@@ -441,8 +441,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
                 ' Same rules as the other column-list overload: fresh SqlParameter objects per
                 ' call, and no parameter may reuse the names of the two key parameters.
                 scCommand.Parameters.AddRange(aspParams)
@@ -472,9 +472,9 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
-                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = CType(strfldProductSelectionDescription, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
+                scCommand.Parameters.Add("@fldProductSelectionDescription", SqlDbType.VarChar).Value = strfldProductSelectionDescription
                 scCommand.ExecuteNonQuery()
             End Using
 
@@ -540,8 +540,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = CType(intfldProductSelectionIndex, Integer)
-                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = CType(strfldProductSelectionCode, String)
+                scCommand.Parameters.Add("@fldProductSelectionIndex", SqlDbType.Int).Value = intfldProductSelectionIndex
+                scCommand.Parameters.Add("@fldProductSelectionCode", SqlDbType.VarChar).Value = strfldProductSelectionCode
                 ' Same rules as the other column-list overloads: fresh SqlParameter objects per
                 ' call, and no parameter may reuse the names of the two key parameters.
                 scCommand.Parameters.AddRange(aspParams)

@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                     cmdDataCommand.CommandTimeout = 30
                     ' Passing an Int64 makes AddWithValue infer SqlDbType.BigInt for the key
                     ' parameter.
-                    cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", CType(lngfldServiceTasksTypeID, Int64))
+                    cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", lngfldServiceTasksTypeID)
 
                     Using adpDataAdapter As New SqlClient.SqlDataAdapter(cmdDataCommand)
                         ' Repeating the same key on the same DataSet appends a second copy unless
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                 cnDataConnection.Open()
                 Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, cnDataConnection)
                     cmdDataCommand.CommandTimeout = 30
-                    cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", CType(lngfldServiceTasksTypeID, Int64))
+                    cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", lngfldServiceTasksTypeID)
 
                     Using adpDataAdapter As New SqlClient.SqlDataAdapter(cmdDataCommand)
                         adpDataAdapter.Fill(dsDataSet, "ServiceTasksType")
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
                 ' The Int64 value gives a BigInt parameter.
-                cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", CType(lngfldServiceTasksTypeID, Int64))
+                cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", lngfldServiceTasksTypeID)
 
                 Using adpDataAdapter As New SqlClient.SqlDataAdapter(cmdDataCommand)
                     adpDataAdapter.Fill(dsDataSet, "ServiceTasksType")
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
-                cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", CType(lngfldServiceTasksTypeID, Int64))
+                cmdDataCommand.Parameters.AddWithValue("@fldServiceTasksTypeID", lngfldServiceTasksTypeID)
 
                 Using adpDataAdapter As New SqlClient.SqlDataAdapter(cmdDataCommand)
                     adpDataAdapter.Fill(dsDataSet, "ServiceTasksType")

@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
             ' as an empty string.
             prmReturn.Value = DBNull.Value
         Else
-            prmReturn.Value = CType(strfldSubOperationProductCode, String)
+            prmReturn.Value = strfldSubOperationProductCode
         End If
         Return prmReturn
     End Function
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
             ' machine names intact, unlike the VarChar product code.
             prmReturn.Value = DBNull.Value
         Else
-            prmReturn.Value = CType(strSubOperationMachineName, String)
+            prmReturn.Value = strSubOperationMachineName
         End If
         Return prmReturn
     End Function

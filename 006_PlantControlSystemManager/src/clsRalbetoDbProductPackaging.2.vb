@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 With cmd.Parameters.Add("@ProductPackagingID", SqlDbType.Int)
                     ' The key is always typed as Int. Callers cannot change its type through
                     ' aspParams.
-                    .Value = CType(intProductPackagingID, Integer)
+                    .Value = intProductPackagingID
                 End With
 
                 'Add in the column update parameters:
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                     'Set the timeout to 15 seconds:
                     cmdData.CommandTimeout = 15
                     ' AddWithValue infers SqlDbType.Int from the Integer value.
-                    cmdData.Parameters.AddWithValue("@ProductPackagingID", CType(intProductPackagingID, Integer))
+                    cmdData.Parameters.AddWithValue("@ProductPackagingID", intProductPackagingID)
 
                     'Create a data adapter:
                     Using daData As New SqlDataAdapter(cmdData)
@@ -811,7 +811,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                     'Set the timeout to 15 seconds:
                     cmdData.CommandTimeout = 15
                     ' AddWithValue infers SqlDbType.Int from the Integer value.
-                    cmdData.Parameters.AddWithValue("@ProductPackagingID", CType(intProductPackagingID, Integer))
+                    cmdData.Parameters.AddWithValue("@ProductPackagingID", intProductPackagingID)
 
                     'Create a data adapter:
                     Using daData As New SqlDataAdapter(cmdData)
@@ -864,7 +864,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 Using cmdData As New SqlCommand(strSql, conData)
                     'Set the timeout to 15 seconds:
                     cmdData.CommandTimeout = 15
-                    cmdData.Parameters.AddWithValue("@ProductPackagingID", CType(intProductPackagingID, Integer))
+                    cmdData.Parameters.AddWithValue("@ProductPackagingID", intProductPackagingID)
 
                     'Create a data adapter:
                     Using daData As New SqlDataAdapter(cmdData)

@@ -55,9 +55,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 				' All three criteria must match exactly. If a string argument is Nothing, the
 				' parameter value is null rather than DBNull, and the server rejects the query as
 				' missing that parameter.
-				scCommand.Parameters.AddWithValue("@SecurityLevelID", CType(intSecurityLevelID, System.Int32))
-				scCommand.Parameters.AddWithValue("@SecurityLevelForm", CType(strSecurityLevelForm, System.String))
-				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", CType(strSecurityLevelFieldsEnabled, System.String))
+				scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
+				scCommand.Parameters.AddWithValue("@SecurityLevelForm", strSecurityLevelForm)
+				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", strSecurityLevelFieldsEnabled)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dsDataSet As New clsRalbetoDsSecurityLevelDetails 
 					' The table name passed here must match the typed table in
@@ -115,9 +115,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = CLng(15)
-				scCommand.Parameters.AddWithValue("@SecurityLevelID", CType(intSecurityLevelID, System.Int32))
-				scCommand.Parameters.AddWithValue("@SecurityLevelForm", CType(strSecurityLevelForm, System.String))
-				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", CType(strSecurityLevelFieldsEnabled, System.String))
+				scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
+				scCommand.Parameters.AddWithValue("@SecurityLevelForm", strSecurityLevelForm)
+				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", strSecurityLevelFieldsEnabled)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dsDataSet As New clsRalbetoDsSecurityLevelDetails 
 					sdaDataAdapter.Fill(dsDataSet, "SecurityLevelDetails")
@@ -489,9 +489,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' Passing Nothing works only when no transaction is open on the connection.
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = CLng(15)
-				scCommand.Parameters.AddWithValue("@SecurityLevelID", CType(intSecurityLevelID, System.Int32))
-				scCommand.Parameters.AddWithValue("@SecurityLevelForm", CType(strSecurityLevelForm, System.String))
-				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", CType(strSecurityLevelFieldsEnabled, System.String))
+				scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
+				scCommand.Parameters.AddWithValue("@SecurityLevelForm", strSecurityLevelForm)
+				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", strSecurityLevelFieldsEnabled)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Using dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails
 						sdaDataAdapter.Fill(dtDataTable)
