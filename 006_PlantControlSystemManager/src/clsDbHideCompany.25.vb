@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 			Next
 			' CObj makes this a runtime array cast. It throws unless the array that Select returns
 			' was created with clsDrHideCompany as its element type.
-			adrRows = CType(CObj(dtTable.Select(String.Join(" AND ", astrFilterParts.ToArray))), clsDbHideCompany.clsDrHideCompany())
+			adrRows = CType(dtTable.Select(String.Join(" AND ", astrFilterParts.ToArray)), clsDbHideCompany.clsDrHideCompany())
 			' When several rows match, only the first in the order Select returns is used. No
 			' match gives Nothing.
 			If adrRows Is Nothing OrElse adrRows.Length = 0 Then

@@ -448,8 +448,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
                     'set command timeout
                     cmdToExecute.CommandTimeout = 30
                     ' A Long value is sent as a bigint parameter.
-                    cmdToExecute.Parameters.AddWithValue("@fldLotID", CObj(lngfldLotID))
-                    cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", CObj(lngDestfldKillDestinationID))
+                    cmdToExecute.Parameters.AddWithValue("@fldLotID", lngfldLotID)
+                    cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", lngDestfldKillDestinationID)
 
                     Using da As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                         da.Fill(dsDataSet, "LotDestination")
@@ -497,8 +497,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
 
                     'set command timeout
                     cmdToExecute.CommandTimeout = 30
-                    cmdToExecute.Parameters.AddWithValue("@fldLotID", CObj(lngfldLotID))
-                    cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", CObj(lngDestfldKillDestinationID))
+                    cmdToExecute.Parameters.AddWithValue("@fldLotID", lngfldLotID)
+                    cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", lngDestfldKillDestinationID)
 
                     Using da As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                         da.Fill(dsDataSet, "LotDestination")
@@ -833,8 +833,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
 
                 'set command timeout
                 cmdToExecute.CommandTimeout = 30
-                cmdToExecute.Parameters.AddWithValue("@fldLotID", CObj(lngfldLotID))
-                cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", CObj(lngDestfldKillDestinationID))
+                cmdToExecute.Parameters.AddWithValue("@fldLotID", lngfldLotID)
+                cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", lngDestfldKillDestinationID)
 
                 Using da As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     da.Fill(dsDataSet, "LotDestination")
@@ -874,8 +874,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
 
                 'set command timeout
                 cmdToExecute.CommandTimeout = 30
-                cmdToExecute.Parameters.AddWithValue("@fldLotID", CObj(lngfldLotID))
-                cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", CObj(lngDestfldKillDestinationID))
+                cmdToExecute.Parameters.AddWithValue("@fldLotID", lngfldLotID)
+                cmdToExecute.Parameters.AddWithValue("@DestfldKillDestinationID", lngDestfldKillDestinationID)
 
                 Using da As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     da.Fill(dsDataSet, "LotDestination")

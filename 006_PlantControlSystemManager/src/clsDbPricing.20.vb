@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbPricing
 						If (dtT.Rows.Count > 0) Then
 
 							' Use first row from temp database table.
-							drReturn = CType(CObj(dtT.Rows(0)), clsDbPricing.clsDrPricing)
+							drReturn = CType(dtT.Rows(0), clsDbPricing.clsDrPricing)
 						End If
 					End Using
 				End Using
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbPricing
 						If (dtT.Rows.Count > 0) Then
 
 							' Use first row from temp database table.
-							drReturn = CType(CObj(dtT.Rows(0)), clsDbPricing.clsDrPricing)
+							drReturn = CType(dtT.Rows(0), clsDbPricing.clsDrPricing)
 						End If
 					End Using
 				End Using

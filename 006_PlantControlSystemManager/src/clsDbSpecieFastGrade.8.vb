@@ -27,8 +27,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
                     ' The timeout is in seconds. When it expires, ExecuteNonQuery throws a
                     ' SqlException, which is wrapped below.
                     scCommand.CommandTimeout = 30
-                    scCommand.Parameters.AddWithValue("@fldSpecieCode", CObj(shtfldSpecieCode))
-                    scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", CObj(shtfldSpeciesFastGradeID))
+                    scCommand.Parameters.AddWithValue("@fldSpecieCode", shtfldSpecieCode)
+                    scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", shtfldSpeciesFastGradeID)
                     scCommand.ExecuteNonQuery()
                 End Using
 
@@ -119,8 +119,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             ' already be open.
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.AddWithValue("@fldSpecieCode", CObj(shtfldSpecieCode))
-                scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", CObj(shtfldSpeciesFastGradeID))
+                scCommand.Parameters.AddWithValue("@fldSpecieCode", shtfldSpecieCode)
+                scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", shtfldSpeciesFastGradeID)
                 scCommand.ExecuteNonQuery()
             End Using
         Catch xException As System.Threading.ThreadAbortException
@@ -196,8 +196,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             ' stay with the caller.
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
-                scCommand.Parameters.AddWithValue("@fldSpecieCode", CObj(shtfldSpecieCode))
-                scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", CObj(shtfldSpeciesFastGradeID))
+                scCommand.Parameters.AddWithValue("@fldSpecieCode", shtfldSpecieCode)
+                scCommand.Parameters.AddWithValue("@fldSpeciesFastGradeID", shtfldSpeciesFastGradeID)
                 scCommand.ExecuteNonQuery()
             End Using
         Catch xException As System.Threading.ThreadAbortException
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     Friend Shared Function ParamfldSpecieCode(ByVal shtfldSpecieCode As Int16) As SqlParameter
 
         ' SmallInt matches the Int16 argument and the Int16 column in the typed table.
-        Return New SqlParameter() With {.ParameterName = "@fldSpecieCode", .SqlDbType = SqlDbType.SmallInt, .Value = CObj(shtfldSpecieCode)}
+        Return New SqlParameter() With {.ParameterName = "@fldSpecieCode", .SqlDbType = SqlDbType.SmallInt, .Value = shtfldSpecieCode}
     End Function
 
     '**********************************************************************
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     '**********************************************************************
     Friend Shared Function ParamfldSpeciesFastGradeID(ByVal shtfldSpeciesFastGradeID As Int16) As SqlParameter
 
-        Return New SqlParameter() With {.ParameterName = "@fldSpeciesFastGradeID", .SqlDbType = SqlDbType.SmallInt, .Value = CObj(shtfldSpeciesFastGradeID)}
+        Return New SqlParameter() With {.ParameterName = "@fldSpeciesFastGradeID", .SqlDbType = SqlDbType.SmallInt, .Value = shtfldSpeciesFastGradeID}
     End Function
 
     '**********************************************************************
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
         ' VarChar is set explicitly, because a String given to AddWithValue would be sent as
         ' NVarChar.
-        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = CObj(strfldGradeCode)}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldGradeCode}
     End Function
 
     '**********************************************************************
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
         ' Literal % is escaped and the value is wrapped for a contains match, so "ab%" becomes
         ' "%ab[%]%".
-        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = CObj("%" + strfldGradeCode.Replace("%", "[%]") + "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldGradeCode.Replace("%", "[%]") + "%"}
     End Function
 
 

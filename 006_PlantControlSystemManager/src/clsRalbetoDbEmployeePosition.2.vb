@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                         ' An empty table leaves the result as Nothing, so callers must check for
                         ' it.
                         If dtTable.Rows.Count > 0 Then
-                            GetDataRow = CType(CObj(dtTable.Rows(0)), clsRalbetoDrEmployeePosition)
+                            GetDataRow = CType(dtTable.Rows(0), clsRalbetoDrEmployeePosition)
                         End If
                     End Using
                 End Using

@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     Public Default ReadOnly Property Item(ByVal index As Integer) As clsRalbetoDrSpecie
       Get
         ' Index runs from 0 to Count - 1.
-        Return CType(CType(Me.Rows(index), DataRow), clsRalbetoDrSpecie)
+        Return CType(Me.Rows(index), clsRalbetoDrSpecie)
       End Get
     End Property 'Item
 

@@ -810,7 +810,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
       ' The cast succeeds only when the runtime type of the array Select returns is
       ' clsRalbetoDrVehicle(). Otherwise it throws InvalidCastException, which is wrapped below.
-      Dim drarFind() As clsRalbetoDrVehicle = DirectCast(CObj(dtTable.Select(String.Join(" AND ", strWheres.ToArray()))), clsRalbetoDrVehicle())
+      Dim drarFind() As clsRalbetoDrVehicle = DirectCast(dtTable.Select(String.Join(" AND ", strWheres.ToArray())), clsRalbetoDrVehicle())
       If drarFind Is Nothing OrElse drarFind.Length = 0 Then
         Return Nothing
       Else
