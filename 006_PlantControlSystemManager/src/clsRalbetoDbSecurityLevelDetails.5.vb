@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				' The timeout is 15 seconds. A slower query raises a SqlException, which reaches
 				' the caller as an ApplicationException.
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				' All three criteria must match exactly. If a string argument is Nothing, the
 				' parameter value is null rather than DBNull, and the server rejects the query as
 				' missing that parameter.
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			 & "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
 				scCommand.Parameters.AddWithValue("@SecurityLevelForm", strSecurityLevelForm)
 				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", strSecurityLevelFieldsEnabled)
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				' A SqlParameter can belong to only one parameter collection. Passing the same
 				' parameter objects to a second call is rejected, and the error arrives wrapped as
 				' an ApplicationException.
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dsDataSet As New clsRalbetoDsSecurityLevelDetails 
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' transaction or execution fails. Nothing is accepted only when no transaction is
 			' open.
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Using dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails
 						sdaDataAdapter.Fill(dtDataTable)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Using dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Using dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' The command is given stTransaction, so the same pending-transaction rule applies.
 			' Passing Nothing works only when no transaction is open on the connection.
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
 				scCommand.Parameters.AddWithValue("@SecurityLevelForm", strSecurityLevelForm)
 				scCommand.Parameters.AddWithValue("@SecurityLevelFieldsEnabled", strSecurityLevelFieldsEnabled)
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' There is no WHERE clause, so every row of the table is read into the typed table.
 			strSQL = "SELECT [SecurityLevelID], [SecurityLevelForm], [SecurityLevelFieldsEnabled] FROM [SecurityLevelDetails]"
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
 					sdaDataAdapter.Fill(dtDataTable)
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' never reaches the server.
 			strSQL = "SELECT [SecurityLevelID], [SecurityLevelForm], [SecurityLevelFieldsEnabled] FROM [SecurityLevelDetails] ORDER BY " & SafeOrderBy(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
 					sdaDataAdapter.Fill(dtDataTable)
@@ -638,7 +638,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' have been joined.
 			strSQL &= " ORDER BY " & SafeOrderBy(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
@@ -764,7 +764,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' first.
 			strSQL &= " ORDER BY " & SafeOrderBy(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
-				scCommand.CommandTimeout = CLng(15)
+				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
 				Using sdaDataAdapter As New SqlDataAdapter(scCommand)
 					Dim dtDataTable As New clsRalbetoDbSecurityLevelDetails.clsRalbetoDtSecurityLevelDetails 
