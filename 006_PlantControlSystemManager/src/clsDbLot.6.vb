@@ -407,9 +407,7 @@ Partial Friend NotInheritable Class clsDbLot
         ' would change the value read here. If no identity value exists, the query returns NULL,
         ' CLng throws, and the caller sees the ApplicationException below. The value comes back as
         ' a numeric, hence the conversion to Long.
-        Dim lngNewIdentity As Long = CLng(cmdToGetIdentity.ExecuteScalar())
-
-        Return lngNewIdentity
+        Return CLng(cmdToGetIdentity.ExecuteScalar())
       End Using
     Catch ex As System.Threading.ThreadAbortException
       ' This rethrows the abort unchanged so it is not wrapped as an ApplicationException by the
