@@ -864,13 +864,13 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & "FROM [BatchFile]"
 
 			' Create a connection object
-			Using cnBB As New SqlConnection(Connection.PcsConnectionString)
+			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 
 				' Open the connection
-				cnBB.Open()
+				cnConnection.Open()
 
 				' Create a command object
-				Using cmdCommand As New SqlCommand(strSQL, cnBB)
+				Using cmdCommand As New SqlCommand(strSQL, cnConnection)
 
 					' Specify 30 seconds for a timeout
 					cmdCommand.CommandTimeout = 30
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 				End Using
 
 				' Close the connection
-				cnBB.Close()
+				cnConnection.Close()
 			End Using
 
 		Catch excA As System.Threading.ThreadAbortException

@@ -319,10 +319,10 @@ Friend Shared Sub Delete(ByVal lngfldPalletStockID As Long, lngfldTransactionID 
 		Dim strSQL As String = "DELETE FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime"
 		' This overload opens its own connection with no transaction. The delete takes effect
 		' at once and is not rolled back with any caller's work.
-		Using cnCleaningGroup As New SqlConnection(Connection.PcsConnectionString)
-			cnCleaningGroup.Open()
+		Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
+			cnConnection.Open()
 
-			Using cmdCommand As New SqlCommand(strSQL, cnCleaningGroup)
+			Using cmdCommand As New SqlCommand(strSQL, cnConnection)
 				cmdCommand.CommandTimeout = 30
 				cmdCommand.Parameters.AddWithValue("@fldPalletStockID", lngfldPalletStockID)
 				cmdCommand.Parameters.AddWithValue("@fldTransactionID", lngfldTransactionID)
@@ -331,7 +331,7 @@ Friend Shared Sub Delete(ByVal lngfldPalletStockID As Long, lngfldTransactionID 
 				' Deleting a key that does not exist affects zero rows and raises no error.
 				cmdCommand.ExecuteNonQuery()
 			End Using
-			cnCleaningGroup.Close()
+			cnConnection.Close()
 		End Using
 	Catch err As System.Threading.ThreadAbortException
 		Throw

@@ -116,10 +116,10 @@ Partial Friend NotInheritable Class clsDbPricing
 			 "SELECT [fldPricingCode], [fldPricingName], [fldPricingMinWeight], [fldPricingMaxWeightUnit], [fldPricingMinFat], [fldPricingMinFatPenalty], [fldPricingMinWeightUnit], [fldPricingMSAPenalty], [fldPricingDentureThreshold], [fldPricingDentureThersholdPenalty], [fldPricingDentureThresholdUnit], [fldPricingDentureLevel1], [fldPricingDentureLevel1Penalty], [fldPricingDentureLevel2], [fldPricingDentureLevel2Penalty], [fldPricingMinWeight2], [fldPricingMaxWeight2], [fldPricingMinWeightUnit2], [fldPricingMaxWeightUnit2], [fldPricingFat1Min], [fldPricingFat1Penalty], [fldPricingFat2Penalty], [fldPricingFat1Max], [fldPricingFat2Max], [fldPricingFat2Min], [fldPricingFat3Min], [fldPricingFat3Max], [fldPricingFat3Penalty], [fldPricingFat4Min], [fldPricingFat4Max], [fldPricingFat4Penalty], [fldPricingFat5Min], [fldPricingFat5Max], [fldPricingFat5Penalty], [fldPricingMaxWeight], [fldPricingMinWeight3], [fldPricingMinWeightUnit3], [fldPricingMaxWeight3], [fldPricingMaxWeightUnit3], [fldPricingMinWeight4], [fldPricingMinWeightUnit4], [fldPricingMaxWeightUnit4], [fldPricingMaxWeight4], [fldPricingWeightPenalty], [fldPricingWeightPenalty2], [fldPricingWeightPenalty3], [fldPricingWeightPenalty4], [fldPricingMinWeight5], [fldPricingMinWeightUnit5], [fldPricingWeightPenalty5], [fldPricingMaxWeight5], [fldPricingMaxWeightUnit5], [fldPricingMinWeight6], [fldPricingMinWeightUnit6], [fldPricingWeightPenalty6], [fldPricingMaxWeight6], [fldPricingMaxWeightUnit6], [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing]" & _
 			 " WHERE [fldPricingCode] = @fldPricingCode"
 
-			Using scnHKT As New SqlConnection(Connection.PcsConnectionString)
-				scnHKT.Open()
+			Using objConnection As New SqlConnection(Connection.PcsConnectionString)
+				objConnection.Open()
 
-				Using cmdSelect As New SqlCommand(strGetDataSetSQL, scnHKT)
+				Using cmdSelect As New SqlCommand(strGetDataSetSQL, objConnection)
 					cmdSelect.CommandTimeout = 30
 					' AddWithValue types the parameter from the .NET String. If strfldPricingCode
 					' is Nothing, the parameter carries no value and the server refuses the query,
@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsDbPricing
 					End Using
 				End Using
 
-				scnHKT.Close()
+				objConnection.Close()
 
 			End Using
 
@@ -164,10 +164,10 @@ Partial Friend NotInheritable Class clsDbPricing
 			 "SELECT [fldPricingCode], [fldPricingName], [fldPricingMinWeight], [fldPricingMaxWeightUnit], [fldPricingMinFat], [fldPricingMinFatPenalty], [fldPricingMinWeightUnit], [fldPricingMSAPenalty], [fldPricingDentureThreshold], [fldPricingDentureThersholdPenalty], [fldPricingDentureThresholdUnit], [fldPricingDentureLevel1], [fldPricingDentureLevel1Penalty], [fldPricingDentureLevel2], [fldPricingDentureLevel2Penalty], [fldPricingMinWeight2], [fldPricingMaxWeight2], [fldPricingMinWeightUnit2], [fldPricingMaxWeightUnit2], [fldPricingFat1Min], [fldPricingFat1Penalty], [fldPricingFat2Penalty], [fldPricingFat1Max], [fldPricingFat2Max], [fldPricingFat2Min], [fldPricingFat3Min], [fldPricingFat3Max], [fldPricingFat3Penalty], [fldPricingFat4Min], [fldPricingFat4Max], [fldPricingFat4Penalty], [fldPricingFat5Min], [fldPricingFat5Max], [fldPricingFat5Penalty], [fldPricingMaxWeight], [fldPricingMinWeight3], [fldPricingMinWeightUnit3], [fldPricingMaxWeight3], [fldPricingMaxWeightUnit3], [fldPricingMinWeight4], [fldPricingMinWeightUnit4], [fldPricingMaxWeightUnit4], [fldPricingMaxWeight4], [fldPricingWeightPenalty], [fldPricingWeightPenalty2], [fldPricingWeightPenalty3], [fldPricingWeightPenalty4], [fldPricingMinWeight5], [fldPricingMinWeightUnit5], [fldPricingWeightPenalty5], [fldPricingMaxWeight5], [fldPricingMaxWeightUnit5], [fldPricingMinWeight6], [fldPricingMinWeightUnit6], [fldPricingWeightPenalty6], [fldPricingMaxWeight6], [fldPricingMaxWeightUnit6], [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing]" & _
 			 " WHERE [fldPricingCode] = @fldPricingCode ORDER BY " & strOrderBy
 
-			Using scnHKT As New SqlConnection(Connection.PcsConnectionString)
-				scnHKT.Open()
+			Using objConnection As New SqlConnection(Connection.PcsConnectionString)
+				objConnection.Open()
 
-				Using cmdSelect As New SqlCommand(strGetDataSetSortSQL, scnHKT)
+				Using cmdSelect As New SqlCommand(strGetDataSetSortSQL, objConnection)
 					cmdSelect.CommandTimeout = 30
 					cmdSelect.Parameters.AddWithValue("@fldPricingCode", strfldPricingCode)
 
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbPricing
 					End Using
 				End Using
 
-				scnHKT.Close()
+				objConnection.Close()
 			End Using
 
 		Catch tExc As Threading.ThreadAbortException
@@ -208,10 +208,10 @@ Partial Friend NotInheritable Class clsDbPricing
 			 "SELECT [fldPricingCode], [fldPricingName], [fldPricingMinWeight], [fldPricingMaxWeightUnit], [fldPricingMinFat], [fldPricingMinFatPenalty], [fldPricingMinWeightUnit], [fldPricingMSAPenalty], [fldPricingDentureThreshold], [fldPricingDentureThersholdPenalty], [fldPricingDentureThresholdUnit], [fldPricingDentureLevel1], [fldPricingDentureLevel1Penalty], [fldPricingDentureLevel2], [fldPricingDentureLevel2Penalty], [fldPricingMinWeight2], [fldPricingMaxWeight2], [fldPricingMinWeightUnit2], [fldPricingMaxWeightUnit2], [fldPricingFat1Min], [fldPricingFat1Penalty], [fldPricingFat2Penalty], [fldPricingFat1Max], [fldPricingFat2Max], [fldPricingFat2Min], [fldPricingFat3Min], [fldPricingFat3Max], [fldPricingFat3Penalty], [fldPricingFat4Min], [fldPricingFat4Max], [fldPricingFat4Penalty], [fldPricingFat5Min], [fldPricingFat5Max], [fldPricingFat5Penalty], [fldPricingMaxWeight], [fldPricingMinWeight3], [fldPricingMinWeightUnit3], [fldPricingMaxWeight3], [fldPricingMaxWeightUnit3], [fldPricingMinWeight4], [fldPricingMinWeightUnit4], [fldPricingMaxWeightUnit4], [fldPricingMaxWeight4], [fldPricingWeightPenalty], [fldPricingWeightPenalty2], [fldPricingWeightPenalty3], [fldPricingWeightPenalty4], [fldPricingMinWeight5], [fldPricingMinWeightUnit5], [fldPricingWeightPenalty5], [fldPricingMaxWeight5], [fldPricingMaxWeightUnit5], [fldPricingMinWeight6], [fldPricingMinWeightUnit6], [fldPricingWeightPenalty6], [fldPricingMaxWeight6], [fldPricingMaxWeightUnit6], [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing]" & _
 			 " WHERE [fldPricingCode] = @fldPricingCode"
 
-			Using scnHKT As New SqlConnection(Connection.PcsConnectionString)
-				scnHKT.Open()
+			Using objConnection As New SqlConnection(Connection.PcsConnectionString)
+				objConnection.Open()
 
-				Using cmdSelect As New SqlCommand(strGetRecordSql, scnHKT)
+				Using cmdSelect As New SqlCommand(strGetRecordSql, objConnection)
 					cmdSelect.CommandTimeout = 30
 					cmdSelect.Parameters.AddWithValue("@fldPricingCode", strfldPricingCode)
 
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbPricing
 					End Using
 				End Using
 
-				scnHKT.Close()
+				objConnection.Close()
 
 			End Using
 

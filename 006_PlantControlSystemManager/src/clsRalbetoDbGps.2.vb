@@ -71,9 +71,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
             Next
             Dim strSQL As String = "UPDATE [Gps] " & _
                     "SET " & String.Join(", ", aryFields.ToArray()) & " WHERE [GpsID] = @GpsID"
-            Using scScheduler As New SqlConnection(Connection.RalbetoConnectionString)
-                scScheduler.Open()
-                Using scCommand As SqlCommand = New SqlCommand(strSQL, scScheduler)
+            Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
+                scConnection.Open()
+                Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                     With scCommand
                         .CommandTimeout = 15
                         .Parameters.Add("@GpsID", SqlDbType.Int).Value = intGpsID
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                         .ExecuteNonQuery()
                     End With
                 End Using
-                scScheduler.Close()
+                scConnection.Close()
             End Using
         Catch exThreadAbort As Threading.ThreadAbortException
             Throw

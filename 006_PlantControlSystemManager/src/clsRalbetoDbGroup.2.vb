@@ -121,9 +121,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]"
       ' Each read opens and closes its own connection and uses no transaction, unlike Update,
       ' which runs on the caller's.
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           Using adpTable As New SqlDataAdapter(cmSql)
             Using dtTable As New clsRalbetoDbGroup.clsRalbetoDtGroup
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         End Using
         ' This line is skipped when an exception is thrown; leaving the Using block still closes
         ' the connection in that case.
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -175,9 +175,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         ' A DBNull value compared with = matches no rows under ANSI null handling.
         strSql &= " WHERE " & Join(strWhereClauses.ToArray(), " AND ")
       End If
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             End Using
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -230,9 +230,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       If strWhereClauses.Count > 0 Then
         strSql &= " WHERE " & Join(strWhereClauses.ToArray(), " AND ")
       End If
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             End Using
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -262,9 +262,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       Dim strSql As String
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] WHERE [GroupID] = @GroupID"
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddWithValue("@GroupID", intGroupID)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             End Using
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -297,9 +297,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       Dim strSql As String
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]"
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           Using adpTable As New SqlDataAdapter(cmSql)
             ' The table is created before Fill, so an empty result gives an empty table, never
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTable)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -328,16 +328,16 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]" _
        & " ORDER BY " & ValidOrderBy(strOrderBy)
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           Using adpTable As New SqlDataAdapter(cmSql)
             GetDataTableSort = New clsRalbetoDbGroup.clsRalbetoDtGroup
             adpTable.Fill(GetDataTableSort)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -369,9 +369,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       If strWhereClauses.Count > 0 Then
         strSql &= " WHERE " & Join(strWhereClauses.ToArray(), " AND ")
       End If
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTable)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -413,9 +413,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       End If
       ' Appended after the WHERE clause, as SQL requires.
       strSql &= " ORDER BY " & ValidOrderBy(strOrderBy)
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTableSort)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -458,9 +458,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       If strWhereClauses.Count > 0 Then
         strSql &= " WHERE " & Join(strWhereClauses.ToArray(), " AND ")
       End If
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTableLike)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -506,9 +506,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         strSql &= " WHERE " & Join(strWhereClauses.ToArray(), " AND ")
       End If
       strSql &= " ORDER BY " & ValidOrderBy(strOrderBy)
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddRange(aspParams)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTableLikeSort)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -535,9 +535,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       Dim strSql As String
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] WHERE [GroupID] = @GroupID"
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddWithValue("@GroupID", intGroupID)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTable)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -566,9 +566,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] WHERE [GroupID] = @GroupID" _
        & " ORDER BY " & ValidOrderBy(strOrderBy)
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           cmSql.Parameters.AddWithValue("@GroupID", intGroupID)
           Using adpTable As New SqlDataAdapter(cmSql)
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataTableSort)
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -598,9 +598,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       Dim strSql As String
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]"
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           Using adpTable As New SqlDataAdapter(cmSql)
             GetDataSet = New clsRalbetoDsGroup
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             adpTable.Fill(GetDataSet, "Group")
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw
@@ -629,16 +629,16 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
       strSql = "" _
        & "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]" _
        & " ORDER BY " & ValidOrderBy(strOrderBy)
-      Using cnGif As New SqlConnection(Connection.RalbetoConnectionString)
-        cnGif.Open()
-        Using cmSql As New SqlCommand(strSql, cnGif)
+      Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
+        cnConnection.Open()
+        Using cmSql As New SqlCommand(strSql, cnConnection)
           cmSql.CommandTimeout = 15
           Using adpTable As New SqlDataAdapter(cmSql)
             GetDataSetSort = New clsRalbetoDsGroup
             adpTable.Fill(GetDataSetSort, "Group")
           End Using
         End Using
-        cnGif.Close()
+        cnConnection.Close()
       End Using
     Catch OriginalException As System.Threading.ThreadAbortException
       Throw

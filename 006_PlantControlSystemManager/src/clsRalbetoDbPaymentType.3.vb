@@ -43,10 +43,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                 strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -109,10 +109,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
             strSql &= " ORDER BY " & OrderByClause(strOrderBy)
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -180,10 +180,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                 strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -250,10 +250,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 
             strSql &= " ORDER BY " & OrderByClause(strOrderBy)
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -309,10 +309,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             "WHERE " & _
             "[PaymentTypeID] = @PaymentTypeID"
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddWithValue("@PaymentTypeID", intPaymentTypeID)
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch ex As Threading.ThreadAbortException
@@ -368,9 +368,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             "[PaymentTypeID] = @PaymentTypeID " & _
             "ORDER BY " & OrderByClause(strOrderBy)
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
                     cmSelect.Parameters.AddWithValue("@PaymentTypeID", intPaymentTypeID)
                     Using daPaymentType As New SqlClient.SqlDataAdapter(cmSelect)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                         daPaymentType.Fill(GetDataSetSort, "PaymentType")
                     End Using
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch ex As Threading.ThreadAbortException
@@ -422,10 +422,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                        "WHERE " & _
                        "[PaymentTypeID] = @PaymentTypeID"
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddWithValue("@PaymentTypeID", intPaymentTypeID)
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch ex As Threading.ThreadAbortException
@@ -489,10 +489,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                 strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -556,10 +556,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                 strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
 
-            Using cnNorthwind As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                cnNorthwind.Open()
+            Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cnConnection.Open()
 
-                Using cmSelect As New SqlClient.SqlCommand(strSql, cnNorthwind)
+                Using cmSelect As New SqlClient.SqlCommand(strSql, cnConnection)
                     cmSelect.CommandTimeout = 15
 
                     cmSelect.Parameters.AddRange(aspParams)
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                     End Using
 
                 End Using
-                cnNorthwind.Close()
+                cnConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
