@@ -489,17 +489,17 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
     ' Deleting first makes the destination an exact copy rather than a merge with its old options.
     strSQL = "DELETE FROM [PosReceiptOptions] WHERE [ReceiptName] = @ReceiptName"
-    Using cmIRA As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
-      cmIRA.Parameters.Add("@ReceiptName", SqlDbType.VarChar).Value = strDest
-      cmIRA.ExecuteNonQuery()
+    Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+      cmCommand.Parameters.Add("@ReceiptName", SqlDbType.VarChar).Value = strDest
+      cmCommand.ExecuteNonQuery()
     End Using
 
     strSQL = "INSERT INTO [PosReceiptOptions] ([ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue]) " &
              "SELECT @NewReceiptName, [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] WHERE [ReceiptName] = @OldReceiptName"
-    Using cmIRA As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
-      cmIRA.Parameters.Add("@OldReceiptName", SqlDbType.VarChar).Value = strSource
-      cmIRA.Parameters.Add("@NewReceiptName", SqlDbType.VarChar).Value = strDest
-      cmIRA.ExecuteNonQuery()
+    Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+      cmCommand.Parameters.Add("@OldReceiptName", SqlDbType.VarChar).Value = strSource
+      cmCommand.Parameters.Add("@NewReceiptName", SqlDbType.VarChar).Value = strDest
+      cmCommand.ExecuteNonQuery()
     End Using
 
   End Sub

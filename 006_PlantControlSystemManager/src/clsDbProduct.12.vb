@@ -129,517 +129,517 @@ Partial Friend NotInheritable Class clsDbProduct
             ' stTransaction also makes this update commit or roll back together with the caller's
             ' other work. Using disposes only the command; the connection stays open for the
             ' caller.
-            Using scICCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
+            Using scCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
                 ' Thirty seconds is also the SqlCommand default. The time includes any wait for
                 ' locks that other transactions hold on the row. A timeout surfaces as a
                 ' SqlException and is wrapped by the handler at the end.
-                scICCommand.CommandTimeout = 30
+                scCommand.CommandTimeout = 30
 
                 ' This parameter feeds only the WHERE clause. It is added first, but since binding
                 ' is by name it could go anywhere. It has no DBNull mapping. A parameter whose
                 ' Value is Nothing is treated by SqlClient as not supplied, and the server then
                 ' rejects the statement, so the caller must pass a real code.
-                scICCommand.Parameters.Add("@fldProductCode", SqlDbType.VarChar).Value = strfldProductCode
+                scCommand.Parameters.Add("@fldProductCode", SqlDbType.VarChar).Value = strfldProductCode
                 ' The barcode is a plain Long and is always written. Zero is stored as 0, never as
                 ' NULL, so this method cannot clear the barcode.
-                scICCommand.Parameters.Add("@fldProductEANBarcode", SqlDbType.BigInt).Value = lngfldProductEANBarcode
+                scCommand.Parameters.Add("@fldProductEANBarcode", SqlDbType.BigInt).Value = lngfldProductEANBarcode
                 ' Like the product code, the general statement and the description have no Nothing
                 ' check, so the caller must supply a string for each. An empty string is stored as
                 ' an empty string.
-                scICCommand.Parameters.Add("@fldProductGeneralStatement", SqlDbType.VarChar).Value = strfldProductGeneralStatement
-                scICCommand.Parameters.Add("@fldProductDescription", SqlDbType.VarChar).Value = strfldProductDescription
+                scCommand.Parameters.Add("@fldProductGeneralStatement", SqlDbType.VarChar).Value = strfldProductGeneralStatement
+                scCommand.Parameters.Add("@fldProductDescription", SqlDbType.VarChar).Value = strfldProductDescription
                 ' For a Nullable(Of T), Is Nothing is true exactly when HasValue is False, so both
                 ' halves test the same case. DBNull.Value is needed because a Value of Nothing
                 ' counts as a missing parameter, not as SQL NULL. Every "Is Nothing ... DBNull"
                 ' block below follows this rule.
                 If decfldProductFixWeight Is Nothing OrElse Not decfldProductFixWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductFixWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductFixWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
                     ' Assigning the nullable boxes its underlying Decimal, so the parameter
                     ' receives a plain number. Money keeps four decimal places, so a weight of
                     ' 1.23456 is held to four of them. A Decimal beyond the Money range, roughly
                     ' plus or minus 922 trillion, fails the whole statement.
-                    scICCommand.Parameters.Add("@fldProductFixWeight", SqlDbType.Money).Value = decfldProductFixWeight
+                    scCommand.Parameters.Add("@fldProductFixWeight", SqlDbType.Money).Value = decfldProductFixWeight
                 End If
                 If decfldProductMinWeight Is Nothing OrElse Not decfldProductMinWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMinWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMinWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMinWeight", SqlDbType.Money).Value = decfldProductMinWeight
+                    scCommand.Parameters.Add("@fldProductMinWeight", SqlDbType.Money).Value = decfldProductMinWeight
                 End If
                 If decfldProductMaxWeight Is Nothing OrElse Not decfldProductMaxWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMaxWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMaxWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMaxWeight", SqlDbType.Money).Value = decfldProductMaxWeight
+                    scCommand.Parameters.Add("@fldProductMaxWeight", SqlDbType.Money).Value = decfldProductMaxWeight
                 End If
                 ' SmallInt covers the full range of a Short, so any grade value the caller can
                 ' pass fits.
                 If shtfldProductMSAGrade Is Nothing OrElse Not shtfldProductMSAGrade.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMSAGrade", SqlDbType.SmallInt).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMSAGrade", SqlDbType.SmallInt).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMSAGrade", SqlDbType.SmallInt).Value = shtfldProductMSAGrade
+                    scCommand.Parameters.Add("@fldProductMSAGrade", SqlDbType.SmallInt).Value = shtfldProductMSAGrade
                 End If
                 ' Optional strings are tested only for Nothing. An empty string is not turned into
                 ' NULL and is stored as an empty string. A blank entry therefore stores NULL only
                 ' if the caller converts it to Nothing first.
                 If strfldProductHungStyle Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductHungStyle", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductHungStyle", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductHungStyle", SqlDbType.VarChar).Value = strfldProductHungStyle
+                    scCommand.Parameters.Add("@fldProductHungStyle", SqlDbType.VarChar).Value = strfldProductHungStyle
                 End If
                 ' The six MSA grade IDs here, and the two further down, are plain Long values.
                 ' They are always written, and "no grade" can only be stored as a number such as
                 ' 0, never as NULL.
-                scICCommand.Parameters.Add("@fldMSAGrillGradeID", SqlDbType.BigInt).Value = lngfldMSAGrillGradeID
-                scICCommand.Parameters.Add("@fldMSACornGradeID", SqlDbType.BigInt).Value = lngfldMSACornGradeID
-                scICCommand.Parameters.Add("@fldMSARoastGradeID", SqlDbType.BigInt).Value = lngfldMSARoastGradeID
-                scICCommand.Parameters.Add("@fldMSAStirFryGradeID", SqlDbType.BigInt).Value = lngfldMSAStirFryGradeID
-                scICCommand.Parameters.Add("@fldMSASlowCookGradeID", SqlDbType.BigInt).Value = lngfldMSASlowCookGradeID
-                scICCommand.Parameters.Add("@fldMSAThinSliceGradeID", SqlDbType.BigInt).Value = lngfldMSAThinSliceGradeID
+                scCommand.Parameters.Add("@fldMSAGrillGradeID", SqlDbType.BigInt).Value = lngfldMSAGrillGradeID
+                scCommand.Parameters.Add("@fldMSACornGradeID", SqlDbType.BigInt).Value = lngfldMSACornGradeID
+                scCommand.Parameters.Add("@fldMSARoastGradeID", SqlDbType.BigInt).Value = lngfldMSARoastGradeID
+                scCommand.Parameters.Add("@fldMSAStirFryGradeID", SqlDbType.BigInt).Value = lngfldMSAStirFryGradeID
+                scCommand.Parameters.Add("@fldMSASlowCookGradeID", SqlDbType.BigInt).Value = lngfldMSASlowCookGradeID
+                scCommand.Parameters.Add("@fldMSAThinSliceGradeID", SqlDbType.BigInt).Value = lngfldMSAThinSliceGradeID
                 ' Active, EnterPieces and UseExpiry are plain Booleans, so each call always stores
                 ' True or False for them. They cannot be set to NULL here.
-                scICCommand.Parameters.Add("@fldProductActive", SqlDbType.Bit).Value = blnfldProductActive
-                scICCommand.Parameters.Add("@fldProductEnterPieces", SqlDbType.Bit).Value = blnfldProductEnterPieces
+                scCommand.Parameters.Add("@fldProductActive", SqlDbType.Bit).Value = blnfldProductActive
+                scCommand.Parameters.Add("@fldProductEnterPieces", SqlDbType.Bit).Value = blnfldProductEnterPieces
                 If decfldProductPrice Is Nothing OrElse Not decfldProductPrice.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPrice", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPrice", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPrice", SqlDbType.Money).Value = decfldProductPrice
+                    scCommand.Parameters.Add("@fldProductPrice", SqlDbType.Money).Value = decfldProductPrice
                 End If
-                scICCommand.Parameters.Add("@fldProductUseExpiry", SqlDbType.Bit).Value = blnfldProductUseExpiry
+                scCommand.Parameters.Add("@fldProductUseExpiry", SqlDbType.Bit).Value = blnfldProductUseExpiry
                 If decfldProductTareWeight Is Nothing OrElse Not decfldProductTareWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductTareWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductTareWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductTareWeight", SqlDbType.Money).Value = decfldProductTareWeight
+                    scCommand.Parameters.Add("@fldProductTareWeight", SqlDbType.Money).Value = decfldProductTareWeight
                 End If
                 If intfldProductTypeID Is Nothing OrElse Not intfldProductTypeID.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductTypeID", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductTypeID", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductTypeID", SqlDbType.Int).Value = intfldProductTypeID
+                    scCommand.Parameters.Add("@fldProductTypeID", SqlDbType.Int).Value = intfldProductTypeID
                 End If
                 ' Tax is a Boolean?, unlike Active. This column can therefore hold NULL as a third
                 ' state besides True and False.
                 If blnfldProductTax Is Nothing OrElse Not blnfldProductTax.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductTax", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductTax", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductTax", SqlDbType.Bit).Value = blnfldProductTax
+                    scCommand.Parameters.Add("@fldProductTax", SqlDbType.Bit).Value = blnfldProductTax
                 End If
                 If blnfldProductWeightBase Is Nothing OrElse Not blnfldProductWeightBase.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductWeightBase", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductWeightBase", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductWeightBase", SqlDbType.Bit).Value = blnfldProductWeightBase
+                    scCommand.Parameters.Add("@fldProductWeightBase", SqlDbType.Bit).Value = blnfldProductWeightBase
                 End If
                 If shtfldSpecieCode Is Nothing OrElse Not shtfldSpecieCode.HasValue Then
-                    scICCommand.Parameters.Add("@fldSpecieCode", SqlDbType.SmallInt).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldSpecieCode", SqlDbType.SmallInt).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldSpecieCode", SqlDbType.SmallInt).Value = shtfldSpecieCode
+                    scCommand.Parameters.Add("@fldSpecieCode", SqlDbType.SmallInt).Value = shtfldSpecieCode
                 End If
                 If strfldProductPackage Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductPackage", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPackage", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPackage", SqlDbType.VarChar).Value = strfldProductPackage
+                    scCommand.Parameters.Add("@fldProductPackage", SqlDbType.VarChar).Value = strfldProductPackage
                 End If
                 If strfldProductGrade Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductGrade", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductGrade", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductGrade", SqlDbType.VarChar).Value = strfldProductGrade
+                    scCommand.Parameters.Add("@fldProductGrade", SqlDbType.VarChar).Value = strfldProductGrade
                 End If
                 If strfldProductAccountingCode Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductAccountingCode", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductAccountingCode", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductAccountingCode", SqlDbType.VarChar).Value = strfldProductAccountingCode
+                    scCommand.Parameters.Add("@fldProductAccountingCode", SqlDbType.VarChar).Value = strfldProductAccountingCode
                 End If
                 ' Stock levels and the product value use Money as well, so they also keep four
                 ' decimal places and share its range limit.
                 If decfldProductMinLevel Is Nothing OrElse Not decfldProductMinLevel.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMinLevel", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMinLevel", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMinLevel", SqlDbType.Money).Value = decfldProductMinLevel
+                    scCommand.Parameters.Add("@fldProductMinLevel", SqlDbType.Money).Value = decfldProductMinLevel
                 End If
                 If decfldProductValue Is Nothing OrElse Not decfldProductValue.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductValue", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductValue", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductValue", SqlDbType.Money).Value = decfldProductValue
+                    scCommand.Parameters.Add("@fldProductValue", SqlDbType.Money).Value = decfldProductValue
                 End If
                 If decfldProductLevel Is Nothing OrElse Not decfldProductLevel.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductLevel", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLevel", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLevel", SqlDbType.Money).Value = decfldProductLevel
+                    scCommand.Parameters.Add("@fldProductLevel", SqlDbType.Money).Value = decfldProductLevel
                 End If
                 ' Int parameters take any Integer?, so piece counts cannot overflow here. Negative
                 ' values are passed through unchanged.
                 If intfldProductPieces Is Nothing OrElse Not intfldProductPieces.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPieces", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPieces", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPieces", SqlDbType.Int).Value = intfldProductPieces
+                    scCommand.Parameters.Add("@fldProductPieces", SqlDbType.Int).Value = intfldProductPieces
                 End If
                 If decfldProductMinLevel2 Is Nothing OrElse Not decfldProductMinLevel2.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMinLevel2", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMinLevel2", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMinLevel2", SqlDbType.Money).Value = decfldProductMinLevel2
+                    scCommand.Parameters.Add("@fldProductMinLevel2", SqlDbType.Money).Value = decfldProductMinLevel2
                 End If
                 If decfldProductMaxLevel Is Nothing OrElse Not decfldProductMaxLevel.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMaxLevel", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMaxLevel", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMaxLevel", SqlDbType.Money).Value = decfldProductMaxLevel
+                    scCommand.Parameters.Add("@fldProductMaxLevel", SqlDbType.Money).Value = decfldProductMaxLevel
                 End If
                 If strfldProductLevelDays Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductLevelDays", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLevelDays", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLevelDays", SqlDbType.VarChar).Value = strfldProductLevelDays
+                    scCommand.Parameters.Add("@fldProductLevelDays", SqlDbType.VarChar).Value = strfldProductLevelDays
                 End If
                 If strfldProductLevelDays2 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductLevelDays2", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLevelDays2", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLevelDays2", SqlDbType.VarChar).Value = strfldProductLevelDays2
+                    scCommand.Parameters.Add("@fldProductLevelDays2", SqlDbType.VarChar).Value = strfldProductLevelDays2
                 End If
                 ' A date earlier than the SQL datetime minimum, such as Date.MinValue, fails the
                 ' statement rather than storing NULL. Pass Nothing to clear the column. Datetime
                 ' keeps time in steps of about 1/300 second, so 12:00:00.001 is stored as
                 ' 12:00:00.000.
                 If dtfldProductLastPrint Is Nothing OrElse Not dtfldProductLastPrint.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductLastPrint", SqlDbType.DateTime).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLastPrint", SqlDbType.DateTime).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLastPrint", SqlDbType.DateTime).Value = dtfldProductLastPrint
+                    scCommand.Parameters.Add("@fldProductLastPrint", SqlDbType.DateTime).Value = dtfldProductLastPrint
                 End If
                 If blnfldProductTriger Is Nothing OrElse Not blnfldProductTriger.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductTriger", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductTriger", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductTriger", SqlDbType.Bit).Value = blnfldProductTriger
+                    scCommand.Parameters.Add("@fldProductTriger", SqlDbType.Bit).Value = blnfldProductTriger
                 End If
                 ' The same datetime limits apply to the last warning time as to the last print
                 ' time above.
                 If dtfldProductLastWarning Is Nothing OrElse Not dtfldProductLastWarning.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductLastWarning", SqlDbType.DateTime).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLastWarning", SqlDbType.DateTime).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLastWarning", SqlDbType.DateTime).Value = dtfldProductLastWarning
+                    scCommand.Parameters.Add("@fldProductLastWarning", SqlDbType.DateTime).Value = dtfldProductLastWarning
                 End If
                 If decfldProductMaxLevel2 Is Nothing OrElse Not decfldProductMaxLevel2.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductMaxLevel2", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductMaxLevel2", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductMaxLevel2", SqlDbType.Money).Value = decfldProductMaxLevel2
+                    scCommand.Parameters.Add("@fldProductMaxLevel2", SqlDbType.Money).Value = decfldProductMaxLevel2
                 End If
                 If decfldProductLevelWeight Is Nothing OrElse Not decfldProductLevelWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductLevelWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLevelWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLevelWeight", SqlDbType.Money).Value = decfldProductLevelWeight
+                    scCommand.Parameters.Add("@fldProductLevelWeight", SqlDbType.Money).Value = decfldProductLevelWeight
                 End If
                 If blnfldProductCounter Is Nothing OrElse Not blnfldProductCounter.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductCounter", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCounter", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCounter", SqlDbType.Bit).Value = blnfldProductCounter
+                    scCommand.Parameters.Add("@fldProductCounter", SqlDbType.Bit).Value = blnfldProductCounter
                 End If
                 If intfldProductShelfSize Is Nothing OrElse Not intfldProductShelfSize.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductShelfSize", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductShelfSize", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductShelfSize", SqlDbType.Int).Value = intfldProductShelfSize
+                    scCommand.Parameters.Add("@fldProductShelfSize", SqlDbType.Int).Value = intfldProductShelfSize
                 End If
                 If intfldProductPicked Is Nothing OrElse Not intfldProductPicked.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPicked", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPicked", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPicked", SqlDbType.Int).Value = intfldProductPicked
+                    scCommand.Parameters.Add("@fldProductPicked", SqlDbType.Int).Value = intfldProductPicked
                 End If
                 ' The location ID is a Long?, unlike the grade IDs, so this reference can be
                 ' cleared to NULL.
                 If lngfldProductLocationID Is Nothing OrElse Not lngfldProductLocationID.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductLocationID", SqlDbType.BigInt).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductLocationID", SqlDbType.BigInt).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductLocationID", SqlDbType.BigInt).Value = lngfldProductLocationID
+                    scCommand.Parameters.Add("@fldProductLocationID", SqlDbType.BigInt).Value = lngfldProductLocationID
                 End If
                 If strfldProductCustCode Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustCode", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustCode", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustCode", SqlDbType.VarChar).Value = strfldProductCustCode
+                    scCommand.Parameters.Add("@fldProductCustCode", SqlDbType.VarChar).Value = strfldProductCustCode
                 End If
                 If blnfldProductNonInventory Is Nothing OrElse Not blnfldProductNonInventory.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNonInventory", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNonInventory", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNonInventory", SqlDbType.Bit).Value = blnfldProductNonInventory
+                    scCommand.Parameters.Add("@fldProductNonInventory", SqlDbType.Bit).Value = blnfldProductNonInventory
                 End If
                 If decfldProductPackets Is Nothing OrElse Not decfldProductPackets.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPackets", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPackets", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPackets", SqlDbType.Money).Value = decfldProductPackets
+                    scCommand.Parameters.Add("@fldProductPackets", SqlDbType.Money).Value = decfldProductPackets
                 End If
                 If decfldProductPacked Is Nothing OrElse Not decfldProductPacked.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPacked", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPacked", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPacked", SqlDbType.Money).Value = decfldProductPacked
+                    scCommand.Parameters.Add("@fldProductPacked", SqlDbType.Money).Value = decfldProductPacked
                 End If
                 If decfldProductPackedWeight Is Nothing OrElse Not decfldProductPackedWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPackedWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPackedWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPackedWeight", SqlDbType.Money).Value = decfldProductPackedWeight
+                    scCommand.Parameters.Add("@fldProductPackedWeight", SqlDbType.Money).Value = decfldProductPackedWeight
                 End If
                 ' VarChar parameters with no Size take their size from the value. A string longer
                 ' than the column makes the server reject the statement. Because the update is a
                 ' single statement, the row then keeps all of its old values, not just this one.
                 If strfldProductNutritionAllergens Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductNutritionAllergens", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionAllergens", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionAllergens", SqlDbType.VarChar).Value = strfldProductNutritionAllergens
+                    scCommand.Parameters.Add("@fldProductNutritionAllergens", SqlDbType.VarChar).Value = strfldProductNutritionAllergens
                 End If
                 If strfldProductNutritionIngredients Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductNutritionIngredients", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionIngredients", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionIngredients", SqlDbType.VarChar).Value = strfldProductNutritionIngredients
+                    scCommand.Parameters.Add("@fldProductNutritionIngredients", SqlDbType.VarChar).Value = strfldProductNutritionIngredients
                 End If
                 ' Nutrition figures are sent as Money, so each one keeps four decimal places. For
                 ' example, 0.12345 is held to four.
                 If decfldProductNutritionPotassium Is Nothing OrElse Not decfldProductNutritionPotassium.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionPotassium", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionPotassium", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionPotassium", SqlDbType.Money).Value = decfldProductNutritionPotassium
+                    scCommand.Parameters.Add("@fldProductNutritionPotassium", SqlDbType.Money).Value = decfldProductNutritionPotassium
                 End If
                 If decfldProductNutritionSodium Is Nothing OrElse Not decfldProductNutritionSodium.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionSodium", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionSodium", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionSodium", SqlDbType.Money).Value = decfldProductNutritionSodium
+                    scCommand.Parameters.Add("@fldProductNutritionSodium", SqlDbType.Money).Value = decfldProductNutritionSodium
                 End If
                 If decfldProductNutritionSugars Is Nothing OrElse Not decfldProductNutritionSugars.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionSugars", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionSugars", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionSugars", SqlDbType.Money).Value = decfldProductNutritionSugars
+                    scCommand.Parameters.Add("@fldProductNutritionSugars", SqlDbType.Money).Value = decfldProductNutritionSugars
                 End If
                 If decfldProductNutritionCarbTotal Is Nothing OrElse Not decfldProductNutritionCarbTotal.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionCarbTotal", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionCarbTotal", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionCarbTotal", SqlDbType.Money).Value = decfldProductNutritionCarbTotal
+                    scCommand.Parameters.Add("@fldProductNutritionCarbTotal", SqlDbType.Money).Value = decfldProductNutritionCarbTotal
                 End If
                 If decfldProductNutritionFat Is Nothing OrElse Not decfldProductNutritionFat.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionFat", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionFat", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionFat", SqlDbType.Money).Value = decfldProductNutritionFat
+                    scCommand.Parameters.Add("@fldProductNutritionFat", SqlDbType.Money).Value = decfldProductNutritionFat
                 End If
                 If decfldProductNutritionFatTotal Is Nothing OrElse Not decfldProductNutritionFatTotal.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionFatTotal", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionFatTotal", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionFatTotal", SqlDbType.Money).Value = decfldProductNutritionFatTotal
+                    scCommand.Parameters.Add("@fldProductNutritionFatTotal", SqlDbType.Money).Value = decfldProductNutritionFatTotal
                 End If
                 If decfldProductNutritionProtein Is Nothing OrElse Not decfldProductNutritionProtein.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionProtein", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionProtein", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionProtein", SqlDbType.Money).Value = decfldProductNutritionProtein
+                    scCommand.Parameters.Add("@fldProductNutritionProtein", SqlDbType.Money).Value = decfldProductNutritionProtein
                 End If
                 If decfldProductNutritionEnergy Is Nothing OrElse Not decfldProductNutritionEnergy.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionEnergy", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionEnergy", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionEnergy", SqlDbType.Money).Value = decfldProductNutritionEnergy
+                    scCommand.Parameters.Add("@fldProductNutritionEnergy", SqlDbType.Money).Value = decfldProductNutritionEnergy
                 End If
                 If decfldProductNutritionSize Is Nothing OrElse Not decfldProductNutritionSize.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionSize", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionSize", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionSize", SqlDbType.Money).Value = decfldProductNutritionSize
+                    scCommand.Parameters.Add("@fldProductNutritionSize", SqlDbType.Money).Value = decfldProductNutritionSize
                 End If
                 If decfldProductNutritionServes Is Nothing OrElse Not decfldProductNutritionServes.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductNutritionServes", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductNutritionServes", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductNutritionServes", SqlDbType.Money).Value = decfldProductNutritionServes
+                    scCommand.Parameters.Add("@fldProductNutritionServes", SqlDbType.Money).Value = decfldProductNutritionServes
                 End If
                 If lngfldProductCategoryID Is Nothing OrElse Not lngfldProductCategoryID.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductCategoryID", SqlDbType.BigInt).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCategoryID", SqlDbType.BigInt).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCategoryID", SqlDbType.BigInt).Value = lngfldProductCategoryID
+                    scCommand.Parameters.Add("@fldProductCategoryID", SqlDbType.BigInt).Value = lngfldProductCategoryID
                 End If
                 ' The custom fields are free text with the same Nothing-only check. An empty
                 ' string is kept as an empty string, not as NULL.
                 If strfldProductCustom1 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustom1", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustom1", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustom1", SqlDbType.VarChar).Value = strfldProductCustom1
+                    scCommand.Parameters.Add("@fldProductCustom1", SqlDbType.VarChar).Value = strfldProductCustom1
                 End If
                 If strfldProductCustom2 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustom2", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustom2", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustom2", SqlDbType.VarChar).Value = strfldProductCustom2
+                    scCommand.Parameters.Add("@fldProductCustom2", SqlDbType.VarChar).Value = strfldProductCustom2
                 End If
                 If strfldProductCustom3 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustom3", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustom3", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustom3", SqlDbType.VarChar).Value = strfldProductCustom3
+                    scCommand.Parameters.Add("@fldProductCustom3", SqlDbType.VarChar).Value = strfldProductCustom3
                 End If
                 If strfldProductCustomText1 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustomText1", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustomText1", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustomText1", SqlDbType.VarChar).Value = strfldProductCustomText1
+                    scCommand.Parameters.Add("@fldProductCustomText1", SqlDbType.VarChar).Value = strfldProductCustomText1
                 End If
                 If strfldProductCustomText2 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustomText2", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustomText2", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustomText2", SqlDbType.VarChar).Value = strfldProductCustomText2
+                    scCommand.Parameters.Add("@fldProductCustomText2", SqlDbType.VarChar).Value = strfldProductCustomText2
                 End If
                 If strfldProductRetailReadyPackage Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductRetailReadyPackage", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductRetailReadyPackage", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductRetailReadyPackage", SqlDbType.VarChar).Value = strfldProductRetailReadyPackage
+                    scCommand.Parameters.Add("@fldProductRetailReadyPackage", SqlDbType.VarChar).Value = strfldProductRetailReadyPackage
                 End If
                 ' The retail cost and the ten retail prices are Money, with four decimal places.
                 ' ProductPrice2 and ProductMinPrice further down use Decimal instead.
                 If decfldPriceRetailCost Is Nothing OrElse Not decfldPriceRetailCost.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailCost", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailCost", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailCost", SqlDbType.Money).Value = decfldPriceRetailCost
+                    scCommand.Parameters.Add("@fldPriceRetailCost", SqlDbType.Money).Value = decfldPriceRetailCost
                 End If
                 If decfldPriceRetailPrice1 Is Nothing OrElse Not decfldPriceRetailPrice1.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice1", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice1", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice1", SqlDbType.Money).Value = decfldPriceRetailPrice1
+                    scCommand.Parameters.Add("@fldPriceRetailPrice1", SqlDbType.Money).Value = decfldPriceRetailPrice1
                 End If
                 If decfldPriceRetailPrice2 Is Nothing OrElse Not decfldPriceRetailPrice2.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice2", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice2", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice2", SqlDbType.Money).Value = decfldPriceRetailPrice2
+                    scCommand.Parameters.Add("@fldPriceRetailPrice2", SqlDbType.Money).Value = decfldPriceRetailPrice2
                 End If
                 If decfldPriceRetailPrice3 Is Nothing OrElse Not decfldPriceRetailPrice3.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice3", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice3", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice3", SqlDbType.Money).Value = decfldPriceRetailPrice3
+                    scCommand.Parameters.Add("@fldPriceRetailPrice3", SqlDbType.Money).Value = decfldPriceRetailPrice3
                 End If
                 If decfldPriceRetailPrice4 Is Nothing OrElse Not decfldPriceRetailPrice4.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice4", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice4", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice4", SqlDbType.Money).Value = decfldPriceRetailPrice4
+                    scCommand.Parameters.Add("@fldPriceRetailPrice4", SqlDbType.Money).Value = decfldPriceRetailPrice4
                 End If
                 If decfldPriceRetailPrice5 Is Nothing OrElse Not decfldPriceRetailPrice5.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice5", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice5", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice5", SqlDbType.Money).Value = decfldPriceRetailPrice5
+                    scCommand.Parameters.Add("@fldPriceRetailPrice5", SqlDbType.Money).Value = decfldPriceRetailPrice5
                 End If
                 If decfldPriceRetailPrice6 Is Nothing OrElse Not decfldPriceRetailPrice6.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice6", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice6", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice6", SqlDbType.Money).Value = decfldPriceRetailPrice6
+                    scCommand.Parameters.Add("@fldPriceRetailPrice6", SqlDbType.Money).Value = decfldPriceRetailPrice6
                 End If
                 If strfldProductRetailReadyDescription Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductRetailReadyDescription", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductRetailReadyDescription", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductRetailReadyDescription", SqlDbType.VarChar).Value = strfldProductRetailReadyDescription
+                    scCommand.Parameters.Add("@fldProductRetailReadyDescription", SqlDbType.VarChar).Value = strfldProductRetailReadyDescription
                 End If
                 If intfldProductPickedTarget Is Nothing OrElse Not intfldProductPickedTarget.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPickedTarget", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPickedTarget", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPickedTarget", SqlDbType.Int).Value = intfldProductPickedTarget
+                    scCommand.Parameters.Add("@fldProductPickedTarget", SqlDbType.Int).Value = intfldProductPickedTarget
                 End If
                 If decfldProductPickedTargetWeight Is Nothing OrElse Not decfldProductPickedTargetWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPickedTargetWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPickedTargetWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPickedTargetWeight", SqlDbType.Money).Value = decfldProductPickedTargetWeight
+                    scCommand.Parameters.Add("@fldProductPickedTargetWeight", SqlDbType.Money).Value = decfldProductPickedTargetWeight
                 End If
                 If decfldProductRetailReadyFixWeight Is Nothing OrElse Not decfldProductRetailReadyFixWeight.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductRetailReadyFixWeight", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductRetailReadyFixWeight", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductRetailReadyFixWeight", SqlDbType.Money).Value = decfldProductRetailReadyFixWeight
+                    scCommand.Parameters.Add("@fldProductRetailReadyFixWeight", SqlDbType.Money).Value = decfldProductRetailReadyFixWeight
                 End If
                 ' PiecesDependent is a nullable bit like Tax, so NULL is a storable state.
                 If blnfldProductPiecesDependent Is Nothing OrElse Not blnfldProductPiecesDependent.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductPiecesDependent", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductPiecesDependent", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductPiecesDependent", SqlDbType.Bit).Value = blnfldProductPiecesDependent
+                    scCommand.Parameters.Add("@fldProductPiecesDependent", SqlDbType.Bit).Value = blnfldProductPiecesDependent
                 End If
                 If decfldPriceRetailPrice7 Is Nothing OrElse Not decfldPriceRetailPrice7.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice7", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice7", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice7", SqlDbType.Money).Value = decfldPriceRetailPrice7
+                    scCommand.Parameters.Add("@fldPriceRetailPrice7", SqlDbType.Money).Value = decfldPriceRetailPrice7
                 End If
                 If decfldPriceRetailPrice8 Is Nothing OrElse Not decfldPriceRetailPrice8.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice8", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice8", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice8", SqlDbType.Money).Value = decfldPriceRetailPrice8
+                    scCommand.Parameters.Add("@fldPriceRetailPrice8", SqlDbType.Money).Value = decfldPriceRetailPrice8
                 End If
                 If decfldPriceRetailPrice9 Is Nothing OrElse Not decfldPriceRetailPrice9.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice9", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice9", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice9", SqlDbType.Money).Value = decfldPriceRetailPrice9
+                    scCommand.Parameters.Add("@fldPriceRetailPrice9", SqlDbType.Money).Value = decfldPriceRetailPrice9
                 End If
                 If decfldPriceRetailPrice10 Is Nothing OrElse Not decfldPriceRetailPrice10.HasValue Then
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice10", SqlDbType.Money).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldPriceRetailPrice10", SqlDbType.Money).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldPriceRetailPrice10", SqlDbType.Money).Value = decfldPriceRetailPrice10
+                    scCommand.Parameters.Add("@fldPriceRetailPrice10", SqlDbType.Money).Value = decfldPriceRetailPrice10
                 End If
                 If blnfldProductHideReplenishment Is Nothing OrElse Not blnfldProductHideReplenishment.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductHideReplenishment", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductHideReplenishment", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductHideReplenishment", SqlDbType.Bit).Value = blnfldProductHideReplenishment
+                    scCommand.Parameters.Add("@fldProductHideReplenishment", SqlDbType.Bit).Value = blnfldProductHideReplenishment
                 End If
                 If intfldProductWarningDays Is Nothing OrElse Not intfldProductWarningDays.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductWarningDays", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductWarningDays", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductWarningDays", SqlDbType.Int).Value = intfldProductWarningDays
+                    scCommand.Parameters.Add("@fldProductWarningDays", SqlDbType.Int).Value = intfldProductWarningDays
                 End If
                 ' These two grade IDs are plain Long values like the six above. They are always
                 ' written and never NULL.
-                scICCommand.Parameters.Add("@fldMSAShabuShabuGradeID", SqlDbType.BigInt).Value = lngfldMSAShabuShabuGradeID
-                scICCommand.Parameters.Add("@fldMSAYakinikuGradeID", SqlDbType.BigInt).Value = lngfldMSAYakinikuGradeID
+                scCommand.Parameters.Add("@fldMSAShabuShabuGradeID", SqlDbType.BigInt).Value = lngfldMSAShabuShabuGradeID
+                scCommand.Parameters.Add("@fldMSAYakinikuGradeID", SqlDbType.BigInt).Value = lngfldMSAYakinikuGradeID
                 If blnfldProductFrozen Is Nothing OrElse Not blnfldProductFrozen.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductFrozen", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductFrozen", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductFrozen", SqlDbType.Bit).Value = blnfldProductFrozen
+                    scCommand.Parameters.Add("@fldProductFrozen", SqlDbType.Bit).Value = blnfldProductFrozen
                 End If
                 If blnfldProductExport Is Nothing OrElse Not blnfldProductExport.HasValue Then
-                    scICCommand.Parameters.Add("@fldProductExport", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductExport", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductExport", SqlDbType.Bit).Value = blnfldProductExport
+                    scCommand.Parameters.Add("@fldProductExport", SqlDbType.Bit).Value = blnfldProductExport
                 End If
                 If strfldProductCustom4 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustom4", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustom4", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustom4", SqlDbType.VarChar).Value = strfldProductCustom4
+                    scCommand.Parameters.Add("@fldProductCustom4", SqlDbType.VarChar).Value = strfldProductCustom4
                 End If
                 If strfldProductCustom5 Is Nothing Then
-                    scICCommand.Parameters.Add("@fldProductCustom5", SqlDbType.VarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@fldProductCustom5", SqlDbType.VarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@fldProductCustom5", SqlDbType.VarChar).Value = strfldProductCustom5
+                    scCommand.Parameters.Add("@fldProductCustom5", SqlDbType.VarChar).Value = strfldProductCustom5
                 End If
                 ' The sync flag is written with whatever value the caller passes. This method does
                 ' not set or reset it on its own.
                 If blnProductIsSynch Is Nothing OrElse Not blnProductIsSynch.HasValue Then
-                    scICCommand.Parameters.Add("@ProductIsSynch", SqlDbType.Bit).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductIsSynch", SqlDbType.Bit).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductIsSynch", SqlDbType.Bit).Value = blnProductIsSynch
+                    scCommand.Parameters.Add("@ProductIsSynch", SqlDbType.Bit).Value = blnProductIsSynch
                 End If
                 ' Only the label is sent as NVarChar, which keeps Unicode text. The VarChar
                 ' parameters are sent as non-Unicode, so characters outside the column's code page
                 ' may not survive.
                 If strProductLabel Is Nothing Then
-                    scICCommand.Parameters.Add("@ProductLabel", SqlDbType.NVarChar).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductLabel", SqlDbType.NVarChar).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductLabel", SqlDbType.NVarChar).Value = strProductLabel
+                    scCommand.Parameters.Add("@ProductLabel", SqlDbType.NVarChar).Value = strProductLabel
                 End If
                 ' No Precision or Scale is set, so SqlClient derives them from the value. The
                 ' server then converts the value to the column's declared type, which is not Money
                 ' as it is for fldProductPrice.
                 If decProductPrice2 Is Nothing OrElse Not decProductPrice2.HasValue Then
-                    scICCommand.Parameters.Add("@ProductPrice2", SqlDbType.Decimal).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductPrice2", SqlDbType.Decimal).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductPrice2", SqlDbType.Decimal).Value = decProductPrice2
+                    scCommand.Parameters.Add("@ProductPrice2", SqlDbType.Decimal).Value = decProductPrice2
                 End If
                 ' The colour strings are stored as given. No format or length check is made here,
                 ' so whatever the caller sends reaches the Char column as is.
                 If strProductPosForeColor Is Nothing Then
-                    scICCommand.Parameters.Add("@ProductPosForeColor", SqlDbType.Char).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductPosForeColor", SqlDbType.Char).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductPosForeColor", SqlDbType.Char).Value = strProductPosForeColor
+                    scCommand.Parameters.Add("@ProductPosForeColor", SqlDbType.Char).Value = strProductPosForeColor
                 End If
                 If strProductPosBackColor Is Nothing Then
-                    scICCommand.Parameters.Add("@ProductPosBackColor", SqlDbType.Char).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductPosBackColor", SqlDbType.Char).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductPosBackColor", SqlDbType.Char).Value = strProductPosBackColor
+                    scCommand.Parameters.Add("@ProductPosBackColor", SqlDbType.Char).Value = strProductPosBackColor
                 End If
                 ' A NULL sort order is written when the caller passes Nothing. Nothing here gives
                 ' it a default position.
                 If intProductPosSortOrder Is Nothing OrElse Not intProductPosSortOrder.HasValue Then
-                    scICCommand.Parameters.Add("@ProductPosSortOrder", SqlDbType.Int).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductPosSortOrder", SqlDbType.Int).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductPosSortOrder", SqlDbType.Int).Value = intProductPosSortOrder
+                    scCommand.Parameters.Add("@ProductPosSortOrder", SqlDbType.Int).Value = intProductPosSortOrder
                 End If
                 If decProductMinPrice Is Nothing OrElse Not decProductMinPrice.HasValue Then
-                    scICCommand.Parameters.Add("@ProductMinPrice", SqlDbType.Decimal).Value = DBNull.Value
+                    scCommand.Parameters.Add("@ProductMinPrice", SqlDbType.Decimal).Value = DBNull.Value
                 Else
-                    scICCommand.Parameters.Add("@ProductMinPrice", SqlDbType.Decimal).Value = decProductMinPrice
+                    scCommand.Parameters.Add("@ProductMinPrice", SqlDbType.Decimal).Value = decProductMinPrice
                 End If
 
                 ' The statement changes every matching row, or none of them if it fails. Its row
                 ' count is discarded. A code that matches no row returns normally with nothing
                 ' changed, and a code shared by several rows gives all of them the same values.
-                scICCommand.ExecuteNonQuery()
+                scCommand.ExecuteNonQuery()
 
             End Using
         Catch Ex As System.Threading.ThreadAbortException

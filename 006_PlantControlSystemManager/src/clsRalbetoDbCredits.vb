@@ -134,12 +134,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
                 ' This must run after the INSERT and on the same open connection, because
                 ' @@IDENTITY is tracked per session. A separate connection would not see the key
                 ' just assigned.
-                Using olidCommand As New SqlCommand("SELECT @@Identity", scSQLConnection)
-                    olidCommand.CommandTimeout = 15
+                Using cmdIdentity As New SqlCommand("SELECT @@Identity", scSQLConnection)
+                    cmdIdentity.CommandTimeout = 15
                     ' @@IDENTITY comes back as a numeric value, which reaches .NET as Decimal, so
                     ' CType narrows it to Int32. A NULL result arrives as DBNull and fails this
                     ' conversion, which surfaces as the ApplicationException below.
-                    Insert = CType(olidCommand.ExecuteScalar(), Int32)
+                    Insert = CType(cmdIdentity.ExecuteScalar(), Int32)
                 End Using
                 ' Dispose at End Using also closes the connection, so an exception thrown above
                 ' still releases it.
@@ -303,12 +303,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 
                 End Using
 
-                Using olidCommand As New SqlCommand("SELECT @@Identity", scSQLConnection)
+                Using cmdIdentity As New SqlCommand("SELECT @@Identity", scSQLConnection)
 
-                    olidCommand.CommandTimeout = 15
+                    cmdIdentity.CommandTimeout = 15
                     ' The value is stored exactly as ExecuteScalar returns it. Any conversion to
                     ' the CreditID column's type is left to the row.
-                    drRow.Item(FieldNameCreditID) = olidCommand.ExecuteScalar()
+                    drRow.Item(FieldNameCreditID) = cmdIdentity.ExecuteScalar()
 
                 End Using
                 scSQLConnection.Close()
@@ -456,12 +456,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End Using
             ' This must follow the INSERT directly on the caller's connection, because @@IDENTITY
             ' reports the last identity value produced in that session.
-            Using olidCommand As New SqlCommand("SELECT @@Identity", scConnection)
+            Using cmdIdentity As New SqlCommand("SELECT @@Identity", scConnection)
 
-                olidCommand.CommandTimeout = 15
+                cmdIdentity.CommandTimeout = 15
                 ' The same conversion applies as in the overload that opens its own connection. A
                 ' NULL identity fails the CType and is wrapped below.
-                Insert = CType(olidCommand.ExecuteScalar(), Int32)
+                Insert = CType(cmdIdentity.ExecuteScalar(), Int32)
 
             End Using
         Catch ex As Threading.ThreadAbortException
@@ -611,12 +611,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
                 'Execute the INSERT command
                 ocCommand.ExecuteNonQuery()
             End Using
-            Using olidCommand As New SqlCommand("SELECT @@Identity", scConnection)
+            Using cmdIdentity As New SqlCommand("SELECT @@Identity", scConnection)
 
-                olidCommand.CommandTimeout = 15
+                cmdIdentity.CommandTimeout = 15
                 ' This writes the database-assigned key back into drRow. It is the only change
                 ' made to the row.
-                drRow.Item(FieldNameCreditID) = olidCommand.ExecuteScalar()
+                drRow.Item(FieldNameCreditID) = cmdIdentity.ExecuteScalar()
 
             End Using
         Catch ex As Threading.ThreadAbortException

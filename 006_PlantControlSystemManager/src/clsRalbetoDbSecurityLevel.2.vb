@@ -31,16 +31,16 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' Uses the caller's connection, which must already be open; it is not closed here.
             ' SqlClient refuses to run a command outside the pending transaction of its
             ' connection. This overload therefore fits only a connection with no open transaction.
-            Using cmdUpdateSquirrel As New SqlClient.SqlCommand(strSql, scConnection)
+            Using cmdUpdate As New SqlClient.SqlCommand(strSql, scConnection)
                 ' Fifteen seconds, half the SqlCommand default of 30. A timeout raises
                 ' SqlException, which the general catch below wraps.
-                cmdUpdateSquirrel.CommandTimeout = 15
-                cmdUpdateSquirrel.Parameters.Add("@SecurityLevelID", SqlDbType.Int).Value = intSecurityLevelID
+                cmdUpdate.CommandTimeout = 15
+                cmdUpdate.Parameters.Add("@SecurityLevelID", SqlDbType.Int).Value = intSecurityLevelID
                 ' The caller's SqlParameter objects are attached to this command as they are, not
                 ' copied. A SqlParameter can belong to only one parameter collection, so objects
                 ' passed once cannot be passed to a later call; build new ones each time.
-                cmdUpdateSquirrel.Parameters.AddRange(aspParams)
-                cmdUpdateSquirrel.ExecuteNonQuery()
+                cmdUpdate.Parameters.AddRange(aspParams)
+                cmdUpdate.ExecuteNonQuery()
             End Using
         Catch Err As Threading.ThreadAbortException
             ' Caught separately so that a thread abort is not wrapped in ApplicationException by
@@ -139,11 +139,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
                     "WHERE [SecurityLevelID] = @SecurityLevelID"
             ' Same SET list rules as the overload without a transaction: names become column
             ' names, and an empty list fails at the server.
-            Using cmdUpdateSquirrel As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
-                cmdUpdateSquirrel.CommandTimeout = 15
-                cmdUpdateSquirrel.Parameters.Add("@SecurityLevelID", SqlDbType.Int).Value = intSecurityLevelID
-                cmdUpdateSquirrel.Parameters.AddRange(aspParams)
-                cmdUpdateSquirrel.ExecuteNonQuery()
+            Using cmdUpdate As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
+                cmdUpdate.CommandTimeout = 15
+                cmdUpdate.Parameters.Add("@SecurityLevelID", SqlDbType.Int).Value = intSecurityLevelID
+                cmdUpdate.Parameters.AddRange(aspParams)
+                cmdUpdate.ExecuteNonQuery()
             End Using
         Catch Err As Threading.ThreadAbortException
             Throw
