@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 cmdCommand.CommandTimeout = 30 ' seconds
 
                 'add the parameters to the SqlParameterCollection of the SqlCommand
-                Dim prmataSafeDropGuid As SqlParameter = cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
+                cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
 
                 'create a new SqlDataAdapter to fill the DataTable
                 Using daAdapter As New SqlDataAdapter(cmdCommand)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 cmdCommand.CommandTimeout = 30
 
                 'add the parameters to the SqlParameterCollection of the SqlCommand
-                Dim prmataSafeDropGuid As SqlParameter = cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
+                cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
 
                 'create a new SqlDataAdapter to fill the DataTable
                 Using daAdapter As New SqlDataAdapter(cmdCommand)
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 cmdCommand.CommandTimeout = 30
 
                 'add the parameters to the SqlParameterCollection of the SqlCommand
-                Dim prmataSafeDropGuid As SqlParameter = cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
+                cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
 
                 'create a new SqlDataAdapter to fill the DataTable
                 Using daAdapter As New SqlDataAdapter(cmdCommand)
@@ -877,7 +877,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 cmdCommand.CommandTimeout = 30
 
                 'add the parameters to the SqlParameterCollection of the SqlCommand
-                Dim prmataSafeDropGuid As SqlParameter = cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
+                cmdCommand.Parameters.AddWithValue("@SafeDropGuid", guidSafeDropGuid)
 
                 'create a new SqlDataAdapter to fill the DataSet
                 Using daAdapter As New SqlDataAdapter(cmdCommand)

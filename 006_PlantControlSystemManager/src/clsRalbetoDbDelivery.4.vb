@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
                 scmdSql.CommandTimeout = 15
                 ' An Integer value gives an int parameter that matches the DeliveryID placeholder
                 ' in the query text.
-                Dim spID As SqlParameter = scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
+                scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
                 Using sdaAdapter As New SqlDataAdapter(scmdSql)
                     Using dtResult As New clsRalbetoDbDelivery.clsRalbetoDtDelivery
                         sdaAdapter.Fill(dtResult)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] WHERE [DeliveryID] = @DeliveryID"
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
-                Dim spID As SqlParameter = scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
+                scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
                 Using sdaAdapter As New SqlDataAdapter(scmdSql)
                     dtResult = New clsRalbetoDbDelivery.clsRalbetoDtDelivery
                     sdaAdapter.Fill(dtResult)
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] WHERE [DeliveryID] = @DeliveryID ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
-                Dim spID As SqlParameter = scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
+                scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
                 Using sdaAdapter As New SqlDataAdapter(scmdSql)
                     dtResult = New clsRalbetoDbDelivery.clsRalbetoDtDelivery
                     sdaAdapter.Fill(dtResult)
