@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
         Const strLEADING_AT_SIGN_ASSERTION As String = "Parameter name missing leading '@'. Parameter: "
 
-        Dim alngUpdateStatements As New List(Of String)
+        Dim lstUpdateStatements As New List(Of String)
         Dim strUPDATE As String
 
         Try
@@ -717,14 +717,14 @@ Partial Friend NotInheritable Class clsDbAccess
                 ' the column name. For example, "@fldAccessActive" yields "[fldAccessActive] =
                 ' @fldAccessActive". The name must therefore match a column of [Access] exactly,
                 ' while the value itself is still sent as a parameter.
-                alngUpdateStatements.Add("[" & spMy.ParameterName.TrimStart("@"c) & "] = " & spMy.ParameterName)
+                lstUpdateStatements.Add("[" & spMy.ParameterName.TrimStart("@"c) & "] = " & spMy.ParameterName)
             Next
             ' With no parameters passed, the SET list is empty and the statement reads "UPDATE
             ' [Access] SET  WHERE ...". SQL Server rejects that, and the error arrives from
             ' ExecuteNonQuery wrapped in an ApplicationException. Naming the same column twice is
             ' also rejected by SQL Server.
             strUPDATE = "UPDATE [Access] SET " & _
-                        String.Join(", ", alngUpdateStatements.ToArray()) & _
+                        String.Join(", ", lstUpdateStatements.ToArray()) & _
                         " WHERE [fldAccessID] = @fldAccessID"
 
             ' The connection opens only after the SET list is built and checked, so a bad

@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			' fldBatchFileID is left out so the database assigns it, and the new value is read
 			' back after the insert.
 			Dim strInsertCmd As String = "INSERT INTO [BatchFile] ([fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription)"
-			Dim lblagfldBatchFileID As Long
+			Dim lngfldBatchFileID As Long
 
 			' Each call opens and disposes its own connection, so this insert cannot join a
 			' caller's transaction. Use the overloads that take a connection for that.
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 					' is a decimal, so CLng converts it. If no identity value was generated the
 					' result is DBNull, CLng throws, and the error surfaces as the
 					' ApplicationException below.
-					lblagfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
+					lngfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
 				End Using
 
 				' End Using would also close it. Only the Using closes the connection when an
@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 				scConnection.Close()
 			End Using
 
-			Return lblagfldBatchFileID
+			Return lngfldBatchFileID
 
 		Catch ex As Threading.ThreadAbortException
 			' A thread abort passes through unwrapped, so it is not reported as a database error.
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 		' case.
 		Try 
 			Dim strInsertCmd As String = "INSERT INTO [BatchFile] ([fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription)"
-			Dim lblagfldBatchFileID As Long
+			Dim lngfldBatchFileID As Long
 
 			'Copy value in parametre to the field in record
 			Using cmdToExecute As New SqlCommand(strInsertCmd, scConnection)
@@ -226,10 +226,10 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 				' Reads @@Identity on the caller's connection right after the insert. Another
 				' insert on that connection in between would change the value read.
-				lblagfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
+				lngfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
 			End Using
 
-			Return lblagfldBatchFileID
+			Return lngfldBatchFileID
 
 		Catch ex As Threading.ThreadAbortException
 			Throw
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 		' After a rollback no row has that key.
 		Try 
 			Dim strInsertCmd As String = "INSERT INTO [BatchFile] ([fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription)"
-			Dim lblagfldBatchFileID As Long
+			Dim lngfldBatchFileID As Long
 
 			'Copy value in parametre to the field in record
 			Using cmdToExecute As New SqlCommand(strInsertCmd, scConnection, stTransaction)
@@ -354,10 +354,10 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 				' Runs inside the same transaction and session as the insert, so it reads the
 				' value this insert generated.
-				lblagfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
+				lngfldBatchFileID = CLng(cmdToExecute.ExecuteScalar())
 			End Using
 
-			Return lblagfldBatchFileID
+			Return lngfldBatchFileID
 
 		Catch ex As Threading.ThreadAbortException
 			Throw

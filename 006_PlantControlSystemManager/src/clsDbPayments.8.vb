@@ -445,18 +445,18 @@ Partial Friend NotInheritable Class clsDbPayments
     End Function
 
     Friend Shared Function ParamfldPaymentProcess(ByVal strfldPaymentProcess As String) As SqlClient.SqlParameter
-        Dim paramPayementProcess As New SqlClient.SqlParameter
-        paramPayementProcess.ParameterName = "@fldPaymentProcess"
-        paramPayementProcess.SqlDbType = SqlDbType.VarChar
+        Dim paramPaymentProcess As New SqlClient.SqlParameter
+        paramPaymentProcess.ParameterName = "@fldPaymentProcess"
+        paramPaymentProcess.SqlDbType = SqlDbType.VarChar
         ' Nothing is sent as DBNull, so the parameter carries SQL NULL instead of having no value.
         If strfldPaymentProcess Is Nothing Then
-            paramPayementProcess.Value = DBNull.Value
+            paramPaymentProcess.Value = DBNull.Value
 
         Else
-            paramPayementProcess.Value = strfldPaymentProcess
+            paramPaymentProcess.Value = strfldPaymentProcess
         End If
 
-        Return paramPayementProcess
+        Return paramPaymentProcess
     End Function
 
     Friend Shared Function LikeParamfldPaymentProcess(ByVal strfldPaymentProcess As String) As SqlClient.SqlParameter

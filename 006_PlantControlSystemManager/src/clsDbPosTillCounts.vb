@@ -111,9 +111,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 										"([fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue]) " & _
 									"VALUES (@fldSalesShiftID, @DenominationID, @Count, @Value, @TotalValue)"
 			'create connection and command
-			Using cnInsertAcutoKeys As New SqlConnection(Connection.PcsConnectionString)
-				cnInsertAcutoKeys.Open()
-				Using cmdInsertAutoKeys As New SqlCommand(strSql, cnInsertAcutoKeys)
+			Using cnInsertAutoKeys As New SqlConnection(Connection.PcsConnectionString)
+				cnInsertAutoKeys.Open()
+				Using cmdInsertAutoKeys As New SqlCommand(strSql, cnInsertAutoKeys)
 					'don't adjust timeout based on function parameters
 					cmdInsertAutoKeys.CommandTimeout = 30
 
@@ -128,14 +128,14 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 				End Using
 				'get newly added autokey value
 
-				Using cmdAdd As New SqlCommand("SELECT @@Identity", cnInsertAcutoKeys)
+				Using cmdAdd As New SqlCommand("SELECT @@Identity", cnInsertAutoKeys)
 					' The scalar is stored without a cast here, so the row field receives the
 					' identity exactly as the server returned it.
 					cmdAdd.CommandTimeout = 30
 					'store the added value
 					drRow(FieldNameTillCountID) = cmdAdd.ExecuteScalar()
 				End Using
-				cnInsertAcutoKeys.Close()
+				cnInsertAutoKeys.Close()
 			End Using
 		Catch ex As Threading.ThreadAbortException
 			Throw

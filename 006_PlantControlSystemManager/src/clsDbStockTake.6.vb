@@ -463,8 +463,8 @@ Partial Friend NotInheritable Class clsDbStockTake
 
         Catch excThread As Threading.ThreadAbortException
             Throw
-        Catch excviSql As Exception
-            Throw New ApplicationException("clsDbStockTake.GetDataSet: Error retrieving data from table ""StockTake"": " & excviSql.Message, excviSql)
+        Catch excSql As Exception
+            Throw New ApplicationException("clsDbStockTake.GetDataSet: Error retrieving data from table ""StockTake"": " & excSql.Message, excSql)
         End Try
 
         Return dsReturn
@@ -496,8 +496,8 @@ Partial Friend NotInheritable Class clsDbStockTake
 
         Catch excThread As Threading.ThreadAbortException
             Throw
-        Catch excviSql As Exception
-            Throw New ApplicationException("clsDbStockTake.GetDataSet: Error retrieving data from table ""StockTake"": " & excviSql.Message, excviSql)
+        Catch excSql As Exception
+            Throw New ApplicationException("clsDbStockTake.GetDataSet: Error retrieving data from table ""StockTake"": " & excSql.Message, excSql)
         End Try
 
         Return dsReturn

@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 
         Dim strSQL As String
         ' One "[column] = @name" entry per parameter, in the order the caller gave them.
-        Dim alngParts As New List(Of String)
+        Dim lstParts As New List(Of String)
 
         Try
             ' With no parameters the SET list is empty. The statement is then not valid SQL,
@@ -267,12 +267,12 @@ Partial Friend NotInheritable Class clsDbTransaction
                 ' The column name is the parameter name with its leading '@' characters
                 ' removed. For example, "@fldBatchID" gives "[fldBatchID] = @fldBatchID". The
                 ' name has to match a column of the table exactly.
-                alngParts.Add("[" & spParam.ParameterName.TrimStart(CChar("@")) & "] = " & spParam.ParameterName)
+                lstParts.Add("[" & spParam.ParameterName.TrimStart(CChar("@")) & "] = " & spParam.ParameterName)
             Next
 
             ' The key placeholder is not one of the caller's parameters; it is added
             ' separately below.
-            strSQL = "UPDATE [Transaction] SET " & String.Join(", ", alngParts.ToArray) & " " & _
+            strSQL = "UPDATE [Transaction] SET " & String.Join(", ", lstParts.ToArray) & " " & _
                      "WHERE [fldTransactionID] = @fldTransactionID"
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
