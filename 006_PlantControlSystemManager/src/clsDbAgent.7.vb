@@ -54,11 +54,11 @@ Partial Friend NotInheritable Class clsDbAgent
         ' method's own parameter-name and order-by checks. ThreadAbortException is the one type
         ' rethrown unwrapped.
         Try
-            Dim safSelectSQL As String
+            Dim strSelectSQL As String
             Dim alstrWhere As New List(Of String)
 
             ' Build the sql select statement and the where filter.
-            safSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
+            strSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
                            "[fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], " & _
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' With no parameters the WHERE clause is left out and every agent row comes back.
             ' Several parameters are joined with AND, so a row must match all of them.
             If alstrWhere.Count() > 0 Then
-                safSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
+                strSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
             ' Add the order by string
@@ -91,10 +91,10 @@ Partial Friend NotInheritable Class clsDbAgent
             ' IsSafeOrderBy accepts it. It is appended after the WHERE clause because SQL requires
             ' that order. An empty or null order string passes the check and leaves a bare ORDER
             ' BY, which the server refuses, and that refusal surfaces as the wrapped exception.
-            safSelectSQL &= " ORDER BY " & strOrderBy
+            strSelectSQL &= " ORDER BY " & strOrderBy
 
             ' Create ADO.NET objects.
-            Using cmdToExecute As SqlCommand = New SqlCommand(safSelectSQL, _
+            Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
                                                               scConnection, stTransaction)
 
                 ' The timeout is in seconds. A query that runs longer raises a SqlException, which
@@ -169,11 +169,11 @@ Partial Friend NotInheritable Class clsDbAgent
         Dim dtReturnTable As clsDtAgent
 
         Try
-            Dim safSelectSQL As String
+            Dim strSelectSQL As String
             Dim alstrWhere As New List(Of String)
 
             ' Build the sql select statement and the where filter.
-            safSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
+            strSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
                            "[fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], " & _
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
@@ -200,11 +200,11 @@ Partial Friend NotInheritable Class clsDbAgent
             ' No parameters means no WHERE clause and every row is returned. Mixed LIKE and "="
             ' conditions are joined with AND.
             If alstrWhere.Count() > 0 Then
-                safSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
+                strSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
             ' Create ADO.NET objects.
-            Using cmdToExecute As SqlCommand = New SqlCommand(safSelectSQL, _
+            Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
                                                               scConnection, stTransaction)
 
                 ' The timeout is in seconds, and a longer query raises a SqlException that the
@@ -277,11 +277,11 @@ Partial Friend NotInheritable Class clsDbAgent
         Dim dtReturnTable As clsDtAgent
 
         Try
-            Dim safSelectSQL As String
+            Dim strSelectSQL As String
             Dim alstrWhere As New List(Of String)
 
             ' Build the sql select statement and the where filter.
-            safSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
+            strSelectSQL = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], " & _
                            "[fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], " & _
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbAgent
                 End If
             Next
             If alstrWhere.Count() > 0 Then
-                safSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
+                strSelectSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
             ' Add the order by string.
@@ -312,10 +312,10 @@ Partial Friend NotInheritable Class clsDbAgent
             ' The order string is concatenated into the SQL, so it is appended only after
             ' IsSafeOrderBy accepts it. The throw above runs inside the Try and so reaches the
             ' caller wrapped a second time, with its own message kept as InnerException.
-            safSelectSQL &= " ORDER BY " & strOrderBy
+            strSelectSQL &= " ORDER BY " & strOrderBy
 
             ' Create ADO.NET objects.
-            Using cmdToExecute As SqlCommand = New SqlCommand(safSelectSQL, _
+            Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
                                                               scConnection, stTransaction)
 
                 cmdToExecute.CommandTimeout = 30

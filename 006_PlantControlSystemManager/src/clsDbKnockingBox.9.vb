@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -43,14 +43,14 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 				' Trim strips '@' from both ends, so "@fldKnockingBoxSex" yields
 				' "[fldKnockingBoxSex] = @fldKnockingBoxSex". The text after '@' must exactly
 				' match a KnockingBox column, or the query fails when it runs.
-				asCreds.Add("[" & spParam.ParameterName.Trim( _
+				asWhere.Add("[" & spParam.ParameterName.Trim( _
 						New Char(0) {"@"c}) _
 						& "] = " & spParam.ParameterName)
 			Next
 			' With no parameters the WHERE clause is omitted and every row is returned. Several
 			' conditions are joined with AND, so a row must satisfy all of them.
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
             ' strOrderBy is inserted as raw SQL text, not as a parameter, so it must be a valid
             ' ORDER BY list such as "[fldKnockingBoxDateTime] DESC". An empty or Nothing value
@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -132,20 +132,20 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 				' "@fldKnockingBoxProcessed" = False give "WHERE [fldKnockingBoxEarTag] LIKE
 				' @fldKnockingBoxEarTag AND [fldKnockingBoxProcessed] = @fldKnockingBoxProcessed".
 				If TypeOf (spParam.Value) Is String Then
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] LIKE " & spParam.ParameterName)
 				Else
 					' Non-string values, including DBNull.Value, use "=". A comparison with NULL
 					' matches no rows under ANSI_NULLS, so this cannot select rows where the
 					' column is null.
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] = " & spParam.ParameterName)
 				End If
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 
 			Using scmCommand As New SqlCommand(strSQL _
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -205,17 +205,17 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 							spParam.ParameterName)
 				End If
 				If TypeOf (spParam.Value) Is String Then
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] LIKE " & spParam.ParameterName)
 				Else
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] = " & spParam.ParameterName)
 				End If
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 			' As in GetDataTableSort, strOrderBy goes into the SQL unchanged and must be a
 			' non-empty, valid ORDER BY list.
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -485,12 +485,12 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & _
 							spParam.ParameterName)
 				End If
-				asCreds.Add("[" & spParam.ParameterName.Trim( _
+				asWhere.Add("[" & spParam.ParameterName.Trim( _
 						New Char(0) {"@"c}) _
 						& "] = " & spParam.ParameterName)
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 
 			Using scmCommand As New SqlCommand(strSQL _
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -552,12 +552,12 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & _
 							spParam.ParameterName)
 				End If
-				asCreds.Add("[" & spParam.ParameterName.Trim( _
+				asWhere.Add("[" & spParam.ParameterName.Trim( _
 						New Char(0) {"@"c}) _
 						& "] = " & spParam.ParameterName)
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 			' strOrderBy is appended verbatim after the WHERE clause, so it must be a valid,
 			' non-empty ORDER BY list.
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -622,17 +622,17 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 				' a String still gets LIKE, which SQL Server then resolves with an implicit
 				' conversion.
 				If TypeOf (spParam.Value) Is String Then
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] LIKE " & spParam.ParameterName)
 				Else
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] = " & spParam.ParameterName)
 				End If
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 
 			Using scmCommand As New SqlCommand(strSQL _
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		Try
 
 			Dim strSQL As String
-			Dim asCreds As New List(Of String)
+			Dim asWhere As New List(Of String)
 
 			' Build the SQL statement and credentials text, if necessary.
 			strSQL = _
@@ -692,17 +692,17 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 							spParam.ParameterName)
 				End If
 				If TypeOf (spParam.Value) Is String Then
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] LIKE " & spParam.ParameterName)
 				Else
-					asCreds.Add("[" & spParam.ParameterName.Trim( _
+					asWhere.Add("[" & spParam.ParameterName.Trim( _
 							New Char(0) {"@"c}) _
 							& "] = " & spParam.ParameterName)
 				End If
 			Next
-			If asCreds.Count > 0 Then
-				strSQL &= " WHERE " & Join(asCreds.ToArray(), " AND ")
+			If asWhere.Count > 0 Then
+				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
 			' The ORDER BY comes after the WHERE clause, as SQL requires. Moving it before the
 			' conditions would make the statement invalid.

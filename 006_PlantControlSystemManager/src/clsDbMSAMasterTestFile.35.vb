@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' The like builder below uses the same name, so the SQL decides whether the value is
         ' compared with = or with LIKE. No Size is set, so ADO.NET takes the size from the length
         ' of the value.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@RMP087SC",
             .SqlDbType = SqlDbType.NVarChar}
 
@@ -53,14 +53,14 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' setting, "= NULL" matches no row, so a Nothing argument finds rows only if the query
         ' tests the parameter with IS NULL.
         If strRMP087SC Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
             ' An empty string is passed through unchanged rather than turned into NULL, so it
             ' matches only rows that hold an empty string.
-            spam.Value = strRMP087SC
+            spParam.Value = strRMP087SC
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -98,17 +98,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamCHK068SC(ByVal strCHK068SC As String) As SqlClient.SqlParameter
         ' Has the same shape as ParamRMP087SC under the name @CHK068SC. Nothing becomes SQL NULL,
         ' and an empty string stays empty.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@CHK068SC",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strCHK068SC Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strCHK068SC
+            spParam.Value = strCHK068SC
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -144,18 +144,18 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamCHK074SC(ByVal strCHK074SC As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @CHK074SC. It shares its name with LikeParamCHK074SC, so the
         ' SQL text decides which comparison applies.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@CHK074SC",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' DBNull rather than Nothing, so the parameter is still sent and compares as SQL NULL.
         If strCHK074SC Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strCHK074SC
+            spParam.Value = strCHK074SC
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -192,17 +192,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamCHK081SC(ByVal strCHK081SC As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @CHK081SC. Nothing becomes SQL NULL; any other string,
         ' including an empty one, is sent as is.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@CHK081SC",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strCHK081SC Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strCHK081SC
+            spParam.Value = strCHK081SC
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -238,18 +238,18 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamTFL052SC(ByVal strTFL052SC As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @TFL052SC. It shares its name with LikeParamTFL052SC, so a
         ' query uses one or the other for this placeholder.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@TFL052SC",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' DBNull.Value keeps the parameter present in the command when no value is given.
         If strTFL052SC Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strTFL052SC
+            spParam.Value = strTFL052SC
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -285,19 +285,19 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamNLIS(ByVal strNLIS As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @NLIS. The whole string is compared, so a partial identifier
         ' finds nothing here; LikeParamNLIS below handles partial input.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@NLIS",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' Nothing is sent as SQL NULL so the parameter stays defined. An empty string is sent
         ' unchanged and matches only empty values.
         If strNLIS Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strNLIS
+            spParam.Value = strNLIS
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -332,18 +332,18 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamYield(ByVal strYield As String) As SqlClient.SqlParameter
         ' @Yield is sent as NVarChar text, whatever the column holds. Any numeric conversion
         ' happens on the SQL side when the value is compared.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@Yield",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' Maps Nothing to SQL NULL so the command still carries @Yield.
         If strYield Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strYield
+            spParam.Value = strYield
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -375,17 +375,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamGradeMethod(ByVal strGradeMethod As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @GradeMethod. Nothing becomes SQL NULL; an empty string is
         ' kept as an empty string.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@GradeMethod",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strGradeMethod Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strGradeMethod
+            spParam.Value = strGradeMethod
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -417,18 +417,18 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamHumpHot(ByVal strHumpHot As String) As SqlClient.SqlParameter
         ' @HumpHot is sent as NVarChar text. An exact comparison against a numeric column relies
         ' on SQL Server converting the text.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@HumpHot",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' DBNull keeps the parameter in the command; Nothing would leave @HumpHot without a value.
         If strHumpHot Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strHumpHot
+            spParam.Value = strHumpHot
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -459,17 +459,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     '-----------------------------------------------------------------------------------------------
     Friend Shared Function ParamOSSHot(ByVal strOSSHot As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @OSSHot, sent as NVarChar text. Nothing becomes SQL NULL.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@OSSHot",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strOSSHot Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strOSSHot
+            spParam.Value = strOSSHot
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -501,17 +501,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamRFTHot(ByVal strRFTHot As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @RFTHot, sent as NVarChar text. Nothing becomes SQL NULL; an
         ' empty string stays empty.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@RFTHot",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strRFTHot Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strRFTHot
+            spParam.Value = strRFTHot
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -546,19 +546,19 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamOUT005GRL(ByVal strOUT005GRL As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @OUT005GRL. It shares its name with LikeParamOUT005GRL, so the
         ' SQL text fixes whether = or LIKE is used.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@OUT005GRL",
             .SqlDbType = SqlDbType.NVarChar}
 
         ' DBNull.Value keeps the parameter present when no value is given. SQL NULL equals
         ' nothing, not even another NULL.
         If strOUT005GRL Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strOUT005GRL
+            spParam.Value = strOUT005GRL
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 
@@ -591,17 +591,17 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function ParamRMP005RST(ByVal strRMP005RST As String) As SqlClient.SqlParameter
         ' Exact-match parameter for @RMP005RST. Nothing becomes SQL NULL, and any string,
         ' including an empty one, is sent unchanged.
-        Dim spam As New SqlClient.SqlParameter With {
+        Dim spParam As New SqlClient.SqlParameter With {
             .ParameterName = "@RMP005RST",
             .SqlDbType = SqlDbType.NVarChar}
 
         If strRMP005RST Is Nothing Then
-            spam.Value = DBNull.Value
+            spParam.Value = DBNull.Value
         Else
-            spam.Value = strRMP005RST
+            spParam.Value = strRMP005RST
         End If
 
-        Return spam
+        Return spParam
 
     End Function
 

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim aspParam As SqlParameter
-            Dim aNDiff As New List(Of String)
+            Dim astrWhere As New List(Of String)
             Dim strSQL As String
 
             strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet]"
@@ -27,16 +27,16 @@ Partial Friend NotInheritable Class clsDbPallet
                 ' LIKE. The characters "%", "_" and "[" in them keep their pattern meaning.
                 If TypeOf aspParam.Value Is String Then
                     ' Use "like" for string parameters (allows wildcarded strings)
-                    aNDiff.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & aspParam.ParameterName)
+                    astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & aspParam.ParameterName)
                 Else
                     ' A DBNull value lands here and becomes "= @name". A comparison with NULL is
                     ' never true, so that filter returns no rows.
-                    aNDiff.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
+                    astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
                 End If
             Next
 
             ' With no parameters every row of [Pallet] is read.
-            If aNDiff.Count > 0 Then strSQL &= " WHERE " & Join(aNDiff.ToArray, " AND ")
+            If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' Only column lists with an optional sort direction are accepted
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
-            Dim aspParam As SqlParameter, aNDiff As New List(Of String)
+            Dim aspParam As SqlParameter, astrWhere As New List(Of String)
 
             strSQL = "DELETE FROM [Pallet]"
 
@@ -167,10 +167,10 @@ Partial Friend NotInheritable Class clsDbPallet
                     ' Delete always compares with "=", string values included, so a value from a
                     ' LikeParam builder such as "%A1%" matches only that exact text and never acts
                     ' as a pattern.
-                    aNDiff.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
+                    astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
                 Next
 
-                If aNDiff.Count > 0 Then strSQL &= " WHERE " & Join(aNDiff.ToArray, " AND ")
+                If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
                 Using cmdDelete As New SqlCommand(strSQL, cnMain)
 
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
-            Dim aspParam As SqlParameter, aNDiff As New List(Of String)
+            Dim aspParam As SqlParameter, astrWhere As New List(Of String)
 
             strSQL = "DELETE FROM [Pallet]"
 
@@ -231,10 +231,10 @@ Partial Friend NotInheritable Class clsDbPallet
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & aspParam.ParameterName)
                 End If
 
-                aNDiff.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
+                astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
             Next
 
-            If aNDiff.Count > 0 Then strSQL &= " WHERE " & Join(aNDiff.ToArray, " AND ")
+            If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' Make the db call
             Using cmdDelete As New SqlCommand(strSQL, scConnection)
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub Delete(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
             Dim strSQL As String
-            Dim aspParam As SqlParameter, aNDiff As New List(Of String)
+            Dim aspParam As SqlParameter, astrWhere As New List(Of String)
 
             strSQL = "DELETE FROM [Pallet]"
 
@@ -291,10 +291,10 @@ Partial Friend NotInheritable Class clsDbPallet
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & aspParam.ParameterName)
                 End If
 
-                aNDiff.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
+                astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
             Next
 
-            If aNDiff.Count > 0 Then strSQL &= " WHERE " & Join(aNDiff.ToArray, " AND ")
+            If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' Make the db call
             Using cmdDelete As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbPallet
     '     The supplied sqlDataTable must be the table that this class is intended to access.
     ' ===============================================================================
     Friend Shared Function LookupDataRowFromTable(ByVal dtTable As clsDtPallet, ByVal ParamArray aspParams() As SqlParameter) As clsDrPallet
-        Dim aspParam As SqlParameter, aNDiff As New List(Of String)
+        Dim aspParam As SqlParameter, astrWhere As New List(Of String)
 
         Try
             ' Add WHERE clause to sql statement based on parameters passed
@@ -341,17 +341,17 @@ Partial Friend NotInheritable Class clsDbPallet
                 If TypeOf aspParam.Value Is String Then
                     ' Single quotes are doubled so the value stays inside the quoted literal. For
                     ' example, O'Neil becomes 'O''Neil'.
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = '" & CType(aspParam.Value, String).Replace("'", "''") & "'")
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = '" & CType(aspParam.Value, String).Replace("'", "''") & "'")
                 ElseIf TypeOf aspParam.Value Is Boolean Then
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    aNDiff.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture always writes "." as the decimal separator. For
                     ' example, 12.5 is written as "12.5" on any machine locale.
-                    aNDiff.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = '" & aspParam.Value.ToString & "'")
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = '" & aspParam.Value.ToString & "'")
                 Else
                     ' DBNull values end here and throw, so a lookup cannot match a null field. A
                     ' value of Nothing also fails at this point and is wrapped below.
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbPallet
             Next
 
             ' With no parameters the filter is empty and every row matches.
-            Dim adrReturn() As clsDrPallet = CType(dtTable.Select(Join(aNDiff.ToArray, " AND ")), clsDrPallet())
+            Dim adrReturn() As clsDrPallet = CType(dtTable.Select(Join(astrWhere.ToArray, " AND ")), clsDrPallet())
 
             ' Returns the first match in the order Select returns rows. When no row matches, the
             ' result is Nothing rather than an error.
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbPallet
     '
     ' ===============================================================================
     Friend Shared Function LookupDataTableFromTable(ByVal dtTable As clsDtPallet, ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
-        Dim aspParam As SqlParameter, aNDiff As New List(Of String)
+        Dim aspParam As SqlParameter, astrWhere As New List(Of String)
         Dim adrSource As clsDrPallet()
         Dim drSource As clsDrPallet
         Dim dtReturn As clsDtPallet
@@ -408,21 +408,21 @@ Partial Friend NotInheritable Class clsDbPallet
                 '  case of an obvious index, this should be done by specifing it in the LookupDataRowFromTable() function
 
                 If TypeOf aspParam.Value Is String Then
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = '" & CType(aspParam.Value, String).Replace("'", "''") & "'")
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = '" & CType(aspParam.Value, String).Replace("'", "''") & "'")
                 ElseIf TypeOf aspParam.Value Is Boolean Then
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    aNDiff.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
-                    aNDiff.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
-                    aNDiff.Add(aspParam.ParameterName.Substring(1) & " = '" & aspParam.Value.ToString & "'")
+                    astrWhere.Add(aspParam.ParameterName.Substring(1) & " = '" & aspParam.Value.ToString & "'")
                 Else
                     Throw New ApplicationException("Cannot select by data type '" & aspParam.Value.GetType.ToString & "' on field [" & aspParam.ParameterName.Substring(1) & "]")
                 End If
             Next
 
-            adrSource = CType(dtTable.Select(Join(aNDiff.ToArray, " AND ")), clsDbPallet.clsDrPallet())
+            adrSource = CType(dtTable.Select(Join(astrWhere.ToArray, " AND ")), clsDbPallet.clsDrPallet())
             If Not adrSource Is Nothing Then
                 For Each drSource In adrSource
                     ' ImportRow copies values together with row state and original values, so a

@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 	 ByVal ParamArray aspParams() As SqlParameter)
 
 		Dim strParamName As String
-		Dim aftParamFieldNames As List(Of String) = New List(Of String)()
+		Dim lstParamFieldNames As List(Of String) = New List(Of String)()
 
 		Try
 			' Iterate thru optional parameters, adding SET sql for each parameter
@@ -501,14 +501,14 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 				' "[fldPalletStockDetailsCartonSold] = @fldPalletStockDetailsCartonSold", and two
 				' parameters join as "[a] = @a, [b] = @b". Only names go into the SQL text; the
 				' values travel as parameters.
-				aftParamFieldNames.Add("[" & strParamName & "] = " & spParam.ParameterName)
+				lstParamFieldNames.Add("[" & strParamName & "] = " & spParam.ParameterName)
 			Next
 
 			' With no optional parameters the SET list is empty, so the statement is invalid SQL.
 			' The server error then comes back wrapped in the ApplicationException below.
 			Dim strSql As String = _
 			 "UPDATE [PalletStockDetails] SET " & _
-			 String.Join(", ", aftParamFieldNames.ToArray()) & _
+			 String.Join(", ", lstParamFieldNames.ToArray()) & _
 			 " WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime"
 
 			Using scnConnection As New System.Data.SqlClient.SqlConnection _
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 		' Builds the SET list from the optional parameters, as the overload without a connection
 		' does, and runs on the caller's open connection.
 		Dim strParamName As String
-		Dim aftParamFieldNames As List(Of String) = New List(Of String)()
+		Dim lstParamFieldNames As List(Of String) = New List(Of String)()
 
 		Try
 			' Iterate thru optional parameters, adding SET sql for each parameter
@@ -673,14 +673,14 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 					 spParam.ParameterName))
 				End If
 				strParamName = spParam.ParameterName.TrimStart(New Char() {"@"c})
-				aftParamFieldNames.Add("[" & strParamName & "] = " & spParam.ParameterName)
+				lstParamFieldNames.Add("[" & strParamName & "] = " & spParam.ParameterName)
 			Next
 
 			' Same SET building as the overload above. An empty parameter list makes invalid SQL,
 			' and a name that is not a column fails at the server.
 			Dim strSql As String = _
 			 "UPDATE [PalletStockDetails] SET " & _
-			 String.Join(", ", aftParamFieldNames.ToArray()) & _
+			 String.Join(", ", lstParamFieldNames.ToArray()) & _
 			 " WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime"
 
 			Using scmCommand As New System.Data.SqlClient.SqlCommand _

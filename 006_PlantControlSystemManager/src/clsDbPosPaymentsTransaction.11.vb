@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " WHERE [PosPaymentsTransaction].[TransactionSaleID] = @fldSaleID" & _
                                         " AND [PosPaymentsTransaction].[TransactionPaymentID] = @TransactionPaymentID"
         ' Decimal Nothing is 0D. That is the value returned when nothing is summed.
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -24,11 +24,11 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                 ' ExecuteScalar returns Nothing when there is no row at all. In both cases the
                 ' result stays 0, so a caller cannot tell "no payments" apart from payments that
                 ' sum to zero.
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -43,18 +43,18 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " WHERE [Sales].[fldSaleComplete] = 1" & _
                                         " AND [Sales].[fldSalesShiftID] = @fldSalesShiftID" & _
                                         " AND [PosPaymentsTransaction].[TransactionPaymentID] = @TransactionPaymentID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSalesShiftID", lngShiftID)
                 scCommand.Parameters.AddWithValue("@TransactionPaymentID", lngPaymentID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -65,17 +65,17 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Const strSQL As String = "SELECT SUM([PosPaymentsTransaction].[TransactionAmount2])" & _
                                         " FROM [PosPaymentsTransaction]" & _
                                         " WHERE [PosPaymentsTransaction].[TransactionSaleID] = @fldSaleID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSaleID", lngSaleID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -86,18 +86,18 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " FROM [PosPaymentsTransaction]" & _
                                         " WHERE [PosPaymentsTransaction].[TransactionSaleID] = @fldSaleID" & _
                                         " AND [PosPaymentsTransaction].[TransactionPaymentID] = @TransactionPaymentID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSaleID", lngSaleID)
                 scCommand.Parameters.AddWithValue("@TransactionPaymentID", lngPaymentID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -112,18 +112,18 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " WHERE [Sales].[fldSaleComplete] = 1" & _
                                         " AND [Sales].[fldSalesShiftID] = @fldSalesShiftID" & _
                                         " AND [PosPaymentsTransaction].[TransactionPaymentID] = @TransactionPaymentID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSalesShiftID", lngShiftID)
                 scCommand.Parameters.AddWithValue("@TransactionPaymentID", lngPaymentID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -140,14 +140,14 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " WHERE [Sales].[fldSaleComplete] = 1" & _
                                         " AND [Sales].[fldSalesShiftID] = @fldSalesShiftID" & _
                                         " AND [PosPaymentsTransaction].[TransactionPaymentID] = @TransactionPaymentID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
             scCommand.Parameters.AddWithValue("@fldSalesShiftID", lngShiftID)
             scCommand.Parameters.AddWithValue("@TransactionPaymentID", lngPaymentID)
             Dim ovResult As Object = scCommand.ExecuteScalar
-            If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+            If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -161,17 +161,17 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " ON [PosPaymentsTransaction].[TransactionSaleID] = [Sales].[fldSaleID]" & _
                                         " WHERE [Sales].[fldSaleComplete] = 1" & _
                                         " AND [Sales].[fldSalesShiftID] = @fldSalesShiftID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSalesShiftID", lngShiftID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -184,17 +184,17 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                                         " ON [PosPaymentsTransaction].[TransactionSaleID] = [Sales].[fldSaleID]" & _
                                         " WHERE [Sales].[fldSaleComplete] = 1" & _
                                         " AND [Sales].[fldSalesShiftID] = @fldSalesShiftID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@fldSalesShiftID", lngShiftID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -205,20 +205,20 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Const strSQL As String = "SELECT SUM([TransactionAmount])" & _
                                         " FROM [PosPaymentsTransaction]" & _
                                         " WHERE [TransactionSaleID] = @TransactionSaleID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@TransactionSaleID", lngTransactionSaleID)
 
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
 
             End Using
             scConnection.Close()
         End Using
 
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>
@@ -229,18 +229,18 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Const strSQL As String = "SELECT SUM([TransactionAmount2])" & _
                                         " FROM [PosPaymentsTransaction]" & _
                                         " WHERE [TransactionSaleID] = @TransactionSaleID"
-        Dim mdlResult As Decimal = Nothing
+        Dim decResult As Decimal = Nothing
         Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.Parameters.AddWithValue("@TransactionSaleID", lngTransactionSaleID)
                 Dim ovResult As Object = scCommand.ExecuteScalar
-                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then mdlResult = CDec(ovResult)
+                If ovResult IsNot Nothing AndAlso Not TypeOf ovResult Is DBNull Then decResult = CDec(ovResult)
             End Using
             scConnection.Close()
         End Using
 
-        Return mdlResult
+        Return decResult
     End Function
 
     ''' <summary>

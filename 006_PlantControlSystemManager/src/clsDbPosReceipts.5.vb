@@ -581,12 +581,12 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
                     ' The table is disposed after the first row is taken. The returned row still
                     ' belongs to this table.
-                    Using dktPosReceipts As New clsDbPosReceipts.clsDtPosReceipts
-                        sdaAdapter.Fill(dktPosReceipts)
+                    Using dtPosReceipts As New clsDbPosReceipts.clsDtPosReceipts
+                        sdaAdapter.Fill(dtPosReceipts)
                         ' No ORDER BY is given, so which row comes first is left to the server.
                         ' When the table is empty, the result stays Nothing.
-                        If dktPosReceipts.Rows.Count > 0 Then _
-                            drPosReceipts = CType(dktPosReceipts.Rows(0), clsDbPosReceipts.clsDrPosReceipts)
+                        If dtPosReceipts.Rows.Count > 0 Then _
+                            drPosReceipts = CType(dtPosReceipts.Rows(0), clsDbPosReceipts.clsDrPosReceipts)
                     End Using
                 End Using
             End Using
@@ -631,12 +631,12 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 scmCommand.Parameters.AddRange(aspParams)
 
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
-                    Using dktPosReceipts As New clsDbPosReceipts.clsDtPosReceipts
-                        sdaAdapter.Fill(dktPosReceipts)
+                    Using dtPosReceipts As New clsDbPosReceipts.clsDtPosReceipts
+                        sdaAdapter.Fill(dtPosReceipts)
                         ' All matching rows are loaded, but only the first is kept. Any others are
                         ' dropped without notice.
-                        If dktPosReceipts.Rows.Count > 0 Then _
-                            drPosReceipts = CType(dktPosReceipts.Rows(0), clsDbPosReceipts.clsDrPosReceipts)
+                        If dtPosReceipts.Rows.Count > 0 Then _
+                            drPosReceipts = CType(dtPosReceipts.Rows(0), clsDbPosReceipts.clsDrPosReceipts)
                     End Using
                 End Using
             End Using

@@ -79,18 +79,18 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
+            For Each sqlParam As SqlParameter In aspParams
                 ' A name without the leading '@' would not match a SQL variable in the statement,
                 ' so it is rejected before any SQL is built.
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' Trim strips '@' from both ends of the name, leaving only the column name inside
                 ' the brackets.
-                lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                            "] = " & potmSqlPara.ParameterName)
-            Next potmSqlPara
+                lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                            "] = " & sqlParam.ParameterName)
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 ' Several parameters are joined with AND, so a row must satisfy all of them.
                 ' "@fldUnitMeasure" plus "@fldUnitMeasureActive" gives "WHERE [fldUnitMeasure] =
@@ -143,14 +143,14 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
-                lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                            "] = " & potmSqlPara.ParameterName)
-            Next potmSqlPara
+                lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                            "] = " & sqlParam.ParameterName)
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -204,22 +204,22 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' The branch tests the runtime type of Value, not SqlDbType. A Nothing or DBNull
                 ' value, or a SqlString, takes the "=" branch. For string values, %, _ and [ are
                 ' pattern characters, so a literal one must be escaped by the caller.
-                If TypeOf potmSqlPara.Value Is String Then
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] LIKE " & potmSqlPara.ParameterName)
+                If TypeOf sqlParam.Value Is String Then
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] LIKE " & sqlParam.ParameterName)
                 Else
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] = " & potmSqlPara.ParameterName)
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] = " & sqlParam.ParameterName)
                 End If
-            Next potmSqlPara
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -267,21 +267,21 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' The choice between LIKE and "=" depends on the runtime type of Value. Only a
                 ' String value gets LIKE, and its wildcards come from the caller.
-                If TypeOf potmSqlPara.Value Is String Then
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] LIKE " & potmSqlPara.ParameterName)
+                If TypeOf sqlParam.Value Is String Then
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] LIKE " & sqlParam.ParameterName)
                 Else
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] = " & potmSqlPara.ParameterName)
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] = " & sqlParam.ParameterName)
                 End If
-            Next potmSqlPara
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -484,14 +484,14 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
-                lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                            "] = " & potmSqlPara.ParameterName)
-            Next potmSqlPara
+                lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                            "] = " & sqlParam.ParameterName)
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -539,14 +539,14 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
-                lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                            "] = " & potmSqlPara.ParameterName)
-            Next potmSqlPara
+                lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                            "] = " & sqlParam.ParameterName)
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -598,21 +598,21 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' The type test is on Value at call time, so setting SqlDbType alone does not
                 ' switch a parameter to LIKE.
-                If TypeOf potmSqlPara.Value Is String Then
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] LIKE " & potmSqlPara.ParameterName)
+                If TypeOf sqlParam.Value Is String Then
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] LIKE " & sqlParam.ParameterName)
                 Else
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] = " & potmSqlPara.ParameterName)
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] = " & sqlParam.ParameterName)
                 End If
-            Next potmSqlPara
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -660,21 +660,21 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' Only a String Value produces LIKE. A value such as "%" matches every non-NULL
                 ' entry in that column.
-                If TypeOf potmSqlPara.Value Is String Then
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] LIKE " & potmSqlPara.ParameterName)
+                If TypeOf sqlParam.Value Is String Then
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] LIKE " & sqlParam.ParameterName)
                 Else
-                    lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                                "] = " & potmSqlPara.ParameterName)
+                    lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                                "] = " & sqlParam.ParameterName)
                 End If
-            Next potmSqlPara
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If
@@ -797,16 +797,16 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure]"
-            For Each potmSqlPara As SqlParameter In aspParams
-                If Not potmSqlPara.ParameterName.StartsWith("@") Then
+            For Each sqlParam As SqlParameter In aspParams
+                If Not sqlParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " &
-                        potmSqlPara.ParameterName)
+                        sqlParam.ParameterName)
                 End If
                 ' Trimming '@' from both ends turns the parameter name into the bracketed column
                 ' name.
-                lstSqlParamsString.Add("[" & potmSqlPara.ParameterName.Trim(New Char() {CChar("@")}) &
-                                            "] = " & potmSqlPara.ParameterName)
-            Next potmSqlPara
+                lstSqlParamsString.Add("[" & sqlParam.ParameterName.Trim(New Char() {CChar("@")}) &
+                                            "] = " & sqlParam.ParameterName)
+            Next sqlParam
             If lstSqlParamsString.Count > 0 Then
                 strSqlString &= " WHERE " & Join(lstSqlParamsString.ToArray, " AND ")
             End If

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' validated order. With no parameters, all rows are returned, sorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -93,10 +93,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     ' each call.
                     scmdCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
+                        dsCreditLines = New clsRalbetoDsCreditLines
                         ' Rows go into the data set's table named "CreditLines", and the name
                         ' passed here must match that table.
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         End Try
         ' Only reached after Fill has run, so the data set is never Nothing. No matching rows
         ' gives an empty data set.
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #Region "GetDataSetLike"
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' is applied, so row order is whatever the server returns.
     ''' </summary>
     Friend Overloads Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -146,8 +146,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataSet: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #Region "GetDataSetLikeSort"
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' the whole table is returned, sorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -190,8 +190,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataSet: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #Region "GetDataSetPKey"
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Reads by CreditLineID. An unknown key gives an empty data set rather than Nothing.
     ''' </summary>
     Friend Shared Function GetDataSet(ByVal intCreditLineID As Int32) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID"
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -218,8 +218,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddWithValue("@CreditLineID", intCreditLineID)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -229,12 +229,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataSet: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #Region "GetDataSetPKeySort"
     Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCreditLineID As Int32) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             ' The order is validated while the SQL string is built, inside the Try, so a bad order
             ' comes back wrapped like any other failure.
@@ -245,8 +245,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddWithValue("@CreditLineID", intCreditLineID)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataSet: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #End Region
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Same query and result as GetDataSet(Int32); only the error label differs.
     ''' </summary>
     Friend Overloads Shared Function GetRecord(ByVal intCreditLineID As Int32) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID"
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -280,8 +280,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddWithValue("@CreditLineID", intCreditLineID)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetRecord: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 
 #End Region
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Despite the name, every matching row is returned, not just one.
     ''' </summary>
     Friend Overloads Shared Function GetRecord(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -320,8 +320,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetRecord: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #Region "GetRecordLike"
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' GetRecord.
     ''' </summary>
     Friend Shared Function GetRecordLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsCreditLines
-        Dim smdTable As clsRalbetoDsCreditLines
+        Dim dsCreditLines As clsRalbetoDsCreditLines
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -363,8 +363,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                     scmdCommand.CommandTimeout = 15
                     scmdCommand.Parameters.AddRange(aspParams)
                     Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                        smdTable = New clsRalbetoDsCreditLines
-                        sdaAdapter.Fill(smdTable, "CreditLines")
+                        dsCreditLines = New clsRalbetoDsCreditLines
+                        sdaAdapter.Fill(dsCreditLines, "CreditLines")
                     End Using
                 End Using
                 scConnection.Close()
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetRecord: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdTable
+        Return dsCreditLines
     End Function
 #End Region
 #End Region
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' an open one open; the caller keeps ownership either way.
     ''' </summary>
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection) As clsRalbetoDrCreditLines
-        Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
+        Dim drCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             ' With no WHERE or ORDER BY, the whole table is read to return one row, and which row
             ' comes first is not fixed.
@@ -399,11 +399,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Using smdTable As New clsRalbetoDtCreditLines
-                        sdaAdapter.Fill(smdTable)
+                    Using dtCreditLines As New clsRalbetoDtCreditLines
+                        sdaAdapter.Fill(dtCreditLines)
                         ' Nothing is returned when the table is empty.
-                        If smdTable.Rows.Count > 0 Then
-                            smdrCreditLines = CType(smdTable.Rows(0), clsRalbetoDrCreditLines)
+                        If dtCreditLines.Rows.Count > 0 Then
+                            drCreditLines = CType(dtCreditLines.Rows(0), clsRalbetoDrCreditLines)
                         End If
                     End Using
                 End Using
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataRow: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdrCreditLines
+        Return drCreditLines
     End Function
 #End Region
 #Region "GetDataRow"
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' several matches and no ORDER BY, which one comes first is not fixed.
     ''' </summary>
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
-        Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
+        Dim drCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -439,10 +439,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddRange(aspParams)
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Using smdTable As New clsRalbetoDtCreditLines
-                        sdaAdapter.Fill(smdTable)
-                        If smdTable.Rows.Count > 0 Then
-                            smdrCreditLines = CType(smdTable.Rows(0), clsRalbetoDrCreditLines)
+                    Using dtCreditLines As New clsRalbetoDtCreditLines
+                        sdaAdapter.Fill(dtCreditLines)
+                        If dtCreditLines.Rows.Count > 0 Then
+                            drCreditLines = CType(dtCreditLines.Rows(0), clsRalbetoDrCreditLines)
                         End If
                     End Using
                 End Using
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataRow: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdrCreditLines
+        Return drCreditLines
     End Function
 #End Region
 #Region "GetDataRowLike"
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' Connection handling is the same as in GetDataRow.
     ''' </summary>
     Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrCreditLines
-        Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
+        Dim drCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strbSQL As New List(Of String)
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines]"
@@ -482,10 +482,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddRange(aspParams)
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Using smdTable As New clsRalbetoDtCreditLines
-                        sdaAdapter.Fill(smdTable)
-                        If smdTable.Rows.Count > 0 Then
-                            smdrCreditLines = CType(smdTable.Rows(0), clsRalbetoDrCreditLines)
+                    Using dtCreditLines As New clsRalbetoDtCreditLines
+                        sdaAdapter.Fill(dtCreditLines)
+                        If dtCreditLines.Rows.Count > 0 Then
+                            drCreditLines = CType(dtCreditLines.Rows(0), clsRalbetoDrCreditLines)
                         End If
                     End Using
                 End Using
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataRow: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdrCreditLines
+        Return drCreditLines
     End Function
 #End Region
 #Region "GetDataRowPKey"
@@ -504,17 +504,17 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     ''' the key is not found.
     ''' </summary>
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal intCreditLineID As Int32) As clsRalbetoDrCreditLines
-        Dim smdrCreditLines As clsRalbetoDrCreditLines = Nothing
+        Dim drCreditLines As clsRalbetoDrCreditLines = Nothing
         Try
             Dim strSQL As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID"
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddWithValue("@CreditLineID", intCreditLineID)
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Using smdTable As New clsRalbetoDtCreditLines
-                        sdaAdapter.Fill(smdTable)
-                        If smdTable.Rows.Count > 0 Then
-                            smdrCreditLines = CType(smdTable.Rows(0), clsRalbetoDrCreditLines)
+                    Using dtCreditLines As New clsRalbetoDtCreditLines
+                        sdaAdapter.Fill(dtCreditLines)
+                        If dtCreditLines.Rows.Count > 0 Then
+                            drCreditLines = CType(dtCreditLines.Rows(0), clsRalbetoDrCreditLines)
                         End If
                     End Using
                 End Using
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Catch ex As Exception
             Throw New ApplicationException("clsRalbetoDbCreditLines.GetDataRow: Error retrieving data from table ""CreditLines"": " & ex.Message, ex)
         End Try
-        Return smdrCreditLines
+        Return drCreditLines
     End Function
 #End Region
 #End Region
@@ -545,11 +545,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Dim smdTable As New clsRalbetoDtCreditLines
-                    sdaAdapter.Fill(smdTable)
+                    Dim dtCreditLines As New clsRalbetoDtCreditLines
+                    sdaAdapter.Fill(dtCreditLines)
                     ' Returning inside the Using blocks still disposes the command and adapter,
                     ' but not the returned table.
-                    Return smdTable
+                    Return dtCreditLines
                 End Using
             End Using
         Catch ex As System.Threading.ThreadAbortException
@@ -570,9 +570,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Dim smdTable As New clsRalbetoDtCreditLines
-                    sdaAdapter.Fill(smdTable)
-                    Return smdTable
+                    Dim dtCreditLines As New clsRalbetoDtCreditLines
+                    sdaAdapter.Fill(dtCreditLines)
+                    Return dtCreditLines
                 End Using
             End Using
         Catch ex As System.Threading.ThreadAbortException
@@ -604,9 +604,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddRange(aspParams)
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
-                    Dim smdTable As New clsRalbetoDtCreditLines
-                    sdaAdapter.Fill(smdTable)
-                    Return smdTable
+                    Dim dtCreditLines As New clsRalbetoDtCreditLines
+                    sdaAdapter.Fill(dtCreditLines)
+                    Return dtCreditLines
                 End Using
             End Using
         Catch ex As System.Threading.ThreadAbortException

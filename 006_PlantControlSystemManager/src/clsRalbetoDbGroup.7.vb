@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     ''' <returns>Filtered datarow</returns>
     Friend Shared Function LookupDataRowFromTable(ByVal dtTable As clsRalbetoDbGroup.clsRalbetoDtGroup, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbGroup.clsRalbetoDrGroup
         Dim parCurrent As SqlParameter
-        Dim aqr() As clsRalbetoDbGroup.clsRalbetoDrGroup
+        Dim adrRows() As clsRalbetoDbGroup.clsRalbetoDrGroup
         Dim astrParams As New List(Of String)
 
         ' With an empty parameter list the filter is empty, which selects every row, so the first
@@ -664,10 +664,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             Next
 
             ' Find rows
-            aqr = DirectCast(dtTable.Select(String.Join(" AND ", astrParams.ToArray())), clsRalbetoDbGroup.clsRalbetoDrGroup())
+            adrRows = DirectCast(dtTable.Select(String.Join(" AND ", astrParams.ToArray())), clsRalbetoDbGroup.clsRalbetoDrGroup())
 
             ' Check rows
-            If aqr Is Nothing OrElse aqr.Length = 0 Then
+            If adrRows Is Nothing OrElse adrRows.Length = 0 Then
                 ' When no row matches, Nothing is returned rather than an exception being thrown,
                 ' so callers must check the result.
                 Return Nothing
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
                 ' When several rows match, only the first row in the order Select returns them is
                 ' given back. The DirectCast above throws if that array is not an array of
                 ' clsRalbetoDrGroup.
-                Return aqr(0)
+                Return adrRows(0)
             End If
 
         Catch exp As ThreadAbortException

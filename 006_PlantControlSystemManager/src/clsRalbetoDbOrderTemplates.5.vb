@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates
 
         Try
-            Dim pncsDR As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
+            Dim drReturn As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
 
             Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates]"
 
@@ -447,12 +447,12 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                         ' comes first. Only that row is kept. An empty result returns Nothing.
                         ' The DirectCast relies on the typed table creating its rows as
                         ' clsRalbetoDrOrderTemplates.
-                        If dt.Rows.Count > 0 Then pncsDR = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
+                        If dt.Rows.Count > 0 Then drReturn = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
                     End Using
                 End Using
             End Using
 
-            Return pncsDR
+            Return drReturn
 
         Catch exp As System.Threading.ThreadAbortException
             Throw
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates
 
         Try
-            Dim pncsDR As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
+            Dim drReturn As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
 
             Dim lstWhere As New List(Of String)
 
@@ -509,12 +509,12 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                         sdaAdapter.Fill(dt)
                         ' Without ORDER BY, the first of several matching rows is whichever
                         ' the server returns first. No match returns Nothing.
-                        If dt.Rows.Count > 0 Then pncsDR = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
+                        If dt.Rows.Count > 0 Then drReturn = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
                     End Using
                 End Using
             End Using
 
-            Return pncsDR
+            Return drReturn
 
         Catch exp As System.Threading.ThreadAbortException
             Throw
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     Friend Shared Function GetDataRowLike(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates
 
         Try
-            Dim pncsDR As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
+            Dim drReturn As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
 
             Dim lstWhere As New List(Of String)
 
@@ -572,12 +572,12 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                         sdaAdapter.Fill(dt)
                         ' Only the first matching row is returned, and which one comes first
                         ' is up to the server. No match returns Nothing.
-                        If dt.Rows.Count > 0 Then pncsDR = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
+                        If dt.Rows.Count > 0 Then drReturn = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
                     End Using
                 End Using
             End Using
 
-            Return pncsDR
+            Return drReturn
 
         Catch exp As System.Threading.ThreadAbortException
             Throw
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
 
         Try
 
-            Dim pncsDR As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
+            Dim drReturn As clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates = Nothing
 
 
             Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID"
@@ -617,12 +617,12 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                     Using dt As New clsRalbetoDbOrderTemplates.clsRalbetoDtOrderTemplates
                         sdaAdapter.Fill(dt)
                         ' Returns Nothing when no row has the key.
-                        If dt.Rows.Count > 0 Then pncsDR = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
+                        If dt.Rows.Count > 0 Then drReturn = DirectCast(dt.Rows(0), clsRalbetoDbOrderTemplates.clsRalbetoDrOrderTemplates)
                     End Using
                 End Using
             End Using
 
-            Return pncsDR
+            Return drReturn
 
         Catch exp As System.Threading.ThreadAbortException
             Throw

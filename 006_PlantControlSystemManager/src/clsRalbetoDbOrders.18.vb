@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 
         Dim spParameter As SqlParameter
         Dim alWhereClause As New List(Of String)
-        Dim rwaResults() As clsRalbetoDbOrders.clsRalbetoDrOrders
+        Dim adrResults() As clsRalbetoDbOrders.clsRalbetoDrOrders
 
         Try
 
@@ -641,13 +641,13 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 
             ' With no parameters the filter string is empty, and Select then returns every row in
             ' the table.
-            rwaResults = DirectCast(dtTable.Select(String.Join(" AND ", alWhereClause.ToArray)), clsRalbetoDbOrders.clsRalbetoDrOrders())
+            adrResults = DirectCast(dtTable.Select(String.Join(" AND ", alWhereClause.ToArray)), clsRalbetoDbOrders.clsRalbetoDrOrders())
             ' Returns Nothing when no row matches. When several rows match, only the first in
             ' Select's order is returned, and the rest are ignored.
-            If rwaResults Is Nothing OrElse rwaResults.Length = 0 Then
+            If adrResults Is Nothing OrElse adrResults.Length = 0 Then
                 Return Nothing
             Else
-                Return rwaResults(0)
+                Return adrResults(0)
             End If
 
         Catch tex As ThreadAbortException

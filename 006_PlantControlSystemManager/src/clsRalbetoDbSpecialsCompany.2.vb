@@ -769,7 +769,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         ' The table name "SpecialsCompany" passed to Fill loads rows into the data set's table of
         ' that name when it has one. With any other name, Fill adds a new untyped table and leaves
         ' the typed table empty.
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Reads the whole table into a new data set. Like the table methods, it never returns
         ' Nothing.
@@ -794,10 +794,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -818,7 +818,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 
@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSpecialsCompany
 
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Same as GetDataSet except for the validated ORDER BY, which is checked before the
         ' connection opens.
@@ -854,10 +854,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -878,7 +878,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
     Friend Shared Function GetDataSet(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Builds the same equality filter as GetDataTable with parameters. The parameter names
         ' become column names, no parameters means every row, and the parameter objects must not
@@ -940,10 +940,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 
@@ -976,7 +976,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Equality filter as in GetDataSet with parameters, followed by the validated ORDER BY.
         ' The '@' check on each parameter runs before the sort text is checked.
@@ -1029,10 +1029,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -1053,7 +1053,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 
@@ -1064,7 +1064,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
     Friend Shared Function GetDataSetLike(ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Same LIKE and = rules as GetDataTableLike. The result goes into the typed data set under
         ' the source table name "SpecialsCompany".
@@ -1124,10 +1124,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -1149,7 +1149,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 
@@ -1161,7 +1161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <returns>clsRalbetoDsSpecialsCompany</returns>
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpecialsCompany
 
-        Dim dsDocInf As clsRalbetoDsSpecialsCompany
+        Dim dsSpecialsCompany As clsRalbetoDsSpecialsCompany
 
         ' Same LIKE and = rules as GetDataTableLike, with the validated ORDER BY appended after
         ' the WHERE clause.
@@ -1224,10 +1224,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                     Using daSpecialsCompany As New SqlDataAdapter(sqlCmdSelect)
 
                         'Create the dataSet
-                        dsDocInf = New clsRalbetoDsSpecialsCompany
+                        dsSpecialsCompany = New clsRalbetoDsSpecialsCompany
 
                         'Fill the data set
-                        daSpecialsCompany.Fill(dsDocInf, "SpecialsCompany")
+                        daSpecialsCompany.Fill(dsSpecialsCompany, "SpecialsCompany")
 
                     End Using
 
@@ -1249,7 +1249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
         End Try
 
-        Return dsDocInf
+        Return dsSpecialsCompany
 
     End Function
 

@@ -23,13 +23,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 ' which is wrapped below.
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddWithValue("@SuburbID", intSuburbID)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataSet= new clsRalbetoDsSuburb()
                     ' The name "Suburb" makes Fill load the rows into the typed data set's Suburb
                     ' table. Without it the adapter would map the results to a table named
                     ' "Table". Fill opens a closed connection and closes it again afterwards, and
                     ' leaves an already open connection open.
-                    danOleDbDataAdapter.Fill(GetDataSet, "Suburb")
+                    daAdapter.Fill(GetDataSet, "Suburb")
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -63,9 +63,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddWithValue("@SuburbID", intSuburbID)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataSetSort= new clsRalbetoDsSuburb()
-                    danOleDbDataAdapter.Fill(GetDataSetSort, "Suburb")
+                    daAdapter.Fill(GetDataSetSort, "Suburb")
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -90,9 +90,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddWithValue("@SuburbID", intSuburbID)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetRecord= new clsRalbetoDsSuburb()
-                    danOleDbDataAdapter.Fill(GetRecord, "Suburb")
+                    daAdapter.Fill(GetRecord, "Suburb")
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -138,9 +138,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 ' The caller's own SqlParameter objects are added to this command. A SqlParameter
                 ' can belong to only one command's collection at a time.
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetRecord= new clsRalbetoDsSuburb()
-                    danOleDbDataAdapter.Fill(GetRecord, "Suburb")
+                    daAdapter.Fill(GetRecord, "Suburb")
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -182,9 +182,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetRecordLike= new clsRalbetoDsSuburb()
-                    danOleDbDataAdapter.Fill(GetRecordLike, "Suburb")
+                    daAdapter.Fill(GetRecordLike, "Suburb")
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -212,9 +212,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             ' refuses to execute. Nothing is accepted when no transaction is open.
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     Using dtSuburbs = new clsRalbetoDtSuburb()
-                        danOleDbDataAdapter.Fill(dtSuburbs)
+                        daAdapter.Fill(dtSuburbs)
                         If dtSuburbs.Rows.Count > 0 Then
                             ' Only the first row is kept. With no ORDER BY the server does not
                             ' define which matching row comes first.
@@ -254,9 +254,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     Using dtSuburbs = new clsRalbetoDtSuburb()
-                        danOleDbDataAdapter.Fill(dtSuburbs)
+                        daAdapter.Fill(dtSuburbs)
                         If dtSuburbs.Rows.Count > 0 Then
                             GetDataRow = DirectCast(dtSuburbs.Rows(0), clsRalbetoDrSuburb)
                         End If
@@ -299,9 +299,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     Using dtSuburbs = new clsRalbetoDtSuburb()
-                        danOleDbDataAdapter.Fill(dtSuburbs)
+                        daAdapter.Fill(dtSuburbs)
                         If dtSuburbs.Rows.Count > 0 Then
                             GetDataRowLike = DirectCast(dtSuburbs.Rows(0), clsRalbetoDrSuburb)
                         End If
@@ -327,9 +327,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddWithValue("@SuburbID", intSuburbID)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     Using dtSuburbs = new clsRalbetoDtSuburb()
-                        danOleDbDataAdapter.Fill(dtSuburbs)
+                        daAdapter.Fill(dtSuburbs)
                         If dtSuburbs.Rows.Count > 0 Then
                             GetDataRow = DirectCast(dtSuburbs.Rows(0), clsRalbetoDrSuburb)
                         End If
@@ -357,9 +357,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTable= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTable)
+                    daAdapter.Fill(GetDataTable)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -383,9 +383,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTableSort= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTableSort)
+                    daAdapter.Fill(GetDataTableSort)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -418,9 +418,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTable= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTable)
+                    daAdapter.Fill(GetDataTable)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -461,9 +461,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTableSort= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTableSort)
+                    daAdapter.Fill(GetDataTableSort)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -500,9 +500,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTableLike= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTableLike)
+                    daAdapter.Fill(GetDataTableLike)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -545,9 +545,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddRange(aspParams)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTableLikeSort= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTableLikeSort)
+                    daAdapter.Fill(GetDataTableLikeSort)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
@@ -568,9 +568,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
                 cmdQuery.Parameters.AddWithValue("@SuburbID", intSuburbID)
-                Using danOleDbDataAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
+                Using daAdapter As New SqlClient.SqlDataAdapter(cmdQuery)
                     GetDataTable= new clsRalbetoDtSuburb()
-                    danOleDbDataAdapter.Fill(GetDataTable)
+                    daAdapter.Fill(GetDataTable)
                 End Using
             End Using
         Catch e As Threading.ThreadAbortException
