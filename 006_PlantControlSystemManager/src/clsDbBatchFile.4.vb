@@ -52,11 +52,11 @@ Partial Friend NotInheritable Class clsDbBatchFile
             End If
 
             'Create the connection object
-            Using OleDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
+            Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 'Open the connection
-                OleDb.Open()
+                cnConnection.Open()
                 'Create the command object
-                Using scCommand As New SqlClient.SqlCommand(sqlText, OleDb)
+                Using scCommand As New SqlClient.SqlCommand(sqlText, cnConnection)
                     ' The timeout is in seconds. A query still running after 30 seconds is
                     ' aborted and reported through the handler below.
                     scCommand.CommandTimeout = 30
@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
                         sdaAdapter.Fill(GetRecordLike, "BatchFile")
                     End Using
                 End Using
-                OleDb.Close()
+                cnConnection.Close()
             End Using
 
         Catch ex As System.Threading.ThreadAbortException

@@ -30,11 +30,11 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
                 ' If scConnection is closed, Fill opens it and closes it again afterwards. An open
                 ' connection is left open.
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     dsDataSet = New clsDsBatchProductTemplate
                     ' Rows go to the dataset table named "BatchProductTemplate". If no table of
                     ' that name exists, Fill creates one.
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -70,9 +70,9 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldBatchProductTemplateID", lngfldBatchProductTemplateID)
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     dsDataSet = New clsDsBatchProductTemplate
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -128,9 +128,9 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 ' objects cannot be added to another command while this one holds them.
                 cmdToExecute.Parameters.AddRange(aspParams)
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     dsDataSet = New clsDsBatchProductTemplate
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -182,9 +182,9 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                     dsDataSet = New clsDsBatchProductTemplate
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -216,11 +216,11 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
                     cmdToExecute.CommandTimeout = 30
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                         ' Fill adds rows to the caller's dataset without clearing it first. If the
                         ' table has a primary key, rows with a matching key are refreshed. Without
                         ' one, calling again appends duplicate rows.
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -248,8 +248,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
                     cmdToExecute.CommandTimeout = 30
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -293,10 +293,10 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     ' cannot be reused in another command while it holds them.
                     cmdToExecute.Parameters.AddRange(aspParams)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
                         ' Rows are added to what the dataset already holds. Clear the table first
                         ' if only the matching rows are wanted.
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -341,8 +341,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     cmdToExecute.CommandTimeout = 30
                     cmdToExecute.Parameters.AddRange(aspParams)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -393,8 +393,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     cmdToExecute.CommandTimeout = 30
                     cmdToExecute.Parameters.AddRange(aspParams)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -444,8 +444,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     cmdToExecute.CommandTimeout = 30
                     cmdToExecute.Parameters.AddRange(aspParams)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -474,8 +474,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     ' The ID is sent as bigint, inferred by AddWithValue from the Long argument.
                     cmdToExecute.Parameters.AddWithValue("@fldBatchProductTemplateID", lngfldBatchProductTemplateID)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -504,8 +504,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     cmdToExecute.CommandTimeout = 30
                     cmdToExecute.Parameters.AddWithValue("@fldBatchProductTemplateID", lngfldBatchProductTemplateID)
 
-                    Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                        myReader.Fill(dsDataSet, "BatchProductTemplate")
+                    Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                        daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                     End Using
                 End Using
 
@@ -532,8 +532,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdToExecute.CommandTimeout = 30
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -557,8 +557,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdToExecute.CommandTimeout = 30
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException
@@ -596,8 +596,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
 
-                Using myReader As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
-                    myReader.Fill(dsDataSet, "BatchProductTemplate")
+                Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
+                    daAdapter.Fill(dsDataSet, "BatchProductTemplate")
                 End Using
             End Using
         Catch threadEx As Threading.ThreadAbortException

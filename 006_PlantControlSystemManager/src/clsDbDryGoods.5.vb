@@ -11,16 +11,16 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode"
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
                 ' The timeout is in seconds.
-                AdapterDryGoods.CommandTimeout = 30
+                cmdDryGoods.CommandTimeout = 30
                 ' AddWithValue infers the SQL type from the String value. A Nothing code leaves
                 ' the parameter without a value, so SQL Server rejects the query, and the caller
                 ' receives that as an ApplicationException.
-                AdapterDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
+                cmdDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataTable = New clsDtDryGoods
                     ' Fill opens a closed connection and closes it again afterwards, and leaves an
@@ -52,12 +52,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' single code, so the order only matters when several rows share that code.
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & strOrderBy
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataTableSort = New clsDtDryGoods
                     DaDryGoods.Fill(GetDataTableSort)
@@ -78,11 +78,11 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods]"
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
+                cmdDryGoods.CommandTimeout = 30
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSet = New clsDsDryGoods
                     ' The name "DryGoods" sends the rows into the dataset's table of that name.
@@ -109,11 +109,11 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' since there is no WHERE clause before it.
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & strOrderBy
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
+                cmdDryGoods.CommandTimeout = 30
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSetSort = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSetSort, "DryGoods")
@@ -157,16 +157,16 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' returned.
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
+                cmdDryGoods.CommandTimeout = 30
                 ' The placeholders in strSQL were built from these same parameter names, so the
                 ' names must stay unchanged between building the text and adding the parameters.
                 ' ADO.NET allows a SqlParameter in only one collection at a time, so each call
                 ' needs its own parameter objects.
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSet = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSet, "DryGoods")
@@ -206,12 +206,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' DESC".
             strSQL &= " ORDER BY " & strOrderBy
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSetSort = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSetSort, "DryGoods")
@@ -253,12 +253,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSetLike = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSetLike, "DryGoods")
@@ -301,12 +301,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' ORDER BY list.
             strSQL &= " ORDER BY " & strOrderBy
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSetLikeSort = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSetLikeSort, "DryGoods")
@@ -327,12 +327,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode"
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSet = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSet, "DryGoods")
@@ -354,12 +354,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' list.
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & strOrderBy
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetDataSetSort = New clsDsDryGoods
                     DaDryGoods.Fill(GetDataSetSort, "DryGoods")
@@ -380,12 +380,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode"
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddWithValue("@fldDryGoodCode", strfldDryGoodCode)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetRecord = New clsDsDryGoods
                     ' Every matching row is loaded, so the dataset holds as many rows as share the
@@ -424,12 +424,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetRecord = New clsDsDryGoods
                     ' With no parameters this loads the whole table.
@@ -471,12 +471,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     GetRecordLike = New clsDsDryGoods
                     DaDryGoods.Fill(GetRecordLike, "DryGoods")
@@ -504,11 +504,11 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' Passing the transaction enlists the command. SqlCommand will not run on a connection
             ' that has a pending transaction unless it is given that transaction, so stTransaction
             ' must belong to scConnection.
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
-                AdapterDryGoods.CommandTimeout = 30
+                cmdDryGoods.CommandTimeout = 30
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     ' The table is disposed when this block ends, but the row assigned below is
                     ' the row object filled here and is returned as it is.
@@ -563,12 +563,12 @@ Partial Friend NotInheritable Class clsDbDryGoods
 
             ' The command joins stTransaction, which must be the pending transaction of
             ' scConnection.
-            Using AdapterDryGoods As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+            Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
-                AdapterDryGoods.CommandTimeout = 30
-                AdapterDryGoods.Parameters.AddRange(aspParams)
+                cmdDryGoods.CommandTimeout = 30
+                cmdDryGoods.Parameters.AddRange(aspParams)
 
-                Using DaDryGoods As New SqlClient.SqlDataAdapter(AdapterDryGoods)
+                Using DaDryGoods As New SqlClient.SqlDataAdapter(cmdDryGoods)
 
                     Using dtDryGoods As New clsDtDryGoods
                         DaDryGoods.Fill(dtDryGoods)

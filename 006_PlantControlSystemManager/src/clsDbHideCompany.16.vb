@@ -77,11 +77,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' below.
                     clsCommand.CommandTimeout = 30
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -187,11 +187,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
                     clsCommand.CommandTimeout = 30
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -327,11 +327,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' already in another command's collection throws ArgumentException.
                     clsCommand.Parameters.AddRange(aspParams)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -460,11 +460,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' once in the command sent to the server.
                     clsCommand.Parameters.AddRange(aspParams)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -602,11 +602,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
                     clsCommand.Parameters.AddRange(aspParams)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -743,11 +743,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
                     clsCommand.Parameters.AddRange(aspParams)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -844,13 +844,13 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' SQL bigint.
                     clsCommand.Parameters.AddWithValue("@fldHideCompanyID", lngfldHideCompanyID)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
                         ' An ID with no matching row leaves the typed table empty. The method
                         ' returns that empty table, not Nothing and not an error.
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -953,11 +953,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' The ID goes in as a bigint parameter, as in GetDataTable(Long).
                     clsCommand.Parameters.AddWithValue("@fldHideCompanyID", lngfldHideCompanyID)
 
-                    Using dtHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         dt = New clsDtHideCompany()
 
-                        dtHideCompany.Fill(dt)
+                        daHideCompany.Fill(dt)
 
                     End Using
 
@@ -1046,14 +1046,14 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
                     clsCommand.CommandTimeout = 30
 
-                    Using dsHideCompany As New SqlDataAdapter(clsCommand)
+                    Using daHideCompany As New SqlDataAdapter(clsCommand)
 
                         ds = New clsDsHideCompany()
 
                         ' Rows go into the DataSet table named "HideCompany". If clsDsHideCompany
                         ' names its table differently, Fill adds a new table under this name
                         ' rather than filling the typed one.
-                        dsHideCompany.Fill(ds, "HideCompany")
+                        daHideCompany.Fill(ds, "HideCompany")
 
                     End Using
 

@@ -56,24 +56,24 @@ Partial Friend Class clsDbMSAMasterTestFile
 			"[HumpHot], [OSSHot], [RFTHot], [OUT005GRL], [RMP005RST] FROM " & _
 			"[MSAMasterTestFile]"
 
-			Using cnMicrosoft As New SqlClient.SqlConnection(Connection.PcsConnectionString)
-				cnMicrosoft.Open()
+			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
+				cnConnection.Open()
 
-				Using cmdMicrosoft As New SqlClient.SqlCommand(sSQL, cnMicrosoft)
+				Using cmdCommand As New SqlClient.SqlCommand(sSQL, cnConnection)
 					' The timeout is in seconds. A query that exceeds it raises a SqlException,
 					' which the Catch below wraps.
-					cmdMicrosoft.CommandTimeout = 30
-					Using adpMicrosoft As New SqlClient.SqlDataAdapter(cmdMicrosoft)
+					cmdCommand.CommandTimeout = 30
+					Using adpAdapter As New SqlClient.SqlDataAdapter(cmdCommand)
 						ds = New clsDsMSAMasterTestFile()
 
 						' The source table name must match the typed table in
 						' clsDsMSAMasterTestFile. If it does, the rows fill that typed table
 						' instead of a new untyped one.
-						adpMicrosoft.Fill(ds, "MSAMasterTestFile")
+						adpAdapter.Fill(ds, "MSAMasterTestFile")
 					End Using
 				End Using
 
-				cnMicrosoft.Close()
+				cnConnection.Close()
 			End Using
 
 		Catch ex As Threading.ThreadAbortException
@@ -174,23 +174,23 @@ Partial Friend Class clsDbMSAMasterTestFile
 			If asWhereClauseElements.Count > 0 Then _
 			 sSQL &= " WHERE " & Join(asWhereClauseElements.ToArray(), " AND ")
 
-			Using cnMicrosoft As New SqlClient.SqlConnection(Connection.PcsConnectionString)
-				cnMicrosoft.Open()
+			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
+				cnConnection.Open()
 
-				Using cmdMicrosoft As New SqlClient.SqlCommand(sSQL, cnMicrosoft)
-					cmdMicrosoft.CommandTimeout = 30
+				Using cmdCommand As New SqlClient.SqlCommand(sSQL, cnConnection)
+					cmdCommand.CommandTimeout = 30
 					' A SqlParameter can belong to only one SqlParameterCollection at a time.
 					' Passing the same parameter objects to a later call can therefore fail with
 					' an ArgumentException, which the Catch below wraps.
-					cmdMicrosoft.Parameters.AddRange(aspParams)
-					Using adpMicrosoft As New SqlClient.SqlDataAdapter(cmdMicrosoft)
+					cmdCommand.Parameters.AddRange(aspParams)
+					Using adpAdapter As New SqlClient.SqlDataAdapter(cmdCommand)
 						ds = New clsDsMSAMasterTestFile()
 
-						adpMicrosoft.Fill(ds, "MSAMasterTestFile")
+						adpAdapter.Fill(ds, "MSAMasterTestFile")
 					End Using
 				End Using
 
-				cnMicrosoft.Close()
+				cnConnection.Close()
 			End Using
 
 		Catch ex As Threading.ThreadAbortException
@@ -285,23 +285,23 @@ Partial Friend Class clsDbMSAMasterTestFile
 			If asWhereClauseElements.Count > 0 Then _
 			 sSQL &= " WHERE " & Join(asWhereClauseElements.ToArray(), " AND ")
 
-			Using cnMicrosoft As New SqlClient.SqlConnection(Connection.PcsConnectionString)
-				cnMicrosoft.Open()
+			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
+				cnConnection.Open()
 
-				Using cmdMicrosoft As New SqlClient.SqlCommand(sSQL, cnMicrosoft)
-					cmdMicrosoft.CommandTimeout = 30
+				Using cmdCommand As New SqlClient.SqlCommand(sSQL, cnConnection)
+					cmdCommand.CommandTimeout = 30
 					' These are the same parameter objects that were named in the WHERE clause.
 					' Each placeholder there must have a matching entry here, or the server
 					' reports an undeclared variable.
-					cmdMicrosoft.Parameters.AddRange(aspParams)
-					Using adpMicrosoft As New SqlClient.SqlDataAdapter(cmdMicrosoft)
+					cmdCommand.Parameters.AddRange(aspParams)
+					Using adpAdapter As New SqlClient.SqlDataAdapter(cmdCommand)
 						ds = New clsDsMSAMasterTestFile()
 
-						adpMicrosoft.Fill(ds, "MSAMasterTestFile")
+						adpAdapter.Fill(ds, "MSAMasterTestFile")
 					End Using
 				End Using
 
-				cnMicrosoft.Close()
+				cnConnection.Close()
 			End Using
 
 		Catch ex As Threading.ThreadAbortException

@@ -908,16 +908,16 @@ Partial Friend NotInheritable Class clsDbOperator
             ' CType, not DirectCast, converts each code to Integer, so narrower integer column
             ' values also convert. Dictionary.Add throws on a repeated code, and a null
             ' fldOperatorName fails the String conversion. Either one aborts the whole load.
-            Dim sdrCommand As SqlDataReader = sdcCommand.ExecuteReader
+            Dim sdrReader As SqlDataReader = sdcCommand.ExecuteReader
             'Extract values from each data reader record.
             'Key Column(s): fldOperatorCode
             'Value Column(s): fldOperatorName
-            Do While sdrCommand.Read
+            Do While sdrReader.Read
                'Add new item to the dictionary.
-               dicLoad.Add(CType(sdrCommand.Item(clsDbOperator.FieldNamefldOperatorCode), Integer), CType(sdrCommand.Item(clsDbOperator.FieldNamefldOperatorName), String))
+               dicLoad.Add(CType(sdrReader.Item(clsDbOperator.FieldNamefldOperatorCode), Integer), CType(sdrReader.Item(clsDbOperator.FieldNamefldOperatorName), String))
             Loop
-            sdrCommand.Close()
-            sdrCommand = Nothing
+            sdrReader.Close()
+            sdrReader = Nothing
          End Using
          dbConnection.Close()
       End Using

@@ -82,12 +82,12 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-                    Using dtReader As New clsDbPallet.clsDtPallet
-						ldaAdapter.Fill(dtReader)
+                    Using dtPallet As New clsDbPallet.clsDtPallet
+						ldaAdapter.Fill(dtPallet)
 						' Only the first row is kept. Without an ORDER BY the database does not
 						' fix which matching row comes first. The cast needs clsDtPallet to create
 						' clsDrPallet rows.
-						If (dtReader.Rows.Count > 0) Then drData = CType(dtReader.Rows(0), clsDrPallet)
+						If (dtPallet.Rows.Count > 0) Then drData = CType(dtPallet.Rows(0), clsDrPallet)
 					End Using
 				End Using
 			End Using
@@ -142,9 +142,9 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-                    Using dtReader As New clsDbPallet.clsDtPallet
-						ldaAdapter.Fill(dtReader)
-						If (dtReader.Rows.Count > 0) Then drData = CType(dtReader.Rows(0), clsDrPallet)
+                    Using dtPallet As New clsDbPallet.clsDtPallet
+						ldaAdapter.Fill(dtPallet)
+						If (dtPallet.Rows.Count > 0) Then drData = CType(dtPallet.Rows(0), clsDrPallet)
 					End Using
 				End Using
 			End Using
@@ -184,11 +184,11 @@ Partial Friend NotInheritable Class clsDbPallet
 				lcmCommand.Parameters.AddWithValue("@fldPalletID", lngfldPalletID)
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-                    Using dtReader As New clsDbPallet.clsDtPallet
-						ldaAdapter.Fill(dtReader)
+                    Using dtPallet As New clsDbPallet.clsDtPallet
+						ldaAdapter.Fill(dtPallet)
 						' Only the first row is returned, even when more than one row has this
 						' fldPalletID.
-						If (dtReader.Rows.Count > 0) Then drData = CType(dtReader.Rows(0), clsDrPallet)
+						If (dtPallet.Rows.Count > 0) Then drData = CType(dtPallet.Rows(0), clsDrPallet)
 					End Using
 				End Using
 			End Using
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal scConnection As SqlConnection, _
          ByVal stTransaction As SqlTransaction) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
             ' There is no WHERE clause, so every row of [Pallet] is read into memory.
             Dim lstrSQL As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet]"
@@ -228,10 +228,10 @@ Partial Friend NotInheritable Class clsDbPallet
 				lcmCommand.CommandTimeout = 30
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
+					dtPallet = New clsDbPallet.clsDtPallet
 					' The adapter matches columns by name, so the SELECT list must keep the names
 					' that clsDtPallet defines.
-					ldaAdapter.Fill(dtReader)
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
             ' CheckOrderBy runs while the SQL string is built, so a rejected sort text throws
             ' before any command is created.
@@ -268,8 +268,8 @@ Partial Friend NotInheritable Class clsDbPallet
 				lcmCommand.CommandTimeout = 30
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			'// Build the SQL with any supplied parameters
 			Dim lstrSQL As String
@@ -317,8 +317,8 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			'// Build the SQL with any supplied parameters
 			Dim lstrSQL As String
@@ -370,8 +370,8 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			'// Build the SQL with any supplied parameters
 			Dim lstrSQL As String
@@ -424,8 +424,8 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal stTransaction As SqlTransaction, _
          ByVal ParamArray aspParams() As SqlParameter) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			'// Build the SQL with any supplied parameters
 			Dim lstrSQL As String
@@ -481,8 +481,8 @@ Partial Friend NotInheritable Class clsDbPallet
 
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbPallet
             ByVal stTransaction As SqlTransaction, _
             ByVal lngfldPalletID As Long) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			Dim lstrSQL As String
             lstrSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
@@ -519,8 +519,8 @@ Partial Friend NotInheritable Class clsDbPallet
 				lcmCommand.Parameters.AddWithValue("@fldPalletID", lngfldPalletID)
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsDbPallet
          ByVal stTransaction As SqlTransaction, _
          ByVal lngfldPalletID As Long) As clsDtPallet
 
-        Dim dtReader As clsDtPallet
+        Dim dtPallet As clsDtPallet
 		Try
 			Dim lstrSQL As String
             lstrSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID"
@@ -563,8 +563,8 @@ Partial Friend NotInheritable Class clsDbPallet
 				lcmCommand.Parameters.AddWithValue("@fldPalletID", lngfldPalletID)
 				' Fill a data table
 				Using ldaAdapter As New SqlDataAdapter(lcmCommand)
-					dtReader = New clsDbPallet.clsDtPallet
-					ldaAdapter.Fill(dtReader)
+					dtPallet = New clsDbPallet.clsDtPallet
+					ldaAdapter.Fill(dtPallet)
 				End Using
 			End Using
 		Catch ex As ThreadAbortException
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbPallet
 			Throw New ApplicationException("clsDbPallet.GetDataTable: Error retrieving data from table ""Pallet"": " & ex.Message, ex)
 		End Try
 
-		Return dtReader
+		Return dtPallet
 
 	End Function
 

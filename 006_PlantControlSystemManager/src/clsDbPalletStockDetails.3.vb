@@ -48,12 +48,12 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' the stored value down to the fraction of a second, or no row is returned.
                 sqlComm.Parameters.AddWithValue("@fldPalletStockDateTime", dtfldPalletStockDateTime)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     ' This overload returns a typed DataTable rather than a DataSet, and the rows
                     ' are filled straight into it.
                     GetDataTableSort = New clsDtPalletStockDetails
                     ' When no row matches, the table is returned empty, never Nothing.
-                    dsPalletStockDetails.Fill(GetDataTableSort)
+                    daPalletStockDetails.Fill(GetDataTableSort)
                 End Using
 
                 sqlConn.Close()
@@ -94,11 +94,11 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 
                 sqlComm.CommandTimeout = 30
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSet = New clsDsPalletStockDetails
                     ' Rows go into the DataSet table named "PalletStockDetails"; Fill creates a
                     ' plain table under that name if the DataSet has none.
-                    dsPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -141,9 +141,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 
                 sqlComm.CommandTimeout = 30
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSetSort = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -227,11 +227,11 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' time, so an array still attached to another command makes this throw.
                 sqlComm.Parameters.AddRange(aspParams)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSet = New clsDsPalletStockDetails
                     ' Filled into the "PalletStockDetails" table of the DataSet; no match gives an
                     ' empty table.
-                    dsPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -301,9 +301,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 
                 sqlComm.CommandTimeout = 30
                 sqlComm.Parameters.AddRange(aspParams)
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSetSort = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -376,9 +376,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 sqlComm.CommandTimeout = 30
                 sqlComm.Parameters.AddRange(aspParams)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSetLike = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSetLike, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSetLike, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -456,9 +456,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
 
                 sqlComm.CommandTimeout = 30
                 sqlComm.Parameters.AddRange(aspParams)
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSetLikeSort = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSetLikeSort, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSetLikeSort, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -508,9 +508,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' match.
                 sqlComm.Parameters.AddWithValue("@fldPalletStockDateTime", dtfldPalletStockDateTime)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSet = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSet, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -561,9 +561,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 sqlComm.Parameters.AddWithValue("@fldTransactionID", lngfldTransactionID)
                 sqlComm.Parameters.AddWithValue("@fldPalletStockDateTime", dtfldPalletStockDateTime)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetDataSetSort = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetDataSetSort, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -613,9 +613,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' other key lookups.
                 sqlComm.Parameters.AddWithValue("@fldPalletStockDateTime", dtfldPalletStockDateTime)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetRecord = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetRecord, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetRecord, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -683,9 +683,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' AddRange throws.
                 sqlComm.Parameters.AddRange(aspParams)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetRecord = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetRecord, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetRecord, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()
@@ -757,9 +757,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 ' these same objects.
                 sqlComm.Parameters.AddRange(aspParams)
 
-                Using dsPalletStockDetails As New SqlDataAdapter(sqlComm)
+                Using daPalletStockDetails As New SqlDataAdapter(sqlComm)
                     GetRecordLike = New clsDsPalletStockDetails
-                    dsPalletStockDetails.Fill(GetRecordLike, "PalletStockDetails")
+                    daPalletStockDetails.Fill(GetRecordLike, "PalletStockDetails")
                 End Using
 
                 sqlConn.Close()

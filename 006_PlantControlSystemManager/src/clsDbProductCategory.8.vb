@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             Dim strSQL As String
             Dim asWhere As New List(Of String)
 
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory]"
@@ -70,15 +70,15 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ' instances.
                 cmdToExecute.Parameters.AddRange(aspParams)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
+                    dsDataSet = New clsDsProductCategory
                     ' Fill opens a closed connection and closes it again afterwards, and it leaves
                     ' an already open connection open. Either way the caller keeps ownership of
                     ' scConnection.
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             ' A thread abort is rethrown unchanged rather than wrapped, so it keeps its type for
@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             Dim strSQL As String
             Dim asWhere As New List(Of String)
 
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory]"
@@ -145,14 +145,14 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ' any later call.
                 cmdToExecute.Parameters.AddRange(aspParams)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
+                    dsDataSet = New clsDsProductCategory
                     ' The rows arrive in the order given by strOrderBy, which SafeOrderBy has
                     ' already checked.
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             Throw
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
         Try
             Dim strSQL As String
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID"
@@ -188,14 +188,14 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ' AddWithValue infers a bigint parameter from the Long value.
                 cmdToExecute.Parameters.AddWithValue("@fldProductCategoryID", lngfldProductCategoryID)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
-                    ' If no row matches, the ProductCategory table is left empty; dtDatatable is
+                    dsDataSet = New clsDsProductCategory
+                    ' If no row matches, the ProductCategory table is left empty; dsDataSet is
                     ' still returned, not Nothing.
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             Throw
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         Try
 
             Dim strSQL As String
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID"
@@ -232,13 +232,13 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldProductCategoryID", lngfldProductCategoryID)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
+                    dsDataSet = New clsDsProductCategory
                     ' If the key matches no row, an empty dataset is returned rather than Nothing.
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             Throw
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             Dim strSQL As String
             Dim asWhere As New List(Of String)
 
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory]"
@@ -289,12 +289,12 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ' Server reports an undeclared variable.
                 cmdToExecute.Parameters.AddRange(aspParams)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    dsDataSet = New clsDsProductCategory
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             Throw
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             Dim strSQL As String
             Dim asWhere As New List(Of String)
 
-            Dim dtDatatable As clsDsProductCategory
+            Dim dsDataSet As clsDsProductCategory
 
             ' Start the SQL statement
             strSQL = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory]"
@@ -347,12 +347,12 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
                 Using adpAdapter As New SqlDataAdapter(cmdToExecute)
-                    dtDatatable = New clsDsProductCategory
-                    adpAdapter.Fill(dtDatatable, "ProductCategory")
+                    dsDataSet = New clsDsProductCategory
+                    adpAdapter.Fill(dsDataSet, "ProductCategory")
                 End Using
             End Using
 
-            Return dtDatatable
+            Return dsDataSet
 
         Catch expErr As ThreadAbortException
             Throw

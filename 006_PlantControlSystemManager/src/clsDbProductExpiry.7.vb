@@ -22,14 +22,14 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 				   " ORDER BY " & SafeOrderBy(strOrderBy)
 
             ' Open the data connection
-            Using GetData As New SqlClient.SqlConnection( _
+            Using cnConnection As New SqlClient.SqlConnection( _
             modGlobals.Connection.PcsConnectionString)
                 ' Opened explicitly because this method owns the connection. The Using block still
                 ' closes it if Fill throws.
-                GetData.Open()
+                cnConnection.Open()
 
                 ' Initialise the command object
-                Using Command As New SqlClient.SqlCommand(strSql, GetData)
+                Using Command As New SqlClient.SqlCommand(strSql, cnConnection)
 
                     ' Set the command timeout
                     Command.CommandTimeout = 30
@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
                     End Using
                 End Using
 
-                GetData.Close()
+                cnConnection.Close()
 
             End Using
 
@@ -878,33 +878,33 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 
             ' Open the data connection
-            Using deleteData As New SqlClient.SqlConnection( _
+            Using cnConnection As New SqlClient.SqlConnection( _
              modGlobals.Connection.PcsConnectionString)
                 ' This method opens its own connection, so the delete commits on its own and
                 ' cannot take part in a caller's transaction.
-                deleteData.Open()
+                cnConnection.Open()
 
                 ' Initialise the command object for this data connection
-                Using deleteItem As New SqlClient.SqlCommand( _
-                 strSQLTemp, deleteData)
+                Using cmdDelete As New SqlClient.SqlCommand( _
+                 strSQLTemp, cnConnection)
 
                     ' Set the command timeout
-                    deleteItem.CommandTimeout = 30
+                    cmdDelete.CommandTimeout = 30
 
                     ' Add parameters
-                    deleteItem.Parameters.AddWithValue( _
+                    cmdDelete.Parameters.AddWithValue( _
                      "@fldProductCode", strfldProductCode)
-                    deleteItem.Parameters.AddWithValue( _
+                    cmdDelete.Parameters.AddWithValue( _
                      "@fldProductFresh", blnfldProductFresh)
-                    deleteItem.Parameters.AddWithValue( _
+                    cmdDelete.Parameters.AddWithValue( _
                      "@fldPackageCode", strfldPackageCode)
 
                     ' Delete the record from the data table
-                    deleteItem.ExecuteNonQuery()
+                    cmdDelete.ExecuteNonQuery()
 
                 End Using
 
-                deleteData.Close()
+                cnConnection.Close()
 
             End Using
 

@@ -45,17 +45,17 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
                ' Thirty seconds bounds query execution only; how long Open may wait is set by the
                ' connection string. A timeout is raised as SqlException and wrapped by the handler
                ' below.
-               osdt.CommandTimeout = 30
+               oscmd.CommandTimeout = 30
                ' The same SqlParameter objects that named the placeholders are attached here, so
                ' the names in the SQL text and in the collection always agree. An SqlParameter can
                ' belong to only one parameter collection at a time, so objects already added to
                ' another command cannot be passed in.
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   dt = New clsDtSalesShiftPayments
                   ' Fill finds the connection already open and leaves it open. The enclosing Using
                   ' closes it even if Fill throws.
@@ -112,10 +112,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          strSQL &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   dt = New clsDtSalesShiftPayments
                   da.Fill(dt)
                End Using
@@ -148,12 +148,12 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID"
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
                ' A Long argument makes AddWithValue send the value as bigint.
-               osdt.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-               osdt.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+               oscmd.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+               oscmd.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   dt = New clsDtSalesShiftPayments
                   da.Fill(dt)
                End Using
@@ -187,11 +187,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-               osdt.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+               oscmd.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   dt = New clsDtSalesShiftPayments
                   da.Fill(dt)
                End Using
@@ -223,9 +223,9 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "FROM [SalesShiftPayments]"
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   ' The table name makes Fill load rows into the data set's SalesShiftPayments
                   ' table. Without it, Fill would use a table named "Table".
@@ -258,9 +258,9 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "FROM [SalesShiftPayments] ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -304,10 +304,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -352,10 +352,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          strSQL &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -403,10 +403,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -453,10 +453,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          strSQL &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -491,11 +491,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID"
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-               osdt.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+               oscmd.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -527,11 +527,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & ValidatedOrderBy(strOrderBy)
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-               osdt.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+               oscmd.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -565,11 +565,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                                 "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID"
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-               osdt.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+               oscmd.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using
@@ -612,10 +612,10 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             oscn.Open()
-            Using osdt As New SqlClient.SqlCommand(strSQL, oscn)
-               osdt.CommandTimeout = 30
-               osdt.Parameters.AddRange(aspParams)
-               Using da As New SqlClient.SqlDataAdapter(osdt)
+            Using oscmd As New SqlClient.SqlCommand(strSQL, oscn)
+               oscmd.CommandTimeout = 30
+               oscmd.Parameters.AddRange(aspParams)
+               Using da As New SqlClient.SqlDataAdapter(oscmd)
                   ds = New clsDsSalesShiftPayments
                   da.Fill(ds, "SalesShiftPayments")
                End Using

@@ -4,13 +4,13 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
         Try
             Dim strSql As String = "DELETE FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID"
             ' The connection must be open and the transaction must belong to it.
-            Using sdtDelete As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
+            Using cmdDelete As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 ' Timeout is in seconds.
-                sdtDelete.CommandTimeout = 30
-                sdtDelete.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
-                sdtDelete.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
+                cmdDelete.CommandTimeout = 30
+                cmdDelete.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
+                cmdDelete.Parameters.AddWithValue("@fldPaymentID", lngfldPaymentID)
                 ' Deleting zero rows is not an error; the affected row count is ignored.
-                sdtDelete.ExecuteNonQuery()
+                cmdDelete.ExecuteNonQuery()
             End Using
         Catch ex As System.Threading.ThreadAbortException
             ' Rethrown unchanged so that a thread abort is never wrapped in an
@@ -40,12 +40,12 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             ' With no parameters there is no WHERE clause, so the statement deletes every row in
             ' SalesShiftPayments.
             If aliParamList.Count > 0 Then strSql &= " WHERE " & Join(aliParamList.ToArray, " AND ")
-            Using sdtDelete As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
-                sdtDelete.CommandTimeout = 30
+            Using cmdDelete As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
+                cmdDelete.CommandTimeout = 30
                 ' These are the caller's own parameter objects; one already added to another
                 ' command's collection makes AddRange throw.
-                sdtDelete.Parameters.AddRange(aspParams)
-                sdtDelete.ExecuteNonQuery()
+                cmdDelete.Parameters.AddRange(aspParams)
+                cmdDelete.ExecuteNonQuery()
             End Using
         Catch ex As System.Threading.ThreadAbortException
             Throw

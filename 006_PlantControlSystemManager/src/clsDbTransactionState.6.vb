@@ -581,11 +581,11 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             ' Rows go into the DataSet's existing "TransactionState" table, or into a new table of
             ' that name. Nothing is cleared first. If that table has no primary key, repeated
@@ -637,11 +637,11 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -704,16 +704,16 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
           ' Attatch the paramaters for the SQL statement
-          daTemp.Parameters.AddRange(aspParams)
+          cmdTemp.Parameters.AddRange(aspParams)
 
           ' The one-collection rule applies here too: the same SqlParameter objects cannot be
           ' passed to a second call.
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -780,14 +780,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
           ' Attatch the paramaters for the SQL statement
-          daTemp.Parameters.AddRange(aspParams)
+          cmdTemp.Parameters.AddRange(aspParams)
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -857,14 +857,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
           ' Attatch the paramaters for the SQL statement
-          daTemp.Parameters.AddRange(aspParams)
+          cmdTemp.Parameters.AddRange(aspParams)
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -938,14 +938,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
           ' Attatch the paramaters for the SQL statement
-          daTemp.Parameters.AddRange(aspParams)
+          cmdTemp.Parameters.AddRange(aspParams)
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -995,13 +995,13 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
-          daTemp.Parameters.AddWithValue("@fldTransactionStateID", lngfldTransactionStateID)
+          cmdTemp.Parameters.AddWithValue("@fldTransactionStateID", lngfldTransactionStateID)
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 
@@ -1052,13 +1052,13 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
         scConnection.Open()
 
-        Using daTemp As New SqlCommand(strSql, scConnection)
+        Using cmdTemp As New SqlCommand(strSql, scConnection)
 
-          daTemp.CommandTimeout = 30
+          cmdTemp.CommandTimeout = 30
 
-          daTemp.Parameters.AddWithValue("@fldTransactionStateID", lngfldTransactionStateID)
+          cmdTemp.Parameters.AddWithValue("@fldTransactionStateID", lngfldTransactionStateID)
 
-          Using datTemp As New SqlDataAdapter(daTemp)
+          Using datTemp As New SqlDataAdapter(cmdTemp)
 
             datTemp.Fill(dsDataSet, "TransactionState")
 

@@ -341,15 +341,15 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
             ' The Using block closes and disposes the connection even when Fill throws before the
             ' explicit Close below.
-            Using scConsumer As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                scConsumer.Open()
-                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConsumer)
+            Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                scConnection.Open()
+                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                     scmCommand.CommandTimeout = 15
                     Using sdaDataAdapter As New SqlClient.SqlDataAdapter(scmCommand)
                         sdaDataAdapter.Fill(dsDataSet, "Company")
                     End Using
                 End Using
-                scConsumer.Close()
+                scConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -377,15 +377,15 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' Company table and must not be empty.
             strSQL = "SELECT [CompanyID], [SuburbID], [CompanyName], [CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], [CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], [CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], [CompanyStatus], [CompanyEditDate], [CompanyRebate], [GroupID], [CompanyCreditDays], [CompanyRequiresOrderNo], [CompanyEmailAddress], [CompanyFax], [CompanyTel], [CompanyCustomText3], [CompanyCustomText2], [CompanyCustomText1], [CompanyCustomText5], [CompanyCustomText4], [CompanyStandingOrderNoDate], [CompanyStandingOrderNo], [CompanyNote], [CompanyIsSynch], [CompanyIsEnableCarton], [HQID], [CompanyReferenceCode], [HooksOnLoan], [CompanyDiscount], [CompanyOrderNote], [CompanySalesNote], [CompanyEntity], [CompanyPostcode], [CompanyContact], [CountryID], [ExcludeExport], [CompanyNotifyBackOrder], [CompanyReqCtnPacking], [SiteID], [CompanyModified], [CompanyEmailOnExport], [CompanyMargin], [CompanyExoAccNo], [CompanyConsumerKey], [CompanyConsumerSecret], [CompanyABN] FROM [Company] ORDER BY " & strOrderBy
 
-            Using scConsumer As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                scConsumer.Open()
-                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConsumer)
+            Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                scConnection.Open()
+                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                     scmCommand.CommandTimeout = 15
                     Using sdaDataAdapter As New SqlClient.SqlDataAdapter(scmCommand)
                         sdaDataAdapter.Fill(dsDataSet, "Company")
                     End Using
                 End Using
-                scConsumer.Close()
+                scConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException
@@ -421,16 +421,16 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             Next
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-            Using scConsumer As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
-                scConsumer.Open()
-                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConsumer)
+            Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                scConnection.Open()
+                Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                     scmCommand.CommandTimeout = 15
                     scmCommand.Parameters.AddRange(aspParams)
                     Using sdaDataAdapter As New SqlClient.SqlDataAdapter(scmCommand)
                         sdaDataAdapter.Fill(dsDataSet, "Company")
                     End Using
                 End Using
-                scConsumer.Close()
+                scConnection.Close()
             End Using
 
         Catch tae As Threading.ThreadAbortException

@@ -695,7 +695,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' Uses the caller's connection and never opens, closes or disposes it here. Fill opens
         ' a closed connection for the call and closes it afterwards, and leaves an open one
         ' open, so the caller keeps ownership. Returns Nothing when the table has no rows.
-        Dim drDataTable As clsRalbetoDrLogType = Nothing
+        Dim drDataRow As clsRalbetoDrLogType = Nothing
 
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType]"
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         'Fill table with all records
                         sdaDataAdapter.Fill(dtDataTable)
                         'return first row in table
-                        If dtDataTable.Rows.Count > 0 Then drDataTable = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
+                        If dtDataTable.Rows.Count > 0 Then drDataRow = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
                     End Using
                 End Using
             End Using
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Throw New ApplicationException("clsRalbetoDbLogType.GetDataRow: Error retrieving data from table ""LogType"": " & ex.Message, ex)
         End Try
 
-        Return drDataTable
+        Return drDataRow
     End Function
 
     ''' <summary>
@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                                ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrLogType
         ' Exact-match filter on the caller's connection. With several matches, only the first
         ' row returned is kept; with none, the result is Nothing.
-        Dim drDataTable As clsRalbetoDrLogType = Nothing
+        Dim drDataRow As clsRalbetoDrLogType = Nothing
 
         Try
             ' Create list to hold the WHERE parts of the query
@@ -772,7 +772,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         'Fill table with all records
                         sdaDataAdapter.Fill(dtDataTable)
                         'return first row in table
-                        If dtDataTable.Rows.Count > 0 Then drDataTable = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
+                        If dtDataTable.Rows.Count > 0 Then drDataRow = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
                     End Using
                 End Using
             End Using
@@ -782,7 +782,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Throw New ApplicationException("clsRalbetoDbLogType.GetDataRow: Error retrieving data from table ""LogType"": " & ex.Message, ex)
         End Try
 
-        Return drDataTable
+        Return drDataRow
     End Function
 
     ''' <summary>
@@ -796,7 +796,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                                          ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDrLogType
         ' LIKE variant on the caller's connection. A value such as "Start%" matches every
         ' description beginning with Start, and only the first such row is returned.
-        Dim drDataTable As clsRalbetoDrLogType = Nothing
+        Dim drDataRow As clsRalbetoDrLogType = Nothing
 
         Try
             ' Create list to hold the WHERE parts of the query
@@ -838,7 +838,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         'Fill table with all records
                         sdaDataAdapter.Fill(dtDataTable)
                         'return first row in table
-                        If dtDataTable.Rows.Count > 0 Then drDataTable = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
+                        If dtDataTable.Rows.Count > 0 Then drDataRow = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
                     End Using
                 End Using
             End Using
@@ -848,7 +848,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Throw New ApplicationException("clsRalbetoDbLogType.GetDataRow: Error retrieving data from table ""LogType"": " & ex.Message, ex)
         End Try
 
-        Return drDataTable
+        Return drDataRow
     End Function
 
     ''' <summary>
@@ -862,7 +862,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                                       ByVal intfldLogTypeID As Int32) As clsRalbetoDrLogType
         ' Filters on the single id passed in. Returns the first row with that id, or Nothing
         ' when no row has it.
-        Dim drDataTable As clsRalbetoDrLogType = Nothing
+        Dim drDataRow As clsRalbetoDrLogType = Nothing
 
         Try
             ' The id goes in as a parameter, never into the SQL text, so any Int32, including
@@ -879,7 +879,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         'Fill table with all records
                         sdaDataAdapter.Fill(dtDataTable)
                         'return first row in table
-                        If dtDataTable.Rows.Count > 0 Then drDataTable = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
+                        If dtDataTable.Rows.Count > 0 Then drDataRow = DirectCast(dtDataTable.Rows(0), clsRalbetoDrLogType)
                     End Using
                 End Using
             End Using
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Throw New ApplicationException("clsRalbetoDbLogType.GetDataRow: Error retrieving data from table ""LogType"": " & ex.Message, ex)
         End Try
 
-        Return drDataTable
+        Return drDataRow
     End Function
 
 #End Region

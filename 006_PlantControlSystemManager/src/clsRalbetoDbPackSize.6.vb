@@ -52,13 +52,13 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     ' The result is assigned just before Fill, but any failure throws, so a partly
                     ' filled dataset is never returned.
                     GetDataSet = New clsRalbetoDsPackSize
                     ' Rows go into the table named "PackSize". No match gives an empty table, not
                     ' an error.
-                    adCommand.Fill(GetDataSet, "PackSize")
+                    adDataAdapter.Fill(GetDataSet, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -115,9 +115,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetDataSetSort = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetDataSetSort, "PackSize")
+                    adDataAdapter.Fill(GetDataSetSort, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -175,9 +175,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetDataSetLike = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetDataSetLike, "PackSize")
+                    adDataAdapter.Fill(GetDataSetLike, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -233,9 +233,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetDataSetLikeSort = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetDataSetLikeSort, "PackSize")
+                    adDataAdapter.Fill(GetDataSetLikeSort, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -265,9 +265,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' AddWithValue infers the SQL type from the Int32 argument.
                 ccCommand.Parameters.AddWithValue("@PackSizeID", intPackSizeID)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetDataSet = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetDataSet, "PackSize")
+                    adDataAdapter.Fill(GetDataSet, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -296,9 +296,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ccCommand.CommandTimeout = 15
                 ccCommand.Parameters.AddWithValue("@PackSizeID", intPackSizeID)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetRecord = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetRecord, "PackSize")
+                    adDataAdapter.Fill(GetRecord, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -347,9 +347,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetRecord = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetRecord, "PackSize")
+                    adDataAdapter.Fill(GetRecord, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException
@@ -403,9 +403,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                 ' Add WHERE clause parameters, if passed.
                 ccCommand.Parameters.AddRange(aspParams)
 
-                Using adCommand As SqlDataAdapter = New SqlDataAdapter(ccCommand)
+                Using adDataAdapter As SqlDataAdapter = New SqlDataAdapter(ccCommand)
                     GetRecordLike = New clsRalbetoDsPackSize
-                    adCommand.Fill(GetRecordLike, "PackSize")
+                    adDataAdapter.Fill(GetRecordLike, "PackSize")
                 End Using
             End Using
         Catch exThread As System.Threading.ThreadAbortException

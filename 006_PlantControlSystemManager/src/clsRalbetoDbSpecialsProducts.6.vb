@@ -80,13 +80,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddRange(aspParams)
 
                 ' Create an SqlDataAdapater object
-                Using sdrReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Create a clsRalbetoDsSpecialsProducts object
                     GetDataSetLikeSort = New clsRalbetoDsSpecialsProducts
 
                     ' Fill the clsRalbetoDsSpecialsProducts object using the SqlDataAdapter
-                    sdrReader.Fill(GetDataSetLikeSort, "SpecialsProducts")
+                    sdaAdapter.Fill(GetDataSetLikeSort, "SpecialsProducts")
                 End Using
             End Using
 
@@ -139,13 +139,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddWithValue("@ProductID", intProductID)
 
                 ' Create an SqlDataAdapater object
-                Using sdrReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Create a clsRalbetoDsSpecialsProducts object
                     GetDataSet = New clsRalbetoDsSpecialsProducts
 
                     ' Fill the clsRalbetoDsSpecialsProducts object using the SqlDataAdapter
-                    sdrReader.Fill(GetDataSet, "SpecialsProducts")
+                    sdaAdapter.Fill(GetDataSet, "SpecialsProducts")
                 End Using
             End Using
 
@@ -196,13 +196,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddWithValue("@ProductID", intProductID)
 
                 ' Create an SqlDataAdapater object
-                Using sdrReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Create a clsRalbetoDsSpecialsProducts object
                     GetRecord = New clsRalbetoDsSpecialsProducts
 
                     ' Fill the clsRalbetoDsSpecialsProducts object using the SqlDataAdapter
-                    sdrReader.Fill(GetRecord, "SpecialsProducts")
+                    sdaAdapter.Fill(GetRecord, "SpecialsProducts")
                 End Using
             End Using
 
@@ -268,13 +268,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddRange(aspParams)
 
                 ' Create an SqlDataAdapater object
-                Using sdrReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Create a clsRalbetoDsSpecialsProducts object
                     GetRecord = New clsRalbetoDsSpecialsProducts
 
                     ' Fill the clsRalbetoDsSpecialsProducts object using the SqlDataAdapter
-                    sdrReader.Fill(GetRecord, "SpecialsProducts")
+                    sdaAdapter.Fill(GetRecord, "SpecialsProducts")
                 End Using
             End Using
 
@@ -343,13 +343,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddRange(aspParams)
 
                 ' Create an SqlDataAdapater object
-                Using sdrReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Create a clsRalbetoDsSpecialsProducts object
                     GetRecordLike = New clsRalbetoDsSpecialsProducts
 
                     ' Fill the clsRalbetoDsSpecialsProducts object using the SqlDataAdapter
-                    sdrReader.Fill(GetRecordLike, "SpecialsProducts")
+                    sdaAdapter.Fill(GetRecordLike, "SpecialsProducts")
                 End Using
             End Using
 
@@ -395,10 +395,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.CommandTimeout = 15
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -446,10 +446,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.CommandTimeout = 15
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -522,10 +522,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddRange(aspParams)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -600,10 +600,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddRange(aspParams)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -678,10 +678,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddRange(aspParams)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -759,10 +759,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddRange(aspParams)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -820,10 +820,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddWithValue("@ProductID", intProductID)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -877,10 +877,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                     sqlComm.Parameters.AddWithValue("@ProductID", intProductID)
 
                     ' Create an SqlDataAdapater object
-                    Using sdaReader As New SqlDataAdapter(sqlComm)
+                    Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                         ' Fill the DataSet object using the SqlDataAdapter
-                        sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                        sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                     End Using
                 End Using
@@ -927,10 +927,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.CommandTimeout = 15
 
                 ' Create an SqlDataAdapater object
-                Using sdaReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Fill the DataSet object using the SqlDataAdapter
-                    sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                    sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                 End Using
             End Using
@@ -969,10 +969,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.CommandTimeout = 15
 
                 ' Create an SqlDataAdapater object
-                Using sdaReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Fill the DataSet object using the SqlDataAdapter
-                    sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                    sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                 End Using
             End Using
@@ -1034,10 +1034,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddRange(aspParams)
 
                 ' Create an SqlDataAdapater object
-                Using sdaReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Fill the DataSet object using the SqlDataAdapter
-                    sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                    sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                 End Using
             End Using
@@ -1102,10 +1102,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 sqlComm.Parameters.AddRange(aspParams)
 
                 ' Create an SqlDataAdapater object
-                Using sdaReader As New SqlDataAdapter(sqlComm)
+                Using sdaAdapter As New SqlDataAdapter(sqlComm)
 
                     ' Fill the DataSet object using the SqlDataAdapter
-                    sdaReader.Fill(dsDataSet, "SpecialsProducts")
+                    sdaAdapter.Fill(dsDataSet, "SpecialsProducts")
 
                 End Using
             End Using
