@@ -24,18 +24,18 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     End Sub
     Friend Shared Sub Delete(scConnection As System.Data.SqlClient.SqlConnection, stTransaction As System.Data.SqlClient.SqlTransaction, ParamArray aspParams() As System.Data.SqlClient.SqlParameter)
         Try
-            Dim strParam As System.Data.SqlClient.SqlParameter
+            Dim spParam As System.Data.SqlClient.SqlParameter
             Dim aliParamList As New System.Collections.Generic.List(Of String)
 
             Dim strSql As String = "DELETE FROM [SalesShiftPayments]"
-            For Each strParam In aspParams
+            For Each spParam In aspParams
                 ' The column name is taken from the parameter name, so each name must be the
                 ' column name with a leading '@', for example "@fldPaymentID" gives
                 ' "[fldPaymentID] = @fldPaymentID".
-                If Not strParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & strParam.ParameterName)
+                If Not spParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 ' Trim strips every leading and trailing '@', so "@@fldPaymentID" also maps to
                 ' [fldPaymentID].
-                aliParamList.Add("[" & strParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & strParam.ParameterName)
+                aliParamList.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
             Next
             ' With no parameters there is no WHERE clause, so the statement deletes every row in
             ' SalesShiftPayments.
@@ -56,39 +56,39 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     Friend Shared Function LookupDataRowFromTable(dtTable As clsDtSalesShiftPayments,
                                                   ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDrSalesShiftPayments
 
-        Dim strParam As System.Data.SqlClient.SqlParameter
+        Dim spParam As System.Data.SqlClient.SqlParameter
         Dim drfoundRecords() As clsDrSalesShiftPayments
         Dim aliQuery As New System.Collections.Generic.List(Of String)
 
         Try
             ' Build search query.  We're only interested in equality searches here.
-            For Each strParam In aspParams
-                If Not strParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & strParam.ParameterName)
+            For Each spParam In aspParams
+                If Not spParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 ' Ensure supported data types include escapes
-                If TypeOf (strParam.Value) Is String Then
+                If TypeOf (spParam.Value) Is String Then
                     ' Single quotes are doubled for DataTable expression syntax, so it's becomes
                     ' 'it''s'.
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = '" & CStr(strParam.Value).Replace("'", "''") & "'")
-                ElseIf TypeOf (strParam.Value) Is Boolean Then
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = '" & CStr(spParam.Value).Replace("'", "''") & "'")
+                ElseIf TypeOf (spParam.Value) Is Boolean Then
                     ' CStr gives True or False, which the DataTable expression accepts as Boolean
                     ' literals.
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = " & CStr(CBool(strParam.Value)))
-                ElseIf TypeOf (strParam.Value) Is System.DateTime Then
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
+                ElseIf TypeOf (spParam.Value) Is System.DateTime Then
                     ' The invariant culture makes the #...# date literal parse the same way
                     ' whatever the current culture is.
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, strParam.ParameterName.Substring(1) & " = #{0}#", strParam.Value))
-                ElseIf IsNumeric(strParam.Value) Then
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture always writes '.' as the decimal separator, so 12.5 is
                     ' written as 12.5 and not as 12,5.
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, strParam.ParameterName.Substring(1) & " = {0}", strParam.Value))
-                ElseIf TypeOf (strParam.Value) Is System.Guid Then
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                ElseIf TypeOf (spParam.Value) Is System.Guid Then
                     ' The Guid is compared as quoted text.
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = '" & strParam.Value.ToString() & "'")
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = '" & spParam.Value.ToString() & "'")
                 Else
                     ' A Nothing value fails every test above and ends here, where GetType throws a
                     ' NullReferenceException that the outer catch wraps. DBNull also ends here, so
                     ' null columns cannot be filtered on.
-                    Throw New System.ApplicationException("Cannot select by data type '" & strParam.Value.GetType().ToString() & "' on field [" & strParam.ParameterName.Substring(1) & "]")
+                    Throw New System.ApplicationException("Cannot select by data type '" & spParam.Value.GetType().ToString() & "' on field [" & spParam.ParameterName.Substring(1) & "]")
                 End If
             Next
             ' With no parameters the filter string is empty, and Select then returns every row of
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     Friend Shared Function LookupDataTableFromTable(dtTable As clsDtSalesShiftPayments,
                                                    ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtSalesShiftPayments
 
-        Dim strParam As System.Data.SqlClient.SqlParameter
+        Dim spParam As System.Data.SqlClient.SqlParameter
         Dim aliQuery As New System.Collections.Generic.List(Of String)
         Dim drfoundRecords() As clsDrSalesShiftPayments
         Dim drRow As clsDrSalesShiftPayments
@@ -118,21 +118,21 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
         Dim dtResult As New clsDtSalesShiftPayments
 
         Try
-            For Each strParam In aspParams
-                If Not strParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & strParam.ParameterName)
+            For Each spParam In aspParams
+                If Not spParam.ParameterName.StartsWith("@") Then Throw New System.ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 ' Ensure supported data types include escapes
-                If TypeOf (strParam.Value) Is String Then
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = '" & CStr(strParam.Value).Replace("'", "''") & "'")
-                ElseIf TypeOf (strParam.Value) Is Boolean Then
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = " & CStr(CBool(strParam.Value)))
-                ElseIf TypeOf (strParam.Value) Is System.DateTime Then
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, strParam.ParameterName.Substring(1) & " = #{0}#", strParam.Value))
-                ElseIf IsNumeric(strParam.Value) Then
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, strParam.ParameterName.Substring(1) & " = {0}", strParam.Value))
-                ElseIf TypeOf (strParam.Value) Is System.Guid Then
-                    aliQuery.Add(strParam.ParameterName.Substring(1) & " = '" & strParam.Value.ToString() & "'")
+                If TypeOf (spParam.Value) Is String Then
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = '" & CStr(spParam.Value).Replace("'", "''") & "'")
+                ElseIf TypeOf (spParam.Value) Is Boolean Then
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
+                ElseIf TypeOf (spParam.Value) Is System.DateTime Then
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                ElseIf IsNumeric(spParam.Value) Then
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                ElseIf TypeOf (spParam.Value) Is System.Guid Then
+                    aliQuery.Add(spParam.ParameterName.Substring(1) & " = '" & spParam.Value.ToString() & "'")
                 Else
-                    Throw New System.ApplicationException("Cannot select by data type '" & strParam.Value.GetType().ToString() & "' on field [" & strParam.ParameterName.Substring(1) & "]")
+                    Throw New System.ApplicationException("Cannot select by data type '" & spParam.Value.GetType().ToString() & "' on field [" & spParam.ParameterName.Substring(1) & "]")
                 End If
             Next
             drfoundRecords = dtTable.Select(String.Join(" AND ", aliQuery.ToArray()))
