@@ -338,11 +338,11 @@ Partial Friend NotInheritable Class clsDbPackage
     Friend Shared Sub Delete(ByVal strfldPackageCode As String)
 
         Try
-            Dim strSelect As String
-            strSelect = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
+            Dim strDelete As String
+            strDelete = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
             Using dbConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 dbConnection.Open()
-                Using dbCommand As New SqlClient.SqlCommand(strSelect, dbConnection)
+                Using dbCommand As New SqlClient.SqlCommand(strDelete, dbConnection)
                     dbCommand.CommandTimeout = 30
                     dbCommand.Parameters.AddWithValue("@fldPackageCode", strfldPackageCode)
                     dbCommand.ExecuteNonQuery()
@@ -365,10 +365,10 @@ Partial Friend NotInheritable Class clsDbPackage
     Friend Shared Sub Delete(ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
         Try
-            Dim strSelect As String
+            Dim strDelete As String
             Dim asp As SqlClient.SqlParameter
             Dim liWhere As New List(Of String)
-            strSelect = "DELETE FROM [Package]"
+            strDelete = "DELETE FROM [Package]"
             Using dbConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 dbConnection.Open()
                 For Each asp In aspParams
@@ -376,9 +376,9 @@ Partial Friend NotInheritable Class clsDbPackage
                     liWhere.Add("[" & asp.ParameterName.Trim("@"c) & "] = " & asp.ParameterName)
                 Next
                 If liWhere.Count > 0 Then
-                    strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
+                    strDelete = strDelete & " WHERE " & Join(liWhere.ToArray, " AND ")
                 End If
-                Using dbCommand As New SqlClient.SqlCommand(strSelect, dbConnection)
+                Using dbCommand As New SqlClient.SqlCommand(strDelete, dbConnection)
                     dbCommand.CommandTimeout = 30
                     dbCommand.Parameters.AddRange(aspParams)
                     dbCommand.ExecuteNonQuery()
@@ -398,9 +398,9 @@ Partial Friend NotInheritable Class clsDbPackage
     ''' </summary>
     Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal strfldPackageCode As String)
         Try
-            Dim strSelect As String
-            strSelect = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
-            Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection)
+            Dim strDelete As String
+            strDelete = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
+            Using dbCommand As New SqlClient.SqlCommand(strDelete, scConnection)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddWithValue("@fldPackageCode", strfldPackageCode)
                 dbCommand.ExecuteNonQuery()
@@ -418,18 +418,18 @@ Partial Friend NotInheritable Class clsDbPackage
     ''' </summary>
     Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
-            Dim strSelect As String
+            Dim strDelete As String
             Dim asp As SqlClient.SqlParameter
             Dim liWhere As New List(Of String)
-            strSelect = "DELETE FROM [Package]"
+            strDelete = "DELETE FROM [Package]"
             For Each asp In aspParams
                 If Not asp.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & asp.ParameterName)
                 liWhere.Add("[" & asp.ParameterName.Trim("@"c) & "] = " & asp.ParameterName)
             Next
             If liWhere.Count > 0 Then
-                strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
+                strDelete = strDelete & " WHERE " & Join(liWhere.ToArray, " AND ")
             End If
-            Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection)
+            Using dbCommand As New SqlClient.SqlCommand(strDelete, scConnection)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddRange(aspParams)
                 dbCommand.ExecuteNonQuery()
@@ -446,9 +446,9 @@ Partial Friend NotInheritable Class clsDbPackage
     ''' </summary>
     Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldPackageCode As String)
         Try
-            Dim strSelect As String
-            strSelect = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
-            Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
+            Dim strDelete As String
+            strDelete = "DELETE FROM [Package] WHERE [fldPackageCode] = @fldPackageCode"
+            Using dbCommand As New SqlClient.SqlCommand(strDelete, scConnection, stTransaction)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddWithValue("@fldPackageCode", strfldPackageCode)
                 dbCommand.ExecuteNonQuery()
@@ -466,18 +466,18 @@ Partial Friend NotInheritable Class clsDbPackage
     ''' </summary>
     Friend Shared Sub Delete(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
-            Dim strSelect As String
+            Dim strDelete As String
             Dim asp As SqlClient.SqlParameter
             Dim liWhere As New List(Of String)
-            strSelect = "DELETE FROM [Package]"
+            strDelete = "DELETE FROM [Package]"
             For Each asp In aspParams
                 If Not asp.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & asp.ParameterName)
                 liWhere.Add("[" & asp.ParameterName.Trim("@"c) & "] = " & asp.ParameterName)
             Next
             If liWhere.Count > 0 Then
-                strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
+                strDelete = strDelete & " WHERE " & Join(liWhere.ToArray, " AND ")
             End If
-            Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
+            Using dbCommand As New SqlClient.SqlCommand(strDelete, scConnection, stTransaction)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddRange(aspParams)
                 dbCommand.ExecuteNonQuery()
