@@ -28,13 +28,13 @@ Partial Friend NotInheritable Class clsDbKillDamage
 			If strConditions.Count > 0 Then strSQL &= " WHERE " & Join(strConditions.ToArray, " AND ")
 
 			' Send the delete statement to the database
-			Using cmdInsert As New SqlClient.SqlCommand(strSQL, scConnection)
+			Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection)
 				' Timeout is in seconds.
-				cmdInsert.CommandTimeout = 30
+				cmdDelete.CommandTimeout = 30
 				' The parameter objects are attached to this command's collection, so each call
 				' should get newly built parameters, such as those from the Param functions.
-				cmdInsert.Parameters.AddRange(aspParams)
-				cmdInsert.ExecuteNonQuery()
+				cmdDelete.Parameters.AddRange(aspParams)
+				cmdDelete.ExecuteNonQuery()
 			End Using
 
 		Catch ex As System.Threading.ThreadAbortException
@@ -90,10 +90,10 @@ Partial Friend NotInheritable Class clsDbKillDamage
 			If strConditions.Count > 0 Then strSQL &= " WHERE " & Join(strConditions.ToArray, " AND ")
 
 			' Send the delete statement to the database
-			Using cmdInsert As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
-				cmdInsert.CommandTimeout = 30
-				cmdInsert.Parameters.AddRange(aspParams)
-				cmdInsert.ExecuteNonQuery()
+			Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+				cmdDelete.CommandTimeout = 30
+				cmdDelete.Parameters.AddRange(aspParams)
+				cmdDelete.ExecuteNonQuery()
 			End Using
 
 		Catch ex As System.Threading.ThreadAbortException

@@ -339,10 +339,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
             'DELETE THE SELECTED RECORD
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
-                Using cmdSelect As New SqlClient.SqlCommand(strSQL, cnConnection)
-                    cmdSelect.CommandTimeout = 30
-                    cmdSelect.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
-                    cmdSelect.ExecuteNonQuery()
+                Using cmdDelete As New SqlClient.SqlCommand(strSQL, cnConnection)
+                    cmdDelete.CommandTimeout = 30
+                    cmdDelete.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
+                    cmdDelete.ExecuteNonQuery()
                 End Using
                 cnConnection.Close()
             End Using
@@ -384,10 +384,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 End If
 
                 'DELETE THE MATCHING RECORDS
-                Using cmdSelect As New SqlClient.SqlCommand(strSQL, cnConnection)
-                    cmdSelect.CommandTimeout = 30
-                    cmdSelect.Parameters.AddRange(aspParams)
-                    cmdSelect.ExecuteNonQuery()
+                Using cmdDelete As New SqlClient.SqlCommand(strSQL, cnConnection)
+                    cmdDelete.CommandTimeout = 30
+                    cmdDelete.Parameters.AddRange(aspParams)
+                    cmdDelete.ExecuteNonQuery()
                 End Using
                 cnConnection.Close()
             End Using
@@ -411,10 +411,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
             strSQL = "DELETE FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID"
 
             'DELETE THE SELECTED RECORD
-            Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
-                cmdSelect.CommandTimeout = 30
-                cmdSelect.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
-                cmdSelect.ExecuteNonQuery()
+            Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection)
+                cmdDelete.CommandTimeout = 30
+                cmdDelete.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
+                cmdDelete.ExecuteNonQuery()
             End Using
 
         Catch exSQL As Threading.ThreadAbortException
@@ -452,10 +452,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             'DELETE THE MATCHING RECORDS
-            Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
-                cmdSelect.CommandTimeout = 30
-                cmdSelect.Parameters.AddRange(aspParams)
-                cmdSelect.ExecuteNonQuery()
+            Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection)
+                cmdDelete.CommandTimeout = 30
+                cmdDelete.Parameters.AddRange(aspParams)
+                cmdDelete.ExecuteNonQuery()
             End Using
 
         Catch exSQL As Threading.ThreadAbortException
@@ -473,10 +473,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
             strSQL = "DELETE FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID"
 
             'DELETE THE SELECTED RECORD
-            Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
-                cmdSelect.CommandTimeout = 30
-                cmdSelect.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
-                cmdSelect.ExecuteNonQuery()
+            Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+                cmdDelete.CommandTimeout = 30
+                cmdDelete.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
+                cmdDelete.ExecuteNonQuery()
             End Using
 
         Catch exSQL As Threading.ThreadAbortException
@@ -512,10 +512,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             'DELETE THE MATCHING RECORDS
-            Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
-                cmdSelect.CommandTimeout = 30
-                cmdSelect.Parameters.AddRange(aspParams)
-                cmdSelect.ExecuteNonQuery()
+            Using cmdDelete As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
+                cmdDelete.CommandTimeout = 30
+                cmdDelete.Parameters.AddRange(aspParams)
+                cmdDelete.ExecuteNonQuery()
             End Using
 
         Catch exSQL As Threading.ThreadAbortException

@@ -211,14 +211,14 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         ' A new connection is used here, so this delete is outside any caller transaction and
         ' stands even if that transaction rolls back.
         scConnection.Open()
-        Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection)
+        Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
           ' Mod Start 118
-          cmdSelect.CommandTimeout = 30
+          cmdDelete.CommandTimeout = 30
           ' Mod End 118
-          cmdSelect.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
+          cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
           ' When no row has the given ID nothing is deleted and no error is raised, since the
           ' affected-row count is not checked.
-          cmdSelect.ExecuteNonQuery()
+          cmdDelete.ExecuteNonQuery()
         End Using
         scConnection.Close()
       End Using
@@ -260,14 +260,14 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         ' With no parameters no WHERE clause is added and every row of SystemIssuesState is
         ' deleted.
         If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
-        Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection)
+        Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
           ' 30 seconds, the SqlCommand default. A longer statement fails with a timeout
           ' SqlException, which is wrapped below.
-          cmdSelect.CommandTimeout = 30
+          cmdDelete.CommandTimeout = 30
           ' The parameter objects join this command's collection. A SqlParameter already held by
           ' another collection cannot be added, so each call needs freshly built parameters.
-          cmdSelect.Parameters.AddRange(aspParams)
-          cmdSelect.ExecuteNonQuery()
+          cmdDelete.Parameters.AddRange(aspParams)
+          cmdDelete.ExecuteNonQuery()
         End Using
         scConnection.Close()
       End Using
@@ -291,16 +291,16 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         "DELETE FROM [SystemIssuesState] " & _
         "WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID"
       'Setup SQL Transaction
-      Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection)
+      Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
         ' Mod Start 118
-        cmdSelect.CommandTimeout = 30
+        cmdDelete.CommandTimeout = 30
         ' Mod End 118
-        cmdSelect.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
+        cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
         ' The command carries no transaction, so scConnection must have no pending local
         ' transaction, or SqlClient throws InvalidOperationException. Use the overload taking
         ' stTransaction in that case. A missing row is not an error, since the affected-row count
         ' is not checked.
-        cmdSelect.ExecuteNonQuery()
+        cmdDelete.ExecuteNonQuery()
       End Using
     Catch exThread As Threading.ThreadAbortException
       Throw
@@ -336,14 +336,14 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       ' With no parameters no WHERE clause is added and every row of SystemIssuesState is deleted.
       If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
       'Setup SQL Transaction
-      Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection)
-        cmdSelect.CommandTimeout = 30
+      Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
+        cmdDelete.CommandTimeout = 30
         ' The parameter objects join this command's collection, so the same SqlParameter instances
         ' cannot be passed to another command afterwards.
-        cmdSelect.Parameters.AddRange(aspParams)
+        cmdDelete.Parameters.AddRange(aspParams)
         ' The command carries no transaction, so scConnection must have no pending local
         ' transaction. The overload taking stTransaction covers that case.
-        cmdSelect.ExecuteNonQuery()
+        cmdDelete.ExecuteNonQuery()
       End Using
     Catch exThread As Threading.ThreadAbortException
       Throw
@@ -366,13 +366,13 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         "DELETE FROM [SystemIssuesState] " & _
         "WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID"
       'Setup SQL Transaction
-      Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
+      Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
         ' Mod Start 118
-        cmdSelect.CommandTimeout = 30
+        cmdDelete.CommandTimeout = 30
         ' Mod End 118
-        cmdSelect.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
+        cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
         ' When no row has the given ID nothing is deleted and no error is raised.
-        cmdSelect.ExecuteNonQuery()
+        cmdDelete.ExecuteNonQuery()
       End Using
     Catch exThread As Threading.ThreadAbortException
       Throw
@@ -409,12 +409,12 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       ' With no parameters no WHERE clause is added and every row of SystemIssuesState is deleted.
       If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
       'Setup SQL Transaction
-      Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        cmdSelect.CommandTimeout = 30
+      Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
+        cmdDelete.CommandTimeout = 30
         ' The parameter objects join this command's collection, so the same SqlParameter instances
         ' cannot be passed to another command afterwards.
-        cmdSelect.Parameters.AddRange(aspParams)
-        cmdSelect.ExecuteNonQuery()
+        cmdDelete.Parameters.AddRange(aspParams)
+        cmdDelete.ExecuteNonQuery()
       End Using
     Catch exThread As Threading.ThreadAbortException
       Throw
