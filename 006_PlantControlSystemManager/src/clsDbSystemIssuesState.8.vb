@@ -46,9 +46,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       strSQLString &= " ORDER BY " & strOrderBy
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        ' Mod Start 118
         cmdSelect.CommandTimeout = 30
-        ' Mod End 118
         cmdSelect.Parameters.AddRange(aspParams)
         Using daAdapter As New SqlClient.SqlDataAdapter(cmdSelect)
           ' Rows are appended to the "SystemIssuesState" table, which is created if missing.
@@ -99,9 +97,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        ' Mod Start 118
         cmdSelect.CommandTimeout = 30
-        ' Mod End 118
         cmdSelect.Parameters.AddRange(aspParams)
         Using daAdapter As New SqlClient.SqlDataAdapter(cmdSelect)
           daAdapter.Fill(dsDataSet, "SystemIssuesState")
@@ -149,9 +145,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       strSQLString &= " ORDER BY " & strOrderBy
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        ' Mod Start 118
         cmdSelect.CommandTimeout = 30
-        ' Mod End 118
         cmdSelect.Parameters.AddRange(aspParams)
         Using daAdapter As New SqlClient.SqlDataAdapter(cmdSelect)
           daAdapter.Fill(dsDataSet, "SystemIssuesState")
@@ -179,9 +173,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         "WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID"
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        ' Mod Start 118
         cmdSelect.CommandTimeout = 30
-        ' Mod End 118
         cmdSelect.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
         Using daAdapter As New SqlClient.SqlDataAdapter(cmdSelect)
           ' Matching rows are added to those already in the table; the table is not cleared first.
@@ -212,9 +204,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         ' stands even if that transaction rolls back.
         scConnection.Open()
         Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
-          ' Mod Start 118
           cmdDelete.CommandTimeout = 30
-          ' Mod End 118
           cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
           ' When no row has the given ID nothing is deleted and no error is raised, since the
           ' affected-row count is not checked.
@@ -292,9 +282,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         "WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID"
       'Setup SQL Transaction
       Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection)
-        ' Mod Start 118
         cmdDelete.CommandTimeout = 30
-        ' Mod End 118
         cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
         ' The command carries no transaction, so scConnection must have no pending local
         ' transaction, or SqlClient throws InvalidOperationException. Use the overload taking
@@ -367,9 +355,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         "WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID"
       'Setup SQL Transaction
       Using cmdDelete As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
-        ' Mod Start 118
         cmdDelete.CommandTimeout = 30
-        ' Mod End 118
         cmdDelete.Parameters.AddWithValue("@fldSystemIssuesStateID", lngfldSystemIssuesStateID)
         ' When no row has the given ID nothing is deleted and no error is raised.
         cmdDelete.ExecuteNonQuery()
