@@ -9,7 +9,6 @@ Partial Friend NotInheritable Class clsDbPallet
 
 #Region " Methods "
 
-    'mDB806#,mDB867#,mDB868 Tracking
 
     '    *************************************************************************************
 	'    Procedure:      GetDataTable Method
@@ -59,7 +58,6 @@ Partial Friend NotInheritable Class clsDbPallet
 
     End Function
 
-    '  mDB806#,mDB867#,mDB868 Tracking
     '  *************************************************************************************
     '  Procedure:      GetDataTableSort Method
     '  Create Date:	03/05/2012
@@ -136,7 +134,6 @@ Partial Friend NotInheritable Class clsDbPallet
 	'	Returns:		A new clsDsPallet object, filled with the db 
 	'					record(s) returned (if any).
     '    *************************************************************************************
-    'mDB806#,mDB867#,mDB868 Tracking
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsDsPallet
 
         ' This reads the whole table, sorted by the validated clause, which follows the trailing
@@ -227,7 +224,6 @@ Partial Friend NotInheritable Class clsDbPallet
     '     Parameters:     [aspParams]. Type: SqlParameter().|
     '     Returns:		A new clsDsPallet object, filled with the db record(s) returned (if any).
     '    *************************************************************************************
-    'mDB806#,mDB867#,mDB868 Tracking
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
 
         ' This follows the same rules as the exact-match GetDataSet, with the validated sort added
@@ -440,7 +436,6 @@ Partial Friend NotInheritable Class clsDbPallet
 
     End Function
 
-    '  mDB806#,mDB867#,mDB868 Tracking
     '    *************************************************************************************
 	'    Procedure:      GetRecord Method
     '	Description:	Returns a strongly typed DataSet instance
@@ -485,7 +480,6 @@ Partial Friend NotInheritable Class clsDbPallet
     '     Parameters:     [aspParams]. Type: SqlParameter().|
     '     Returns:		A new clsDsPallet object, filled with the db record(s) returned.
     '    *************************************************************************************
-    'mDB806#,mDB867#,mDB868 Tracking
     Friend Shared Overloads Function GetRecord(scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsDsPallet
 
         ' This is an exact-match lookup by parameters under the same rules as the GetDataSet

@@ -8,11 +8,11 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
     ByVal strOrderBy As String, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
-		' *** 2012-07-17 Enhancement 15039 Support for removing package
+		' *** 2012-07-17 Support for removing package
 		Try
 
 		' Initialise the command text
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' the connection.
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, ByVal scConnection As SqlClient.SqlConnection)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -404,11 +404,11 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
-		' *** 2012-07-17 Enhancement 15039 Support for removing package
+		' *** 2012-07-17 Support for removing package
 		Try
 
 		' Initialise the command text
@@ -447,11 +447,11 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
-		' *** 2012-07-17 Enhancement 15039 Support for removing package
+		' *** 2012-07-17 Support for removing package
 		Try
 
 		' Initialise the command text
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -625,7 +625,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub FillLike(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
@@ -800,11 +800,11 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Friend Shared Sub Fill(ByVal dsDataSet As DataSet, _
 	 ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldProductCode As String, ByVal blnfldProductFresh As Boolean, ByVal strfldPackageCode As String)
-		' *** 28/04/2013 Enhancement 16430 Change to ProductExpiry table to accommodate other 
+		' *** 28/04/2013 Change to ProductExpiry table to accommodate other 
         ' expiry methods (from product code to best before offset).
 		' Returns DataSet containing matching rows from the ProductExpiry table.
 		' The DataSet must include a table named "ProductExpiry"
-		' *** 2012-07-17 Enhancement 15039 Support for removing package
+		' *** 2012-07-17 Support for removing package
 		Try
 
 		' Initialise the command text

@@ -8,8 +8,6 @@ Partial Friend NotInheritable Class clsDbSales
 
 #Region "Field Name Constants"
 
-    ' PRN-251 - Add Notes field
-    ' PRN-452 - Add time field on the sale
 
 
 #End Region
@@ -229,14 +227,14 @@ Partial Friend NotInheritable Class clsDbSales
                 End If
 
 
-                ' PRN-251 - Add Notes field
+                ' Sale notes; Nothing is stored as NULL.
                 If strSaleNotes Is Nothing Then
                     cmdUpdate.Parameters.Add("@SaleNotes", SqlDbType.VarChar).Value = DBNull.Value
                 Else
                     cmdUpdate.Parameters.Add("@SaleNotes", SqlDbType.VarChar).Value = strSaleNotes
                 End If
 
-                ' PRN-452 - Add Time field
+                ' Tender time (UTC); Nothing is stored as NULL.
                 If dtSaleInTenderTimestampUtc Is Nothing Then
                 ' DateTime2 accepts the full Date range, unlike fldSaleDateTime above. The value
                 ' is sent as given; nothing here converts its Kind or time zone.
@@ -353,10 +351,10 @@ Partial Friend NotInheritable Class clsDbSales
 
                 cmdUpdate.Parameters.Add("@fldSaleExported", SqlDbType.Bit).Value = drRow(FieldNamefldSaleExported)
 
-                'PRN-251 - Add sale notes field
+                ' Sale notes
                 cmdUpdate.Parameters.Add("@SaleNotes", SqlDbType.VarChar).Value = drRow(FieldNameSaleNotes)
 
-                'PRN-452 - Time added field
+                ' Tender time (UTC)
                 cmdUpdate.Parameters.Add("@SaleInTenderTimestampUtc", SqlDbType.DateTime2).Value = drRow(FieldNameSaleInTenderTimestampUtc)
 
                 cmdUpdate.ExecuteNonQuery()
@@ -624,14 +622,14 @@ Partial Friend NotInheritable Class clsDbSales
                     cmdUpdate.Parameters.Add("@fldSaleExported", SqlDbType.Bit).Value = blnfldSaleExported
                 End If
 
-                ' PRN-251 - Add Notes field
+                ' Sale notes; Nothing is stored as NULL.
                 If strSaleNotes Is Nothing Then
                     cmdUpdate.Parameters.Add("@SaleNotes", SqlDbType.VarChar).Value = DBNull.Value
                 Else
                     cmdUpdate.Parameters.Add("@SaleNotes", SqlDbType.VarChar).Value = strSaleNotes
                 End If
 
-                ' PRN-452 - Add Time field
+                ' Tender time (UTC); Nothing is stored as NULL.
                 If dtSaleInTenderTimestampUtc Is Nothing Then
                 ' As in the first overload, no time-zone conversion is applied before storing.
                 cmdUpdate.Parameters.Add("@SaleInTenderTimestampUtc", SqlDbType.DateTime2).Value = DBNull.Value

@@ -18,7 +18,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDtSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDtSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDtSize
 
@@ -117,7 +117,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDtSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDtSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDtSize
 
@@ -174,7 +174,7 @@ ByVal lngfldSizeID As Int64) As clsDtSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDtSize
         ' Revisions:    11/28/2012 Version: 2.6.8
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDtSize
 
@@ -239,7 +239,7 @@ ByVal lngfldSizeID As Int64) As clsDtSize
         ' Abstract:     Retrieves all records from the database
         ' Calls:        clsDsSize
         ' Revisions:    07/25/2012 Version: 2.6.6
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -291,7 +291,7 @@ ByVal lngfldSizeID As Int64) As clsDtSize
         ' Abstract:     Retrieves all records from the database
         ' Calls:        clsDsSize
         ' Revisions:    11/28/2012 Version: 2.6.8 Added SORT
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -350,7 +350,7 @@ ByVal lngfldSizeID As Int64) As clsDtSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -420,7 +420,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -489,7 +489,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -505,7 +505,6 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                'Tag #101
                 If TypeOf sp.Value Is String Then
                     ' Same rule as GetDataTableLikeSort: String values use LIKE with wildcards,
                     ' and all other values use =.
@@ -561,7 +560,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -577,7 +576,6 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                'Tag #101
                 If TypeOf sp.Value Is String Then
                     ' Same rule as GetDataTableLikeSort. A parameter with a DBNull value still
                     ' goes through = and so matches no row.
@@ -633,7 +631,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    07/26/2012 Version: 2.6.7
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
@@ -687,7 +685,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDsSize
         ' Calls:        modGlobals.Connection.PcsConnectionString
         '               clsDsSize
         ' Revisions:    11/28/2012 Version: 2.6.8 Added SORT
-        '               02/27/2014 Version 3.0.4, Tag #101
+        '               02/27/2014 Version 3.0.4
 
         Dim clsRtn As clsDsSize
 
