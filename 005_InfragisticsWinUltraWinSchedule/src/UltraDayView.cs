@@ -624,11 +624,13 @@ namespace Infragistics.Win.UltraWinSchedule
 								
 					// The pivot is shifted by the same number of days so that a later
 					// shift-extension stays anchored to the moved range.
-					if ( dateOffsetSpan.Days != 0 && null != this.timeSlotPivot )
-						this.timeSlotPivot.OffsetTimeSlot( dateOffsetSpan.Days );
-
 					if ( dateOffsetSpan.Days != 0 )
+					{
+						if ( null != this.timeSlotPivot )
+							this.timeSlotPivot.OffsetTimeSlot( dateOffsetSpan.Days );
+
 						newSelectedTimeSlotRange.SetSelectionDate( curSelectedDate.AddDays( dateOffsetSpan.Days ) );
+					}
 
 					this.selectedTimeSlotRange = newSelectedTimeSlotRange;
 
