@@ -45,7 +45,7 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
                 }
             }
 
-            internal void Revert( Owner initialOwner, bool revertOwner )
+            internal void Revert( bool revertOwner )
             {
                 // The dates are restored before the owner and the variance undo, so the
                 // appointment returns to the exact span captured at drag start.
@@ -294,14 +294,14 @@ namespace Infragistics.Win.UltraWinSchedule.TimelineView
         public void EndDrag(bool cancel)
         {
             // Separate grouping is the only mode in which a drag can change owners, so only then
-            // do cancelled appointments get their initial owner back.
+            // do cancelled appointments get their own owner from before the drag back.
             bool resolveOwners = this.control.OwnerGroupingStyleResolved == TimelineViewOwnerGroupingStyle.Separate;
             
             this.HookKeyDown(false);
             if (cancel)
             {
                 foreach (AppointmentDescriptor descriptor in this.appointments)
-                    descriptor.Revert( this.initialOwner, resolveOwners );
+                    descriptor.Revert( resolveOwners );
 
                 if (null != this.copiedAppointments)
                     this.AddRemoveCopiedAppointments(false);
