@@ -284,10 +284,6 @@ Public Class ImageGallery
         Return intIndex
     End Function
 
-    Private Function GetContentBoundWindow() As Rectangle
-        Return New Rectangle(0, Me.sbScroll.Value, Me.ClientRectangle.Width - Me.sbScroll.Width, Me.ClientRectangle.Height)
-    End Function
-
     Private Sub UpdateScrollRegion()
         Me.sbScroll.LargeChange = Me.ClientRectangle.Height
         ' One arrow-button step scrolls one row.
