@@ -28,10 +28,10 @@ Public Class LoyaltyException
     Friend Sub New(ByVal crResult As CallResult)
         ' The message joins every error with "; ", so errors "a" and "b" read "a; b". An empty
         ' errors list gives an empty message.
-        MyBase.New(String.Join("; ", crResult.errors.ToArray))
+        MyBase.New(String.Join("; ", If(crResult.errors Is Nothing, New String() {}, crResult.errors.ToArray)))
 
         _ErrorCode = crResult.error_code
-        _Errors = crResult.errors.ToArray
+        _Errors = If(crResult.errors Is Nothing, New String() {}, crResult.errors.ToArray)
     End Sub
 
     ''' <summary>
