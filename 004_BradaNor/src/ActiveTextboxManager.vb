@@ -216,11 +216,15 @@ Class ActiveTextboxManager
     ''' <param name="sender">The source of the event.</param>
     ''' <param name="e">The <see cref="KeyPressEventArgs" /> instance containing the event data.</param>
     Private Sub Textbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' A physical Enter on the active box goes through the keypad, so it follows the same path
-        ' as the on-screen Enter key; Handled stops the character reaching the box.
+        ' A physical Enter on the active box goes through the keypad when one is assigned, so it
+        ' follows the same path as the on-screen Enter key; Handled stops the character reaching the box.
         If CType(sender, TextBox) Is m_txtActiveTextbox Then
             If e.KeyChar = ChrW(Keys.Enter) Then
-                m_kiKeyInput.OnInputEnter()
+                If m_kiKeyInput IsNot Nothing Then
+                    m_kiKeyInput.OnInputEnter()
+                Else
+                    m_kiKeyInput_InputEnter()
+                End If
                 e.Handled = True
             End If
         End If
