@@ -389,10 +389,15 @@ Public Class clsEftposProviderPCEFTPOS
         m_frmQuestion = New frmEftposQuestion(e.Question, e.Responses)
 
         m_frmQuestion.StartPosition = Windows.Forms.FormStartPosition.Manual
-        ' The position centres the question over the transaction dialog using the size from before
+        ' The position centres the question over the open dialog using the size from before
         ' ClientSize is set. For example, X = 100, parent width 601 and question width 400 give
         ' 100 + 100.5, and CInt rounds that half to even, giving 200.
-        m_frmQuestion.Location = New System.Drawing.Point(CInt(m_frmTransaction.Location.X + ((m_frmTransaction.Size.Width - m_frmQuestion.Size.Width) / 2)), CInt(m_frmTransaction.Location.Y + ((m_frmTransaction.Size.Height - m_frmQuestion.Size.Height) / 2)))
+        Dim frmParent As System.Windows.Forms.Form = m_frmTransaction
+        If frmParent Is Nothing Then frmParent = m_frmSettle
+        If frmParent Is Nothing Then frmParent = m_frmPowerFail
+        If frmParent IsNot Nothing Then
+            m_frmQuestion.Location = New System.Drawing.Point(CInt(frmParent.Location.X + ((frmParent.Size.Width - m_frmQuestion.Size.Width) / 2)), CInt(frmParent.Location.Y + ((frmParent.Size.Height - m_frmQuestion.Size.Height) / 2)))
+        End If
         m_frmQuestion.ClientSize = New System.Drawing.Size(442, 166)
 
         ' Show with an owner is modeless, so terminal events keep arriving while the question is
@@ -514,7 +519,11 @@ Public Class clsEftposProviderPCEFTPOS
         m_frmTransaction.Close()
         m_frmTransaction.Dispose()
         m_frmTransaction = Nothing
-        Log.h("clsEftposProviderPCEFTPOS", "PerformRefund(" & objResult.Result.ToString & ") done")
+        If objResult IsNot Nothing Then
+            Log.h("clsEftposProviderPCEFTPOS", "PerformRefund(" & objResult.Result.ToString & ") done")
+        Else
+            Log.h("clsEftposProviderPCEFTPOS", "PerformRefund(<parent_null>) done")
+        End If
         Return objResult
     End Function
 
@@ -528,7 +537,11 @@ Public Class clsEftposProviderPCEFTPOS
         Dim objResult As BradaNor.TransactionResult = m_frmTransaction.Result
         m_frmTransaction.Dispose()
         m_frmTransaction = Nothing
-        Log.h("clsEftposProviderPCEFTPOS", "PerformSale(" & objResult.Result.ToString & ") done")
+        If objResult IsNot Nothing Then
+            Log.h("clsEftposProviderPCEFTPOS", "PerformSale(" & objResult.Result.ToString & ") done")
+        Else
+            Log.h("clsEftposProviderPCEFTPOS", "PerformSale(<parent_null>) done")
+        End If
         Return objResult
     End Function
 
