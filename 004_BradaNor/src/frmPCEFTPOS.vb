@@ -296,6 +296,7 @@ Friend Class frmPCEFTPOS
 
     Private Sub axLanterixEft_TransactionEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.TransactionEvent
         Log.h("axLanterixEft", "TransactionEvent")
+        m_blnInTransaction = False
 
         ' If the terminal never sent a merchant copy, the last receipt text is reused as the
         ' merchant copy. This only happens on success and only when a receipt arrived during this
