@@ -2,7 +2,8 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' Highlights one enrolled TextBox at a time and applies keypad digits, backspace, clear and Enter
-''' to it. The keypad is ignored while EnableKeyInteraction is False or no box is active.
+''' to it. The keypad is ignored while EnableKeyInteraction is False or no box is active, and
+''' its digits, backspace and clear while the active box is read-only.
 ''' </summary>
 <DefaultEvent("EnterChainEndReached")> Public Class ActiveTextboxManager
     Inherits System.ComponentModel.Component
@@ -225,7 +226,11 @@ Imports System.ComponentModel
     Private Sub Textbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         'Se è stato premuto invio e la sorgente è la textbox attiva, scatena l'evento corrispondente.
         If (DirectCast(sender, TextBox) Is m_txtActiveTextbox) AndAlso (e.KeyChar = Chr(13)) Then
-            Me.m_kiKeyInput.OnInputEnter()
+            If Not Me.m_kiKeyInput Is Nothing Then
+                Me.m_kiKeyInput.OnInputEnter()
+            Else
+                Me.m_kiKeyInput_InputEnter()
+            End If
             ' Stops the TextBox from processing the carriage return itself.
             e.Handled = True
         End If
@@ -237,7 +242,7 @@ Imports System.ComponentModel
     ''' <param name="strKeyChar">Cifra premuta.</param>
     Private Sub m_kiKeyInput_Input(ByVal strKeyChar As String) Handles m_kiKeyInput.Input
         'Esce se non è abilitata l'interazione o manca la Textbox attiva.
-        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing AndAlso Not Me.m_txtActiveTextbox.ReadOnly Then
             'Implementato comportamento simile ai Windows Form standard.
             'La pressione di un pulsante prevede: eliminazione del testo selectionato; inserimento del nuovo testo; avanzamento del cursore di 1 posto.
             Dim intSelectionStart As Integer = Me.m_txtActiveTextbox.SelectionStart
@@ -262,7 +267,7 @@ Imports System.ComponentModel
     ''' </summary>
     Private Sub m_kiKeyInput_InputBackspace() Handles m_kiKeyInput.InputBackspace
         'Esce se non è abilitata l'interazione o manca la Textbox attiva.
-        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing AndAlso Not Me.m_txtActiveTextbox.ReadOnly Then
             ' A selection is deleted as a whole. Otherwise the character before the caret goes,
             ' for example "123" with the caret at 2 gives "13" with the caret at 1. At position 0
             ' with no selection the text is unchanged.
@@ -285,7 +290,7 @@ Imports System.ComponentModel
     ''' </summary>
     Private Sub m_kiKeyInput_InputClear() Handles m_kiKeyInput.InputClear
         'Esce se non è abilitata l'interazione o manca la Textbox attiva.
-        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not Me.m_txtActiveTextbox Is Nothing AndAlso Not Me.m_txtActiveTextbox.ReadOnly Then
             'Cancella la textbox.
             Me.m_txtActiveTextbox.Text = ""
             ' Clear empties the whole text regardless of the selection.
