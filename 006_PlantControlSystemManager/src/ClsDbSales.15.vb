@@ -261,14 +261,14 @@ Partial Friend NotInheritable Class clsDbSales
         End Sub
     End Class ' clsDtSales
     ''' <summary>
-    ''' Builds a "contains" pattern for LIKE. Each % in the input becomes [%] so it matches a
-    ''' literal percent sign. For example, "INV%2" becomes "%INV[%]2%". Unlike the plain Param
+    ''' Builds a "contains" pattern for LIKE. Each [, % and _ in the input is bracketed, as in [%],
+    ''' so it matches literally. For example, "INV%2" becomes "%INV[%]2%". Unlike the plain Param
     ''' functions, a Nothing argument raises a NullReferenceException here rather than becoming
     ''' a database null.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleInvoiceNumber(ByVal strfldSaleInvoiceNumber As String) As SqlParameter
         ' No Size is given, so SqlClient takes the length from the value.
-        Return New SqlParameter("@fldSaleInvoiceNumber", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInvoiceNumber.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@fldSaleInvoiceNumber", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInvoiceNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' <summary>
     ''' Nothing becomes DBNull.Value because a parameter whose Value is Nothing is not sent as
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' added to the same command.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleComputerName(ByVal strfldSaleComputerName As String) As SqlParameter
-        Return New SqlParameter("@fldSaleComputerName", SqlDbType.VarChar) With {.Value = "%" & strfldSaleComputerName.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@fldSaleComputerName", SqlDbType.VarChar) With {.Value = "%" & strfldSaleComputerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' <summary>
     ''' Long maps to BigInt, so the full Long range fits.
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbSales
         Return NewParam
     End Function
     ''' <summary>
-    ''' Same pattern as LikeParamfldSaleInvoiceNumber; only % is bracketed, and every other
+    ''' A contains pattern like LikeParamfldSaleInvoiceNumber's; only % is bracketed, and every other
     ''' character in the input goes into the pattern as given.
     ''' </summary>
     Friend Shared Function LikeParamfldSalePostcode(ByVal strfldSalePostcode As String) As SqlParameter
