@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 				ElseIf TypeOf (spParam.Value) Is Boolean Then
 					lstFilter.Add(Mid(spParam.ParameterName, 2) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf (spParam.Value) Is Date Then
-					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Mid(spParam.ParameterName, 2) & " = {0}", spParam.Value))
+					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Mid(spParam.ParameterName, 2) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant format keeps "." as the decimal separator whatever the
 					' thread culture, so 2.5 is written as "2.5", not "2,5".
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 				ElseIf TypeOf (spParam.Value) Is Boolean Then
 					lstFilter.Add(Mid(spParam.ParameterName, 2) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf (spParam.Value) Is Date Then
-					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Mid(spParam.ParameterName, 2) & " = {0}", spParam.Value))
+					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Mid(spParam.ParameterName, 2) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, Mid(spParam.ParameterName, 2) & " = {0}", spParam.Value))
 				ElseIf TypeOf (spParam.Value) Is Guid Then
