@@ -284,8 +284,8 @@ Friend Class DatabaseUpgrade
 
         Dim intSaleReceiptSortOrder As Integer
 
-        ' Any exception during the copy is caught and discarded here, so it never reaches the
-        ' rollback in UpgradeDatabase.
+        ' Any exception during the copy is rethrown here, so it reaches the rollback in
+        ' UpgradeDatabase.
         Try
             ' Without a "Sale Receipt" template or its XSLT there is nothing to copy.
             If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Sale Receipt") Then
@@ -312,7 +312,9 @@ Friend Class DatabaseUpgrade
                 clsDbPosReceipts.Insert(scConnection, stTransaction, "Serial Receipt", intSaleReceiptSortOrder, strSaleReceiptXslt)
                 clsDbPosReceiptOptions.CopyReceiptOptions(scConnection, stTransaction, "Sale Receipt", "Serial Receipt")
             End If
-        Catch : End Try
+        Catch
+            Throw
+        End Try
     End Sub
 
     ''' <summary>
