@@ -162,7 +162,7 @@ Public Class ImageGallery
         If Not Me.m_gCanvas Is Nothing Then Me.m_gCanvas.Dispose()
         If Not Me.m_bmpBackBuffer Is Nothing Then Me.m_bmpBackBuffer.Dispose()
 
-        Me.m_bmpBackBuffer = New System.Drawing.Bitmap(intWidth, intHeight)
+        Me.m_bmpBackBuffer = New System.Drawing.Bitmap(Math.Max(intWidth, 1), Math.Max(intHeight, 1))
         Me.m_gCanvas = System.Drawing.Graphics.FromImage(Me.m_bmpBackBuffer)
     End Sub
 
@@ -362,7 +362,7 @@ Public Class ImageGallery
 
             If Me.m_slviSelected Is Nothing Then
                 If e.KeyCode = System.Windows.Forms.Keys.Up Then
-                    intIndex = Int((Me.m_slvicItems.Count - 1) / intCols)
+                    intIndex = Int((Me.m_slvicItems.Count - 1) / intCols) * intCols
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Down Then
                     intIndex = 0
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Left Then
