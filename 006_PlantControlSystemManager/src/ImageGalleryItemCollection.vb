@@ -57,6 +57,9 @@ Public Class ImageGalleryItemCollection
     Public Sub Clear() Implements System.Collections.Generic.ICollection(Of ImageGalleryItem).Clear
 
         SyncLock m_lstItems
+            For Each lviCurrent As ImageGalleryItem In m_lstItems
+                lviCurrent.SetParent(Nothing)
+            Next lviCurrent
             m_lstItems.Clear()
         End SyncLock
 
@@ -100,10 +103,10 @@ Public Class ImageGalleryItemCollection
 
         SyncLock m_lstItems
             Remove = m_lstItems.Remove(item)
-            item.SetParent(Nothing)
+            If Remove Then item.SetParent(Nothing)
         End SyncLock
 
-        RaiseEvent CollectionChanged(Me)
+        If Remove Then RaiseEvent CollectionChanged(Me)
     End Function
 
     Public Function GetEnumerator() As System.Collections.Generic.IEnumerator(Of ImageGalleryItem) Implements System.Collections.Generic.IEnumerable(Of ImageGalleryItem).GetEnumerator
@@ -147,6 +150,7 @@ Public Class ImageGalleryItemCollection
         Set(ByVal value As ImageGalleryItem)
 
             SyncLock m_lstItems
+                m_lstItems(index).SetParent(Nothing)
                 m_lstItems(index) = value
                 m_lstItems(index).SetParent(m_slvParent)
             End SyncLock
