@@ -93,7 +93,7 @@ Public Class MapDisplayPath
     Private Function StringToJson(strValue As String) As String
         ' Backslashes are escaped first so the backslashes added by later replacements are not
         ' doubled.
-        Return """" & strValue.Replace("\", "\\").Replace("/", "\/").Replace(vbBack, "\b").Replace(vbFormFeed, "\f").Replace(vbLf, "\n").Replace(vbCr, "\r").Replace(vbTab, "\t").Replace(vbVerticalTab, "\v").Replace("'", "\'").Replace("""", "\""") & """"
+        Return """" & strValue.Replace("\", "\\").Replace("/", "\/").Replace(vbBack, "\b").Replace(vbFormFeed, "\f").Replace(vbLf, "\n").Replace(vbCr, "\r").Replace(vbTab, "\t").Replace(vbVerticalTab, "\u000b").Replace("'", "\u0027").Replace("""", "\""") & """"
     End Function
 
     Private Function ColorToJson(cColor As Color) As String
