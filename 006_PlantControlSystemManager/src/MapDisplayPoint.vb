@@ -53,6 +53,6 @@ Public Class MapDisplayPoint
     Public Function CompileJson() As String
         ' The Set flags are not checked, so an unset coordinate is written as 0. Longitude comes
         ' before latitude.
-        Return "{""lon"":" & Me.m_dblLongitude & ",""lat"":" & Me.m_dblLatitude & "}"
+        Return "{""lon"":" & Me.m_dblLongitude.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",""lat"":" & Me.m_dblLatitude.ToString(System.Globalization.CultureInfo.InvariantCulture) & "}"
     End Function
 End Class
