@@ -173,10 +173,11 @@ Imports System.Data.SqlClient
         If SqlBuilder.IntegratedSecurity <> m_blnIntegratedSecurity Then
             m_blnIntegratedSecurity = SqlBuilder.IntegratedSecurity
             RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IntegratedSecurity"))
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("IntegratedSecurityInteger"))
         End If
         If SqlBuilder.UserID <> m_strUsername Then
             m_strUsername = SqlBuilder.UserID
-            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("UserName"))
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("Username"))
         End If
         If SqlBuilder.Password <> m_strPassword Then
             m_strPassword = SqlBuilder.Password
