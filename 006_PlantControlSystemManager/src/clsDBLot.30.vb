@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbLot
                 ElseIf (TypeOf spParam.Value Is Date) Then
                     ' Invariant culture keeps the date text the same whatever the user's regional
                     ' settings are.
-                    strFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    strFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf (IsNumeric(spParam.Value)) Then
                     ' Invariant culture keeps '.' as the decimal separator, so 12.5 is written as
                     ' 12.5 and not 12,5. A comma would split the expression.
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbLot
                 ElseIf (TypeOf spParam.Value Is Boolean) Then
                     strFilters.Add(spParam.ParameterName.Substring(1) & " = " & DirectCast(spParam.Value, Boolean).ToString)
                 ElseIf (TypeOf spParam.Value Is Date) Then
-                    strFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    strFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf (IsNumeric(spParam.Value)) Then
                     strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf (TypeOf spParam.Value Is Guid) Then
