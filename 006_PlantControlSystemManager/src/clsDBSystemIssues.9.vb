@@ -885,7 +885,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
                     lst.Add(String.Format( _
                     System.Globalization.CultureInfo.InvariantCulture _
                     .DateTimeFormat, spFilter.ParameterName _
-                    .Substring(1) & " = {0}", spFilter.Value))
+                    .Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spFilter.Value))
                 ElseIf IsNumeric(spFilter.Value) Then
                     ' The invariant culture keeps "." as the decimal sign on any machine, so
                     ' 1234.5 is written as 1234.5 and not as 1234,5, which the expression
@@ -989,7 +989,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
                     lst.Add(String.Format( _
                     System.Globalization.CultureInfo.InvariantCulture _
                     .DateTimeFormat, spFilter.ParameterName _
-                    .Substring(1) & " = {0}", spFilter.Value))
+                    .Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spFilter.Value))
                 ElseIf IsNumeric(spFilter.Value) Then
                     ' The invariant culture keeps "." as the decimal sign, as in
                     ' LookupDataRowFromTable.
