@@ -1034,6 +1034,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 
 				If lstWhere.Count > 0 Then
 					strSql = strSql & " WHERE " & Join(lstWhere.ToArray(), " AND ")
+				Else
+					Throw New ApplicationException("No condition given to identify the record to delete.")
 				End If
 
 				Using cmdMain As New SqlCommand(strSql, cnMain)
