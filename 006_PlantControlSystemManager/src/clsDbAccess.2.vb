@@ -100,10 +100,10 @@ Partial Friend NotInheritable Class clsDbAccess
                     , scConnection, stTransaction)
                 cm.CommandTimeout = 30 '30 sec timeout
                 cm.Parameters.Add("@fldAccessID", SqlDbType.BigInt).Value = lngfldAccessID
-                ' Unlike the active flag, a Nothing description is not turned into DBNull. A
+                ' Like the active flag, a Nothing description is turned into DBNull, since a
                 ' parameter whose Value is Nothing is not sent, and the server then reports it as
                 ' not supplied.
-                cm.Parameters.Add("@fldAccessDescription", SqlDbType.VarChar).Value = strfldAccessDescription
+                cm.Parameters.Add("@fldAccessDescription", SqlDbType.VarChar).Value = If(strfldAccessDescription Is Nothing, DBNull.Value, CObj(strfldAccessDescription))
                 ' Nothing for the active flag stores NULL in fldAccessActive.
                 If blnfldAccessActive Is Nothing Then
                     cm.Parameters.Add("@fldAccessActive", SqlDbType.Bit).Value = DBNull.Value
