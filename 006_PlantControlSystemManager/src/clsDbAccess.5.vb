@@ -626,8 +626,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
   ' Only column names, each optionally followed by ASC or DESC, are allowed in the ORDER BY clause
   Private Shared Function CheckAccessOrderBy(ByVal strOrderBy As String) As String
-    ' Null, empty or whitespace text is returned as is, without being matched.
-    If String.IsNullOrWhiteSpace(strOrderBy) Then Return strOrderBy
+    ' Null, empty or whitespace text gives a constant sort expression, so the rows stay unsorted.
+    If String.IsNullOrWhiteSpace(strOrderBy) Then Return "(SELECT NULL)"
     ' The pattern accepts a comma list of column names. Each name may be bracketed, may carry one
     ' name-and-dot prefix, and may end in ASC or DESC in any case. For example
     ' "[fldAccessDescription] desc, fldAccessID" passes, while text with quotes, semicolons,
