@@ -55,7 +55,7 @@ Partial Friend NotInheritable Class clsDbAgent
                             System.Globalization.CultureInfo. _
                             InvariantCulture.DateTimeFormat(), _
                             spParam.ParameterName.Substring(1 _
-                            ) & " = {0}", spParam.Value))
+                            ) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps a '.' decimal separator whatever the user's
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbAgent
                             System.Globalization.CultureInfo. _
                             InvariantCulture.DateTimeFormat(), _
                             spParam.ParameterName.Substring(1 _
-                            ) & " = {0}", spParam.Value))
+                            ) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     lstCriteria.Add( _
