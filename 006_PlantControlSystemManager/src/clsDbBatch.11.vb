@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbBatch
                         ' syntax accepts.
                         aspConditions.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                     ElseIf TypeOf aspParam.Value Is DateTime Then
-                        aspConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                        aspConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         ' Invariant formatting keeps the decimal point a '.', so 12.5 stays
                         ' "fldBatchWeight = 12.5" even where the culture writes 12,5.
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbBatch
                     ElseIf TypeOf aspParam.Value Is Boolean Then
                         aspConditions.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                     ElseIf TypeOf aspParam.Value Is DateTime Then
-                        aspConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                        aspConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         aspConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                     ElseIf TypeOf aspParam.Value Is System.Guid Then
