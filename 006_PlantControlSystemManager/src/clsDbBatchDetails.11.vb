@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
                     ' or False.
                     lstSqlParts.Add(spCurrent.ParameterName.Substring(1) & " = " & CStr(CBool(spCurrent.Value)))
                 ElseIf TypeOf spCurrent.Value Is Date Then
-                    lstSqlParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = {0}", spCurrent.Value))
+                    lstSqlParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrent.Value))
                 ElseIf IsNumeric(spCurrent.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator. So 12.5 is written
                     ' as 12.5, even where the local culture would write 12,5, which the filter
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
                 ElseIf TypeOf spCurrent.Value Is Boolean Then
                     lstSqlParts.Add(spCurrent.ParameterName.Substring(1) & " = " & CStr(CBool(spCurrent.Value)))
                 ElseIf TypeOf spCurrent.Value Is Date Then
-                    lstSqlParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = {0}", spCurrent.Value))
+                    lstSqlParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrent.Value))
                 ElseIf IsNumeric(spCurrent.Value) Then
                     lstSqlParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spCurrent.ParameterName.Substring(1) & " = {0}", spCurrent.Value))
                 ElseIf TypeOf spCurrent.Value Is Guid Then
