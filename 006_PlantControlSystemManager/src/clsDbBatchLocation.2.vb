@@ -379,14 +379,14 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
         Try
             ' Only column names, brackets, commas and sort keywords are allowed in the ORDER BY clause
-            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' The check above throws inside this Try, so the Catch below wraps it and callers see
-            ' it with the method prefix. The pattern allows letters, digits, underscore, brackets,
-            ' dots, spaces and commas. "fldBatchLocationDescription DESC, [fldBatchLocationID]"
+            ' it with the method prefix. The pattern allows a comma-separated list of column names,
+            ' plain, bracketed or dotted, each optionally followed by ASC or DESC. "fldBatchLocationDescription DESC, [fldBatchLocationID]"
             ' passes, while text with quotes, semicolons, hyphens or parentheses is rejected.
-            ' Nothing is rejected. An empty string passes the pattern but leaves ORDER BY with no
-            ' column, so strOrderBy must name at least one column.
+            ' Nothing is rejected. An empty string is rejected too, so strOrderBy must name at
+            ' least one column.
             strSQL = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] " & _
                         "FROM [BatchLocation] ORDER BY " & strOrderBy
 
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
                 strSQL &= " WHERE " & Join(lstrWHERE.ToArray, " AND ")
             End If
             ' Only column names, brackets, commas and sort keywords are allowed in the ORDER BY clause
-            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY is appended after the WHERE clause, as SQL requires, and the check runs
             ' before any connection is opened.
             strSQL &= " ORDER BY " & strOrderBy
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
                 strSQL &= " WHERE " & Join(lstrWHERE.ToArray, " AND ")
             End If
             ' Only column names, brackets, commas and sort keywords are allowed in the ORDER BY clause
-            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[\w ]+\]|\w+)(\.(\[[\w ]+\]|\w+))*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
