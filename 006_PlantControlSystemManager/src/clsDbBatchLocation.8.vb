@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
           ' CStr gives True or False, which the filter expression accepts as boolean literals.
           lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant formatting keeps "." as the decimal separator on any locale, so 1.5 stays
           ' "1.5" and not "1,5". String values never reach this branch because they are handled
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
         ElseIf TypeOf spParam.Value Is Boolean Then
           lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
