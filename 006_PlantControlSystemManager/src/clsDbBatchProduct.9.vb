@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                     clsFields.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 
                 ElseIf TypeOf spParam.Value Is Date Then
-                    clsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    clsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps "." as the decimal point, so 12.5 gives
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                     clsFields.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 
                 ElseIf TypeOf spParam.Value Is Date Then
-                    clsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    clsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     clsFields.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
