@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 ElseIf TypeOf param.Value Is Boolean Then
                     strFilters.Add(param.ParameterName.Substring(1) & " = " & CType(param.Value, Boolean))
                 ElseIf TypeOf param.Value Is DateTime Then
-                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), param.ParameterName.Substring(1) & " = {0}", param.Value))
+                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
                 ElseIf IsNumeric(param.Value) Then
                     ' The invariant culture keeps the decimal point as '.', so 12.5 is written as
                     ' "12.5" whatever the machine's regional settings.
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 ElseIf TypeOf param.Value Is Boolean Then
                     strFilters.Add(param.ParameterName.Substring(1) & " = " & CType(param.Value, Boolean))
                 ElseIf TypeOf param.Value Is DateTime Then
-                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), param.ParameterName.Substring(1) & " = {0}", param.Value))
+                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
                 ElseIf IsNumeric(param.Value) Then
                     strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat(), param.ParameterName.Substring(1) & " = {0}", param.Value))
                 ElseIf TypeOf param.Value Is Guid Then
