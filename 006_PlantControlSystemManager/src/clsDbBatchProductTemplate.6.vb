@@ -764,12 +764,15 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
     ' Allow only column names, brackets, dots, commas and spaces in a sort clause
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern accepts only letters, digits, underscore, square brackets, dots, commas and
-        ' whitespace. So "[fldBatchProductTemplateName] DESC, [fldBatchProductTemplateID]" passes,
+        ' The pattern accepts only a comma-separated list of column names, each optionally dotted
+        ' or bracketed and followed by ASC or DESC. So "[fldBatchProductTemplateName] DESC, [fldBatchProductTemplateID]" passes,
         ' while any quote, semicolon, hyphen or parenthesis is rejected. Null or empty skips the
         ' check.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-                Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
+                Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, _
+                    "^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*" & _
+                    "(?:,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$", _
+                    Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             ' This is raised inside the callers' Try blocks, so callers receive it wrapped in a
             ' second ApplicationException.
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
