@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     End Sub 'FillLike
 
     ''' <summary>
-    ''' Same filtering as FillLike, followed by ORDER BY strOrderBy.
+    ''' Same filtering as FillLike, followed by ORDER BY strOrderBy when a sort value is given.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlParameter)
@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -189,8 +189,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
-                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " & _
-                strOrderBy
+                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID"
+
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -256,8 +257,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
-                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] ORDER BY " & _
-                strOrderBy
+                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry]"
+
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -353,7 +355,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -456,7 +458,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -516,8 +518,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
-                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " & _
-                strOrderBy
+                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID"
+
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -579,8 +582,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
-                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] ORDER BY " & _
-                strOrderBy
+                "[fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry]"
+
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -675,7 +679,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-            strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+            If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
