@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                     ' literals.
                     strWhereStatements.Add(spParam.ParameterName.Substring(1) + " = " + CStr(CType(spParam.Value, Boolean)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    strWhereStatements.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
+                    strWhereStatements.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant culture keeps the decimal point as ".", e.g. 12.5 gives
                     ' "fldBoningEntryWeight = 12.5" whatever the user's regional settings.
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     strWhereStatements.Add(spParam.ParameterName.Substring(1) + " = " + CStr(CType(spParam.Value, Boolean)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    strWhereStatements.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
+                    strWhereStatements.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     strWhereStatements.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
