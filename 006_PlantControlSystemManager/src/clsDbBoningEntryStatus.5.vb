@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
@@ -177,8 +177,8 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' The already-checked sort text is appended after the fixed ID filter.
-            Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID" & _
-                " ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID"
+            If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldBoningEntryStatusID", lngfldBoningEntryStatusID)
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmdToExecute)
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
