@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbConfig
                             ' Add throws on a repeated key, so two keys that differ only in case
                             ' make the whole call fail with ApplicationException. Columns are read
                             ' by position, so 0 and 1 must stay in step with the SELECT list.
-                            dicData.Add(CStr(drData(0)).ToUpper, CStr(drData(1)))
+                            dicData.Add(CStr(drData(0)).ToUpper, If(drData.IsDBNull(1), Nothing, CStr(drData(1))))
                         End While
                         drData.Close()
                     End Using
