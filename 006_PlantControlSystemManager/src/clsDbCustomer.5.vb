@@ -498,7 +498,8 @@ Partial Friend NotInheritable Class clsDbCustomer
             End If
 
             ' Build SQL statement.
-            strSQL = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer]"
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim() <> "" Then strSQL &= " ORDER BY " & strOrderBy
 
 			Dim dt As clsDtCustomer
 
