@@ -529,12 +529,12 @@ Partial Friend NotInheritable Class clsDbCustomer
       Dim dtCustomer As clsDtCustomer
 
       Try
-         ' Only letters, digits, underscore, square brackets, whitespace, commas and dots may
-         ' appear. For example, "[fldCustomerName] DESC, fldCustomerCode" passes, while anything
-         ' holding a quote, semicolon, parenthesis or minus sign is refused. An empty or Nothing
-         ' expression also passes but leaves "ORDER BY" with no column, and the server then
-         ' rejects the statement.
-         If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then
+         ' Each comma-separated item must be a column name, plain, dotted or in square brackets,
+         ' followed at most by ASC or DESC. For example, "[fldCustomerName] DESC, fldCustomerCode"
+         ' passes, while anything holding a quote, semicolon, parenthesis, minus sign or further
+         ' words is refused. An empty or Nothing expression also passes but leaves "ORDER BY" with
+         ' no column, and the server then rejects the statement.
+         If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
          Dim strSQL As String = "" _
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          End If
          ' Same character check as GetDataTableSort. It runs before any command is created, so a
          ' refused expression never reaches the server.
-         If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then
+         If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
          strSQL &= " ORDER BY " & strOrderBy
@@ -817,7 +817,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          End If
          ' Checked after the WHERE clause is built but before the command runs. A refusal surfaces
          ' wrapped by the Catch below.
-         If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then
+         If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
          strSQL &= " ORDER BY " & strOrderBy
