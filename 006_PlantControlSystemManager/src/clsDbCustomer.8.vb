@@ -2,12 +2,12 @@ Option Explicit On
 Option Strict On
 
 Partial Friend NotInheritable Class clsDbCustomer
-    ' Only column names, brackets, dots, commas and whitespace are allowed in a sort expression
+    ' Only comma-separated column names, each optionally followed by ASC or DESC, are allowed in a sort expression
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
         ' Nothing passes, and so does an empty string, because the pattern allows zero characters.
         ' \w covers letters, digits and underscore. So "[fldCustomerName] DESC, fldCustomerCode"
         ' passes, while any text with a quote, semicolon, hyphen or parenthesis fails.
-        Return strOrderBy Is Nothing OrElse Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$")
+        Return strOrderBy Is Nothing OrElse Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase)
     End Function
 
     ''' <summary>
