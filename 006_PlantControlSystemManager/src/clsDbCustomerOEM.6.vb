@@ -74,8 +74,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             Dim strSql As String = _
                 "SELECT [fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive] " & _
                 "FROM [CustomerOEM] " & _
-                "WHERE [fldCustomerOEMID] = @fldCustomerOEMID" & _
-                " ORDER BY " & strOrderBy
+                "WHERE [fldCustomerOEMID] = @fldCustomerOEMID"
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -148,8 +148,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
 
             Dim strSql As String = _
                 "SELECT [fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive] " & _
-                "FROM [CustomerOEM]" & _
-                " ORDER BY " & strOrderBy
+                "FROM [CustomerOEM]"
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
