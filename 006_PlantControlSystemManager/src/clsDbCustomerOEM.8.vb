@@ -33,7 +33,9 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql = strSql & " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then
+                strSql = strSql & " ORDER BY " & strOrderBy
+            End If
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 ' The caller's parameter objects are attached to this command. Pass new
