@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					strFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is Date Then
-					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					strFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is Date Then
-					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
