@@ -781,7 +781,9 @@ Partial Friend NotInheritable Class clsDbDiscountReason
         ' it, which SQL Server rejects; the caller then gets that error wrapped in
         ' ApplicationException. "[fldDiscountResonDescription] DESC, fldDiscountResonID" passes,
         ' while text with a quote, semicolon or dash is refused.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+        Dim strItem As String = "\s*(\w+|\[[\w\s]+\])(\.(\w+|\[[\w\s]+\]))*(\s+(ASC|DESC))?\s*"
+        If strOrderBy IsNot Nothing AndAlso _
+            Not Regex.IsMatch(strOrderBy, "^(\s*|" & strItem & "(," & strItem & ")*)$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         Return strOrderBy
