@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
                     ' or False is a valid literal in a Select filter.
                     lstrParts.Add(lparam.ParameterName.Substring(1) & " = " & CBool(lparam.Value))
                 ElseIf TypeOf lparam.Value Is Date Then
-                    lstrParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lparam.ParameterName.Substring(1) & " = {0}", lparam.Value))
+                    lstrParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lparam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lparam.Value))
                 ElseIf IsNumeric(lparam.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator, so 12.5 is written
                     ' "12.5" whatever the machine's regional settings.
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
                 ElseIf TypeOf lparam.Value Is Boolean Then
                     lstrParts.Add(lparam.ParameterName.Substring(1) & " = " & CBool(lparam.Value))
                 ElseIf TypeOf lparam.Value Is Date Then
-                    lstrParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lparam.ParameterName.Substring(1) & " = {0}", lparam.Value))
+                    lstrParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lparam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lparam.Value))
                 ElseIf IsNumeric(lparam.Value) Then
                     lstrParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, lparam.ParameterName.Substring(1) & " = {0}", lparam.Value))
                 ElseIf TypeOf lparam.Value Is Guid Then
