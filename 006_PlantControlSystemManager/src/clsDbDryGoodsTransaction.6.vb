@@ -772,8 +772,8 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
   ''' Accepts a sort clause only when it is a list of column names with an optional direction
   ''' </summary>
   Private Shared Function CheckedSortClause(ByVal strOrderBy As String) As String
-    ' Nothing and "" are returned unchanged, without the check below.
-    If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+    ' Nothing and "" give a term that leaves the rows unsorted, so the ORDER BY is never left bare.
+    If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
     ' Each comma-separated part is checked on its own. A trailing comma, as in "fldDryGoodCode,",
     ' leaves an empty part that fails the match. A string of only spaces fails the same way.
     For Each strPart As String In strOrderBy.Split(","c)
