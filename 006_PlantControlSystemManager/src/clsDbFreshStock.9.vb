@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     lstWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CType(aspParam.Value, Boolean))
                 ElseIf TypeOf aspParam.Value Is DateTime Then
-                    lstWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lstWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant number format always writes '.' as the decimal separator,
                     ' so 12.5 appears as 12.5 and never as 12,5, whatever the thread culture.
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     lstWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CType(aspParam.Value, Boolean))
                 ElseIf TypeOf aspParam.Value Is DateTime Then
-                    lstWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lstWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     lstWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         ' The value is wrapped in '%' to match anywhere in the column. Its own '%' characters
         ' are bracketed so they match literally: "A%1" becomes "%A[%]1%". Passing Nothing
         ' fails on Replace.
-        paCurrent.Value = "%" & strfldFreshStockBarcode.Replace("%", "[%]") & "%"
+        paCurrent.Value = "%" & strfldFreshStockBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return paCurrent
     End Function
 
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         paCurrent.ParameterName = "@fldProductCode"
         paCurrent.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamfldFreshStockBarcode: "X%" becomes "%X[%]%".
-        paCurrent.Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"
+        paCurrent.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return paCurrent
     End Function
 
