@@ -185,8 +185,13 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
                 ' The column name is the parameter name with '@' trimmed from both ends, so
                 ' "@Code" gives "[Code] = @Code". The same name is both the column and the
-                ' placeholder, so it has to match a column of GiftCard.
-                aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                ' placeholder, so it has to match a column of GiftCard. A DBNull.Value gives
+                ' "[Code] IS NULL" instead.
+                If sp.Value Is DBNull.Value Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
+                Else
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                End If
             Next
 
             ' Add criteria if any SqlParamaters were passed
