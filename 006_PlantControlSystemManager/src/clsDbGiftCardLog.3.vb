@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' [Operation]" passes, while quotes, semicolons, dashes and parentheses are rejected
             ' before any connection is opened.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSelect &= " ORDER BY " & strOrderBy
 
             ' One connection per call; the Using block closes it even when Fill throws.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             strSelect = strSelect + " WHERE [GiftCardLogID] = " + "@GiftCardLogID"
 
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSelect = strSelect & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             strSelect = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog]"
 
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSelect = strSelect & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
