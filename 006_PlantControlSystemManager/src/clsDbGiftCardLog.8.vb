@@ -607,10 +607,10 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
                     ' literals.
                     aListWhere.Add(paramField.ParameterName.Substring(1) & " = " & CStr(CType(paramField.Value, Boolean)))
                 ElseIf TypeOf paramField.Value Is DateTime Then
-                    ' Dates go between # marks in invariant culture form, so the expression parser
-                    ' reads them the same way whatever the thread's culture.
+                    ' Dates go between # marks in invariant culture form, with all seven fractional
+                    ' digits, so the expression parser reads them the same way whatever the thread's culture.
                     aListWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        paramField.ParameterName.Substring(1) & " = #{0}#", paramField.Value))
+                        paramField.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", paramField.Value))
                 ElseIf IsNumeric(paramField.Value) Then
                     ' Strings were handled above, so IsNumeric only sees actual numbers here.
                     ' Invariant format keeps "." as the decimal separator: 12.5 gives "NewBalance
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
                     aListWhere.Add(paramField.ParameterName.Substring(1) & " = " & CStr(CType(paramField.Value, Boolean)))
                 ElseIf TypeOf paramField.Value Is DateTime Then
                     aListWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        paramField.ParameterName.Substring(1) & " = #{0}#", paramField.Value))
+                        paramField.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", paramField.Value))
                 ElseIf IsNumeric(paramField.Value) Then
                     aListWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                         paramField.ParameterName.Substring(1) & " = {0}", paramField.Value))
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Creates a SqlClient.Parameter for the [Operation] column in the [GiftCardLog] table.
     ''' </summary>
     ''' <returns>A default SqlClient.Parameter with its value set to:
-    '''  "%" + strOperation.Replace("%", "[%]") + "%".
+    '''  "%" + strOperation.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%".
     '''  This forces the value to be escaped.
     '''  This is useful if you want to filter the value on a Like statement.</returns>
     Friend Shared Function LikeParamOperation(ByVal strOperation As String) As System.Data.SqlClient.SqlParameter
@@ -805,11 +805,11 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
         '// Operation varchar(50,0) NOT NULL 
         sqlParam.ParameterName = "@Operation"
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
-        ' Brackets make a "%" inside the text a literal character, and the outer "%" marks let the
+        ' Brackets make a "[", "%" or "_" inside the text a literal character, and the outer "%" marks let the
         ' value match anywhere in the column. Example: "10%" becomes "%10[%]%", matching any
         ' Operation that contains "10%". Nothing for strOperation throws a NullReferenceException
         ' from Replace.
-        sqlParam.Value = "%" + strOperation.Replace("%", "[%]") + "%"
+        sqlParam.Value = "%" + strOperation.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return sqlParam
 
     End Function
