@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 					' back for the Boolean column.
 					lstOurParamNames.Add(aspOurParams.ParameterName.Substring(1) & " = '" & CType(aspOurParams.Value, Boolean) & "'")
 				ElseIf (TypeOf aspOurParams.Value Is Date) Then
-					lstOurParamNames.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspOurParams.ParameterName.Substring(1) & " = {0}", aspOurParams.Value))
+					lstOurParamNames.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspOurParams.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspOurParams.Value))
 				ElseIf (IsNumeric(aspOurParams.Value)) Then
 					' Invariant formatting keeps a "." decimal separator whatever the user's
 					' culture, so 1.5 never becomes 1,5 in the expression.
