@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
                         aslstWhereClauses.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                     ElseIf TypeOf spParam.Value Is DateTime Then
                         aslstWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                     ElseIf IsNumeric(spParam.Value) Then
                         ' The invariant culture keeps '.' as the decimal separator. For example,
                         ' 12.5 is written as 12.5 and not 12,5.
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
                         aslstWhereClauses.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                     ElseIf TypeOf spParam.Value Is DateTime Then
                         aslstWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                     ElseIf IsNumeric(spParam.Value) Then
                         aslstWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                                 spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
