@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                     ' regional settings are.
                     strSelectParts.Add( _
                         String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value) _
+                            aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value) _
                         )
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' Invariant formatting always writes '.' as the decimal separator, so 2.5
