@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
                     ' literals.
                     arrClauses.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    arrClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    arrClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator, e.g. 12.5 rather
                     ' than 12,5 under a comma culture, which the expression parser requires.
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     arrClauses.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    arrClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    arrClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     arrClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
