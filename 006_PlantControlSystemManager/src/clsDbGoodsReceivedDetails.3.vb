@@ -301,7 +301,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' while text holding quotes, semicolons, dashes or parentheses is rejected before it
             ' reaches the SQL.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            Dim strSql As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails]"
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -392,7 +393,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' without database work. It is appended after the WHERE clause because SQL requires
             ' ORDER BY to come last.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             '* Connect to the database and get the requested record
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -497,7 +498,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' The sort text is checked before any connection is opened. ORDER BY must follow the
             ' WHERE clause, so this step has to come after the filters are added.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSql &= " ORDER BY " & strOrderBy
+            If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             '* Connect to the database and get the requested record
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
