@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY is appended after the optional WHERE clause because SQL requires that
             ' order.
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSqlCommand &= " ORDER BY " & strOrderBy
             'Retrieve the records from the database
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' the WHERE clause has been built; a rejection is still wrapped by the catch
             ' below.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            If Trim(strOrderBy) <> "" Then strSqlCommand &= " ORDER BY " & strOrderBy
             'Retrieve the records from the database
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' In the key-based overload the sort text is validated before the command string
             ' is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSqlCommand = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode" & " ORDER BY " & strOrderBy
+            strSqlCommand = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode" & If(Trim(strOrderBy) <> "", " ORDER BY " & strOrderBy, "")
             'Retrieve the records from the database
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 30
