@@ -702,8 +702,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ' Accepts only known column names of the table, each optionally followed by ASC or DESC.
     Private Shared Function CheckGoodsReceivedDetailsOrderBy(ByVal strOrderBy As String) As String
 
-        If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+        If String.IsNullOrWhiteSpace(strOrderBy) Then
+            Return "(SELECT NULL)"
         End If
 
         Dim astrColumns() As String = {"fldGoodsReceivedID", "fldProductCode", "fldGoodsReceivedWeight", _
@@ -717,7 +717,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             Dim astrWords() As String = strTerm.Split(CType(Nothing, Char()), StringSplitOptions.RemoveEmptyEntries)
 
             If astrWords.Length = 0 Then
-                Continue For
+                Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             Dim strColumn As String = astrWords(0)
