@@ -51,7 +51,9 @@ Partial Friend NotInheritable Class clsDbGrade
 
 			' ORDER BY has to follow the WHERE clause. The sort text is checked here, before the
 			' command is created.
-			strSELECT &= " ORDER BY " & CheckGradeOrderBy(strOrderBy)
+			If Not String.IsNullOrEmpty(strOrderBy) Then
+				strSELECT &= " ORDER BY " & CheckGradeOrderBy(strOrderBy)
+			End If
 
 			' Execute query
 			Using cmdCommand As New SqlCommand(strSELECT, scConnection, stTransaction)
