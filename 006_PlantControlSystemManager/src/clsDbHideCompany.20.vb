@@ -80,8 +80,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     ' gives "[fldHideCompanyName] LIKE @fldHideCompanyName" and matches names
                     ' starting with North.
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & liParam.ParameterName)
+                ElseIf TypeOf liParam.Value Is DBNull Then
+                    ' DBNull.Value matches rows where the column is empty, using IS NULL.
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
-                    ' Any value that is not a String, including DBNull.Value, takes the "="
+                    ' Any other value that is not a String takes the "="
                     ' branch.
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
                 End If
