@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 					' CStr gives True or False, which the filter syntax reads as Boolean literals.
 					astrFilterParts.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					astrFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					astrFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps the decimal separator a period whatever the
 					' machine locale, e.g. 12.5 and never 12,5. Strings are taken by the first
