@@ -48,7 +48,11 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If Not Regex.IsMatch(spParam.ParameterName, "^@\w+$") Then Throw New ApplicationException("Invalid parameter name. Parameter: " & spParam.ParameterName)
 
                 ' Add to where clause
-                lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             ' Example: @fldIdentityTable and @fldIdentityNumber give "WHERE [fldIdentityTable] =
             ' @fldIdentityTable AND [fldIdentityNumber] = @fldIdentityNumber". Each parameter name
