@@ -512,12 +512,12 @@ Partial Friend NotInheritable Class clsDbIdentity
 		Return New SqlClient.SqlParameter() With {.ParameterName = "@fldIdentityTable", .SqlDbType = SqlDbType.VarChar, .Value = strfldIdentityTable}
 	End Function
 	''' <summary>
-	''' Wraps the text in '%' for a contains match and brackets each literal '%' so it is not a
-	''' wildcard. "50%" becomes "%50[%]%". A Nothing argument throws, because Replace is called on
+	''' Wraps the text in '%' for a contains match and brackets each literal '[', '%' and '_' so it
+	''' is not a wildcard. "50%" becomes "%50[%]%". A Nothing argument throws, because Replace is called on
 	''' it.
 	''' </summary>
 	Friend Shared Function LikeParamfldIdentityTable(ByVal strfldIdentityTable As String) As SqlClient.SqlParameter
-		Return New SqlClient.SqlParameter() With {.ParameterName = "@fldIdentityTable", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldIdentityTable.Replace("%", "[%]") & "%"}
+		Return New SqlClient.SqlParameter() With {.ParameterName = "@fldIdentityTable", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldIdentityTable.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
 	''' <summary>
