@@ -68,13 +68,11 @@ Partial Friend NotInheritable Class clsDbKill
 					Else 
 						Cmd.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = CType(strfldRFID, [String])
 					End If
-					' Unlike the other strings, these three are not checked for Nothing. A Nothing
-					' here leaves the parameter value unset, SqlClient reports the parameter as
-					' not supplied, and the whole update fails. Callers must pass a string, which
-					' may be empty.
-					Cmd.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
-					Cmd.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
-					Cmd.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = strfldBruiseLeft
+					' These three are written in one line each, and a Nothing becomes NULL as for
+					' the other strings.
+					Cmd.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = If(CObj(strfldGradeCode), DBNull.Value)
+					Cmd.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = If(CObj(strfldBruiseRight), DBNull.Value)
+					Cmd.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = If(CObj(strfldBruiseLeft), DBNull.Value)
 					If intfldBodyNo Is Nothing Then
 						Cmd.Parameters.Add("@fldBodyNo", SqlDbType.Int).Value = DBNull.Value
 					Else 
