@@ -116,9 +116,21 @@ Partial Friend NotInheritable Class clsDbKill
          scParameterized.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = strfldRFID
         End If
         ' Size is not set on any text parameter, so SqlClient takes the length from each value.
-        scParameterized.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
-        scParameterized.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
-        scParameterized.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = strfldBruiseLeft
+        If strfldGradeCode Is Nothing Then
+         scParameterized.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = DBNull.Value
+        Else
+         scParameterized.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
+        End If
+        If strfldBruiseRight Is Nothing Then
+         scParameterized.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = DBNull.Value
+        Else
+         scParameterized.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
+        End If
+        If strfldBruiseLeft Is Nothing Then
+         scParameterized.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = DBNull.Value
+        Else
+         scParameterized.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = strfldBruiseLeft
+        End If
         If intfldBodyNo Is Nothing Then
          scParameterized.Parameters.Add("@fldBodyNo", SqlDbType.Int).Value = DBNull.Value
         Else
