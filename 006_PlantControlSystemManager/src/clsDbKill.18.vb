@@ -191,9 +191,21 @@ Partial Friend NotInheritable Class clsDbKill
                 Else
                     cmdUpdate.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = strfldRFID
                 End If
-                cmdUpdate.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
-                cmdUpdate.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
-                cmdUpdate.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = strfldBruiseLeft
+                If strfldGradeCode Is Nothing Then
+                    cmdUpdate.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = DBNull.Value
+                Else
+                    cmdUpdate.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = CType(strfldGradeCode, String)
+                End If
+                If strfldBruiseRight Is Nothing Then
+                    cmdUpdate.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = DBNull.Value
+                Else
+                    cmdUpdate.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = CType(strfldBruiseRight, String)
+                End If
+                If strfldBruiseLeft Is Nothing Then
+                    cmdUpdate.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = DBNull.Value
+                Else
+                    cmdUpdate.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = CType(strfldBruiseLeft, String)
+                End If
                 If intfldBodyNo Is Nothing Then
                     cmdUpdate.Parameters.Add("@fldBodyNo", SqlDbType.Int).Value = DBNull.Value
                 Else
