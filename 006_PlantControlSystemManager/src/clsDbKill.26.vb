@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbKill
                 ", [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode] FROM [Kill]"
             ' The sort text goes into the SQL as plain text rather than as a parameter, so it must
             ' pass CheckOrderBy first.
-            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbKill
             If slWhere.Count > 0 Then strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so this append must stay after the filter
             ' is built.
-            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' AND before the sort is appended.
             If slWhere.Count > 0 Then strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             ' The sort is appended after the WHERE clause for the same reason as in FillSort.
-            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
