@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbKill
                                   CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     arlFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                                spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                                spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant number format keeps "." as the decimal separator, so 245.5 is
                     ' written as 245.5 under any regional setting rather than 245,5.
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbKill
                                   CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     arlFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                                spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                                spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     arlFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                                                 spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillNLISNo"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillNLISNo.Replace("%", "[%]") + "%"
+        spParam.Value = "%" + strfldKillNLISNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
 
         Return spParam
     End Function
