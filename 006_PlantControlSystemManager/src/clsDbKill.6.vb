@@ -151,13 +151,12 @@ Partial Friend NotInheritable Class clsDbKill
                 Else
                     cmdInsert.Parameters.Add("@fldRFID", SqlDbType.VarChar).Value = strfldRFID
                 End If
-                ' These three strings go in without a Nothing check, unlike their neighbours.
-                ' Callers must pass a string: with Nothing as the value, SqlClient treats the
-                ' parameter as not supplied and the server rejects the statement. Pass an empty
-                ' string or add the same DBNull branch used elsewhere.
-                cmdInsert.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = strfldGradeCode
-                cmdInsert.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = strfldBruiseRight
-                cmdInsert.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = strfldBruiseLeft
+                ' These three strings store Nothing as NULL, like their neighbours.
+                ' A value of Nothing would make SqlClient treat the parameter as not supplied,
+                ' so it is replaced with DBNull inline.
+                cmdInsert.Parameters.Add("@fldGradeCode", SqlDbType.VarChar).Value = If(CObj(strfldGradeCode), DBNull.Value)
+                cmdInsert.Parameters.Add("@fldBruiseRight", SqlDbType.VarChar).Value = If(CObj(strfldBruiseRight), DBNull.Value)
+                cmdInsert.Parameters.Add("@fldBruiseLeft", SqlDbType.VarChar).Value = If(CObj(strfldBruiseLeft), DBNull.Value)
                 If intfldBodyNo Is Nothing Then
                     cmdInsert.Parameters.Add("@fldBodyNo", SqlDbType.Int).Value = DBNull.Value
                 Else
