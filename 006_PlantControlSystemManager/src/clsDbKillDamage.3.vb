@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 & " [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" _
                 & " FROM [KillDamage]" _
                 & " WHERE [fldKillDamageID] = @fldKillDamageID" _
-                & " ORDER BY " & strOrderBy
+                & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using SQLConn As New SqlConnection(Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 & "SELECT" _
                 & " [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" _
                 & " FROM [KillDamage]" _
-                & " ORDER BY " & strOrderBy
+                & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using SQLConn As New SqlConnection(Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the order by
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using SQLConn As New SqlConnection(Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the order by
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using SQLConn As New SqlConnection(Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 & " [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" _
                 & " FROM [KillDamage]" _
                 & " WHERE [fldKillDamageID] = @fldKillDamageID" _
-                & " ORDER BY " & strOrderBy
+                & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using SQLConn As New SqlConnection(Connection.PcsConnectionString)
                 SQLConn.Open()
