@@ -12,11 +12,13 @@ Partial Friend NotInheritable Class clsDbKillDestination
         If String.IsNullOrEmpty(strOrderBy) Then
             Return
         End If
-        ' Only word characters (letters, digits, underscore), whitespace, square brackets, commas
-        ' and dots pass, so "[fldKillDestinationName] DESC, fldKillDestinationCode" is accepted.
-        ' Quotes, parentheses, semicolons and hyphens are rejected, so no comment, statement break
-        ' or function call can reach the ORDER BY.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        ' Only a comma-separated list of column names (plain or bracketed, optionally dotted), each
+        ' optionally followed by ASC or DESC, passes, so
+        ' "[fldKillDestinationName] DESC, fldKillDestinationCode" is accepted. Quotes, parentheses,
+        ' semicolons, hyphens and any other extra words are rejected, so no comment, further
+        ' statement or function call can reach the ORDER BY.
+        Const strItem As String = "(?:(?:\[[\w\s]+\]|\w+)\.)*(?:\[[\w\s]+\]|\w+)(?:\s+(?:ASC|DESC))?"
+        If Not Regex.IsMatch(strOrderBy, "^\s*" & strItem & "(?:\s*,\s*" & strItem & ")*\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
     End Sub
