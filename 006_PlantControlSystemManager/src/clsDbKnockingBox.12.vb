@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 ElseIf TypeOf sp.Value Is Date Then
 
                     slstWhereClauses.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                         sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                                         sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
 
                 ElseIf IsNumeric(sp.Value) Then
 
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 ElseIf TypeOf sp.Value Is Date Then
 
                     slstWhereClauses.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                         sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                                         sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
 
                 ElseIf IsNumeric(sp.Value) Then
 
