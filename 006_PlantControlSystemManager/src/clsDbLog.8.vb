@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbLog
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' The invariant culture writes the date as month/day/year, which the
                     ' expression parser reads inside #...# regardless of the current culture.
-                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps the decimal point, so 1.5 stays "1.5" instead of
                     ' becoming "1,5" under a comma-decimal culture.
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbLog
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
@@ -344,9 +344,9 @@ Partial Friend NotInheritable Class clsDbLog
     End Function
 
     Friend Shared Function LikeParamfldLogDescription(ByVal strfldLogDescription As String) As SqlParameter
-        ' Wraps the text in % for a contains match and escapes % as [%], so "50%" becomes
+        ' Wraps the text in % for a contains match and escapes [, % and _ as [[], [%] and [_], so "50%" becomes
         ' "%50[%]%". This only acts as a pattern in FillLikeSort. The text must not be Nothing.
-        Return New SqlParameter With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldLogDescription.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldLogDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldLogTypeID(ByVal lngfldLogTypeID As Long) As SqlParameter
