@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -308,7 +308,8 @@ Partial Friend NotInheritable Class clsDbLogType
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType]"
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
