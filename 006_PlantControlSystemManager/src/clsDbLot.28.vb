@@ -1064,11 +1064,13 @@ Partial Friend NotInheritable Class clsDbLot
     ''' Accepts only column names, brackets, commas, spaces and sort keywords in an ORDER BY list
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern accepts only letters, digits, underscores, whitespace, square brackets,
-        ' commas and periods. For example, "[fldDate] DESC, fldLotNumber" passes, while anything
-        ' with a quote, semicolon, dash or parenthesis is rejected. ASC and DESC pass because they
-        ' are plain word characters.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        ' The pattern accepts a comma-separated list of column names, plain or bracketed and
+        ' optionally dot-qualified, each followed by an optional ASC or DESC. For example,
+        ' "[fldDate] DESC, fldLotNumber" passes, while anything with a quote, semicolon, dash,
+        ' parenthesis or further words after a column is rejected.
+        Dim strIdent As String = "(?:\[[\w\s]+\]|\w+)"
+        Dim strItem As String = strIdent & "(?:\." & strIdent & ")*(?:\s+(?:ASC|DESC))?"
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(?:" & strItem & "\s*(?:,\s*" & strItem & "\s*)*)?$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged, so letter case and spacing reach the SQL exactly as
