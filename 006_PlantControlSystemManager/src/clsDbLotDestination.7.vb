@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                     ' as boolean literals.
                     lstrCriteria.Add(lspParam.ParameterName.Substring(1) & " = " & CStr(CBool(lspParam.Value)))
                 ElseIf (TypeOf lspParam.Value Is Date) Then
-                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = {0}", lspParam.Value))
+                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lspParam.Value))
                 ElseIf (IsNumeric(lspParam.Value)) Then
                     ' Numbers are formatted with the invariant culture so the decimal separator is
                     ' always '.'. The value 1234.5 becomes "fldX = 1234.5" even where the local
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
 				ElseIf (TypeOf lspParam.Value Is Boolean) Then
                     lstrCriteria.Add(lspParam.ParameterName.Substring(1) & " = " & CStr(CBool(lspParam.Value)))
                 ElseIf (TypeOf lspParam.Value Is Date) Then
-                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = {0}", lspParam.Value))
+                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lspParam.Value))
                 ElseIf (IsNumeric(lspParam.Value)) Then
                     lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, lspParam.ParameterName.Substring(1) & " = {0}", lspParam.Value))
                 ElseIf (TypeOf lspParam.Value Is System.Guid) Then
