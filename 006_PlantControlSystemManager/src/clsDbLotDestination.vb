@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database connection
             Using cnPcs As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database connection
             Using cnPcs As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database command, using parameters
             Using cmdPcs As New SqlCommand(strSql, scConnection)
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database command, using parameters
             Using cmdPcs As New SqlCommand(strSql, scConnection)
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database command, using parameters
             Using cmdPcs As New SqlCommand(strSql, scConnection, stTransaction)
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             'Update statement, using all populated parameters
             Const strSql As String = _
                   "UPDATE [LotDestination]" & _
-                  " SET " & _
+                  " SET [fldLotID] = @fldLotID" & _
                   " WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID"
             'Database command, using parameters
             Using cmdPcs As New SqlCommand(strSql, scConnection, stTransaction)
