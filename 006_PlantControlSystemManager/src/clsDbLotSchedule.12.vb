@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' The invariant date format keeps the filter text the same under any regional
                     ' settings.
-                    arrstrAndParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    arrstrAndParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant number format keeps "." as the decimal separator whatever the
                     ' regional settings, so 12.5 is written "12.5", never "12,5".
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     arrstrAndParts.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value).ToString)
                 ElseIf TypeOf spParam.Value Is Date Then
-                    arrstrAndParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    arrstrAndParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     arrstrAndParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
