@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupID" passes, while anything with a
             ' quote, semicolon, dash or parenthesis is rejected before any query is built.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' Same limit on the sort text as in FillSort: only word characters, whitespace, square
             ' brackets, commas and dots are accepted.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                         ' constants.
                         aList.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                     ElseIf TypeOf aspParam.Value Is Date Then
-                        aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                        aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         ' Formatted with the invariant culture, so the decimal separator is always
                         ' a dot. 5.7 is written as 5.7, not as 5,7 under a comma locale, which the
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                     ElseIf TypeOf aspParam.Value Is Boolean Then
                         aList.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                     ElseIf TypeOf aspParam.Value Is Date Then
-                        aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                        aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                     ElseIf TypeOf aspParam.Value Is Guid Then
