@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 ElseIf TypeOf lspParam.Value Is Date Then
                     ' The invariant culture fixes the date layout, so the filter text does not
                     ' depend on the machine's regional settings.
-                    lsCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = {0}", lspParam.Value))
+                    lsCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, lspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lspParam.Value))
                 ElseIf IsNumeric(lspParam.Value) Then
                     ' The invariant culture keeps "." as the decimal separator, e.g. 1.5 becomes
                     ' "1.5" and not "1,5".
