@@ -709,8 +709,11 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     ' The pattern is anchored at both ends and repeats the term after each comma.
     ' "fldMSAMuscleCode DESC, [fldMSABoningGroupID]" passes, while a trailing comma, a function
     ' call or any extra text fails. Matching ignores case, so "fldmsamusclecode asc" also
-    ' passes. A null or empty string is returned as it stands.
-    If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "^" & lstrTerm & "(," & lstrTerm & ")*$", RegexOptions.IgnoreCase) Then
+    ' passes. A null or empty string gives "(SELECT NULL)", which leaves the rows in no set order.
+    If String.IsNullOrEmpty(strOrderBy) Then
+      Return "(SELECT NULL)"
+    End If
+    If Regex.IsMatch(strOrderBy, "^" & lstrTerm & "(," & lstrTerm & ")*$", RegexOptions.IgnoreCase) Then
       Return strOrderBy
     End If
     ' Every caller runs this inside its Try block, so the caller sees an ApplicationException
