@@ -12,8 +12,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     ''' </summary>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
         ' Nothing skips the check and is returned unchanged. The empty string also matches, since
-        ' the pattern uses * rather than +.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+        ' the pattern allows blank text. Each comma-separated item is a column reference with an
+        ' optional ASC or DESC.
+        Dim strItem As String = "\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*"
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^(?:\s*|" & strItem & "(?:," & strItem & ")*)$", RegexOptions.IgnoreCase) Then
             Throw New System.ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         Return strOrderBy
