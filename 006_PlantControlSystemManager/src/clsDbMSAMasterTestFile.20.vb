@@ -527,15 +527,16 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     ''' <summary>
-    ''' Loads every row sorted by strOrderBy, which is a raw ORDER BY expression such as
-    ''' "[GradeDate] DESC". The expression is only checked for the characters listed below.
+    ''' Loads every row sorted by strOrderBy, which is an ORDER BY expression such as
+    ''' "[GradeDate] DESC". The expression must be a comma-separated list of column names, each
+    ''' optionally followed by ASC or DESC.
     ''' </summary>
     Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtMSAMasterTestFile
 
         Try
             Dim strSelect As String
 
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'") OrElse Not IsPlainOrderBy(strOrderBy)) Then
                 Throw New ApplicationException("Invalid sort expression.")
             End If
 
@@ -1013,7 +1014,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             ' This is the same sort-text check as in the overload without parameters. It runs
             ' before any parameter is inspected, so a refused sort expression is reported even
             ' when a parameter name is also wrong.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
+            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'") OrElse Not IsPlainOrderBy(strOrderBy)) Then
                 Throw New ApplicationException("Invalid sort expression.")
             End If
 
@@ -1246,6 +1247,15 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Catch ex As Exception
             Throw New ApplicationException("clsDbMSAMasterTestFile.GetDataTable: Error retrieving data from table ""MSAMasterTestFile"": " & ex.Message, ex)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' True when the sort text is blank or a comma-separated list of plain, bracketed or dotted
+    ''' column names, each optionally followed by ASC or DESC.
+    ''' </summary>
+    Private Shared Function IsPlainOrderBy(strOrderBy As String) As Boolean
+        If strOrderBy.Trim().Length = 0 Then Return True
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?(\s*,\s*(\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
     End Function
 
 #End Region
