@@ -190,7 +190,9 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
 			' ORDER BY must follow the WHERE clause built above, so this append has to stay
 			' after the filter step.
-			strSQL &= " ORDER BY " & strOrderBy
+			If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim().Length > 0 Then
+				strSQL &= " ORDER BY " & strOrderBy
+			End If
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
