@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 					' Use InvariantCulture when filtering DataTables.
 					strSQLWhere.Add(String.Format( _
 					 System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-					 aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					 aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					' Use InvariantCulture when filtering DataTables.
 					strSQLWhere.Add(String.Format( _
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 					' Use InvariantCulture when filtering DataTables.
 					strSQLWhere.Add(String.Format( _
 					 System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-					 aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					 aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					' Use InvariantCulture when filtering DataTables.
 					strSQLWhere.Add(String.Format( _
