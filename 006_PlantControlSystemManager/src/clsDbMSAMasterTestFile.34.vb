@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' the outer percent signs let the text match anywhere in the column. For example, "50%"
         ' becomes "%50[%]%". An empty string gives "%%", which matches every non-null value.
         ' Passing Nothing throws NullReferenceException at Replace, so callers must pass a string.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI056TSL.Replace("%", "[%]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI056TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
