@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     Private Const strOrderByPattern As String = "^\s*\[?\w+\]?(\.\[?\w+\]?)?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\.\[?\w+\]?)?(\s+(ASC|DESC))?)*\s*$"
 
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' IgnoreCase lets "asc" and "Desc" through. The pattern is anchored at both ends, so a
         ' valid start followed by any extra text still fails.
         If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, strOrderByPattern, Text.RegularExpressions.RegexOptions.IgnoreCase) Then
