@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
           astrWhereClauses.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
         ElseIf TypeOf aspParam.Value Is Date Then
           ' Date field.
-          astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+          astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
         ElseIf IsNumeric(aspParam.Value) Then
           ' Numeric field.
           astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
           astrWhereClauses.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
         ElseIf TypeOf aspParam.Value Is Date Then
           ' Date field.
-          astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+          astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
         ElseIf IsNumeric(aspParam.Value) Then
           ' Numeric field.
           astrWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
