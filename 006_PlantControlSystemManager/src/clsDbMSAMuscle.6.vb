@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                 "[fldMSAMuscleBaseSSB], " & _
                 "[fldMSAMuscleBaseYAK]" & _
                 " FROM [MSAMuscle]" & _
-                " ORDER BY " & strOrderBy
+                If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             Using clsConnect As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 clsConnect.Open()
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 
             ' ORDER BY comes after WHERE. Appending it any earlier would put the filters after
             ' the sort clause and break the statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
     
             Using clsConnect As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 clsConnect.Open()
@@ -664,7 +664,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
     
             Using clsConnect As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 clsConnect.Open()
@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
             "[fldMSAMuscleBaseYAK]" & _
             " FROM [MSAMuscle]" & _
             " WHERE [fldMSAMuscleCode] = @fldMSAMuscleCode" & _
-            " ORDER BY " & strOrderBy
+            If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
         Using clsConnect As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             clsConnect.Open()
