@@ -595,7 +595,11 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
         ' zero characters. Any character outside word characters, brackets, whitespace, commas
         ' and dots makes it throw; for example "[fldMSAMuscleCode] DESC, fldMSAMuscleIndex"
         ' passes, while a list holding a semicolon, quote, hyphen or parenthesis does not.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+        ' Each comma-separated item must be a column name, optionally dotted, followed at most
+        ' by ASC or DESC.
+        Dim strItem As String = "\s*(\[[\w\s]+\]|\w+)(\.(\[[\w\s]+\]|\w+))*(\s+(ASC|DESC))?\s*"
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, _
+            "^(" & strItem & "(," & strItem & ")*|\s*)$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY list: " & strOrderBy)
         End If
     End Sub
