@@ -669,9 +669,9 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 
     ' Accepts only a comma separated list of the table's columns, each optionally followed by ASC or DESC
     Private Shared Function ValidateNLISExceptionsOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty text is returned without any check.
+        ' Null or empty text means no particular order; it gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
         Dim astrColumns() As String = { _
                 "fldNLISExceptionID", _
