@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                 ElseIf TypeOf spParam.Value Is System.Boolean Then
                     saWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
-                    saWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    saWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant number format keeps '.' as the decimal separator whatever the
                     ' thread culture is. For example 2.5 stays "2.5", not "2,5".
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                 ElseIf TypeOf spParam.Value Is System.Boolean Then
                     saWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
-                    saWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    saWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     saWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is System.Guid Then
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionType",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionType.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldNLISExceptionType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionNLISID",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionNLISID.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldNLISExceptionNLISID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionRFID",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionRFID.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldNLISExceptionRFID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionStatusCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionStatusCode.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldNLISExceptionStatusCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionProgramCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionProgramCode.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldNLISExceptionProgramCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
