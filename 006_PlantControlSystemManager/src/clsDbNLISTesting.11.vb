@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
         ElseIf TypeOf spParam.Value Is DateTime Then
 
-          slstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          slstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
 
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
         ElseIf TypeOf spParam.Value Is DateTime Then
 
-          slstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          slstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
 
