@@ -637,9 +637,9 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
 	' Accepts only a comma separated list of table columns, each optionally followed by ASC or DESC.
 	Private Shared Function CheckNLISTestingOrderBy(ByVal strOrderBy As String) As String
-		' Nothing and the empty string are returned without any check.
+		' Nothing and the empty string mean no sort; they give a term that leaves the order unspecified.
 		If String.IsNullOrEmpty(strOrderBy) Then
-			Return strOrderBy
+			Return "(SELECT NULL)"
 		End If
 
 		' Each comma-separated part must be a single column name, optionally followed by ASC or
