@@ -1,6 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Collections.Generic
 Imports System.Threading
+Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbOperator
 
@@ -1300,7 +1301,8 @@ Partial Friend NotInheritable Class clsDbOperator
 #Region " Private Class Methods "
 
 	''' <summary>
-	''' Checks only the characters of the sort text, not its words. Letters (any Unicode letter),
+	''' Checks the characters of the sort text, and that each comma-separated item is one column
+	''' name optionally followed by ASC or DESC. Letters (any Unicode letter),
 	''' digits, '_', '[', ']', '.', ',' and space are allowed. So "[fldOperatorName] DESC,
 	''' fldOperatorCode" passes and "fldOperatorName-1" throws on the '-'. Column names and ASC/DESC
 	''' are not matched against the table; an unknown column is reported by SQL Server only when the
@@ -1320,6 +1322,16 @@ Partial Friend NotInheritable Class clsDbOperator
 					"Invalid ORDER BY clause: " & strOrderBy)
 			End If
 		Next
+
+		' Each comma-separated item must be one column name, optionally followed by ASC or DESC
+		If Not String.IsNullOrEmpty(strOrderBy) Then
+			For Each strItem As String In strOrderBy.Split(","c)
+				If Not Regex.IsMatch(strItem, "^\s*(\[\w+\]|\w+)(\.(\[\w+\]|\w+))*(\s+(ASC|DESC))?\s*$", RegexOptions.IgnoreCase) Then
+					Throw New System.ApplicationException( _
+						"Invalid ORDER BY clause: " & strOrderBy)
+				End If
+			Next
+		End If
 
 		' The argument itself is returned, so Nothing or "" passes the check unchanged and the
 		' statement ends in "ORDER BY " with no column. Callers of the Sort overloads must pass at
