@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 ElseIf TypeOf aspParam.Value Is Date Then
                     ' The #...# literal is written in the invariant culture's date format, so the
                     ' result does not depend on the user's regional settings.
-                    lstFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    lstFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture keeps "." as the decimal point, so 1.5 is not written
                     ' as 1,5 under a comma-decimal user culture.
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     lstFields.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    lstFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    lstFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     lstFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
