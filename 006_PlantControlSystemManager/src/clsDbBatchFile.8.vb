@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 					' CStr gives "True" or "False", which the filter syntax reads as literals.
 					lst.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CType(aspParam.Value, Boolean)))
 				ElseIf TypeOf aspParam.Value Is Date Then
-					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					' Strings were taken above, so only non-string values get here; invariant
 					' formatting keeps '.' as the decimal separator whatever the user's locale, so
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 				ElseIf TypeOf aspParam.Value Is Boolean Then
 					lst.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CType(aspParam.Value, Boolean)))
 				ElseIf TypeOf aspParam.Value Is Date Then
-					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
 				ElseIf TypeOf aspParam.Value Is Guid Then
