@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 ElseIf TypeOf objParam.Value Is Boolean Then
                     strCriteria.Add(objParam.ParameterName.Substring(1) & " = " & CStr(CBool(objParam.Value)))
                 ElseIf TypeOf objParam.Value Is DateTime Then
-                    strCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = {0}", objParam.Value))
+                    strCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", objParam.Value))
                 ElseIf IsNumeric(objParam.Value) Then
                     ' Invariant culture keeps '.' as the decimal separator whatever the machine's
                     ' culture, so 2.5 gives "fldBatchProductTemplateQuantity = 2.5" and not "2,5".
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 ElseIf TypeOf objParam.Value Is Boolean Then
                     strCriteria.Add(objParam.ParameterName.Substring(1) & " = " & CStr(CBool(objParam.Value)))
                 ElseIf TypeOf objParam.Value Is DateTime Then
-                    strCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = {0}", objParam.Value))
+                    strCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", objParam.Value))
                 ElseIf IsNumeric(objParam.Value) Then
                     strCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, objParam.ParameterName.Substring(1) & " = {0}", objParam.Value))
                 ElseIf TypeOf objParam.Value Is Guid Then
