@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 				ElseIf TypeOf pParameter.Value Is DateTime Then
 					' The value is formatted with the invariant culture, so the filter text does
 					' not depend on the thread culture.
-					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pParameter.ParameterName.Substring(1) & " = {0}", pParameter.Value))
+					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParameter.Value))
 				ElseIf IsNumeric(pParameter.Value) Then
 					' The value is formatted with the invariant culture, so the decimal separator
 					' is always '.' whatever the thread culture is.
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 				ElseIf TypeOf pParameter.Value Is Boolean Then
 					strFilter.Add(pParameter.ParameterName.Substring(1) & " = " & CStr(CBool(pParameter.Value)))
 				ElseIf TypeOf pParameter.Value Is DateTime Then
-					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pParameter.ParameterName.Substring(1) & " = {0}", pParameter.Value))
+					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParameter.Value))
 				ElseIf IsNumeric(pParameter.Value) Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, pParameter.ParameterName.Substring(1) & " = {0}", pParameter.Value))
 				ElseIf TypeOf pParameter.Value Is Guid Then
