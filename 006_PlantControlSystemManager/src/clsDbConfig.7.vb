@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbConfig
                     ElseIf TypeOf (aspParam.Value) Is Date Then
                         ' Dates are written in invariant format inside #...#, which Select reads
                         ' the same way under any current culture.
-                        alstrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                        alstrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         ' Invariant culture keeps '.' as the decimal separator, so 1.5 is written
                         ' as "1.5" and not "1,5".
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbConfig
                     ElseIf TypeOf (aspParam.Value) Is Boolean Then
                         alstrFilter.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                     ElseIf TypeOf (aspParam.Value) Is Date Then
-                        alstrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                        alstrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                     ElseIf IsNumeric(aspParam.Value) Then
                         alstrFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                     ElseIf TypeOf (aspParam.Value) Is Guid Then
