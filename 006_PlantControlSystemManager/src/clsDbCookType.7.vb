@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsDbCookType
                             CStr(CBool(sqlParam.Value)))
                 ElseIf TypeOf sqlParam.Value Is Date Then
                     forWhereClause.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                            sqlParam.ParameterName.Substring(1) & " = {0}", sqlParam.Value))
+                            sqlParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sqlParam.Value))
                 ElseIf IsNumeric(sqlParam.Value) Then
                     forWhereClause.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
                             sqlParam.ParameterName.Substring(1) & " = {0}", sqlParam.Value))
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbCookType
                             CStr(CBool(sqlParam.Value)))
                 ElseIf TypeOf sqlParam.Value Is Date Then
                     forWhereClause.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                            sqlParam.ParameterName.Substring(1) & " = {0}", sqlParam.Value))
+                            sqlParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sqlParam.Value))
                 ElseIf IsNumeric(sqlParam.Value) Then
                     forWhereClause.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
                             sqlParam.ParameterName.Substring(1) & " = {0}", sqlParam.Value))
