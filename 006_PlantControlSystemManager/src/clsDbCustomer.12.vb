@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                     ' Dates are written between # marks in invariant-culture form
                     ' (month/day/year), so the filter does not depend on the machine's regional
                     ' settings.
-                    strWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrentParam.ParameterName.Substring(1) & " = #{0}#", spCurrentParam.Value))
+                    strWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrentParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrentParam.Value))
                 ElseIf IsNumeric(spCurrentParam.Value) Then
                     ' The invariant culture always uses "." as the decimal point, e.g. 12.5 gives
                     ' fldCustomerPoints = 12.5 on any locale.
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 ElseIf TypeOf spCurrentParam.Value Is Boolean Then
                     strWheres.Add(spCurrentParam.ParameterName.Substring(1) & " = " & CBool(CType(spCurrentParam.Value, Boolean)))
                 ElseIf TypeOf spCurrentParam.Value Is DateTime Then
-                    strWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrentParam.ParameterName.Substring(1) & " = #{0}#", spCurrentParam.Value))
+                    strWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrentParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrentParam.Value))
                 ElseIf IsNumeric(spCurrentParam.Value) Then
                     strWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spCurrentParam.ParameterName.Substring(1) & " = {0}", spCurrentParam.Value))
                 ElseIf TypeOf spCurrentParam.Value Is Guid Then
