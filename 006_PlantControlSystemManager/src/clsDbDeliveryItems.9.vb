@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 					' CStr gives True or False, which the filter syntax reads as Boolean literals.
 					strWhereClause.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CType(spParam.Value,Boolean)))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					strWhereClause.Add(string.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					strWhereClause.Add(string.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Invariant formatting keeps '.' as the decimal separator whatever the current
 					' culture, so 12.5 becomes "fldDeliveryWeight = 12.5" and never "12,5".
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					strWhereClause.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CType(spParam.Value, Boolean)))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					strWhereClause.Add(string.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					strWhereClause.Add(string.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strWhereClause.Add(string.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
