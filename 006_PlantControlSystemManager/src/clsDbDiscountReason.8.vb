@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                     ' Invariant formatting keeps the #...# date literal readable by Select
                     ' whatever the user's culture is.
                     colParamWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting writes 1.5 rather than 1,5 on cultures that use a comma
                     ' as the decimal separator.
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                         CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     colParamWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     colParamWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                         spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
