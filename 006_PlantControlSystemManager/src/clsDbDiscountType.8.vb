@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 				ElseIf TypeOf spParam.Value Is DateTime Then
 					alsParts.Add(String.Format( _
 					 System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-					 spParam.ParameterName.Substring(1) & " = #{0}#", _
+					 spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
 					 spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					alsParts.Add(String.Format( _
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 				ElseIf TypeOf spParam.Value Is DateTime Then
 					alsParts.Add(String.Format( _
 					 System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-					 spParam.ParameterName.Substring(1) & " = #{0}#", _
+					 spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
 					 spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					alsParts.Add(String.Format( _
