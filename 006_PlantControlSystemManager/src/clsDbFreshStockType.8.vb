@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 					' regional settings.
 					lsParams.Add(String.Format(System.Globalization.CultureInfo. _
 					 InvariantCulture.DateTimeFormat, _
-					 spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+					 spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
 
 				ElseIf IsNumeric(spParameter.Value) Then
 					' The invariant culture writes '.' as the decimal separator, so 1.5 becomes
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 				ElseIf TypeOf (spParameter.Value) Is DateTime Then
 					lsParams.Add(String.Format(System.Globalization.CultureInfo. _
 					 InvariantCulture.DateTimeFormat, _
-					 spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+					 spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
 
 				ElseIf IsNumeric(spParameter.Value) Then
 					lsParams.Add(String.Format(System.Globalization.CultureInfo. _
