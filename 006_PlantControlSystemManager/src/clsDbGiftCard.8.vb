@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     ' Filter expressions read #...# dates in invariant form, so the value is
                     ' formatted with the invariant culture rather than the UI culture.
-                    livParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    livParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator whatever the user's
                     ' locale, so 12.5 is written as "CurrentValue = 12.5" and not "12,5", which
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     livParams.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    livParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    livParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     livParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
