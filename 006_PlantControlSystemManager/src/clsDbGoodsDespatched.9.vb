@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 				ElseIf TypeOf spParam.Value Is DateTime Then
 					' Dates are written between # marks in the invariant culture, so the
 					' filter reads the same on any machine whatever its regional settings.
-					lstrFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					lstrFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Numbers use the invariant format, so a decimal is written as 1.5 and
 					' never as 1,5.
