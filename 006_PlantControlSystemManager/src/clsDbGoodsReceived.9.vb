@@ -661,7 +661,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                     ' The invariant format gives month/day/year order inside the # delimiters,
                     ' which is how DataTable expressions read date literals whatever the user's
                     ' culture.
-                    astrSearchCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    astrSearchCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator, so 2.5 is written
                     ' as "2.5" and not "2,5" under a culture that uses commas.
