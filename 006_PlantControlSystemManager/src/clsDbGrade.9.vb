@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
                     ' The date is formatted with the invariant culture so the expression does
                     ' not depend on the machine's date settings.
-                    lstFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParam.ParameterName.Substring(1) & " = {0}", spThisParam.Value))
+                    lstFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThisParam.Value))
 
                 ElseIf IsNumeric(spThisParam.Value) Then
 
@@ -525,7 +525,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
                 ElseIf TypeOf spThisParam.Value Is System.DateTime Then
 
-                    lstFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParam.ParameterName.Substring(1) & " = {0}", spThisParam.Value))
+                    lstFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThisParam.Value))
 
                 ElseIf IsNumeric(spThisParam.Value) Then
 
