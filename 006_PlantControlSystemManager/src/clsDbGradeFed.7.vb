@@ -878,7 +878,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
             astrWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
           ElseIf TypeOf (aspParam.Value) Is DateTime Then
             astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                          aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                          aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
           ElseIf IsNumeric(aspParam.Value) Then
             ' The invariant format always writes "." as the decimal separator, whatever the thread
             ' culture, so 2.5 stays 2.5 and not 2,5.
