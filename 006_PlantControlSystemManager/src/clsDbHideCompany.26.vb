@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
           ' The invariant format puts the month before the day and uses fixed separators whatever
           ' the machine's culture. The value is wrapped in # because date literals in filter
           ' expressions need it.
-          lstQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value)) 'Standard SQL Format
+          lstQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value)) 'Standard SQL Format
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant number format keeps a full stop as the decimal separator, so a Decimal
           ' 12.5 is written as 12.5 even where the local culture would write 12,5 and break the
