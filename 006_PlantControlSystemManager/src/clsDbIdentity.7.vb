@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 					astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 
 				ElseIf TypeOf spParam.Value Is Date Then
-					astrWhere.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					astrWhere.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture always writes a '.' decimal point, whatever the
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is Date Then
-					astrWhere.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					astrWhere.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
 				ElseIf IsNumeric(spParam.Value) Then
 					astrWhere.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
