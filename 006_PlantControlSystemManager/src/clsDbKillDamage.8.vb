@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 					strConditions.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
 					strConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-						spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+						spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Invariant formatting keeps "." as the decimal separator whatever the user's
 					' locale, so 12.5 gives "fldX = 12.5".
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 					strConditions.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
 					strConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-						spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+						spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat(), _
 						spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
