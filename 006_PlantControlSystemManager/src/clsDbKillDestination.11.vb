@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aList.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Formatting with invariant culture keeps '.' as the decimal point whatever
 					' the machine culture is, so 1.5 is written "1.5", not "1,5".
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aList.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aList.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
