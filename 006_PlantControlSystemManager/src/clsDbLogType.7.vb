@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
+                    lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", New Object() {spParam.Value}))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps "." as the decimal separator whatever the
                     ' machine culture, e.g. 1.5 and not 1,5.
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
+                    lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", New Object() {spParam.Value}))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
                 ElseIf TypeOf spParam.Value Is Guid Then
