@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 						' ++++  that SQL will recognize, and the invariant culture (which uses
 						' ++++  the US-style date format) to ensure it is portable across 
 						' ++++  cultures.
-						aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+						aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 					ElseIf IsNumeric(spParam.Value) Then
 						' ++++ Use the invariant culture (which uses a dot (".") as the
 						' ++++  decimal separator ) to ensure the SQL statement will
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 	                    ' ++++  that SQL will recognize, and the invariant culture (which uses
 	                    ' ++++  the US-style date format) to ensure it is portable across 
 	                    ' ++++  cultures.
-	                    aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+	                    aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 	                ElseIf IsNumeric(spParam.Value) Then
 	                    ' ++++ Use the invariant culture (which uses a dot (".") as the
 	                    ' ++++  decimal separator ) to ensure the SQL statement will
