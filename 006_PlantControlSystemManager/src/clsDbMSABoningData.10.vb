@@ -969,7 +969,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                     lstFilter.Add(String.Format( _
                             System.Globalization.CultureInfo.InvariantCulture. _
                                 DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = {0}", _
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                             spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant number format keeps '.' as the decimal separator. For example
