@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     lstrClauses.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator, so 1.5 is written
                     ' as "1.5" and not "1,5" on machines with other regional settings.
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     lstrClauses.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator whatever the
                     ' regional settings.
