@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbOperator
             ElseIf TypeOf spParam.Value Is Date Then
                ' The invariant format keeps the date text the same whatever the user's regional
                ' settings are.
-               lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+               lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                'Other numeric values do not require any delimiters.
             ElseIf IsNumeric(spParam.Value) Then
                ' The invariant number format keeps '.' as the decimal separator. Without it, a
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbOperator
                lstWhere.Add(spParam.ParameterName.Substring(1) & " = " & CType(spParam.Value, Boolean).ToString)
                'Date fields must be delimited by pound signs.
             ElseIf TypeOf spParam.Value Is Date Then
-               lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+               lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                'Other numeric values do not require any delimiters.
             ElseIf IsNumeric(spParam.Value) Then
                lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
