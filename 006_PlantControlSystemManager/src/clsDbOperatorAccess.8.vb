@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
                 ElseIf TypeOf (spThis.Value) Is DateTime Then
                     ' The invariant culture keeps the #...# date literal in a form that Select
                     ' can parse, whatever the user's locale.
-                    aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                    aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
                 ElseIf IsNumeric(spThis.Value) Then
                     ' The invariant culture always writes '.' as the decimal separator, for
                     ' example 1.5, never 1,5.
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
                 ElseIf TypeOf (spThis.Value) Is Boolean Then
                     aList.Add(spThis.ParameterName.Substring(1) & " = " & CStr(CBool(spThis.Value)))
                 ElseIf TypeOf (spThis.Value) Is DateTime Then
-                    aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                    aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
                 ElseIf IsNumeric(spThis.Value) Then
                     aList.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spThis.ParameterName.Substring(1) & " = {0}", spThis.Value))
                 ElseIf TypeOf (spThis.Value) Is System.Guid Then
