@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsDbOrder
                     ' proper date value is set.
                     lstWhereClauseElements.Add( _
                         String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                      spCurrentParameter.ParameterName.Substring(1) & " = {0}", spCurrentParameter.Value))
+                                      spCurrentParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrentParameter.Value))
 
                 ElseIf IsNumeric(spCurrentParameter.Value) Then
                     ' Create the expression. This expression will
@@ -863,7 +863,7 @@ Partial Friend NotInheritable Class clsDbOrder
                     ' proper date value is set.
                     lstWhereClauseElements.Add( _
                         String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                      spCurrentParameter.ParameterName.Substring(1) & " = {0}", spCurrentParameter.Value))
+                                      spCurrentParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrentParameter.Value))
 
                 ElseIf IsNumeric(spCurrentParameter.Value) Then
 
