@@ -776,7 +776,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                 ElseIf TypeOf spParam.Value Is Date Then
                     lstPredicates.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' This branch must stay after the String check, because IsNumeric is also
                     ' True for a numeric string such as "123", which would then be written
@@ -878,7 +878,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                 ElseIf TypeOf spParam.Value Is Date Then
                     lstPredicates.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstPredicates.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
