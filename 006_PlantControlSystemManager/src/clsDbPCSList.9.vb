@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 					 & " = " & CType(prmParam.Value, Boolean))
 				ElseIf (TypeOf prmParam.Value Is Date) Then
 					lstWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-					 prmParam.ParameterName.Substring(1) & " = {0}", prmParam.Value))
+					 prmParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParam.Value))
 				ElseIf IsNumeric(prmParam.Value) Then
 					' Invariant formatting always writes '.' as the decimal separator. Example:
 					' 1234.5 gives "fldProducerID = 1234.5" even where the current culture would
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 					 & " = " & CType(prmParam.Value, Boolean))
 				ElseIf (TypeOf prmParam.Value Is Date) Then
 					lstWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-					 prmParam.ParameterName.Substring(1) & " = {0}", prmParam.Value))
+					 prmParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParam.Value))
 				ElseIf IsNumeric(prmParam.Value) Then
 					lstWhere.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
 					 prmParam.ParameterName.Substring(1) & " = {0}", prmParam.Value))
