@@ -403,7 +403,7 @@ Partial Friend NotInheritable Class clsDbPIC
                     selectConditions.Add( _
                         String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
                                       spParameter.ParameterName.Substring(1) _
-                                      & " = {0}", spParameter.Value))
+                                      & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
                 ElseIf IsNumeric(spParameter.Value) Then
                     ' Invariant culture keeps '.' as the decimal separator, e.g. 1.5 is
                     ' written "1.5" and not "1,5".
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPIC
                     selectConditions.Add( _
                         String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
                                       spParameter.ParameterName.Substring(1) _
-                                      & " = {0}", spParameter.Value))
+                                      & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
                 ElseIf IsNumeric(spParameter.Value) Then
                     selectConditions.Add( _
                         String.Format(CultureInfo.InvariantCulture.NumberFormat, _
