@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbPackage
                 ElseIf TypeOf sp.Value Is Boolean Then
                     liWhere.Add(sp.ParameterName.Substring(1) & " = " & CStr(CBool(sp.Value)))
                 ElseIf TypeOf sp.Value Is Date Then
-                    liWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    liWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     liWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
                 ElseIf TypeOf sp.Value Is System.Guid Then
