@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbPackage
                     ' The Boolean is written as quoted True or False text.
                     arrLookupStrings.Add(prmLoop.ParameterName.Substring(1) & " = '" & CStr(CBool(prmLoop.Value)) & "'")
                 ElseIf TypeOf prmLoop.Value Is DateTime Then
-                    arrLookupStrings.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmLoop.ParameterName.Substring(1) & " = {0}", prmLoop.Value))
+                    arrLookupStrings.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmLoop.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmLoop.Value))
                 ElseIf IsNumeric(prmLoop.Value) Then
                     ' Invariant culture keeps '.' as the decimal separator, so 12.5 is written
                     ' as 12.5 and not as 12,5 under a comma culture.
