@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     astrWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture always writes "." as the decimal separator. For
                     ' example, 12.5 is written as "12.5" on any machine locale.
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     astrWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value).ToString)
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
