@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                         If TypeOf aspParam.Value Is Date Then
                             ' Invariant formatting makes the date text independent of the
                             ' user's regional settings.
-                            lstParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (aspParam.ParameterName.Substring(1) & " = {0}"), aspParam.Value))
+                            lstParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#"), aspParam.Value))
                         Else
                             If IsNumeric(aspParam.Value) Then
                                 ' The invariant format keeps '.' as the decimal separator, so
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                         lstParams.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                     Else
                         If TypeOf aspParam.Value Is Date Then
-                            lstParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                            lstParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                         Else
                             If IsNumeric(aspParam.Value) Then
                                 lstParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
