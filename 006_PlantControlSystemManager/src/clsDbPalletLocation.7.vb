@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         ElseIf TypeOf spParam.Value Is Boolean Then
           lstrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant formatting keeps '.' as the decimal separator, e.g. 1.5 rather than "1,5",
           ' whatever the machine's regional settings are.
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         ElseIf TypeOf spParam.Value Is Boolean Then
           lstrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
