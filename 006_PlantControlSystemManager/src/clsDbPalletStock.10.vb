@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     aslFilter.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    aslFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    aslFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator, so 12.5 is written
                     ' "12.5" and not "12,5" on a machine using a comma locale.
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     aslFilter.Add(aspParam.ParameterName.Substring(1) & " = " & CBool(aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    aslFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    aslFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     aslFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
