@@ -561,7 +561,7 @@ Friend Shared Function LookupDataRowFromTable(ByVal dtTable As clsDbPalletStockD
 				' A Boolean is written as True or False, which the filter syntax accepts.
 				aryPredicates.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 			ElseIf TypeOf spParam.Value Is Date Then
-				aryPredicates.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+				aryPredicates.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 			ElseIf IsNumeric(spParam.Value) Then
 				' The invariant culture keeps the decimal point as '.', whatever the machine's
 				' regional settings.
@@ -621,7 +621,7 @@ Friend Shared Function LookupDataTableFromTable(ByVal dtTable As clsDbPalletStoc
 			ElseIf TypeOf spParam.Value Is Boolean Then
 				aryPredicates.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 			ElseIf TypeOf spParam.Value Is Date Then
-				aryPredicates.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+				aryPredicates.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 			ElseIf IsNumeric(spParam.Value) Then
 				aryPredicates.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 			ElseIf TypeOf spParam.Value Is Guid Then
