@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsDbPayments
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
                     ' The invariant culture keeps the #...# date literal readable by the filter
                     ' parser whatever the thread culture is.
-                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps the decimal point as ".", so 1.5 stays "1.5"
                     ' rather than "1,5".
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbPayments
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstrCriteria.Add(spParam.ParameterName.Substring(1) & " = " & CType(spParam.Value, Boolean))
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
-                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstrCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is System.Guid Then
