@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
                     ' The invariant culture keeps the date in a form the filter's #...# literal
                     ' can parse, whatever the user's regional settings.
-                    aWhereParts.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParam.ParameterName.Substring(1) & " = #{0}#", prmParam.Value))
+                    aWhereParts.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParam.Value))
 
                 ElseIf IsNumeric(prmParam.Value) Then
                     ' Example: 2.5 gives "AdvertFrequency = 2.5" rather than "2,5" under a
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
                 ElseIf TypeOf prmParam.Value Is Date Then
 
-                    aWhereParts.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParam.ParameterName.Substring(1) & " = #{0}#", prmParam.Value))
+                    aWhereParts.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParam.Value))
 
                 ElseIf IsNumeric(prmParam.Value) Then
                     aWhereParts.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, prmParam.ParameterName.Substring(1) & " = {0}", prmParam.Value))
