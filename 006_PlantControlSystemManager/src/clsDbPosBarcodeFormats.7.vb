@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' Select expects dates between # signs in invariant format, so the local date
                     ' format must not be used here.
-                    astrWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    astrWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant format keeps the decimal point as "." whatever the current
                     ' culture, so 1.5 is written as 1.5, not 1,5.
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value).ToString)
                 ElseIf TypeOf spParam.Value Is Date Then
-                    astrWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    astrWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     astrWhere.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
