@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         ElseIf TypeOf spParam.Value Is DateTime Then
           ' The invariant culture keeps the date inside #...# in a format that Select parses the
           ' same way on every machine locale.
-          asSelectClauseFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+          asSelectClauseFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant culture always uses '.' as the decimal separator, so 12.5 is written
           ' as "12.5" regardless of regional settings.
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         ElseIf TypeOf spParam.Value Is Boolean Then
           asSelectClauseFilters.Add(spParam.ParameterName.Substring(1) & " = " & CType(CType(spParam.Value, Boolean), String))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          asSelectClauseFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+          asSelectClauseFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           asSelectClauseFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
