@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         ElseIf TypeOf (aspParam.Value) Is Date Then
           ' Dates are written inside #...# in invariant format, so the filter reads them the same
           ' way under any regional settings.
-          lstComponents.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+          lstComponents.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
         ElseIf IsNumeric(aspParam.Value) Then
           ' The invariant culture keeps '.' as the decimal separator, e.g. 12.5 becomes
           ' POSMarkdownAmount = 12.5 and never 12,5, which the filter parser would reject.
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         ElseIf TypeOf (aspParam.Value) Is Boolean Then
           lstComponents.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
         ElseIf TypeOf (aspParam.Value) Is Date Then
-          lstComponents.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+          lstComponents.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
         ElseIf IsNumeric(aspParam.Value) Then
           lstComponents.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
         ElseIf TypeOf (aspParam.Value) Is Guid Then
