@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
                     ' Invariant culture keeps the #...# literal in the fixed month/day order that
                     ' Select parses, whatever the user's regional settings.
-                    liWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    liWheres.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
 
