@@ -35,10 +35,10 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     aList.Add(spThis.ParameterName.Substring(1) & " = '" & CStr(CBool(spThis.Value)) & "'")
 
                 ElseIf TypeOf spThis.Value Is Date 'assumes date format
-                    ' The invariant culture writes the date as MM/dd/yyyy HH:mm:ss between #
+                    ' The invariant culture writes the date as MM/dd/yyyy HH:mm:ss.fffffff between #
                     ' marks, which the DataTable expression parser reads regardless of the
                     ' machine's regional settings.
-                    aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                    aList.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
 
                 ElseIf IsNumeric(spThis.Value) 'assumes US number format
                     ' The invariant culture keeps a point as the decimal separator. For example,
