@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' The invariant format keeps the date text the same whatever the machine's
                     ' culture. Select requires dates to be wrapped in # delimiters.
-                    listFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    listFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps "." as the decimal separator. For example, 12.5
                     ' gives "TransactionAmount = 12.5" even where the culture writes "12,5".
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     listFilters.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    listFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    listFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     listFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
