@@ -579,9 +579,9 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         ElseIf TypeOf spParam.Value Is Boolean Then
           astrFilters.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is Date Then
-          ' The invariant general pattern puts the month first with a 24-hour time inside #...#,
+          ' The invariant culture puts the month first with a 24-hour time inside #...#,
           ' which is the date literal a DataTable filter reads, whatever the user's culture.
-          astrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+          astrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant number format always writes a dot as the decimal separator, so 1.5
           ' stays 1.5 and not 1,5 on machines with a comma culture.
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         ElseIf TypeOf spParam.Value Is Boolean Then
           astrFilters.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is Date Then
-          astrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+          astrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           astrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
