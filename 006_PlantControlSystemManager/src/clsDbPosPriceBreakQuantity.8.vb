@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 				ElseIf TypeOf spParam.Value Is Date Then
 					' Dates are written with the invariant culture between # marks, the form the
 					' DataColumn expression parser reads regardless of the machine's culture.
-					aslstBits.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					aslstBits.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator, so 12.5 is written
 					' as 12.5 and never as 12,5, which the filter parser would misread.
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aslstBits.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					aslstBits.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					aslstBits.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aslstBits.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
