@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                         ' order whatever the user's regional settings are.
                         lstrFilters.Add(String.Format( _
                             Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = #{0}#", _
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                             spParam.Value))
                     ' Invariant culture renders 12.5 with a period; a comma from a local culture
                     ' would split the expression.
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                     Case TypeOf spParam.Value Is Date
                         lstrFilters.Add(String.Format( _
                             Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = #{0}#", _
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                             spParam.Value))
                     Case IsNumeric(spParam.Value)
                         lstrFilters.Add(String.Format( _
