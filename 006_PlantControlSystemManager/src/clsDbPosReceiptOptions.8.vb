@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         ElseIf TypeOf pa.Value Is DateTime Then
           ' Invariant culture keeps dates and numbers in the fixed format the filter syntax reads,
           ' e.g. 2.5 rather than 2,5.
-          astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pa.ParameterName.Substring(1) & " = #{0}#", pa.Value))
+          astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pa.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pa.Value))
         ElseIf IsNumeric(pa.Value) Then
           astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, pa.ParameterName.Substring(1) & " = {0}", pa.Value))
         ElseIf TypeOf pa.Value Is System.Guid Then
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         ElseIf TypeOf pa.Value Is Boolean Then
           astrWhere.Add(pa.ParameterName.Substring(1) & " = " & CType(CBool(pa.Value), String))
         ElseIf TypeOf pa.Value Is DateTime Then
-          astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pa.ParameterName.Substring(1) & " = #{0}#", pa.Value))
+          astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pa.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pa.Value))
         ElseIf IsNumeric(pa.Value) Then
           astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, pa.ParameterName.Substring(1) & " = {0}", pa.Value))
         ElseIf TypeOf pa.Value Is System.Guid Then
