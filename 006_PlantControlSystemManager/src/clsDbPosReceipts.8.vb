@@ -682,9 +682,9 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 					' literals.
 					alCriteria.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
 				ElseIf TypeOf aspParam.Value Is Date Then
-					' The invariant culture writes #MM/dd/yyyy HH:mm:ss#, the form the expression
+					' The invariant culture writes #MM/dd/yyyy HH:mm:ss.fffffff#, the form the expression
 					' parser reads, whatever the user's culture is.
-					alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+					alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator, so 2.5 is not
 					' written as 2,5.
