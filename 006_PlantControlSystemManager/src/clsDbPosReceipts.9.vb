@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
         ElseIf TypeOf spParam.Value Is DateTime Then
           ' The invariant format inside #...# keeps the date literal readable by the filter parser
           ' whatever the current culture is.
-          lsFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0}#", spParam.Value))
+          lsFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant formatting writes 12.5 as "12.5", not "12,5", so the filter does not depend
           ' on the locale. Numeric strings never reach here because the String branch is tested
