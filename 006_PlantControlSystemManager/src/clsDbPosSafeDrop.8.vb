@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 ElseIf TypeOf prmParameter.Value Is DateTime Then
                     ' Value is Date data type
                     aryWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                            prmParameter.ParameterName.Substring(1) & " = #{0}#", prmParameter.Value))
+                            prmParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParameter.Value))
                 ElseIf IsNumeric(prmParameter.Value) Then
                     ' Value is numeric data type
                     aryWhere.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 ElseIf TypeOf prmParameter.Value Is DateTime Then
                     ' Value is Date data type
                     aryWhere.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                            prmParameter.ParameterName.Substring(1) & " = #{0}#", prmParameter.Value))
+                            prmParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParameter.Value))
                 ElseIf IsNumeric(prmParameter.Value) Then
                     ' Value is numeric data type
                     aryWhere.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
