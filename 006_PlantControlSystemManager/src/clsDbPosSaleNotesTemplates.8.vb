@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                     ' month/day/year format
                     lstrParams.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-                        spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                        spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
                 ElseIf (IsNumeric(spThis.Value)) Then
                     ' Numeric values, hopefully self explanitory
                     lstrParams.Add(String.Format( _
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                     ' month/day/year format
                     lstrParams.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-                        spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                        spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
                 ElseIf (IsNumeric(spThis.Value)) Then
                     ' Numeric values, hopefully self explanitory
                     lstrParams.Add(String.Format( _
