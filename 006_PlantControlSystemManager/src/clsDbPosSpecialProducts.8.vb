@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
           ' Formatted with the invariant culture so the text does not change with the machine's
           ' regional settings.
           aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                      spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                      spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant format keeps the decimal point a dot, e.g. 2.5 stays "2.5" rather than
           ' "2,5".
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
           arySelect.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is System.DateTime Then
           arySelect.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                      spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                      spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           arySelect.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
