@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 End If
                 If TypeOf spParameter.Value Is Date Then
                     asFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+                        spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
                     Continue For
                 End If
                 ' IsNumeric also accepts numeric strings, so strings are handled first to keep
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 End If
                 If TypeOf spParameter.Value Is Date Then
                     asFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spParameter.ParameterName.Substring(1) & " = {0}", _
+                        spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                         spParameter.Value))
                     Continue For
                 End If
