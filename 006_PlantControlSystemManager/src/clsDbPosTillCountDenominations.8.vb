@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 				ElseIf (TypeOf spParam.Value Is Date) Then
 					' Invariant culture fixes the date layout, so month and day order do not
 					' depend on the machine's culture.
-					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0}#", spParam.Value))
+					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf (IsNumeric(spParam.Value)) Then
 					' Invariant culture writes decimals with a '.', e.g. 0.05 rather than 0,05,
 					' which the filter syntax requires.
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 				ElseIf (TypeOf spParam.Value Is Boolean) Then
 					lst.Add(spParam.ParameterName.Substring(1) + " = " + CType(spParam.Value, Boolean).ToString)
 				ElseIf (TypeOf spParam.Value Is Date) Then
-					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0}#", spParam.Value))
+					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf (IsNumeric(spParam.Value)) Then
 					lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
 				ElseIf (TypeOf spParam.Value Is System.Guid) Then
