@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                     ' Dates go inside #...# in the invariant culture's month/day/year form, so the
                     ' filter reads the same on any machine locale.
                     lscolCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spCur.ParameterName.Substring(1) & " = #{0}#", spCur.Value))
+                        spCur.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCur.Value))
                 ElseIf IsNumeric(spCur.Value) Then
                     ' The invariant format keeps "." as the decimal separator. For example, 12.5
                     ' is written as "12.5" and never "12,5", which the parser would misread.
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                         CStr(CBool(spCur.Value)))
                 ElseIf TypeOf spCur.Value Is Date Then
                     lscolCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        spCur.ParameterName.Substring(1) & " = #{0}#", spCur.Value))
+                        spCur.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCur.Value))
                 ElseIf IsNumeric(spCur.Value) Then
                     lscolCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                         spCur.ParameterName.Substring(1) & " = {0}", spCur.Value))
