@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbPricing
                     ' literals.
                     lst.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                 ElseIf TypeOf (aspParam.Value) Is Date Then
-                    lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture keeps the decimal point as ".", so 1.5 is written
                     ' "1.5" and not "1,5".
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 ElseIf TypeOf (aspParam.Value) Is Boolean Then
                     lst.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                 ElseIf TypeOf (aspParam.Value) Is Date Then
-                    lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lst.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture keeps the decimal point as ".", so 1.5 is written
                     ' "1.5" and not "1,5".
