@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 
                 ElseIf TypeOf spParam.Value Is Date Then
                     lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator whatever the current
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 
                 ElseIf TypeOf spParam.Value Is Date Then
                     lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     lstWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
