@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aslCriteria.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aslCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aslCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Formatting with the invariant culture keeps '.' as the decimal point
 					' whatever the machine culture. For example, 12.5 gives
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aslCriteria.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aslCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aslCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aslCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
