@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbProducer
                 ElseIf TypeOf sp.Value Is Date Then
                     ' Formatting uses the invariant culture so the filter text does not change
                     ' with the user's regional settings.
-                    aslEqualQuery.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    aslEqualQuery.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     ' The invariant culture keeps '.' as the decimal separator, so 1.5 is written
                     ' "1.5" and never "1,5".
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbProducer
                 ElseIf TypeOf sp.Value Is Boolean Then
                     aslEqualQuery.Add(sp.ParameterName.Substring(1) & " = " & CStr(CBool(sp.Value)))
                 ElseIf TypeOf sp.Value Is Date Then
-                    aslEqualQuery.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    aslEqualQuery.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     aslEqualQuery.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
                 ElseIf TypeOf sp.Value Is Guid Then
