@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbProduct
 				ElseIf TypeOf aspParam.Value Is Date Then
 					' Invariant culture keeps the text inside #...# in month/day/year order, which
 					' the expression parser expects regardless of the machine's regional settings.
-					astrCriterias.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+					astrCriterias.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					' Invariant formatting writes '.' as the decimal separator, so 12.5 is written
 					' as 12.5 and not 12,5.
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbProduct
 					astrCriterias.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
 				ElseIf TypeOf aspParam.Value Is Date Then
 					' Invariant culture for the same reason as in LookupDataRowFromTable.
-					astrCriterias.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+					astrCriterias.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf IsNumeric(aspParam.Value) Then
 					astrCriterias.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
 				ElseIf TypeOf aspParam.Value Is System.Guid Then
