@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
           lststrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is Date Then
           lststrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                         spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                         spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant culture keeps '.' as the decimal separator. For example, 1.5 stays "1.5"
           ' and not "1,5" under a comma culture.
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
           lststrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is Date Then
           lststrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                         spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                                         spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lststrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                                          spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
