@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ElseIf TypeOf (DataValue.Value) Is Date Then
                     ' The invariant format keeps the #...# literal independent of the machine
                     ' culture.
-                    Where.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, DataValue.ParameterName.Substring(1) & " = #{0}#", DataValue.Value))
+                    Where.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, DataValue.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", DataValue.Value))
                 ElseIf IsNumeric(DataValue.Value) Then
                     ' The invariant format keeps "." as the decimal separator: 1.5 gives
                     ' "ProductID = 1.5" even where the local culture writes "1,5".
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 ElseIf TypeOf (DataValue.Value) Is Boolean Then
                     Where.Add(DataValue.ParameterName.Substring(1) & " = " & CBool(DataValue.Value))
                 ElseIf TypeOf (DataValue.Value) Is Date Then
-                    Where.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, DataValue.ParameterName.Substring(1) & " = #{0}#", DataValue.Value))
+                    Where.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, DataValue.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", DataValue.Value))
                 ElseIf IsNumeric(DataValue.Value) Then
                     Where.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, DataValue.ParameterName.Substring(1) & " = {0}", DataValue.Value))
                 ElseIf TypeOf (DataValue.Value) Is System.Guid Then
