@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	                    ElseIf TypeOf p.Value Is Boolean Then
 	                        lstConditions.Add(p.ParameterName.Substring(1) & " = " & CStr(CBool(p.Value)))
 	                    ElseIf TypeOf p.Value Is DateTime Then
-	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = {0}", p.Value))
+	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", p.Value))
 	                    ElseIf IsNumeric(p.Value) Then
 	                        ' Anything can be treated as a number doesn't require any special identifiers
 	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, p.ParameterName.Substring(1) & " = {0}", p.Value))
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	                    ElseIf TypeOf p.Value Is Boolean Then
 	                        lstConditions.Add(p.ParameterName.Substring(1) & " = " & CStr(CBool(p.Value)))
 	                    ElseIf TypeOf p.Value Is DateTime Then
-	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = {0}", p.Value))
+	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", p.Value))
 	                    ElseIf IsNumeric(p.Value) Then
 	                        ' Anything can be treated as a number doesn't require any special identifiers
 	                        lstConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, p.ParameterName.Substring(1) & " = {0}", p.Value))
