@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
           aryCriteria.Add(prmParameter.ParameterName.Substring(1) & " = " & CStr(CType(prmParameter.Value, Boolean)))
 
         ElseIf TypeOf prmParameter.Value Is DateTime Then
-          aryCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParameter.ParameterName.Substring(1) & " = {0}", prmParameter.Value))
+          aryCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParameter.Value))
 
         ElseIf IsNumeric(prmParameter.Value) Then
           ' The invariant culture keeps a "." decimal point whatever the user's locale. For
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
           aryCriteria.Add(prmParameter.ParameterName.Substring(1) & " = " & CStr(CType(prmParameter.Value, Boolean)))
 
         ElseIf TypeOf prmParameter.Value Is DateTime Then
-          aryCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParameter.ParameterName.Substring(1) & " = {0}", prmParameter.Value))
+          aryCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmParameter.Value))
 
         ElseIf IsNumeric(prmParameter.Value) Then
           aryCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, prmParameter.ParameterName.Substring(1) & " = {0}", prmParameter.Value))
