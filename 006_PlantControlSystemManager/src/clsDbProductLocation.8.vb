@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
                 ElseIf TypeOf spThis.Value Is Date Then
                     ' The invariant format gives a culture-independent date literal inside #...#,
                     ' the form DataTable.Select expects.
-                    lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                    lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
 
                 ElseIf IsNumeric(spThis.Value) Then
                     ' The invariant format keeps "." as the decimal separator, for example
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
                 ElseIf TypeOf spThis.Value Is Boolean Then
                     lstrWhere.Add(spThis.ParameterName.Substring(1) & " = " & CStr(CBool(spThis.Value)))
                 ElseIf TypeOf spThis.Value Is Date Then
-                    lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0}#", spThis.Value))
+                    lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThis.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThis.Value))
                 ElseIf IsNumeric(spThis.Value) Then
                     lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spThis.ParameterName.Substring(1) & " = {0}", spThis.Value))
                 ElseIf TypeOf spThis.Value Is Guid Then
