@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 					' literals.
 					colWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
 				ElseIf (TypeOf aspParam.Value Is DateTime) Then
-					colWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					colWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf (IsNumeric(aspParam.Value)) Then
 					' Invariant culture keeps the decimal point, so 12.5 is written as 12.5 and
 					' not 12,5 on a machine with a comma separator.
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 				ElseIf (TypeOf aspParam.Value Is Boolean) Then
 					colWhere.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
 				ElseIf (TypeOf aspParam.Value Is DateTime) Then
-					colWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+					colWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 				ElseIf (IsNumeric(aspParam.Value)) Then
 					colWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
 				ElseIf (TypeOf aspParam.Value Is Guid) Then
