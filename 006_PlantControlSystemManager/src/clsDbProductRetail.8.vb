@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
         ElseIf TypeOf spParam.Value Is Date Then
           lst.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
               spParam.ParameterName.Substring(1) & _
-              " = {0}", spParam.Value))
+              " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant formatting keeps the decimal point a dot whatever the user's culture, so 2.5
           ' is written as "2.5", not "2,5".
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
         ElseIf TypeOf spParam.Value Is Date Then
           lst.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
               spParam.ParameterName.Substring(1) & _
-              " = {0}", spParam.Value))
+              " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lst.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
               spParam.ParameterName.Substring(1) & _
