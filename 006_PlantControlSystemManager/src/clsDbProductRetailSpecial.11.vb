@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                 ElseIf TypeOf sp.Value Is Boolean Then
                     lstWhereFields.Add(sp.ParameterName.Substring(1) & " = " & CBool(sp.Value))
                 ElseIf TypeOf sp.Value Is Date Then
-                    lstWhereFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    lstWhereFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     ' Invariant culture keeps the decimal point as '.', which the filter
                     ' expression parser expects. Under a culture using ',' the value 12.5
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                 ElseIf TypeOf sp.Value Is Boolean Then
                     lstWhereFields.Add(sp.ParameterName.Substring(1) & " = " & CBool(sp.Value))
                 ElseIf TypeOf sp.Value Is Date Then
-                    lstWhereFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    lstWhereFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     lstWhereFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
                 ElseIf TypeOf sp.Value Is Guid Then
