@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 					' DataTable filter expressions take dates between # signs. The invariant
 					' culture keeps the date order and separators the same whatever the thread's
 					' culture.
-					strWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					strWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Invariant formatting keeps the decimal separator a '.', so 1.5 is written as
 					' 1.5, not 1,5 as under a culture that uses a comma.
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 					strWhere.Add(spParam.ParameterName.Substring(1) & " = " & _
 					   CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					strWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					strWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
