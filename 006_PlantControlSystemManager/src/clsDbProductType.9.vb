@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' The invariant culture fixes the month/day order inside #...#, so the filter
                     ' parses the same under any user locale.
-                    arrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    arrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant format always uses '.' as the decimal separator, so 1.5 is
                     ' written 1.5 and never 1,5.
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     arrFilters.Add(spParam.ParameterName.Substring(1) & " = " & CType(CType(spParam.Value, Boolean), String))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    arrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    arrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     arrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
