@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					asClauses.Add(spParam.ParameterName.Substring(1) + " = " + CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					asClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
+					asClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator whatever the UI
 					' culture is: 2.5 is written as "= 2.5", never "= 2,5".
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					asClauses.Add(spParam.ParameterName.Substring(1) + " = " + CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					asClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
+					asClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					asClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) + " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
