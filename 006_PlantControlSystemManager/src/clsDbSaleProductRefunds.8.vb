@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
                 ElseIf TypeOf spParams.Value Is Boolean Then
                     astrWhere.Add(spParams.ParameterName.Substring(1) & " = " & CType(spParams.Value, Boolean).ToString())
                 ElseIf TypeOf spParams.Value Is DateTime Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParams.ParameterName.Substring(1) & " = {0}", spParams.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParams.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParams.Value))
                 ElseIf IsNumeric(spParams.Value) Then
                     ' Invariant culture keeps the decimal point as '.', e.g. 2.5 is written as
                     ' "2.5" and not "2,5", which the filter parser needs.
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
                 ElseIf TypeOf spParams.Value Is Boolean Then
                     astrWhere.Add(spParams.ParameterName.Substring(1) & " = " & CType(spParams.Value, Boolean).ToString())
                 ElseIf TypeOf spParams.Value Is DateTime Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParams.ParameterName.Substring(1) & " = {0}", spParams.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParams.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParams.Value))
                 ElseIf IsNumeric(spParams.Value) Then
                     astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParams.ParameterName.Substring(1) & " = {0}", spParams.Value))
                 ElseIf TypeOf spParams.Value Is Guid Then
