@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsDbSales
                     ' time, whatever the machine's regional settings are.
                     lstrParamCriteria.Add( _
                      String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                     ParamItem.ParameterName.Substring(1) & " = #{0}#", ParamItem.Value))
+                     ParamItem.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", ParamItem.Value))
                 ElseIf IsNumeric(ParamItem.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator, so 12.5 is written
                     ' as 12.5 and not 12,5 on machines that use a comma.
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbSales
                 ElseIf TypeOf ParamItem.Value Is DateTime Then
                     lstrParamCriteria.Add( _
                      String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                     ParamItem.ParameterName.Substring(1) & " = #{0}#", ParamItem.Value))
+                     ParamItem.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", ParamItem.Value))
                 ElseIf IsNumeric(ParamItem.Value) Then
                     lstrParamCriteria.Add( _
                      String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
