@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 				ElseIf TypeOf pParam.Value Is DateTime Then
 					' Select expects dates between # marks in invariant form. Local culture
 					' formatting could swap day and month.
-					lstrParams.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0}#", pParam.Value))
+					lstrParams.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParam.Value))
 				ElseIf IsNumeric(pParam.Value) Then
 					' Invariant formatting keeps '.' as the decimal point. A comma from a local
 					' culture would break the expression.
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 				ElseIf TypeOf pParam.Value Is Boolean Then
 					lstrParams.Add(pParam.ParameterName.Substring(1) & " = " & CBool(pParam.Value))
 				ElseIf TypeOf pParam.Value Is DateTime Then
-					lstrParams.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0}#", pParam.Value))
+					lstrParams.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParam.Value))
 				ElseIf IsNumeric(pParam.Value) Then
 					lstrParams.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, pParam.ParameterName.Substring(1) & " = {0}", pParam.Value))
 				ElseIf TypeOf pParam.Value Is System.Guid Then
