@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 				ElseIf TypeOf param.Value Is Date Then
 					' Formatting with the invariant culture writes the date inside #...# in the
 					' form the filter parser reads, whatever the user's regional settings.
-					aslWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					aslWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					' Invariant formatting writes decimals with a point, e.g. 2.5 rather than 2,5,
 					' which the filter parser would misread.
@@ -677,7 +677,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 				ElseIf TypeOf param.Value Is Date Then
 					' Same date formatting as LookupDataRowFromTable: invariant culture inside
 					' #...# so the filter reads the date the same way on every machine.
-					aslWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					aslWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					' Invariant culture keeps the decimal point as "." so the filter expression
 					' parses.
