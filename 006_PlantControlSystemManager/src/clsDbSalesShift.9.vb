@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
                     ' The invariant culture renders {0} in the month/day/year pattern that
                     ' DataTable expressions read between # marks, whatever the machine's regional
                     ' settings.
-                    lsFilter.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0}#", asp.Value))
+                    lsFilter.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", asp.Value))
                 ElseIf IsNumeric(asp.Value) Then
                     ' The invariant number format keeps '.' as the decimal separator that the
                     ' expression parser expects.
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
                 ElseIf TypeOf (asp.Value) Is System.Boolean Then
                     lsFilter.Add(asp.ParameterName.Substring(1) & " = " & CStr(CBool(asp.Value)))
                 ElseIf TypeOf (asp.Value) Is System.DateTime Then
-                    lsFilter.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0}#", asp.Value))
+                    lsFilter.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", asp.Value))
                 ElseIf IsNumeric(asp.Value) Then
                     lsFilter.Add(System.String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, asp.ParameterName.Substring(1) & " = {0}", asp.Value))
                 ElseIf TypeOf (asp.Value) Is System.Guid Then
