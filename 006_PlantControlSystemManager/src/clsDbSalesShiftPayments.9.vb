@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 ElseIf TypeOf (spParam.Value) Is System.DateTime Then
                     ' The invariant culture makes the #...# date literal parse the same way
                     ' whatever the current culture is.
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture always writes '.' as the decimal separator, so 12.5 is
                     ' written as 12.5 and not as 12,5.
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 ElseIf TypeOf (spParam.Value) Is Boolean Then
                     aliQuery.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf (spParam.Value) Is System.DateTime Then
-                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     aliQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf (spParam.Value) Is System.Guid Then
