@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         ElseIf TypeOf spParam.Value Is Boolean Then
           asWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          asWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          asWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant formatting keeps '.' as the decimal separator whatever the user's culture:
           ' 1.5 is written as "1.5", never "1,5".
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         ElseIf TypeOf spParam.Value Is Boolean Then
           asWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          asWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          asWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           asWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
