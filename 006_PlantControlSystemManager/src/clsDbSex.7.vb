@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbSex
                     lalstrFilters.Add(lparamCur.ParameterName.Substring(1) & " = " & CType(lparamCur.Value, Boolean))
                 ElseIf TypeOf lparamCur.Value Is DateTime Then
                     lalstrFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        lparamCur.ParameterName.Substring(1) & " = {0}", lparamCur.Value))
+                        lparamCur.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lparamCur.Value))
                 ElseIf IsNumeric(lparamCur.Value) Then
                     ' The invariant culture keeps the decimal separator as '.', so 1.5 is written
                     ' as "1.5" whatever the thread culture is.
@@ -538,7 +538,7 @@ Partial Friend NotInheritable Class clsDbSex
                     lalstrFilters.Add(lparamCur.ParameterName.Substring(1) & " = " & CType(lparamCur.Value, Boolean))
                 ElseIf TypeOf lparamCur.Value Is DateTime Then
                     lalstrFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                        lparamCur.ParameterName.Substring(1) & " = {0}", lparamCur.Value))
+                        lparamCur.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", lparamCur.Value))
                 ElseIf IsNumeric(lparamCur.Value) Then
                     lalstrFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                         lparamCur.ParameterName.Substring(1) & " = {0}", lparamCur.Value))
