@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbSize
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
+                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", New Object() {spParam.Value}))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
                 ElseIf TypeOf spParam.Value Is Guid Then
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbSize
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
+                    lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", New Object() {spParam.Value}))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", New Object() {spParam.Value}))
                 ElseIf TypeOf spParam.Value Is Guid Then
