@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 					strFilterParts.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 					
 				ElseIf TypeOf (spParam.Value) Is Date Then
-					strFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					strFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 					
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator, so 2.5 is written
@@ -601,7 +601,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 					strFilterParts.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 					
 				ElseIf TypeOf (spParam.Value) Is Date Then
-					strFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = {0}"), spParam.Value))
+					strFilterParts.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#"), spParam.Value))
 					
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator regardless of
