@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
                 ElseIf TypeOf (pmTemp.Value) Is DateTime Then
                     ' The invariant culture keeps the filter text independent of the user's
                     ' regional settings.
-                    aliWhereClauseParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pmTemp.ParameterName.Substring(1) + " = {0}", pmTemp.Value))
+                    aliWhereClauseParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pmTemp.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pmTemp.Value))
                 ElseIf IsNumeric(pmTemp.Value) Then
                     ' The invariant format keeps '.' as the decimal separator, so 1.5 is written
                     ' "1.5" even under a culture that uses a comma.
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
                 ElseIf TypeOf (pmTemp.Value) Is Boolean Then
                     aliWhereClauseParams.Add(pmTemp.ParameterName.Substring(1) + " = " + CStr(CBool(pmTemp.Value)))
                 ElseIf TypeOf (pmTemp.Value) Is DateTime Then
-                    aliWhereClauseParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pmTemp.ParameterName.Substring(1) + " = {0}", pmTemp.Value))
+                    aliWhereClauseParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pmTemp.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pmTemp.Value))
                 ElseIf IsNumeric(pmTemp.Value) Then
                     aliWhereClauseParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, pmTemp.ParameterName.Substring(1) + " = {0}", pmTemp.Value))
                 ElseIf TypeOf (pmTemp.Value) Is Guid Then
