@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 					strFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf (spParam.Value) Is Date Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-						"{0} = {1}", spParam.ParameterName.Substring(1), spParam.Value))
+						"{0} = #{1:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.ParameterName.Substring(1), spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' Invariant culture keeps '.' as the decimal separator, so 12.5 is written
 					' "12.5" whatever the regional settings are.
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 					strFilter.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf (spParam.Value) Is Date Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-					   "{0} = {1}", spParam.ParameterName.Substring(1), spParam.Value))
+					   "{0} = #{1:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.ParameterName.Substring(1), spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
 					   "{0} = {1}", spParam.ParameterName.Substring(1), spParam.Value))
