@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                     ' reads as boolean literals.
                     lstrFilters.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value).ToString)
                 ElseIf TypeOf (spParam.Value) Is Date Then
-                    lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps the decimal point a dot whatever the machine
                     ' culture, so 12.5 never becomes 12,5 in the expression.
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                 ElseIf TypeOf (spParam.Value) Is Boolean Then
                     lstrFilters.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value).ToString)
                 ElseIf TypeOf (spParam.Value) Is Date Then
-                    lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps the decimal point a dot whatever the machine
                     ' culture.
