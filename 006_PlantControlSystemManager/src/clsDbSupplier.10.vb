@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbSupplier
         ElseIf TypeOf spThisParameter.Value Is DateTime Then
           ' The invariant culture keeps the #...# date literal readable by the filter parser
           ' whatever the user's regional settings are.
-          lstrFilterCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParameter.ParameterName.Substring(1) & " = #{0}#", spThisParameter.Value))
+          lstrFilterCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThisParameter.Value))
         ElseIf IsNumeric(spThisParameter.Value) Then
           ' The invariant culture writes decimals with a point, so 1.5 stays "1.5" under cultures
           ' that would write "1,5".
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbSupplier
         ElseIf TypeOf spThisParameter.Value Is Boolean Then
           lstrFilterCriteria.Add(spThisParameter.ParameterName.Substring(1) & " = " & CBool(spThisParameter.Value).ToString)
         ElseIf TypeOf spThisParameter.Value Is DateTime Then
-          lstrFilterCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParameter.ParameterName.Substring(1) & " = #{0}#", spThisParameter.Value))
+          lstrFilterCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spThisParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spThisParameter.Value))
         ElseIf IsNumeric(spThisParameter.Value) Then
           lstrFilterCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spThisParameter.ParameterName.Substring(1) & " = {0}", spThisParameter.Value))
         ElseIf TypeOf spThisParameter.Value Is Guid Then
