@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
                 ElseIf TypeOf aspParam.Value Is Date Then
                     ' The date is written with the invariant culture so the expression does
                     ' not depend on the user's regional settings.
-                    sbCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) + " = {0}", aspParam.Value))
+                    sbCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant format keeps a period as the decimal separator whatever
                     ' the user's culture is. For example 1.5 stays "1.5" and does not become
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     sbCriteria.Add(aspParam.ParameterName.Substring(1) + " = " + CStr(CBool(aspParam.Value)))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    sbCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) + " = {0}", aspParam.Value))
+                    sbCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     sbCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) + " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
