@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
           ' literals.
           lalstrQuery.Add(aspParameter.ParameterName.Substring(1) & " = " & CType(aspParameter.Value, Boolean).ToString)
         ElseIf TypeOf aspParameter.Value Is Date Then
-          lalstrQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParameter.ParameterName.Substring(1) & " = {0}", aspParameter.Value))
+          lalstrQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParameter.Value))
         ElseIf IsNumeric(aspParameter.Value) Then
           ' The invariant format keeps '.' as the decimal separator whatever the current culture,
           ' e.g. 1.5 rather than 1,5. Strings never reach here, as the first test catches them.
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         ElseIf TypeOf aspParameter.Value Is Boolean Then
           lalstrQuery.Add(aspParameter.ParameterName.Substring(1) & " = " & CType(aspParameter.Value, Boolean).ToString)
         ElseIf TypeOf aspParameter.Value Is Date Then
-          lalstrQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParameter.ParameterName.Substring(1) & " = {0}", aspParameter.Value))
+          lalstrQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParameter.Value))
         ElseIf IsNumeric(aspParameter.Value) Then
           lalstrQuery.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParameter.ParameterName.Substring(1) & " = {0}", aspParameter.Value))
         ElseIf TypeOf aspParameter.Value Is Guid Then
