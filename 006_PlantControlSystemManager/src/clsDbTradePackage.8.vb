@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 
                     ' Value type = Date
                     ' Format the date for SQL
-                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
 
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 
                     ' Value type = Date
                     ' Format the date for SQL
-                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
 
