@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 				ElseIf TypeOf spParam.Value Is Date Then
 					' Dates go between # marks in the invariant format, so the filter does not
 					' depend on the user's regional settings.
-					aryWhereClause.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					aryWhereClause.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal point. For example, 2.5
 					' becomes "fldTransactionNetWeight = 2.5" even where the machine would write
