@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbTransaction
                     ' Formatting with the invariant culture keeps the filter text the same
                     ' whatever the thread's culture is.
                     lstParamStrings.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                        aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                        aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant number format always uses '.' as the decimal point, so 1.5
                     ' is written as 1.5 and not 1,5 under a comma culture.
