@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
           ' literals.
           lstWhereFields.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf (spParam.Value) Is DateTime Then
-          lstWhereFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstWhereFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant culture keeps '.' as the decimal separator, so 2.5 is written 2.5 and
           ' not 2,5 on any machine.
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
         ElseIf TypeOf (spParam.Value) Is Boolean Then
           lstWhereFields.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf (spParam.Value) Is DateTime Then
-          lstWhereFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstWhereFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lstWhereFields.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf (spParam.Value) Is Guid Then
