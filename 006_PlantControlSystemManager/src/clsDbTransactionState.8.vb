@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
         ElseIf (TypeOf spParam.Value Is DateTime) Then
           ' DateTime values are formatted with the invariant culture so the filter text does not
           ' depend on the current culture.
-          lsWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lsWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf (IsNumeric(spParam.Value)) Then
           ' The invariant culture keeps '.' as the decimal point, so 1.5 is written as 1.5 and
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
           lsWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 
         ElseIf (TypeOf spParam.Value Is DateTime) Then
-          lsWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lsWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf (IsNumeric(spParam.Value)) Then
           lsWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
