@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
 
                 ElseIf TypeOf sp.Value Is Date Then '         If the parameter value is a Date
                     lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                                  sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                                  sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
 
                 ElseIf IsNumeric(sp.Value) Then '             If the parameter value is a number
                     ' The invariant number format keeps "." as the decimal separator whatever the
@@ -851,7 +851,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
 
                 ElseIf TypeOf sp.Value Is Date Then
                     lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-                                  sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                                  sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
 
                 ElseIf IsNumeric(sp.Value) Then
                     lstFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, _
