@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' Dates inside #...# are read in the invariant format, so they are formatted
                     ' with the invariant culture whatever the user's locale is.
-                    lstCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant number format keeps '.' as the decimal separator, so 12.5 is
                     ' written as 12.5 and not 12,5.
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstCriteria.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    lstCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    lstCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
