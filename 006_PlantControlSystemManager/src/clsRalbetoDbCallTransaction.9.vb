@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
           ' Use the invariant format.
           aclsClauseElements.Add(String.Format( _
             System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-            spParam.ParameterName.Substring(1) & " = {0}", _
+            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
             spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
           ' Use the invariant format.
           aclsClauseElements.Add(String.Format( _
             System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-            spParam.ParameterName.Substring(1) & " = {0}", _
+            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
             spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
