@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         ElseIf TypeOf spParam.Value Is Boolean Then
           strCriteria.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
         ElseIf TypeOf spParam.Value Is Date Then
-          strCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          strCriteria.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' Invariant culture keeps the decimal point as '.', giving "ProcessedFileID = 1.5"
           ' whatever the current culture is.
