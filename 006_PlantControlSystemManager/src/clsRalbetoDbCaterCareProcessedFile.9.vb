@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
                     arrCriteria.Add(aspParam.ParameterName.Substring(1) & " = '" & CStr(CBool(aspParam.Value)) & "'")
 
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    arrCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    arrCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
 
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant culture keeps the decimal point a dot, so 1.5 is written "1.5"
