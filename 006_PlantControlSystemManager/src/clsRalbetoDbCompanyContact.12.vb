@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 				ElseIf TypeOf spParam.Value Is Date Then
 					' With a date value.
-					lstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = {0}"), spParam.Value))
+					lstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#"), spParam.Value))
 
 				ElseIf IsNumeric(spParam.Value) Then
 					' With a numeric value.
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 				ElseIf TypeOf spParam.Value Is Date Then
 					' The invariant DateTimeFormat makes the written text independent of the
 					' user's regional settings.
-					lstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = {0}"), spParam.Value))
+					lstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, (spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#"), spParam.Value))
 
 				ElseIf IsNumeric(spParam.Value) Then
 					' InvariantCulture fixes the decimal separator, so 1234.5 is written as
