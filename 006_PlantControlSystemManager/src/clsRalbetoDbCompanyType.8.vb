@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 				ElseIf TypeOf spLoop.Value Is DateTime Then
 					' Invariant formatting keeps the date literal inside #...# readable by the
 					' filter parser whatever the current culture is.
-					lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spLoop.ParameterName.Substring(1) & " = #{0}#", spLoop.Value))
+					lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spLoop.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spLoop.Value))
 				ElseIf IsNumeric(spLoop.Value) Then
 					' Invariant formatting always writes a dot as the decimal separator; 1.5 stays
 					' "1.5" and never becomes "1,5".
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 				ElseIf TypeOf spLoop.Value Is Boolean Then
 					lstrFilters.Add(spLoop.ParameterName.Substring(1) & " = " & CStr(CBool(spLoop.Value)))
 				ElseIf TypeOf spLoop.Value Is DateTime Then
-					lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spLoop.ParameterName.Substring(1) & " = #{0}#", spLoop.Value))
+					lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spLoop.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spLoop.Value))
 				ElseIf IsNumeric(spLoop.Value) Then
 					lstrFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spLoop.ParameterName.Substring(1) & " = {0}", spLoop.Value))
 				ElseIf TypeOf spLoop.Value Is Guid Then
