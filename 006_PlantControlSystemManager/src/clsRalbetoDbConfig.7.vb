@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
                     ' Dates go between # marks in invariant format, and numbers below use "." as
                     ' the decimal point. DataTable.Select expects both forms whatever the current
                     ' culture is.
-                    sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sqlParam.ParameterName.Substring(1) + " = #{0}#", sqlParam.Value))
+                    sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sqlParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sqlParam.Value))
                 ElseIf IsNumeric(sqlParam.Value) Then
                     sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, sqlParam.ParameterName.Substring(1) + " = {0}", sqlParam.Value))
                 ElseIf TypeOf sqlParam.Value Is Guid Then
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
                 ElseIf TypeOf sqlParam.Value Is Boolean Then
                     sFieldFilters.Add(sqlParam.ParameterName.Substring(1) + " = " + CStr(CBool(sqlParam.Value)))
                 ElseIf TypeOf sqlParam.Value Is Date Then
-                    sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sqlParam.ParameterName.Substring(1) + " = #{0}#", sqlParam.Value))
+                    sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sqlParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sqlParam.Value))
                 ElseIf IsNumeric(sqlParam.Value) Then
                     sFieldFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, sqlParam.ParameterName.Substring(1) + " = {0}", sqlParam.Value))
                 ElseIf TypeOf sqlParam.Value Is Guid Then
