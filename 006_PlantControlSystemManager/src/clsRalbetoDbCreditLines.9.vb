@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Concatenating a Boolean gives "True" or "False", which the filter syntax accepts.
             alsFields.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
           Case TypeOf spParam.Value Is Date
-            alsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+            alsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
           Case IsNumeric(spParam.Value)
             ' Invariant culture keeps '.' as the decimal separator. For example 2.5 gives
             ' "RequestedQuantity = 2.5" even where the local culture writes 2,5.
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
           Case TypeOf spParam.Value Is Boolean
             alsFields.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
           Case TypeOf spParam.Value Is Date
-            alsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+            alsFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
           Case IsNumeric(spParam.Value)
             alsFields.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
           Case TypeOf spParam.Value Is System.Guid
