@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
                     ' syntax accepts.
                     lstParams.Add(aspParam.ParameterName.Substring(1) & " = " & CType(aspParam.Value, Boolean))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    lstParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lstParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' The invariant number format always writes a period as the decimal
                     ' separator, as the filter syntax expects, so 2.5 stays 2.5 under a
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     lstParams.Add(aspParam.ParameterName.Substring(1) & " = " & CType(aspParam.Value, Boolean))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    lstParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
+                    lstParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     lstParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is System.Guid Then
