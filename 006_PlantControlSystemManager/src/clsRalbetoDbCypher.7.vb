@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     astrParts.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     astrParts.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.NumberFormat(), _
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     astrParts.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat(), _
-                        spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                        spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     astrParts.Add(String.Format( _
                         System.Globalization.CultureInfo.InvariantCulture.NumberFormat(), _
