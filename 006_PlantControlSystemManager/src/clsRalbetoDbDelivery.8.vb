@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
                 ElseIf TypeOf asp.Value Is Date Then
                     ' The invariant culture keeps the #...# literal in a form Select can parse
                     ' regardless of the user's regional settings.
-                    alsrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0}#", asp.Value))
+                    alsrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, asp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", asp.Value))
                 ElseIf IsNumeric(asp.Value) Then
                     ' Formatted with the invariant culture so 1234.5 stays "1234.5" rather than
                     ' "1234,5" under a comma-decimal culture.
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     alsrFilter.Add(aspParam.ParameterName.Substring(1) & " = " & CStr(CBool(aspParam.Value)))
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    alsrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    alsrFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     alsrFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is Guid Then
