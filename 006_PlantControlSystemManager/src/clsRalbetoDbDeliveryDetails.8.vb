@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
                 ElseIf TypeOf (spParam.Value) Is Date Then
                     ' Invariant formatting keeps the date literal in month/day/year order, so it
                     ' does not follow the current culture's order.
-                    ilstClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    ilstClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant number formatting writes a decimal point, so 2.5 stays 2.5 and
                     ' does not become 2,5 under cultures that use a comma.
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
                 ElseIf TypeOf (spParam.Value) Is Boolean Then
                     ilstClauses.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf (spParam.Value) Is Date Then
-                    ilstClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    ilstClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ilstClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf (spParam.Value) Is Guid Then
