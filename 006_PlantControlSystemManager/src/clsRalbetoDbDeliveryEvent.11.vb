@@ -712,10 +712,10 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 ElseIf TypeOf p.Value Is Boolean Then
                     aconditions.Add(p.ParameterName.Substring(1) & " = " & CType(p.Value, Boolean))
                 ElseIf TypeOf p.Value Is DateTime Then
-                    ' The invariant general format writes month/day/year with 24-hour time and no
-                    ' fractional seconds. A stored value that carries milliseconds will therefore
-                    ' not equal the filter literal.
-                    aconditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0}#", p.Value))
+                    ' The invariant culture writes month/day/year with 24-hour time and all seven
+                    ' fractional digits, so a stored value that carries milliseconds still equals
+                    ' the filter literal.
+                    aconditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", p.Value))
                 ElseIf IsNumeric(p.Value) Then
                     ' Invariant formatting keeps "." as the decimal separator, so 12.5 is written
                     ' as 12.5 rather than 12,5 under a comma culture, which the filter parser
@@ -783,9 +783,9 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 ElseIf TypeOf p.Value Is Boolean Then
                     aconditions.Add(p.ParameterName.Substring(1) & " = " & CType(p.Value, Boolean))
                 ElseIf TypeOf p.Value Is DateTime Then
-                    ' The invariant general format drops fractional seconds, so values carrying
-                    ' milliseconds will not match.
-                    aconditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0}#", p.Value))
+                    ' The fractional seconds are written too, so values carrying milliseconds
+                    ' still match.
+                    aconditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, p.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", p.Value))
                 ElseIf IsNumeric(p.Value) Then
                     ' Invariant formatting keeps "." as the decimal separator regardless of the
                     ' current culture.
