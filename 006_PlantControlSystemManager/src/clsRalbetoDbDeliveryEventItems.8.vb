@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
           ' Check for a date
         ElseIf TypeOf spParam.Value Is Date Then
           ' Use a UNIVERSAL date format (e.g. YYYY/MM/DD)
-          alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
           ' Every other data type
         ElseIf IsNumeric(spParam.Value) Then
@@ -714,7 +714,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
           ' Check for a date
         ElseIf TypeOf spParam.Value Is Date Then
           ' Use a UNIVERSAL date format (e.g. YYYY/MM/DD)
-          alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          alCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
           ' Every other data type
         ElseIf IsNumeric(spParam.Value) Then
