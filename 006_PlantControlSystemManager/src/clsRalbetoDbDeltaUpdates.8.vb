@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
                     astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     ' ToString would be culture-specific, causing problems if run on a non-US machine
-                    astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' ToString would be culture-specific, causing problems if run on a non-US machine
                     astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
                     astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     ' ToString would be culture-specific, causing problems if run on a non-US machine
-                    astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' ToString would be culture-specific, causing problems if run on a non-US machine
                     astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
