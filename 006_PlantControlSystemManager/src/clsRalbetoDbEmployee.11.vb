@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 				ElseIf TypeOf param.Value Is Date Then
 					' Invariant culture fixes the month and day order inside the # delimiters,
 					' whatever the user's locale is.
-					aWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					aWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					' Invariant culture keeps '.' as the decimal separator, so 1.5 is never
 					' written as 1,5.
@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 				ElseIf TypeOf param.Value Is Boolean Then
 					aWhereClauses.Add(param.ParameterName.Substring(1) & " = " & CStr(CBool(param.Value)))
 				ElseIf TypeOf param.Value Is Date Then
-					aWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					aWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					aWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, param.ParameterName.Substring(1) & " = {0}", param.Value))
 				ElseIf TypeOf param.Value Is Guid Then
