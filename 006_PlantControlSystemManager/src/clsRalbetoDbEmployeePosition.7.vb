@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 				ElseIf TypeOf spParam.Value Is DateTime Then
 					' The invariant date format puts the month first, which is the order the
 					' Select parser reads inside #...#.
-					lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps '.' as the decimal separator, so 1.5 is written
 					' as 1.5 even where the UI culture uses a comma. Strings are handled above, so
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					lstFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					lstFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
