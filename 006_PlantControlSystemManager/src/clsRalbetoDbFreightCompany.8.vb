@@ -313,7 +313,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aryWhereClauses.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aryWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aryWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps the decimal point as ".", so 1.5 stays "1.5" and
 					' never becomes "1,5".
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aryWhereClauses.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
 				ElseIf TypeOf spParam.Value Is DateTime Then
-					aryWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aryWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aryWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is Guid Then
