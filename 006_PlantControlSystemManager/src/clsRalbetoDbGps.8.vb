@@ -436,10 +436,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                     ' literals.
                     astrConditions.Add(objParam.ParameterName.Substring(1) & " = " & CStr(CBool(objParam.Value)))
                 ElseIf TypeOf (objParam.Value) Is Date Then
-                    ' Dates go between '#' in the invariant general format. That format has no
-                    ' fractional seconds, so a stored value with milliseconds compares against the
-                    ' truncated literal.
-                    astrConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0}#", objParam.Value))
+                    ' Dates go between '#' in the invariant culture with all seven fractional digits,
+                    ' so a stored value with milliseconds compares against the same literal.
+                    astrConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", objParam.Value))
                 ElseIf IsNumeric(objParam.Value) Then
                     ' The invariant format keeps '.' as the decimal point, so 51.5 is never
                     ' written as "51,5" under other cultures.
@@ -492,7 +491,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 ElseIf TypeOf (objParam.Value) Is Boolean Then
                     astrConditions.Add(objParam.ParameterName.Substring(1) & " = " & CStr(CBool(objParam.Value)))
                 ElseIf TypeOf (objParam.Value) Is Date Then
-                    astrConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0}#", objParam.Value))
+                    astrConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, objParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", objParam.Value))
                 ElseIf IsNumeric(objParam.Value) Then
                     astrConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, objParam.ParameterName.Substring(1) & " = {0}", objParam.Value))
                 ElseIf TypeOf (objParam.Value) Is System.Guid Then
