@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
                 ElseIf TypeOf parCurrent.Value Is DateTime Then
                     astrParams.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
                         parCurrent.ParameterName.Substring(1) _
-                        & " = {0}", parCurrent.Value))
+                        & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", parCurrent.Value))
                 ElseIf IsNumeric(parCurrent.Value) Then
                     ' The invariant culture keeps the decimal point a dot, so 2.5 is written as
                     ' "2.5" even where the current culture would write "2,5".
