@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
                     ElseIf TypeOf Param.Value Is Boolean Then
                         sLookupFields.Add(Param.ParameterName.Substring(1) & " = '" & CType(Param.Value, Boolean) & "'")
                     ElseIf TypeOf Param.Value Is DateTime Then
-                        sLookupFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Param.ParameterName.Substring(1) & " = {0}", Param.Value))
+                        sLookupFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, Param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", Param.Value))
                     ElseIf IsNumeric(Param.Value) Then
                         ' Checked after String and Boolean because IsNumeric is also true for
                         ' Boolean values and for numeric text, and those must stay quoted.
