@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
                 ElseIf TypeOf sp.Value Is Boolean Then
                     astrWhere.Add(sp.ParameterName.Substring(1) & " = " & CStr(CBool(sp.Value)))
                 ElseIf TypeOf sp.Value Is DateTime Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     ' The invariant culture writes decimals with a '.' separator, e.g. 1.5,
                     ' whatever the machine's regional settings.
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
                 ElseIf TypeOf sp.Value Is Boolean Then
                     astrWhere.Add(sp.ParameterName.Substring(1) & " = " & CStr(CBool(sp.Value)))
                 ElseIf TypeOf sp.Value Is DateTime Then
-                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
+                    astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sp.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sp.Value))
                 ElseIf IsNumeric(sp.Value) Then
                     astrWhere.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, sp.ParameterName.Substring(1) & " = {0}", sp.Value))
                 ElseIf TypeOf sp.Value Is Guid Then
