@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 				ElseIf TypeOf prParam.Value Is Date Then
 					alstrWhereTerms.Add( _
 						   String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat _
-						   , prParam.ParameterName.Substring(1) & " = {0}" _
+						   , prParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#" _
 						   , prParam.Value))
 				ElseIf IsNumeric(prParam.Value) Then
 					' Invariant culture keeps the decimal point as "." whatever the thread culture
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 				ElseIf TypeOf prParam.Value Is Date Then
 					alstrWhereTerms.Add( _
 						   String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat _
-						   , prParam.ParameterName.Substring(1) & " = {0}" _
+						   , prParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#" _
 						   , prParam.Value))
 				ElseIf IsNumeric(prParam.Value) Then
 					alstrWhereTerms.Add( _
