@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                     ' literals.
                     alstrWhere.Add(sspParam.ParameterName.Substring(1) & " = " & CStr(CBool(sspParam.Value)))
                 ElseIf TypeOf sspParam.Value Is DateTime Then
-                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sspParam.ParameterName.Substring(1) & " = {0}", sspParam.Value))
+                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sspParam.Value))
                 ElseIf IsNumeric(sspParam.Value) Then
                     ' Invariant culture keeps '.' as the decimal separator, so 1.5 is written
                     ' "1.5" whatever the machine's culture, and the filter parser reads it
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 ElseIf TypeOf sspParam.Value Is Boolean Then
                     alstrWhere.Add(sspParam.ParameterName.Substring(1) & " = " & CStr(CBool(sspParam.Value)))
                 ElseIf TypeOf sspParam.Value Is DateTime Then
-                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sspParam.ParameterName.Substring(1) & " = {0}", sspParam.Value))
+                    alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sspParam.Value))
                 ElseIf IsNumeric(sspParam.Value) Then
                     alstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, sspParam.ParameterName.Substring(1) & " = {0}", sspParam.Value))
                 ElseIf TypeOf sspParam.Value Is Guid Then
