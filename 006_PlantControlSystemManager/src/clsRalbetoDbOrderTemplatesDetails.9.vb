@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
                     ' -----------------------------------------------------------------
                     ' *  Date/Time : enclose Date values in # delimiters
                     ' -----------------------------------------------------------------
-                    lstCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0}#", spParam.Value))
+                    lstCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                     ' -----------------------------------------------------------------
                 ElseIf IsNumeric(spParam.Value) Then
                     ' -----------------------------------------------------------------
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
                     ' -----------------------------------------------------------------
                     ' *  Date/Time : enclose Date values in # delimiters
                     ' -----------------------------------------------------------------
-                    lstCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0}#", spParam.Value))
+                    lstCriteria.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                     ' -----------------------------------------------------------------
                 ElseIf IsNumeric(spParam.Value) Then
                     ' -----------------------------------------------------------------
