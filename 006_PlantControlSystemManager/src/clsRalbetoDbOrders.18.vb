@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                     ' DataTable expressions need dates inside #...# delimiters. Invariant
                     ' formatting puts month before day whatever the thread culture is, so the
                     ' parser reads the date the same way on every machine.
-                    alWhereClause.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = #{0}#", spParameter.Value))
+                    alWhereClause.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
                 ElseIf IsNumeric(spParameter.Value) = True Then
                     ' Boolean and Date are tested before IsNumeric so they keep their own
                     ' formatting. Numeric strings never get here because String is tested first.
