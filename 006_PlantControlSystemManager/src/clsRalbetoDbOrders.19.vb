@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                 ElseIf TypeOf spCurrent.Value Is Date Then
                     '//-- This field is a date, make sure our formating is right for the query, and append
                     '//
-                    strFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0}#", spCurrent.Value))
+                    strFields.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrent.Value))
                 ElseIf IsNumeric(spCurrent.Value) Then
                     '//-- This is a numeric field,( byte, int16(short), int32(int), int64(long), single, double, decimal )
                     '//-- Make sure the formatting is right for the query and just append
