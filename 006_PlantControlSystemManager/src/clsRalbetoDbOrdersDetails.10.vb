@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ElseIf TypeOf pspParam.Value Is Boolean Then
                     aryWhere.Add(pspParam.ParameterName.Substring(1) + " = " + CStr(CBool(pspParam.Value)))
                 ElseIf TypeOf pspParam.Value Is DateTime Then
-                    aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pspParam.ParameterName.Substring(1) + " = {0}", pspParam.Value))
+                    aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pspParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pspParam.Value))
                 ElseIf IsNumeric(pspParam.Value) Then
                     ' Invariant culture keeps '.' as the decimal separator, so 12.5 is written as
                     ' "12.5" whatever the machine's regional settings.
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ElseIf TypeOf pspParam.Value Is Boolean Then
                     aryWhere.Add(pspParam.ParameterName.Substring(1) + " = " + CStr(CBool(pspParam.Value)))
                 ElseIf TypeOf pspParam.Value Is DateTime Then
-                    aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pspParam.ParameterName.Substring(1) + " = {0}", pspParam.Value))
+                    aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, pspParam.ParameterName.Substring(1) + " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pspParam.Value))
                 ElseIf IsNumeric(pspParam.Value) Then
                     aryWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, pspParam.ParameterName.Substring(1) + " = {0}", pspParam.Value))
                 ElseIf TypeOf pspParam.Value Is System.Guid Then
