@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                 ElseIf TypeOf spParam.Value Is Date Then
                     aList.Add(
                         String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat,
-                                      spParam.ParameterName.Substring(1) & " = {0}",
+                                      spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#",
                                       spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     aList.Add(
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                 ElseIf TypeOf spParam.Value Is Date Then
                     aList.Add(
                         String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat,
-                                      spParam.ParameterName.Substring(1) & " = {0}",
+                                      spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#",
                                       spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     aList.Add(
