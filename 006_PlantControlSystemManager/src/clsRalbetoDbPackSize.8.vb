@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 					strFilters.Add(spFilter.ParameterName.Substring(1) & " = " & CBool(spFilter.Value))
 					
 				ElseIf TypeOf spFilter.Value Is DateTime
-					strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spFilter.ParameterName.Substring(1) & " = {0}", spFilter.Value))
+					strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spFilter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spFilter.Value))
 					
 				ElseIf IsNumeric( spFilter.Value )
 					' Invariant formatting keeps '.' as the decimal separator, so 2.5 is never
@@ -182,7 +182,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 					strFilters.Add(spFilter.ParameterName.Substring(1) & " = " & CBool(spFilter.Value))
 					
 				ElseIf TypeOf spFilter.Value Is DateTime
-					strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spFilter.ParameterName.Substring(1) & " = {0}", spFilter.Value))
+					strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spFilter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spFilter.Value))
 					
 				ElseIf IsNumeric( spFilter.Value )
 					strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spFilter.ParameterName.Substring(1) & " = {0}", spFilter.Value))
