@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 				ElseIf TypeOf param.Value Is Date Then
 					' DataTable expressions read #...# dates in invariant month/day/year form,
 					' whatever the user's culture is.
-					params.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					params.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					' The invariant culture writes "." as the decimal separator, which the filter
 					' parser requires.
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 				ElseIf TypeOf param.Value Is Boolean Then
 					params.Add(param.ParameterName.Substring(1) & " = " & CStr(CBool(param.Value)))
 				ElseIf TypeOf param.Value Is Date Then
-					params.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
+					params.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					params.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, param.ParameterName.Substring(1) & " = {0}", param.Value))
 				ElseIf TypeOf param.Value Is System.Guid Then
