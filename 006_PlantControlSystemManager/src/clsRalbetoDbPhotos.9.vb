@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                     ' Invariant formatting gives the month-first general pattern inside #
                     ' delimiters, which the filter parser reads the same way whatever the machine
                     ' culture.
-                    alCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    alCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     ' Invariant number format keeps '.' as the decimal separator. For example, 2.5
                     ' is written as 2.5 and never as 2,5, which the filter parser would misread.
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 ElseIf TypeOf aspParam.Value Is Boolean Then
                     alCriteria.Add(aspParam.ParameterName.Substring(1) & " = " & CType(aspParam.Value, Boolean).ToString)
                 ElseIf TypeOf aspParam.Value Is Date Then
-                    alCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0}#", aspParam.Value))
+                    alCriteria.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, aspParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", aspParam.Value))
                 ElseIf IsNumeric(aspParam.Value) Then
                     alCriteria.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, aspParam.ParameterName.Substring(1) & " = {0}", aspParam.Value))
                 ElseIf TypeOf aspParam.Value Is System.Guid Then
