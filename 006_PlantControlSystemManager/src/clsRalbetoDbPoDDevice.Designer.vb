@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                     arstrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CType(spParam.Value, Boolean))
 
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
-                    arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                     arstrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CType(spParam.Value, Boolean))
 
                 ElseIf TypeOf spParam.Value Is System.DateTime Then
-                    arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     arstrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
