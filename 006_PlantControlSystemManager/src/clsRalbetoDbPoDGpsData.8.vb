@@ -455,8 +455,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 					strFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
 					' Select needs dates between '#' marks in month/day/year order. The invariant
-					' culture gives MM/dd/yyyy HH:mm:ss whatever the user's locale.
-					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					' culture gives MM/dd/yyyy HH:mm:ss.fffffff whatever the user's locale.
+					strFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture writes '.' as the decimal separator, so 12.5 is not
 					' written as 12,5 under a comma locale.
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aslFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					aslFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+					aslFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aslFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				ElseIf TypeOf spParam.Value Is System.Guid Then
