@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     alstFilter.Add(String.Format( _
                         Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
                         spParam.ParameterName.Substring(1) & _
-                        " = #{0}#", spParam.Value))
+                        " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps "." as the decimal separator. For example, 12.5
                     ' gives "ProductPrice = 12.5" even where the local separator is a comma.
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     alstFilter.Add(String.Format( _
                         Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
                         spParam.ParameterName.Substring(1) & _
-                        " = #{0}#", spParam.Value))
+                        " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     alstFilter.Add(String.Format( _
                         Globalization.CultureInfo.InvariantCulture.NumberFormat, _
