@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
           ' CStr gives "True" or "False", which the filter expression reads as Boolean literals.
           astrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is Date Then
-          astrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          astrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant format keeps "." as the decimal point, e.g. 2.5 stays "= 2.5" whatever
           ' the current culture.
@@ -668,7 +668,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         ElseIf TypeOf spParam.Value Is Boolean Then
           astrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is Date Then
-          astrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          astrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           astrFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
