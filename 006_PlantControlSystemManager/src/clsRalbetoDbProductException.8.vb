@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                ' literals.
                astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
             ElseIf TypeOf spParam.Value Is Date Then
-               astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+               astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
             ElseIf IsNumeric(spParam.Value) Then
                ' Invariant formatting always writes the decimal point as '.', so 12.5 stays
                ' 12.5 rather than 12,5 on a machine with a comma locale.
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             ElseIf TypeOf spParam.Value Is Boolean Then
                astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
             ElseIf TypeOf spParam.Value Is Date Then
-               astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+               astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
             ElseIf IsNumeric(spParam.Value) Then
                astrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
             ElseIf TypeOf spParam.Value Is Guid Then
