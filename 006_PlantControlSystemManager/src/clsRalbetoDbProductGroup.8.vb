@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
                             CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                             spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
                              CBool(spParam.Value))
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                            spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                            spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     lstrWhere.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
                             spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
