@@ -903,7 +903,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                     ' boolean literals.
                     lsFilter.Add(spParameter.ParameterName.Substring(1) & " = " & CStr(CBool(spParameter.Value)))
                 ElseIf TypeOf spParameter.Value Is DateTime Then
-                    lsFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+                    lsFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
                 ElseIf IsNumeric(spParameter.Value) Then
                     ' The invariant culture keeps the decimal point a dot, so 2.5 is written "2.5"
                     ' even where the current culture would write "2,5", which the filter parser
