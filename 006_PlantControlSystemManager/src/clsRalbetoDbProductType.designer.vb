@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                 ElseIf TypeOf (prmFilter.Value) Is Boolean Then
                     dlstFilters.Add(prmFilter.ParameterName.Substring(1) & " = '" & CStr(CBool(prmFilter.Value)) & "'")
                 ElseIf TypeOf (prmFilter.Value) Is DateTime Then
-                    dlstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmFilter.ParameterName.Substring(1) & " = {0}", prmFilter.Value))
+                    dlstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, prmFilter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prmFilter.Value))
                 ElseIf IsNumeric(prmFilter.Value) Then
                     dlstFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, prmFilter.ParameterName.Substring(1) & " = {0}", prmFilter.Value))
                 ElseIf TypeOf (prmFilter.Value) Is System.Guid Then
