@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 
                     ' Dates use the invariant format inside # delimiters so the filter does not
                     ' depend on the current culture.
-                    strFilterText = String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value)
+                    strFilterText = String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value)
 
                 ElseIf (IsNumeric(spParam.Value)) Then
 
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 
                 ElseIf (TypeOf spParam.Value Is DateTime) Then
 
-                    strFilterText = String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value)
+                    strFilterText = String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value)
 
                 ElseIf (IsNumeric(spParam.Value)) Then
 
