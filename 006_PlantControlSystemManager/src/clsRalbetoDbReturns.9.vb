@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 				ElseIf TypeOf (pParam.Value) Is Date Then
 					' Invariant culture puts month before day, which is the order the expression
 					' parser reads between # marks.
-					lstrFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0}#", pParam.Value))
+					lstrFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParam.Value))
 				ElseIf IsNumeric(pParam.Value) Then
 					' Invariant culture writes 2.5 rather than 2,5, whatever the current culture's
 					' separator.
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 				ElseIf TypeOf (pParam.Value) Is Boolean Then
 					lstrFilters.Add(pParam.ParameterName.Substring(1) & " = " & CStr(CBool(pParam.Value)))
 				ElseIf TypeOf (pParam.Value) Is Date Then
-					lstrFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0}#", pParam.Value))
+					lstrFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, pParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", pParam.Value))
 				ElseIf IsNumeric(pParam.Value) Then
 					lstrFilters.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, pParam.ParameterName.Substring(1) & " = {0}", pParam.Value))
 				ElseIf TypeOf (pParam.Value) Is Guid Then
