@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 					' reads as a Boolean literal.
 					lstFilter.Add(spParameter.ParameterName.Substring(1) & " = " & CBool(spParameter.Value))
 				ElseIf TypeOf spParameter.Value Is Date Then
-					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
 				ElseIf IsNumeric(spParameter.Value) Then
 					' The invariant culture keeps '.' as the decimal separator, so 1.5 is written
 					' as 1.5 and not 1,5.
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				ElseIf TypeOf spParameter.Value Is Boolean Then
 					lstFilter.Add(spParameter.ParameterName.Substring(1) & " = " & CBool(spParameter.Value))
 				ElseIf TypeOf spParameter.Value Is Date Then
-					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
+					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParameter.Value))
 				ElseIf IsNumeric(spParameter.Value) Then
 					lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParameter.ParameterName.Substring(1) & " = {0}", spParameter.Value))
 				ElseIf TypeOf spParameter.Value Is Guid Then
