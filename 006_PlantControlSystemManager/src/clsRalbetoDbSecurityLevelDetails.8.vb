@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                     ' False rather than falling into the numeric branch.
                     astrFilterLines.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    astrFilterLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    astrFilterLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant culture keeps a dot as the decimal separator whatever the
                     ' user's locale, so 2.5 is written as 2.5 and not 2,5.
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     astrFilterLines.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    astrFilterLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    astrFilterLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     astrFilterLines.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is [Guid] Then
