@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
         ElseIf TypeOf prm.Value Is DateTime Then
           ' The invariant culture keeps the date inside #...# in month/day order whatever the
           ' thread culture, which is the form DataTable expressions read.
-          lstFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, prm.ParameterName.Substring(1) & " = #{0}#", prm.Value))
+          lstFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, prm.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prm.Value))
         ElseIf IsNumeric(prm.Value) Then
           ' The invariant culture always writes '.' as the decimal separator, e.g. 1.5 rather than
           ' 1,5.
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
         ElseIf TypeOf prm.Value Is Boolean Then
           lstFilters.Add(prm.ParameterName.Substring(1) & " = " & CStr(CBool(prm.Value)))
         ElseIf TypeOf prm.Value Is DateTime Then
-          lstFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, prm.ParameterName.Substring(1) & " = #{0}#", prm.Value))
+          lstFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, prm.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", prm.Value))
         ElseIf IsNumeric(prm.Value) Then
           lstFilters.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, prm.ParameterName.Substring(1) & " = {0}", prm.Value))
         ElseIf TypeOf prm.Value Is Guid Then
