@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
         ElseIf TypeOf (spParam.Value) Is DateTime Then
 
           ' Format dates with the invariant culture, to be culture independant
-          aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
 
@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
         ElseIf TypeOf (spParam.Value) Is DateTime Then
 
           ' Format dates with the invariant culture, to be culture independant
-          aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          aList.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
 
