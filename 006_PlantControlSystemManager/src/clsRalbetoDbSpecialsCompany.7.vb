@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     ' The invariant format keeps the text independent of the current thread
                     ' culture.
-                    aclFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    aclFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' The invariant format writes 1.5 as "1.5", never "1,5". Numeric strings never
                     ' reach this branch because the String branch takes them first.
