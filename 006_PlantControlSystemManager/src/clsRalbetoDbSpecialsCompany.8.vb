@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 ElseIf TypeOf sqlparameter.Value Is Date Then
                     ' Invariant culture keeps the date text independent of the user's regional
                     ' settings.
-                    aFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, sqlparameter.ParameterName.Substring(1) & " = {0}", sqlparameter.Value))
+                    aFilters.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, sqlparameter.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sqlparameter.Value))
                 ElseIf IsNumeric(sqlparameter.Value) = True Then
                     ' Invariant formatting always writes a '.' decimal point, e.g. 1.5 rather than
                     ' 1,5.
