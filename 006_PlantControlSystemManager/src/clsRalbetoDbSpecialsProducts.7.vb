@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 ElseIf TypeOf spCurr.Value Is Boolean Then
                     aryFilters.Add(spCurr.ParameterName.Substring(1) & " = " & CStr(CBool(spCurr.Value)))
                 ElseIf TypeOf spCurr.Value Is Date Then
-                    aryFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurr.ParameterName.Substring(1) & " = {0}", spCurr.Value))
+                    aryFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurr.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurr.Value))
                 ElseIf IsNumeric(spCurr.Value) Then
                     ' Invariant formatting keeps "." as the decimal separator whatever the
                     ' user's regional settings, so 12.5 is written as 12.5, never 12,5.
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 ElseIf TypeOf spCurr.Value Is Boolean Then
                     aryFilters.Add(spCurr.ParameterName.Substring(1) & " = " & CStr(CBool(spCurr.Value)))
                 ElseIf TypeOf spCurr.Value Is Date Then
-                    aryFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurr.ParameterName.Substring(1) & " = {0}", spCurr.Value))
+                    aryFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spCurr.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurr.Value))
                 ElseIf IsNumeric(spCurr.Value) Then
                     aryFilters.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spCurr.ParameterName.Substring(1) & " = {0}", spCurr.Value))
                 ElseIf TypeOf spCurr.Value Is Guid Then
