@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' as a boolean literal.
             alstrParams.Add(sfCurrent.ParameterName.Substring(1) & " = " & CType(sfCurrent.Value, Boolean))
           ElseIf TypeOf sfCurrent.Value Is Date Then
-            alstrParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sfCurrent.ParameterName.Substring(1) & " = {0}", sfCurrent.Value))
+            alstrParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sfCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sfCurrent.Value))
           ElseIf IsNumeric(sfCurrent.Value) Then
             ' Invariant culture keeps '.' as the decimal separator, so 2.5 is written as 2.5 and
             ' not 2,5 whatever the thread culture is.
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
           ElseIf TypeOf sfCurrent.Value Is Boolean Then
             alstrParams.Add(sfCurrent.ParameterName.Substring(1) & " = " & CType(sfCurrent.Value, Boolean))
           ElseIf TypeOf sfCurrent.Value Is Date Then
-            alstrParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sfCurrent.ParameterName.Substring(1) & " = {0}", sfCurrent.Value))
+            alstrParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, sfCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", sfCurrent.Value))
           ElseIf IsNumeric(sfCurrent.Value) Then
             alstrParams.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, sfCurrent.ParameterName.Substring(1) & " = {0}", sfCurrent.Value))
           ElseIf TypeOf sfCurrent.Value Is Guid Then
