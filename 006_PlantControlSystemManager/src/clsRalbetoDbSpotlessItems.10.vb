@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     alFilterFields.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 
                 ElseIf TypeOf spParam.Value Is Date Then
-                    alFilterFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    alFilterFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator. For example, 12.5
@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     alFilterFields.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 
                 ElseIf TypeOf spParam.Value Is Date Then
-                    alFilterFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    alFilterFields.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     alFilterFields.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is Guid Then
