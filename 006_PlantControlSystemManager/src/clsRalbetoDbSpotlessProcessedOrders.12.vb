@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 					' as Boolean literals.
 					arlWhereClauses.Add(oParam.ParameterName.Substring(1) & " = " & CBool(oParam.Value))
 				ElseIf TypeOf oParam.Value Is DateTime Then
-					arlWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, oParam.ParameterName.Substring(1) & " = {0}", oParam.Value))
+					arlWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, oParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", oParam.Value))
 				ElseIf IsNumeric(oParam.Value) Then
 					' The invariant culture keeps "." as the decimal separator the expression
 					' parser expects. For example, 1234.5 is written "1234.5" whatever the thread
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 				ElseIf TypeOf oParam.Value Is Boolean Then
 					arlWhereClauses.Add(oParam.ParameterName.Substring(1) & " = " & CBool(oParam.Value))
 				ElseIf TypeOf oParam.Value Is DateTime Then
-					arlWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, oParam.ParameterName.Substring(1) & " = {0}", oParam.Value))
+					arlWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, oParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", oParam.Value))
 				ElseIf IsNumeric(oParam.Value) Then
 					arlWhereClauses.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, oParam.ParameterName.Substring(1) & " = {0}", oParam.Value))
 				ElseIf TypeOf oParam.Value Is Guid Then
