@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
         ElseIf TypeOf spParam.Value Is Date Then
           ' DateTime
-          asParamStrings.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          asParamStrings.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
           ' Numeric
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
         ElseIf TypeOf spParam.Value Is Date Then
           ' DateTime
-          asParamStrings.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          asParamStrings.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 
         ElseIf IsNumeric(spParam.Value) Then
           ' Numeric
