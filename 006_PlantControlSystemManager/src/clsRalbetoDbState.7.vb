@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 ElseIf TypeOf spParam.Value Is DateTime Then
                     ' Dates go between # delimiters in invariant format, so Select parses them the
                     ' same way under any user culture.
-                    astrWhere.Add(String.Format(DateTimeFormatInfo.InvariantInfo, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    astrWhere.Add(String.Format(DateTimeFormatInfo.InvariantInfo, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps the decimal point a period under any culture,
                     ' e.g. 1.5 stays "1.5" rather than "1,5".
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     astrWhere.Add(spParam.ParameterName.Substring(1) & " = " & CType(CType(spParam.Value, Boolean), String))
                 ElseIf TypeOf spParam.Value Is DateTime Then
-                    astrWhere.Add(String.Format(DateTimeFormatInfo.InvariantInfo, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    astrWhere.Add(String.Format(DateTimeFormatInfo.InvariantInfo, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     astrWhere.Add(String.Format(NumberFormatInfo.InvariantInfo, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf spParam.Value Is System.Guid Then
