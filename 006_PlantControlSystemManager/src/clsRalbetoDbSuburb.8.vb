@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 ElseIf TypeOf (spParam.Value) Is Date Then
                     ' Invariant formatting gives the date text in the fixed form the filter parser
                     ' reads, whatever the user's locale.
-                    asFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    asFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     ' Invariant formatting keeps '.' as the decimal separator, so 2.5 is never
                     ' written as 2,5.
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 ElseIf TypeOf (spParam.Value) Is Boolean Then
                     asFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CType(spParam.Value, Boolean)))
                 ElseIf TypeOf (spParam.Value) Is Date Then
-                    asFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+                    asFilter.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then
                     asFilter.Add(String.Format(CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 ElseIf TypeOf (spParam.Value) Is Guid Then
