@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
                         alisParamFind.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
                     Case TypeOf spParam.Value Is DateTime
                         alisParamFind.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                  spParam.ParameterName.Substring(1) & " = {0}", _
+                                  spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                                   spParam.Value))
                     Case IsNumeric(spParam.Value)
                         ' The invariant format keeps '.' as the decimal separator whatever the
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
                         alisParamFind.Add(spParam.ParameterName.Substring(1) & " = " & CBool(spParam.Value))
                     Case TypeOf spParam.Value Is DateTime
                         alisParamFind.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, _
-                                              spParam.ParameterName.Substring(1) & " = {0}", _
+                                              spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", _
                                               spParam.Value))
                     Case IsNumeric(spParam.Value)
                         alisParamFind.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, _
