@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
         ElseIf TypeOf spParam.Value Is DateTime Then
           ' The date is formatted with the invariant culture, so the text does not depend on the
           ' current regional settings.
-          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant culture always gives a point as the decimal separator, so 1.5 is written
           ' as "1.5" and never "1,5" under the current culture.
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
         ElseIf TypeOf spParam.Value Is Boolean Then
           lstFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
         ElseIf TypeOf spParam.Value Is DateTime Then
-          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+          lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           lstFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
         ElseIf TypeOf spParam.Value Is Guid Then
