@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
         ElseIf TypeOf spParam.Value Is Date Then
           ' Invariant date formatting keeps the #...# literal parsed the same whatever the current
           ' culture is.
-          strWheres.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
+          strWheres.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
         ElseIf IsNumeric(spParam.Value) Then
           ' The invariant number format keeps '.' as the decimal separator, so 2.5 is written as
           ' 2.5 and not 2,5.
