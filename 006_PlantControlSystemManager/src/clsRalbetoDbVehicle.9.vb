@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
                 ElseIf TypeOf (spCurrent.Value) Is Date Then
                     ' Invariant culture fixes the month/day order inside #...#, independent of the
                     ' thread culture.
-                    saryEqualities.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0}#", spCurrent.Value))
+                    saryEqualities.Add(String.Format(CultureInfo.InvariantCulture.DateTimeFormat, spCurrent.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spCurrent.Value))
                 ElseIf IsNumeric(spCurrent.Value) Then
                     ' Invariant culture keeps '.' as the decimal point, e.g. 2.5 is written "=
                     ' 2.5", never "= 2,5".
