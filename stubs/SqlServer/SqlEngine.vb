@@ -301,6 +301,9 @@ Friend Class SqlEngine
         m_con.CreateFunction("dateadd", Function(strPart As String, dblNumber As Double, objDate As Object) If(objDate Is Nothing OrElse TypeOf objDate Is DBNull, Nothing, CType(DateAdd(strPart, dblNumber, TdsColumn.ToDate(objDate)).ToString(TdsColumn.DateFormat, CultureInfo.InvariantCulture), Object)))
         m_con.CreateFunction("datediff", Function(strPart As String, objStart As Object, objEnd As Object) If(objStart Is Nothing OrElse objEnd Is Nothing OrElse TypeOf objStart Is DBNull OrElse TypeOf objEnd Is DBNull, Nothing, CType(DateDiff(strPart, TdsColumn.ToDate(objStart), TdsColumn.ToDate(objEnd)), Object)))
         m_con.CreateFunction("datepart", Function(strPart As String, objDate As Object) If(objDate Is Nothing OrElse TypeOf objDate Is DBNull, Nothing, CType(DatePart(strPart, TdsColumn.ToDate(objDate)), Object)))
+        ' X LIKE Y [ESCAPE Z] calls like(Y, X[, Z]): SQL Server's patterns, with [abc], [a-z] and [^abc] sets.
+        m_con.CreateFunction("like", Function(objPattern As Object, objValue As Object) SqlLike(objPattern, objValue, Nothing))
+        m_con.CreateFunction("like", Function(objPattern As Object, objValue As Object, objEscape As Object) SqlLike(objPattern, objValue, objEscape))
         m_con.CreateFunction("__identity", Function() m_objIdentity, isDeterministic:=False)
         m_con.CreateFunction("__databases", Function() "[" & String.Join(",", Directory.GetFiles(Program.DataFolder, "*.db").Select(Function(f) """" & Path.GetFileNameWithoutExtension(f).Replace("""", "\""") & """")) & "]", isDeterministic:=False)
         m_con.CreateFunction("__sqltype", Function(strType As String) TdsColumn.SqlTypeName(strType))
@@ -308,6 +311,39 @@ Friend Class SqlEngine
         m_con.CreateFunction("__sqlprecision", Function(strType As String) NumericPrecision(strType))
         m_con.CreateFunction("__sqlscale", Function(strType As String) NumericScale(strType))
     End Sub
+
+    ''' <summary>SQL Server's LIKE, without case: % any text, _ any one character, [..] one of a set; NULL when a side is NULL.</summary>
+    Private Shared Function SqlLike(ByVal objPattern As Object, ByVal objValue As Object, ByVal objEscape As Object) As Object
+        If objPattern Is Nothing OrElse objValue Is Nothing OrElse TypeOf objPattern Is DBNull OrElse TypeOf objValue Is DBNull Then Return Nothing
+        Dim strPattern As String = Convert.ToString(objPattern, CultureInfo.InvariantCulture)
+        Dim strEscape As String = If(objEscape Is Nothing OrElse TypeOf objEscape Is DBNull, "", Convert.ToString(objEscape, CultureInfo.InvariantCulture))
+        Dim sb As New StringBuilder("^")
+        Dim i As Integer = 0
+        While i < strPattern.Length
+            Dim c As Char = strPattern(i)
+            Dim intClose As Integer = If(c = "["c AndAlso i + 2 < strPattern.Length, strPattern.IndexOf("]"c, i + 2), -1)
+            If strEscape.Length > 0 AndAlso c = strEscape(0) AndAlso i + 1 < strPattern.Length Then
+                i += 1
+                sb.Append(Regex.Escape(strPattern(i).ToString()))
+            ElseIf c = "%"c Then
+                sb.Append(".*")
+            ElseIf c = "_"c Then
+                sb.Append("."c)
+            ElseIf intClose > 0 Then
+                Dim strSet As String = strPattern.Substring(i + 1, intClose - i - 1)
+                Dim blnNot As Boolean = strSet.Length > 1 AndAlso strSet(0) = "^"c
+                If blnNot Then strSet = strSet.Substring(1)
+                sb.Append(If(blnNot, "[^", "[")).Append(String.Join("-", strSet.Split("-"c).Select(Function(x) Regex.Escape(x).Replace("]", "\]")))).Append("]"c)
+                i = intClose
+            Else
+                sb.Append(Regex.Escape(c.ToString()))
+            End If
+            i += 1
+        End While
+        Dim blnMatch As Boolean = Regex.IsMatch(Convert.ToString(objValue, CultureInfo.InvariantCulture), sb.Append("$"c).ToString(),
+                                                RegexOptions.IgnoreCase Or RegexOptions.Singleline Or RegexOptions.CultureInvariant)
+        Return If(blnMatch, 1L, 0L)
+    End Function
 
     Private Shared Function CharLength(ByVal strType As String) As Object
         Dim strName As String = TdsColumn.SqlTypeName(strType)
