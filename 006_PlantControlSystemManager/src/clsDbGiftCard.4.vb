@@ -262,9 +262,11 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 ' Use SQL LIKE if param is string
                 If TypeOf sp.Value Is String Then
                     ' Only String values use LIKE, so wildcards are the caller's job: "AB%"
-                    ' matches codes starting with AB, while "AB" matches only AB. Values of other
-                    ' types, DBNull.Value included, use '='.
+                    ' matches codes starting with AB, while "AB" matches only AB. DBNull.Value gives
+                    ' IS NULL, and values of other types use '='.
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] LIKE " & sp.ParameterName)
+                ElseIf TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
                 Else
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
                 End If
@@ -378,7 +380,11 @@ Partial Friend NotInheritable Class clsDbGiftCard
                         "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
 
-                aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                If TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
+                Else
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                End If
             Next
 
             ' Add criteria if any SqlParamaters were passed
@@ -442,6 +448,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 If TypeOf sp.Value Is String Then
                     ' A String value without a wildcard still matches only exactly, as with '='.
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] LIKE " & sp.ParameterName)
+                ElseIf TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
                 Else
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
                 End If
@@ -610,7 +618,11 @@ Partial Friend NotInheritable Class clsDbGiftCard
                         "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
 
-                aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                If TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
+                Else
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                End If
             Next
 
             ' Add criteria if any SqlParamaters were passed
@@ -661,7 +673,11 @@ Partial Friend NotInheritable Class clsDbGiftCard
                         "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
 
-                aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                If TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
+                Else
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
+                End If
             Next
 
             ' Add criteria if any SqlParamaters were passed
@@ -717,6 +733,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 ' Use SQL LIKE if param is string
                 If TypeOf sp.Value Is String Then
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] LIKE " & sp.ParameterName)
+                ElseIf TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
                 Else
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
                 End If
@@ -773,6 +791,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 ' Use SQL LIKE if param is string
                 If TypeOf sp.Value Is String Then
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] LIKE " & sp.ParameterName)
+                ElseIf TypeOf sp.Value Is DBNull Then
+                    aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] IS NULL")
                 Else
                     aList.Add("[" & sp.ParameterName.Trim(New Char() {"@"}) & "] = " & sp.ParameterName)
                 End If
