@@ -142,9 +142,11 @@ Partial Friend NotInheritable Class clsDbIdentity
                     ' "Orders" matches only "Orders"; "Ord%" matches every value that begins with
                     ' "Ord".
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
-                    ' Numbers, DBNull.Value, Nothing and SqlString values are not String, so they
-                    ' are compared with = instead.
+                    ' Numbers, Nothing and SqlString values are not String, so they are compared
+                    ' with = instead.
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
             Next
@@ -214,6 +216,8 @@ Partial Friend NotInheritable Class clsDbIdentity
                     ' Wildcards are not escaped. To match a literal % or _, the caller must write
                     ' it as [%] or [_] in the value.
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -443,7 +447,11 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If Not Regex.IsMatch(spParam.ParameterName, "^@\w+$") Then Throw New ApplicationException("Invalid parameter name. Parameter: " & spParam.ParameterName)
 
                 ' Add to where clause
-                lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             If lstWhereParams.Count > 0 Then strSql &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
 
@@ -506,7 +514,11 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If Not Regex.IsMatch(spParam.ParameterName, "^@\w+$") Then Throw New ApplicationException("Invalid parameter name. Parameter: " & spParam.ParameterName)
 
                 ' Add to where clause
-                lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             If lstWhereParams.Count > 0 Then strSql &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             ' Must follow the WHERE clause built just above.
@@ -572,6 +584,8 @@ Partial Friend NotInheritable Class clsDbIdentity
                     ' As in GetDataTableLike, the value is the complete pattern. Add % for a
                     ' prefix match.
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -638,6 +652,8 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If TypeOf spParam.Value Is String Then
                     ' String values only; wildcards in them are not escaped.
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -786,7 +802,11 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If Not Regex.IsMatch(spParam.ParameterName, "^@\w+$") Then Throw New ApplicationException("Invalid parameter name. Parameter: " & spParam.ParameterName)
 
                 ' Add to where clause
-                lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             ' Column names come from the parameter names, as in the other filtered reads.
             If lstWhereParams.Count > 0 Then strSql &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
@@ -850,6 +870,8 @@ Partial Friend NotInheritable Class clsDbIdentity
                 If TypeOf spParam.Value Is String Then
                     ' "Ord%" matches every table name beginning with "Ord", not one record.
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     lstWhereParams.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
