@@ -413,7 +413,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 End If
                 ' Every parameter is compared with "=", String or not, so % and _ in a value are
                 ' matched literally, unlike GetRecordLike.
-                arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
+                If TypeOf liParam.Value Is DBNull Then
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
+                End If
             Next
             If arrWhere.Count > 0 Then strSQL = strSQL & " WHERE " & Join(arrWhere.ToArray, " AND ")
 
@@ -494,6 +498,8 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 ' the row order is whatever SQL Server returns.
                 If TypeOf liParam.Value Is String Then
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & liParam.ParameterName)
+                ElseIf TypeOf liParam.Value Is DBNull Then
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
                 End If
@@ -656,7 +662,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 End If
                 ' This is the same equality-only rule as GetRecord. When several rows match, only
                 ' the first the server returns is kept, since there is no ORDER BY.
-                arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
+                If TypeOf liParam.Value Is DBNull Then
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
+                End If
             Next
             ' With no parameters this reads the whole table and returns its first row, as the
             ' parameterless overload does.
@@ -746,6 +756,8 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 End If
                 If TypeOf liParam.Value Is String Then
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & liParam.ParameterName)
+                ElseIf TypeOf liParam.Value Is DBNull Then
+                    arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     arrWhere.Add("[" & liParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & liParam.ParameterName)
                 End If
