@@ -311,9 +311,11 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         ' "[fldPalletLocationActive] = @fldPalletLocationActive".
         lstrWhere.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
       Next
-      ' With no parameters no WHERE clause is added, and every row in the table is deleted.
+      ' With no parameters there is no condition, and nothing is deleted.
       If lstrWhere.Count > 0 Then
         strSqlCmd &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
+      Else
+        Throw New ApplicationException("No condition given to identify the record to delete.")
       End If
 
       Using scCommand As New SqlCommand(strSqlCmd, scConnection)
@@ -373,6 +375,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
       Next
       If lstrWhere.Count > 0 Then
         strSqlCmd &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
+      Else
+        Throw New ApplicationException("No condition given to identify the record to delete.")
       End If
 
       Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
@@ -520,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
     spParam.SqlDbType = SqlDbType.VarChar
     ' The text is matched anywhere in the description, and '%' is escaped so it matches literally,
     ' e.g. "50%" becomes "%50[%]%". '_' and '[' are passed unchanged.
-    spParam.Value = "%" & strfldPalletLocationDescription.Replace("%", "[%]") & "%"
+    spParam.Value = "%" & strfldPalletLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
     ' Return completed parameter to the caller.
     Return spParam
