@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' every non-null value.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleHoldComment(ByVal strfldSaleHoldComment As String) As SqlParameter
-        Return New SqlParameter("@fldSaleHoldComment", SqlDbType.VarChar) With {.Value = "%" & strfldSaleHoldComment.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@fldSaleHoldComment", SqlDbType.VarChar) With {.Value = "%" & strfldSaleHoldComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' <summary>
     ''' Boolean maps to Bit; Nothing is sent as NULL, which is neither True nor False in a WHERE
@@ -389,11 +389,11 @@ Partial Friend NotInheritable Class clsDbSales
         Return NewParam
     End Function
     ''' <summary>
-    ''' A contains pattern like LikeParamfldSaleInvoiceNumber's; only % is bracketed, and every other
-    ''' character in the input goes into the pattern as given.
+    ''' A contains pattern like LikeParamfldSaleInvoiceNumber's; [, % and _ are bracketed, and every
+    ''' other character in the input goes into the pattern as given.
     ''' </summary>
     Friend Shared Function LikeParamfldSalePostcode(ByVal strfldSalePostcode As String) As SqlParameter
-        Return New SqlParameter("@fldSalePostcode", SqlDbType.VarChar) With {.Value = "%" & strfldSalePostcode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@fldSalePostcode", SqlDbType.VarChar) With {.Value = "%" & strfldSalePostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamfldSaleComplete(ByVal blnfldSaleComplete As Nullable(Of Boolean)) As SqlParameter
         Dim NewParam As New SqlParameter
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' NullReferenceException.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleInTender(ByVal strfldSaleInTender As String) As SqlParameter
-        Return New SqlParameter("@fldSaleInTender", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInTender.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@fldSaleInTender", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInTender.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamfldSaleTaxTotal(ByVal decfldSaleTaxTotal As Nullable(Of Decimal)) As SqlParameter
         Dim NewParam As New SqlParameter
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbSales
 
         ' The % bracketing means a note search for "10%" becomes "%10[%]%" and finds only
         ' notes that contain the literal text "10%".
-        Return New SqlParameter("@SaleNotes", SqlDbType.VarChar) With {.Value = "%" & strSaleNotes.Replace("%", "[%]") & "%"}
+        Return New SqlParameter("@SaleNotes", SqlDbType.VarChar) With {.Value = "%" & strSaleNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
