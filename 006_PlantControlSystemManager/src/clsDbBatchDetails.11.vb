@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
         Return New SqlParameter With { _
             .ParameterName = "@BatchDetailsStatus", _
             .SqlDbType = SqlDbType.NVarChar, _
-            .Value = "%" & strBatchDetailsStatus.Replace("%", "[%]") & "%" _
+            .Value = "%" & strBatchDetailsStatus.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
         }
     End Function
     
