@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         prmParam.SqlDbType = SqlDbType.VarChar
         ' The value is wrapped in % for a contains-match, and each literal % is escaped as [%].
         ' For example "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
-        prmParam.Value = "%" & strfldBatchProductTemplateName.Replace("%", "[%]") & "%"
+        prmParam.Value = "%" & strfldBatchProductTemplateName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParam
 
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         prmParam = New SqlClient.SqlParameter()
         prmParam.ParameterName = "@fldBatchProductTemplateProductCode"
         prmParam.SqlDbType = SqlDbType.VarChar
-        prmParam.Value = "%" & strfldBatchProductTemplateProductCode.Replace("%", "[%]") & "%"
+        prmParam.Value = "%" & strfldBatchProductTemplateProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParam
 
