@@ -536,12 +536,12 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     ''' <returns>SqlParameter initialized for the field</returns>
     ''' <remarks>Embeds the value in %..% for use in SQL LIKE comparisons and replaces "%" with "[%]" in the value</remarks>
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-        ' Only '%' is bracketed, so a literal percent sign in the code is matched as itself:
+        ' '[', '%' and '_' are bracketed, so a literal percent sign in the code is matched as itself:
         ' "AB%1" becomes "%AB[%]1%". strfldProductCode must not be Nothing, since Replace is
         ' called on it. The parameter shares its name with ParamfldProductCode, so the two cannot
         ' go into one command. The Delete overloads compare with "=", so this value only works in
         ' SQL that uses LIKE.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
