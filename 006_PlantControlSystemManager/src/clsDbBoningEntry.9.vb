@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Return New SqlParameter With { _
                     .ParameterName = "@fldBoningEntryBodyNumber", _
                     .SqlDbType = Data.SqlDbType.VarChar, _
-                    .Value = "%" + strfldBoningEntryBodyNumber.Replace("%", "[%]") + "%" _
+                    .Value = "%" + strfldBoningEntryBodyNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%" _
                 }
     End Function
 
