@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 		spParam.SqlDbType = SqlDbType.VarChar
 		' A literal % is escaped as [%] before the value is wrapped in wildcards, so "50%" becomes
 		' "%50[%]%" and matches any description that contains "50%".
-		spParam.Value = "%" & strfldBoningEntryStatusDescription.Replace("%", "[%]") & "%"
+		spParam.Value = "%" & strfldBoningEntryStatusDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return spParam
 	End Function
