@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
         ' Wraps the text in % for a contains match. A literal % becomes [%] so it matches only a
         ' percent sign. For example, "10%" becomes "%10[%]%". The name is the same as the exact
         ' parameter, so FillLikeSort chooses LIKE from the string value alone.
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMDescription.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMActive(ByVal blnfldCustomerOEMActive As Boolean) As SqlParameter
