@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 		objParameter.SqlDbType = SqlDbType.VarChar
 		' Wraps the value for a contains match and escapes a literal '%' as '[%]' for SQL
 		' Server LIKE, so "AB%1" becomes "%AB[%]1%". A Nothing argument throws from Replace.
-		objParameter.Value = "%" & strfldDeliveryTruckRegNo.Replace("%", "[%]") & "%"
+		objParameter.Value = "%" & strfldDeliveryTruckRegNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return objParameter
 	End Function
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
 		objParameter.ParameterName = "@fldDeliveryNote"
 		objParameter.SqlDbType = SqlDbType.VarChar
-		objParameter.Value = "%" & strfldDeliveryNote.Replace("%", "[%]") & "%"
+		objParameter.Value = "%" & strfldDeliveryNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return objParameter
 	End Function
