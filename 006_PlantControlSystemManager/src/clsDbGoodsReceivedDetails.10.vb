@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlClient.SqlParameter
         ' Wraps the value in % for a contains match and escapes % as [%] so a literal percent
         ' matches itself, e.g. "10%" becomes "%10[%]%". A Nothing argument throws at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldGoodsReceivedType(ByVal strfldGoodsReceivedType As String) As SqlClient.SqlParameter
         ' Contains match with % escaped as [%], as for the product code. A Nothing argument throws
         ' at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedType.Replace("%", "[%]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldGoodsReceivedBatchNo(ByVal strfldGoodsReceivedBatchNo As String) As SqlClient.SqlParameter
         ' Contains match with % escaped as [%]. A Nothing argument throws at Replace, so use
         ' ParamfldGoodsReceivedBatchNo for DBNull.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedBatchNo.Replace("%", "[%]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <returns>Returns a SqlParameter object</returns>
     Friend Shared Function LikeParamfldGoodsReceivedItemNote(ByVal strfldGoodsReceivedItemNote As String) As SqlClient.SqlParameter
         ' Contains match with % escaped as [%]. A Nothing argument throws at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedItemNote.Replace("%", "[%]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region
