@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
         ' A literal '%' is escaped as [%] and the whole value is wrapped in wildcards, so "5%"
         ' becomes "%5[%]%". Passing Nothing throws, because Replace is called on it.
-        sqlParam.Value = "%" & strfldGradeCode.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
 
@@ -625,7 +625,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
         ' Same wrapping as LikeParamfldGradeCode: '%' in the text is matched literally, and
         ' Nothing is not accepted.
-        sqlParam.Value = "%" & strfldGradeDescription.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strfldGradeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
 
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
         ' Unlike ParamfldSexCode, Nothing is not mapped to DBNull here, so Replace throws on
         ' it.
-        sqlParam.Value = "%" & strfldSexCode.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strfldSexCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
 
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.NVarChar
         ' Same wrapping as the other Like parameters, but typed NVarChar to match
         ' ParamfldGRADEBarcode.
-        sqlParam.Value = "%" & strfldGRADEBarcode.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strfldGRADEBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
 
