@@ -22,10 +22,10 @@ Partial Friend NotInheritable Class clsDbLot
         rparam.SqlDbType = SqlDbType.VarChar
         ' The pattern is wrapped in % on both sides, so this matches the value anywhere in the
         ' column. A literal % in the input is turned into [%] so LIKE treats it as a plain
-        ' character rather than a wildcard. For example, "10%" becomes "%10[%]%". Only % is
-        ' escaped, so _ and [ in the input keep their LIKE meaning. An empty string becomes "%%",
+        ' character rather than a wildcard. For example, "10%" becomes "%10[%]%". _ and [ are
+        ' bracketed the same way. An empty string becomes "%%",
         ' which matches every non-NULL value.
-        rparam.Value = "%" + strfldLotFileMSA.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldLotFileMSA.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotFileNVD"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotFileNVD.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldLotFileNVD.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotFileOrganic"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotFileOrganic.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldLotFileOrganic.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotTimeOwned"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotTimeOwned.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldLotTimeOwned.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotBrand"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotBrand.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldLotBrand.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldMSAFeedType"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldMSAFeedType.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldMSAFeedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldMSANVDSNPrefix"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldMSANVDSNPrefix.Replace("%", "[%]") + "%"
+        rparam.Value = "%" + strfldMSANVDSNPrefix.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return rparam
     End Function
 
