@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Friend Shared Function LikeParamfldLotScheduleNote(ByVal strfldLotScheduleNote As String) As SqlParameter
         ' Wraps the text in % for a contains match under SQL Server LIKE, and turns a literal %
         ' into [%]; "50%" becomes "%50[%]%". A Nothing argument throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldLotScheduleNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLotScheduleNote.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldLotScheduleNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLotScheduleNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldLotScheduleCount(ByVal intfldLotScheduleCount As Integer) As SqlParameter
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Friend Shared Function LikeParamfldGradeFedCode(ByVal strfldGradeFedCode As String) As SqlParameter
         ' Same pattern rule as LikeParamfldLotScheduleNote; "A%" becomes "%A[%]%". A Nothing
         ' argument throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldGradeFedCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeFedCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeFedCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeFedCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region
