@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         Return New SqlParameter With { _
             .ParameterName = "@fldMSAGradeDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strfldMSAGradeDescription.Replace("%", "[%]") & "%"}
+            .Value = "%" & strfldMSAGradeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region
