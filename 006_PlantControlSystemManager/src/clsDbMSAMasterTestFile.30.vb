@@ -593,10 +593,10 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 		Dim aspParam As New SqlParameter
 		aspParam.ParameterName = "@BoningGroup"
 		aspParam.SqlDbType = SqlDbType.NVarChar
-		' A literal '%' is escaped as '[%]', so 'A%1' becomes '%A[%]1%'. '_' and '[' are not
-		' escaped and keep their LIKE meaning. Nothing throws here because Replace is called on
+		' A literal '%' is escaped as '[%]', so 'A%1' becomes '%A[%]1%'. '_' and '[' are
+		' bracketed the same way. Nothing throws here because Replace is called on
 		' it.
-		aspParam.Value = "%" & strBoningGroup.Replace("%", "[%]") & "%"
+		aspParam.Value = "%" & strBoningGroup.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 		Return aspParam
 	End Function
 
