@@ -24,11 +24,10 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
     Friend Shared Function LikeParamTDR062RST(ByVal strTDR062RST As String) As SqlParameter
         ' Square brackets make a percent sign literal in a SQL Server LIKE pattern. For
-        ' example, "5%" becomes "%5[%]%" and finds only values that contain "5%". Only the
-        ' percent sign is bracketed, so underscore and square brackets in the argument keep
-        ' their LIKE meaning. The pattern is two characters longer than the argument, plus two
-        ' more for each percent sign: the 2-character "5%" becomes 6 characters.
-        Return New SqlParameter() With {.ParameterName = "@TDR062RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062RST.Replace("%", "[%]") + "%"}
+        ' example, "5%" becomes "%5[%]%" and finds only values that contain "5%". Underscore
+        ' and an opening square bracket in the argument are bracketed the same way. The pattern is two characters longer than the argument, plus two
+        ' more for each of these characters: the 2-character "5%" becomes 6 characters.
+        Return New SqlParameter() With {.ParameterName = "@TDR062RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamCUB045RST(ByVal strCUB045RST As String) As SqlParameter
@@ -45,7 +44,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCUB045RST(ByVal strCUB045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CUB045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CUB045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamSTA045RST(ByVal strSTA045RST As String) As SqlParameter
@@ -62,7 +61,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTA045RST(ByVal strSTA045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STA045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STA045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamSTP045RST(ByVal strSTP045RST As String) As SqlParameter
@@ -79,7 +78,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTP045RST(ByVal strSTP045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STP045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STP045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamOYS036RST(ByVal strOYS036RST As String) As SqlParameter
@@ -96,7 +95,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOYS036RST(ByVal strOYS036RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OYS036RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OYS036RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamBLD096RST(ByVal strBLD096RST As String) As SqlParameter
@@ -113,7 +112,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD096RST(ByVal strBLD096RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD096RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD096RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamCTR085RST(ByVal strCTR085RST As String) As SqlParameter
@@ -130,7 +129,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCTR085RST(ByVal strCTR085RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CTR085RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CTR085RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP131RST(ByVal strRMP131RST As String) As SqlParameter
@@ -147,7 +146,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP131RST(ByVal strRMP131RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP131RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP131RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP231RST(ByVal strRMP231RST As String) As SqlParameter
@@ -164,7 +163,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP231RST(ByVal strRMP231RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP231RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP231RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU066RST(ByVal strKNU066RST As String) As SqlParameter
@@ -181,7 +180,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU066RST(ByVal strKNU066RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU066RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU066RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU099RST(ByVal strKNU099RST As String) As SqlParameter
@@ -198,7 +197,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU099RST(ByVal strKNU099RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU099RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU099RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamOUT005RST(ByVal strOUT005RST As String) As SqlParameter
@@ -215,7 +214,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005RST(ByVal strOUT005RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT005RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT005RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamEYE075RST(ByVal strEYE075RST As String) As SqlParameter
@@ -232,7 +231,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075RST(ByVal strEYE075RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@EYE075RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@EYE075RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamTOP073RST(ByVal strTOP073RST As String) As SqlParameter
@@ -249,7 +248,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP073RST(ByVal strTOP073RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TOP073RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP073RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TOP073RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP073RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamCHK078RST(ByVal strCHK078RST As String) As SqlParameter
@@ -266,7 +265,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK078RST(ByVal strCHK078RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CHK078RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCHK078RST.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CHK078RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCHK078RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamSPN081SFR(ByVal strSPN081SFR As String) As SqlParameter
@@ -283,7 +282,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSPN081SFR(ByVal strSPN081SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@SPN081SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSPN081SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@SPN081SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSPN081SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamTDR034SFR(ByVal strTDR034SFR As String) As SqlParameter
@@ -300,7 +299,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR034SFR(ByVal strTDR034SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TDR034SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR034SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TDR034SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR034SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamTDR062SFR(ByVal strTDR062SFR As String) As SqlParameter
@@ -317,7 +316,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR062SFR(ByVal strTDR062SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TDR062SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TDR062SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamCUB045SFR(ByVal strCUB045SFR As String) As SqlParameter
@@ -334,7 +333,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCUB045SFR(ByVal strCUB045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CUB045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CUB045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamSTA045SFR(ByVal strSTA045SFR As String) As SqlParameter
@@ -351,7 +350,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTA045SFR(ByVal strSTA045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STA045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STA045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamSTP045SFR(ByVal strSTP045SFR As String) As SqlParameter
@@ -368,7 +367,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTP045SFR(ByVal strSTP045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STP045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STP045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamOYS036SFR(ByVal strOYS036SFR As String) As SqlParameter
@@ -385,7 +384,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOYS036SFR(ByVal strOYS036SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OYS036SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OYS036SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamBLD095SFR(ByVal strBLD095SFR As String) As SqlParameter
@@ -402,7 +401,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD095SFR(ByVal strBLD095SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD095SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD095SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD095SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD095SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamBLD096SFR(ByVal strBLD096SFR As String) As SqlParameter
@@ -419,7 +418,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD096SFR(ByVal strBLD096SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD096SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD096SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamCTR085SFR(ByVal strCTR085SFR As String) As SqlParameter
@@ -436,7 +435,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCTR085SFR(ByVal strCTR085SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CTR085SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CTR085SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP131SFR(ByVal strRMP131SFR As String) As SqlParameter
@@ -453,7 +452,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP131SFR(ByVal strRMP131SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP131SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP131SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP231SFR(ByVal strRMP231SFR As String) As SqlParameter
@@ -470,7 +469,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP231SFR(ByVal strRMP231SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP231SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP231SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP005SFR(ByVal strRMP005SFR As String) As SqlParameter
@@ -487,7 +486,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP005SFR(ByVal strRMP005SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP005SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP005SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP032SFR(ByVal strRMP032SFR As String) As SqlParameter
@@ -504,7 +503,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP032SFR(ByVal strRMP032SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP032SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP032SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP032SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP032SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamRMP087SFR(ByVal strRMP087SFR As String) As SqlParameter
@@ -521,7 +520,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP087SFR(ByVal strRMP087SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP087SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP087SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP087SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP087SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU066SFR(ByVal strKNU066SFR As String) As SqlParameter
@@ -538,7 +537,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU066SFR(ByVal strKNU066SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU066SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU066SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU098SFR(ByVal strKNU098SFR As String) As SqlParameter
@@ -555,7 +554,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU098SFR(ByVal strKNU098SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU098SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU098SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU098SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU098SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU099SFR(ByVal strKNU099SFR As String) As SqlParameter
@@ -572,7 +571,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU099SFR(ByVal strKNU099SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU099SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU099SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamKNU100SFR(ByVal strKNU100SFR As String) As SqlParameter
@@ -589,7 +588,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU100SFR(ByVal strKNU100SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU100SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU100SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU100SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU100SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamOUT005SFR(ByVal strOUT005SFR As String) As SqlParameter
@@ -606,7 +605,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005SFR(ByVal strOUT005SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamOUT029SFR(ByVal strOUT029SFR As String) As SqlParameter
@@ -623,7 +622,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT029SFR(ByVal strOUT029SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT029SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT029SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT029SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT029SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamEYE075SFR(ByVal strEYE075SFR As String) As SqlParameter
@@ -640,7 +639,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075SFR(ByVal strEYE075SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@EYE075SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@EYE075SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
     Friend Shared Function ParamTOP001SFR(ByVal strTOP001SFR As String) As SqlParameter
@@ -657,7 +656,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP001SFR(ByVal strTOP001SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TOP001SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP001SFR.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TOP001SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP001SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
 End Class
