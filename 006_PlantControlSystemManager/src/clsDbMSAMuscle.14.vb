@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     Return New SqlParameter() With { _
         .ParameterName = "@fldMSAMuscleCode", _
         .SqlDbType = SqlDbType.VarChar, _
-        .Value = "%" & strfldMSAMuscleCode.Replace("%", "[%]") & "%"}
+        .Value = "%" & strfldMSAMuscleCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   ''' <summary>
