@@ -974,7 +974,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldProductCode", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"}
+             .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>
@@ -1049,7 +1049,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemNote", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldOrderDetailsItemNote.Replace("%", "[%]") & "%"}
+             .Value = "%" & strfldOrderDetailsItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>
@@ -1121,7 +1121,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemType", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldOrderDetailsItemType.Replace("%", "[%]") & "%"}
+             .Value = "%" & strfldOrderDetailsItemType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>
