@@ -790,10 +790,10 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerCode"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		' Example: "50%" becomes "%50[%]%", which matches any value containing the literal text
-		' 50%. An empty string gives "%%", which matches every non-null value. Only '%' is
-		' escaped, so '_' and '[' in the input keep their wildcard meaning.
+		' 50%. An empty string gives "%%", which matches every non-null value. '_' and '['
+		' are escaped the same way.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerCode.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -857,9 +857,9 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerName"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		' The same shape as the fldProducerCode LIKE value. The input must not be Nothing, and
-		' only '%' is escaped.
+		' '[', '%' and '_' are escaped.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerName.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -923,7 +923,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerAddress"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerAddress.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -987,7 +987,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerCity"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerCity.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1051,7 +1051,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerState"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerState.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1119,7 +1119,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProcucerPostcode"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProcucerPostcode.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProcucerPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1183,7 +1183,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerTel"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerTel.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1247,7 +1247,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerFax"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerFax.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1315,7 +1315,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldPRoducerEmail"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldPRoducerEmail.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldPRoducerEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1379,7 +1379,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerWeb"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerWeb.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1443,7 +1443,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerContact1"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerContact1.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1507,7 +1507,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerContact2"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerContact2.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1612,7 +1612,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		' The input must not be Nothing. Example: "12 3" becomes "%12 3%", matching any value
 		' containing that text.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerABN.Replace("%", "[%]") & "%", String)
+		 CType("%" & strfldProducerABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
 
 		Return prmParameter
 	End Function
