@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsDbPIC
         Return New SqlParameter With { _
                 .ParameterName = "@fldPICCode", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldPICCode.Replace("%", "[%]") & "%"}
+                .Value = "%" & strfldPICCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldPICName(ByVal strfldPICName As String) As SqlParameter
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbPIC
         Return New SqlParameter With { _
                 .ParameterName = "@fldPICName", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldPICName.Replace("%", "[%]") & "%"}
+                .Value = "%" & strfldPICName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region
