@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Name", _
           .SqlDbType = SqlDbType.NVarChar, _
-          .Value = "%" & strName.Replace("%", "[%]") & "%"}
+          .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamCategoryID(ByVal intCategoryID As System.Nullable(Of Integer)) As SqlParameter
@@ -741,7 +741,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamGrade(ByVal strGrade As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Grade", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strGrade.Replace("%", "[%]") & "%"}
+          .Value = "%" & strGrade.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamPackage(ByVal strPackage As String) As SqlParameter
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamPackage(ByVal strPackage As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Package", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strPackage.Replace("%", "[%]") & "%"}
+          .Value = "%" & strPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamShelfSize(ByVal intShelfSize As System.Nullable(Of Integer)) As SqlParameter
@@ -807,7 +807,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamAvailableDays(ByVal strAvailableDays As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@AvailableDays", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strAvailableDays.Replace("%", "[%]") & "%"}
+          .Value = "%" & strAvailableDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamActive(ByVal blnActive As Boolean) As SqlParameter
