@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     Dim spParameter As New SqlClient.SqlParameter
     spParameter.ParameterName = "@ReceiptName"
     spParameter.SqlDbType = SqlDbType.VarChar
-    spParameter.Value = "%" & strReceiptName.Replace("%", "[%]") & "%"
+    spParameter.Value = "%" & strReceiptName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
     Return spParameter
   End Function
 
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     Dim spParameter As New SqlClient.SqlParameter
     spParameter.ParameterName = "@ReceiptOptionName"
     spParameter.SqlDbType = SqlDbType.VarChar
-    spParameter.Value = "%" & strReceiptOptionName.Replace("%", "[%]") & "%"
+    spParameter.Value = "%" & strReceiptOptionName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
     Return spParameter
   End Function
 
