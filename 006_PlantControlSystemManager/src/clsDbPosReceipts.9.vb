@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     spParamReceiptName.SqlDbType = SqlDbType.VarChar
     ' Builds a "contains" match with '%' taken literally, e.g. "50%" becomes "%50[%]%".
     ' strReceiptName must not be Nothing.
-    spParamReceiptName.Value = "%" + strReceiptName.Replace("%", "[%]") + "%"
+    spParamReceiptName.Value = "%" + strReceiptName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
     Return spParamReceiptName
   End Function
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     spParamReceiptXslt.ParameterName = "@ReceiptXslt"
     spParamReceiptXslt.SqlDbType = SqlDbType.VarChar
     ' Same wrapping as LikeParamReceiptName, e.g. "a%b" becomes "%a[%]b%".
-    spParamReceiptXslt.Value = "%" + strReceiptXslt.Replace("%", "[%]") + "%"
+    spParamReceiptXslt.Value = "%" + strReceiptXslt.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
     Return spParamReceiptXslt
   End Function
 
