@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' Wraps the value in % so it matches anywhere in the column, and escapes any % in the
         ' value as [%] so it matches literally. For example, "50%" becomes "%50[%]%". A
         ' Nothing argument throws a NullReferenceException from Replace.
-        Return New SqlParameter With {.ParameterName = "@SafeDropUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropUser.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SafeDropUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropUser.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function ' LikeParamSafeDropUser
 
     ' ParamSafeDropTerminal Function
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ' LikeParamSafeDropTerminal Function
     Friend Shared Function LikeParamSafeDropTerminal(ByVal strSafeDropTerminal As String) As SqlParameter
         ' Same contains-match wrapping and % escaping as LikeParamSafeDropUser.
-        Return New SqlParameter With {.ParameterName = "@SafeDropTerminal", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropTerminal.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SafeDropTerminal", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropTerminal.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function ' LikeParamSafeDropTerminal
 
     ' ParamSafeDropAmount Function
