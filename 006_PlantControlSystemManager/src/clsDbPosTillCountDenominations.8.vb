@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
 		' The search text is wrapped in '%' for a contains match, and literal '%' signs are
 		' escaped as "[%]". For example, "50%" becomes "%50[%]%". strName must not be Nothing.
-		Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strName.Replace("%", "[%]") + "%"}
+		Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
 	End Function
 
 	Friend Shared Function ParamValue(ByVal decValue As Decimal) As SqlParameter
