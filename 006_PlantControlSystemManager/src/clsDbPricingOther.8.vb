@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         Return New SqlClient.SqlParameter() With {
             .ParameterName = "@fldPricingOtherCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldPricingOtherCode.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldPricingOtherCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         Return New SqlClient.SqlParameter() With {
             .ParameterName = "@fldPricingOtherDescription",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldPricingOtherDescription.Replace("%", "[%]") & "%"
+            .Value = "%" & strfldPricingOtherDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
