@@ -720,7 +720,7 @@ Partial Friend NotInheritable Class clsDbProcessor
         ' Wraps the value in % on both sides for a contains-match, and escapes any literal % as
         ' [%] so it matches a percent sign instead of acting as a wildcard. For example, "50%"
         ' becomes "%50[%]%". A Nothing argument throws here because Replace is called on it.
-        prmParameter.Value = "%" & strfldProcessorCode.Replace("%", "[%]") & "%"
+        prmParameter.Value = "%" & strfldProcessorCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParameter
 
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorName"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorName.Replace("%", "[%]") & "%"
+        prmParameter.Value = "%" & strfldProcessorName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParameter
 
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorAddress"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorAddress.Replace("%", "[%]") & "%"
+        prmParameter.Value = "%" & strfldProcessorAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParameter
 
@@ -792,7 +792,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorCity"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorCity.Replace("%", "[%]") & "%"
+        prmParameter.Value = "%" & strfldProcessorCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParameter
 
