@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' literally.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductCode.Replace("%", "[%]") & "%" _
+												.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
 												}
 	End Function
 
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' Same wrapping as LikeParamfldProductCode; the value must not be Nothing.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductGeneralStatement", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductGeneralStatement.Replace("%", "[%]") & "%" _
+												.Value = "%" & strfldProductGeneralStatement.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
 												}
 	End Function
 
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' Same wrapping as LikeParamfldProductCode; the value must not be Nothing.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductDescription", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductDescription.Replace("%", "[%]") & "%" _
+												.Value = "%" & strfldProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
 												}
 	End Function
 
