@@ -33,12 +33,12 @@ Partial Friend NotInheritable Class clsDbProduct
                     ' every non-null value. A NULL barcode never satisfies LIKE, so those rows are
                     ' left out even then. If the argument is Nothing, Replace throws inside the
                     ' Try, and the caller receives the wrapped ApplicationException.
-                    cmDb.Parameters.AddWithValue("@fldProductEANBarcode", "%" & strBarcode.Replace("%", "[%]") & "%")
+                    cmDb.Parameters.AddWithValue("@fldProductEANBarcode", "%" & strBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")
                     ' The description gets the same wrapping as the barcode, so a row with a NULL
                     ' description is also excluded. Both texts must be found for a product to be
                     ' returned. Passing an empty string for one of them filters on the other
                     ' alone.
-                    cmDb.Parameters.AddWithValue("@fldProductDescription", "%" & strDescription.Replace("%", "[%]") & "%")
+                    cmDb.Parameters.AddWithValue("@fldProductDescription", "%" & strDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")
 
                     Using daDb As New SqlClient.SqlDataAdapter(cmDb)
 
