@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 		Return New SqlParameter() With { _
 			.ParameterName = "@fldProductCode", _
 			.SqlDbType = SqlDbType.VarChar, _
-			.Value = "%" & strfldProductCode.Replace("%", "[%]") & "%" _
+			.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
 		}
 	End Function
 
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 		Return New SqlParameter() With { _
 			.ParameterName = "@fldProductProductionMachine", _
 			.SqlDbType = SqlDbType.VarChar, _
-			.Value = "%" & strfldProductProductionMachine.Replace("%", "[%]") & "%" _
+			.Value = "%" & strfldProductProductionMachine.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
 		}
 	End Function
 
