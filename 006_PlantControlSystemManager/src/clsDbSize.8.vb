@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbSize
     ''' literal text.
     ''' </summary>
     Friend Shared Function LikeParamfldSizeDescription(ByVal strfldSizeDescription As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldSizeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSizeDescription.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldSizeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSizeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldSizeActive(ByVal blnfldSizeActive As Boolean) As SqlParameter
