@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
         ' Literal % is escaped and the value is wrapped for a contains match, so "ab%" becomes
         ' "%ab[%]%".
-        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldGradeCode.Replace("%", "[%]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
 
