@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
         ' The value gets % on both sides, so it matches anywhere in the column, and a literal % is
         ' escaped as [%]. For example, "5%" becomes "%5[%]%". A Nothing argument throws here
         ' instead of mapping to DBNull.
-        Return New SqlParameter With {.ParameterName = "@fldSubOperationProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSubOperationProductCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldSubOperationProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSubOperationProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     Friend Shared Function LikeParamSubOperationMachineName(ByVal strSubOperationMachineName As String) As SqlParameter
         ' The value gets % on both sides, so it matches anywhere in the column, and a literal % is
         ' escaped as [%]. A Nothing argument throws here instead of mapping to DBNull.
-        Return New SqlParameter With {.ParameterName = "@SubOperationMachineName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSubOperationMachineName.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SubOperationMachineName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSubOperationMachineName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region
