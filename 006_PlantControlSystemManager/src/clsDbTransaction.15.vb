@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
         ' Wraps the value for a contains match and escapes literal percent signs, so "12%"
         ' becomes "%12[%]%". The argument must not be Nothing, since Replace is called on it.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' Same contains pattern as LikeParamfldProductCode; Nothing input throws.
     ''' </summary>
     Friend Shared Function LikeParamfldGradeCode(ByVal strfldGradeCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldPackageCode}
     End Function
     Friend Shared Function LikeParamfldPackageCode(ByVal strfldPackageCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPackageCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     End Function
     Friend Shared Function LikeParamfldTransactionPC(ByVal strfldTransactionPC As String) As SqlParameter
         ' Same contains pattern as the other Like functions; Nothing input throws.
-        Return New SqlParameter With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPC.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTrasnactionNote(ByVal strfldTrasnactionNote As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTrasnactionNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTrasnactionNote.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTrasnactionNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTrasnactionNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTransactionSupplier(ByVal strfldTransactionSupplier As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTransactionSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionSupplier.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionSupplier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTransactionCustomer(ByVal strfldTransactionCustomer As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTransactionCustomer", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionCustomer.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionCustomer", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionCustomer.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     End Function
     Friend Shared Function LikeParamfldExternalSerial(ByVal strfldExternalSerial As String) As SqlParameter
         ' Same contains pattern, but typed NVarChar to match ParamfldExternalSerial.
-        Return New SqlParameter With {.ParameterName = "@fldExternalSerial", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldExternalSerial.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldExternalSerial", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldExternalSerial.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
