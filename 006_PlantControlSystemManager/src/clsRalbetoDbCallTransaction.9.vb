@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     Return New SqlParameter() With { _
       .ParameterName = "@CallNote", _
       .SqlDbType = SqlDbType.VarChar, _
-      .Value = "%" & strCallNote.Replace("%", "[%]") & "%"}
+      .Value = "%" & strCallNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamCallOrder(ByVal blnCallOrder As Boolean) As SqlParameter
