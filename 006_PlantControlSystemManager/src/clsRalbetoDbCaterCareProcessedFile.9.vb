@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         aspParam.SqlDbType = SqlDbType.NVarChar
         ' This wraps the value for a contains search and escapes a literal % as [%] for SQL Server
         ' LIKE, so "10%" becomes "%10[%]%". strIdentifier must not be Nothing.
-        aspParam.Value = "%" & strIdentifier.Replace("%", "[%]") & "%"
+        aspParam.Value = "%" & strIdentifier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return aspParam
     End Function
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         aspParam.SqlDbType = SqlDbType.VarChar
         ' This has the same contains wrapping and % escaping as LikeParamIdentifier, so "5%"
         ' becomes "%5[%]%". strDisposition must not be Nothing.
-        aspParam.Value = "%" & strDisposition.Replace("%", "[%]") & "%"
+        aspParam.Value = "%" & strDisposition.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return aspParam
     End Function
