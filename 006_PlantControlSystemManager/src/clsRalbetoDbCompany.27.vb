@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' The value is wrapped in % on both sides, and each literal % is bracketed so it
             ' matches itself rather than any run of characters. For example, "10%" becomes
             ' "%10[%]%", and an empty string becomes "%%", which matches every non-NULL value.
-            .Value = "%" & strCompanyStandingOrderNo.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyStandingOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             .ParameterName = "@CompanyNote"
             .SqlDbType = SqlDbType.VarChar
             ' "50% off" becomes "%50[%] off%".
-            .Value = "%" & strCompanyNote.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyReferenceCode"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyReferenceCode.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyReferenceCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyOrderNote"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyOrderNote.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyOrderNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanySalesNote"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanySalesNote.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanySalesNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyEntity"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyEntity.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyEntity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -313,7 +313,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyPostcode"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyPostcode.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyContact"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyContact.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyContact.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyExoAccNo"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyExoAccNo.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyExoAccNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyConsumerKey"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyConsumerKey.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyConsumerKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyConsumerSecret"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyConsumerSecret.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyConsumerSecret.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyABN"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyABN.Replace("%", "[%]") & "%"
+            .Value = "%" & strCompanyABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
         Return sprmParam
