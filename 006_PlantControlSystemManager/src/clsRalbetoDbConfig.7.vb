@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     Friend Shared Function LikeParamfldConfigKey(ByVal strfldConfigKey As String) As SqlParameter
         ' Each literal "%" is bracketed so it matches a percent sign rather than acting as a
         ' wildcard. The value is then wrapped for a contains-match, so "10%" becomes "%10[%]%".
-        Return New SqlParameter With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
     Friend Shared Function LikeParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
         ' Same wrapping as for the key, so "a%b" becomes "%a[%]b%".
-        Return New SqlParameter With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigValue.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigValue.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
