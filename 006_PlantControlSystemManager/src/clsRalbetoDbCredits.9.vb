@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         sprmParam.SqlDbType = SqlDbType.VarChar
         ' The text is wrapped in % wildcards, and each literal % is bracketed so it matches
         ' only a percent sign: "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
-        sprmParam.Value = "%" & strCustomerReference.Replace("%", "[%]") & "%"
+        sprmParam.Value = "%" & strCustomerReference.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sprmParam
     End Function
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         sprmParam.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamCustomerReference: "5%" becomes "%5[%]%". A Nothing
         ' argument throws on Replace.
-        sprmParam.Value = "%" & strComment.Replace("%", "[%]") & "%"
+        sprmParam.Value = "%" & strComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sprmParam
     End Function
