@@ -676,15 +676,15 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
     ''' <summary>
     ''' Wraps the text in "%" for a contains match and escapes a literal "%" as "[%]", so "50%"
-    ''' becomes "%50[%]%". Underscores and brackets in the text are not escaped and still act as
-    ''' LIKE patterns. A Nothing argument fails on Replace.
+    ''' becomes "%50[%]%". Underscores and opening brackets in the text are escaped the same
+    ''' way. A Nothing argument fails on Replace.
     ''' </summary>
     Friend Shared Function LikeParamDeliveryInstructions(ByVal strDeliveryInstructions As String) As SqlParameter
         Dim spParam As New SqlParameter()
 
         spParam.ParameterName = "@DeliveryInstructions"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strDeliveryInstructions.Replace("%", "[%]") & "%"
+        spParam.Value = "%" & strDeliveryInstructions.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return spParam
     End Function
