@@ -737,7 +737,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         Return New SqlParameter() With {
             .ParameterName = "@UpdatedTable",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strUpdatedTable.Replace("%", "[%]") & "%"}
+            .Value = "%" & strUpdatedTable.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamPrimaryKey(ByVal intPrimaryKey As Integer) As SqlParameter
