@@ -542,14 +542,14 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
     End Function
 
     ''' <summary>
-    ''' Builds a contains pattern: "North%1" becomes "%North[%]1%". Only '%' is escaped, so '_' and
-    ''' '[' keep their LIKE meaning. A Nothing name throws here.
+    ''' Builds a contains pattern: "North%1" becomes "%North[%]1%". '_' and '[' are
+    ''' escaped the same way. A Nothing name throws here.
     ''' </summary>
     Friend Shared Function LikeParamDeviceName(ByVal strDeviceName As String) As SqlParameter
         Return New SqlClient.SqlParameter() With { _
           .ParameterName = "@DeviceName", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strDeviceName.Replace("%", "[%]") & "%"}
+          .Value = "%" & strDeviceName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamEmployeeID(ByVal intEmployeeID As Integer) As SqlParameter
