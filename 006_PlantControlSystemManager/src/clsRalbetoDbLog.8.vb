@@ -355,8 +355,8 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     ''' <summary>Creates a LIKE parameter for field fldLogDescription</summary>
     Friend Shared Function LikeParamfldLogDescription(ByVal strfldLogDescription As String) As SqlParameter
         ' The text is wrapped in % and each % in it is escaped as [%], so "50%" becomes "%50[%]%".
-        ' Only % is escaped, and a Nothing argument throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLogDescription.Replace("%", "[%]") & "%"}
+        ' _ and [ are escaped the same way, and a Nothing argument throws on Replace.
+        Return New SqlParameter() With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLogDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>Creates a parameter for field EmployeeID</summary>
