@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Return New SqlParameter() With {
             .ParameterName = "@OrderTemplateDescription",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderTemplateDescription.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderTemplateDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         }
     End Function
 
