@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
         ' Nothing.
         Return New SqlParameter With {.ParameterName = "@OrdersLocationDescription", _
            .SqlDbType = SqlDbType.VarChar,
-           .Value = "%" & strOrdersLocationDescription.Replace("%", "[%]") & "%"}
+           .Value = "%" & strOrdersLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
