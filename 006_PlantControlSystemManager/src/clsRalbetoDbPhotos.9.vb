@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         ' The value is wrapped in % on both sides to match anywhere, and a literal % is escaped as
         ' [%]. For example, "A%1" becomes "%A[%]1%". An empty string gives "%%", which matches
         ' every non-NULL value. strInvoiceNo must not be Nothing, since Replace is called on it.
-        sqlParam.Value = "%" & strInvoiceNo.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strInvoiceNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlParam
     End Function
 
@@ -857,7 +857,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         sqlParam.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamInvoiceNo: "A%1" becomes "%A[%]1%" and "" becomes "%%".
         ' strCompanyName must not be Nothing, since Replace is called on it.
-        sqlParam.Value = "%" & strCompanyName.Replace("%", "[%]") & "%"
+        sqlParam.Value = "%" & strCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlParam
     End Function
 #End Region
