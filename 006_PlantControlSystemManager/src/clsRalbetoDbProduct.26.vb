@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductPLUCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductPLUCode.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductPLUCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductDescription.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@CyhperType", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strCyhperType.Replace("%", "[%]") & "%"}
+            .Value = "%" & strCyhperType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductAccountingCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductAccountingCode.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductAccountingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductTypeOrder", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductTypeOrder.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductTypeOrder.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -993,7 +993,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomText1", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomText1.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductCustomText1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -1020,7 +1020,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomText2", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomText2.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductCustomText2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
@@ -1047,7 +1047,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomerCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomerCode.Replace("%", "[%]") & "%"}
+            .Value = "%" & strProductCustomerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
 
