@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ' Create the return value (add % chars to top and bottom)
     ' Use [ and ] to escape % chars within contents
 
-    Return New SqlClient.SqlParameter With {.ParameterName = "@ProductAreaDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strProductAreaDescription.Replace("%", "[%]") + "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@ProductAreaDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strProductAreaDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
 
   End Function
 
