@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             { _
             .ParameterName = "@ProductGroupDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductGroupDescription.Replace("%", "[%]") & "%" _
+            .Value = "%" & strProductGroupDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
             }
     End Function
 
