@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		prmParameter.SqlDbType = SqlDbType.VarChar
 		' The '%' character is bracketed so it matches literally, and the value is wrapped for a
 		' contains search, so "50%" becomes "%50[%]%".
-		prmParameter.Value = "%" & strSecurityLevelDescription.Replace("%", "[%]") & "%"
+		prmParameter.Value = "%" & strSecurityLevelDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 		Return prmParameter
 	End Function
 
