@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     ' This wraps the text for a "contains" search and escapes '%' so it matches literally, e.g.
     ' "50%" becomes "%50[%]%". strName must not be Nothing. Delete and the lookups build "="
     ' comparisons, so a Like parameter passed to them matches the pattern text itself.
-    Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("%", "[%]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamSpotlessOrderUploadEndpoint(ByVal strSpotlessOrderUploadEndpoint As String) As SqlParameter
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamSpotlessOrderUploadEndpoint(ByVal strSpotlessOrderUploadEndpoint As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadEndpoint.Replace("%", "[%]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadEndpoint.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamSpotlessOrderUploadPassword(ByVal strSpotlessOrderUploadPassword As String) As SqlParameter
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamSpotlessOrderUploadPassword(ByVal strSpotlessOrderUploadPassword As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadPassword.Replace("%", "[%]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadPassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamWebOrderUploadEndpoint(ByVal strWebOrderUploadEndpoint As String) As SqlParameter
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamWebOrderUploadEndpoint(ByVal strWebOrderUploadEndpoint As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadEndpoint.Replace("%", "[%]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadEndpoint.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamWebOrderUploadPassword(ByVal strWebOrderUploadPassword As String) As SqlParameter
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamWebOrderUploadPassword(ByVal strWebOrderUploadPassword As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadPassword.Replace("%", "[%]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadPassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
   Friend Shared Function ParamEnabled(ByVal blnEnabled As Boolean) As SqlParameter
