@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         sqlPara.SqlDbType = SqlDbType.VarChar
         ' Wraps the text in '%' for a contains match and turns a literal '%' into '[%]', e.g.
         ' "AB%1" becomes "%AB[%]1%". A Nothing argument throws on Replace.
-        sqlPara.Value = "%" & strCarPlate.Replace("%", "[%]") & "%"
+        sqlPara.Value = "%" & strCarPlate.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlPara
     End Function
 
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         Dim sqlPara As New SqlParameter()
         sqlPara.ParameterName = "@VehicleModel"
         sqlPara.SqlDbType = SqlDbType.VarChar
-        sqlPara.Value = "%" & strVehicleModel.Replace("%", "[%]") & "%"
+        sqlPara.Value = "%" & strVehicleModel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlPara
     End Function
 
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         Dim sqlPara As New SqlParameter()
         sqlPara.ParameterName = "@VehicleNote"
         sqlPara.SqlDbType = SqlDbType.VarChar
-        sqlPara.Value = "%" & strVehicleNote.Replace("%", "[%]") & "%"
+        sqlPara.Value = "%" & strVehicleNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlPara
     End Function
 
