@@ -140,6 +140,17 @@ Public Class PodPhotosAndMapsTests
     End Sub
 
     <Fact>
+    Public Sub ReturnPhotosGalleryShrunkToNothingPaintsAgainWhenRestored()
+        Using frm As frmPodReturnPhotos = Shown(New frmPodReturnPhotos())
+            frm.ugData.ActiveRow = frm.ugData.Rows(0)
+            Dim szGallery As Size = frm.igGallery.Size
+            frm.igGallery.Size = Size.Empty
+            frm.igGallery.Size = szGallery
+            frm.igGallery.Refresh()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ImageViewerZoomsALargePhotoToFitTheScreen()
         Using bmpPhoto As New Bitmap(New MemoryStream(PodRalbetoFixture.Jpeg()))
             Using frm As New frmPodImageViewer()
