@@ -257,7 +257,7 @@ Class ActiveTextboxManager
     ''' <param name="strKeyChar">The key character.</param>
     Private Sub m_kiKeyInput_Input(ByVal strKeyChar As String) Handles m_kiKeyInput.Input
         'check if the control is allowed to process the input
-        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing AndAlso Not m_txtActiveTextbox.ReadOnly Then
             ' Saved first, because setting Text resets the selection.
             Dim intSelectionStart As Integer = m_txtActiveTextbox.SelectionStart
             'first, remove any currently selected text
@@ -276,7 +276,7 @@ Class ActiveTextboxManager
     ''' </summary>
     Private Sub m_kiKeyInput_InputBackspace() Handles m_kiKeyInput.InputBackspace
         'check if the control is allowed to process the input
-        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing AndAlso Not m_txtActiveTextbox.ReadOnly Then
             Dim intSelectionStart As Integer = m_txtActiveTextbox.SelectionStart
             ' A selection is deleted whole; otherwise the character before the caret is removed.
             ' With "123" and the caret at 2, the result is "13" with the caret at 1.
@@ -296,7 +296,7 @@ Class ActiveTextboxManager
     ''' </summary>
     Private Sub m_kiKeyInput_InputClear() Handles m_kiKeyInput.InputClear
         'check if the control is allowed to process the input
-        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing Then
+        If Me.EnableKeyInteraction AndAlso Not m_txtActiveTextbox Is Nothing AndAlso Not m_txtActiveTextbox.ReadOnly Then
             'clear the textbox's text
             m_txtActiveTextbox.Text = ""
             m_txtActiveTextbox.Focus()
