@@ -729,10 +729,8 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             ' Unlike the other methods, this FROM ends with a space, because ORDER BY is appended
             ' directly after it.
             strSelect = strSelect & "FROM [MSAMasterTestFile] "
-            ' Nothing or an empty string passes the check above but leaves "ORDER BY " with no
-            ' expression. SQL Server rejects that as a syntax error, so the caller gets the
-            ' wrapped ApplicationException, not an unsorted table.
-            strSelect = strSelect & "ORDER BY " & strOrderBy
+            ' Nothing or an empty string passes the check above and leaves the table unsorted.
+            strSelect = strSelect & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSelect, scConnection)
                 ' The timeout is 30 seconds, and it includes the sort done by SQL Server.
@@ -1222,8 +1220,8 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             End If
             ' ORDER BY must come after the WHERE clause, so it is appended last. The leading space
             ' is needed because both the FROM text and the WHERE text end without one. Nothing or
-            ' an empty strOrderBy leaves a bare ORDER BY, which SQL Server rejects.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            ' an empty strOrderBy leaves the rows unsorted.
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSelect, scConnection)
                 ' The timeout is 30 seconds for the filtered and sorted read.
