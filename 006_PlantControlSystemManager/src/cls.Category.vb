@@ -119,8 +119,7 @@ Partial Friend NotInheritable Class clsDbLogType
 
             ' strOrderBy is written into the SQL text exactly as given, after any WHERE
             ' clause. It must therefore be a T-SQL sort list such as "[fldLogTypeDescription]
-            ' DESC". An empty value leaves a bare ORDER BY, which SQL Server rejects, and the
-            ' error reaches callers wrapped as an ApplicationException.
+            ' DESC".
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]"
 
@@ -151,7 +150,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new SqlCommand object...
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -459,7 +458,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSql As String
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -584,7 +583,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -725,7 +724,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -814,7 +813,7 @@ Partial Friend NotInheritable Class clsDbLogType
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
              " WHERE [fldLogTypeID] = @fldLogTypeID" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -889,7 +888,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSql As String
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCommand As New SqlCommand(strSql, scConnection)
                 sqlCommand.CommandTimeout = 30
