@@ -85,12 +85,12 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             ' semicolon, hyphen or parenthesis is refused. An empty string fails the "+" and
             ' Nothing makes Regex.IsMatch throw; the outer Catch wraps both as an
             ' ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             Dim strSql As String _
-                = "SELECT [fldSystemIssuesID], [fldSystemIssuesDate], [fldSystemIssuesRaisedBy], [fldSystemIssuesDescription], [fldSystemIssuesStateID], [fldSystemIssuesComments], [fldSystemIssuesPriority], [fldSystemIssuesCompleteDate] FROM [SystemIssues] ORDER BY " & strOrderBy
+                = "SELECT [fldSystemIssuesID], [fldSystemIssuesDate], [fldSystemIssuesRaisedBy], [fldSystemIssuesDescription], [fldSystemIssuesStateID], [fldSystemIssuesComments], [fldSystemIssuesPriority], [fldSystemIssuesCompleteDate] FROM [SystemIssues] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -240,11 +240,11 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 
             ' Same rule as in the other FillSort. The text goes into the SQL unbound, so only
             ' letters, digits, underscores, brackets, whitespace, commas and dots are allowed.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, _
             scConnection, stTransaction)
@@ -407,11 +407,11 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             End If
 
             ' Same sort-text rule as FillSort. An empty string or Nothing is rejected here.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, _
             scConnection, stTransaction)
