@@ -9,8 +9,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <param name="strOrderBy">The column to sort by.</param>
   Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProductLevels
     ' strOrderBy is appended as raw SQL text, so it must be a complete ORDER BY list such as
-    ' "[fldProductCode], [fldProductLevelsDate] DESC". An empty string leaves a bare ORDER BY and
-    ' the query fails.
+    ' "[fldProductCode], [fldProductLevelsDate] DESC".
     Try
       ' Create Command
       Dim strSQL As String = "SELECT " & _
@@ -19,7 +18,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 "[fldProductLevelsQty], " & _
                 "[fldProductLevelsWeight], " & _
                 "[fldProductValue] " & _
-            "FROM [ProductLevels] ORDER BY " & strOrderBy
+            "FROM [ProductLevels] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -171,7 +170,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       End If
 
       ' Add Order By clause
-      strSQL += " ORDER BY " & strOrderBy
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -308,7 +307,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       End If
 
       ' Add Order By clause
-      strSQL += " ORDER BY " & strOrderBy
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -402,7 +401,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 "[fldProductLevelsQty], " & _
                 "[fldProductLevelsWeight], " & _
                 "[fldProductValue] " & _
-            "FROM [ProductLevels] WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+            "FROM [ProductLevels] WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
