@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbAccess
         Try
             ' build the select sql statement
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive]" _
-                 & " FROM [Access] ORDER BY " + strOrderBy
+                 & " FROM [Access] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbAccess
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions.
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbAccess
             If al.Count > 0 Then
                 strSql += " WHERE " + Join(al.ToArray, " AND ")
             End If
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -839,7 +839,7 @@ Partial Friend NotInheritable Class clsDbAccess
         Try
             ' build the select sql statement
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive]" _
-                 & " FROM [Access] WHERE [fldAccessID] = @fldAccessID ORDER BY " + strOrderBy
+                 & " FROM [Access] WHERE [fldAccessID] = @fldAccessID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
