@@ -102,9 +102,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			If asClauses.Count > 0 Then
 				sSQL = sSQL & " WHERE " & Join(asClauses.ToArray, " AND ")
 			End If
-			' CheckOrderBy returns null or empty input unchanged. That leaves "ORDER BY" with
-			' nothing after it, and the server rejects the statement, so callers must always pass
-			' a sort.
+			' CheckOrderBy returns null or empty input unchanged.
 			sSQL = sSQL & " ORDER BY " & CheckOrderBy([strOrderBy])
 
 			'' Create the command object and parameters
@@ -715,12 +713,12 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	' Allows only column names, brackets, commas, periods and spaces (ASC/DESC) in a sort clause
 	Private Shared Function CheckOrderBy(ByVal [strOrderBy] As String) As String
-		' Null or empty input is returned unchanged, with no check.
-		If String.IsNullOrEmpty([strOrderBy]) Then Return [strOrderBy]
+		' Null or empty text gives a term that leaves the rows unsorted.
+		If String.IsNullOrEmpty([strOrderBy]) Then Return "(SELECT NULL)"
 		' \w in .NET also matches Unicode letters, digits and underscore. "[fldAccessDescription]
 		' DESC, fldAccessID" passes. Any semicolon, quote, dash or parenthesis fails and raises an
 		' ApplicationException.
-		If Not Regex.IsMatch([strOrderBy], "^[\w\s\[\],.]*$") Then Throw New ApplicationException("Invalid sort expression: " & [strOrderBy])
+		If Not Regex.IsMatch([strOrderBy], "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & [strOrderBy])
 		Return [strOrderBy]
 	End Function
 
