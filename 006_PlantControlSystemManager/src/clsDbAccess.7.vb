@@ -45,9 +45,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 
             ' This must come after the WHERE clause. strOrderBy is inserted exactly as given, so
-            ' it must be a valid sort list such as "[fldAccessDescription] DESC". An empty string
-            ' leaves a bare ORDER BY and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' it must be a valid sort list such as "[fldAccessDescription] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -167,7 +166,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
             ' The sort is added after the WHERE clause, and the same rules for strOrderBy apply as
             ' in FillSort.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -239,7 +238,7 @@ Partial Friend NotInheritable Class clsDbAccess
             ' Construct the SQL used to retrieve the data
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive] " _
                & "FROM [Access] " _
-               & "WHERE [fldAccessID] = @fldAccessID ORDER BY " & strOrderBy
+               & "WHERE [fldAccessID] = @fldAccessID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 
@@ -307,7 +306,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
             ' Construct the SQL used to retrieve the data
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive] " _
-               & "FROM [Access] ORDER BY " & strOrderBy
+               & "FROM [Access] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -406,7 +405,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 strSql &= " WHERE " & Join(lstOperations.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
@@ -512,7 +511,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 strSql &= " WHERE " & Join(lstOperations.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
