@@ -89,9 +89,8 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
             ' ORDER BY text cannot be sent as a parameter, so it is concatenated only after
             ' IsSafeOrderBy accepts it. It is appended after the WHERE clause because SQL requires
-            ' that order. An empty or null order string passes the check and leaves a bare ORDER
-            ' BY, which the server refuses, and that refusal surfaces as the wrapped exception.
-            strSelectSQL &= " ORDER BY " & strOrderBy
+            ' that order.
+            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
@@ -312,7 +311,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' The order string is concatenated into the SQL, so it is appended only after
             ' IsSafeOrderBy accepts it. The throw above runs inside the Try and so reaches the
             ' caller wrapped a second time, with its own message kept as InnerException.
-            strSelectSQL &= " ORDER BY " & strOrderBy
+            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
@@ -470,7 +469,7 @@ Partial Friend NotInheritable Class clsDbAgent
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
                            "FROM [Agent] " & _
-                           "WHERE [fldAgentID] = @fldAgentID ORDER BY " & strOrderBy
+                           "WHERE [fldAgentID] = @fldAgentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -618,7 +617,7 @@ Partial Friend NotInheritable Class clsDbAgent
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
                            "FROM [Agent] " & _
-                           "ORDER BY " & strOrderBy
+                           "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -800,9 +799,8 @@ Partial Friend NotInheritable Class clsDbAgent
                 Throw New ApplicationException("Invalid order by string: " & strOrderBy)
             End If
             ' The order string is appended after the WHERE clause and only once IsSafeOrderBy
-            ' accepts it. An empty string passes the check and the server then refuses the bare
-            ' ORDER BY.
-            strSelectSQL &= " ORDER BY " & strOrderBy
+            ' accepts it.
+            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -997,7 +995,7 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
             ' The order string is concatenated after the WHERE clause, and only after
             ' IsSafeOrderBy accepts it.
-            strSelectSQL &= " ORDER BY " & strOrderBy
+            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -1283,7 +1281,7 @@ Partial Friend NotInheritable Class clsDbAgent
         ' quote, hyphen or parenthesis is refused. ASC and DESC pass because they are plain words.
         ' A column name that is not in the table also passes here and fails at the server instead.
         ' Null is tested as an empty string, and an empty string matches.
-        Return System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 #End Region
