@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class clsDbBatch
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbBatch
             If alstrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbBatch
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
             ' Appended only after the WHERE clause, because ORDER BY must come last.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbBatch
             If alstrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
