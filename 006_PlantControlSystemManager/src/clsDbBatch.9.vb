@@ -91,8 +91,7 @@ Partial Friend NotInheritable Class clsDbBatch
 
 	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsBatch
 		' This works like GetDataSetLike, with strOrderBy added after ORDER BY as raw SQL text. It
-		' must be a valid sort list such as "fldBatchDate DESC". An empty string leaves a bare
-		' ORDER BY, and the query then fails to parse.
+		' must be a valid sort list such as "fldBatchDate DESC".
 		Try
 			Dim strSQL As String
 			Dim aList As New Generic.List(Of String)
@@ -113,7 +112,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If (aList.Count > 0) Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddRange(aspParams)
@@ -333,7 +332,7 @@ Partial Friend NotInheritable Class clsDbBatch
 		Try
 			Dim strSQL As String
 			' Format sql statement
-			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " + strOrderBy
+			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -406,8 +405,7 @@ Partial Friend NotInheritable Class clsDbBatch
 
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		' The WHERE clause is built first and strOrderBy is then added as raw SQL text. Every
-		' parameter is compared with "=". An empty strOrderBy leaves a bare ORDER BY, and the
-		' query fails.
+		' parameter is compared with "=".
 		Try
 			Dim strSQL As String
 			Dim aList As New Generic.List(Of String)
@@ -424,7 +422,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " + strOrderBy
+			strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -520,7 +518,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " + strOrderBy
+			strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -583,7 +581,7 @@ Partial Friend NotInheritable Class clsDbBatch
 		Try
 			Dim strSQL As String
 			' Format sql statement
-			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " + strOrderBy
+			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
