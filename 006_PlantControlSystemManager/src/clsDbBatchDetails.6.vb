@@ -630,9 +630,6 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' Initialize the SqlCommand
 			Dim strSqlCmd As String
-			' strOrderBy is appended verbatim after ORDER BY, so it must be a non-empty list of
-			' valid sort terms, such as "[fldKillNumber] DESC, [fldBatchDetailsID]". An empty
-			' string leaves "ORDER BY" with nothing after it, and the command fails.
 			strSqlCmd = "SELECT [fldBatchDetailsID], " & _
 			 "[fldBatchDetailsDate], " & _
 			 "[fldKillNumber], " & _
@@ -647,7 +644,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			 "[BatchDetailsStatus], " & _
 			 "[BatchDetailsHotWgt] " & _
 			 "FROM [BatchDetails]" & _
-			 " ORDER BY " & strOrderBy
+			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)
@@ -824,8 +821,8 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built. With one filter the command ends in "... WHERE [fldBatchID] = @fldBatchID
-			' ORDER BY [fldKillNumber]". strOrderBy must not be empty.
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			' ORDER BY [fldKillNumber]".
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)
@@ -1014,9 +1011,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 				strSqlCmd &= " WHERE " & Join(astrSqlWhere.ToArray, " AND ")
 			End If
 
-			' ORDER BY is placed after the filter, and strOrderBy must be a non-empty list of sort
-			' terms.
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)
