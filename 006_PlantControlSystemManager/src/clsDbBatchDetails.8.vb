@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				' An empty string fails the pattern, because + needs at least one character.
 				' Quotes, semicolons, dashes and parentheses also fail. For example,
 				' "[fldKillNumber] DESC, fldSizeID" passes, and "fldSizeID)" is rejected. A
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] ORDER BY " & strOrderBy
+			   "FROM [BatchDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The checked sort text is concatenated into the statement, so only the pattern above
 			' limits what reaches the ORDER BY clause. Unknown column names are rejected by the
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				' The check runs after the WHERE text is built, but before anything is executed.
 				' An invalid sort order therefore never reaches the server.
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' ORDER BY must follow the WHERE clause in the statement. For example: "... WHERE
 			' [fldBatchID] = @fldBatchID ORDER BY fldKillNumber".
-			strStatement &= " ORDER BY " & strOrderBy
+			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -578,13 +578,13 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
 			' The sort applies to the filtered rows. For example: "... WHERE [fldKillNumber] LIKE
 			' @fldKillNumber ORDER BY fldBatchDetailsWeight DESC".
-			strStatement &= " ORDER BY " & strOrderBy
+			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & strOrderBy
+			   "FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The key filter comes before ORDER BY in the statement text. The sort text is checked
 			' above, before the command is created.
@@ -785,7 +785,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] ORDER BY " & strOrderBy
+			   "FROM [BatchDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -944,13 +944,13 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
 			' The sort is appended after the WHERE clause, and only once the pattern check above
 			' has passed.
-			strStatement &= " ORDER BY " & strOrderBy
+			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
