@@ -494,9 +494,8 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			Dim strSql As String
 			' Only word characters, square brackets, whitespace, commas and dots pass, so
 			' "[fldBatchFileName] DESC, fldBatchID" is accepted and anything with quotes,
-			' semicolons, dashes or parentheses is refused before it reaches the SQL text. An
-			' empty string also passes and leaves a bare ORDER BY, which the server rejects.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+			' semicolons, dashes or parentheses is refused before it reaches the SQL text.
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSql = "SELECT" _
@@ -506,7 +505,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & ", [fldBatchFileActive]" _
 			 & ", [fldBatchFileDescription]" _
 			 & " FROM [BatchFile]" _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)
