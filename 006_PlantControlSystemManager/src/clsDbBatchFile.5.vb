@@ -883,11 +883,9 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
     ''' <summary>Allows only column names, brackets, commas, dots and ASC/DESC words in a sort expression.</summary>
     Private Shared Function CheckOrderByClause(strOrderBy As String) As String
-        ' A null or empty sort expression skips the check and comes back unchanged. The caller
-        ' then appends " ORDER BY " with nothing after it, and SQL Server rejects the statement,
-        ' so every Sort method needs a non-empty expression.
+        ' A null or empty sort expression skips the check and comes back unchanged.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-                Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+                Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The pattern admits only letters, digits, underscore, whitespace, square brackets,
             ' commas and dots. "[fldBatchFileName] DESC, fldBatchFileID" passes, but any text with
             ' a semicolon, quote, parenthesis or hyphen is refused. Any word passes, not only ASC
@@ -898,7 +896,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
         End If
         ' The text is returned unchanged and spliced into the statement; it is not quoted or
         ' bracketed.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
