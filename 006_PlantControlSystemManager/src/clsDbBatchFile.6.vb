@@ -7,8 +7,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 		' Runs an equality filter built from aspParams, with all conditions joined by AND, then
 		' sorts by strOrderBy. An empty parameter list returns every row. strOrderBy is inserted
-		' as raw SQL after the WHERE clause, e.g. "[fldBatchFileName] DESC". An empty strOrderBy
-		' leaves a bare ORDER BY, and the query then fails.
+		' as raw SQL after the WHERE clause, e.g. "[fldBatchFileName] DESC".
 		Try
 			Dim strSQL As String				' SQL string
 			' Holds one condition per parameter, in the order the parameters were passed.
@@ -45,7 +44,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -154,8 +153,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	' ----------------------------------------------------------------------
 	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDtBatchFile
 
-		' Applies the LIKE filter of GetDataTableLike and then sorts by strOrderBy. The same
-		' raw-SQL and non-empty rules for strOrderBy apply.
+		' Applies the LIKE filter of GetDataTableLike and then sorts by strOrderBy.
 		Try
 			Dim strSQL As String				' SQL string
 			Dim aList As New Generic.List(Of String)
@@ -189,7 +187,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -265,7 +263,6 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	' ----------------------------------------------------------------------
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchFileID As Long) As clsDtBatchFile
 
-		' Filters on a single ID and then sorts, so strOrderBy must still be valid, non-empty SQL.
 		Try
 			Dim strSQL As String				' SQL string
 
@@ -274,7 +271,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & " [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription] " _
 			 & "FROM [BatchFile]" _
 			 & " WHERE [fldBatchFileID] = @fldBatchFileID" _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -354,7 +351,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & "SELECT" _
 			 & " [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription] " _
 			 & "FROM [BatchFile]" _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -479,7 +476,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -612,7 +609,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
