@@ -75,10 +75,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 				lst.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
 			Next aspParam
 			If lst.Count > 0 Then strCommand &= " WHERE " & Join(lst.ToArray, " AND ")
-			' strOrderBy is inserted as SQL text, not as a parameter, so it must be a valid ORDER
-			' BY list such as "fldBatchFileID ASC"; an empty string leaves a bare ORDER BY and the
-			' query fails.
-			strCommand &= " ORDER BY " & strOrderBy
+			strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
 				cmdCommand.Parameters.AddRange(aspParams)
@@ -166,7 +163,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			Next aspParam
 			If lst.Count > 0 Then strCommand &= " WHERE " & Join(lst.ToArray, " AND ")
 			' Same ORDER BY rule as in FillSort.
-			strCommand &= " ORDER BY " & strOrderBy
+			strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
 				cmdCommand.Parameters.AddRange(aspParams)
