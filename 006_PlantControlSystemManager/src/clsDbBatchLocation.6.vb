@@ -34,8 +34,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 		' Runs on the caller's connection and transaction. The adapter opens a closed
 		' connection for the fill and closes it afterwards, and leaves an open one open.
 		' strOrderBy goes into the SQL text as given, not as a parameter, so it must be a
-		' valid sort list such as "[fldBatchLocationDescription] DESC". An empty value leaves
-		' a bare ORDER BY and the server rejects the statement.
+		' valid sort list such as "[fldBatchLocationDescription] DESC".
 		Dim dsDataSet As clsDsBatchLocation   ' Contains the selected rows from the table.
 
 		' The ThreadAbortException Catch must stay ahead of the general Catch. Otherwise an
@@ -44,7 +43,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			Dim strSql As String  ' SQL text to execute.
 
 			' Prepare SQL statement to be executed.
-			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & strOrderBy
+			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -178,8 +177,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
 		' Same filter rules as the unsorted overload, with the sort appended after the WHERE
 		' clause. Example: "... WHERE [fldBatchLocationActive] = @fldBatchLocationActive ORDER
-		' BY [fldBatchLocationDescription]". strOrderBy is SQL text, not a parameter, and must
-		' not be empty.
+		' BY [fldBatchLocationDescription]".
 		Dim dsDataSet As clsDsBatchLocation   ' Contains the selected rows from the table.
 
 		Try
@@ -209,7 +207,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -346,8 +344,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	  As clsDsBatchLocation
 
 		' Combines the LIKE rules of GetDataSetLike with the sort of GetDataSetSort. ORDER BY
-		' is always appended last, after the WHERE clause, which SQL requires. strOrderBy is
-		' SQL text and must not be empty.
+		' is always appended last, after the WHERE clause, which SQL requires.
 		Dim dsDataSet As clsDsBatchLocation   ' Contains the selected rows from the table.
 
 		Try
@@ -381,7 +378,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -769,14 +766,13 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	  ByVal strOrderBy As String _
 	)
 
-		' Same connection and merge behaviour as Fill(DataSet). strOrderBy is appended as SQL
-		' text and must be a valid, non-empty sort list. The order applies to rows as the
-		' adapter adds them; rows already in the table keep their positions.
+		' Same connection and merge behaviour as Fill(DataSet). The order applies to rows as
+		' the adapter adds them; rows already in the table keep their positions.
 		Try
 			Dim strSql As String  ' SQL text to execute.
 
 			' Prepare SQL statement to be executed.
-			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & strOrderBy
+			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.
@@ -937,7 +933,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.
@@ -1075,7 +1071,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	)
 
 		' LIKE filter as in FillLike, then ORDER BY strOrderBy, appended after the WHERE
-		' clause. strOrderBy is SQL text and must not be empty.
+		' clause.
 		Try
 			Dim strSql As String                             ' SQL text to execute.
 			Dim spParam As SqlClient.SqlParameter            ' Individual parameter.
@@ -1108,7 +1104,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.
