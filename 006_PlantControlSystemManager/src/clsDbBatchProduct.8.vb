@@ -10,17 +10,15 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     Private Shared Function ValidatedOrderBy(ByVal strOrderBy As String) As String
 
         ' Allows only a comma-separated list of column names, plain or in square brackets and
-        ' optionally dotted, each optionally followed by ASC or DESC. A
-        ' column list such as "[fldBatchID] DESC, fldProductCode" passes, while quotes,
-        ' semicolons, parentheses and hyphens are rejected before any SQL is built. Nothing and an
-        ' empty string also pass unchanged, and the query then ends in a bare ORDER BY, which the
-        ' server rejects.
+        ' optionally dotted, each optionally followed by ASC or DESC. A column list such as
+        ' "[fldBatchID] DESC, fldProductCode" passes, while quotes, semicolons, parentheses and
+        ' hyphens are rejected before any SQL is built.
         Const strName As String = "(?:\[[A-Za-z0-9_\.\s]+\]|[A-Za-z0-9_]+)"
         Const strItem As String = strName & "(?:\." & strName & ")*(?:\s+(?:ASC|DESC))?"
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(?:" & strItem & "(?:\s*,\s*" & strItem & ")*)?\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
