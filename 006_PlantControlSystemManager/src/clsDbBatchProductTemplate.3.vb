@@ -544,8 +544,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate
 
-        ' strOrderBy must not be Nothing. Nothing skips the pattern check but leaves ORDER BY with
-        ' no column, so the query fails when executed.
+        ' strOrderBy must not be Nothing.
         Try
             'Only accept column names with an optional sort direction
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
@@ -563,7 +562,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     "[BatchProductTemplateButtonOrder], " & _
                     "[BatchProductTemplateTotal], " & _
                     "[BatchProductTemplatePerKilo] " & _
-                    "FROM [BatchProductTemplate] ORDER BY " & strOrderBy
+                    "FROM [BatchProductTemplate] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the SELECT command object
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -688,7 +687,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the SELECT command object
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
