@@ -97,9 +97,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			End If
 
 			' strOrderBy is appended as raw SQL after any WHERE clause. It must be a valid ORDER
-			' BY list such as "[fldBatchProductTemplateName] DESC". An empty string leaves a bare
-			' ORDER BY and the query fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			' BY list such as "[fldBatchProductTemplateName] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -178,7 +177,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDtBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -255,7 +254,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDsBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -359,7 +358,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 				strSQL &= " WHERE " & Join(aryClauses.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -469,7 +468,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 				strSQL &= " WHERE " & Join(aryClauses.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -546,7 +545,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDsBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
