@@ -401,8 +401,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtBatchProductTemplate
       ' strOrderBy is appended as SQL text after ORDER BY, not passed as a parameter. It must
       ' be a column list valid for this table, for example "[BatchProductTemplateButtonOrder],
-      ' [fldBatchProductTemplateName] DESC". An empty string or Nothing leaves ORDER BY with
-      ' nothing after it, and the query fails with a syntax error that the handler wraps.
+      ' [fldBatchProductTemplateName] DESC".
       Dim strSQL As String
 
       Try
@@ -416,7 +415,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                "[BatchProductTemplateTotal], " & _
                "[BatchProductTemplatePerKilo] " & _
             "FROM [BatchProductTemplate] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -540,7 +539,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
          ' ORDER BY must follow the WHERE clause in SQL, so it is appended only after all
          ' conditions are in. The leading space keeps it apart from the last condition or the
          ' table name.
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -678,7 +677,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
          If (lstParams.Count > 0) Then
             strSQL &= " WHERE " & Join(lstParams.ToArray(), " AND ")
          End If
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -771,7 +770,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                "[BatchProductTemplatePerKilo] " & _
             "FROM [BatchProductTemplate] " & _
             "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
