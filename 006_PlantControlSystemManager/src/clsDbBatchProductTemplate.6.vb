@@ -5,8 +5,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ' Return records ordered by a string
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection) As clsDsBatchProductTemplate
-        ' This sorts the whole table with no filter. strOrderBy must be a non-empty list of
-        ' columns, optionally with ASC or DESC, that passes CheckOrderBy.
+        ' This sorts the whole table with no filter.
         Try
             ' Buid SQL Select statement
             Dim strSQL As String = _
@@ -274,7 +273,6 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            ' The same non-empty rule as the other sorted reads applies here.
             strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
 
             Using cmdTemp As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -346,8 +344,6 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlClient.SqlConnection, _
             ByVal lngfldBatchProductTemplateID As Long) As clsDsBatchProductTemplate
-        ' The sort string is still checked and must be non-empty, even though only one ID is
-        ' selected.
         Try
             ' Buid SQL Select statement
             Dim strSQL As String = _
@@ -778,9 +774,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
         ' The string is only validated, never quoted or rewritten. Whatever passes is spliced into
-        ' the SQL text exactly as given. An empty value leaves a bare ORDER BY, which SQL Server
-        ' rejects.
-        Return strOrderBy
+        ' the SQL text exactly as given.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
