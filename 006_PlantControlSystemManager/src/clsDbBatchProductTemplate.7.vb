@@ -84,11 +84,10 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
             Dim strSQL As String
             ' strOrderBy is appended exactly as given, so it may name one or more columns with ASC
-            ' or DESC, for example "[fldBatchProductTemplateName] DESC". An empty string leaves
-            ' "ORDER BY " with nothing after it, and the server rejects that as a syntax error.
+            ' or DESC, for example "[fldBatchProductTemplateName] DESC".
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -266,7 +265,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
             ' ORDER BY has to come after the WHERE clause, so it is appended only once the
             ' conditions are in place.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -442,9 +441,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            ' strOrderBy is taken as it stands. An empty value leaves a bare ORDER BY, which the
-            ' server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is taken as it stands.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -560,7 +558,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
                      "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -672,7 +670,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             ' strOrderBy is placed after FROM verbatim, with no WHERE clause in between.
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -831,7 +829,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             End If
 
             ' The ORDER BY must follow the WHERE clause, so it is appended after the conditions.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -996,9 +994,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                 strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            ' Sorting is applied after filtering. An empty strOrderBy fails as a syntax error and
-            ' is wrapped like any other failure.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Sorting is applied after filtering.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
