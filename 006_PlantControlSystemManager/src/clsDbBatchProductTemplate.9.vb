@@ -383,8 +383,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                                ByVal strOrderBy As String, _
                                ByVal scConnection As SqlConnection, _
                                ByVal stTransaction As SqlTransaction)
-        ' Reads every row inside the caller's transaction, sorted by strOrderBy. An empty or null
-        ' clause leaves a bare ORDER BY, and SQL Server rejects it.
+        ' Reads every row inside the caller's transaction, sorted by strOrderBy.
         Try
             ' Build the SELECT query
             Dim strCmd As String = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], " & _
@@ -496,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                                ByVal stTransaction As SqlTransaction, _
                                ByVal ParamArray aspParams As SqlParameter())
         ' Exact-match filter and sort, inside the caller's transaction. With no parameters every
-        ' row is read. The ORDER BY clause must be non-empty.
+        ' row is read.
         Try
             ' List to hold the field-parameter assignments for the SELECT command
             Dim astrFieldParamAssign As New List(Of String)
@@ -629,8 +628,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                                    ByVal scConnection As SqlConnection, _
                                    ByVal stTransaction As SqlTransaction, _
                                    ByVal ParamArray aspParams As SqlParameter())
-        ' FillLikeSort inside the caller's transaction. The transaction must belong to
-        ' scConnection, and strOrderBy must name at least one column.
+        ' FillLikeSort inside the caller's transaction.
         Try
             ' List to hold the field-parameter assignments for the SELECT command
             Dim astrFieldParamAssign As New List(Of String)
@@ -938,14 +936,13 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         ' characters, whitespace, square brackets, dots and commas are accepted.
         ' "fldBatchProductTemplateName DESC, [BatchProductTemplateButtonOrder]" passes. Quotes,
         ' semicolons, dashes or parentheses throw. A null clause skips the check entirely.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This is thrown inside the caller's Try block, so the caller wraps it again in its
             ' own ApplicationException with this one as InnerException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' Null or empty comes back unchanged. Every caller appends it after " ORDER BY ", so
-        ' callers must give at least one column or SQL Server rejects the statement.
-        Return strOrderBy
+        ' Null or empty comes back unchanged.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
