@@ -209,13 +209,12 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                           ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtBatchProductTemplateItems
     ' strOrderBy is appended as written, so it must be a valid ORDER BY list such as
-    ' "[fldProductCode] DESC". An empty string leaves " ORDER BY " with nothing after it, and
-    ' the server's syntax error is wrapped below.
+    ' "[fldProductCode] DESC".
     Dim dtReturn As clsDtBatchProductTemplateItems
     Try
       Dim strSQL As String
       ' Start with the basic statement
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -302,7 +301,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
       End If
       ' ORDER BY has to follow the WHERE clause in T-SQL, so this step must stay after the
       ' conditions are added.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -395,7 +394,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
       If astrWhere.Count > 0 Then
         strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
       End If
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -465,7 +464,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                     " [fldBatchProductTemplateID] = @fldBatchProductTemplateID AND" & _
                     " [fldBatchProductTemplateDetailsID] = @fldBatchProductTemplateDetailsID"
       Dim strSQL As String
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & SQL_WHERE & " ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & SQL_WHERE & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -530,7 +529,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     Try
       Dim strSQL As String
       ' Start with the basic statement.
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
