@@ -12,9 +12,8 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing is treated as an empty string, and the empty string matches, so neither throws
-        ' here. The query then ends in a bare ORDER BY, which the server rejects and the caller's
-        ' catch wraps.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]*$") Then
+        ' here.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Callers run this inside their Try, so this exception reaches them wrapped in a
             ' second ApplicationException that carries the method prefix.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -153,7 +152,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntryBodyNumber], " _
             & "[fldBoningEntryStatusID], " _
             & "[fldBoningEntrySize] " _
-            & "FROM [BoningEntry] ORDER BY " & strOrderBy
+            & "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -285,7 +284,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' in place.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -430,7 +429,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -620,7 +619,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntryBodyNumber], " _
             & "[fldBoningEntryStatusID], " _
             & "[fldBoningEntrySize] " _
-            & "FROM [BoningEntry] ORDER BY " & strOrderBy
+            & "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -746,7 +745,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -883,7 +882,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
