@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' The + needs at least one character, so an empty string is rejected. Regex.IsMatch throws
         ' ArgumentNullException on Nothing, and the callers' handlers wrap that like any other
         ' error.
-        Return Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$")
+        Return Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
     ''' <summary>
@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
                                     "FROM [BoningEntry] " & _
                                     "WHERE [fldBoningEntryID] = @fldBoningEntryID " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
             strSelectStatement = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                                    "FROM [BoningEntry] ORDER BY " & strOrderBy
+                                    "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter.
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 
@@ -784,7 +784,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 
