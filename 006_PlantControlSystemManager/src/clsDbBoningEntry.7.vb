@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' "[fldBoningEntryDate] DESC, [fldOperatorCode]" matches this pattern.
         ' "fldBoningEntryWeight;" does not, because of the semicolon. Parentheses, quotes and
         ' dashes are rejected the same way.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
                         "FROM [BoningEntry] " & _
                         "WHERE [fldBoningEntryID] = @fldBoningEntryID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ValidateBoningEntryOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                        "FROM [BoningEntry] ORDER BY " & strOrderBy
+                        "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ' Validation can come after the WHERE clause is built because nothing runs until the
             ' command executes. A rejected clause still stops the whole call.
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ValidateBoningEntryOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                        "FROM [BoningEntry] ORDER BY " & strOrderBy
+                        "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlcnConnection.Open()
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlcnConnection.Open()
