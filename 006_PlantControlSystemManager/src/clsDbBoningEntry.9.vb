@@ -92,9 +92,6 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String _
                     , ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction _
                     , ByVal ParamArray aspParams() As SqlParameter)
-        ' strOrderBy is appended as SQL text after the WHERE clause, so it must be a complete
-        ' sort list such as "[fldBoningEntryDate] DESC"; an empty value leaves a bare ORDER BY
-        ' and the command fails.
         Try
             ' Create a list of the WHERE statements that can then be concatenated together.
             Dim strWhereStatements As New List(Of String)
@@ -127,7 +124,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ' Add the ordering clause.
-            strCommand += " ORDER BY " + strOrderBy
+            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand instance and set the timeout to be larger.
             Using cmdSelect As New SqlCommand(strCommand, scConnection, stTransaction)
