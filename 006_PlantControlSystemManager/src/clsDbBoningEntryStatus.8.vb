@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 			' valid ORDER BY list such as "[fldBoningEntryStatusDescription] DESC". An empty
 			' string makes the statement fail, and that error comes back as an
 			' ApplicationException.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' After AddRange the parameter objects belong to this command's collection. Passing
 			' the same objects to another command throws, so callers must create new parameters
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 				strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlCommand(strSQL, scConnection, stTransaction)
 
