@@ -709,9 +709,8 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <summary>Accepts only columns of table Calendar, optionally with ASC or DESC,
     ''' as the ORDER BY clause.</summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null, empty or all-blank input is returned unchanged and is not checked against the
-        ' pattern.
-        If String.IsNullOrWhiteSpace(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrWhiteSpace(strOrderBy) Then Return "(SELECT NULL)"
         ' The clause is split on commas only. A single item with a space in the wrong place, such
         ' as "Calendar Date", fails the pattern and is not read as two columns.
         For Each strItem As String In strOrderBy.Split(","c)
