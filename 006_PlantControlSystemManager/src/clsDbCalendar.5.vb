@@ -441,15 +441,14 @@ Partial Friend NotInheritable Class clsDbCalendar
         ' brackets, commas and dots, e.g. "[CalendarDate] DESC, Name". Parentheses, quotes,
         ' semicolons and dashes fail it, so expressions and function calls cannot be sorted on.
         ' The text still goes into the SQL as written, because column names in ORDER BY cannot be
-        ' passed as parameters. Nothing skips the check and an empty string passes it; either one
-        ' leaves a bare ORDER BY, which the server rejects.
+        ' passed as parameters.
         Try
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' Create and execute an Sql Select statement
-            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & strOrderBy
+            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -556,11 +555,11 @@ Partial Friend NotInheritable Class clsDbCalendar
             End If
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' ORDER BY is appended after the WHERE clause, as SQL requires, and the order-by text
             ' was checked just above.
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -681,11 +680,9 @@ Partial Friend NotInheritable Class clsDbCalendar
             End If
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
-            ' The order-by text must not be Nothing or empty, or the statement ends in a bare
-            ' ORDER BY that the server rejects.
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -759,10 +756,10 @@ Partial Friend NotInheritable Class clsDbCalendar
         Try
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' Create and execute an Sql Select statement
-            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & strOrderBy
+            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -838,10 +835,10 @@ Partial Friend NotInheritable Class clsDbCalendar
         Try
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
 
             ' Create and execute an Sql Select statement
-            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & strOrderBy
+            Dim strSelect As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
