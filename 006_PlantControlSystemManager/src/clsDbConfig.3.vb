@@ -55,9 +55,8 @@ Partial Friend NotInheritable Class clsDbConfig
             End If
 
             ' strOrderBy is appended exactly as written. It must be a valid ORDER BY list over the
-            ' selected columns, for example "[fldConfigKey] DESC". An empty string leaves a bare
-            ' ORDER BY, which the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' selected columns, for example "[fldConfigKey] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create database connection.
             Using scDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -185,10 +184,10 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSQL As String                                        'SQL string.
 
             ' strOrderBy is appended exactly as written and must be a valid ORDER BY list over the
-            ' selected columns. An empty string leaves a bare ORDER BY, which the server rejects.
+            ' selected columns.
             strSQL = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config]" & _
                 " WHERE [fldConfigKey] = @fldConfigKey" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create database connection.
             Using scDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -761,10 +760,9 @@ Partial Friend NotInheritable Class clsDbConfig
             'Create column list.
             Dim strSQL As String                                        'SQL string.
 
-            ' strOrderBy is appended exactly as written, for example "[fldConfigKey]". An empty
-            ' string leaves a bare ORDER BY, which the server rejects.
+            ' strOrderBy is appended exactly as written, for example "[fldConfigKey]".
             strSQL = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -895,9 +893,8 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
             End If
 
-            ' strOrderBy is appended exactly as written. An empty string leaves a bare ORDER BY,
-            ' which the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended exactly as written.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -1036,9 +1033,8 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
             End If
 
-            ' Appended after the WHERE clause as written. strOrderBy must be a valid ORDER BY
-            ' list, and an empty string leaves a bare ORDER BY, which the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Appended after the WHERE clause as written.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
