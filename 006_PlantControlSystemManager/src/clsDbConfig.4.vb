@@ -72,14 +72,13 @@ Partial Friend NotInheritable Class clsDbConfig
             ' The ORDER BY text is pasted into the SQL as written, so only letters, digits,
             ' underscores, brackets, whitespace, commas and dots are accepted. "[fldConfigKey]
             ' DESC, fldConfigValue" passes, but any quote, semicolon, parenthesis or dash is
-            ' refused. An empty string also passes, but it leaves a bare ORDER BY that the server
-            ' rejects.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            ' refused.
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
                 "FROM [Config] " & _
-                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & strOrderBy
+                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -156,12 +155,12 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' There is no filter here, so the ORDER BY sorts the whole table.
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
-                "FROM [Config] ORDER BY " & strOrderBy
+                "FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -248,7 +247,7 @@ Partial Friend NotInheritable Class clsDbConfig
             ' the database. The ArgumentException is raised inside the Try, so callers receive it
             ' wrapped in an ApplicationException. A Nothing value ends up wrapped the same way,
             ' because Regex.IsMatch rejects a null input.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim lstWHEREClauses As New List(Of String)
             Dim strSQL As String = _
@@ -263,7 +262,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(lstWHEREClauses.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause in SQL, so it is appended last.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -343,7 +342,7 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim lstWHEREClauses As New List(Of String)
             Dim strSQL As String = _
@@ -361,7 +360,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If lstWHEREClauses.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWHEREClauses.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -430,12 +429,12 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
                 "FROM [Config] " & _
-                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & strOrderBy
+                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
