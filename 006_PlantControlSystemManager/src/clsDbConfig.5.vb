@@ -15,14 +15,13 @@ Partial Friend NotInheritable Class clsDbConfig
         ' Returns all rows in the order given by strOrderBy; nothing filters the result.
         Try
             ' strOrderBy is appended as SQL text, not as a parameter, so it must be a complete
-            ' ORDER BY list such as "[fldConfigKey] DESC". An empty string leaves a bare ORDER BY
-            ' and the query fails.
+            ' ORDER BY list such as "[fldConfigKey] DESC".
             Dim strSQL As String = _
                 "SELECT " & _
                     "[fldConfigKey], " & _
                     "[fldConfigValue], " & _
                     "[ConfigDescription] " & _
-                "FROM [Config] ORDER BY " & strOrderBy
+                "FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' stTransaction may be Nothing. When scConnection has a local transaction open,
             ' SqlClient refuses a command that is not enlisted in it, so that transaction must be
@@ -145,7 +144,7 @@ Partial Friend NotInheritable Class clsDbConfig
             End If
             ' ORDER BY has to follow the WHERE, so it is added only once the filter text is
             ' complete.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -264,7 +263,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -337,7 +336,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 "FROM [Config] " & _
                 "WHERE " & _
                     "[fldConfigKey] = @fldConfigKey" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -405,7 +404,7 @@ Partial Friend NotInheritable Class clsDbConfig
                     "[fldConfigValue], " & _
                     "[ConfigDescription] " & _
                 "FROM [Config] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -504,7 +503,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -619,7 +618,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
