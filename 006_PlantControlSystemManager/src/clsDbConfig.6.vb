@@ -137,12 +137,11 @@ Partial Friend NotInheritable Class clsDbConfig
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         ' strOrderBy is appended as-is after ORDER BY, so it must be a valid sort list over the
-        ' Config columns, for example "[fldConfigKey] ASC". An empty string leaves a bare ORDER BY
-        ' and the query fails.
+        ' Config columns, for example "[fldConfigKey] ASC".
         Try
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
-            " FROM [Config] ORDER BY " & strOrderBy
+            " FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -257,7 +256,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -379,7 +378,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' Appended verbatim, so it must name Config columns in valid ORDER BY syntax.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -462,7 +461,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
             " FROM [Config]" & _
-            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & strOrderBy
+            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -542,7 +541,7 @@ Partial Friend NotInheritable Class clsDbConfig
         Try
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
-            " FROM [Config] ORDER BY " & strOrderBy
+            " FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -649,9 +648,8 @@ Partial Friend NotInheritable Class clsDbConfig
             If alWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
-            ' Must follow the conditions. An empty strOrderBy leaves a bare ORDER BY and the
-            ' command fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Must follow the conditions.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -769,7 +767,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' Appended after WHERE so the clause order stays valid SQL.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -847,7 +845,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
             " FROM [Config]" & _
-            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & strOrderBy
+            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
