@@ -199,13 +199,12 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <returns>clsDtCookType</returns>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCookType
 		' strOrderBy is inserted as raw SQL text and must be a valid ORDER BY list, such as
-		' "[fldCookTypeDescription] DESC". An empty value leaves a bare ORDER BY that fails when
-		' executed and comes back wrapped.
+		' "[fldCookTypeDescription] DESC".
 		Dim dtData As clsDtCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -328,7 +327,7 @@ Partial Friend NotInheritable Class clsDbCookType
 			End If
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filters are
 			' joined.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -460,9 +459,8 @@ Partial Friend NotInheritable Class clsDbCookType
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
-			' Appended after the WHERE clause as SQL requires. strOrderBy must be non-empty valid
-			' column text.
-			strSQL &= " ORDER BY " & strOrderBy
+			' Appended after the WHERE clause as SQL requires.
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -557,7 +555,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -650,7 +648,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -771,7 +769,7 @@ Partial Friend NotInheritable Class clsDbCookType
 			End If
 			' Added after the WHERE clause. Parameter names still map to columns by dropping the
 			' '@'.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
