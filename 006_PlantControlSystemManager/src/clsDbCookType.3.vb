@@ -12,8 +12,7 @@ Partial Friend NotInheritable Class clsDbCookType
                ByVal ParamArray aspParams As SqlParameter()) _
                As clsDsCookType
         ' strOrderBy is added after the WHERE exactly as given. SQL needs ORDER BY after WHERE, so
-        ' that order must stay. An empty strOrderBy leaves a bare "ORDER BY", which fails when the
-        ' command runs and reaches the caller wrapped.
+        ' that order must stay.
         Try
             ' Build SELECT statement
             Dim strSelect As String = _
@@ -54,7 +53,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and Open a Connection
             Using cnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -158,7 +157,7 @@ Partial Friend NotInheritable Class clsDbCookType
               & " [fldCookTypeActive]" _
               & " FROM [CookType]" _
               & " WHERE [fldCookTypeCode] = @fldCookTypeCode" _
-              & " ORDER BY " & strOrderBy
+              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and Open a Connection
             Using cnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -614,7 +613,7 @@ Partial Friend NotInheritable Class clsDbCookType
                      & " [fldCookTypeDescription]," _
                      & " [fldCookTypeActive]" _
                      & " FROM [CookType]" _
-                     & " ORDER BY " & strOrderBy
+                     & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)
@@ -715,7 +714,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)
@@ -827,7 +826,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)
