@@ -74,16 +74,15 @@ Partial Friend NotInheritable Class clsDbCookType
 
         ' Same lookup as GetDataTable, with strOrderBy appended after the WHERE clause. SQL
         ' requires ORDER BY last, so nothing may be added after it. strOrderBy must be a complete
-        ' column list, such as "[fldCookTypeDescription] DESC". An empty or Nothing value leaves a
-        ' bare ORDER BY, which the server rejects, and the caller sees an ApplicationException.
-        ' The sort only matters when more than one row has the given code.
+        ' column list, such as "[fldCookTypeDescription] DESC". The sort only matters when more
+        ' than one row has the given code.
         Try
             '-------------------------------------------------------------------------------------------------------------------
             'Sql statement.
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType] " &
                                 "WHERE [fldCookTypeCode] = @fldCookTypeCode" &
-                                " ORDER BY " & strOrderBy
+                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -190,14 +189,13 @@ Partial Friend NotInheritable Class clsDbCookType
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsCookType
 
         ' Reads the whole table in the order given by strOrderBy, for example "[fldCookTypeActive]
-        ' DESC, [fldCookTypeCode]". strOrderBy must be non-empty, because an empty or Nothing
-        ' value leaves a bare ORDER BY and the call fails.
+        ' DESC, [fldCookTypeCode]".
         Try
             '-------------------------------------------------------------------------------------------------------------------
             'Sql statement.
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType]" &
-                                " ORDER BY " & strOrderBy
+                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -330,7 +328,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
         ' Same filtering as the parameter form of GetDataSet, with ORDER BY appended after the
         ' WHERE terms, the order SQL requires. With no parameters, the sort applies to the whole
-        ' table. strOrderBy must be non-empty.
+        ' table.
         Try
             '-------------------------------------------------------------------------------------------------------------------
             'Declare variable.
@@ -356,7 +354,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lcolWhere.Count > 0 Then sql &= " WHERE " & Join(lcolWhere.ToArray, " AND ")
 
             'Add sort order.
-            sql &= " ORDER BY " & strOrderBy
+            sql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -498,8 +496,7 @@ Partial Friend NotInheritable Class clsDbCookType
                                                 ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDsCookType
 
         ' The LIKE filtering of GetDataSetLike plus the sort. ORDER BY goes after the WHERE terms,
-        ' and with no parameters it sorts the whole table. strOrderBy must be a non-empty column
-        ' list.
+        ' and with no parameters it sorts the whole table.
         Try
             '-------------------------------------------------------------------------------------------------------------------
             'Declare variable.
@@ -533,7 +530,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lcolWhere.Count > 0 Then sql &= " WHERE " & Join(lcolWhere.ToArray, " AND ")
 
             'Add sort order.
-            sql &= " ORDER BY " & strOrderBy
+            sql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -651,7 +648,7 @@ Partial Friend NotInheritable Class clsDbCookType
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType] " &
                                 "WHERE [fldCookTypeCode] = @fldCookTypeCode" &
-                                " ORDER BY " & strOrderBy
+                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
