@@ -13,10 +13,9 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' parameter.
     ''' </summary>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
-        ' Nothing and an empty string both pass, which leaves "ORDER BY " with no column for the
-        ' server to reject. "[fldCookTypeDescription] DESC, fldCookTypeCode" passes. Text with
-        ' quotes, parentheses, semicolons or "-" throws.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        ' "[fldCookTypeDescription] DESC, fldCookTypeCode" passes. Text with quotes,
+        ' parentheses, semicolons or "-" throws.
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
@@ -67,7 +66,7 @@ Partial Friend NotInheritable Class clsDbCookType
             ' Runs before any SQL is built, so rejected text never reaches the server. Because the
             ' check is inside the Try, its exception is wrapped a second time below.
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -157,7 +156,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
             ' Must come after the WHERE clause. With no parameters it follows the table name
             ' directly.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -252,7 +251,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -306,7 +305,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
         Try
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
                 sqlcmd.Parameters.AddWithValue("@fldCookTypeCode", strfldCookTypeCode)
@@ -364,7 +363,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
         Try
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
                 Using sqlda As New SqlDataAdapter(sqlcmd)
@@ -448,7 +447,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -543,7 +542,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
