@@ -93,10 +93,6 @@ Partial Friend NotInheritable Class clsDbCustomer
 		Try
 			' instantiate variables
 			aParams = New List(Of String)
-			' After the WHERE clause, strOrderBy is appended as it stands, so it must be a
-			' non-empty column list such as "[fldCustomerName] ASC". An empty string leaves "ORDER
-			' BY" with nothing after it, and the resulting SQL error comes back as the wrapped
-			' ApplicationException.
 			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer]"
 
 			' build the WHERE clause using the passed parameters
@@ -117,7 +113,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & strOrderBy)
+			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
 			' create the SqlDataAdapter object and select command
 			Using daData As New SqlClient.SqlDataAdapter(New SqlClient.SqlCommand(strSelect, scConnection, stTransaction))
@@ -392,9 +388,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 		Dim strSelect As String
 
 		Try
-			' strOrderBy is appended as it stands and must be a non-empty column list, or the
-			' query fails and comes back as the wrapped ApplicationException.
-			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] ORDER BY " & strOrderBy
+			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				' open the database connection
@@ -497,14 +491,12 @@ Partial Friend NotInheritable Class clsDbCustomer
 				' ensure each parameter name starts with an '@' character
 				If Not parameter.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & parameter.ParameterName)
 
-				' Conditions use equality only, and the ORDER BY text is added after them, so
-				' strOrderBy must be non-empty even when no parameters are passed.
 				aParams.Add(("[" & parameter.ParameterName.Trim("@"c) & "]" & " = " & parameter.ParameterName))
 			Next
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & strOrderBy)
+			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -632,7 +624,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & strOrderBy)
+			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -712,9 +704,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 		Dim strSelect As String
 
 		Try
-			' Even though the filter is on a single ID, strOrderBy must still be a valid non-empty
-			' column list, since it is appended as it stands.
-			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] WHERE [fldCustomerID] = @fldCustomerID ORDER BY " & strOrderBy
+			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] WHERE [fldCustomerID] = @fldCustomerID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				' open the database connection
