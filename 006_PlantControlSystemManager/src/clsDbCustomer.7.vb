@@ -532,8 +532,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          ' Each comma-separated item must be a column name, plain, dotted or in square brackets,
          ' followed at most by ASC or DESC. For example, "[fldCustomerName] DESC, fldCustomerCode"
          ' passes, while anything holding a quote, semicolon, parenthesis, minus sign or further
-         ' words is refused. An empty or Nothing expression also passes but leaves "ORDER BY" with
-         ' no column, and the server then rejects the statement.
+         ' words is refused.
          If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
@@ -556,7 +555,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          & ", [fldCustomerActive]" _
          & ", [fldCustomerPoints]" _
          & " FROM [Customer]" _
-         & " ORDER BY " & strOrderBy
+         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             Using dbDA As New SqlDataAdapter(dbCmd)
@@ -683,7 +682,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             dbCmd.Parameters.AddRange(aspParams)
@@ -820,7 +819,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             dbCmd.Parameters.AddRange(aspParams)
