@@ -116,9 +116,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' strOrderBy is appended word for word after ORDER BY, so it must be valid SQL over the
-        ' selected columns, e.g. "[fldCustomerOEMDescription] DESC, [fldCustomerOEMID]". An empty
-        ' string or Nothing leaves a bare ORDER BY, which the server rejects. That error comes
-        ' back wrapped in the ApplicationException below.
+        ' selected columns, e.g. "[fldCustomerOEMDescription] DESC, [fldCustomerOEMID]". That
+        ' error comes back wrapped in the ApplicationException below.
         Try
             Dim sSQL As String
             Dim alParams As New List(Of String)
@@ -150,7 +149,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & strOrderBy
+            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -237,8 +236,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     '*******************************************************************************************************
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal lngfldCustomerOEMID As Long)
-        ' strOrderBy is appended word for word after ORDER BY. An empty string or Nothing leaves a
-        ' bare ORDER BY, which the server rejects, and the error is wrapped below.
+        ' strOrderBy is appended word for word after ORDER BY.
         Try
             Dim sSQL As String
 
@@ -249,7 +247,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMActive] " &
                    "FROM [CustomerOEM] WHERE " & _
                    "[fldCustomerOEMID] = @fldCustomerOEMID" & _
-                   " ORDER BY " & strOrderBy
+                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -334,8 +332,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     '**************************************************************
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection)
-        ' The caller owns scConnection, as in Fill. strOrderBy is appended word for word, so an
-        ' empty value leaves a bare ORDER BY, which the server rejects.
+        ' The caller owns scConnection, as in Fill.
         Try
             Dim sSQL As String
 
@@ -344,7 +341,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMID], " &
                    "[fldCustomerOEMDescription], " &
                    "[fldCustomerOEMActive] " &
-                   "FROM [CustomerOEM] ORDER BY " & strOrderBy
+                   "FROM [CustomerOEM] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -446,8 +443,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         ' Every value is compared with '=', as in Fill with parameters. strOrderBy is appended
-        ' after any WHERE, word for word. An empty value leaves a bare ORDER BY, which the server
-        ' rejects.
+        ' after any WHERE, word for word.
         Try
             Dim sSQL As String
             Dim alParams As New List(Of String)
@@ -476,7 +472,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & strOrderBy
+            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -582,8 +578,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     '*******************************************************************************************************
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-        ' strOrderBy is appended after any WHERE, word for word. An empty value leaves a bare
-        ' ORDER BY, which the server rejects, and the error is wrapped below.
+        ' strOrderBy is appended after any WHERE, word for word.
         Try
             Dim sSQL As String
             Dim alParams As New List(Of String)
@@ -616,7 +611,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & strOrderBy
+            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -688,8 +683,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     '*******************************************************************************************************
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldCustomerOEMID As Long)
-        ' strOrderBy follows the id condition word for word. An empty value leaves a bare ORDER
-        ' BY, which the server rejects.
+        ' strOrderBy follows the id condition word for word.
         Try
             Dim sSQL As String
 
@@ -700,7 +694,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMActive] " &
                    "FROM [CustomerOEM] WHERE " & _
                    "[fldCustomerOEMID] = @fldCustomerOEMID" & _
-                   " ORDER BY " & strOrderBy
+                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -784,8 +778,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     '*****************************************************************
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
-        ' Same transaction rules as Fill with stTransaction. strOrderBy is appended word for word,
-        ' so an empty value leaves a bare ORDER BY, which the server rejects.
+        ' Same transaction rules as Fill with stTransaction.
         Try
             Dim sSQL As String
 
@@ -794,7 +787,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMID], " &
                    "[fldCustomerOEMDescription], " &
                    "[fldCustomerOEMActive] " &
-                   "FROM [CustomerOEM] ORDER BY " & strOrderBy
+                   "FROM [CustomerOEM] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
@@ -922,7 +915,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & strOrderBy
+            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             'Fill the dataset with records from database
