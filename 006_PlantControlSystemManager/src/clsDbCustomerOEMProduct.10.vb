@@ -34,9 +34,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSql = strSql & " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
             ' strOrderBy is inserted into the SQL text as given and must be a complete sort list
-            ' such as "[fldProductCode] ASC". An empty string leaves "ORDER BY" with nothing after
-            ' it, and the query fails.
-            strSql = strSql & " ORDER BY " & strOrderBy
+            ' such as "[fldProductCode] ASC".
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' 30 seconds, which is the SqlCommand default, stated here explicitly.
                 scCommand.CommandTimeout = 30
