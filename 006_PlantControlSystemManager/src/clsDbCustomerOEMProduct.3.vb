@@ -346,13 +346,12 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Try
 			' Only word characters, square brackets, whitespace, commas and dots pass, so
 			' "[fldProductCode] DESC, fldCustomerOEMProductPrice" is accepted and quotes,
-			' semicolons, parentheses and dashes are rejected. Nothing or an empty string skips or
-			' passes the check but leaves "ORDER BY" with no column, which the server rejects.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			' semicolons, parentheses and dashes are rejected.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
 			 "FROM [CustomerOEMProduct] " & _
-			 "ORDER BY " & strOrderBy
+			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -445,7 +444,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim dtData As clsDtCustomerOEMProduct
 
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim saryWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
@@ -461,7 +460,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
 			' ORDER BY must come after WHERE, so it is appended only once the filter has been
 			' built.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -558,7 +557,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim dtData As clsDtCustomerOEMProduct
 
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim saryWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
@@ -576,7 +575,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			If saryWhere.Count > 0 Then strSQL &= " WHERE " & Join(saryWhere.ToArray, " AND ")
 
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
