@@ -496,8 +496,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
         ByVal ParamArray aspParams() As SqlParameter) _
         As clsDtCustomerOEMProduct
 
-        ' Combines the parameter filters with a checked sort list. The list is required here,
-        ' since an empty one leaves a bare ORDER BY.
+        ' Combines the parameter filters with a checked sort list.
         Dim dtData As clsDtCustomerOEMProduct
 
         Try
@@ -1012,9 +1011,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     ''' <remarks></remarks>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
 
-        ' A null or empty list passes through unchanged, so the caller then sends a bare "ORDER
-        ' BY" and the query fails. That failure, like the ArgumentException below, is thrown
-        ' inside the caller's Try and reaches its caller wrapped in an ApplicationException.
+        ' That failure, like the ArgumentException below, is thrown inside the caller's Try and
+        ' reaches its caller wrapped in an ApplicationException.
         If Not String.IsNullOrEmpty(strOrderBy) Then
             ' Each comma-separated item must be a column name, plain or in brackets and optionally
             ' dotted, with an optional ASC or DESC in any case. For example "Field1 ASC,
@@ -1028,7 +1026,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
         ' The list is returned exactly as given, spaces included, and is concatenated straight
         ' into the SQL text.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
