@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                     "[fldCustomerOEMProductAltDescription] " & _
                 "FROM [CustomerOEMProduct] " & _
                 "ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
             ' ORDER BY has to follow the WHERE clause, as SQL grammar requires. Putting it ahead
             ' of the filter would break every filtered call.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSQL = strSQL & " WHERE " & Join(astrWhere.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 "FROM [CustomerOEMProduct] " & _
                 "WHERE [fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode " & _
                 "ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                     "[fldCustomerOEMProductAltDescription] " & _
                 "FROM [CustomerOEMProduct] " & _
                 "ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -732,7 +732,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSQL = strSQL & " WHERE " & Join(astrWhere.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
