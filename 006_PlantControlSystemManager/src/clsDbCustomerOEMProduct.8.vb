@@ -141,9 +141,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 				strSQL &= " WHERE " & Join(strWhereItems.ToArray, " AND ")
 			End If
 			' strOrderBy is put into the SQL text exactly as given, after the WHERE clause. It
-			' must be a valid ORDER BY list such as "[fldProductCode] DESC". An empty value leaves
-			' a bare ORDER BY, and the query fails with the wrapped error.
-			strSQL &= " ORDER BY " & strOrderBy
+			' must be a valid ORDER BY list such as "[fldProductCode] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -450,7 +449,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 				"[fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], " & _
 				"[fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
 				"FROM [CustomerOEMProduct]" & _
-				" ORDER BY " & strOrderBy
+				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)
@@ -549,7 +548,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			End If
 			' The ORDER BY is added after the WHERE clause. strOrderBy is used as given, so it
 			' must be a valid ORDER BY list.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)
@@ -654,9 +653,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			If (strWhereItems.Count > 0) Then
 				strSQL &= " WHERE " & Join(strWhereItems.ToArray, " AND ")
 			End If
-			' strOrderBy is used as given. An empty value leaves a bare ORDER BY and the query
-			' fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			' strOrderBy is used as given.
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)
