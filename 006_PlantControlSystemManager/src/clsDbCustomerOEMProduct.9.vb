@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] " & _
           "WHERE " & "[fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode" & _
-          " ORDER BY " & strOrderBy
+          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' The Using block closes and disposes this connection even when the query throws.
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -126,9 +126,6 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
       '  Fill dataset.
       Dim stSQL As String
-      ' strOrderBy is appended as written and must be a non-empty ORDER BY list, such as
-      ' "[fldProductCode] DESC". An empty string leaves a bare ORDER BY and the query fails with
-      ' an error that is wrapped below.
       stSQL = "SELECT [fldCustomerOEMID], [fldProductCode], " & _
           "[fldCustomerOEMProductPrice], " & _
           "[fldCustomerOEMProductITemsPack], " & _
@@ -139,7 +136,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3], " & _
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct]" & _
-          " ORDER BY " & strOrderBy
+          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
 
@@ -267,7 +264,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       End If
       ' ORDER BY has to come after the optional WHERE clause, so it is appended only once the
       ' filter is complete.
-      stSQL &= " ORDER BY " & strOrderBy
+      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
@@ -386,7 +383,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       If lstrParams.Count > 0 Then
         stSQL &= " WHERE " & Join(lstrParams.ToArray, " AND ")
       End If
-      stSQL &= " ORDER BY " & strOrderBy
+      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
@@ -477,7 +474,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] " & _
           "WHERE " & "[fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode" & _
-          " ORDER BY " & strOrderBy
+          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         With cmdSelect
           .CommandTimeout = 30
@@ -568,7 +565,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] " & _
           "FROM [CustomerOEMProduct]" & _
-          " ORDER BY " & strOrderBy
+          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
 
@@ -684,7 +681,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       If lstrParams.Count > 0 Then
         stSQL &= " WHERE " & Join(lstrParams.ToArray, " AND ")
       End If
-      stSQL &= " ORDER BY " & strOrderBy
+      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
