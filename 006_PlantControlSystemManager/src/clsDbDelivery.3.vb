@@ -785,18 +785,16 @@ Partial Friend NotInheritable Class clsDbDelivery
 
     ' Only column names, brackets, dots, commas and spaces (with ASC/DESC) may form a sort clause
     Private Shared Function CheckedDeliveryOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only a comma-separated list of names, plain or bracketed and
-        ' optionally dotted, each optionally followed by ASC or DESC.
-        ' So "[fldDeliveryDespatchDate] DESC, fldDeliveryID" passes, while text holding a
-        ' semicolon, quote, parenthesis, hyphen or any other word is refused. An empty string or Nothing also
-        ' passes and leaves ORDER BY with nothing after it, which the server rejects.
+        ' The pattern admits only a comma-separated list of names, plain or bracketed and optionally dotted,
+        ' each optionally followed by ASC or DESC. So "[fldDeliveryDespatchDate] DESC, fldDeliveryID" passes,
+        ' while text holding a semicolon, quote, parenthesis, hyphen or any other word is refused.
         Dim strItem As String = "(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?"
         If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*(?:" & strItem & "(?:\s*,\s*" & strItem & ")*)?\s*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text comes back unchanged. The check does not confirm the names are real columns, so
         ' an unknown column only fails at the server.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
