@@ -662,9 +662,9 @@ Partial Friend NotInheritable Class clsDbDelivery
 
         Dim strItem As String
 
-        ' A null or empty order is returned as given without being checked.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
         For Each strItem In strOrderBy.Split(","c)
             ' Each comma-separated item must be one known column, with or without square brackets,
