@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryNote], " & _
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so this is appended last. The clause is
             ' inserted verbatim, so it may only be added after CheckOrderBy has accepted it.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' The sort clause comes after the whole WHERE clause. The column names in it need
             ' not be among the filtered columns, but they must exist in Delivery.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -936,7 +936,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
                 "WHERE [fldDeliveryID] = @fldDeliveryID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1053,8 +1053,7 @@ Partial Friend NotInheritable Class clsDbDelivery
         ByVal scConnection As SqlConnection,
         ByVal stTransaction As SqlTransaction) As clsDsDelivery
 
-        ' The check runs before the SQL is built. A Nothing or empty clause passes it and then
-        ' fails at the server as a bare ORDER BY.
+        ' The check runs before the SQL is built.
         Try
 
             ' Initialise variables
@@ -1072,7 +1071,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryNote], " & _
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1256,7 +1255,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' The clause is appended only after CheckOrderBy has run on the line above. Keep
             ' that order if these lines are moved.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1298,15 +1297,13 @@ Partial Friend NotInheritable Class clsDbDelivery
     ''' column names, brackets, commas, dots and whitespace
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing and an empty string both pass this check, but every caller then ends its
-        ' statement with a bare ORDER BY, which SQL Server rejects. Callers must pass a
-        ' non-empty clause. Only word characters, whitespace, square brackets, commas and dots
-        ' are allowed. So "[fldDeliveryDespatchDate] DESC, [fldDeliveryID]" passes, but
-        ' "LEN(fldDeliveryNote)" fails on its parentheses. A quote, semicolon, '@' or hyphen
-        ' also fails, even inside brackets. The ArgumentException thrown here reaches callers
-        ' wrapped in an ApplicationException.
+        ' Callers must pass a non-empty clause. Only word characters, whitespace, square
+        ' brackets, commas and dots are allowed. So "[fldDeliveryDespatchDate] DESC,
+        ' [fldDeliveryID]" passes, but "LEN(fldDeliveryNote)" fails on its parentheses. A
+        ' quote, semicolon, '@' or hyphen also fails, even inside brackets. The
+        ' ArgumentException thrown here reaches callers wrapped in an ApplicationException.
         If strOrderBy IsNot Nothing AndAlso
-            Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then _
+            Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
             Throw New ArgumentException(
                 "Invalid sort order clause: " & strOrderBy)
     End Sub
