@@ -108,8 +108,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                                               ByVal ParamArray aspParams() As SqlParameter) As clsDsDelivery
         ' The query is the same as in GetDataSetLike, with strOrderBy added after the WHERE clause
         ' exactly as given. It must be a valid ORDER BY list such as "[fldDeliveryDespatchDate]
-        ' DESC". An empty string leaves a bare ORDER BY, which the server rejects, and that
-        ' reaches the caller as an ApplicationException.
+        ' DESC".
         Try
             Dim strSQLCommand As String    ' SQL command string
             Dim strConditions As List(Of String)    ' List of AND conditions for the WHERE clause
@@ -141,7 +140,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Sort
-            strSQLCommand += " ORDER BY " & strOrderBy
+            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define SQL Command object from constructed SQL statement
             Using scmCommand As New SqlCommand(strSQLCommand, scConnection, _
@@ -452,7 +451,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                            "FROM [Delivery] ORDER BY " & strOrderBy
+                            "FROM [Delivery] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
@@ -584,7 +583,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                     Join(strConditions.ToArray(), " AND ")
             End If
             ' Sort the data
-            strSQLCommand += " ORDER BY " & strOrderBy
+            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Define SQL Connection and Command objects from constructed SQL statement
@@ -727,7 +726,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Sort the data
-            strSQLCommand += " ORDER BY " & strOrderBy
+            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -818,7 +817,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                                 "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                                "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID" & " ORDER BY " & strOrderBy
+                                "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
@@ -901,7 +900,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                            "FROM [Delivery]" & " ORDER BY " & strOrderBy
+                            "FROM [Delivery]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Define SQL Command object from constructed SQL statement
             Using scmCommand As New SqlCommand(strSQLCommand, scConnection)
                 ' Define timeout for command
