@@ -76,9 +76,8 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
             ' The order text goes into the SQL as written, after the WHERE clause, e.g.
             ' "[fldDeliveryDespatchDate] DESC". It must be valid ORDER BY syntax for the Delivery
-            ' columns. An empty string leaves a bare ORDER BY, which fails and is rethrown as
-            ' ApplicationException.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' columns.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -155,7 +154,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -207,7 +206,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
             strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " WHERE " & "[fldDeliveryID]" & " = " & "@fldDeliveryID"
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -260,7 +259,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
             ' There is no WHERE clause, so every Delivery row is loaded in the order given by
             ' strOrderBy.
-            strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
@@ -324,7 +323,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
@@ -401,7 +400,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
