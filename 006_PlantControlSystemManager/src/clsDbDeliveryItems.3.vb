@@ -10,10 +10,9 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' it must already be exactly what should follow ORDER BY.
     ''' </summary>
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty text comes back unchanged and skips the check. The query then ends with
-        ' ORDER BY and no term, so every sort method needs a non-empty expression.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
         ' Terms are split on every comma, so "fldKillNumber DESC, [ID]" is checked as two terms. A
         ' comma inside brackets would split that name, and the term would then fail.
