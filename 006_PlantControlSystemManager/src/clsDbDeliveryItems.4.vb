@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
                                 "FROM [DeliveryItems] " & _
                                 "WHERE [fldDeliveryID] = @fldDeliveryID " & _
                                 "AND [ID] = @ID " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString),
                scCommand As New SqlCommand(strSQL, scConnection),
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
                                 "[fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], " & _
                                 "[fldDeliveryPrice] " & _
                                 "FROM [DeliveryItems] " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
          ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions are
          ' added. An empty strOrderBy makes the query fail.
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)
@@ -668,8 +668,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             strSQL &= " WHERE " & String.Join(" AND ", aliWhere.ToArray)
          End If
 
-         ' Appended after the WHERE clause, as SQL requires. strOrderBy must be non-empty.
-         strSQL &= " ORDER BY " & strOrderBy
+         ' Appended after the WHERE clause, as SQL requires.
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)
