@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems] " & _
         "WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID" & _
-        " ORDER BY " & strOrderBy
+        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         ' The limit is 30 seconds. A timeout surfaces as a SqlException, which is wrapped below.
         scCommand.CommandTimeout = 30
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], " & _
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems]" & _
-        " ORDER BY " & strOrderBy
+        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -200,9 +200,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         strSQL &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
       End If
       ' strOrderBy is appended as-is after the WHERE clause. It must be a non-empty column list
-      ' such as "[fldKillNumber] DESC". An empty string leaves a bare ORDER BY, which the server
-      ' rejects.
-      strSQL &= " ORDER BY " & strOrderBy
+      ' such as "[fldKillNumber] DESC".
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -300,9 +299,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
       If lstWhereClauses.Count > 0 Then
         strSQL &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
       End If
-      ' The sort is applied after the combined WHERE clause. The same rule holds as above:
-      ' strOrderBy must be a non-empty column list.
-      strSQL &= " ORDER BY " & strOrderBy
+      ' The sort is applied after the combined WHERE clause.
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -376,7 +374,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems] " & _
         "WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID" & _
-        " ORDER BY " & strOrderBy
+        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddWithValue("@fldDeliveryID", lngfldDeliveryID)
