@@ -1121,10 +1121,9 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 	''' <returns>The unchanged content of the ORDER BY statement.</returns>
 	''' --------------------------------------------------------------------------------
 	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' Nothing or an empty string skips the pattern check and is returned as is. Every caller
-		' still appends it directly after the ORDER BY keyword.
+		' Null or empty text gives a term that leaves the rows unsorted.
 		If String.IsNullOrEmpty(strOrderBy) Then
-			Return strOrderBy
+			Return "(SELECT NULL)"
 		End If
 
 		Dim strItem As String
