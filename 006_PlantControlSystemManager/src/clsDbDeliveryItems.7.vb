@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ' The sort expression is concatenated rather than parameterised, because ORDER BY
             ' columns cannot be passed as parameters. ValidateOrderBy has to run before this
             ' string is built.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             Dim strSQL As String
             ' The key filter is parameterised; only the checked sort expression is concatenated
             ' after it.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             '1.  Attempt to fill the dataset through a direct query
             ValidateOrderBy(strOrderBy)
             Dim strSQL As String
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -775,12 +775,11 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' <param name="strOrderBy">The column name(s) with which to sort.</param>
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
         ' Nothing passes this check, and so does an empty or all-whitespace string, because the
-        ' pattern uses *. Either way the query ends in a bare ORDER BY, SQL Server rejects it, and
-        ' the caller sees that error wrapped in its own ApplicationException. Only letters,
-        ' digits, underscore, whitespace, commas, dots and square brackets are allowed. "[fldSide]
-        ' DESC, ID" passes, while any quote, semicolon, hyphen or parenthesis makes it throw.
-        ' Column names are not checked here, so an unknown column fails only at the server.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s,\.\[\]]*$") Then
+        ' pattern uses *. Only letters, digits, underscore, whitespace, commas, dots and square
+        ' brackets are allowed. "[fldSide] DESC, ID" passes, while any quote, semicolon, hyphen or
+        ' parenthesis makes it throw. Column names are not checked here, so an unknown column
+        ' fails only at the server.
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try, so the exception reaches the caller wrapped
             ' again with a "clsDbDeliveryItems.Fill" prefix, and this exception becomes the
             ' InnerException.
