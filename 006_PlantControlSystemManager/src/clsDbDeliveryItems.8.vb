@@ -137,9 +137,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' strOrderBy goes into the statement verbatim, after the WHERE clause as SQL requires.
-            ' It must be a complete ORDER BY list such as "[fldKillNumber] DESC, [ID]". An empty
-            ' string leaves "ORDER BY " with nothing after it, and the statement fails to parse.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' It must be a complete ORDER BY list such as "[fldKillNumber] DESC, [ID]".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -215,7 +214,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         ' clause. An empty strOrderBy makes the statement invalid.
         Try
             ' ** Create the SQL string.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -282,11 +281,9 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         ' ** Local Variables
         Dim strSQL As String        ' SQL SELECT Statement
 
-        ' Returns all rows, ordered by strOrderBy, which is inserted verbatim and must not be
-        ' empty.
         Try
             ' ** Create the SQL string.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Enlisted in stTransaction for the same reason as the unsorted overload.
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
@@ -401,7 +398,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             End If
             ' strOrderBy is appended verbatim after the WHERE clause. An empty value breaks the
             ' statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -522,8 +519,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' strOrderBy is inserted verbatim, so it must be a valid, non-empty ORDER BY list.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
