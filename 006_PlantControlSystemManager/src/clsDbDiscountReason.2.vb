@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
         Dim dtReturn As clsDtDiscountReason
         Try
             Dim strSql As String
-            strSql = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter has
             ' been built.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If colFieldsList.Count > 0 Then
                 strSql &= " WHERE " & Join(colFieldsList.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
