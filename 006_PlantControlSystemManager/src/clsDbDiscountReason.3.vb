@@ -777,16 +777,14 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 
     ' Allows only column names, brackets, commas, dots and sort keywords in an ORDER BY clause.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing or an empty string passes this check but leaves "ORDER BY" with nothing after
-        ' it, which SQL Server rejects; the caller then gets that error wrapped in
-        ' ApplicationException. "[fldDiscountResonDescription] DESC, fldDiscountResonID" passes,
-        ' while text with a quote, semicolon or dash is refused.
+        ' "[fldDiscountResonDescription] DESC, fldDiscountResonID" passes, while text with a
+        ' quote, semicolon or dash is refused.
         Dim strItem As String = "\s*(\w+|\[[\w\s]+\])(\.(\w+|\[[\w\s]+\]))*(\s+(ASC|DESC))?\s*"
         If strOrderBy IsNot Nothing AndAlso _
             Not Regex.IsMatch(strOrderBy, "^(\s*|" & strItem & "(," & strItem & ")*)$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
