@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtDiscountReason
         Dim ptDiscountReason As clsDtDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause whether or not any filter was built.
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldDiscountResonID As Long) As clsDtDiscountReason
         Dim ptDiscountReason As clsDtDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsDiscountReason
         Dim dsDiscountReason As clsDsDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldDiscountResonID As Long) As clsDsDiscountReason
         Dim dsDiscountReason As clsDsDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
