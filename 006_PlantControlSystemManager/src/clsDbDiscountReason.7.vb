@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & strOrderBy
+		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' This overload opens and closes its own connection from
 			' Connection.PcsConnectionString, so it can't take part in a caller's transaction.
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & strOrderBy
+		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -167,9 +167,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			' The ORDER BY text is appended as given, so it must be a valid column list. An empty
-			' string leaves a bare ORDER BY and the query fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			' The ORDER BY text is appended as given, so it must be a valid column list.
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -259,7 +258,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -313,7 +312,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & strOrderBy
+		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -369,7 +368,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & strOrderBy
+		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30
@@ -446,7 +445,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30
@@ -536,7 +535,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30
