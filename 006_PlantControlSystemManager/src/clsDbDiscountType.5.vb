@@ -34,13 +34,13 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			' strOrderBy is spliced into the SQL as text, not sent as a parameter. The pattern
 			' just above admits only letters, digits, underscore, brackets, whitespace, commas and
 			' dots, e.g. "[fldDiscountTypeDescription] DESC, fldDiscountTypeID". An empty string
 			' fails the pattern, and Nothing makes Regex.IsMatch throw. Either way the catch below
 			' wraps the error.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The caller's SqlParameter objects join this command's collection. ADO.NET refuses a
 			' parameter that already belongs to another collection, so every call needs fresh
@@ -161,8 +161,8 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Now create and execute the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -237,8 +237,8 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			 "WHERE [fldDiscountTypeID] = @fldDiscountTypeID"
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Now create and execute the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -642,8 +642,8 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			 "FROM [DiscountType]"
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
