@@ -45,9 +45,8 @@ Partial Friend NotInheritable Class clsDbDiscountType
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
             ' strOrderBy is appended verbatim as SQL text, so it must be a complete ORDER BY
-            ' expression such as "[fldDiscountTypePercentage] DESC". An empty string leaves a
-            ' bare "ORDER BY" that the server rejects.
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & strOrderBy
+            ' expression such as "[fldDiscountTypePercentage] DESC".
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -134,7 +133,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             End If
             ' ORDER BY is appended only after the WHERE clause because SQL Server requires
             ' that order.
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -219,7 +218,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -273,7 +272,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldDiscountTypeID As Int64)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & strOrderBy
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -323,7 +322,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & strOrderBy
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -385,7 +384,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -455,7 +454,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -497,7 +496,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldDiscountTypeID As Int64)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & strOrderBy
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddWithValue("@fldDiscountTypeID", lngfldDiscountTypeID)
@@ -543,7 +542,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & strOrderBy
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
