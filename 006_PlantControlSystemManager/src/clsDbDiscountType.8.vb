@@ -125,10 +125,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If alsWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(alsWhere.ToArray, " AND ")
 			End If
-			' strOrderBy is appended to the SQL unchanged and must be a non-empty ORDER BY list,
-			' for example "[fldDiscountTypeDescription] DESC". An empty value leaves a bare ORDER
-			' BY and the query fails.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'********************************************************************************
 
 
@@ -275,9 +272,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If alsWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(alsWhere.ToArray, " AND ")
 			End If
-			' strOrderBy is appended to the SQL unchanged and must be a non-empty ORDER BY list.
-			' An empty value leaves a bare ORDER BY and the query fails.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'********************************************************************************
 
 
