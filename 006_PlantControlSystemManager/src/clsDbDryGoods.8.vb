@@ -15,10 +15,9 @@ Partial Friend NotInheritable Class clsDbDryGoods
 		Try
 			' strOrderBy is pasted into the SQL as text, not sent as a parameter. It must hold
 			' only column names with optional ASC/DESC. The ORDER BY keyword is added here, so
-			' callers leave it out, as the example in the summary does. An empty string leaves a
-			' bare ORDER BY, which the server rejects.
+			' callers leave it out, as the example in the summary does.
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
-			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & strOrderBy
+			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				' 30 seconds per command, the same as the SqlCommand default.
@@ -124,7 +123,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			End If
 			' Sorting is appended after the WHERE clause, because ORDER BY must come last in the
 			' statement.
-			strSelect &= " ORDER BY " & strOrderBy
+			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -229,9 +228,8 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			If strWhere.Count > 0 Then
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
-			' strOrderBy is added as SQL text after the WHERE clause. It must not be empty and
-			' must not repeat the ORDER BY keyword.
-			strSelect &= " ORDER BY " & strOrderBy
+			' strOrderBy is added as SQL text after the WHERE clause.
+			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -302,7 +300,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 		Try
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
 			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE " & _
-			"[fldDryGoodCode] = @fldDryGoodCode ORDER BY " & strOrderBy
+			"[fldDryGoodCode] = @fldDryGoodCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -366,7 +364,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
 		Try
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
-			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & strOrderBy
+			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The command is enlisted in stTransaction for the same reason as in Fill. strOrderBy
 			' is still appended as text.
@@ -458,9 +456,8 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			If strWhere.Count > 0 Then
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
-			' The ORDER BY goes last. strOrderBy must be non-empty and must not include the ORDER
-			' BY keyword.
-			strSelect &= " ORDER BY " & strOrderBy
+			' The ORDER BY goes last.
+			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 				sqCommand.CommandTimeout = 30
@@ -650,9 +647,8 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			If strWhere.Count > 0 Then
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
-			' strOrderBy is added as SQL text. An empty string leaves a bare ORDER BY that the
-			' server rejects.
-			strSelect &= " ORDER BY " & strOrderBy
+			' strOrderBy is added as SQL text.
+			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The transaction is passed in so the command can run on a connection with a pending
 			' local transaction.
