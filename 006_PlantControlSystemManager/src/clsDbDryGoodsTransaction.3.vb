@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         Try
 
             ' Only column lists may be used for sorting
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The pattern allows only word characters, whitespace, brackets, commas and dots.
                 ' "fldDryGoodTransactionDateTime DESC, [fldDryGoodCode]" passes, while quotes,
                 ' semicolons, dashes or parentheses are rejected.
@@ -687,13 +687,12 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
             ' Our SQL
             Dim strSQL As String
-            ' Nothing skips the check and an empty string passes it. Either one leaves ORDER BY
-            ' with no column, and the server rejects the query.
+            ' Nothing skips the check and an empty string passes it.
             strSQL = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], " & _
                     "[fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], " & _
                     "[fldDryGoodsTransactionOrderNo] " & _
                     "FROM [DryGoodsTransaction] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get data
             Using scnTemp As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -851,14 +850,14 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
             End If
 
             ' Only column lists may be used for sorting
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The check runs after the WHERE text is built but before any connection is
                 ' opened, so a rejected sort costs no round trip.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Add ORDER BY
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get data
             Using scnTemp As New SqlConnection(modGlobals.Connection.PcsConnectionString)
