@@ -118,8 +118,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
   ''' </remarks>
   Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsDryGoodsTransaction
     ' Works like GetDataSetLike, and additionally appends strOrderBy verbatim as SQL text, for
-    ' example "[fldDryGoodTransactionDateTime] DESC". An empty string leaves a bare ORDER BY,
-    ' which fails and surfaces as ApplicationException.
+    ' example "[fldDryGoodTransactionDateTime] DESC".
     Dim dsRet As clsDsDryGoodsTransaction
     Try
       ' Build select statement
@@ -155,7 +154,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command object with select statement and parameters
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -509,9 +508,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
   ''' <para>Created date: 2010-05-10</para>
   ''' </remarks>
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
-    ' strOrderBy is appended verbatim as SQL text and must be a non-empty column list such as
-    ' "[fldDryGoodCode], [fldDryGoodTransactionDateTime]". Without a WHERE clause, the whole table
-    ' is loaded in that order.
+    ' Without a WHERE clause, the whole table is loaded in that order.
     Try
       ' Build select statement
       Dim strSql As String
@@ -524,7 +521,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         "[fldDryGoodTransactionWeight], " & _
         "[fldDryGoodTransactionInOut], " & _
         "[fldDryGoodsTransactionOrderNo] " & _
-        "FROM [DryGoodsTransaction] ORDER BY " & strOrderBy
+        "FROM [DryGoodsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -679,7 +676,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -842,7 +839,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -959,7 +956,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         "[fldDryGoodTransactionWeight], " & _
         "[fldDryGoodTransactionInOut], " & _
         "[fldDryGoodsTransactionOrderNo] " & _
-        "FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & strOrderBy
+        "FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
         ' Open connection
