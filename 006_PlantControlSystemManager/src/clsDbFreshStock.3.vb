@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & ", [fldFreshStockTypeID]" _
                   & ", [fldProductCode]" _
                   & " FROM [FreshStock]" _
-                  & " ORDER BY " & strOrderBy
+                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
       If lstrCols.Count > 0 Then strSql &= " WHERE " & Join(lstrCols.ToArray(), " AND ")
       ' ORDER BY is appended after WHERE, as SQL requires. strOrderBy was already checked at the
       ' top of the method.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         End If
       Next
       If lstrCols.Count > 0 Then strSql &= " WHERE " & Join(lstrCols.ToArray(), " AND ")
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & " FROM [FreshStock]" _
                   & " WHERE" _
                       & " [fldFreshStockID] = @fldFreshStockID" _
-                  & " ORDER BY " & strOrderBy
+                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -840,7 +840,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & ", [fldFreshStockTypeID]" _
                   & ", [fldProductCode]" _
                   & " FROM [FreshStock]" _
-                  & " ORDER BY " & strOrderBy
+                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
