@@ -147,9 +147,8 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended verbatim after any WHERE clause, so it must be a complete
-            ' list such as "[fldFreshStockDateTime] DESC". An empty string leaves " ORDER BY "
-            ' with nothing after it, and the server rejects the statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' list such as "[fldFreshStockDateTime] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -324,9 +323,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' As in GetDataSetSort, strOrderBy follows the WHERE clause verbatim and must not be
-            ' empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -443,7 +440,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                      "[fldProductCode] " & _
                      "FROM [FreshStock] " & _
                      "WHERE [fldFreshStockID] = @fldFreshStockID" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
                 _scConnection.Open()
@@ -1082,7 +1079,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                      "[fldFreshStockTypeID], " & _
                      "[fldProductCode] " & _
                      "FROM [FreshStock]" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Retrieve the records using the provided connection.
             Using _scCommand As New SqlCommand(strSQL, scConnection)
                 _scCommand.CommandTimeout = 30
