@@ -20,8 +20,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         ' caught first so it is rethrown unwrapped. It derives from Exception, so moving its
         ' handler below the general one would wrap it.
         Try
-            ' strOrderBy is placed after ORDER BY as written. An empty value leaves a bare ORDER
-            ' BY and the query fails.
+            ' strOrderBy is placed after ORDER BY as written.
             Dim strSQL As String = "SELECT [fldFreshStockID], " & _
                                           "[fldFreshStockQuantity], " & _
                                           "[fldFreshStockDateTime], " & _
@@ -31,7 +30,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                                           "[fldFreshStockTypeID], " & _
                                           "[fldProductCode] " & _
                                   "FROM [FreshStock] " & _
-                                  "ORDER BY " & strOrderBy
+                                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -227,9 +226,8 @@ Partial Friend NotInheritable Class clsDbFreshStock
             End If
             ' ORDER BY must follow the WHERE clause, so the sort text is added last. strOrderBy is
             ' a column list without the words ORDER BY, such as "fldProductCode,
-            ' fldFreshStockDateTime" or "fldFreshStockID desc". An empty value leaves a bare ORDER
-            ' BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' fldFreshStockDateTime" or "fldFreshStockID desc".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -426,9 +424,8 @@ Partial Friend NotInheritable Class clsDbFreshStock
             If astrConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
             End If
-            ' The sort must come after WHERE. An empty strOrderBy leaves a bare ORDER BY and the
-            ' query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The sort must come after WHERE.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -848,8 +845,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         ' transaction. Order matters only for rows this call adds. Rows already in the table keep
         ' their positions, and refreshed rows keep their places.
         Try
-            ' strOrderBy follows ORDER BY as written and must not repeat those words. An empty
-            ' value leaves a bare ORDER BY and the query fails.
+            ' strOrderBy follows ORDER BY as written and must not repeat those words.
             Dim strSQL As String = "SELECT [fldFreshStockID], " & _
                                           "[fldFreshStockQuantity], " & _
                                           "[fldFreshStockDateTime], " & _
@@ -859,7 +855,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                                           "[fldFreshStockTypeID], " & _
                                           "[fldProductCode] " & _
                                   "FROM [FreshStock] " & _
-                                  "ORDER BY " & strOrderBy
+                                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a connection
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -1011,9 +1007,8 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 ' Every condition must hold, and no parameters means no WHERE clause.
                 strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
             End If
-            ' Appended after WHERE as SQL requires. An empty strOrderBy leaves a bare ORDER BY and
-            ' the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Appended after WHERE as SQL requires.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a connection
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
