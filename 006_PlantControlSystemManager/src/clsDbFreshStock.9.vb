@@ -56,9 +56,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 sSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            ' The ORDER BY is always appended, so an empty strOrderBy leaves "ORDER BY" with
-            ' nothing after it.
-            sSQL &= " ORDER BY " & strOrderBy
+            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
