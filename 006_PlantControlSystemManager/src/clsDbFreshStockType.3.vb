@@ -17,10 +17,9 @@ Partial Friend NotInheritable Class clsDbFreshStockType
   ''' <returns>The unchanged ORDER BY list.</returns>
   Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
 
-    ' Null or empty is handed back unchecked. Every caller appends the result straight after
-    ' "ORDER BY ", so callers of the sort methods must supply at least one column.
+    ' Null or empty text gives a term that leaves the rows unsorted.
     If String.IsNullOrEmpty(strOrderBy) Then
-      Return strOrderBy
+      Return "(SELECT NULL)"
     End If
 
     ' Terms are split on commas only. A trailing or doubled comma leaves an empty term, which the
