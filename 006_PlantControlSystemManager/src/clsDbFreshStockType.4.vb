@@ -63,12 +63,12 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             ' text with a quote, semicolon, parenthesis or hyphen is refused. An empty string
             ' fails the pattern, and Nothing makes IsMatch throw. Either way the catch below wraps
             ' the error in a second ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -308,11 +308,11 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 
             ' The sort text is checked only after the WHERE clause is built, but still before any
             ' command exists, so a refused expression never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -417,11 +417,11 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 
             ' This uses the same character rule as the other sort methods and is checked before
             ' any command is created.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -493,12 +493,12 @@ Partial Friend NotInheritable Class clsDbFreshStockType
         Try
             ' This uses the same character rule as the other sort methods, so the ORDER BY text
             ' cannot carry quotes, semicolons or comment markers.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID ORDER BY " & strOrderBy
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -572,12 +572,12 @@ Partial Friend NotInheritable Class clsDbFreshStockType
         Try
             ' This uses the same character rule as GetDataTableSort and is checked before the SQL
             ' string is built.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -689,11 +689,11 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 
             ' This uses the same character rule as the other sort methods and is checked before
             ' any command is created.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -814,11 +814,11 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 
             ' This uses the same character rule as the other sort methods and is checked before
             ' any command is created.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
