@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
 				"FROM [FreshStockType] " & _
 				"WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction. If no record is found, the table will be empty.
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			strSQL = _
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
 				"FROM [FreshStockType] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction. If no record is found, the table will be empty.
@@ -339,9 +339,8 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			End If
 			' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy goes into
 			' the statement text as it stands, not as a parameter, so it must be a valid sort list
-			' such as "[fldFreshStockTypeDescription] DESC". An empty string leaves a bare "ORDER
-			' BY" that the server rejects, and the caller gets an ApplicationException.
-			strSQL &= " ORDER BY " & strOrderBy
+			' such as "[fldFreshStockTypeDescription] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction.
@@ -506,7 +505,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			End If
 			' With no parameters, ORDER BY follows the FROM clause directly; otherwise it follows
 			' the last AND condition.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction.
@@ -892,7 +891,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			strSQL =
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " &
 				"FROM [FreshStockType] " &
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a data adapter that contains a command that can retrieve the required records.
 			' Using block ensures data adapter and connection are correctly disposed.
@@ -1048,7 +1047,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			End If
 			' ORDER BY goes after the optional WHERE clause; with no parameters the statement goes
 			' straight from the FROM clause to ORDER BY, which is still valid.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create a data adapter that contains a command that can retrieve the required records.
 			' Using block ensures data adapter and connection are correctly disposed.
