@@ -42,9 +42,8 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             End If
 
             ' strOrderBy is appended as raw SQL text, not as a parameter. It must be a valid
-            ' column list such as "[fldFreshStockTypeDescription] DESC". An empty value leaves a
-            ' bare ORDER BY, which the server rejects.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            ' column list such as "[fldFreshStockTypeDescription] DESC".
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open a connection to the database and create a data adapter
             ' which is used to fill the table.
@@ -144,7 +143,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
              "WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open a connection to the database and create a data adapter
             ' which is used to fill the table.
@@ -220,7 +219,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             ' Define the SQL statement used to fill the "FreshStockType" data table
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -321,7 +320,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -428,7 +427,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -497,7 +496,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
              "WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
                 cmdNew.Parameters.AddWithValue("@fldFreshStockTypeID", lngfldFreshStockTypeID)
@@ -561,7 +560,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             ' Define the SQL statement used to fill the "FreshStockType" data table
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -656,7 +655,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -760,7 +759,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
