@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[InitialValue], " & _
 			  "[CurrentValue], " & _
 			  "[Active] " & _
-			  "FROM [GiftCard] ORDER BY " & strOrderBy
+			  "FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY is appended after the WHERE clause because SQL Server requires that order.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY must come after the WHERE clause, so this is appended last.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[Active] " & _
 			  "FROM [GiftCard] " & _
 			  "WHERE [GiftCardID] = @GiftCardID " & _
-			  "ORDER BY " & strOrderBy
+			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[InitialValue], " & _
 			  "[CurrentValue], " & _
 			  "[Active] " & _
-			  "FROM [GiftCard] ORDER BY " & strOrderBy
+			  "FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -817,9 +817,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			If strWhereClause.Count > 0 Then
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
-			' The sort list follows the WHERE clause. It must name GiftCard columns, and an empty
-			' value leaves a bare ORDER BY that SQL Server rejects.
-			strQuery &= " ORDER BY " & strOrderBy
+			' The sort list follows the WHERE clause.
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -967,7 +966,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY must come after the WHERE clause, and strOrderBy is inserted as is.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
