@@ -140,11 +140,11 @@ Partial Friend NotInheritable Class clsDbGiftCard
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         ' strOrderBy is appended verbatim after ORDER BY, so it must be a valid sort list for this
-        ' table, e.g. "[Created] DESC, [Code]". An empty or Nothing value leaves a bare ORDER BY,
-        ' which SQL Server rejects. That error then arrives wrapped in ApplicationException.
+        ' table, e.g. "[Created] DESC, [Code]". That error then arrives wrapped in
+        ' ApplicationException.
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
-                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & strOrderBy
+                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Each call opens and disposes its own connection, so rows read here are not part of
             ' any caller's transaction.
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
             ' strOrderBy is appended verbatim, with the same rules as in FillSort. It must name
             ' columns of GiftCard, and must not be empty or Nothing.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -393,9 +393,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 strSql &= " WHERE " & Join(lstParameters.ToArray, " AND ")
             End If
 
-            ' Appended verbatim after WHERE. An empty or Nothing strOrderBy leaves a bare ORDER
-            ' BY, which the server rejects.
-            strSql &= " ORDER BY " & strOrderBy
+            ' Appended verbatim after WHERE.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -482,7 +481,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
                 "[CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -558,7 +557,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         ' ownership of the connection, and this method neither opens nor disposes it.
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
-                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & strOrderBy
+                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using scAdapter As New SqlDataAdapter(scCommand)
@@ -662,7 +661,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' Appended verbatim after WHERE. Pass a column list such as "[Activated] DESC".
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -776,9 +775,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 strSql &= " WHERE " & Join(lstParameters.ToArray, " AND ")
             End If
 
-            ' Appended verbatim after WHERE. An empty or Nothing value leaves a bare ORDER BY,
-            ' which the server rejects.
-            strSql &= " ORDER BY " & strOrderBy
+            ' Appended verbatim after WHERE.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -854,7 +852,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
                 "[CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@GiftCardID", intGiftCardID)
