@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             Dim strQuery As String = _
                 "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] " & _
-                "FROM [GiftCardLog] ORDER BY " & strOrderBy
+                "FROM [GiftCardLog] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' The sort expression is checked only after the filters are assembled, but before
             ' anything is sent to the server.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
