@@ -276,8 +276,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                                         ByVal scConnection As SqlConnection) As clsDtGoodsDespatched
         ' strOrderBy is appended to the query text as given. It must be a valid ORDER BY list over
         ' the selected columns, for example "[fldGoodsDespatchedDate] DESC, [fldGoodsDespatchedID]
-        ' ASC". An empty string leaves a bare ORDER BY, which SQL Server rejects, and the error
-        ' surfaces as ApplicationException.
+        ' ASC".
         Dim dtGoodsDespatched As clsDtGoodsDespatched
 
         ' Errors other than ThreadAbortException are wrapped in ApplicationException with the
@@ -288,7 +287,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' Build base SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                      "FROM [GoodsDespatched] ORDER BY " & strOrderBy
+                      "FROM [GoodsDespatched] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -473,9 +472,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             ' ORDER BY has to come after the WHERE clause to be valid SQL, so it is appended last.
-            ' Its text is used verbatim, and an empty string leaves a bare ORDER BY that SQL
-            ' Server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -684,9 +681,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                 strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
             End If
 
-            ' Appended after the WHERE clause, as SQL requires. strOrderBy is used verbatim and
-            ' must not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Appended after the WHERE clause, as SQL requires.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -809,13 +805,11 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
         ' Errors other than ThreadAbortException are wrapped in ApplicationException.
         Try
-            ' strOrderBy follows the WHERE clause verbatim; an empty value leaves a bare ORDER BY
-            ' that SQL Server rejects.
             Dim strSQL As String
 
             ' Build SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                "FROM [GoodsDespatched] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID ORDER BY " & strOrderBy
+                "FROM [GoodsDespatched] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -923,8 +917,6 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
     ''' <exception cref="SqlException" />
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                         ByVal scConnection As SqlConnection) As clsDsGoodsDespatched
-        ' Same as GetDataSet with strOrderBy appended to the query text as given, so it must be a
-        ' valid, non-empty ORDER BY list.
         Dim dsGoodsDespatched As clsDsGoodsDespatched
 
         ' Errors other than ThreadAbortException are wrapped in ApplicationException.
@@ -934,7 +926,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' Build base SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                      "FROM [GoodsDespatched] ORDER BY " & strOrderBy
+                      "FROM [GoodsDespatched] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -1120,7 +1112,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' ORDER BY must stay after the WHERE clause. Its text is inserted as given and must
             ' not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
