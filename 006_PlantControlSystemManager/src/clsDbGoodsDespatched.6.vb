@@ -122,10 +122,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list, for
-            ' example "[fldGoodsDespatchedDate] DESC, [fldGoodsDespatchedOrderNo]". An empty
-            ' string leaves a bare ORDER BY, which the server rejects, and that error reaches the
-            ' caller wrapped in ApplicationException.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' example "[fldGoodsDespatchedDate] DESC, [fldGoodsDespatchedOrderNo]".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Creat command with CommandText=strSQL and connection=scConnection
 
@@ -224,7 +222,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
              & " [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]" _
              & " FROM [GoodsDespatched]" _
              & " WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID" _
-             & " ORDER BY " & strOrderBy
+             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Creat command with CommandText=strSQL and connection=scConnection
@@ -769,7 +767,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             strSQL = "SELECT " _
                & " [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]" _
                  & " FROM [GoodsDespatched]" _
-                 & " ORDER BY " & strOrderBy
+                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Creat command with CommandText=strSQL and transaction = stTransaction
 
