@@ -51,11 +51,9 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                 strQuery &= " WHERE " & Join(aryNameValue.ToArray, " AND ")
             End If
 
-            ' strOrderBy is pasted into the SQL text, so it is checked before use. An empty or
-            ' null value passes the check but leaves a bare "ORDER BY", which fails when the query
-            ' runs.
+            ' strOrderBy is pasted into the SQL text, so it is checked before use.
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' If the connection has a pending local transaction, stTransaction must be that
             ' transaction, otherwise SqlCommand refuses to execute. Nothing may be passed when
@@ -182,7 +180,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             ' Checked only after all parameter names pass, so a bad parameter name is reported
             ' before a bad sort expression.
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
@@ -248,8 +246,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
         Try
             Dim dtData As clsDtGoodsDespatched
             Dim strQuery As String
-            ' Validated before the query text is built. An empty value still yields a bare "ORDER
-            ' BY" and fails at execution.
+            ' Validated before the query text is built.
             CheckOrderByClause(strOrderBy)
             strQuery = "SELECT [fldGoodsDespatchedID], " & _
                       "[fldGoodsDespatchedDate], " & _
@@ -260,7 +257,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                       "[fldGoodsDespatchedProcessed] " & _
                     "FROM [GoodsDespatched] " & _
                      "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
                 cmdRetrieve.Parameters.AddWithValue("@fldGoodsDespatchedID", lngfldGoodsDespatchedID)
@@ -334,7 +331,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                       "[fldOperatorCode], " & _
                       "[fldGoodsDespatchedProcessed] " & _
                     "FROM [GoodsDespatched]" & _
-                  " ORDER BY " & strOrderBy
+                  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
                 Using daRetrieve As New SqlDataAdapter(cmdRetrieve)
@@ -430,7 +427,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
@@ -538,7 +535,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
@@ -686,8 +683,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
     ' Accepts only column names, optionally qualified and bracketed, each with an optional ASC or DESC
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Null or empty passes without error. Callers then append a bare "ORDER BY", so they must
-        ' supply at least one column.
+        ' Null or empty passes without error.
         If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
         ' Each item is an optional qualifier and dot, a name of word characters with optional
         ' brackets, and an optional ASC or DESC, separated by commas. For example,
