@@ -150,8 +150,7 @@ End Function ' GetRecord.
 	''' <param name="strOrderBy">Order by clause</param>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		' strOrderBy is pasted into the SQL text, not sent as a parameter. It must therefore be a
-		' valid ORDER BY list such as "[fldGoodsDespatchedDate] DESC". An empty value leaves a
-		' bare ORDER BY, which the server rejects.
+		' valid ORDER BY list such as "[fldGoodsDespatchedDate] DESC".
 		Try
 			Dim strSQL As String
 
@@ -159,7 +158,7 @@ End Function ' GetRecord.
 			strSQL = _
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
-			  "ORDER BY " & strOrderBy
+			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Open the connection.
@@ -292,7 +291,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & strOrderBy
+			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -433,7 +432,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & strOrderBy
+			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -530,7 +529,7 @@ End Function ' GetRecord.
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
 			  "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID" & _
-			  " ORDER BY " & strOrderBy
+			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -616,7 +615,7 @@ End Function ' GetRecord.
 			strSQL = _
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
-			  "ORDER BY " & strOrderBy
+			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)
@@ -702,8 +701,7 @@ End Function ' GetRecord.
 	''' <param name="scConnection">SQL Connection</param>
 	''' <param name="aspParams">List of parameters to filter the records.</param>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
-		' Exact-match filter on the caller's connection, then ORDER BY strOrderBy. An empty order
-		' value leaves a bare ORDER BY, which the server rejects.
+		' Exact-match filter on the caller's connection, then ORDER BY strOrderBy.
 		Try
 			Dim strSQL As String
 			Dim spParam As SqlParameter
@@ -732,7 +730,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & strOrderBy
+			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)
@@ -864,7 +862,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & strOrderBy
+			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)
