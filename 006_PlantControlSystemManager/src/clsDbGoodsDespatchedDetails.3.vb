@@ -35,9 +35,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			End If
 
 			' strOrderBy is appended as SQL text, not passed as a parameter. It must be a complete
-			' ORDER BY list such as "[fldProductCode], [fldGoodsDespatchedQty] DESC". An empty
-			' string leaves a bare ORDER BY and the query fails.
-			strSql += " ORDER BY " & strOrderBy
+			' ORDER BY list such as "[fldProductCode], [fldGoodsDespatchedQty] DESC".
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -184,7 +183,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			End If
 
 			'sort order
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -284,7 +283,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails] " & _
 			 "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -374,7 +373,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			Dim strSql As String
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails]" & _
-  					 " ORDER BY " & strOrderBy
+  					 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -500,7 +499,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSql += " WHERE " & Join(strParams.ToArray, " AND ")
 			End If
 
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -634,7 +633,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			End If
 
 			'sort order
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -729,7 +728,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails] " & _
 			 "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
