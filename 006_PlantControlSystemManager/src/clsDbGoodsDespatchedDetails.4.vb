@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             Dim strSQL As String = _
                 "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] " & _
                     "FROM [GoodsDespatchedDetails] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 Using daSQL As New SqlDataAdapter(cmdSQL)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             ' appended after the WHERE clause because SQL requires that order.
             If Not IsSafeOrderBy(strOrderBy) Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 cmdSQL.Parameters.AddRange(aspParams)
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             If Not IsSafeOrderBy(strOrderBy) Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 cmdSQL.Parameters.AddRange(aspParams)
