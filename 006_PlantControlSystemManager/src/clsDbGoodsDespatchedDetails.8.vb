@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Using disposes the connection even when Fill throws. The explicit Close below runs
 			' only on the normal path.
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] ORDER BY " & strOrderBy
+			 & "FROM [GoodsDespatchedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -243,9 +243,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the filters.
 			' strOrderBy is inserted as given and must be a valid ORDER BY list, e.g.
-			' "[fldProductCode], [fldGoodsDespatchedQty] DESC". An empty value leaves a bare ORDER
-			' BY and the query fails.
-			strSqlSelect &= " ORDER BY " & strOrderBy
+			' "[fldProductCode], [fldGoodsDespatchedQty] DESC".
+			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -364,7 +363,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & strOrderBy
+			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -440,7 +439,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -518,7 +517,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] ORDER BY " & strOrderBy
+			 & "FROM [GoodsDespatchedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 
@@ -623,7 +622,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & strOrderBy
+			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 
@@ -737,7 +736,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & strOrderBy
+			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 
