@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedOrderNo]," _
                          & " [fldGoodsReceivedProcessed]" _
                          & " FROM [GoodsReceived]" _
-                         & " ORDER BY " & strOrderBy
+                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             ' ORDER BY has to come after any WHERE clause, so this is appended only once the
             ' conditions are in place.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -536,7 +536,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             End If
 
             ' The same rules for strOrderBy apply here as in the first GetDataTableSort.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedProcessed]" _
                          & " FROM [GoodsReceived]" _
                          & " WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID" _
-                         & " ORDER BY " & strOrderBy
+                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedSupplierName]," _
                          & " [fldGoodsReceivedOrderNo]," _
                          & " [fldGoodsReceivedProcessed] FROM [GoodsReceived]" _
-                         & " ORDER BY " & strOrderBy
+                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
