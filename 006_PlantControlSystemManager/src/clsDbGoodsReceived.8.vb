@@ -181,15 +181,14 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             ' The pattern admits only word characters, square brackets, whitespace, commas and
             ' dots, so "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Quotes,
             ' semicolons, parentheses and comment dashes are rejected before the text is added to
-            ' the SQL. Nothing, or an empty string, also gets past this check and leaves a bare
-            ' ORDER BY, which the server refuses. Callers must pass a non-empty order.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            ' the SQL. Callers must pass a non-empty order.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
-                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & strOrderBy
+                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -268,7 +267,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -292,7 +291,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter
             ' list has been joined.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -379,7 +378,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -408,7 +407,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -471,14 +470,14 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         Try
             Dim strSQL As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
                      "[fldGoodsReceivedProcessed] FROM [GoodsReceived] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -536,13 +535,13 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         Try
             Dim strSQL As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
-                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & strOrderBy
+                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSQL As New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -613,7 +612,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -635,7 +634,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSQL As New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
