@@ -40,9 +40,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            ' strOrderBy is appended as raw SQL, so it must be a non-empty, valid ORDER BY list
-            ' such as "[fldGoodsReceivedDate] DESC" or the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -120,7 +118,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
              "[fldGoodsReceivedProcessed] " & _
              "FROM [GoodsReceived] " & _
              "WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -185,7 +183,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
              "[fldGoodsReceivedOrderNo], " & _
              "[fldGoodsReceivedProcessed] " & _
              "FROM [GoodsReceived] " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -272,7 +270,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -371,7 +369,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
