@@ -44,12 +44,11 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
                 End If
             Next
 
-            ' With no parameters every row is returned. strOrderBy is appended as raw SQL text and
-            ' must not be empty, since "ORDER BY " with nothing after it does not parse.
+            ' With no parameters every row is returned.
             If arrClauses.Count > 0 Then strSQL &= " WHERE " & Join(arrClauses.ToArray, " AND ")
 
             'Sort order
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the command object
             Using comSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
