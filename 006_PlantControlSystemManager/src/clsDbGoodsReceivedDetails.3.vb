@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' dots and commas. For example, "[fldProductCode] DESC, fldGoodsReceivedID" passes,
             ' while text holding quotes, semicolons, dashes or parentheses is rejected before it
             ' reaches the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             Dim strSql As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails]"
             If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' The sort text is checked before any connection is opened, so an invalid value fails
             ' without database work. It is appended after the WHERE clause because SQL requires
             ' ORDER BY to come last.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             '* Connect to the database and get the requested record
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             If alWhereClauses.Count > 0 Then strSql &= " WHERE " & Join(alWhereClauses.ToArray, " AND ")
             ' The sort text is checked before any connection is opened. ORDER BY must follow the
             ' WHERE clause, so this step has to come after the filters are added.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
 
             '* Connect to the database and get the requested record
