@@ -109,9 +109,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             strSQL &= " WHERE " & Join(astrQueryConds.ToArray, " AND ")
          End If
          ' strOrderBy is appended as raw SQL after any WHERE clause, for example
-         ' "[fldGoodsReceivedBatchNo] DESC". An empty string leaves a bare ORDER BY and the query
-         ' fails.
-         strSQL &= " ORDER BY " & strOrderBy
+         ' "[fldGoodsReceivedBatchNo] DESC".
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
             cmdToExecute.CommandTimeout = 30
             cmdToExecute.Parameters.AddRange(aspParams)
@@ -360,7 +359,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             "[fldGoodsReceivedTemp], " & _
             "[fldGoodsReceivedItemNote] " & _
             "FROM [GoodsReceivedDetails] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -449,8 +448,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
          If astrQueryConds.Count > 0 Then
             strSQL &= " WHERE " & Join(astrQueryConds.ToArray, " AND ")
          End If
-         ' Empty strOrderBy leaves a bare ORDER BY and the query fails.
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -548,7 +546,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
          If astrQueryConds.Count > 0 Then
             strSQL &= " WHERE " & Join(astrQueryConds.ToArray, " AND ")
          End If
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
