@@ -6,9 +6,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String, ByVal lngfldGoodsReceivedID As Int64, ByVal strfldProductCode As String)
         Try
             ' strOrderBy is appended verbatim after ORDER BY, so it must be a complete sort
-            ' expression over this table's columns, e.g. "[fldGoodsReceivedUsedBy] DESC". An empty
-            ' string leaves a bare ORDER BY, and the query fails.
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+            ' expression over this table's columns, e.g. "[fldGoodsReceivedUsedBy] DESC".
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' This overload opens and disposes its own connection, so it cannot take part in a
             ' caller's transaction. The overloads taking an SqlConnection and SqlTransaction are
             ' the ones for that.
@@ -90,7 +89,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             '---------------------------------------------------------------------
             ' Add the SQL Select clauses.
             '---------------------------------------------------------------------
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -202,7 +201,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             End If
             ' ORDER BY must come after the WHERE text. Appending it before the loop would place
             ' WHERE after ORDER BY and break the statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -321,7 +320,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
                 strSQL &= " WHERE " & Join(asWhereClauses.ToArray, " AND ")
             End If
             ' Appended after the WHERE text for the same ordering reason as in FillSort.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -381,10 +380,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' If a record cannot be found for the specified key value(s) the DataSet will be empty and no error will be raised.
     ''' </remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldGoodsReceivedID As Int64, ByVal strfldProductCode As String)
-        ' Same key lookup as Fill, with strOrderBy inserted verbatim after ORDER BY, so it must be
-        ' a non-empty sort expression.
         Try
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldGoodsReceivedID", lngfldGoodsReceivedID)
@@ -447,7 +444,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             '---------------------------------------------------------------------
             ' Add the SQL Select clauses.
             '---------------------------------------------------------------------
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -546,7 +543,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             End If
             ' Placed after the WHERE clause for the same reason as in the non-transaction
             ' FillSort.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
