@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbGrade
             ' strOrderBy is appended verbatim after ORDER BY and must be a complete sort list, for
             ' example "[fldGradeDescription], [fldGradeCode]". An empty value makes the query
             ' fail.
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -280,9 +280,8 @@ Partial Friend NotInheritable Class clsDbGrade
 
             ' This must come after the WHERE clause, because SQL requires ORDER BY last.
             ' strOrderBy is appended verbatim, so it must be a complete sort list such as
-            ' "[fldGradeCode] DESC". An empty string leaves a bare ORDER BY, and the query fails
-            ' with a wrapped exception.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' "[fldGradeCode] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -389,9 +388,8 @@ Partial Friend NotInheritable Class clsDbGrade
                 strSQL &= " WHERE " & Join(aspWhereParams.ToArray, " AND ")
             End If
 
-            ' ORDER BY must follow the WHERE clause. An empty strOrderBy leaves a bare ORDER BY
-            ' and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' ORDER BY must follow the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -459,7 +457,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -530,7 +528,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -628,8 +626,7 @@ Partial Friend NotInheritable Class clsDbGrade
                 strSQL &= " WHERE " & Join(aspWhereParams.ToArray, " AND ")
             End If
 
-            ' strOrderBy is appended verbatim after the filters and must not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
