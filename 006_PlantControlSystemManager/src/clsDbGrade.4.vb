@@ -774,13 +774,11 @@ Partial Friend NotInheritable Class clsDbGrade	'Gets data from & save to Grade t
 
     'Only column names, brackets, commas, periods and ASC/DESC may be used for sorting
     Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing and an empty string both pass this check and come back unchanged, yet the result
-        ' is placed straight after ORDER BY, so callers must always pass at least one column. For
-        ' example "fldMinWeight DESC, [fldGradeCode]" passes, while text holding a semicolon,
+        ' For example "fldMinWeight DESC, [fldGradeCode]" passes, while text holding a semicolon,
         ' quote, parenthesis or hyphen throws ArgumentException.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 End Class
