@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbGrade
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbGrade
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the
             ' conditions are joined.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbGrade
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsDbGrade
             End If
             ' The code goes in as a parameter, while the sort text is placed into the SQL
             ' after the check above.
-            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & strOrderBy
+            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbGrade
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbGrade
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As SqlClient.SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
