@@ -40,9 +40,8 @@ Partial Friend NotInheritable Class clsDbGrade
             ' parameters all rows are read.
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            ' strOrderBy is appended exactly as given, without brackets or checks. An empty string
-            ' leaves "ORDER BY" with nothing after it, and the server rejects the statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended exactly as given, without brackets or checks.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 ' The timeout is 30 seconds. A query that runs longer ends with a SqlException,
                 ' which is wrapped below.
@@ -177,7 +176,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             ' strOrderBy is appended after the WHERE clause exactly as given. It must be
             ' non-empty, and any column names in it are not bracketed.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
 
@@ -253,9 +252,7 @@ Partial Friend NotInheritable Class clsDbGrade
         Dim strSQL As String
 
         Try
-            ' strOrderBy is appended exactly as given, and it must be non-empty or the statement
-            ' fails to parse.
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " WHERE [fldGradeCode] = @fldGradeCode" & " ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " WHERE [fldGradeCode] = @fldGradeCode" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
 
@@ -328,7 +325,7 @@ Partial Friend NotInheritable Class clsDbGrade
         Try
             ' With no WHERE clause every row of [Grade] is read inside stTransaction, then sorted
             ' by strOrderBy as given.
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 
@@ -426,7 +423,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 
@@ -541,7 +538,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 
