@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
         ' commas, and needs at least one of them. "[fldGradeFedDescription] DESC, fldGradeFedCode"
         ' passes because ASC and DESC are plain word characters. A semicolon, quote, dash or
         ' parenthesis fails, and so does an empty string.
-        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller runs this inside its Try block. This exception therefore reaches the
             ' caller wrapped in an ApplicationException, with this one as InnerException. When
             ' strOrderBy is Nothing, the message ends right after the colon.
