@@ -50,9 +50,8 @@ Partial Friend NotInheritable Class clsDbGradeFed
             End If
 
             ' The sort text is appended exactly as given, after the WHERE clause. It must be a
-            ' valid ORDER BY list for the selected columns. An empty value leaves a bare ORDER BY,
-            ' which fails on the server.
-            strSelectCmd &= " ORDER BY " & strOrderBy
+            ' valid ORDER BY list for the selected columns.
+            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Each call opens and disposes its own connection built from
             ' Connection.PcsConnectionString.
@@ -158,7 +157,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' Only the code filter is parameterized; the sort text is appended as given, after the
             ' WHERE clause.
-            strSelectCmd = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & strOrderBy
+            strSelectCmd = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -637,7 +636,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' The whole table is returned in the given order; the sort text is appended as given,
             ' with no WHERE clause.
-            strSql = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -745,7 +744,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' ORDER BY must follow the WHERE clause, so the sort text is appended only after the
             ' constraints.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
