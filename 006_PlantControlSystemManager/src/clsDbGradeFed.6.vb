@@ -228,11 +228,10 @@ Partial Friend NotInheritable Class clsDbGradeFed
 	'=======================================================================
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		' strOrderBy is placed after ORDER BY as SQL text, so it must be a valid sort list
-		' such as "[fldGradeFedDescription] DESC". An empty string leaves a bare ORDER BY, and
-		' the query fails.
+		' such as "[fldGradeFedDescription] DESC".
 		Try
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] " & _
-					"ORDER BY " & strOrderBy
+					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -325,7 +324,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filter
 			' is built.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -425,7 +424,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 				strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -490,7 +489,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
 							 "FROM [GradeFed] " & _
 							 "WHERE [fldGradeFedCode] = @fldGradeFedCode " & _
-							 "ORDER BY " & strOrderBy
+							 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -551,7 +550,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 		' strOrderBy follows the same rules as in the other FillSort overloads.
 		Try
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmdDatabaseCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmdDatabaseCommand.CommandTimeout = 30
@@ -630,7 +629,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 				strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmdDatabaseCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmdDatabaseCommand.CommandTimeout = 30
