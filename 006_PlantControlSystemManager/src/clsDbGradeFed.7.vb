@@ -43,9 +43,8 @@ Partial Friend NotInheritable Class clsDbGradeFed
         strSelect &= " WHERE " & Join(astrConditions.ToArray, " AND ")
       End If
       ' strOrderBy is appended as SQL text without change, so it must be a valid sort list such as
-      ' "[fldGradeFedDescription] DESC". An empty value leaves a bare ORDER BY, and the query
-      ' fails.
-      strSelect &= " ORDER BY " & strOrderBy
+      ' "[fldGradeFedDescription] DESC".
+      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
       ' Create command object
@@ -136,7 +135,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       strSelect = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
                   "FROM [GradeFed] " & _
                   "WHERE [fldGradeFedCode] = @fldGradeFedCode " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -217,7 +216,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       ' connection's pending transaction, if it has one.
       strSelect = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
                   "FROM [GradeFed] " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
@@ -333,7 +332,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       End If
       ' ORDER BY always follows the optional WHERE, so the statement stays valid with or without
       ' conditions.
-      strSelect &= " ORDER BY " & strOrderBy
+      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
@@ -457,7 +456,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       If astrConditions.Count > 0 Then
         strSelect &= " WHERE " & Join(astrConditions.ToArray, " AND ")
       End If
-      strSelect &= " ORDER BY " & strOrderBy
+      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
