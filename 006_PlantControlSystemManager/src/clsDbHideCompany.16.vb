@@ -130,9 +130,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' rejected sort string reaches the caller wrapped in a second ApplicationException.
             CheckOrderBy(strOrderBy)
 
-            ' A Nothing or empty sort string passes CheckOrderBy. The statement then ends in a
-            ' bare "ORDER BY", which SQL Server rejects, and the error surfaces through the Catch
-            ' below.
+            ' A Nothing or empty sort string passes CheckOrderBy.
             Dim GetDataTableSortSQL As String = "SELECT [fldHideCompanyID], " & _
                 "[fldHideCompanyCode], " & _
                 "[fldHideCompanyName], " & _
@@ -177,7 +175,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 "[fldHideCompanyWeight10Min], " & _
                 "[fldHideCompanyWeight10Price] " & _
                 "FROM [HideCompany] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -444,9 +442,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' reported before a bad sort string. Both checks run before any connection is opened.
             CheckOrderBy(strOrderBy)
 
-            ' A Nothing or empty strOrderBy leaves a bare "ORDER BY", which SQL Server rejects,
-            ' and the error surfaces wrapped below.
-            GetDataTableSortSQL &= " ORDER BY " & strOrderBy
+            GetDataTableSortSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -729,9 +725,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' only after the filter loop.
             CheckOrderBy(strOrderBy)
 
-            ' A Nothing or empty strOrderBy passes the check and leaves a bare "ORDER BY", which
-            ' SQL Server rejects.
-            GetDataTableLikeSQL &= " ORDER BY " & strOrderBy
+            GetDataTableLikeSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -940,7 +934,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 "[fldHideCompanyWeight10Price] " & _
                 "FROM [HideCompany] " & _
                 "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
