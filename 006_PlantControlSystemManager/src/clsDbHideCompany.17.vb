@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                         "[fldHideCompanyWeight10Min], " & _
                         "[fldHideCompanyWeight10Price] " & _
                     "FROM [HideCompany] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Each call opens its own connection from Connection.PcsConnectionString and disposes
             ' it before returning, so no connection is held between calls.
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the criteria
             ' have been joined.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY must come after the WHERE clause, so it is appended last.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                         "[fldHideCompanyWeight10Price] " & _
                     "FROM [HideCompany] " & _
                     "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
