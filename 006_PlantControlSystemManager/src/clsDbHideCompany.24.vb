@@ -68,8 +68,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
         ' Returns every row, ordered by strOrderBy. strOrderBy is placed into the SQL text as
         ' written, not as a parameter, so it must be a valid ORDER BY list such as
-        ' "[fldHideCompanyName] DESC". Nothing or an empty string leaves a bare ORDER BY, which
-        ' SQL Server rejects, and the caller gets ApplicationException.
+        ' "[fldHideCompanyName] DESC".
         Try
             Dim strSqlCommand As String = "SELECT [fldHideCompanyID], [fldHideCompanyCode], [fldHideCompanyName], [fldHideCompanyAddress], " & _
                                           "[fldHideCompanyCity], [fldHideCompanyState], [fldHideCompanyPostcode], [fldHideCompanyTel], " & _
@@ -83,7 +82,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight8Max], [fldHideCompanyWeight8Price], [fldHideCompanyWeight9Min], [fldHideCompanyWeight9Max], " & _
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
-                                          "ORDER BY " & strOrderBy
+                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -214,7 +213,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -349,7 +348,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -438,7 +437,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
                                           "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                                          "ORDER BY " & strOrderBy
+                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -532,7 +531,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight8Max], [fldHideCompanyWeight8Price], [fldHideCompanyWeight9Min], [fldHideCompanyWeight9Max], " & _
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
-                                          "ORDER BY " & strOrderBy
+                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Passing stTransaction here is what lets the command run on a connection that has a
             ' pending transaction.
