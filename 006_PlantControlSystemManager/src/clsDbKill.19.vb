@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' string fails because the pattern needs at least one character. Nothing raises
             ' ArgumentNullException from Regex.IsMatch. Either failure is caught below and wrapped
             ' again with the "Error retrieving data" prefix.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             Dim strSql As String
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbKill
              & " [fldKillLeftCondemedReason], [fldKillLeftCondemed], [fldKillRightCondemedReason], [fldKillRightCondemed], [fldKillTailtag], [fldKillTareWeight], [fldKillDataModified], [fldMSAGradeCode], [fldMSARib], [fldMSARibFat], [fldMSAEMA], [fldMSAFatColour], [fldMSALoinTemp], [fldMSAGrader], [fldKillSex], [fldMSAChainNo], [fldMSAHidePullerDamage], [fldMSAFailMisc], [fldMSAButtShape], [fldMSAWeightClass], [fldMSAIndex], [fldMSAFatClass], [fldKillDamageNote]," _
              & " [fldKillDestinationID], [fldKillLiveWgt], [KillRFIDRight], [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode]" _
              & " FROM [Kill]" _
-             & " ORDER BY " & strOrderBy
+             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -237,10 +237,10 @@ Partial Friend NotInheritable Class clsDbKill
             End If
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -357,10 +357,10 @@ Partial Friend NotInheritable Class clsDbKill
             End If
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbKill
         Try
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             Dim strSql As String
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbKill
              & " [fldKillDestinationID], [fldKillLiveWgt], [KillRFIDRight], [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode]" _
              & " FROM [Kill]" _
              & " WHERE [fldKillNumber] = @fldKillNumber" _
-             & " ORDER BY " & strOrderBy
+             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
