@@ -115,9 +115,8 @@ Partial Friend NotInheritable Class clsDbKill
 
             ' strOrderBy is appended verbatim and must be the clause body without the ORDER BY
             ' keyword, e.g. "[fldKillDate] DESC, [fldKillNumber]". It has to come after the WHERE
-            ' clause because SQL requires ORDER BY last. An empty or Nothing value leaves a bare
-            ' ORDER BY, so the query fails and is reported through the wrapping catch.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' clause because SQL requires ORDER BY last.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 ' The timeout is in seconds. A query running longer raises a SqlException, which
@@ -389,9 +388,8 @@ Partial Friend NotInheritable Class clsDbKill
 
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            ' strOrderBy goes in verbatim after the WHERE clause. An empty value leaves a bare
-            ' ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy goes in verbatim after the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -523,8 +521,7 @@ Partial Friend NotInheritable Class clsDbKill
         Try
             Dim strSQL As String
 
-            ' The sort clause is appended verbatim after the kill number test. An empty strOrderBy
-            ' leaves a bare ORDER BY and the query fails.
+            ' The sort clause is appended verbatim after the kill number test.
             strSQL = "SELECT " & _
                         "[fldKillNumber], " & _
                         "[fldKillNLISNo], " & _
@@ -590,7 +587,7 @@ Partial Friend NotInheritable Class clsDbKill
                       "FROM [Kill] " & _
                       "WHERE " & _
                         "[fldKillNumber] = @fldKillNumber " & _
-                      "ORDER BY " & strOrderBy
+                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -784,7 +781,7 @@ Partial Friend NotInheritable Class clsDbKill
                         "[fldKillStampAA], " & _
                         "[fldKillGroupCode] " & _
                       "FROM [Kill] " & _
-                      "ORDER BY " & strOrderBy
+                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -1014,9 +1011,8 @@ Partial Friend NotInheritable Class clsDbKill
 
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            ' The sort clause must follow the WHERE clause. An empty strOrderBy leaves a bare
-            ' ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The sort clause must follow the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
