@@ -579,8 +579,8 @@ Partial Friend NotInheritable Class clsDbKill
         ' and commas. For example "[fldKillDate] DESC, fldKillNumber" passes, while any text
         ' holding a quote, semicolon, parenthesis or hyphen is rejected. Nothing is tested as an
         ' empty string, so it passes, and the argument is returned exactly as it was supplied.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.\s,]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        Return strOrderBy
+        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
