@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
                      & "WHERE [fldKillNumber] = @fldKillNumber " _
-                     & "ORDER BY " & strOrderBy
+                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open a SQL connection.
             Using cnSQLConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillStampAA], " _
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
-                     & "ORDER BY " & strOrderBy
+                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -527,8 +527,8 @@ Partial Friend NotInheritable Class clsDbKill
             End If
             ' ORDER BY must follow the WHERE clause, so this is appended last. strOrderBy is added
             ' as written and must be a complete sort list such as "[fldKillDate] DESC,
-            ' [fldKillNumber]". An empty string leaves a bare ORDER BY, and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' [fldKillNumber]".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -774,8 +774,7 @@ Partial Friend NotInheritable Class clsDbKill
                 ' Insert a WHERE clause.
                 strSQL &= " WHERE " & Join(strWhereItems.ToArray(), " AND ")
             End If
-            ' Appended after the WHERE clause; strOrderBy must be a non-empty sort list.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -972,7 +971,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
                      & "WHERE [fldKillNumber] = @fldKillNumber " _
-                     & "ORDER BY " & strOrderBy
+                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
