@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ' The pattern accepts only word characters, brackets, dots, whitespace and commas.
     ' "[fldKillDamageDescription] DESC, fldKillDamageID" passes, while any quote, semicolon,
     ' parenthesis or hyphen fails. Nothing is rejected too.
-    If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
+    If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
     Return strOrderBy
