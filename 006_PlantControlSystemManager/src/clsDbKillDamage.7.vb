@@ -62,13 +62,12 @@ Partial Friend NotInheritable Class clsDbKillDamage
                                          ByVal scConnection As SqlConnection)
 
         ' strOrderBy is appended verbatim after "ORDER BY", so it must be a complete ORDER BY
-        ' expression such as "[fldKillDamageDescription] DESC". An empty string leaves a bare
-        ' ORDER BY and the query fails.
+        ' expression such as "[fldKillDamageDescription] DESC".
         Try
 
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
-                                    " FROM [KillDamage] ORDER BY " + strOrderBy)
+                                    " FROM [KillDamage] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -224,7 +223,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -382,7 +381,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -472,7 +471,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
                                     " FROM [KillDamage]" + _
-                                    " WHERE [fldKillDamageID] = @fldKillDamageID ORDER BY " + strOrderBy)
+                                    " WHERE [fldKillDamageID] = @fldKillDamageID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -555,13 +554,12 @@ Partial Friend NotInheritable Class clsDbKillDamage
                                          ByVal scConnection As SqlConnection, _
                                          ByVal stTransaction As SqlTransaction)
 
-        ' This is the transaction form of FillSort. strOrderBy is appended verbatim and must
-        ' not be empty.
+        ' This is the transaction form of FillSort.
         Try
 
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
-                                    " FROM [KillDamage] ORDER BY " + strOrderBy)
+                                    " FROM [KillDamage] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -710,7 +708,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -868,7 +866,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + strOrderBy
+            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)
