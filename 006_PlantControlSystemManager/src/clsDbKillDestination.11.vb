@@ -66,11 +66,11 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			' whitespace, brackets, commas and periods are let through. "[fldKillDestinationName]
 			' DESC, fldKillDestinationCode" passes. Text with quotes, semicolons, dashes or
 			' parentheses is rejected, and so is an empty string.
-			If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				' Timeout in seconds for the query.
