@@ -86,9 +86,8 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			Next
 
 			If lstrWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-			' ORDER BY must follow WHERE. strOrderBy must name at least one column, because
-			' Nothing or "" leaves ORDER BY empty and the query fails when run. Like a rejected
-			' expression, that failure reaches the caller as an ApplicationException.
+			' ORDER BY must follow WHERE. Like a rejected expression, that failure reaches the
+			' caller as an ApplicationException.
 			strQuery &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
 
 			Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -213,8 +212,6 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' </summary>
 	Friend Overloads Shared Function GetDataSetSort(strOrderBy As String) As clsDsKillDestination
 		Try
-			' Returns every row in the order given by strOrderBy, which must name at least one
-			' column.
 			Dim strQuery As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
 				"FROM [KillDestination]" & _
 				" ORDER BY " & ValidatedOrderBy(strOrderBy)
@@ -296,7 +293,6 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				lstrWhere.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
 			Next
 			If lstrWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-			' Nothing or "" leaves ORDER BY with no column, and the query fails when run.
 			strQuery &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
 
 			Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -514,12 +510,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 		' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a semicolon,
 		' quote, hyphen or parenthesis fails. Nothing and "" skip or pass the check and are
 		' returned unchanged.
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 		End If
 		' Column names are not checked against the table, so an unknown column fails only when the
 		' query runs.
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 
 End Class
