@@ -430,11 +430,10 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ' *** This prevents errors when the table or field names are words
             ' *** that are reserved SQL words, isn't that awesome.
 
-            strSQL = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination]" & " ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strOrderBy is inserted as raw SQL text after ORDER BY, for example
-            ' "[fldKillDestinationName] DESC, [fldKillDestinationCode]". An empty string leaves a
-            ' bare ORDER BY, and the failed query surfaces as the wrapped ApplicationException.
+            ' "[fldKillDestinationName] DESC, [fldKillDestinationCode]".
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
 
@@ -543,7 +542,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
             ' are joined. With no parameters the statement is just the SELECT plus the ORDER BY.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -659,7 +658,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort. An empty
             ' strOrderBy makes the query fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
