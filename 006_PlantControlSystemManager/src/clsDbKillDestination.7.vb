@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' ORDER BY must come after the optional WHERE clause. Appending it any earlier would
             ' produce invalid SQL.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdCommand As _
              New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             If lstParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstParams.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdCommand As _
              New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
