@@ -56,15 +56,13 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			' The sort text is pasted into the SQL, so only letters, digits, underscores,
 			' whitespace, square brackets, commas and dots are let through.
 			' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a quote,
-			' semicolon, parenthesis or dash fails. Nothing and "" also pass but leave "ORDER BY"
-			' with no column, and SQL Server rejects the statement, so callers must name at least
-			' one column.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+			' semicolon, parenthesis or dash fails.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' AddRange attaches the caller's own SqlParameter objects to this command. ADO.NET
 			' lets a parameter sit in only one collection, so handing the same parameter objects
@@ -212,12 +210,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
@@ -512,12 +510,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 
 		Try
 			' The sort text is checked before the SQL is built, with the same rules as in
-			' GetDataSetSort. Nothing or "" still ends in a bare ORDER BY and fails.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+			' GetDataSetSort.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
-			strSQL	= "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & strOrderBy
+			strSQL	= "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -635,12 +633,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -769,12 +767,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
