@@ -303,8 +303,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
 		' strOrderBy is appended as SQL text after ORDER BY, so it must be a column list valid for
-		' KnockingBox, for example "fldKnockingBoxDateTime DESC". An empty string leaves a bare
-		' ORDER BY and the command fails.
+		' KnockingBox, for example "fldKnockingBoxDateTime DESC".
 		Try
 
 			' Build the SQL query that you'll be using.
@@ -323,7 +322,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[fldKnockingBoxLiveWgt], " &
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
-														 "FROM [KnockingBox] ORDER BY " & strOrderBy
+														 "FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' The connection is opened and disposed here, so no caller transaction applies.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -497,7 +496,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
@@ -676,7 +675,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
@@ -787,8 +786,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 	'''
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldKnockingBoxID As Long)
 
-		' This filters on fldKnockingBoxID and then sorts by strOrderBy. An empty strOrderBy
-		' leaves a bare ORDER BY and the command fails.
+		' This filters on fldKnockingBoxID and then sorts by strOrderBy.
 		Try
 
 			' Build the SQL query that you'll be using.
@@ -808,7 +806,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
 														 "FROM [KnockingBox] " &
-														 "WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & strOrderBy
+														 "WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
 				scConnection.Open()
@@ -935,7 +933,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[fldKnockingBoxLiveWgt], " &
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
-														 "FROM [KnockingBox] ORDER BY " & strOrderBy
+														 "FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' No transaction is attached, so this fails if scConnection has a pending local
 			' transaction.
 			Using scCommand As New SqlCommand(sqlstr, scConnection)
@@ -1093,7 +1091,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & strOrderBy
+			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' No transaction is attached. The caller's SqlParameter objects stay tied to this
 			' command's collection after the call.
