@@ -125,10 +125,9 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             "[fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], " & _
             "[fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook]"
 
-        ' strOrderBy is appended exactly as given and is required. An empty string leaves a bare
-        ' ORDER BY, which SQL Server rejects, and the caller then gets an ApplicationException.
+        ' strOrderBy is appended exactly as given and is required.
         Dim strSQL As String = _
-            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & strOrderBy
+            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
         Try
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -251,7 +250,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all the
             ' conditions are built. An empty strOrderBy makes the statement fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30
@@ -378,8 +377,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 strSQL &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' This is appended after the WHERE clause, for the same reason as in GetDataTableSort.
-            ' strOrderBy must not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30
@@ -474,7 +472,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
         Dim strSQL As String = _
             "SELECT " & asParameters & " FROM [KnockingBox] " & _
             "WHERE [fldKnockingBoxID] = @fldKnockingBoxID " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
         Try
 
@@ -562,7 +560,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
         ' strOrderBy is used verbatim after ORDER BY and is required.
         Dim strSQL As String = _
-            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & strOrderBy
+            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
         Try
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -673,9 +671,8 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             If asParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
-            ' This is appended after the WHERE clause. An empty strOrderBy leaves a bare ORDER BY
-            ' and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' This is appended after the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30
