@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
             If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' Thirty seconds; a query that runs longer raises a SqlException, which is
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
             If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
             If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
