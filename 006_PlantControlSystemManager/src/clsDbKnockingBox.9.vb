@@ -53,10 +53,8 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
             ' strOrderBy is inserted as raw SQL text, not as a parameter, so it must be a valid
-            ' ORDER BY list such as "[fldKnockingBoxDateTime] DESC". An empty or Nothing value
-            ' leaves "ORDER BY " with nothing after it, which is a syntax error reported through
-            ' the catch below.
-            strSQL = strSQL & " ORDER BY " + strOrderBy
+            ' ORDER BY list such as "[fldKnockingBoxDateTime] DESC".
+            strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' stTransaction may be Nothing. If the connection has a pending local transaction,
             ' though, SqlClient requires the command to carry it; otherwise Fill fails with
@@ -217,9 +215,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			If asWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
-			' As in GetDataTableSort, strOrderBy goes into the SQL unchanged and must be a
-			' non-empty, valid ORDER BY list.
-			strSQL = strSQL & " ORDER BY " + strOrderBy
+			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)
@@ -324,7 +320,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			strSQL = _
 					"SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
 					"FROM [KnockingBox] " & _
-					"WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " + strOrderBy
+					"WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create the command.
 			Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -426,7 +422,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			strSQL = _
 					"SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
 					"FROM [KnockingBox]" & _
-					" ORDER BY " + strOrderBy
+					" ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create the command.
 			Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -559,9 +555,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			If asWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
-			' strOrderBy is appended verbatim after the WHERE clause, so it must be a valid,
-			' non-empty ORDER BY list.
-			strSQL = strSQL & " ORDER BY " + strOrderBy
+			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)
@@ -706,7 +700,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			' The ORDER BY comes after the WHERE clause, as SQL requires. Moving it before the
 			' conditions would make the statement invalid.
-			strSQL = strSQL & " ORDER BY " + strOrderBy
+			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)
