@@ -30,9 +30,8 @@ Partial Friend NotInheritable Class clsDbLog
             ' Conditions are joined with AND, so a row must match all of them.
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
             ' strOrderBy is inserted verbatim, so it must be a valid ORDER BY list such as
-            ' "[fldLogDateTime] DESC". An empty string leaves a bare ORDER BY, and the resulting
-            ' SQL error comes back as the wrapped ApplicationException below.
-            strSelect &= " ORDER BY " & strOrderBy
+            ' "[fldLogDateTime] DESC".
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' If a transaction is pending on scConnection, stTransaction must be that transaction
             ' or the command will not run. Pass Nothing when there is none.
@@ -104,7 +103,7 @@ Partial Friend NotInheritable Class clsDbLog
         Dim strSelect As String
 
         Try
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & strOrderBy
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -158,7 +157,7 @@ Partial Friend NotInheritable Class clsDbLog
         Dim strSelect As String
 
         Try
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & strOrderBy
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -225,7 +224,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -306,7 +305,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -497,7 +496,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             ' strOrderBy is inserted verbatim. An empty or invalid value makes the query fail, and
             ' the error is wrapped below.
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & strOrderBy
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand = New SqlCommand(strSelect, scConnection)
@@ -574,7 +573,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
