@@ -101,9 +101,8 @@ Partial Friend NotInheritable Class clsDbLog
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
             ' strOrderBy is inserted verbatim after ORDER BY and must be valid SQL for this
-            ' select, for example "[fldLogDateTime] DESC". An empty string leaves a bare ORDER BY,
-            ' and the query fails.
-            strSqlSelect &= " ORDER BY " & strOrderBy
+            ' select, for example "[fldLogDateTime] DESC".
+            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
@@ -159,7 +158,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " WHERE [fldLogID] = @fldLogID ORDER BY " & strOrderBy
+                            " WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
@@ -209,7 +208,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " ORDER BY " & strOrderBy
+                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -273,7 +272,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & strOrderBy
+            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -346,7 +345,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & strOrderBy
+            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -392,7 +391,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " WHERE [fldLogID] = @fldLogID ORDER BY " & strOrderBy
+                            " WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddWithValue("@fldLogID", lngfldLogID)
@@ -436,7 +435,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " ORDER BY " & strOrderBy
+                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -500,7 +499,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & strOrderBy
+            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
