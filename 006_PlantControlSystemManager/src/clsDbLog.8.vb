@@ -31,9 +31,8 @@ Partial Friend NotInheritable Class clsDbLog
                 strSql = strSql & " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended to the SQL exactly as written, so it must be a valid ORDER BY
-            ' list such as "[fldLogDateTime] DESC". An empty string leaves ORDER BY without a
-            ' column list, and the query fails.
-            strSql = strSql & " ORDER BY " & strOrderBy
+            ' list such as "[fldLogDateTime] DESC".
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' The timeout is in seconds.
                 scCommand.CommandTimeout = 30
