@@ -1106,9 +1106,9 @@ Partial Friend NotInheritable Class clsDbLogType
     ''' </summary>
     ''' -----------------------------------------------------------------------
     Private Shared Function CheckLogTypeOrderBy(ByVal strOrderBy As String) As String
-        ' A null or empty sort string skips the check and is returned as is.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
         ' Each comma-separated part is checked on its own. A part is one LogType column, bracketed
         ' or not, optionally prefixed with the table name and optionally followed by ASC or DESC.
