@@ -47,8 +47,7 @@ Partial Friend NotInheritable Class clsDbLogType
             ParamArray ByVal aspParams() As SqlParameter)
 
         ' Builds a SELECT of the three LogType columns with one equality test per parameter,
-        ' then appends strOrderBy. ' ORDER BY ' is always added, so strOrderBy must be a
-        ' non-empty column list such as '[fldLogTypeDescription]'.
+        ' then appends strOrderBy.
         Dim strSQL As String
         Dim asp As SqlParameter
         ' Holds one condition per parameter, joined with AND in the order the parameters were
@@ -95,7 +94,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -282,8 +281,6 @@ Partial Friend NotInheritable Class clsDbLogType
             ByVal scConnection As SqlConnection, _
             ParamArray ByVal aspParams() As SqlParameter)
 
-        ' Builds its conditions as FillLike does, then appends strOrderBy, which must be a
-        ' non-empty ORDER BY list.
         Dim strSQL As String
         Dim asp As SqlParameter
         Dim aryWhere As New List(Of String)
@@ -330,7 +327,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -456,8 +453,6 @@ Partial Friend NotInheritable Class clsDbLogType
             ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal lngfldLogTypeID As Long)
 
-        ' strOrderBy goes after the fixed WHERE and must be non-empty, or the statement ends
-        ' in a bare ORDER BY.
         Dim strSQL As String
 
         Try
@@ -467,7 +462,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 "[fldLogTypeDescription], " & _
                 "[fldLogTypeActive] " & _
                 "FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -594,7 +589,6 @@ Partial Friend NotInheritable Class clsDbLogType
             ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal stTransaction As SqlTransaction)
 
-        ' Loads every row, and strOrderBy must be a non-empty ORDER BY list.
         Dim strSQL As String
 
         Try
@@ -604,7 +598,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 "[fldLogTypeDescription], " & _
                 "[fldLogTypeActive] " & _
                 "FROM [LogType]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -768,7 +762,6 @@ Partial Friend NotInheritable Class clsDbLogType
             ByVal stTransaction As SqlTransaction, _
             ParamArray ByVal aspParams() As SqlParameter)
 
-        ' Builds equality conditions, then appends strOrderBy, which must be non-empty.
         Dim strSQL As String
         Dim asp As SqlParameter
         Dim aryWhere As New List(Of String)
@@ -807,7 +800,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -979,8 +972,6 @@ Partial Friend NotInheritable Class clsDbLogType
             ByVal stTransaction As SqlTransaction, _
             ParamArray ByVal aspParams() As SqlParameter)
 
-        ' Builds LIKE-or-equality conditions inside stTransaction, then appends strOrderBy,
-        ' which must be non-empty.
         Dim strSQL As String
         Dim asp As SqlParameter
         Dim aryWhere As New List(Of String)
@@ -1026,7 +1017,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
