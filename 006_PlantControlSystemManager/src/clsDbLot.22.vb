@@ -475,11 +475,10 @@ Partial Friend NotInheritable Class clsDbLot
                     " [fldLotFileNVD], [fldLotFileOrganic], [fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned]," & _
                     " [fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed]," & _
                     " [fldMSAVendorDecCount], [fldMSAVendorDecSerial], [fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit]" & _
-                    " FROM [Lot] ORDER BY " & strOrderBy
+                    " FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strOrderBy is appended exactly as given, for example "[fldDate] DESC,
-            ' [fldLotNumber]". It must be a complete ORDER BY list. An empty string leaves a bare
-            ' ORDER BY that the server rejects, and that error comes back wrapped.
+            ' [fldLotNumber]". It must be a complete ORDER BY list.
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
                 scCommand.CommandTimeout = 30
                 Using daAdapter As New SqlClient.SqlDataAdapter(scCommand)
