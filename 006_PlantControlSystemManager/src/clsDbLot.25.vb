@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' characters, whitespace, square brackets, commas and periods. "[fldDate] DESC,
             ' [fldLotNumber]" passes. Nothing, an empty string, or text with a quote, semicolon,
             ' parenthesis or minus sign raises ApplicationException before any query is sent.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
             strSQL = "SELECT [fldLotID], [fldDate], [fldLotNumber], " _
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbLot
                 + "[fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned], " _
                 + "[fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed], " _
                 + "[fldMSAVendorDecCount], [fldMSAVendorDecSerial], [fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit] " _
-                + "FROM [Lot] ORDER BY " & strOrderBy
+                + "FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scmdSelect)
@@ -328,12 +328,12 @@ Partial Friend NotInheritable Class clsDbLot
             ' Same character rule as GetDataTableSort. It is checked after the WHERE text is built
             ' but before anything is sent to the server, so a bad parameter name is reported first
             ' even when the sort text is also invalid.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
             ' ORDER BY must come after the WHERE clause, so it is appended only once the criteria
             ' are in place.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 scmdSelect.Parameters.AddRange(aspParams)
@@ -455,10 +455,10 @@ Partial Friend NotInheritable Class clsDbLot
                 ' Add WHERE conditions with "AND" boolean operator
                 strSQL += (" WHERE " + Join(astrCriteria.ToArray(), " AND "))
             End If
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]+$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 scmdSelect.Parameters.AddRange(aspParams)
