@@ -208,8 +208,7 @@ Partial Friend NotInheritable Class clsDbLot
 	''' <param name="strOrderBy">Data will be sorted by this statement.</param>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		' strOrderBy is appended verbatim after "ORDER BY", so it must be a valid sort list such
-		' as "[fldDate] DESC, [fldLotNumber]". An empty string leaves "ORDER BY" with nothing
-		' after it, and the query fails.
+		' as "[fldDate] DESC, [fldLotNumber]".
 		Try
 			' SQL statement
 			Dim strSelectCommand As String = "SELECT [fldLotID], [fldDate], [fldLotNumber], [fldDeliveryDate], [fldPen], " _
@@ -222,7 +221,7 @@ Partial Friend NotInheritable Class clsDbLot
 			 & "[fldLotOrganicRegistrtionNo], [fldLotServiceKill], [fldLotOrderNo], [fldLotAdjustmentNote], [fldLotAdjustmentPrice], [fldLotAdjustmentGST], [fldPricingCode], " _
 			 & "[fldLotFileMSA], [fldLotFileNVD], [fldLotFileOrganic], [fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned], [fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed], [fldMSAVendorDecCount], [fldMSAVendorDecSerial], " _
 			 & "[fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit] " _
-			 & "FROM [Lot] ORDER BY " & strOrderBy
+			 & "FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scDBConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scDBConnection.Open()
@@ -338,7 +337,7 @@ Partial Friend NotInheritable Class clsDbLot
 			End If
 
 			' Add Order By clause
-			strSelectCommand &= " ORDER BY " & strOrderBy
+			strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCon As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scCon.Open()
@@ -464,7 +463,7 @@ Partial Friend NotInheritable Class clsDbLot
 			End If
 
 			' Add Order By clause
-			strSelectCommand &= " ORDER BY " & strOrderBy
+			strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCon As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scCon.Open()
