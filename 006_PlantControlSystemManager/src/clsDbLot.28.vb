@@ -1075,7 +1075,7 @@ Partial Friend NotInheritable Class clsDbLot
         End If
         ' The text is returned unchanged, so letter case and spacing reach the SQL exactly as
         ' given. Nothing is returned unchanged as Nothing.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 #End Region
 
