@@ -22,12 +22,10 @@ Partial Friend NotInheritable Class clsDbLot
         ' including a bad sort expression, reaches the caller as an ApplicationException whose
         ' InnerException holds the original error.
         Try
-            ' strOrderBy is inserted exactly as written after ORDER BY, so it must be a non-empty
-            ' SQL sort expression. An empty string leaves "ORDER BY " with nothing after it, and
-            ' the server rejects the statement. It can name several columns or add ASC or DESC,
-            ' for example "[fldDate] DESC, [fldLotNumber]". This column list is repeated in every
-            ' Fill method, and the DataSet table "Lot" receives exactly these columns, so a change
-            ' to it has to be made in each method.
+            ' It can name several columns or add ASC or DESC, for example "[fldDate] DESC,
+            ' [fldLotNumber]". This column list is repeated in every Fill method, and the DataSet
+            ' table "Lot" receives exactly these columns, so a change to it has to be made in each
+            ' method.
             Dim strQuery As String = "SELECT " & _
                         "[fldLotID], " & _
                         "[fldDate], " & _
@@ -91,7 +89,7 @@ Partial Friend NotInheritable Class clsDbLot
                         "[fldLotLineNo], " & _
                         "[fldEnableHideCredit] " & _
                         "FROM [Lot] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' stTransaction may be Nothing only while scConnection has no pending local
             ' transaction, because SqlClient will not run a command outside an open transaction on
@@ -333,7 +331,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' must always be a valid sort expression.
             If aconCriteria.Count > 0 Then strQuery = strQuery & " WHERE " & Join(aconCriteria.ToArray, " AND ")
             ' Add the ORDER BY
-            strQuery = strQuery & " ORDER BY " & strOrderBy
+            strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Execute the query
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -574,7 +572,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' WHERE.
             If aconCriteria.Count > 0 Then strQuery = strQuery & " WHERE " & Join(aconCriteria.ToArray, " AND ")
             ' Add the ORDER BY
-            strQuery = strQuery & " ORDER BY " & strOrderBy
+            strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Execute the query
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
