@@ -155,13 +155,12 @@ Partial Friend NotInheritable Class clsDbLotDestination
             Dim strSql As String
 
             ' strOrderBy is appended as is after ORDER BY, so it must be a complete sort list such
-            ' as "[fldLotID] DESC". An empty string or Nothing leaves a bare ORDER BY, and the
-            ' query fails with a wrapped SqlException.
+            ' as "[fldLotID] DESC".
             strSql = "SELECT " & _
                 "[fldLotID], " & _
                 "[DestfldKillDestinationID] " & _
                 "FROM [LotDestination] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -305,9 +304,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
             If listClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
-            ' The sort has to come after the WHERE clause, so it is appended last. strOrderBy is
-            ' used as is and must not be empty.
-            strSql &= " ORDER BY " & strOrderBy
+            ' The sort has to come after the WHERE clause, so it is appended last.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -451,7 +449,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
             ' Appended after the LIKE and '=' filters. strOrderBy must be a complete sort list.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -565,7 +563,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 "FROM [LotDestination] " & _
                 "WHERE [fldLotID] = @fldLotID " & _
                 "AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -668,7 +666,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 "[fldLotID], " & _
                 "[DestfldKillDestinationID] " & _
                 "FROM [LotDestination]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -795,8 +793,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             If listClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
-            ' strOrderBy is used as is and must not be empty.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -926,7 +923,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             If listClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
