@@ -10,10 +10,10 @@ Partial Friend NotInheritable Class clsDbLotDestination
                                           ByVal lngDestfldKillDestinationID As Long _
                                           ) As clsDtLotDestination
     ' strOrderBy is placed into the SQL text as written, so it must be a valid ORDER BY list such
-    ' as "[fldLotID] DESC". An empty string leaves a bare ORDER BY and the query fails.
+    ' as "[fldLotID] DESC".
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
     ' strOrderBy goes into the SQL text as written and must be a valid ORDER BY list.
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
       End If
 
       'Sort the data.
-      strSQL += " ORDER BY " + strOrderBy
+      strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
       End If
 
       'Sort the data.
-      strSQL += " ORDER BY " + strOrderBy
+      strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
     ' strOrderBy goes into the SQL text as written. Both key values are sent as parameters.
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
