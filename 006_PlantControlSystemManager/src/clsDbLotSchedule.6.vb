@@ -66,10 +66,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 ' table".
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            ' Nothing or an empty string passes the check above but leaves a bare ORDER BY, which
-            ' SQL Server rejects. The syntax error reaches the caller as the wrapped
-            ' ApplicationException.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The syntax error reaches the caller as the wrapped ApplicationException.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -249,7 +247,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                     System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(;|--|/\*|')") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -390,7 +388,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                             "[fldGradeFedCode] " & _
                             "FROM [LotSchedule] " & _
                             "WHERE [fldLotScheduleID] = @fldLotScheduleID " & _
-                            "ORDER BY " & strOrderBy
+                            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
