@@ -116,11 +116,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Try
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
-      ' With Nothing or an empty string, the statement ends in "ORDER BY " with no column, and the
-      ' server rejects it. For example, "fldLotScheduleKillDate DESC" gives "... =
-      ' @fldLotScheduleID ORDER BY fldLotScheduleKillDate DESC".
+      ' For example, "fldLotScheduleKillDate DESC" gives "... = @fldLotScheduleID ORDER BY
+      ' fldLotScheduleKillDate DESC".
       Dim strSql As String = strSqlNoOrderBy & strOrderBy
 
       ' - Create the select command.
@@ -801,10 +800,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Try
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
-      ' strSqlNoOrderBy already ends in "ORDER BY ", so Nothing or an empty strOrderBy leaves a
-      ' clause with no column, which the server rejects.
       Dim strSql As String = strSqlNoOrderBy & strOrderBy
 
       ' - Create the select command.
@@ -967,10 +964,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
       If lscWhere.Count > 0 Then strSql &= " WHERE " & Join(lscWhere.ToArray, " AND ")
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
       ' - ... and add the ORDER BY clause.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
