@@ -159,8 +159,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             End If
             ' ORDER BY has to follow the WHERE clause, so it is added only once the filter is
             ' complete. strOrderBy is inserted unchanged because column names cannot be passed as
-            ' parameters. An empty value leaves a bare ORDER BY, which the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' parameters.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
@@ -263,10 +263,9 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                      "FROM [LotSchedule]"
             Const strWHERE As String = " WHERE [fldLotScheduleID] = @fldLotScheduleID"
 
-            ' ORDER BY is placed after the WHERE clause. An empty strOrderBy leaves a bare ORDER
-            ' BY, which the server rejects.
+            ' ORDER BY is placed after the WHERE clause.
             Using sqlComm As New SqlCommand(strSELECT_FROM & strWHERE & _
-                                            " ORDER BY " & strOrderBy, scConnection, stTransaction)
+                                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
 
                 sqlComm.Parameters.AddWithValue("@fldLotScheduleID", lngfldLotScheduleID)
@@ -357,10 +356,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                      "[fldGradeFedCode] " & _
                      "FROM [LotSchedule]"
 
-            ' An empty strOrderBy produces a bare ORDER BY, which the server rejects; the error
-            ' arrives wrapped below.
             Using sqlComm As New SqlCommand(strSELECT_FROM & _
-                                            " ORDER BY " & strOrderBy, scConnection, stTransaction)
+                                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
 
                 Using sqlAdapt As New SqlDataAdapter(sqlComm)
@@ -498,7 +495,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 strSQL &= " WHERE " & Join(aspSupplied.ToArray, " AND ")
             End If
             ' ORDER BY goes last, after the optional WHERE clause.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
@@ -636,7 +633,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             End If
             ' ORDER BY follows the WHERE clause, and an empty strOrderBy is rejected by the
             ' server.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
