@@ -117,9 +117,8 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         Try
 
             ' strOrderBy goes into the SQL text unchanged, so it must be a valid ORDER BY list
-            ' for this table, such as "[fldMSAAdjDay] DESC". An empty string leaves a bare
-            ' ORDER BY and the query fails.
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & strOrderBy
+            ' for this table, such as "[fldMSAAdjDay] DESC".
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -241,7 +240,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
             ' The sort is appended after the WHERE clause because ORDER BY must come last in
             ' the statement.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -358,7 +357,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -440,7 +439,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
         Try
 
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -519,7 +518,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
         Try
 
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -622,7 +621,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -737,7 +736,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
