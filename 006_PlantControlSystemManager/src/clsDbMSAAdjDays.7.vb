@@ -29,13 +29,12 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 		Try
 
 			' strOrderBy is appended as written after ORDER BY, so it must be a valid column list
-			' such as "[fldMSAAdjValue] DESC". An empty string leaves a bare ORDER BY and the
-			' statement fails.
+			' such as "[fldMSAAdjValue] DESC".
 			Dim strSQL As String = _
 				"SELECT [fldMSAAdjDay], [fldMSAAdjValue] " & _
 				"FROM [MSAAdjDays] " & _
 				"WHERE [fldMSAAdjDay] = @fldMSAAdjDay " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' This command is given no transaction, so it cannot run on a connection that has a
 			' pending local transaction.
@@ -115,7 +114,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             Dim strSQL As String = _
                "SELECT [fldMSAAdjDay], [fldMSAAdjValue] " & _
                "FROM [MSAAdjDays]" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -213,7 +212,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             ' strOrderBy must be a valid ORDER BY column list; it is appended as written, after
             ' the WHERE clause if there is one.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -316,7 +315,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             ' strOrderBy must be a valid ORDER BY column list; it is appended as written, after
             ' the WHERE clause if there is one.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
