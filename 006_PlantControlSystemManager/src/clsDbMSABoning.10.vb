@@ -126,9 +126,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             ' strOrderBy is appended exactly as given, so it must be a complete ORDER BY list such
-            ' as "[fldMSABoningGroupNo] DESC". An empty string leaves a bare ORDER BY, which the
-            ' server rejects.
-            txtSQL &= " ORDER BY " & strOrderBy
+            ' as "[fldMSABoningGroupNo] DESC".
+            txtSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Data command
             Using cmdData As New SqlClient.SqlCommand(txtSQL, scConnection, stTransaction)
@@ -396,7 +395,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Try
 
             ' Setup the SQL statement
-            txtSQL = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & strOrderBy
+            txtSQL = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Retrieve the records
             Using scData As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -503,7 +502,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 txtSQL &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
             End If
 
-            txtSQL &= " ORDER BY " & strOrderBy
+            txtSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Retrieve the records
             Using scData As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
