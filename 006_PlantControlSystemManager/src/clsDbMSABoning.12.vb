@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' to word characters, whitespace, square brackets, commas and dots.
             ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupID" passes, while anything with a
             ' quote, semicolon, dash or parenthesis is rejected before any query is built.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' Same limit on the sort text as in FillSort: only word characters, whitespace, square
             ' brackets, commas and dots are accepted.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET
