@@ -22,9 +22,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
                 ' strOrderBy is joined to the text unchanged. For example,
                 ' "[fldMSABoningGroupDescription]" gives "... FROM [MSABoning] ORDER BY
-                ' [fldMSABoningGroupDescription]". An empty value leaves a bare ORDER BY,
-                ' which the server rejects with a syntax error that reaches the caller through
-                ' the catch below.
+                ' [fldMSABoningGroupDescription]".
                 Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & strOrderBy, SQLConn)
                     ' The timeout is in seconds. A query that runs longer raises a
                     ' SqlException, which the catch wraps like any other failure.
@@ -121,9 +119,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' ORDER BY must follow the WHERE clause in SQL, so it is appended last. strOrderBy
             ' goes into the text as given, e.g. "[fldMSABoningGroupNo] DESC", and must be a
-            ' complete sort list. An empty value leaves a bare ORDER BY that the server
-            ' rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' complete sort list.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -222,10 +219,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             If (strWhereColumns.Count > 0) Then strSQL &= " WHERE " & Join(strWhereColumns.ToArray, " AND ")
 
-            ' The sort is appended after the WHERE clause, as SQL requires. strOrderBy is
-            ' inserted unchanged, and an empty value leaves a bare ORDER BY that the server
-            ' rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The sort is appended after the WHERE clause, as SQL requires.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -450,7 +445,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' Appended after the WHERE clause. strOrderBy must be a complete sort list, e.g.
             ' "[fldMSABoningGroupNo]".
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
