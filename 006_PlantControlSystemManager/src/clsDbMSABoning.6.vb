@@ -141,16 +141,14 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             '-- Only column names, brackets, commas and spaces are allowed in the sort expression
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\[\]\s,\.]*$") Then
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' The check above allows word characters, brackets, whitespace, commas and dots.
             ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription" passes, while anything
-            ' with quotes, semicolons or dashes is rejected. Nothing becomes "" through the & "",
-            ' and an empty expression passes the check but leaves a bare ORDER BY, which SQL
-            ' Server rejects with the wrapped ApplicationException.
-            sSql &= " ORDER BY " & strOrderBy
+            ' with quotes, semicolons or dashes is rejected.
+            sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oConnect As New SqlConnection(Connection.PcsConnectionString)
                 oConnect.Open()
@@ -229,7 +227,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Try
 
             '-- Only column names, brackets, commas and spaces are allowed in the sort expression
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\[\]\s,\.]*$") Then
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -239,7 +237,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
              & "[fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], " _
              & "[fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] " _
              & "FROM [MSABoning] " _
-             & "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & strOrderBy
+             & "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oConnect As New SqlConnection(Connection.PcsConnectionString)
 
