@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         ' dots and commas. For example "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription"
         ' passes, but anything with quotes, semicolons, dashes or parentheses is rejected. A null
         ' or empty clause passes, and the callers then leave the rows unsorted.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller runs this inside its own Try, so this message reaches the caller
             ' wrapped in a second ApplicationException with the method prefix.
             Throw New System.ApplicationException("Invalid Order By clause: " & strOrderBy)
