@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             ' "[fldMSAMuscleCode] DESC, [fldMSAMuscleHangType]". Quotes, semicolons, dashes and
             ' parentheses are rejected. An empty string fails because the pattern needs at least
             ' one character.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then _
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' This column list is repeated in every SELECT in this class. A column added to or
@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                     "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID " & _
                         "AND [fldMSAMuscleCode] = @fldMSAMuscleCode " & _
                         "AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' This command has no transaction. If the supplied connection has a pending local
             ' transaction, SqlClient refuses to run the command, so callers in a transaction must
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         Try
             ' The clause is checked before any SQL is built, so a rejected value never reaches the
             ' server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then _
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 "[fldMSABoningDataMuscleSSB], " & _
                 "[fldMSABoningDataMuscleYAK] " & _
                 "FROM [MSABoningData] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -338,10 +338,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
             ' Here the ORDER BY check runs after the WHERE clause is built. A bad parameter name
             ' is therefore reported before a bad ORDER BY clause, and neither reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then _
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' The clause is appended last because ORDER BY must follow WHERE in the statement.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -488,9 +488,9 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
             ' The same check as in the other sorting overloads. It runs after the filter loop, so
             ' parameter-name errors are reported first.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then _
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
