@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				' *** End user code ***
 
 				' define query
-				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & strOrderBy
+				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 				' create a new connection
 				Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -868,7 +868,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				' *** End user code ***
 
 				' define query
-				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & strOrderBy
+				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 				' create a new command
 				Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -1052,10 +1052,8 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
 				' strOrderBy is pasted into the SQL text as it stands, not sent as a parameter, so
 				' it must already be a valid ORDER BY list such as "[fldMSAMuscleCode],
-				' [fldMSAMuscleHangType] DESC". It has to come after the WHERE clause. An empty
-				' value leaves a bare ORDER BY, which the server rejects, and that error comes
-				' back wrapped in the ApplicationException below.
-				strSelectCmd &= " ORDER BY " & strOrderBy
+				' [fldMSAMuscleHangType] DESC". It has to come after the WHERE clause.
+				strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 				' create a new command
 				Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
