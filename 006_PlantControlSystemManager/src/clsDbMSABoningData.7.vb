@@ -322,15 +322,13 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 			ByVal stTransaction As SqlTransaction) As clsDtMSABoningData
 		' The pattern allows only letters, digits, underscores, brackets, whitespace, commas and
 		' dots. "[fldMSAMuscleCode] DESC, fldMSABoningGroupID" passes, while anything with a
-		' semicolon, quote or dash is refused. A null or empty string passes the check but leaves
-		' ORDER BY with no column, which the server rejects, so callers must name at least one
-		' column.
+		' semicolon, quote or dash is refused.
 		Try
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' INITIALISE
-			Dim strSQL As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' CREATE COMMAND
 			Using cmdGetData As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdGetData.CommandTimeout = 30
@@ -429,10 +427,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				strSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' ADD ORDER BY TO SQL
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' CREATE COMMAND
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -551,10 +549,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				strSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' ADD ORDER BY TO SQL
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' CREATE COMMAND
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
