@@ -64,9 +64,8 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             Next
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' strOrderBy goes into the SQL text as given, not as a parameter. It must be a valid
-            ' ORDER BY list such as "[fldMSAMuscleCode], [fldMSAMuscleHangType] DESC". An empty
-            ' string leaves "ORDER BY " with nothing after it, and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' ORDER BY list such as "[fldMSAMuscleCode], [fldMSAMuscleHangType] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -140,7 +139,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 End If
             Next
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -195,7 +194,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             Dim strSql As String
             ' The ORDER BY text is appended after the WHERE clause, so it must not start its own
             ' WHERE.
-            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & strOrderBy
+            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -246,7 +245,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
             Dim strSql As String
-            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & strOrderBy
+            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -305,7 +304,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' The ORDER BY is added after the optional WHERE, so it is valid with or without
             ' filters.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -371,7 +370,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 End If
             Next
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
