@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 		Try
 			' Nothing is rejected before IsMatch is called, because IsMatch throws on a null
 			' input.
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL = "SELECT [fldMSAGradeID]" & _
 				", [fldMSAGradeDescription]" & _
 				", [fldMSAGradeActive]" & _
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			End If
 			' The sort check runs after the filter is built, so a bad parameter name is reported
 			' before a bad sort expression.
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -591,7 +591,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			If (aslFields.Count > 0) Then
 				strSQL &= " WHERE " & Join(aslFields.ToArray(), " AND ")
 			End If
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
