@@ -436,13 +436,12 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         Try
 
             ' strOrderBy is inserted as SQL text exactly as given, so it must be a valid ORDER BY
-            ' list such as "[fldMSAGradeDescription] DESC". An empty string leaves "ORDER BY" with
-            ' nothing after it, and the query fails.
+            ' list such as "[fldMSAGradeDescription] DESC".
             Dim strSql As String = "SELECT [fldMSAGradeID], " & _
                                           "[fldMSAGradeDescription], " & _
                                           "[fldMSAGradeActive] " & _
                                    "FROM [MSAGrade] " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -544,7 +543,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria are
             ' joined. The text of strOrderBy is used as given.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -659,7 +658,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
             ' Appended after WHERE for the same reason. Columns in strOrderBy are independent of
             ' the LIKE criteria.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -737,7 +736,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
                                           "[fldMSAGradeActive] " & _
                                    "FROM [MSAGrade] " & _
                                    "WHERE [fldMSAGradeID] = @fldMSAGradeID" & _
-                                   " ORDER BY " & strOrderBy
+                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
