@@ -18,12 +18,11 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal strOrderBy As String, _
 														 ByVal lngfldMSAGradeID As Long)
 		' Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & strOrderBy
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     ' Opens and closes its own connection from Connection.PcsConnectionString, so the read runs
     ' outside any caller's transaction. strOrderBy is appended verbatim after ORDER BY and must be
-    ' a valid ordering list such as "[fldMSAGradeDescription] ASC". An empty value leaves a bare
-    ' ORDER BY and the query fails.
+    ' a valid ordering list such as "[fldMSAGradeDescription] ASC".
     Try
 
       ' Get Connection to the Database using configured Connection string
@@ -126,7 +125,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal strOrderBy As String, _
 														 ByVal scConnection As SqlConnection)
     'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & strOrderBy
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     ' Same as the connection overload above, with strOrderBy appended verbatim after ORDER BY.
     Try
@@ -252,7 +251,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so the sort is appended only after all
 			' filters. It is appended even when there are no filters.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -374,7 +373,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -457,7 +456,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal scConnection As SqlConnection, _
 														 ByVal lngfldMSAGradeID As Long)
 		'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & strOrderBy
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     ' Same as the id overload above, with strOrderBy appended verbatim after ORDER BY.
     Try
@@ -543,7 +542,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal scConnection As SqlConnection, _
 														 ByVal stTransaction As SqlTransaction)
     'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & strOrderBy
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     ' Same as the transaction overload above, sorted by strOrderBy.
     Try
@@ -660,7 +659,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -779,7 +778,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
