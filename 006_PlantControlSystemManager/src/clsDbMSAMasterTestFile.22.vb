@@ -9,9 +9,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
         ' Each parameter becomes an exact-match condition on the column with the same name, so
         ' "@Plant" filters [Plant]. strOrderBy is appended after ORDER BY as it is and must be a
-        ' valid sort list such as "[Killdate], [BodyNo] DESC". An empty string leaves "ORDER BY "
-        ' with nothing after it, the server rejects the query, and the error comes back wrapped
-        ' like any other failure.
+        ' valid sort list such as "[Killdate], [BodyNo] DESC".
         Try
             ' Load output table.
             Dim strSQL As String
@@ -42,7 +40,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If alstrCriteria.Count > 0 Then strSQL &= " WHERE " & Join(alstrCriteria.ToArray, " AND ")
 
             ' Add Sort ORDER.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command.
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -189,7 +187,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If alstrCriteria.Count > 0 Then strSQL &= " WHERE " & Join(alstrCriteria.ToArray, " AND ")
 
             ' Add Sort ORDER.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command.
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
