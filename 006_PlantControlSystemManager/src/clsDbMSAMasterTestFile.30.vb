@@ -93,9 +93,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            ' If strOrderBy is Nothing or empty, a bare ORDER BY is sent, the server rejects it,
-            ' and the error comes back wrapped below.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
