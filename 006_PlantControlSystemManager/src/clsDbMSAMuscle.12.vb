@@ -47,10 +47,8 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 			If alstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
-			' strOrderBy is appended as given. It must be a non-empty ORDER BY list such as
-			' "[fldMSAMuscleIndex]", otherwise the statement fails and comes back as the wrapped
-			' ApplicationException.
-			strSQL &= " ORDER BY " & strOrderBy
+			' strOrderBy is appended as given.
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'
 			' Fill data set
 			'
@@ -308,7 +306,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 					"[fldMSAMuscleTSA], [fldMSAMuscleTLA], [fldMSAMuscleTXA], [fldMSAMuscleEPBI], [fldMSAMuscleUOSS], [fldMSAMuscleUMB], [fldMSAMuscleSEX], [fldMSAMuscleMFV], [fldMSAMuscleHGPC], [fldMSAMuscleBaseGRL], " & _
 					"[fldMSAMuscleBaseRST], [fldMSAMuscleBaseSFR], [fldMSAMuscleBaseTSL], [fldMSAMuscleBaseSCT], [fldMSAMuscleBaseCRN], [fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] " & _
 				"FROM [MSAMuscle] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'
 			' Fill data set
 			'
@@ -410,7 +408,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 			If alstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'
 			' Fill data set
 			'
@@ -521,7 +519,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 			If alstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'
 			' Fill data set
 			'
