@@ -89,9 +89,9 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
         astrWhereClauses.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
       Next
       If astrWhereClauses.Count > 0 Then strCommand &= " WHERE " & Join(astrWhereClauses.ToArray, " AND ")
-      ' strOrderBy is appended as written and cannot be empty, since a bare ORDER BY fails. Pass
-      ' columns from the SELECT list, for example "[fldMSAMuscleIndex], [fldMSAMuscleCode] DESC".
-      strCommand &= " ORDER BY " & strOrderBy
+      ' Pass columns from the SELECT list, for example "[fldMSAMuscleIndex], [fldMSAMuscleCode]
+      ' DESC".
+      strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
       Next
       If astrWhereClauses.Count > 0 Then strCommand &= " WHERE " & Join(astrWhereClauses.ToArray, " AND ")
       ' strOrderBy follows the same rule as in FillSort.
-      strCommand &= " ORDER BY " & strOrderBy
+      strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
