@@ -320,9 +320,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 
         Try
             ' strOrderBy is placed into the SQL text as-is rather than sent as a parameter, so it
-            ' must be valid ORDER BY text such as "[fldNLISExceptionDate] DESC". An empty string
-            ' leaves a bare ORDER BY, and the resulting syntax error reaches the caller as
-            ' ApplicationException.
+            ' must be valid ORDER BY text such as "[fldNLISExceptionDate] DESC".
             Dim strSQL As String = "SELECT " & _
                         "[fldNLISExceptionID], " & _
                         "[fldNLISExceptionType], " & _
@@ -332,7 +330,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionProgramCode], " & _
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -449,7 +447,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             ' ORDER BY must come after the WHERE clause, so this append has to stay after the
             ' filter is built. strOrderBy goes into the SQL text unchanged and must be valid ORDER
             ' BY text.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -573,7 +571,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             End If
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter is
             ' built.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -667,7 +665,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
                     "WHERE [fldNLISExceptionID] = @fldNLISExceptionID " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -761,7 +759,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionProgramCode], " & _
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
