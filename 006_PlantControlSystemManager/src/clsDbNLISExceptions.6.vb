@@ -22,8 +22,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                As clsDbNLISExceptions.clsDtNLISExceptions
 
     ' strOrderBy is appended verbatim after ORDER BY and must be a valid sort list such as
-    ' "[fldNLISExceptionDate] DESC". An empty or Nothing value leaves a bare "ORDER BY", which the
-    ' server rejects, and the error comes back wrapped.
+    ' "[fldNLISExceptionDate] DESC".
     Try
 
       ' Initialse sql string.
@@ -38,7 +37,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "FROM [NLISExceptions] " & _
                              "WHERE " & _
                              "[fldNLISExceptionID] = @fldNLISExceptionID " & _
-                             "ORDER BY " & strOrderBy
+                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -182,7 +181,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "[fldNLISExceptionProgramCode], " & _
                              "[fldNLISExceptionDate] " & _
                              "FROM [NLISExceptions] " & _
-                             "ORDER BY " & strOrderBy
+                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -384,7 +383,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & strOrderBy
+      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse Select command
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -611,7 +610,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & strOrderBy
+      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1115,7 +1114,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "[fldNLISExceptionProgramCode], " & _
                              "[fldNLISExceptionDate] " & _
                              "FROM [NLISExceptions] " & _
-                             "ORDER BY " & strOrderBy
+                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse connection, command and dataadapter objects within using blocks
       ' so they will be disposed automatically.
@@ -1325,7 +1324,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & strOrderBy
+      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Initialse connection, command and dataadapter objects within using blocks
       ' so they will be disposed automatically.
