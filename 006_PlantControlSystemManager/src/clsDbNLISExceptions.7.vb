@@ -119,9 +119,8 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
             ' strOrderBy is appended verbatim, so it must be a complete ORDER BY list such as
-            ' "[fldNLISExceptionDate] DESC". An empty string or Nothing leaves "ORDER BY " with
-            ' nothing after it, and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' "[fldNLISExceptionDate] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create and open connection
             Using cnSCM As New SqlConnection(Connection.PcsConnectionString)
@@ -204,11 +203,10 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
     ''' <param name="lngfldNLISExceptionID">Value for the field to use in where condition</param>
     ''' <remarks>Retrieved data is placed in a table called "NLISExceptions"</remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldNLISExceptionID As Long)
-        ' The ID filter is applied first and strOrderBy follows it verbatim. An empty strOrderBy
-        ' leaves an incomplete clause and the query fails.
+        ' The ID filter is applied first and strOrderBy follows it verbatim.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create and open connection
             Using cnSCM As New SqlConnection(Connection.PcsConnectionString)
@@ -285,7 +283,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' and its open state after the call matches its state before.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -364,8 +362,6 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
     ''' <param name="aspParams">SqlParameter array containing WHERE conditions</param>
     ''' <remarks>Retrieved data is placed in a table called "NLISExceptions"</remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
-        ' This overload filters by exact equality and then sorts by strOrderBy, which is appended
-        ' verbatim and must not be empty.
         Try
             'Create strSQL with WHERE conditions
             Dim aWhereConditions As New List(Of String)
@@ -378,7 +374,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -485,7 +481,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -558,7 +554,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' caller had it.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -626,7 +622,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' the query fail.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -722,7 +718,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
