@@ -89,9 +89,8 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If saWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(saWhere.ToArray, " AND ")
             End If
-            ' strOrderBy is appended as given. It must be a valid ORDER BY list for this
-            ' table; an empty string makes the statement fail with a syntax error.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended as given.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
