@@ -136,9 +136,8 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
             ' strOrderBy goes into the SQL text exactly as given, so it must be valid ORDER BY
-            ' text such as "[fldNLISTestingType] DESC". An empty string leaves a bare ORDER BY,
-            ' and the query then fails with a wrapped SqlException.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' text such as "[fldNLISTestingType] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -254,7 +253,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' makes the statement fail.
-            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Setup the command object.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -369,7 +368,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
             ' strOrderBy is appended as given. It must be valid ORDER BY text, and an empty value
             ' makes the statement fail.
-            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Setup the command object.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -504,7 +503,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' makes the statement fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -641,7 +640,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' makes the statement fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
