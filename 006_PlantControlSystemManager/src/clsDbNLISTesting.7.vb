@@ -122,12 +122,12 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             ' example, "[fldNLISTestingProgram], fldNLISTestingID DESC" passes, while quotes,
             ' semicolons, parentheses and dashes are rejected. Nothing becomes an empty string and
             ' fails the one-or-more match, so a sort clause is required.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The ORDER BY is added after the WHERE, as SQL requires. The parameter checks above
             ' run first, so a bad parameter name is reported before a bad sort clause.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         Try
             ' The sort clause is checked before the SQL is built, using the same character rule as
             ' GetDataSetLikeSort. A null or empty clause is rejected.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             Dim strSQL As String = "SELECT " & _
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                                         "[fldNLISTestingInstructions] " & _
                                     "FROM [NLISTesting] " & _
                                     "WHERE [fldNLISTestingID] = @fldNLISTestingID " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldNLISTestingID", lngfldNLISTestingID)
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         Try
             ' The sort clause is checked before the SQL is built, since it is pasted into the
             ' text. A null or empty clause is rejected.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             Dim strSQL As String = "SELECT " & _
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                                         "[fldNLISTestingAction], " & _
                                         "[fldNLISTestingInstructions] " & _
                                     "FROM [NLISTesting] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlClient.SqlDataAdapter(scmCommand)
