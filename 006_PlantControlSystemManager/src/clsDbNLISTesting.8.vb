@@ -55,9 +55,8 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             ' [b] = @b".
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' strOrderBy is appended to the SQL text as it stands, so it must be a valid ORDER BY
-            ' list such as "[fldNLISTestingType], [fldNLISTestingID] DESC". An empty string leaves
-            ' a bare ORDER BY and the statement fails.
-            strqry &= " ORDER BY " & strOrderBy
+            ' list such as "[fldNLISTestingType], [fldNLISTestingID] DESC".
+            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' stTransaction may be Nothing, but when the connection has an open local transaction
             ' it must be passed here or the command cannot run.
@@ -198,8 +197,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            ' strOrderBy goes into the SQL unchanged and must be a non-empty ORDER BY list.
-            strqry &= " ORDER BY " & strOrderBy
+            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -297,10 +295,8 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                      "[fldNLISTestingAction], " & _
                      "[fldNLISTestingInstructions] " & _
                      "FROM [NLISTesting] " & _
-                     "WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & strOrderBy
+                     "WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
-            ' strOrderBy was appended after the WHERE clause as plain text; an empty value leaves
-            ' a bare ORDER BY and the command fails when run.
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
                 scmdQry.Parameters.AddWithValue("@fldNLISTestingID", lngfldNLISTestingID)
@@ -375,8 +371,6 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ''' <param name="stTransaction">SqlTransaction object, optional</param>
     ''' <returns>An DsNLISTesting containing the table as a DataTable named "NLISTesting"</returns>
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction) As clsDsNLISTesting
-        ' Whole table sorted by strOrderBy, which is appended as text and must be a non-empty
-        ' ORDER BY list.
         Dim strqry As String            'SQL statement to execute
 
         Try
@@ -395,7 +389,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                      "[fldNLISTestingResidue], " & _
                      "[fldNLISTestingAction], " & _
                      "[fldNLISTestingInstructions] " & _
-                     "FROM [NLISTesting] ORDER BY " & strOrderBy
+                     "FROM [NLISTesting] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -506,8 +500,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            ' strOrderBy is inserted as text and must not be empty.
-            strqry &= " ORDER BY " & strOrderBy
+            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -626,8 +619,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            ' strOrderBy is inserted as text and must not be empty.
-            strqry &= " ORDER BY " & strOrderBy
+            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
