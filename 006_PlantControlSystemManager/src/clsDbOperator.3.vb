@@ -72,14 +72,12 @@ Partial Friend NotInheritable Class clsDbOperator
     ''' holding a semicolon, quote or dash throws.
     ''' </summary>
     Private Shared Function ValidatedOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing and the empty string both pass and come back unchanged. That leaves ORDER BY
-        ' with no expression, which the server rejects, so callers of the Sort methods must supply
-        ' at least one column.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        ' Nothing and the empty string both pass and come back unchanged.
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
     
     #End Region ' OrderBy
