@@ -29,9 +29,8 @@ Partial Friend NotInheritable Class clsDbOperator
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtOperator
 
 		' strOrderBy is pasted into the SQL text as given, straight after the table name, because
-		' there is no WHERE clause here. An empty string or Nothing leaves a bare "ORDER BY" and
-		' the server rejects the statement. That failure comes back wrapped by the catch below,
-		' like any other.
+		' there is no WHERE clause here. That failure comes back wrapped by the catch below, like
+		' any other.
 		Try
 
 
@@ -40,7 +39,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
-			& " ORDER BY " & strOrderBy
+			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -276,7 +275,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -538,7 +537,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -701,7 +700,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
 			& " WHERE [fldOperatorCode] = @fldOperatorCode" _
-			& " ORDER BY " & strOrderBy
+			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -852,7 +851,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
-			& " ORDER BY " & strOrderBy
+			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1078,7 +1077,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1336,7 +1335,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1497,7 +1496,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
 			 & " WHERE [fldOperatorCode] = @fldOperatorCode" _
-			 & " ORDER BY " & strOrderBy
+			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Create new SqlCommand object.
