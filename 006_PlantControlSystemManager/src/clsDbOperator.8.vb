@@ -1333,10 +1333,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Next
 		End If
 
-		' The argument itself is returned, so Nothing or "" passes the check unchanged and the
-		' statement ends in "ORDER BY " with no column. Callers of the Sort overloads must pass at
-		' least one column.
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 	End Function
 
