@@ -124,12 +124,10 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strWhere As New List(Of String)
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Reached when strOrderBy holds anything other than letters, digits, underscores,
                 ' whitespace, square brackets, commas or dots. "[fldAccessID] DESC,
                 ' fldOperatorCode" passes, but a semicolon, quote, dash or parenthesis fails.
-                ' Nothing and the empty string pass this check, yet " ORDER BY " is always
-                ' appended, so callers must name at least one column.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -155,7 +153,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             End If
 
             ' Build Order By Clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' Open database connection
@@ -256,7 +254,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSql As String
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -264,7 +262,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             strSql = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " & _
                      "FROM [OperatorAccess] " & _
                      "WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' Open database connection
@@ -788,7 +786,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSql As String
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The same character rule applies as in GetDataSetLikeSort. Nothing or empty
                 ' passes here but leaves the ORDER BY without a column.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -797,7 +795,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             ' Build SQL Select Statement
             strSql = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " & _
                       "FROM [OperatorAccess] " & _
-                      "ORDER BY " & strOrderBy
+                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -890,7 +888,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strWhere As New List(Of String)
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The ORDER BY text is checked before the WHERE clause is built, so a rejected
                 ' sort fails before any parameter name is examined.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -914,7 +912,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             End If
 
             ' Build Order By Clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30
