@@ -233,10 +233,9 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSqlString As String
 
             ' strOrderBy is appended verbatim, so it must be valid ORDER BY text for these
-            ' columns, such as "[fldAccessID] DESC". An empty string leaves a bare ORDER BY. SQL
-            ' Server rejects that, and the caller receives it as an ApplicationException.
+            ' columns, such as "[fldAccessID] DESC".
             strSqlString = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                "FROM [OperatorAccess] ORDER BY " + strOrderBy
+                "FROM [OperatorAccess] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -347,8 +346,8 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
                 strSqlString += " WHERE " + Join(lstPredicate.ToArray, " AND ")
 
             ' ORDER BY has to follow the WHERE clause in SQL, so it is appended only after the
-            ' predicates are joined. strOrderBy is used verbatim and must not be empty.
-            strSqlString += " ORDER BY " + strOrderBy
+            ' predicates are joined.
+            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -466,9 +465,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             If lstPredicate.Count > 0 Then _
                 strSqlString += " WHERE " + Join(lstPredicate.ToArray, " AND ")
 
-            ' strOrderBy is used verbatim and must be valid ORDER BY text; an empty string leaves
-            ' a bare ORDER BY that SQL Server rejects.
-            strSqlString += " ORDER BY " + strOrderBy
+            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -563,7 +560,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             ' rules as the other sort variants.
             strSqlString = "SELECT " + _
                             "[fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                            "FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID ORDER BY " + strOrderBy
+                            "FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -641,10 +638,8 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
         Try
             Dim strSqlString As String
 
-            ' strOrderBy is appended verbatim, so it must be valid ORDER BY text for these
-            ' columns; an empty string yields SQL that SQL Server rejects.
             strSqlString = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                "FROM [OperatorAccess] ORDER BY " + strOrderBy
+                "FROM [OperatorAccess] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -754,9 +749,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             If lstPredicate.Count > 0 Then _
                 strSqlString += " WHERE " + Join(lstPredicate.ToArray, " AND ")
 
-            ' ORDER BY must come after the WHERE clause; strOrderBy is used verbatim and must not
-            ' be empty.
-            strSqlString += " ORDER BY " + strOrderBy
+            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
