@@ -88,9 +88,8 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
             ' strOrderBy goes into the statement as text, not as a parameter, and must be a valid
-            ' column list such as "[fldOperatorCode], [fldAccessID] DESC". An empty string leaves
-            ' "ORDER BY" with nothing after it, and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' column list such as "[fldOperatorCode], [fldAccessID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -193,7 +192,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -261,7 +260,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID"
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -324,7 +323,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -409,7 +408,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -506,7 +505,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
