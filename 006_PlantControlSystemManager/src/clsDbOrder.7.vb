@@ -11,10 +11,7 @@ Partial Friend NotInheritable Class clsDbOrder
 	''' <returns>clsDtOrder</returns>
 	''' <remarks></remarks>
 	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter()) As clsDtOrder
-		' Filters by the caller's parameters, matching strings by pattern, then sorts. strOrderBy
-		' goes into the statement as raw text and must be a non-empty ORDER BY list such as
-		' "[OrderDate] DESC". An empty string leaves "ORDER BY" with nothing after it and the
-		' query fails.
+		' Filters by the caller's parameters, matching strings by pattern, then sorts.
 		Try
 			' declare local variables
 			Dim strSel As String	' the select statement to query the database
@@ -55,7 +52,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			End If
 
 			' sort records
-			strSel &= " ORDER BY " & strOrderBy
+			strSel &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
@@ -161,15 +158,14 @@ Partial Friend NotInheritable Class clsDbOrder
 	''' <returns>clsDtOrder</returns>
 	''' <remarks></remarks>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal guidOrderID As System.Guid) As clsDtOrder
-		' Filters on one ID and then sorts. strOrderBy must be a non-empty ORDER BY list, as in
-		' the other sort methods.
+		' Filters on one ID and then sorts.
 		Try
 			' declare local variables
 			Dim strSel As String	' the select statement to query the database
 
 			' initialize the select statement
 			' (make sure that this select statement is the same as in GetDataSet())
-			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & strOrderBy
+			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
@@ -274,7 +270,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
 			' initialize the select statement
 			' (make sure that this select statement is the same as in GetDataTable())
-			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] ORDER BY " & strOrderBy
+			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
@@ -383,8 +379,7 @@ Partial Friend NotInheritable Class clsDbOrder
 	''' <returns>clsDsOrder</returns>
 	''' <remarks></remarks>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter()) As clsDsOrder
-		' Equality-only filtering with sorting. Strings are compared with =, and strOrderBy must
-		' be a non-empty ORDER BY list.
+		' Equality-only filtering with sorting.
 		Try
 			' declare local variables
 			Dim strSel As String	' the select statement to query the database
@@ -410,7 +405,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			End If
 
 			' sort records
-			strSel &= " ORDER BY " & strOrderBy
+			strSel &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
@@ -565,7 +560,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			End If
 
 			' sort records
-			strSel &= " ORDER BY " & strOrderBy
+			strSel &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
@@ -661,15 +656,13 @@ Partial Friend NotInheritable Class clsDbOrder
 	''' <returns>clsDsOrder</returns>
 	''' <remarks></remarks>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidOrderID As System.Guid) As clsDsOrder
-		' Same lookup as GetDataSet(Guid), with the result sorted by strOrderBy, which must not be
-		' empty.
 		Try
 			' declare local variables
 			Dim strSel As String	' the select statement to query the database
 
 			' initialize the select statement
 			' (make sure that this select statement is the same as in GetDataTable())
-			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & strOrderBy
+			strSel = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' define connection and command to retrieve
 			' data from database
