@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			  "[OrderIsCollect], " & _
 			  "[OrderTemperature] " & _
 			  "FROM [Order] " & _
-			  "ORDER BY " & strOrderBy
+			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' create the command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -846,8 +846,8 @@ Partial Friend NotInheritable Class clsDbOrder
 			End If
 
 			' ORDER BY is appended after the WHERE clause because SQL requires it to come last in
-			' the statement. strOrderBy is placed in the text as is and must not be empty.
-			strSql &= " ORDER BY " & strOrderBy
+			' the statement.
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' create a command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -1060,9 +1060,8 @@ Partial Friend NotInheritable Class clsDbOrder
 				strSql &= " WHERE " & Join(aryWhere.ToArray(), " AND ")
 			End If
 
-			' ORDER BY must follow the WHERE clause. strOrderBy is put in the SQL text unchanged
-			' and must be a valid, non-empty sort list.
-			strSql &= " ORDER BY " & strOrderBy
+			' ORDER BY must follow the WHERE clause.
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' create a command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -1227,7 +1226,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			  "[OrderTemperature] " & _
 			  "FROM [Order] " & _
 			  "WHERE [OrderID] = @OrderID " & _
-			  "ORDER BY " & strOrderBy
+			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' create the command object
 			Using cmdToExecute As New SqlClient.SqlCommand(strSql, scConnection)
