@@ -447,9 +447,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
 		Try
 			' Only letters, digits, underscores, whitespace, brackets, commas and dots pass, so
-			' "fldOrderID DESC, [fldProductCode]" is accepted. Nothing and "" also pass, leave
-			' "ORDER BY" with no column, and fail when the query runs.
-			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			' "fldOrderID DESC, [fldProductCode]" is accepted.
+			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			Dim strSQL As String = "SELECT " & _
 			  "[fldOrderID], " & _
@@ -465,7 +464,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 			  "[fldOrderDetailsItemWeightBase], " & _
 			  "[fldOrderDetailsItemPicked], " & _
 			  "[fldOrderDetailsItemTax] " & _
-			  "FROM [OrderDetails] ORDER BY " & strOrderBy
+			  "FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -571,8 +570,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 			If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			' This is the same check as the unfiltered sort. It runs before the clause is appended
 			' so a rejected value never reaches SQL text.
-			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
