@@ -667,8 +667,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Try
 
             ' strOrderBy is appended after FROM as literal SQL text, for example "[fldProductCode]
-            ' DESC, [fldOrderID]". An empty or blank string leaves "ORDER BY" with nothing after
-            ' it, which SQL Server rejects, and the error arrives wrapped.
+            ' DESC, [fldOrderID]".
             Dim strSql As String
 
             ' Build the query
@@ -685,7 +684,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                 & "[fldOrderDetailsItemWeightBase], " _
                 & "[fldOrderDetailsItemPicked], " _
                 & "[fldOrderDetailsItemTax] " _
-                & "FROM [OrderDetails] ORDER BY " & strOrderBy
+                & "FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -859,7 +858,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             ' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
             ' is added. strOrderBy goes in as literal SQL text, and an empty string makes the
             ' statement invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -1044,7 +1043,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             ' The ORDER BY must come last, after the WHERE clause. The sort expression is appended
             ' as literal SQL text, so it must name columns of OrderDetails.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)
