@@ -51,9 +51,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                 strSQL = strSQL & " WHERE " & Join(lstParams.ToArray, " AND ")
             End If
             ' strOrderBy is appended verbatim and must be a complete sort list such as
-            ' "[fldProductCode] DESC". An empty value leaves a bare ORDER BY, which SQL Server
-            ' rejects; that error comes back as the wrapped exception below.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            ' "[fldProductCode] DESC".
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' This overload owns its connection. The Using blocks dispose the adapter, command and
             ' connection even when Fill throws.
@@ -159,7 +158,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             ' strOrderBy is appended verbatim after the fixed WHERE clause, under the same rules
             ' as in FillLikeSort.
-            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] WHERE [fldOrderID] = @fldOrderID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy)
+            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] WHERE [fldOrderID] = @fldOrderID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -239,7 +238,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             Dim strSQL As String
 
-            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] ORDER BY " & strOrderBy)
+            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' As in the other shared-connection overloads, the connection's state is left as the
             ' caller passed it.
@@ -348,9 +347,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             If lstParams.Count > 0 Then
                 strSQL = strSQL & " WHERE " & Join(lstParams.ToArray, " AND ")
             End If
-            ' strOrderBy is appended verbatim after any WHERE clause, so an empty value leaves a
-            ' bare ORDER BY that SQL Server rejects.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -467,7 +464,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             End If
             ' The sort clause follows the optional WHERE clause, and strOrderBy is appended
             ' verbatim.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -550,9 +547,9 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             Dim strSQL As String
 
-            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] WHERE [fldOrderID] = @fldOrderID AND [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy)
+            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] WHERE [fldOrderID] = @fldOrderID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
-            ' The connection is used as passed. strOrderBy must be a non-empty sort list.
+            ' The connection is used as passed.
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldOrderID", lngfldOrderID)
@@ -631,10 +628,9 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             Dim strSQL As String
 
-            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] ORDER BY " & strOrderBy)
+            strSQL = ("SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
-            ' Same transaction rule as the unsorted overload. strOrderBy is appended verbatim and
-            ' must not be empty.
+            ' Same transaction rule as the unsorted overload.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 Using daDataAdapater As New SqlDataAdapter(scCommand)
