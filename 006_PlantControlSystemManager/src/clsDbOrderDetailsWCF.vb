@@ -64,14 +64,12 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             ' loaded, still sorted.
             If lstWhere.Count > 0 Then
                 ' Every criterion must hold. Two parameters give: WHERE [fldOrderID] =
-                ' @fldOrderID AND [fldProductCode] = @fldProductCode. The ORDER BY that
-                ' follows is always appended, so an empty strOrderBy leaves a bare ORDER BY
-                ' and the statement fails.
+                ' @fldOrderID AND [fldProductCode] = @fldProductCode.
                 strSql &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
             ' add the order by clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create the command
             Using cmdToExecute As SqlCommand = _
@@ -248,14 +246,13 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                     lstWhere.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
                 End If
             Next
-            ' With no criteria every row is loaded. The ORDER BY below is always appended, so
-            ' strOrderBy must not be empty.
+            ' With no criteria every row is loaded.
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
             ' add the order by clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create the command
             Using cmdToExecute As SqlCommand = _
