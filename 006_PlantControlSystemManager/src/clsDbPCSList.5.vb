@@ -82,17 +82,15 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Thrown inside the Try, so callers receive an ApplicationException with this
                 ' ArgumentException as its inner exception. The check runs before the connection
                 ' opens, so a rejected sort costs no round trip.
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            ' Nothing skips the pattern check and an empty string passes it, but both leave ORDER
-            ' BY with no column list, which the server rejects. Callers must name at least one
-            ' column, e.g. "[fldProducerName] ASC, fldProducerCode DESC". Quotes, semicolons,
-            ' dashes and parentheses are refused by the check above.
-            strSql &= " ORDER BY " & strOrderBy
+            ' Callers must name at least one column, e.g. "[fldProducerName] ASC, fldProducerCode
+            ' DESC". Quotes, semicolons, dashes and parentheses are refused by the check above.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Adapter
             Using cnSelect As New SqlConnection(Connection.PcsConnectionString)
@@ -618,7 +616,7 @@ Partial Friend NotInheritable Class clsDbPCSList
         ' callers wrapped in an ApplicationException.
         Try
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
             'Build the Sql Statement
@@ -639,7 +637,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                     "[fldProducerActive], " & _
                     "[fldProducerABN], " & _
                     "[fldProducerAttacheCode] " & _
-                    "FROM [PCSList] ORDER BY " & strOrderBy
+                    "FROM [PCSList] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _
@@ -778,12 +776,10 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            ' Same precondition as the other sorted methods: the order text must name at least one
-            ' column.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _
@@ -932,10 +928,10 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _
