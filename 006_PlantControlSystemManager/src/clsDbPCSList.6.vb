@@ -14,12 +14,11 @@ Partial Friend NotInheritable Class clsDbPCSList
                 ByVal scConnection As SqlConnection _
             ) As clsDsPCSList
         ' strOrderBy is appended to the SQL text as it stands, not sent as a parameter. It must be
-        ' a complete ORDER BY list of PCSList columns, e.g. "[fldProducerName] ASC". An empty
-        ' string leaves "ORDER BY" with nothing after it, and the server rejects the statement.
+        ' a complete ORDER BY list of PCSList columns, e.g. "[fldProducerName] ASC".
         Try
 
             ' Compose SQL Select statement
-            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + strOrderBy
+            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -129,9 +128,8 @@ Partial Friend NotInheritable Class clsDbPCSList
                 aastrParamList.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
             Next
             If aastrParamList.Count > 0 Then strSql &= " WHERE " & Join(aastrParamList.ToArray, " AND ")
-            ' The ORDER BY goes after the WHERE clause, so it is appended last. The same rules for
-            ' strOrderBy apply here: raw SQL text, and it must not be empty.
-            strSql &= " ORDER BY " & strOrderBy
+            ' The ORDER BY goes after the WHERE clause, so it is appended last.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -231,9 +229,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                 End If
             Next
             If aastrParamList.Count > 0 Then strSql &= " WHERE " & Join(aastrParamList.ToArray, " AND ")
-            ' As in GetDataSetSort, strOrderBy is raw SQL text appended after the WHERE clause and
-            ' must not be empty.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -589,12 +585,10 @@ Partial Friend NotInheritable Class clsDbPCSList
                 ByVal scConnection As SqlConnection, _
                 ByVal stTransaction As SqlTransaction _
             ) As clsDbPCSList.clsDtPCSList
-        ' strOrderBy becomes part of the SQL text directly, so it must name PCSList columns and
-        ' must not be empty.
         Try
 
             ' Compose SQL Select statement and parameters
-            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + strOrderBy
+            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
