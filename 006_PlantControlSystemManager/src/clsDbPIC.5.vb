@@ -879,7 +879,7 @@ Partial Friend NotInheritable Class clsDbPIC
 
         ' The clause is returned exactly as given, not trimmed or rebuilt, so whatever passed the
         ' check is pasted into the query text.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
