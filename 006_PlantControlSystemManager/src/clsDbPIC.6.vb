@@ -35,9 +35,8 @@ Partial Friend NotInheritable Class clsDbPIC
 			End If
 
 			' strOrderBy goes into the SQL text unchanged, so it has to be a valid ORDER BY list
-			' such as "[fldPICName] DESC". An empty string leaves a bare ORDER BY and the query
-			' fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			' such as "[fldPICName] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -160,7 +159,7 @@ Partial Friend NotInheritable Class clsDbPIC
 			End If
 
 			' ORDER BY has to follow the WHERE clause, so it is appended last.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -234,7 +233,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -296,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -380,7 +379,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -475,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -530,7 +529,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -585,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -669,7 +668,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
