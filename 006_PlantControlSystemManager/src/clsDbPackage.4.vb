@@ -60,15 +60,14 @@ Partial Friend NotInheritable Class clsDbPackage
             ' [fldPackageActive] = @fldPackageActive AND [fldPackageButtonSet] =
             ' @fldPackageButtonSet". The ORDER BY is appended after this, as SQL requires.
             ' strOrderBy enters the command text unchanged, so it must be a valid sort list such
-            ' as "[fldPackageDescription] DESC". An empty string leaves a bare ORDER BY, which the
-            ' server rejects.
+            ' as "[fldPackageDescription] DESC".
             If aszQuery.Count > 0 Then
                 'Add a WHERE expression to the query to filter the returned results
                 strQuery &= " WHERE " & Join(aszQuery.ToArray, " AND ")
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -265,15 +264,14 @@ Partial Friend NotInheritable Class clsDbPackage
                     End If
                 End If
             Next spParam
-            ' The WHERE clause must precede the ORDER BY added next. strOrderBy is spliced in
-            ' unchanged, and an empty string leaves a bare ORDER BY that the server rejects.
+            ' The WHERE clause must precede the ORDER BY added next.
             If aszQuery.Count > 0 Then
                 'Add a WHERE expression to the query to filter the returned results
                 strQuery &= " WHERE " & Join(aszQuery.ToArray, " AND ")
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -385,9 +383,7 @@ Partial Friend NotInheritable Class clsDbPackage
                                             ByVal strfldPackageCode As System.String) _
                                             As clsDtPackage
 
-        ' Only strOrderBy varies here; the filter is fixed to the code. strOrderBy is concatenated
-        ' unchanged after the WHERE, and an empty string leaves a bare ORDER BY that fails at
-        ' Fill.
+        ' Only strOrderBy varies here; the filter is fixed to the code.
         Try
 
             'Construct the query statement
@@ -395,7 +391,7 @@ Partial Friend NotInheritable Class clsDbPackage
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package] " & _
                     "WHERE [fldPackageCode] = @fldPackageCode" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -498,15 +494,14 @@ Partial Friend NotInheritable Class clsDbPackage
                                           ByVal scConnection As SqlClient.SqlConnection) _
                                           As clsDsPackage
 
-        ' strOrderBy is the only variable text in the query. An empty string leaves "ORDER BY"
-        ' with nothing after it, which the server rejects.
+        ' strOrderBy is the only variable text in the query.
         Try
 
             'Construct the query statement
             Dim strQuery As String = _
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package]" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -669,7 +664,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -846,7 +841,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -961,7 +956,7 @@ Partial Friend NotInheritable Class clsDbPackage
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package] " & _
                     "WHERE [fldPackageCode] = @fldPackageCode" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
