@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & strOrderBy
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & strOrderBy
+            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & strOrderBy
+            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] WHERE [fldPackageCode] = @fldPackageCode" & " ORDER BY " & strOrderBy
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] WHERE [fldPackageCode] = @fldPackageCode" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -820,7 +820,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & strOrderBy
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & strOrderBy
+            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
