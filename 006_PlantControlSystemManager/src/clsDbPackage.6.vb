@@ -49,9 +49,8 @@ Partial Friend NotInheritable Class clsDbPackage
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
 			' strOrderBy is appended as raw SQL, so it must be a valid ORDER BY list such as
-			' "[fldPackageDescription] DESC". An empty string leaves a bare ORDER BY, which the
-			' server rejects.
-			strSQL &= " ORDER BY " & strOrderBy
+			' "[fldPackageDescription] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' scConnection may be open or closed. Fill opens a closed connection and closes it
 			' again afterwards, and it leaves an open one open. stTransaction must be the
@@ -306,7 +305,7 @@ Partial Friend NotInheritable Class clsDbPackage
 		Try
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-				"FROM [Package] ORDER BY " & strOrderBy
+				"FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -400,7 +399,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -511,7 +510,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -575,7 +574,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
 				"FROM [Package] " & _
-				"WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & strOrderBy
+				"WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -631,7 +630,7 @@ Partial Friend NotInheritable Class clsDbPackage
 		Try
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-				"FROM [Package] ORDER BY " & strOrderBy
+				"FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
 
@@ -712,7 +711,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
 
