@@ -28,8 +28,8 @@ Partial Friend NotInheritable Class clsDbPallet
             If asWhere.Count > 0 Then sSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
             ' strOrderBy is inserted as SQL text, for example "[fldPalletDateTime] DESC,
-            ' [fldPalletID]". An empty string leaves a bare ORDER BY, and the query fails.
-            sSelect &= " ORDER BY " & strOrderBy
+            ' [fldPalletID]".
+            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' stTransaction may be Nothing when no transaction is open. If scConnection has a
             ' pending transaction, it must be passed here, because SqlClient refuses to run a
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbPallet
             Next
             If asWhere.Count > 0 Then sSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
-            sSelect &= " ORDER BY " & strOrderBy
+            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(sSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         Try
-            Dim sSelect As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & strOrderBy
+            Dim sSelect As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             ' The filter is added before ORDER BY because SQL requires WHERE to come first.
             ' Appending the sort before the conditions would produce invalid SQL.
-            sSelect &= " ORDER BY " & strOrderBy
+            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsDbPallet
             Next
             If asWhere.Count > 0 Then sSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
-            sSelect &= " ORDER BY " & strOrderBy
+            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
