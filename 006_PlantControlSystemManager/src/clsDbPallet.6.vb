@@ -38,10 +38,8 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            ' strOrderBy is pasted in as SQL text, not as a parameter. It must be a valid ORDER BY
-            ' list such as "[fldPalletDateTime] DESC"; an empty string leaves "ORDER BY" with
-            ' nothing after it and the query fails.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            ' strOrderBy is pasted in as SQL text, not as a parameter.
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -150,7 +148,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -208,7 +206,7 @@ Partial Friend NotInheritable Class clsDbPallet
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -268,7 +266,7 @@ Partial Friend NotInheritable Class clsDbPallet
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -354,7 +352,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -447,7 +445,7 @@ Partial Friend NotInheritable Class clsDbPallet
                 strSQL = strSQL & " WHERE " & Join(lstFilter.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -503,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPallet
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] WHERE [fldPalletID] = @fldPalletID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
