@@ -622,10 +622,8 @@ Partial Friend NotInheritable Class clsDbPallet
 
         ' Only word characters, whitespace, square brackets, commas and periods pass, so
         ' "[fldPalletDateTime] DESC, fldPalletID" is accepted while any quote, semicolon, dash or
-        ' parenthesis throws. Nothing and "" both pass unchanged, and the caller then sends a
-        ' statement ending in "ORDER BY ", which SQL Server rejects. That error reaches the caller
-        ' wrapped in ApplicationException.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        ' parenthesis throws. That error reaches the caller wrapped in ApplicationException.
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort clause: " & strOrderBy)
         End If
 
