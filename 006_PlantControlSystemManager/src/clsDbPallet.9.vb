@@ -18,13 +18,13 @@ Partial Friend NotInheritable Class clsDbPallet
 		' square brackets, dots, commas and whitespace get through. "fldPalletDateTime DESC,
 		' [fldPalletID]" passes, and "LEN(fldPalletNote)" fails on the parentheses. Nothing skips
 		' the check and is returned as it is.
-		If (strOrderBy IsNot Nothing) AndAlso (Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\.,\s]*$") = False) Then
+		If (strOrderBy IsNot Nothing) AndAlso (Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False) Then
 			' Callers build their SQL inside their own Try block, so this exception reaches their
 			' caller wrapped in a second ApplicationException, with this one as the inner
 			' exception.
 			Throw New ApplicationException("Invalid ORDER BY condition: " & strOrderBy)
 		End If
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 #End Region
 
