@@ -69,9 +69,8 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             Next
             If lspParams.Count > 0 Then strSQL &= " WHERE " & Join(lspParams.ToArray, " AND ")
             ' The sort text is appended as written after the WHERE clause. It must be a complete
-            ' ORDER BY list, such as "[PalletDetailDatetime] DESC". An empty string leaves a bare
-            ' ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' ORDER BY list, such as "[PalletDetailDatetime] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -143,7 +142,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                 End If
             Next
             If lspParams.Count > 0 Then strSQL &= " WHERE " & Join(lspParams.ToArray, " AND ")
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -192,7 +191,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDtPalletDetails
         Try
             ' Get table.
-            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldPalletID", lngfldPalletID)
@@ -243,7 +242,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsPalletDetails
         Try
             ' Get table.
-            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -302,7 +301,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                 lspParams.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
             Next
             If lspParams.Count > 0 Then strSQL &= " WHERE " & Join(lspParams.ToArray, " AND ")
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -373,7 +372,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             ' The WHERE clause must come before ORDER BY, so the sort text is appended only after
             ' the filter is complete.
             If lspParams.Count > 0 Then strSQL &= " WHERE " & Join(lspParams.ToArray, " AND ")
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -422,7 +421,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldPalletID As Long, ByVal lngfldTransactionID As Long) As clsDsPalletDetails
         Try
             ' Get table.
-            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldPalletID", lngfldPalletID)
