@@ -131,10 +131,8 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             End If
 
             ' The order text goes into the SQL as raw text after WHERE, so it must be a valid
-            ' column list such as "[fldPalletID] DESC". An empty string leaves a bare ORDER BY,
-            ' the server rejects the statement, and the failure comes back as the
-            ' ApplicationException below.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' column list such as "[fldPalletID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdGet As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdGet.CommandTimeout = 30
@@ -273,7 +271,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The order text is raw SQL. It must name valid columns, and it must come after the
             ' WHERE clause built above.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdGet As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdGet.CommandTimeout = 30
@@ -574,7 +572,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             Dim strSQL As String
             ' With no filter, the order text is appended straight after the table name. It must be
             ' a non-empty, valid column list, or the statement fails on the server.
-            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -711,7 +709,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The order text must follow the WHERE clause, so this step stays after the clauses
             ' are joined.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -851,9 +849,8 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                 strSQL &= " WHERE " & Join(arlClauses.ToArray, " AND ")
             End If
 
-            ' The order text is appended as raw SQL after the clauses. An empty value leaves a
-            ' bare ORDER BY and the statement fails on the server.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The order text is appended as raw SQL after the clauses.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
