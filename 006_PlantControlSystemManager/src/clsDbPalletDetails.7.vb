@@ -14,12 +14,12 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ' and the * lets an empty string through. "[fldPalletID] DESC, [PalletDetailDatetime]"
         ' passes. Any quote, semicolon, hyphen or parenthesis makes it throw. Nothing skips the
         ' check and is returned unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so the caller receives this exception as
             ' the InnerException of an ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
     ''' <summary>
