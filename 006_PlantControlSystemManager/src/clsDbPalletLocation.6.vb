@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
                     "[fldPalletLocationDescription], " & _
                     "[fldPalletLocationActive] " & _
                     "FROM [PalletLocation] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' The command runs on the caller's connection and, when one is given, inside the
             ' caller's transaction, which must belong to that connection. If the connection is
             ' closed and no transaction is given, the adapter opens it for the fill and closes it
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             ' The ORDER BY goes after the WHERE clause; putting it before would make the statement
             ' invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             ' A rejected sort expression raises ArgumentException, which reaches the caller
             ' wrapped in ApplicationException.
             If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
                     "[fldPalletLocationDescription], " & _
                     "[fldPalletLocationActive] " & _
                     "FROM [PalletLocation] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -474,10 +474,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If (aList.Count > 0) Then
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
-            ' A Nothing sort expression leaves "ORDER BY " with nothing after it, which the server
-            ' rejects.
             If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -602,7 +600,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
             If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
