@@ -599,8 +599,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Try
 
       ' strOrderBy goes into the SQL text as given, so it must be a valid ORDER BY list such as
-      ' "[fldPalletStockDateTime] DESC, [fldPalletStockID]". An empty string or Nothing leaves
-      ' "ORDER BY " with nothing after it, and the query fails.
+      ' "[fldPalletStockDateTime] DESC, [fldPalletStockID]".
       Dim strSQL As String = "SELECT " & _
         "[fldPalletStockID], " & _
         "[fldPalletStockDateTime], " & _
@@ -617,7 +616,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
         "[fldOperatorCode], " & _
         "[fldPalletStockNote] " & _
         "FROM [PalletStock] " & _
-        "ORDER BY " & strOrderBy
+        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cnTx As New SqlConnection(Connection.PcsConnectionString)
         cnTx.Open()
