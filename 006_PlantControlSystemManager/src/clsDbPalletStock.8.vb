@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & strOrderBy
+			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Get data in a dataset
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & strOrderBy
+			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Get data in a dataset
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -496,13 +496,12 @@ Partial Friend NotInheritable Class clsDbPalletStock
 	''' <param name="dsDataSet">DataSet to receive the data.</param>
 	''' <param name="strOrderBy">An ORDER-BY string to be appended to the SQL command.</param>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
-		' The whole table is loaded in strOrderBy order. strOrderBy is appended as-is and must not
-		' be empty.
+		' The whole table is loaded in strOrderBy order.
 		Dim strSql As String							' The SQL command to execute
 
 		Try
 			'Build SQL Statement
-			strSql = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & strOrderBy
+			strSql = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Get data in a dataset
 			Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -586,8 +585,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 	''' <param name="strOrderBy">An ORDER-BY string to be appended to the SQL command.</param>
 	''' <param name="aspParams">A set of SQLParameter objects (name-value pairs) against which to filter the DB data.</param>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
-		' The same rules apply as for the filtered Fill. The ORDER BY comes after the WHERE
-		' clause, and strOrderBy must not be empty.
+		' The same rules apply as for the filtered Fill.
 		Dim strSql As String							' The SQL command to execute
 		Dim strWhere As String							' WHERE clause derived from params
 		Dim paramItem As SqlClient.SqlParameter			' Counter for Params
@@ -614,7 +612,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & strOrderBy
+			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Get data in a dataset
 			Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
