@@ -56,9 +56,8 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			' strOrderBy is appended as given and is required here. An empty string leaves " ORDER
-			' BY " with nothing after it, and the query fails on the server.
-			strSQL &= " ORDER BY " & strOrderBy
+			' strOrderBy is appended as given and is required here.
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Open a connection with the Database
 			Using scDatabaseConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -177,7 +176,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldPalletStockDateTime] = @fldPalletStockDateTime" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Open a connection with the Database
 			Using scDatabaseConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -261,7 +260,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock]" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -367,7 +366,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -480,7 +479,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -569,7 +568,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldPalletStockDateTime] = @fldPalletStockDateTime" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -647,7 +646,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock]" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -754,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			' Appended after the WHERE clause because SQL requires ORDER BY to come last.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
