@@ -67,9 +67,8 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 strCommand &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
             ' strOrderBy is appended exactly as given, so it must be a valid ORDER BY list such as
-            ' "[fldPalletStockDateTime] DESC". An empty or Nothing value leaves a bare ORDER BY,
-            ' the server rejects the statement, and the failure comes back wrapped.
-            strCommand &= " ORDER BY " + strOrderBy
+            ' "[fldPalletStockDateTime] DESC".
+            strCommand &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection)
@@ -167,13 +166,12 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             As clsDsPalletStockDetails
 
         ' This is the same exact three-field match as GetDataSet, followed by strOrderBy appended
-        ' verbatim. An empty or Nothing sort string leaves a bare ORDER BY, which the server
-        ' rejects.
+        ' verbatim.
         Try
             Dim strCommand As String
 
             ' Build the SQL command string and add filter parameters
-            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " + strOrderBy
+            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection)
@@ -694,7 +692,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             Dim strCommand As String
 
             ' Build the SQL command string and add filter parameters
-            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " + strOrderBy
+            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -816,7 +814,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             End If
             ' ORDER BY has to follow the WHERE clause in SQL, so it is appended only after the
             ' filters.
-            strCommand &= " ORDER BY " + strOrderBy
+            strCommand &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
