@@ -91,10 +91,8 @@ Partial Friend NotInheritable Class clsDbPayments
                 End If
             Next
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
-            ' strOrderBy is appended to the SQL text as is, not as a parameter. It must therefore
-            ' be a complete sort list such as "[fldPaymentDescription] DESC"; an empty string
-            ' leaves a bare ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended to the SQL text as is, not as a parameter.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -160,7 +158,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dtPayments As clsDtPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -228,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dsPayments As clsDsPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -311,7 +309,7 @@ Partial Friend NotInheritable Class clsDbPayments
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -401,7 +399,7 @@ Partial Friend NotInheritable Class clsDbPayments
                 End If
             Next
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -463,7 +461,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dsPayments As clsDsPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
