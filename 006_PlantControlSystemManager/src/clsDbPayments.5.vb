@@ -27,8 +27,7 @@ Partial Friend NotInheritable Class clsDbPayments
             As clsDsPayments
 
         ' strOrderBy is placed after the WHERE clause exactly as given, so it must be a valid
-        ' ORDER BY list such as "[fldPaymentDescription] DESC". Nothing or an empty string leaves
-        ' a bare ORDER BY, which fails on execution and surfaces as an ApplicationException.
+        ' ORDER BY list such as "[fldPaymentDescription] DESC".
         Try
             Dim strSQL As String
             Dim spParam As SqlParameter
@@ -72,7 +71,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection)
@@ -167,14 +166,13 @@ Partial Friend NotInheritable Class clsDbPayments
             ) _
             As clsDsPayments
 
-        ' strOrderBy follows the key filter as given. Nothing or an empty string leaves a bare
-        ' ORDER BY, and the call fails with an ApplicationException. Like GetDataSet, this
-        ' overload takes no transaction.
+        ' strOrderBy follows the key filter as given. Like GetDataSet, this overload takes no
+        ' transaction.
         Try
             'Prepares the SelectCommand
             Dim strSQL As String =
                 "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSql As New SqlCommand(strSQL, scConnection)
                 cmSql.CommandTimeout = 30
@@ -679,13 +677,12 @@ Partial Friend NotInheritable Class clsDbPayments
             ByVal stTransaction As SqlTransaction) _
             As clsDtPayments
 
-        ' strOrderBy is appended as given after FROM. Nothing or an empty string leaves a bare
-        ' ORDER BY, which fails on execution.
+        ' strOrderBy is appended as given after FROM.
         Try
             'Prepares the SelectCommand
             Dim strSQL As String =
                 "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & _
-                strOrderBy
+                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSql.CommandTimeout = 30
@@ -813,7 +810,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -960,7 +957,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)
