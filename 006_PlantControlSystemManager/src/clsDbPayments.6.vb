@@ -861,10 +861,8 @@ Partial Friend NotInheritable Class clsDbPayments
     ''' </summary>
     ''' <param name="strOrderBy">Fields to order table by.</param>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty skips the pattern check and comes back as is. Every Sort method places the
-        ' result directly after "ORDER BY", so callers of those methods must supply at least one
-        ' column.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         For Each strPart As String In strOrderBy.Split(","c)
             ' Each comma-separated part must name one of the four Payments columns, optionally in
             ' brackets, optionally followed by ASC or DESC, with case ignored.
