@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
                                         ", [AdvertDisplayCount]" & _
                                         ", [AdvertFileName]" & _
                                         ", [AdvertEnabled]" & _
-                                     " FROM [PosAdvert] ORDER BY " & strOrderBy
+                                     " FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -613,9 +613,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
         Catch ex As Exception
             ' strOrderBy is inserted into the statement as plain text, so it must be valid SQL
-            ' after "ORDER BY", such as "[AdvertDisplayCount] DESC, [AdvertFileName] ASC". An
-            ' empty or Nothing value leaves a bare "ORDER BY ", which the server rejects and which
-            ' is wrapped here.
+            ' after "ORDER BY", such as "[AdvertDisplayCount] DESC, [AdvertFileName] ASC".
             Throw New System.ApplicationException("clsDbPosAdvert.GetDataTable: Error retrieving data from table ""PosAdvert"": " & ex.Message, ex)
 
         End Try
@@ -749,7 +747,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             End If
 
             ' Add Order By
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -929,7 +927,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             End If
 
             ' Add Order By
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -1057,7 +1055,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
                                         ", [AdvertFileName]" & _
                                         ", [AdvertEnabled]" & _
                                      " FROM [PosAdvert]" & _
-                                     " WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & strOrderBy
+                                     " WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
