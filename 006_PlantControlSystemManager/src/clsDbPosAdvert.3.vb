@@ -15,10 +15,8 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 		Try
 
 			' strOrderBy is appended as it stands after ORDER BY, so it must be a complete sort
-			' list such as "[AdvertFileName] DESC". An empty string leaves the statement ending in
-			' ORDER BY, which SQL Server rejects, and the caller then gets the
-			' ApplicationException below.
-			strSQL = "SELECT " & "[AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled]" & " FROM [PosAdvert] ORDER BY " & strOrderBy
+			' list such as "[AdvertFileName] DESC".
+			strSQL = "SELECT " & "[AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled]" & " FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -156,8 +154,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 			End If
 
 			' Appended after the WHERE clause so that ORDER BY stays last, as SQL requires.
-			' strOrderBy must not be empty here either.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -286,7 +283,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 				strSQL &= " WHERE " & String.Join(" AND ", strParts.ToArray)
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -371,12 +368,11 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 		Try
 
-			' ORDER BY here only orders the rows sharing this AdvertGuid. strOrderBy must still be
-			' a valid, non-empty fragment.
+			' ORDER BY here only orders the rows sharing this AdvertGuid.
 			strSQL = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert]" & _
 					" WHERE " & _
 						"[AdvertGuid] = @AdvertGuid" & _
-					" ORDER BY " & strOrderBy
+					" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
