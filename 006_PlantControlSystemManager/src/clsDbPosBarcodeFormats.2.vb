@@ -409,15 +409,14 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 		Try
 			
 			' strOrderBy goes into the SQL text as is, so it must be a valid ORDER BY list such as
-			' "[PrefixMatch] DESC". An empty string leaves ORDER BY with nothing after it, and the
-			' query fails.
+			' "[PrefixMatch] DESC".
 			Dim strSqlCommand As String = _
 				"SELECT " & _
 					"[ID], " & _
 					"[PrefixMatch], " & _
 					"[DataFormat] " & _
 				"FROM [PosBarcodeFormats] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -524,7 +523,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			If (lstSqlFields.Count > 0) Then strSqlCommand &= " WHERE " & Join(lstSqlFields.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built.
-			strSqlCommand &= " ORDER BY " & strOrderBy
+			strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -646,7 +645,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			If (lstSqlFields.Count > 0) Then strSqlCommand &= " WHERE " & Join(lstSqlFields.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built.
-			strSqlCommand &= " ORDER BY " & strOrderBy
+			strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -729,7 +728,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 					"[DataFormat] " & _
 				"FROM [PosBarcodeFormats] " & _
 				"WHERE [ID] = @ID " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
