@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             strSql = _
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 
             ' ORDER BY must follow WHERE, so it is appended only after the filter text is
             ' complete.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause, because SQL requires ORDER BY to come last.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             strSql = _
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' Must come after the WHERE clause. The sort text is inserted verbatim.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -806,7 +806,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
