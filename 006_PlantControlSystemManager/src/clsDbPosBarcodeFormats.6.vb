@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-              " WHERE [ID] = @ID ORDER BY " & strOrderBy
+              " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize connection.
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Initialize command.
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' reported before a bad sort expression, and both are raised before anything reaches
             ' the server. strOrderBy is spliced into the SQL text as written, because column names
             ' cannot be passed as SQL parameters.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Initialize command.
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Initialize command.
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-              " WHERE [ID] = @ID ORDER BY " & strOrderBy
+              " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Initialize command.
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize command.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             ' Initialize command.
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize command.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -981,9 +981,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 
     ' Rejects sort expressions holding anything but column names, brackets, commas and sort keywords.
     Private Shared Sub CheckPosBarcodeFormatsOrderBy(ByVal strOrderBy As String)
-        ' A sort expression of Nothing is treated as empty and passes this check. The caller then
-        ' sends a trailing " ORDER BY " with nothing after it. SQL Server rejects that when the
-        ' command runs, and the caller sees it as the wrapped ApplicationException.
+        ' A sort expression of Nothing is treated as empty and passes this check.
         For Each chrChar As Char In If(strOrderBy, String.Empty)
             ' Allowed characters are letters and digits (any Unicode letter or digit, not only
             ' ASCII), whitespace, square brackets, comma, underscore and period. For example,
