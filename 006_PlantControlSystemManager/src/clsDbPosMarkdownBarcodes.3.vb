@@ -46,9 +46,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                 strSql &= " WHERE " & Join(saColumns.ToArray, " AND ")
             End If
             ' strOrderBy is added as SQL text, not as a parameter, so it must be a complete sort
-            ' list such as "[Barcode], [Amount] DESC". An empty string leaves a bare ORDER BY, and
-            ' the query fails with an error wrapped by the Catch.
-            strSql &= " ORDER BY " & strOrderBy
+            ' list such as "[Barcode], [Amount] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -145,7 +144,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -227,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Amount], " & _
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -336,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             If saColumns.Count > 0 Then
                 strSql &= " WHERE " & Join(saColumns.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -455,7 +454,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             If saColumns.Count > 0 Then
                 strSql &= " WHERE " & Join(saColumns.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -540,7 +539,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
