@@ -302,14 +302,14 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
         Try
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' SQL SELECT statement
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -431,12 +431,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Add orderby clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -578,12 +578,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Add orderby clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
         Try
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
                                    "WHERE [ID] = @ID " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -772,14 +772,14 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
         Try
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' SQL SELECT statement
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataSet
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -905,12 +905,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Only allow column names, separators and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Add OrderBy clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create new DataAdapter & DataSet
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
