@@ -103,9 +103,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' strOrderBy goes into the SQL text as given, so it must be valid ORDER BY text such
-            ' as "[Barcode] DESC". An empty string leaves a bare ORDER BY, which fails as a syntax
-            ' error and comes back as the wrapped ApplicationException.
-            strSql &= " ORDER BY " & strOrderBy
+            ' as "[Barcode] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Add our WHERE clause.
             ' Select the rows specified, and return them in a dataset:
@@ -168,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' Declare our SQL query string:
             Dim strSql As String = _
                 "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes]" & _
-                " WHERE [ID] = @ID ORDER BY " & strOrderBy
+                " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Add our WHERE clause.
             ' Select the rows specified, and return them in a dataset:
@@ -516,7 +515,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' Declare our SQL query string:
             Dim strSql As String = _
                 "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Select the rows specified, and return them in a dataset:
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -600,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Select the rows specified, and return them in a dataset:
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
