@@ -153,13 +153,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
                 ' strOrderBy was appended to the SQL text as given, after the WHERE clause. It
-                ' must be a valid ORDER BY list such as "[Barcode], [Amount] DESC". An empty
-                ' value leaves a bare ORDER BY and the query fails.
+                ' must be a valid ORDER BY list such as "[Barcode], [Amount] DESC".
                 cmSql.CommandTimeout = 30
 
                 cmSql.Parameters.AddRange(aspParams)
@@ -251,8 +250,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
         Try
             ' strOrderBy is inserted as raw SQL after the ID condition and must be a valid
-            ' ORDER BY list. An empty value leaves a bare ORDER BY and the query fails.
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & strOrderBy
+            ' ORDER BY list.
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -336,9 +335,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         Dim dsDataSet As clsDsPosMarkdownBarcodes
 
         Try
-            ' strOrderBy is appended verbatim and must be a valid ORDER BY list. An empty
-            ' value leaves a bare ORDER BY and the query fails.
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & strOrderBy
+            ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -474,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -619,7 +617,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -931,8 +929,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list such as
-            ' "[ID]". An empty value leaves a bare ORDER BY and the query fails.
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & strOrderBy
+            ' "[ID]".
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
