@@ -628,12 +628,11 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     Try
 
       ' strOrderBy is appended as given and becomes the ORDER BY list, for example
-      ' "[POSMarkdownAmount] DESC, [POSMarkdownName]". An empty or Nothing value leaves ORDER BY
-      ' with no list, and the query fails.
+      ' "[POSMarkdownAmount] DESC, [POSMarkdownName]".
       Dim strSql As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], " &
         "[POSMarkdownEnabled] " &
         "FROM [PosMarkdowns] " &
-        "ORDER BY " & strOrderBy
+        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
