@@ -532,9 +532,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 
     ''' <summary>Accepts only column names, brackets, commas, dots and sort keywords in a sort order</summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty text is returned as it is, so callers must supply a non-empty order. The
-        ' result is appended directly after "ORDER BY " with nothing in between.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         For Each chrItem As Char In strOrderBy
             ' Only letters, digits, whitespace, underscore, square brackets, comma and dot are
             ' allowed. So "[POSMarkdownName] DESC, POSMarkdownID" passes, while any text holding a
