@@ -699,12 +699,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     ' dots, so "[POSMarkdownName] DESC, POSMarkdownID" passes while semicolons, quotes, dashes and
     ' parentheses throw. ASC and DESC pass as ordinary words. An empty string matches the pattern,
     ' and Nothing skips the check entirely.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
     End If
     ' The text is returned exactly as given, with nothing quoted or rewritten, so it must already
     ' name real PosMarkdowns columns or the server rejects the query.
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
 End Class
