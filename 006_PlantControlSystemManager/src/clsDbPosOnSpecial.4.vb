@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
         ' The same ID lookup as GetDataSet, with the rows ordered by strOrderBy. That text goes
         ' into the SQL unchanged, so it must be a complete sort list such as "[DateStart] DESC,
-        ' [ID]". An empty string leaves a bare ORDER BY and the query fails.
+        ' [ID]".
         Try
 
             ' Pass the connection to a command object.
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 "FROM [PosOnSpecial] " & _
                 "WHERE " & _
                     "[ID] = @ID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             Dim cmdCommand As New SqlCommand( _
                 "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] " & _
                 "FROM [PosOnSpecial] " & _
-                "ORDER BY " & strOrderBy, _
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), _
                 scConnection)
             cmdCommand.CommandTimeout = 30
             Using cmdCommand
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             End If          ' If lstSelect.Count > 0 Then
             ' ORDER BY must come after the optional WHERE clause. It is appended even when no
             ' filters were given, so strOrderBy is always required here.
-            strFrom &= " ORDER BY " & strOrderBy
+            strFrom &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strFrom, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 strFrom &= " WHERE " & _
                     Join(lstSelect.ToArray(), " AND ")
             End If          ' If lstSelect.Count > 0 Then
-            strFrom &= " ORDER BY " & strOrderBy
+            strFrom &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strFrom, scConnection)
                 cmdCommand.CommandTimeout = 30
