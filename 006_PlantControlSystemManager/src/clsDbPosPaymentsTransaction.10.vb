@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             Next
             If listFilters.Count > 0 Then strSql &= " WHERE " & Join(listFilters.ToArray, " AND ")
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
