@@ -915,9 +915,9 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
     ''' </summary>
     Private Shared Function ValidateSortColumns(ByVal strOrderBy As String) As String
 
-        ' Null or empty input skips every check and comes back unchanged.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
 
         ' The caller's own text is returned and spliced into the SQL after ORDER BY, so every
