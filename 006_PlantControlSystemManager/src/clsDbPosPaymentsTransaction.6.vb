@@ -54,11 +54,10 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         ' The same key lookup as GetDataTable, with the rows sorted by strOrderBy.
         Try
             ' strOrderBy is appended verbatim after ORDER BY, so it must be a complete sort list
-            ' such as "[TransactionTimestamp] DESC". An empty string leaves a bare ORDER BY, and
-            ' the query fails.
+            ' such as "[TransactionTimestamp] DESC".
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
                                       " WHERE [TransactionGuid] = @TransactionGuid" & _
-                                      " ORDER BY " & strOrderBy
+                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -127,7 +126,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         ' Reads the whole table sorted. strOrderBy follows the same rule as in GetDataTableSort.
         Try
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
-                                      " ORDER BY " & strOrderBy
+                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -256,7 +255,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             End If
 
             ' Add sort order
-            strSQLCmd &= " ORDER BY " & strOrderBy
+            strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -393,7 +392,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             End If
 
             ' Add sort order
-            strSQLCmd &= " ORDER BY " & strOrderBy
+            strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -470,7 +469,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Try
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
                                       " WHERE [TransactionGuid] = @TransactionGuid" & _
-                                      " ORDER BY " & strOrderBy
+                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
