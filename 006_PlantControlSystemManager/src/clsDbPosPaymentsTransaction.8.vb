@@ -72,9 +72,8 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 			Next
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
 			' strOrderBy is appended exactly as given and must be a valid ORDER BY list, such as
-			' "[TransactionTimestamp] DESC". An empty string leaves "ORDER BY" with nothing after
-			' it, so the query fails and surfaces as the wrapped ApplicationException.
-			strSQL &= " ORDER BY " & strOrderBy
+			' "[TransactionTimestamp] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -149,7 +148,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 				End If
 			Next
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -309,7 +308,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 		' Loads every row in the caller's order, on a connection of its own.
 		Try
 			Dim strSQL As String
-            strSQL = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & strOrderBy
+            strSQL = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scnConnection As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scnConnection.Open()
 				Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scnConnection)
@@ -374,7 +373,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 				lstCriteria.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
 			Next
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scnConnection As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scnConnection.Open()
 				Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scnConnection)
