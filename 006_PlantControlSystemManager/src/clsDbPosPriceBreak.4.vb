@@ -147,11 +147,11 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
       ' and whitespace pass. "[Name], StartDate DESC" is accepted; "Name;" or "LEN(Name)" is
       ' rejected. Empty text fails the check, and Nothing makes IsMatch throw, which the catch
       ' also wraps.
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
-      strSelect &= " ORDER BY " & strOrderBy
+      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -326,11 +326,11 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
       End If
 
       ' Same sort-text check as in GetDataSetSort.
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
-      strSelect &= " ORDER BY " & strOrderBy
+      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -451,13 +451,13 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
     " FROM [PosPriceBreak]" & _
     " WHERE " & _
     "[PriceBreakID] = @PriceBreakID" & _
-    " ORDER BY " & strOrderBy
+    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     Try
 
       ' strSelect already holds strOrderBy, but this check runs before any command is built, so
       ' rejected text never reaches the server.
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
