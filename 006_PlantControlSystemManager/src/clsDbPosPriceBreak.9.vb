@@ -221,9 +221,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         strSql &= " WHERE " & Join(astrFilters.ToArray, " AND ")
       End If
 
-      ' strOrderBy is appended as it stands and must name at least one column; an empty string
-      ' leaves a bare ORDER BY and the query fails.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Set up DB objects
       Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
