@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
     If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
       Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
   'UPDATE Methods______________________________________________________________________________________
