@@ -101,12 +101,11 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosPriceBreakQuantity
 
         ' strOrderBy is placed into the SQL text exactly as given, so it must be a valid ORDER
-        ' BY list, for example "[BreakQuantity], [PriceEachIncGst] DESC". An empty value
-        ' leaves a bare ORDER BY, and the query fails with a wrapped ApplicationException.
+        ' BY list, for example "[BreakQuantity], [PriceEachIncGst] DESC".
         Try
             'Create command
             Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] " & _
-                   "ORDER BY " & strOrderBy
+                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -215,9 +214,8 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
                 strSql &= " WHERE " & Join(lst.ToArray, " AND ")
             End If
             ' ORDER BY has to follow WHERE, so it is appended only after the filter text is
-            ' complete. strOrderBy must be a valid ORDER BY list, because an empty value
-            ' leaves a bare ORDER BY.
-            strSql += " ORDER BY " & strOrderBy
+            ' complete.
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -332,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' The sort is appended after the WHERE clause and is placed into the SQL text
             ' exactly as given.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -407,7 +405,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] " & _
                    "FROM [PosPriceBreakQuantity] " & _
                    "WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID " & _
-                   "ORDER BY " & strOrderBy
+                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -479,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
         ' list.
         Try
             'Create command
-            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -578,9 +576,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             If (lst.Count > 0) Then
                 strSql &= " WHERE " & Join(lst.ToArray, " AND ")
             End If
-            ' An empty strOrderBy leaves a bare ORDER BY, and the query fails with a wrapped
-            ' error.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -689,7 +685,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' The sort must follow the WHERE clause, so it is appended only after the filter
             ' is complete.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
