@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
         Next
         ' The clause comes back unchanged. Column names and sort directions are not matched
         ' against the table here, so an unknown column only fails when SQL Server runs the query.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
