@@ -107,9 +107,8 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 				
 			' ORDER BY has to follow the WHERE clause, so it is appended last. strOrderBy is
 			' inserted as text, so it must be a valid ORDER BY list such as "[BreakQuantity]
-			' DESC". An empty string leaves "ORDER BY " with nothing after it, and the resulting
-			' SQL error is reported through the wrapped exception.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			' DESC".
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
 
@@ -229,7 +228,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 				
 			' The same ORDER BY rules apply: it must come after WHERE, and strOrderBy is inserted
 			' as text.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
 
@@ -320,7 +319,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
 			' The sort only orders the rows that match this id. strOrderBy follows the same rules
 			' as in the filtered overloads.
-			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & strOrderBy
+			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
@@ -406,7 +405,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity]"
 			' Without a filter, ORDER BY follows the FROM clause directly. strOrderBy must be a
 			' valid ORDER BY list.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
@@ -503,7 +502,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			if colstrWhere.Count > 0 then strSqlSelectCommand &= " WHERE " & Join(colstrWhere.ToArray, " AND ")
 				
 			' ORDER BY must follow the WHERE clause built above.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -606,7 +605,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			if colstrWhere.Count > 0 then strSqlSelectCommand &= " WHERE " & Join(colstrWhere.ToArray, " AND ")
 				
 			' ORDER BY must follow the WHERE clause built above. strOrderBy is inserted as text.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -682,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			Dim strSqlSelectCommand as String
 
 			' The sort only orders the rows that match this id.
-			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & strOrderBy
+			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
@@ -761,7 +760,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
 			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity]"
 			' ORDER BY follows the FROM clause directly. strOrderBy must be a valid ORDER BY list.
-			strSqlSelectCommand &= " ORDER BY " & strOrderBy
+			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' The command must be enlisted in the caller's pending transaction, or SqlClient
 			' rejects it.
