@@ -15,8 +15,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         ' Reads rows of PosProductMenu that match every given parameter by equality, sorted by
         ' strOrderBy. Each parameter name without its '@' must be a column name. For example,
         ' "@ProductMenuPage" with value 2 becomes "WHERE [ProductMenuPage] = @ProductMenuPage".
-        ' With no parameters the whole table is read. strOrderBy is appended as written after a
-        ' bare "ORDER BY", so an empty string makes the statement invalid.
+        ' With no parameters the whole table is read.
         Try
             Dim strSelect As String
             Dim objParam As SqlParameter
@@ -59,7 +58,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
@@ -172,7 +171,6 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     '''<param name="aspParams">Fill query selection parameters.</param>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter())
         ' Combines the LIKE matching of FillLike with the ORDER BY handling of FillSort.
-        ' strOrderBy must be non-empty for the same reason.
         Try
             Dim strSelect As String
             Dim objParam As SqlParameter
@@ -214,7 +212,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
@@ -290,8 +288,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     '''<param name="dsDataSet">The dataset to fill.</param>
     '''<param name="guidProductMenuGuid">Identifies ProductMenu.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal guidProductMenuGuid As Guid)
-        ' The key filter is fixed in the statement text. strOrderBy follows it directly and must
-        ' be a valid, non-empty ORDER BY expression.
+        ' The key filter is fixed in the statement text.
         Try
             Dim strSelect As String = "SELECT " & _
                                       "[ProductMenuGuid], " & _
@@ -311,7 +308,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                                       "[ProductMenuFontColor], " & _
                                       "[ProductMenuFontOutlineColor], " & _
                                       "[ProductMenuOutlineSize] " & _
-                                      "FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & strOrderBy
+                                      "FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 30
@@ -409,7 +406,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                                       "[ProductMenuFontColor], " & _
                                       "[ProductMenuFontOutlineColor], " & _
                                       "[ProductMenuOutlineSize] " & _
-                                      "FROM [PosProductMenu] ORDER BY " & strOrderBy
+                                      "FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -501,8 +498,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     '''<param name="aspParams">Fill query selection parameters.</param>
     '''<remarks>For this function to work, the transation must be committed outside of this function.</remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter())
-        ' Applies an equality filter and sort within the caller's transaction. strOrderBy must be
-        ' non-empty.
+        ' Applies an equality filter and sort within the caller's transaction.
         Try
             Dim strSelect As String
             Dim objParam As SqlParameter
@@ -538,7 +534,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
@@ -637,8 +633,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     '''<param name="aspParams">Fill query selection parameters.</param>
     '''<remarks>For this function to work, the transation must be committed outside of this function.</remarks>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter())
-        ' Applies LIKE matching and a sort within the caller's transaction. strOrderBy must be
-        ' non-empty.
+        ' Applies LIKE matching and a sort within the caller's transaction.
         Try
             Dim strSelect As String
             Dim objParam As SqlParameter
@@ -678,7 +673,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
