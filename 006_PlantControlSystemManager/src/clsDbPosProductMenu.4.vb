@@ -245,9 +245,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 		Try
 
 			' strOrderBy is appended verbatim after ORDER BY and must be the clause body only,
-			' e.g. "[ProductMenuPage], [ProductMenuYPos]". An empty string leaves "ORDER BY" with
-			' nothing after it, and the query fails with an ApplicationException.
-			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & strOrderBy
+			' e.g. "[ProductMenuPage], [ProductMenuYPos]".
+			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -359,7 +358,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
 			' ORDER BY must follow the WHERE clause in the SQL, so it is appended only after the
 			' filters.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -482,7 +481,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 			End If
 
 			' Appended after any WHERE; strOrderBy follows the same rules as in GetDataTableSort.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -567,7 +566,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
 			' The ORDER BY only changes the result when more than one row shares this
 			' ProductMenuGuid.
-			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -650,7 +649,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
 			' strOrderBy is appended verbatim after ORDER BY. It must be a non-empty clause body
 			' such as "[ProductMenuPage]", or the query fails.
-			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
