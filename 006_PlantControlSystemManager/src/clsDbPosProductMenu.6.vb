@@ -112,9 +112,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
 
             ' strOrderBy is appended verbatim after "ORDER BY". It must be a valid sort list such
-            ' as "[ProductMenuPage], [ProductMenuYPos] DESC". An empty string leaves a bare ORDER
-            ' BY, and the resulting syntax error is raised as an ApplicationException.
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & strOrderBy
+            ' as "[ProductMenuPage], [ProductMenuYPos] DESC".
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -238,7 +237,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' ORDER BY is appended after the optional WHERE, because SQL requires that order.
             ' strOrderBy is used verbatim, so it must be a valid sort list.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -369,7 +368,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' ORDER BY must come after the WHERE clause built above. strOrderBy is inserted
             ' verbatim.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -446,7 +445,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
 
             ' The key filter is fixed in the text, and strOrderBy is appended verbatim after it.
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -517,7 +516,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
         Try
 
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -633,7 +632,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             End If
 
             ' ORDER BY must follow the optional WHERE. strOrderBy is inserted verbatim.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
