@@ -11,8 +11,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' when it doesn't.
     ''' </summary>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned as is, without the pattern check.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Accepts one or more comma-separated names. Each name is made of letters, digits,
         ' underscores, dots or square brackets and may be followed by ASC or DESC in any case. For
         ' example, "ProductMenuPage, [ProductMenuYPos] desc" passes. "ProductMenuPage; DELETE"
