@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' column names cannot be bound as parameters. ValidateOrderBy is the only check on it.
             ' "ProductMenuPage, ProductMenuYPos DESC" gives "... ORDER BY ProductMenuPage,
             ' ProductMenuYPos DESC".
-            strQuery = strQuery + " ORDER BY " + strOrderBy
+            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' This is validated after the WHERE clause so that ORDER BY ends the statement; a bad
             ' clause still throws before the command is created.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + strOrderBy
+            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             Dim strQuery As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" +
                     " FROM [PosProductMenu]" +
                     " WHERE [ProductMenuGuid] = @ProductMenuGuid" +
-                    " ORDER BY " + strOrderBy
+                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ValidateOrderBy(strOrderBy)
             Dim strQuery As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" +
                     " FROM [PosProductMenu]" +
-                    " ORDER BY " + strOrderBy
+                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -752,7 +752,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' This comes after WHERE so that ORDER BY closes the statement.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + strOrderBy
+            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -923,7 +923,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' This runs after the criteria loop, so a bad '@' name is reported before a bad sort
             ' clause.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + strOrderBy
+            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -1016,9 +1016,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
     ''' -------------------------------------------------------------------------------------------------
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
         ' A Nothing value returns here unchecked, and an empty string gets through the loop
-        ' because it has no characters. The caller then appends a bare " ORDER BY " with no column
-        ' list. The server rejects that, and the error comes back wrapped in the calling method's
-        ' ApplicationException, so callers must pass a non-empty clause.
+        ' because it has no characters.
         If strOrderBy Is Nothing Then Return
         For Each ch As Char In strOrderBy
             ' Only letters, digits, underscore, square brackets, comma, space and dot pass.
