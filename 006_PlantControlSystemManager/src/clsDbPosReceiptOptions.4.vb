@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                     "[ReceiptOptionSortOrder], " &
                     "[ReceiptOptionValue] " &
                 "FROM [PosReceiptOptions] " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -211,9 +211,8 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             End If
 
             ' ORDER BY has to follow WHERE in the statement, so it is appended only after the
-            ' filter is in place. strOrderBy goes into the text as given. An empty string
-            ' leaves a bare ORDER BY, which the server rejects.
-            strCmd &= " ORDER BY " & strOrderBy
+            ' filter is in place. strOrderBy goes into the text as given.
+            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -359,7 +358,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
             ' The sort text follows the LIKE filter, so the rows that pass the patterns come
             ' back in strOrderBy order.
-            strCmd &= " ORDER BY " & strOrderBy
+            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -452,7 +451,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 "FROM [PosReceiptOptions] " &
                 "WHERE [ReceiptName] = @ReceiptName " &
                 "AND [ReceiptOptionName] = @ReceiptOptionName " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -541,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                     "[ReceiptOptionSortOrder], " &
                     "[ReceiptOptionValue] " &
                  "FROM [PosReceiptOptions] " &
-                 "ORDER BY " & strOrderBy
+                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -668,7 +667,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
             ' The ORDER BY is added after the optional WHERE, so the statement stays valid
             ' whether or not filters were given.
-            strCmd &= " ORDER BY " & strOrderBy
+            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -802,7 +801,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             End If
 
             ' The sort list is appended last, after the LIKE and "=" conditions.
-            strCmd &= " ORDER BY " & strOrderBy
+            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -892,7 +891,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 "FROM [PosReceiptOptions] " &
                 "WHERE [ReceiptName] = @ReceiptName " &
                 "AND [ReceiptOptionName] = @ReceiptOptionName " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
