@@ -102,9 +102,8 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy goes in as SQL text, not as a parameter. It must be a valid ORDER BY list
-            ' over the selected columns, such as "[ReceiptOptionSortOrder]". An empty string
-            ' leaves a bare ORDER BY, and the statement fails.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            ' over the selected columns, such as "[ReceiptOptionSortOrder]".
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cnt As New SqlConnection(Connection.PcsConnectionString)
                 Cnt.Open()
                 Using Cmd As New SqlCommand(strSelect, Cnt)
@@ -178,11 +177,11 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
         Try
             Dim strSelect As String
-            ' The ORDER BY follows the WHERE. strOrderBy is SQL text and must not be empty.
+            ' The ORDER BY follows the WHERE.
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions] " & _
                         "WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cnt As New SqlConnection(Connection.PcsConnectionString)
                 Cnt.Open()
                 Using Cmd As New SqlCommand(strSelect, Cnt)
@@ -248,11 +247,10 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ByVal scConnection As SqlConnection)
         Try
             Dim strSelect As String
-            ' strOrderBy is SQL text, not a parameter. An empty string leaves a bare ORDER BY, and
-            ' the statement fails.
+            ' strOrderBy is SQL text, not a parameter.
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions]" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
 
@@ -335,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy must be a valid ORDER BY list. An empty string makes the statement fail.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddRange(aspParams)
@@ -418,7 +416,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy is SQL text. An empty string makes the statement fail.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 ' As in FillLike, the same SqlParameter instances cannot be added to another
@@ -479,14 +477,12 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <param name="strReceiptOptionName">The identifier of the PosReceiptOptions to select.</param>
     Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
             ByVal strReceiptName As String, ByVal strReceiptOptionName As String)
-        ' This is an exact match on both names, sorted by the caller's ORDER BY text, which must
-        ' not be empty.
         Try
             Dim strSelect As String
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions] " & _
                         "WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddWithValue("@ReceiptName", strReceiptName)
@@ -548,11 +544,10 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             Dim strSelect As String
-            ' strOrderBy is SQL text, not a parameter. An empty string leaves a bare ORDER BY, and
-            ' the statement fails.
+            ' strOrderBy is SQL text, not a parameter.
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions]" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection, stTransaction)
                 Cmd.CommandTimeout = 30
 
@@ -639,7 +634,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy must be a valid ORDER BY list. An empty string makes the statement fail.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection, stTransaction)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddRange(aspParams)
