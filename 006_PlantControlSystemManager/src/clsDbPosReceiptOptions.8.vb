@@ -78,9 +78,8 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
         strSQL = strSQL & " WHERE " & Join(astrWhere.ToArray, " AND ")
       End If
       ' strOrderBy is inserted as SQL text, so it must be a valid list such as
-      ' "[ReceiptOptionSortOrder], [ReceiptOptionName]". An empty string leaves a bare ORDER BY
-      ' and the query fails.
-      strSQL = strSQL & " ORDER BY " & strOrderBy
+      ' "[ReceiptOptionSortOrder], [ReceiptOptionName]".
+      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30
