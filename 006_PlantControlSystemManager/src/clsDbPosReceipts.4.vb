@@ -42,9 +42,8 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
             ' strOrderBy is placed into the SQL text as given, not passed as a parameter, so
-            ' it must be a valid column list for PosReceipts. An empty value leaves a bare
-            ' ORDER BY, which the server rejects.
-            strSql &= " ORDER BY " & strOrderBy
+            ' it must be a valid column list for PosReceipts.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' This overload opens its own connection, and the Using block disposes it on every
             ' path, including failures.
@@ -127,7 +126,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
         Try
             Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts]" _
                                  & " WHERE [ReceiptName] = @ReceiptName" _
-                                 & " ORDER BY " & strOrderBy
+                                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmDb As New SqlCommand(strSql, cnDb)
@@ -468,7 +467,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosReceipts
         Try
             Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts]" _
-                                 & " ORDER BY " & strOrderBy
+                                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmDb As New SqlCommand(strSql, scConnection)
                 cmDb.CommandTimeout = 30
                 Using daDb As New SqlDataAdapter(cmDb)
@@ -546,7 +545,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             ' Must come after the WHERE clause, because SQL Server requires ORDER BY to be
             ' last.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmDb As New SqlCommand(strSql, scConnection)
                 cmDb.CommandTimeout = 30
