@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             strSQL = _
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters are
             ' built.
             strSQL &= _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
                 "WHERE [ReceiptName] = @ReceiptName " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             strSQL = _
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
