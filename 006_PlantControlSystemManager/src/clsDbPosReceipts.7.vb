@@ -1160,9 +1160,8 @@ Partial Friend NotInheritable Class clsDbPosReceipts
   Private Shared Function GetSafeOrderBy( _
     ByVal strOrderBy As String _
   ) As String
-    ' A null or empty expression is returned without any check, and every caller still appends
-    ' it after " ORDER BY ".
-    If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+    ' Null or empty text gives a term that leaves the rows unsorted.
+    If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 
     ' This list must match the columns selected by every query in this class. A column added to
     ' the SELECT lists cannot be sorted on until it is added here.
