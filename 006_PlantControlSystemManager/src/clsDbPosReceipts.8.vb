@@ -43,9 +43,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			' CheckOrderByClause lets Nothing through, and the ORDER BY text is always appended,
-			' so callers must pass a non-empty sort expression.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -115,7 +113,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 			CheckOrderByClause(strOrderBy)
 			' The receipt name goes in as a parameter. Only the sort expression is pasted into the
 			' text, and only after CheckOrderByClause has passed it.
-			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -173,7 +171,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 			CheckOrderByClause(strOrderBy)
 			' The statement always ends in ORDER BY, so an empty sort expression fails on the
 			' server.
-			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -262,7 +260,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -360,7 +358,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
