@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' periods. "[SafeDropDate] DESC, [SafeDropAmount]" passes, while anything with quotes,
         ' semicolons, parentheses or dashes throws. The value is then pasted into the SQL text,
         ' because ORDER BY cannot take a parameter.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         ValidatePosSafeDropOrderBy = strOrderBy
