@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' PosSafeDrop or the query fails.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]+$") Then
+                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                     ' This exception is raised inside the Try block. The general Catch below
                     ' therefore wraps it, and the caller receives it as the inner exception of a
                     ' second ApplicationException, not on its own.
@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 End If
                 ' The sort list is appended after the WHERE clause, which SQL requires. The key
                 ' filter and the sort therefore always apply together.
-                strSqlStatement &= " ORDER BY " & strOrderBy
+                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             End If
 
             ' This overload takes no transaction, so it cannot be used on a connection that has a
@@ -781,12 +781,12 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' thrown.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]+$") Then
+                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' Here the sort list is the whole tail of the statement. The server sorts the
                 ' rows, and the table receives them in that order.
-                strSqlStatement &= " ORDER BY " & strOrderBy
+                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -959,12 +959,12 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' WHERE clause. A rejected list aborts the call before any query is sent.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]+$") Then
+                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' The ORDER BY must come after the WHERE text. Building the sort first would
                 ' produce a statement the server rejects.
-                strSqlStatement &= " ORDER BY " & strOrderBy
+                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -1152,12 +1152,12 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' character check, and a failure reaches the caller wrapped by the Catch below.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]+$") Then
+                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' This must stay after the WHERE clause, because SQL requires ORDER BY to come
                 ' last.
-                strSqlStatement &= " ORDER BY " & strOrderBy
+                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)
