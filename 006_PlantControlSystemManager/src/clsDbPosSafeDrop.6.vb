@@ -717,10 +717,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' dots. So "[SafeDropDate] DESC, SafeDropUser" passes, but a quote, semicolon,
         ' parenthesis or hyphen is refused before any SQL is built. It checks characters only:
         ' an unknown column name or a stray word passes here and then fails at SQL Server.
-        ' Nothing and an empty string both pass and leave "ORDER BY " with nothing after it,
-        ' which SQL Server rejects. Every Sort caller must therefore supply at least one
-        ' column.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         Return strOrderBy
