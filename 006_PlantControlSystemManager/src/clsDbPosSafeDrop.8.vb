@@ -129,9 +129,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             End If
 
             ' strOrderBy is placed into the SQL text exactly as given, after any WHERE clause.
-            ' It must be a non-empty ORDER BY list such as "[SafeDropDate] DESC", or the
-            ' statement fails.
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
 
