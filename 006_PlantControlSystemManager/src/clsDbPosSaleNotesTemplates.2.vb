@@ -416,12 +416,11 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
         Try
             ' strOrderBy is SQL text placed after ORDER BY as written, e.g.
-            ' "[SaleNotesTemplateText], [SaleNotesTemplateID] DESC". An empty string leaves ORDER
-            ' BY without a list and the query fails.
+            ' "[SaleNotesTemplateText], [SaleNotesTemplateID] DESC".
             Dim strSql As String = "SELECT [SaleNotesTemplateID]," &
                                    " [SaleNotesTemplateText]" &
                                    " FROM [PosSaleNotesTemplates]" &
-                                   " ORDER BY " & strOrderBy
+                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -541,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' built; strOrderBy follows the same rules as in the single-argument GetDataTableSort.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -671,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSql &= " WHERE " & Join(aryParamStrings.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
