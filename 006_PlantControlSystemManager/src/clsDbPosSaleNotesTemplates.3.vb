@@ -17,10 +17,8 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal intSaleNotesTemplateID As Integer) As clsDtPosSaleNotesTemplates
 		Try
 			' strOrderBy is appended verbatim and must be a complete ORDER BY list such as
-			' "[SaleNotesTemplateText] DESC". An empty string leaves "ORDER BY " with nothing
-			' after it, SQL Server rejects the statement, and the error arrives wrapped by the
-			' catch below.
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & strOrderBy
+			' "[SaleNotesTemplateText] DESC".
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)
@@ -85,7 +83,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		''' -----------------------------------------------------------------------------
 		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSaleNotesTemplates
 		Try
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)
@@ -189,7 +187,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
 			' ORDER BY is appended only after the optional WHERE clause, because SQL requires that
 			' order.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
@@ -295,7 +293,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 			End If
 
 			' Added after the WHERE clause so the filters still apply before sorting.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
@@ -352,7 +350,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		''' -----------------------------------------------------------------------------
 		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intSaleNotesTemplateID As Integer) As clsDsPosSaleNotesTemplates
 		Try
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)
