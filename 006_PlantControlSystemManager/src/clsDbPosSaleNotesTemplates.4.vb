@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             ' strOrderBy is inserted as raw SQL text, not as a parameter. It must be a
             ' complete sort list such as "[SaleNotesTemplateText] DESC". An empty string
             ' produces a syntax error, which is reported through the catch below.
-            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & strOrderBy
+            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             Dim strSQL As String
 
             strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID" &
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
         Try
 
-            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & strOrderBy
+            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSQL &= " WHERE " & Join(lstFilter.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
