@@ -31,9 +31,8 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 			End If
 
 			' strOrderBy is appended verbatim, so it must be a complete ORDER BY list such as
-			' "[SaleNotesTemplateText] DESC". An empty string leaves "ORDER BY" with nothing after
-			' it, and the query fails.
-			sbSql &= " ORDER BY " & strOrderBy
+			' "[SaleNotesTemplateText] DESC".
+			sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -145,7 +144,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				sbSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			sbSql &= " ORDER BY " & strOrderBy
+			sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -216,7 +215,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & strOrderBy
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -279,7 +278,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & strOrderBy
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -353,7 +352,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -436,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -488,7 +487,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & strOrderBy
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -547,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & strOrderBy
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 
@@ -624,7 +623,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdDb.CommandTimeout = 30
