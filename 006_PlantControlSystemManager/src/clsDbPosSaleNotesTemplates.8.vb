@@ -179,10 +179,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 End If
             Next
             If (lstrParams.Count > 0) Then strSQL &= " WHERE " & String.Join(" AND ", lstrParams.ToArray())
-            ' strOrderBy is inserted as written and must be a valid ORDER BY list such as
-            ' "[SaleNotesTemplateText] DESC"; an empty string leaves a bare ORDER BY and the query
-            ' fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Open a new Command in the Transaction
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
