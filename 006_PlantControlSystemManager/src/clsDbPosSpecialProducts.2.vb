@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 				End If
 			Next
 		End If
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 
 #End Region
