@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductProductCode], " & _
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The sort text is already in strSql at this point, so a bad column name only fails
             ' when Fill runs.
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' ORDER BY must come after WHERE in SQL, so it is added only after all conditions are
             ' in place.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Next spParam
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' Added even when there are no conditions, so the query then sorts the whole table.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
                   "WHERE [SpecialProductID] = @SpecialProductID" & _
-                  " ORDER BY " & strOrderBy
+                  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductProductCode], " & _
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' Comes after the WHERE clause, as SQL requires, and is added even when there are no
             ' parameters.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
