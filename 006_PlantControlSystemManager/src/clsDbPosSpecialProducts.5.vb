@@ -97,10 +97,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' strOrderBy is inserted as SQL text, not as a parameter, so it must be a column list
-            ' such as "[SpecialProductQuantity] DESC". An empty string or Nothing leaves "ORDER
-            ' BY" with nothing after it, and the query fails. It has to come after the WHERE
-            ' clause.
-            strSql &= " ORDER BY " & strOrderBy
+            ' such as "[SpecialProductQuantity] DESC". It has to come after the WHERE clause.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddRange(aspParams)
@@ -153,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Try
             ' strOrderBy follows the same rules as in GetDataSetLikeSort and comes after the key
             ' filter.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddWithValue("@SpecialProductID", guidSpecialProductID)
@@ -484,9 +482,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Dim strSql As String
 
         Try
-            ' strOrderBy is inserted as SQL text. An empty string or Nothing leaves a bare "ORDER
-            ' BY", and the query fails.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & strOrderBy
+            ' strOrderBy is inserted as SQL text.
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 Using daAdapter As New SqlClient.SqlDataAdapter(scCommand)
@@ -563,9 +560,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If aList.Count > 0 Then
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            ' Appended after the WHERE clause. strOrderBy must name columns of PosSpecialProducts,
-            ' and an empty value makes the query fail.
-            strSql &= " ORDER BY " & strOrderBy
+            ' Appended after the WHERE clause.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddRange(aspParams)
