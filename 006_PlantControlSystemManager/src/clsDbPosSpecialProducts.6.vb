@@ -114,9 +114,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Next
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
             ' strOrderBy is inserted as SQL text after any WHERE clause. It must be a valid ORDER
-            ' BY list, e.g. "[SpecialProductQuantity] DESC, [SpecialProductProductCode]". An empty
-            ' or Nothing value leaves a bare ORDER BY and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' BY list, e.g. "[SpecialProductQuantity] DESC, [SpecialProductProductCode]".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 ' Parameter objects added here cannot be added to another command's collection, so
@@ -195,7 +194,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             ' strOrderBy follows the WHERE clause directly and has the same syntax rules as in the
             ' other sorted methods.
             strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] " & _
-                "WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & strOrderBy
+                "WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@SpecialProductID", guidSpecialProductID)
@@ -265,9 +264,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Dim dsDataSet As clsDsPosSpecialProducts
 
         Try
-            ' With no WHERE clause, strOrderBy is appended directly after FROM. An empty value
-            ' leaves a bare ORDER BY and the query fails.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & strOrderBy
+            ' With no WHERE clause, strOrderBy is appended directly after FROM.
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scmCommand)
@@ -352,7 +350,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                 astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & aspParam.ParameterName)
             Next
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -449,7 +447,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Next
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
             ' The ORDER BY text follows any WHERE clause and must be valid SQL column syntax.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -688,7 +686,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Dim strSql As String
 
         Try
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSql, scnConnection)
