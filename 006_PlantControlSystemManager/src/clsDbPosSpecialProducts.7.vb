@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -445,15 +445,14 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                                ByVal strOrderBy As String, _
                                ByVal guidSpecialProductID As Guid)
 
-        ' strOrderBy follows the key filter verbatim. An empty value leaves a dangling ORDER
-        ' BY and the call fails.
+        ' strOrderBy follows the key filter verbatim.
         Try
 
             ' Declare local variables
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -561,7 +560,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -707,7 +706,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -865,7 +864,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -962,7 +961,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -1056,7 +1055,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & strOrderBy
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
