@@ -33,9 +33,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         strSQL += " WHERE " & Join(aryWhere.ToArray, " AND ")
       End If
       ' strOrderBy is added as written, so it must be a valid ORDER BY list such as
-      ' "[SpecialProductQuantity] DESC". An empty string leaves "ORDER BY" with nothing after it
-      ' and the query fails.
-      strSQL += " ORDER BY " & strOrderBy
+      ' "[SpecialProductQuantity] DESC".
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30
@@ -128,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
       If aryWhere.Count > 0 Then
         strSQL += " WHERE " & Join(aryWhere.ToArray, " AND ")
       End If
-      strSQL += " ORDER BY " & strOrderBy
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30
