@@ -47,9 +47,8 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
 			' strOrderBy is appended exactly as given, so it must be a complete ORDER BY list such
-			' as "[SpecialName], [SpecialTotal]". An empty string leaves a bare ORDER BY, and the
-			' query fails on the server.
-			strSQL &= " " & "ORDER BY " & strOrderBy
+			' as "[SpecialName], [SpecialTotal]".
+			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -123,7 +122,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 
@@ -185,7 +184,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & strOrderBy
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 
@@ -279,7 +278,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
-			strSQL &= " " & "ORDER BY " & strOrderBy
+			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -371,7 +370,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
-			strSQL &= " " & "ORDER BY " & strOrderBy
+			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -435,7 +434,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 
