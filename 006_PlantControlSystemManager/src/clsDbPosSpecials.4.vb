@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             strSelect = "SELECT [SpecialID], [SpecialName], [SpecialTotal], " & _
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             ' ORDER BY must follow the WHERE clause, so the sort text is checked and added only
             ' after all filters are in place.
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
                         "WHERE [SpecialID] = @SpecialID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             strSelect = "SELECT [SpecialID], [SpecialName], [SpecialTotal], " & _
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -782,7 +782,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -816,7 +816,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Allow only column names, brackets, dots, commas and spaces in the sort clause.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.\s,]+$") Then
+        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' This is thrown inside the caller's Try, so the caller's general Catch wraps it
             ' again. The outer message then reads "...Error retrieving data from table
             ' "PosSpecials": Invalid sort order: ...".
