@@ -20,11 +20,8 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
                 ' Reads on a connection of its own, with LIKE for string values and "=" for all
-                ' others. strOrderBy is appended after ORDER BY exactly as given, so it must be a
-                ' non-empty sort list in SQL syntax, such as "SpecialName DESC". An empty or
-                ' Nothing value leaves a bare ORDER BY, and SQL Server rejects the statement. Each
-                ' parameter name must start with '@' and, without it, name a PosSpecials column.
-                ' Otherwise the query fails or the method throws.
+                ' others. Each parameter name must start with '@' and, without it, name a
+                ' PosSpecials column. Otherwise the query fails or the method throws.
                 Try
                         Dim strSql As String
                         Dim spCurParam As SqlParameter
@@ -164,14 +161,13 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal guidSpecialID As System.Guid)
                 ' Same lookup by SpecialID on a connection of its own, with strOrderBy added after
-                ' the WHERE clause. The sort only orders rows that share this one id, and
-                ' strOrderBy must be non-empty.
+                ' the WHERE clause.
                 Try
                         'Build the Sql statement with the parameter embedded
                         Dim strSql As String
                         ' ORDER BY must follow WHERE in SQL Server syntax, so strOrderBy is
                         ' appended last.
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                         ' A new connection is opened for each call and disposed on every path by
                         ' the Using block.
@@ -234,15 +230,13 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <remarks>You can add sql order by clauses</remarks>
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
-                ' Reads every row on the caller's connection, sorted by strOrderBy. strOrderBy is
-                ' inserted as SQL text and must be non-empty, or the trailing ORDER BY makes the
-                ' statement invalid.
+                ' Reads every row on the caller's connection, sorted by strOrderBy.
                 Try
                         'Build the Sql statement
                         Dim strSql As String
                         ' strOrderBy may list several columns separated by commas, for example
                         ' "SpecialEnabled DESC, SpecialName".
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & strOrderBy
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -443,7 +437,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
                 ' Reads on the caller's connection with LIKE for string values and "=" for the
-                ' rest, sorted by strOrderBy. strOrderBy is SQL text and must be non-empty.
+                ' rest, sorted by strOrderBy.
                 Try
                         Dim strSql As String
                         Dim spCurParam As SqlParameter
@@ -532,12 +526,11 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <remarks>You can add sql order by clauses</remarks>
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal guidSpecialID As System.Guid)
-                ' Lookup by SpecialID on the caller's connection, sorted by strOrderBy. strOrderBy
-                ' must be non-empty SQL text, or the statement is invalid.
+                ' Lookup by SpecialID on the caller's connection, sorted by strOrderBy.
                 Try
                         'Build the Sql statement with the parameter embedded
                         Dim strSql As String
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -597,11 +590,9 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <remarks>You can add sql order by clauses</remarks>
         Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
                 ' Reads every row inside the caller's transaction, sorted by strOrderBy.
-                ' strOrderBy must be non-empty SQL text, and stTransaction must belong to
-                ' scConnection.
                 Try
                         Dim strSql As String
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & strOrderBy
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30
@@ -799,8 +790,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         ''' <exception cref="System.ApplicationException"/>
         Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
                 ' Read inside the caller's transaction, with LIKE for string values, sorted by
-                ' strOrderBy. strOrderBy must be non-empty SQL text, and every parameter name must
-                ' start with '@'.
+                ' strOrderBy.
                 Try
                         Dim strSql As String
                         Dim spCurParam As SqlParameter
