@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the connection object and command object
 			Using cnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & strOrderBy
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the connection object
 			Using cnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & strOrderBy
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & strOrderBy
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -761,7 +761,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & strOrderBy
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdSelect.CommandTimeout = 30
@@ -887,7 +887,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdSelect.CommandTimeout = 30
