@@ -420,15 +420,14 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 	''' <returns><see cref="clsDtPosTillCounts">clsDtPosTillCounts</see></returns>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosTillCounts
 		' strOrderBy is appended verbatim after ORDER BY, so it must be valid SQL over the
-		' selected columns, for example "[DenominationID] DESC". An empty string leaves a bare
-		' ORDER BY, and the resulting SqlException comes back wrapped in ApplicationException.
+		' selected columns, for example "[DenominationID] DESC".
 		Dim dtPosTillCounts As clsDtPosTillCounts
 		Dim strSelect As String
 
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & strOrderBy
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -556,7 +555,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 			End If
 
 			' Add the ORDER BY
-			strSelect &= " ORDER BY " & strOrderBy
+			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -693,7 +692,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
             End If
 
             ' Add the ORDER BY
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Build the command
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -796,7 +795,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & strOrderBy
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -890,7 +889,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & strOrderBy
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			' Build the command
