@@ -12,14 +12,14 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
         ' Nothing or an empty string passes through unchanged. Any other value may hold only word
         ' characters, whitespace, square brackets, commas and periods. "[DenominationID] DESC,
         ' Count" passes; a quote, semicolon, hyphen or parenthesis makes the match fail.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller calls this inside its own Try, so this ArgumentException reaches the
             ' caller as the inner exception of an ApplicationException.
             Throw New ArgumentException("Invalid sort order: " & strOrderBy)
         End If
         ' The string is returned as given, neither quoted nor rewritten, so any column names in it
         ' must already be spelled as in the table.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
     ' Get datatable; sort
