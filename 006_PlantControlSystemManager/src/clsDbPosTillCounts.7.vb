@@ -10,11 +10,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
-            ' strOrderBy is appended unchanged and must be a non-empty column list, or the
-            ' statement fails.
             Dim strSelectStatement As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                             "FROM [PosTillCounts] " & _
-                            "ORDER BY " & strOrderBy
+                            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' This overload owns its connection. It opens a new one from
             ' Connection.PcsConnectionString, and the Using block disposes it even when Fill
@@ -134,7 +132,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
             ' strOrderBy is appended unchanged after the WHERE clause. It must be a non-empty
             ' column list such as "[DenominationID] DESC"; otherwise the statement fails and the
             ' SqlException arrives wrapped.
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -239,7 +237,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -307,7 +305,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -369,7 +367,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
@@ -448,7 +446,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -534,7 +532,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & strOrderBy
+            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -586,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -642,7 +640,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] " & _
-                                "ORDER BY " & strOrderBy
+                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
