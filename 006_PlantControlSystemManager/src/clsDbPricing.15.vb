@@ -109,10 +109,8 @@ Partial Friend NotInheritable Class clsDbPricing
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' strOrderBy is appended verbatim as SQL text, so it must be a valid ORDER BY list of
-            ' Pricing columns, such as "[fldPricingName], [fldPricingCode] DESC". An empty or
-            ' Nothing value leaves "ORDER BY " with nothing after it, and the command fails when
-            ' it runs.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Pricing columns, such as "[fldPricingName], [fldPricingCode] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -335,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPricing
                         "[fldPricingMaxWeightUnit7] " &
                     "FROM [Pricing] " &
                     "WHERE [fldPricingCode] = @fldPricingCode" &
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -537,7 +535,7 @@ Partial Friend NotInheritable Class clsDbPricing
                         "[fldPricingMaxWeight7], " &
                         "[fldPricingMaxWeightUnit7] " &
                     "FROM [Pricing]" &
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -757,7 +755,7 @@ Partial Friend NotInheritable Class clsDbPricing
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' ORDER BY is appended after the WHERE clause because SQL requires it to come last.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
