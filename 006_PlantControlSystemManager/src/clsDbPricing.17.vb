@@ -360,9 +360,7 @@ Partial Friend NotInheritable Class clsDbPricing
 			' The pattern admits only a comma-separated list of column names, each optionally
 			' bracketed, optionally prefixed by one qualifier and optionally followed by ASC or
 			' DESC. "fldPricingName DESC, [fldPricingCode]" passes, while "LEN(fldPricingName)"
-			' and names holding quotes, semicolons or spaces are rejected. An empty or Nothing
-			' order skips the check, but "ORDER BY" is still appended with nothing after it. SQL
-			' Server then rejects the query, and the caller gets an ApplicationException.
+			' and names holding quotes, semicolons or spaces are rejected.
 			If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, _
 			  "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*(,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?\s*)*$", _
 			  RegexOptions.IgnoreCase) Then
@@ -433,7 +431,7 @@ Partial Friend NotInheritable Class clsDbPricing
 			  "[fldPricingMaxWeight7], " & _
 			  "[fldPricingMaxWeightUnit7] " & _
 			  "FROM [Pricing] ORDER BY " & _
-			  strOrderBy
+			  If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQLSelect, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -670,9 +668,7 @@ Partial Friend NotInheritable Class clsDbPricing
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
-			' An empty or Nothing strOrderBy still reaches this line and leaves a trailing "ORDER
-			' BY", which SQL Server rejects.
-			strSQLSelect &= " ORDER BY " & strOrderBy
+			strSQLSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQLSelect, scConnection)
 				cmdSelect.CommandTimeout = 30
