@@ -83,9 +83,8 @@ Partial Friend NotInheritable Class clsDbPricing
             ' With no parameters, no WHERE is added and the whole table comes back.
             If alWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(alWhereClause.ToArray, " AND ")
             ' strOrderBy goes into the SQL text unchanged, so it must be a valid column list such
-            ' as "[fldPricingName] DESC". An empty string leaves "ORDER BY " with nothing after
-            ' it, and the query fails with a wrapped syntax error.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' as "[fldPricingName] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -208,8 +207,6 @@ Partial Friend NotInheritable Class clsDbPricing
         Dim dt As clsDtPricing
         Dim strSQL As String
         Try
-            ' strOrderBy is appended after the fixed WHERE and used as raw SQL text, under the
-            ' same rule as in GetDataTableLikeSort: it must be a valid, non-empty column list.
             strSQL = "SELECT [fldPricingCode], [fldPricingName], [fldPricingMinWeight]," & _
                 " [fldPricingMaxWeightUnit], [fldPricingMinFat], [fldPricingMinFatPenalty]," & _
                 " [fldPricingMinWeightUnit], [fldPricingMSAPenalty], [fldPricingDentureThreshold]," & _
@@ -232,7 +229,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 " [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7]" & _
                 " FROM [Pricing]" & _
                 " WHERE [fldPricingCode] = @fldPricingCode" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -362,7 +359,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 " [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7]," & _
                 " [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7]" & _
                 " FROM [Pricing]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Run the query 
             Using cmdSelect As New Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
@@ -487,7 +484,7 @@ Partial Friend NotInheritable Class clsDbPricing
             If alWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(alWhereClause.ToArray, " AND ")
             ' ORDER BY must follow WHERE, so the sort text is appended only after the filter has
             ' been built. strOrderBy is raw SQL text here as well.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
