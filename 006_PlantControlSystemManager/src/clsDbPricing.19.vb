@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
             End If
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
     ''' <summary>
     ''' Reads Pricing rows filtered by the given parameters and sorted by strOrderBy. String values
