@@ -38,9 +38,8 @@ Partial Friend NotInheritable Class clsDbPricing
 			If lst.Count > 0 Then
 				strSQL = strSQL & " WHERE " & Join( lst.ToArray, " AND " )
 			End If
-			' strOrderBy is inserted as text, not as a parameter. It must be a valid column list,
-			' because an empty string leaves a bare ORDER BY and the query fails.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			' strOrderBy is inserted as text, not as a parameter.
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
@@ -154,7 +153,7 @@ Partial Friend NotInheritable Class clsDbPricing
 			End If
 			' strOrderBy is appended after the WHERE clause as raw text and must be a valid column
 			' list.
-			strSQL = strSQL & " ORDER BY " & strOrderBy
+			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
