@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
                 strSQL += " WHERE " + Join(lstrWhereConditions.ToArray, " AND ")
             End If
             'Append the order by statement
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
                 strSQL += " WHERE " + Join(lstrWhereConditions.ToArray, " AND ")
             End If
             'Append the order by statement
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
             Dim strSQL As String
             'Build the select statement
             strSQL = _
-                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " + strOrderBy
+                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnDatabase.Open()
@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 
             'Build the select statement
             strSQL = _
-                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther]" + " ORDER BY " + strOrderBy
+                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther]" + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Build the command object
             Using scmSelect As New SqlCommand(strSQL, scConnection)
                 scmSelect.CommandTimeout = 30
