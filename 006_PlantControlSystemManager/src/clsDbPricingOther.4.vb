@@ -640,10 +640,10 @@ Partial Friend NotInheritable Class clsDbPricingOther
         ' DESC, fldPricingOtherCode" passes, while "LEN(fldSpecieCode)" fails on the parentheses
         ' and a "--" fails on the hyphens. Nothing skips the check and an empty string matches the
         ' pattern; both are returned unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s,\[\]\.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 #End Region
 
