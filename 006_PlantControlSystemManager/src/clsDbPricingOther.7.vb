@@ -114,14 +114,13 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			Next
 			' The WHERE clause has to be built before ORDER BY is appended, because SQL requires
 			' that order. strOrderBy is inserted as raw SQL and must be a valid ORDER BY list such
-			' as "[fldPricingOtherDescription] DESC". An empty string leaves a bare "ORDER BY" and
-			' the query fails.
+			' as "[fldPricingOtherDescription] DESC".
 			If Params.Count > 0 Then
 				'*** Add parameters to SQL string
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -244,7 +243,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -336,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			strSQL = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], " _
 			 & "[fldPricingOtherActive], [fldSpecieCode] " _
 			 & "FROM [PricingOther]" _
-			 & " WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & strOrderBy
+			 & " WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -427,7 +426,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			' *** Select command
 			strSQL = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], " _
 			 & "[fldPricingOtherActive], [fldSpecieCode] " _
-			 & "FROM [PricingOther] ORDER BY " & strOrderBy
+			 & "FROM [PricingOther] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -541,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -669,7 +668,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
