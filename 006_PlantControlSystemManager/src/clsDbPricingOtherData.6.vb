@@ -362,10 +362,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             ' The sort text is pasted into the SQL rather than passed as a parameter, so only word
             ' characters, whitespace, square brackets, commas and dots are allowed.
             ' "[fldPricingOtherPenalty] DESC, fldPricingOtherCode" passes, while anything with a
-            ' quote, semicolon, dash or parenthesis is refused. An empty or Nothing value skips
-            ' this check but leaves "ORDER BY" with no expression, which SQL Server rejects, so
-            ' callers must pass a real sort expression.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            ' quote, semicolon, dash or parenthesis is refused.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -376,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "[fldPricingOtherMinWeight], " _
             & "[fldPricingOtherMaxWeight], " _
             & "[fldPricingOtherPenalty] " _
-            & "FROM [PricingOtherData] ORDER BY " & strOrderBy
+            & "FROM [PricingOtherData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -525,13 +523,13 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             ' The sort text is checked here, after the WHERE text is built but before it is
             ' appended. Because this throw happens inside the Try, the caller receives an
             ' ApplicationException whose inner exception is this ArgumentException.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' The sort clause goes after WHERE, as SQL requires. Parameters are still bound by
             ' name afterwards, so this text does not affect them.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -690,15 +688,14 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             End If
 
             ' Same sort check as the other sorted readers: only word characters, whitespace,
-            ' brackets, commas and dots are accepted. An empty or Nothing value produces "ORDER
-            ' BY" with nothing after it and fails at SQL Server.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            ' brackets, commas and dots are accepted.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' ORDER BY must come after the WHERE clause built above. The parameters are still
             ' bound separately by name.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -815,7 +812,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             ' The sort text is checked before the SQL is built. The five equality parameters are
             ' still bound by name, so only strOrderBy enters the statement as raw text.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -832,7 +829,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "AND [fldPricingOtherMaxFat] = @fldPricingOtherMaxFat " _
             & "AND [fldPricingOtherMinWeight] = @fldPricingOtherMinWeight " _
             & "AND [fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight" _
-            & " ORDER BY " & strOrderBy
+            & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -948,7 +945,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             ' The sort text is checked before it is concatenated into the statement. Nothing or an
             ' empty string passes the check but yields an invalid "ORDER BY" clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -959,7 +956,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "[fldPricingOtherMinWeight], " _
             & "[fldPricingOtherMaxWeight], " _
             & "[fldPricingOtherPenalty] " _
-            & "FROM [PricingOtherData] ORDER BY " & strOrderBy
+            & "FROM [PricingOtherData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Actually run the thing.
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
