@@ -82,9 +82,6 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             If astrSQL.Count > 0 Then strSQL &= " WHERE " & Join(astrSQL.ToArray, " AND ")
 
-            ' ORDER BY is always appended, so strOrderBy must name at least one column.
-            ' Nothing or an empty string passes CheckOrderBy unchanged and leaves a bare ORDER
-            ' BY that the server rejects.
             strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction), ad As New SqlDataAdapter(cmdSelect)
@@ -571,13 +568,13 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
         ' "[fldPricingOtherCode], fldPricingOtherPenalty DESC" passes, while a semicolon,
         ' quote, hyphen or parenthesis fails. Column names are not checked against the table;
         ' an unknown one fails on the server.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
 
         ' The text is returned unchanged, with no trimming or quoting, and is spliced straight
         ' into the SQL.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
