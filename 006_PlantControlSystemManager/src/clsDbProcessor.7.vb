@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' semicolons, hyphens or parentheses raises ArgumentException, which comes back
             ' wrapped in ApplicationException. The check runs before the text is joined into the
             ' SQL.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             Dim strSQL As String
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbProcessor
                          "FROM " & _
                          "[Processor] " & _
                          "WHERE [fldProcessorID] = @fldProcessorID" & _
-                         " ORDER BY " & strOrderBy
+                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldProcessorID", lngfldProcessorID)
@@ -679,7 +679,7 @@ Partial Friend NotInheritable Class clsDbProcessor
         Try
             ' Same sort-text rule as GetDataSetSort: word characters, brackets, whitespace, commas
             ' and dots only.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             Dim strSQL As String
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbProcessor
                         "[fldProcessorActive] " & _
                         "FROM " & _
                         "[Processor]" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 
@@ -830,11 +830,11 @@ Partial Friend NotInheritable Class clsDbProcessor
             End If
             ' The sort text is checked after the WHERE clause is built but before the command is
             ' created, so a rejected order never reaches the server.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             ' ORDER BY has to follow WHERE in the statement, so it is appended last.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
