@@ -33,9 +33,8 @@ Partial Friend NotInheritable Class clsDbProducer
 				strSql &= " WHERE " & Join(colSqlFragments.ToArray, " AND ")
 			End If
 			' strOrderBy goes into the SQL text as written, so it must be a valid ORDER BY list
-			' such as "[fldProducerName] ASC". An empty string leaves "ORDER BY" with nothing
-			' after it and the query fails.
-			strSql &= " ORDER BY " & strOrderBy
+			' such as "[fldProducerName] ASC".
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Start prep for database action
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -145,7 +144,7 @@ Partial Friend NotInheritable Class clsDbProducer
 			' Example: strOrderBy "[fldProducerName]" with "@fldProducerName" = "A%" and
 			' "@fldProducerActive" = True gives "... WHERE [fldProducerName] LIKE @fldProducerName
 			' AND [fldProducerActive] = @fldProducerActive ORDER BY [fldProducerName]".
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Start prep for database action
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -211,7 +210,7 @@ Partial Friend NotInheritable Class clsDbProducer
 		Try
 			Dim strSql As String
 			'Prep SQL.
-			strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer] WHERE [fldProducerID] = @fldProducerID ORDER BY " & strOrderBy
+			strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer] WHERE [fldProducerID] = @fldProducerID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			'Start prep for database action
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
