@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ' Accepts only column names, optionally qualified and followed by ASC or DESC, separated by commas
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
 
         ' The split is a plain comma split, so a bracketed name that contains a comma is rejected.
