@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbProducer
   Dim strSQL As String = _
   "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] " &
   "FROM [Producer] " &
-  "WHERE [fldProducerID] = @fldProducerID" & " ORDER BY " & strOrderBy
+  "WHERE [fldProducerID] = @fldProducerID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
   cmCommand.CommandTimeout = 30
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbProducer
   CheckOrderBy(strOrderBy)
   Dim strSQL As String =
   "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] " & _
-  "FROM [Producer]" & " ORDER BY " & strOrderBy
+  "FROM [Producer]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
   cmCommand.CommandTimeout = 30
@@ -592,7 +592,7 @@ ParamArray aspParams As SqlParameter()) As clsDtProducer
 
   ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions are
   ' built.
-  strSQL = strSQL & " ORDER BY " & strOrderBy
+  strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
       cmCommand.CommandTimeout = 30
 
