@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbProduct
                 "[ProductPosSortOrder], " & _
                 "[ProductMinPrice] " & _
             "FROM [Product] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '## Create the SqlCommand object.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -837,9 +837,8 @@ Partial Friend NotInheritable Class clsDbProduct
 
             ' ORDER BY must follow WHERE in SQL, so it is appended only after the optional WHERE
             ' clause has been added. strOrderBy goes in unchanged, so it must be a valid column
-            ' list. If it is empty or Nothing, the statement ends in a bare ORDER BY and the query
-            ' fails with the wrapped error below.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' list.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '## Create the SqlCommand object.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
