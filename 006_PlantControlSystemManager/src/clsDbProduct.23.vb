@@ -64,9 +64,8 @@ Partial Friend NotInheritable Class clsDbProduct
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
             ' ORDER BY has to come after the WHERE clause, so it is appended only once the
-            ' conditions are in place. An empty strOrderBy leaves a bare " ORDER BY " that SQL
-            ' Server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' conditions are in place.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -197,7 +196,7 @@ Partial Friend NotInheritable Class clsDbProduct
                      "[ProductPrice2], [ProductPosForeColor], [ProductPosBackColor], [ProductPosSortOrder], [ProductMinPrice] " &
                      "FROM [Product] " &
                      "WHERE [fldProductCode] = @fldProductCode " &
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -309,7 +308,7 @@ Partial Friend NotInheritable Class clsDbProduct
                      "[fldProductFrozen], [fldProductExport], [fldProductCustom4], [fldProductCustom5], [ProductIsSynch], [ProductLabel], " &
                      "[ProductPrice2], [ProductPosForeColor], [ProductPosBackColor], [ProductPosSortOrder], [ProductMinPrice] " &
                      "FROM [Product] " &
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -447,7 +446,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
             ' Appended only after the WHERE clause has been added, because SQL Server requires
             ' ORDER BY to follow WHERE.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
