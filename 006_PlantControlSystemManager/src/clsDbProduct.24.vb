@@ -217,9 +217,8 @@ Partial Friend NotInheritable Class clsDbProduct
 				strSQL &= " WHERE " & Join(aslFields.ToArray(), " AND ")
 			End If
 			' strOrderBy is appended exactly as given, so it must be valid ORDER BY text such as
-			' "[fldProductCode]". An empty string leaves a bare ORDER BY and the query fails with
-			' the wrapped error below.
-			strSQL &= " ORDER BY " & strOrderBy
+			' "[fldProductCode]".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scmdCommand As New SqlClient.SqlCommand _
 			 (strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
