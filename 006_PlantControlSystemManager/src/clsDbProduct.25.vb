@@ -201,14 +201,12 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "^[\w\s\[\].,]*$") Then
+               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Only word characters, whitespace, square brackets, dots and commas pass. For
             ' example, "[fldProductDescription] ASC, fldProductCode" passes, while anything
             ' containing a quote, semicolon, parenthesis or hyphen fails. Nothing is treated as an
-            ' empty string and passes the check. The caller must still supply at least one column,
-            ' because the statement ends in "ORDER BY " followed by the text as given. This throw
-            ' is inside the Try, so it reaches the caller wrapped in a second
-            ' ApplicationException.
+            ' empty string and passes the check. This throw is inside the Try, so it reaches the
+            ' caller wrapped in a second ApplicationException.
             Throw New ApplicationException( _
                   "Invalid ORDER BY expression: " & strOrderBy)
          End If
@@ -319,7 +317,7 @@ Partial Friend NotInheritable Class clsDbProduct
                   "[ProductPosSortOrder], " & _
                   "[ProductMinPrice] " & _
                "FROM [Product] " & _
-               "ORDER BY " & strOrderBy
+               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.
@@ -612,7 +610,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "^[\w\s\[\].,]*$") Then
+               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The check is the same as in FillSort. Only letters, digits, underscores, whitespace,
             ' brackets, dots and commas are allowed, and the expression must name at least one
             ' column. The exception is wrapped by the Catch below.
@@ -753,7 +751,7 @@ Partial Friend NotInheritable Class clsDbProduct
          End If
 
          ' Add ORDER BY clause
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.
@@ -1053,7 +1051,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "^[\w\s\[\].,]*$") Then
+               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The same character check as the other sort methods applies, and an empty expression
             ' still passes it. At least one column must be given for the final statement to be
             ' accepted.
@@ -1200,7 +1198,7 @@ Partial Friend NotInheritable Class clsDbProduct
          End If
 
          ' Add ORDER BY clause
-         strSQL &= " ORDER BY " & strOrderBy
+         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.
