@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbProduct
         'create and execute the command using a new connection
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' The check accepts only letters, digits, underscores, whitespace, brackets, dots
                 ' and commas. For example, "[fldProductDescription] DESC, fldProductCode" passes,
                 ' while "LEN(fldProductDescription)" fails on its parentheses. Nothing and an
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbProduct
                         "[ProductMinPrice] " & _
                         "FROM [Product] " & _
                         "WHERE [fldProductCode] = @fldProductCode " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create and execute the command
             Using scConnection As New SqlConnection( _
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbProduct
         ' closed.
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' Only the character set is checked, not the column names. This exception is
                 ' caught by the Catch below and wrapped like any database error.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbProduct
                         "[ProductPosSortOrder], " & _
                         "[ProductMinPrice] " & _
                         "FROM [Product] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create and execute the command
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsDbProduct
         ' The caller owns scConnection; the adapter opens and closes it only if it arrives closed.
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' A rejected sort clause stops the call before any SQL is built or sent.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
             End If
@@ -980,7 +980,7 @@ Partial Friend NotInheritable Class clsDbProduct
             If alParams.Count > 0 Then strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause. For example: "... FROM [Product] WHERE
             ' [fldSpecieCode] = @fldSpecieCode ORDER BY fldProductDescription".
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'create and execute the command
             Using scCommand As New SqlCommand(strSql, scConnection)
