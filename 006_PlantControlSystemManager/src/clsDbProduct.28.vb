@@ -123,10 +123,7 @@ Partial Friend NotInheritable Class clsDbProduct
 			If astrCriterias.Count > 0 Then
 				strSQLSelect &= " WHERE " & Join(astrCriterias.ToArray, " AND ")
 			End If
-			' strOrderBy is appended as SQL text after the WHERE clause, so it must be a non-empty
-			' ORDER BY expression over Product columns, such as '[fldProductDescription] ASC'. An
-			' empty string leaves ORDER BY with nothing after it and the statement fails to parse.
-			strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
+			strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQLSelect, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				' Parameters must be fresh instances, as in FillLike.
