@@ -101,9 +101,8 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                 strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' strOrderBy is appended unchanged after the WHERE clause, so it must be a valid ORDER
-            ' BY list such as "[fldProductAltSupplier] DESC". An empty value leaves a bare ORDER
-            ' BY and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' BY list such as "[fldProductAltSupplier] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -212,9 +211,8 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             If astrWhere.Count > 0 Then _
                 strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-            ' strOrderBy must be a non-empty, valid ORDER BY list. It is placed after the WHERE
-            ' clause, as SQL requires.
-            strSql &= " ORDER BY " & strOrderBy
+            ' It is placed after the WHERE clause, as SQL requires.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -294,7 +292,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                     "[fldProductAltSupplierCode] " & _
                 "FROM [ProductBarcodes] " & _
                 "WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -692,9 +690,8 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                     "[fldProductAltSupplierCode] " & _
                 "FROM [ProductBarcodes]"
 
-            ' There is no WHERE clause here, so ORDER BY follows FROM directly. strOrderBy must be
-            ' a non-empty, valid column list.
-            strSql &= " ORDER BY " & strOrderBy
+            ' There is no WHERE clause here, so ORDER BY follows FROM directly.
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cm As New SqlCommand(strSql, scConnection)
 
