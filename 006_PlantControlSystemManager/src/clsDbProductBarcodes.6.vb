@@ -20,12 +20,11 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
     ' connection and, when one is given, inside the caller's transaction.
     Try
       ' strOrderBy is inserted as SQL text, so it must be a valid ORDER BY list such as
-      ' "[fldProductCode], [fldProductAltBarcodes] DESC". An empty string leaves "ORDER BY "
-      ' with nothing after it, which fails and is rethrown as ApplicationException.
+      ' "[fldProductCode], [fldProductAltBarcodes] DESC".
       Dim strSQL As String = _
             "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] " & _
             "FROM [ProductBarcodes] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' The command must carry stTransaction when the connection has a pending local
       ' transaction. Nothing is accepted only when the connection has none.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -148,7 +147,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
       ' complete. As elsewhere, strOrderBy is inserted as SQL text.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -263,7 +262,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Appended after the WHERE clause, which SQL requires.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -522,7 +521,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
       Dim strSQL As String
       strSQL = _
             "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] " & _
-            "FROM [ProductBarcodes] ORDER BY " & strOrderBy
+            "FROM [ProductBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
 
@@ -636,7 +635,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Must come after the WHERE clause. strOrderBy is inserted as SQL text.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -758,7 +757,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Appended last because ORDER BY must follow WHERE.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
