@@ -584,14 +584,12 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         ' The pattern allows only letters, digits, underscore, whitespace, square brackets, commas
         ' and dots, so "[fldProductAltSupplier] DESC, fldProductCode" passes, while anything with
         ' a quote, semicolon, parenthesis or hyphen is rejected.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This runs while the SQL text is still being built, so a rejected expression never
             ' reaches the server; the caller's catch wraps this message in its own
             ' ApplicationException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        ' Nothing or an empty string passes the check unchanged, leaving ORDER BY with no column
-        ' for the server to reject, so callers must pass at least one column.
         Return strOrderBy
     End Function
 
