@@ -739,13 +739,11 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ' and dots, which covers sort lists such as "[ProductCategorySortOrder] DESC,
     ' [fldProductCategoryDescription]". A semicolon, quote, parenthesis or hyphen fails the match
     ' and throws before any SQL is built.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
     End If
 
-    ' A Nothing or empty sort order passes the check unchanged, so the caller's query ends in
-    ' "ORDER BY " with no column and the server rejects it. That surfaces as the caller's wrapped
-    ' ApplicationException.
+    ' That surfaces as the caller's wrapped ApplicationException.
     Return strOrderBy
 
   End Function
