@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         ' [fldProductCategoryID]" passes, and any clause with a quote, semicolon, hyphen,
         ' parenthesis or @ fails. ASC and DESC pass because they are plain letters. Nothing or an
         ' empty string returns True without the pattern being run.
-        Return String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$")
+        Return String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
     ''' <summary>
@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
                 "WHERE [fldProductCategoryID] = @fldProductCategoryID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             strSQL = "SELECT [fldProductCategoryID], " & _
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
             ' ORDER BY has to follow WHERE in SQL. The clause was checked at the top of the
             ' method, before the statement was built.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSQL = New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
             ' This is appended after the optional WHERE, so it applies whether or not any
             ' parameters were passed.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSQL = New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
                 "WHERE [fldProductCategoryID] = @fldProductCategoryID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)
