@@ -778,9 +778,9 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' Rejects sort clauses that are not a comma separated list of column names, each with an optional ASC or DESC.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing or an empty string is returned unchanged, without being checked.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
         ' Each comma-separated term must be one name, bare or in square brackets, optionally
         ' qualified with dots, and may end in ASC or DESC in any letter case. For example
