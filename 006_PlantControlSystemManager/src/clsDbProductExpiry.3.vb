@@ -34,9 +34,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 				strSQL &= " WHERE " & Join(lstParamList.ToArray, " AND ")
 			End If
 
-			' If strOrderBy is empty, the statement ends in a bare "ORDER BY " and the query
-			' fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -145,7 +143,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 				strSQL &= " WHERE " & Join(lstParamList.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -211,7 +209,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -558,7 +556,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
