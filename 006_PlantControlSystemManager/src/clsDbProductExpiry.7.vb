@@ -849,7 +849,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
 		' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			' This exception is raised inside each caller's Try, so callers receive it wrapped in
 			' their ApplicationException, not as an ArgumentException.
 			Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -857,7 +857,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		' Nothing and "" both pass unchanged, but every caller has already written " ORDER BY "
 		' before this text. Callers must pass a non-empty column list or the statement will not
 		' parse.
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 
 #End Region
