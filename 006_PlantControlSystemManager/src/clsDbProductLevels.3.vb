@@ -8,8 +8,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                             ) As clsDtProductLevels
         ' Returns every row, sorted by strOrderBy. That text is added verbatim after ORDER BY, so
         ' it must be valid SQL Server sort syntax over the selected columns, e.g.
-        ' "[fldProductCode], [fldProductLevelsDate] DESC". An empty string leaves a bare ORDER BY,
-        ' which the server rejects; that error then arrives wrapped by the general catch.
+        ' "[fldProductCode], [fldProductLevelsDate] DESC".
         Try
             Dim strSQL As String = "SELECT " & _
                                     "[fldProductLevelsDate], " & _
@@ -18,7 +17,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductLevelsWeight], " & _
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Returning inside the Using blocks still disposes the command and the adapter. The
             ' filled table keeps its own rows, so it stays usable afterwards.
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -135,7 +134,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             End If
             ' ORDER BY must follow the WHERE clause. Appending it before the filter loop would
             ' give invalid SQL as soon as any condition is added.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 ' The parameter names were checked against '@' above, so each placeholder in the
@@ -241,7 +240,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -312,7 +311,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
                                     "WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdPrimaryKey As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdPrimaryKey.CommandTimeout = 30
                 cmdPrimaryKey.Parameters.AddWithValue("@fldProductLevelsDate", dtfldProductLevelsDate)
@@ -379,7 +378,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductLevelsWeight], " & _
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 Using myAdapter As System.Data.SqlClient.SqlDataAdapter = New System.Data.SqlClient.SqlDataAdapter(cmdAny)
@@ -464,7 +463,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If lstParams.Count > 0 Then    ' Append filter criteria
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -554,7 +553,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If lstParams.Count > 0 Then    ' Append filter criteria
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -619,7 +618,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
                                     "WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdPrimaryKey As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdPrimaryKey.CommandTimeout = 30
                 cmdPrimaryKey.Parameters.AddWithValue("@fldProductLevelsDate", dtfldProductLevelsDate)
