@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' fail.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -143,10 +143,8 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             ' strOrderBy goes into the SQL as raw text after the WHERE clause and is never
             ' passed as a parameter. It must be a valid ORDER BY list such as
-            ' "[fldProductLocationDescription] ASC". An empty or Nothing value leaves a bare
-            ' "ORDER BY", and the resulting syntax error reaches the caller as an
-            ' ApplicationException.
-            strSql &= " ORDER BY " & strOrderBy
+            ' "[fldProductLocationDescription] ASC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -241,7 +239,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             ' ORDER BY follows the optional WHERE clause, so an empty parameter list still
             ' yields "FROM [ProductLocation] ORDER BY ...".
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -300,7 +298,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
                 "WHERE [fldProductLocationID] = @fldProductLocationID " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -352,7 +350,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' directions only.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -430,7 +428,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             If 0 < strWhere.Count Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -518,7 +516,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             If 0 < strWhere.Count Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -573,7 +571,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
                 "WHERE [fldProductLocationID] = @fldProductLocationID " &
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
