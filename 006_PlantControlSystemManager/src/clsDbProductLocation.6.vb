@@ -103,9 +103,8 @@ Partial Friend NotInheritable Class clsDbProductLocation
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' strOrderBy is inserted exactly as given, after the WHERE clause. It must therefore
-            ' be a valid ORDER BY list such as "[fldProductLocationDescription] DESC". An empty
-            ' string or Nothing leaves "ORDER BY" with no columns and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' be a valid ORDER BY list such as "[fldProductLocationDescription] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction) ' prepare command object 
                 cmdToExecute.CommandTimeout = 30
@@ -225,7 +224,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             End If
             ' ORDER BY follows the WHERE clause and is inserted as given. An empty strOrderBy
             ' makes the statement invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction) ' prepare command object 
                 cmdToExecute.CommandTimeout = 30
@@ -506,7 +505,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' leaves the clause without columns and the query fails.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription]," & _
                                    " [fldProductLocationActive] FROM [ProductLocation]" & _
-                                   " ORDER BY " & strOrderBy
+                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -619,8 +618,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' ORDER BY is appended after any WHERE clause, and strOrderBy must not be empty.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -752,7 +750,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             End If
             ' strOrderBy is inserted as given after the WHERE clause. An empty value makes the
             ' statement invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -836,12 +834,10 @@ Partial Friend NotInheritable Class clsDbProductLocation
         ' Same single-ID lookup as the key overload of Fill, with strOrderBy appended after the
         ' WHERE clause.
         Try
-            ' strOrderBy is inserted as given and must be a valid, non-empty ORDER BY list, or the
-            ' query fails.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription]," & _
                                    " [fldProductLocationActive] FROM [ProductLocation]" & _
                                    " WHERE [fldProductLocationID] = @fldProductLocationID" & _
-                                   " ORDER BY " & strOrderBy
+                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
