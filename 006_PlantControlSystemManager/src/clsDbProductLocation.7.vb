@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
         ' ProductLocation.fldProductLocationID" passes, while text holding a semicolon, quote,
         ' dash, parenthesis or "@" is rejected. ASC and DESC get through only because they are
         ' plain words.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This throw happens inside the caller's Try. The caller therefore reports it
             ' wrapped in its own retrieval ApplicationException, with this exception as the
             ' inner one, and no query is sent.
@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
         End If
         ' The text comes back unchanged, with no brackets added. Column names must already be
         ' written as the query should read them.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
     ''' <summary>
