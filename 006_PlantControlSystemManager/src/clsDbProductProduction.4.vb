@@ -15,8 +15,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
         Try
             Dim strSQL As String
             ' strOrderBy is appended exactly as given, so it must be valid ORDER BY text such as
-            ' "[fldProductCode], [fldProductProductionMachine] DESC". An empty string leaves
-            ' "ORDER BY" with nothing after it, and the query fails.
+            ' "[fldProductCode], [fldProductProductionMachine] DESC".
             strSQL = "SELECT" & _
                 " [fldProductCode]" & _
                 ", [fldProductProductionMachine]" & _
@@ -28,7 +27,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 ", [fldProductProductionPicked]" & _
                 ", [fldProductProductionConfigCode]" & _
                 " FROM [ProductProduction]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Each call opens its own connection from Connection.PcsConnectionString and releases
             ' it at End Using, even when the query fails.
@@ -175,7 +174,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' built.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                                             Connection.PcsConnectionString)
@@ -311,7 +310,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
             ' strOrderBy is appended exactly as given after the WHERE clause, so it must be valid
             ' ORDER BY text.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scConnection As New SqlClient.SqlConnection( _
@@ -420,7 +419,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 " FROM [ProductProduction]" & _
                 " WHERE [fldProductCode] = @fldProductCode" & _
                 " AND [fldProductProductionMachine] = @fldProductProductionMachine" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                                         Connection.PcsConnectionString)
