@@ -11,12 +11,10 @@ Partial Friend NotInheritable Class clsDbProductProduction
 	'		This procedure might throw an exception if error occurs.
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 		' The sort clause follows FROM with no WHERE, so every row of the table is loaded.
-		' strOrderBy must hold at least one column name; an empty value leaves a bare ORDER BY and
-		' the query fails.
 		Try
 			Dim strCmdText As String
 			strCmdText = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], " &
- "[fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & strOrderBy
+ "[fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				Using daAdapter As New SqlDataAdapter(cmSelect)
@@ -108,7 +106,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 			End If
 			' ORDER BY must come after the WHERE clause, so it is appended only once the filter
 			' has been built.
-			strCmdText &= " ORDER BY " & strOrderBy
+			strCmdText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				cmSelect.Parameters.AddRange(aspParams)
@@ -192,7 +190,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 			If (colWhere.Count > 0) Then
 				strCmdText &= " WHERE " & Join(colWhere.ToArray, " AND ")
 			End If
-			strCmdText &= " ORDER BY " & strOrderBy
+			strCmdText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				cmSelect.Parameters.AddRange(aspParams)
