@@ -752,12 +752,12 @@ Partial Friend NotInheritable Class clsDbProductRetail
         ' "[fldProductRetailLevel] DESC, ProductRetailGroup" passes, but any quote, semicolon,
         ' parenthesis or dash is rejected. An empty string fails the match, and Nothing makes
         ' Regex.IsMatch throw ArgumentNullException, which every caller wraps.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged. The check does not confirm that the named columns
         ' exist, so an unknown column only fails when the query runs, as a SqlException.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
