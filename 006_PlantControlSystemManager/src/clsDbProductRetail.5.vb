@@ -541,21 +541,19 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ) As clsDtProductRetail
         ' strOrderBy is appended to the SQL text as it stands, so it is checked before the
         ' statement is built. The pattern admits only word characters, whitespace, brackets,
-        ' commas and dots, e.g. "[fldProductRetailLevel] DESC, [ProductRetailGroup]". An empty or
-        ' Nothing value passes the check but leaves a bare ORDER BY, which the server rejects;
-        ' that error comes back wrapped by the catch below.
+        ' commas and dots, e.g. "[fldProductRetailLevel] DESC, [ProductRetailGroup]".
         Try
 
             ' Declare local variables.
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL.
             ' ORDER BY
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -701,11 +699,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
             If asFilters.Count > 0 Then strSQL &= " WHERE " & Join(asFilters.ToArray, " AND ")
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' ORDER BY
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -865,11 +863,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
             If asFilters.Count > 0 Then strSQL &= " WHERE " & Join(asFilters.ToArray, " AND ")
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' ORDER BY
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -969,19 +967,18 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ByVal stTransaction As SqlClient.SqlTransaction, _
     ByVal lngfldProductRetailCompanyID As Long _
     ) As clsDtProductRetail
-        ' The sort order is checked before being appended after the fixed WHERE clause. An empty
-        ' value passes the check but makes the server reject the bare ORDER BY.
+        ' The sort order is checked before being appended after the fixed WHERE clause.
         Try
 
             ' Declare local variables.
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL with appropriate filters.
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -1076,20 +1073,19 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ByVal scConnection As SqlClient.SqlConnection, _
     ByVal stTransaction As SqlClient.SqlTransaction _
     ) As clsDsProductRetail
-        ' The sort order is checked before it is appended. An empty value passes the check but
-        ' leaves a bare ORDER BY, which the server rejects.
+        ' The sort order is checked before it is appended.
         Try
 
             ' Declare local variables.
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL.
             ' ORDER BY
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
