@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                     "[ProductRetailSpecialModified] " & _
                     "FROM [ProductRetailSpecial] " & _
                     "WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                     "[ProductRetailSpecialCost], " & _
                     "[ProductRetailSpecialModified] " & _
                     "FROM [ProductRetailSpecial] ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 
@@ -310,8 +310,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 
             ' ORDER BY must follow any WHERE, so it is appended last. strOrderBy is added as given
             ' and must be a complete sort list such as "[fldProductRetailSpecialStartDate] DESC".
-            ' An empty value leaves a bare ORDER BY, and the query fails when run.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -439,7 +438,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             End If
 
             ' The sort phrase goes after the WHERE; an empty strOrderBy makes the statement fail.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
