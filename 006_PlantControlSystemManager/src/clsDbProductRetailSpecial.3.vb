@@ -493,11 +493,10 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             Dim strSQL As String
 
             ' strOrderBy is placed into the statement as written, not as a parameter. It must be a
-            ' valid ORDER BY list, such as "[fldProductRetailSpecialStartDate] DESC". An empty
-            ' string leaves ORDER BY with nothing after it, and the query fails.
+            ' valid ORDER BY list, such as "[fldProductRetailSpecialStartDate] DESC".
             strSQL = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost]" &
                      ", [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified]" &
-                     " FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
+                     " FROM [ProductRetailSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
