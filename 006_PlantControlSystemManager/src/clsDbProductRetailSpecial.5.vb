@@ -57,13 +57,12 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 			' The sort text is pasted straight into the SQL, so only letters, digits, underscores,
 			' brackets, dots, whitespace and commas pass. "[fldProductRetailSpecialStartDate]
 			' DESC, fldProductCode" is accepted, but any text with a quote, semicolon, hyphen or
-			' parenthesis is refused. Nothing or empty text passes, leaves a bare ORDER BY, and
-			' the server rejects it. This check sits inside the Try, so its refusal comes back
+			' parenthesis is refused. This check sits inside the Try, so its refusal comes back
 			' wrapped in the outer ApplicationException.
-			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.\s,]*$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-			Dim strSql As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -460,11 +459,10 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 
 			' Same check as in GetDataSetSort: the text follows ORDER BY unquoted, so it may hold
 			' only column names, brackets, dots, commas, whitespace and words such as ASC or DESC.
-			' Empty text passes here, but the server rejects the bare ORDER BY.
-			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.\s,]*$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
-			Dim strSql As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
+			Dim strSql As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -561,9 +559,9 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 
 			' Checked after the WHERE text is built but before any database work. ORDER BY has to
 			' be appended after the WHERE clause for the statement to stay valid.
-			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\[\]\.\s,]*$") Then _
+			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, scConnection)
 
