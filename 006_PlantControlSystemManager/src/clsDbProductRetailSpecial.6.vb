@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             ' WHERE clause. It must hold valid column names, such as
             ' "[fldProductRetailSpecialStartDate] DESC". An empty string gives a syntax error,
             ' which is wrapped below.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -158,8 +158,6 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             ByVal lngfldProductRetailSpecialCompanyID As Long _
             ) As clsDtProductRetailSpecial
         Try
-            ' strOrderBy is joined straight after the fixed WHERE clause, so it must be valid
-            ' ORDER BY text and must not be empty.
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " _
                 & strOrderBy
 
@@ -294,7 +292,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             End If
             ' The ORDER BY text is added only after any WHERE clause, because SQL requires that
             ' order.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -382,7 +380,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
