@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
         Try
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
-                    " FROM [ProductSelection] ORDER BY " & strOrderBy
+                    " FROM [ProductSelection] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             If oaryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(oaryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
                     " FROM [ProductSelection]" & _
                     " WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex AND [fldProductSelectionCode] = @fldProductSelectionCode" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
         Try
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
-                    " FROM [ProductSelection] ORDER BY " & strOrderBy
+                    " FROM [ProductSelection] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             If oaryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(oaryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
