@@ -111,9 +111,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY is appended only after the WHERE clause, as SQL requires. strOrderBy is
-            ' used verbatim, e.g. "[fldProductSelectionCode] DESC". An empty string leaves a bare
-            ' ORDER BY and the call fails.
-            strSQLSelect += " ORDER BY " & strOrderBy
+            ' used verbatim, e.g. "[fldProductSelectionCode] DESC".
+            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQLSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -353,7 +352,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "[fldProductSelectionCode], " & _
             "[fldProductSelectionDescription] " & _
             "FROM [ProductSelection]" & _
-            " ORDER BY " & strOrderBy
+            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -455,7 +454,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY goes after the WHERE clause and takes strOrderBy verbatim.
-            strSQLSelect += " ORDER BY " & strOrderBy
+            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -564,7 +563,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY is appended after the WHERE clause, never before it.
-            strSQLSelect += " ORDER BY " & strOrderBy
+            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -644,7 +643,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "WHERE " & _
             "[fldProductSelectionIndex] = @fldProductSelectionIndex AND " & _
             "[fldProductSelectionCode] = @fldProductSelectionCode" & _
-            " ORDER BY " & strOrderBy
+            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -717,7 +716,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "[fldProductSelectionCode], " & _
             "[fldProductSelectionDescription] " & _
             "FROM [ProductSelection]" & _
-            " ORDER BY " & strOrderBy
+            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQLSelect, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
