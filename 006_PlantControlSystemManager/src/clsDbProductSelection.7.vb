@@ -517,13 +517,12 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	''' spaces, ASC/DESC) as an ORDER BY clause.
 	''' </summary>
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-		' Null or empty is returned unchanged. Every caller has already written " ORDER BY "
-		' before this text, so the sort overloads need a non-empty column list.
-		If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+		' Null or empty text gives a term that leaves the rows unsorted.
+		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 		' Only letters, digits, underscore, brackets, dots, whitespace and commas are allowed. For
 		' example, "[fldProductSelectionCode] DESC, fldProductSelectionIndex" passes. Text with
 		' parentheses, quotes, semicolons or hyphens throws before any query is built.
-		If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then _
+		If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
 			Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		Return strOrderBy
 	End Function	' SafeOrderBy
