@@ -667,16 +667,15 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
 		' The pattern allows letters, digits, underscores, whitespace, brackets, commas and
 		' periods. "[ProductSuppliersOrder] DESC, [fldSupplierCode]" passes, while quotes,
-		' semicolons, parentheses and dashes are refused. Nothing or an empty string also passes,
-		' but then ORDER BY has no column and the server rejects the query.
+		' semicolons, parentheses and dashes are refused.
 		Try
 
 			'Only allows column names, brackets, commas and sort directions in the ORDER BY clause
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			'Prepares the SELECT statement
-			Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Creates the connection
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -825,18 +824,16 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 				lstWheres.Add("[" & paramCurrent.ParameterName.Trim(CType("@", Char)) & "] = " & paramCurrent.ParameterName)
 			Next
 
-			' The WHERE clause goes in before the ORDER BY, as SQL requires. The ORDER BY text
-			' below is checked with the same pattern as in the unfiltered GetDataTableSort, and it
-			' must name at least one column.
+			' The WHERE clause goes in before the ORDER BY, as SQL requires.
 			If lstWheres.Count > 0 Then _
 				strSQL &= " WHERE " & Join(lstWheres.ToArray, " AND ")
 
 			'Only allows column names, brackets, commas and sort directions in the ORDER BY clause
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			'Adds the order by
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Creates the connection
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
