@@ -561,8 +561,8 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
     ' Accepts only column names, optionally bracketed or table-qualified, each with an optional ASC or DESC.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned unchanged without being checked against the pattern.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Splitting on commas means a trailing or doubled comma produces an empty item, which the
         ' pattern rejects because it needs at least one word character.
         For Each strItem As String In strOrderBy.Split(","c)
