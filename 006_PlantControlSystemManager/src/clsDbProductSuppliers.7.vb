@@ -130,10 +130,9 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
     Friend Shared Sub FillSort(ByVal dsDataSet As System.Data.DataSet, ByVal strOrderBy As String)
         Try
             ' strOrderBy is inserted verbatim after ORDER BY, so it must be a valid column
-            ' list such as "[ProductSuppliersOrder], [fldSupplierCode] DESC". An empty value
-            ' leaves a bare ORDER BY and the query fails.
+            ' list such as "[ProductSuppliersOrder], [fldSupplierCode] DESC".
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
-                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & strOrderBy
+                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -242,7 +241,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the
             ' filters have been joined.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -357,7 +356,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
             ' The sort list goes after the WHERE clause and is used verbatim, so it must be a
             ' valid ORDER BY list for this table.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -437,7 +436,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         Try
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
                 "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] " & _
-                "FROM [ProductSuppliers] WHERE [ProductSuppliersID] = @ProductSuppliersID ORDER BY " & strOrderBy
+                "FROM [ProductSuppliers] WHERE [ProductSuppliersID] = @ProductSuppliersID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -511,7 +510,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         ' ORDER BY.
         Try
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
-                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & strOrderBy
+                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -607,7 +606,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             End If
 
             ' This is appended after the WHERE clause, which SQL requires for ORDER BY.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -715,7 +714,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             End If
 
             ' The sort list comes after the joined filters and is used verbatim.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
