@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -802,7 +802,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
