@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbProductType
         ' fldProductTypeID" passes, while anything with quotes, semicolons, parentheses or hyphens
         ' is rejected. An empty string also passes. Column names are not checked against the table
         ' here, so an unknown column still fails later, when the query runs.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try block, so the caller receives this
             ' ArgumentException wrapped in an ApplicationException.
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbProductType
             strSqlCmd = "SELECT " & _
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -545,9 +545,8 @@ Partial Friend NotInheritable Class clsDbProductType
             ' before a bad sort clause.
             CheckOrderBy(strOrderBy)
             ' ORDER BY must follow WHERE in the SQL text, so it is appended only after the
-            ' conditions. Nothing or an empty string gives a bare "ORDER BY " that fails when
-            ' executed.
-            strSqlCmd &= " ORDER BY " & strOrderBy
+            ' conditions.
+            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -718,7 +717,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' This runs after the parameter-name checks and before the command is created, so a
             ' rejected clause never reaches the server.
             CheckOrderBy(strOrderBy)
-            strSqlCmd &= " ORDER BY " & strOrderBy
+            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -835,7 +834,7 @@ Partial Friend NotInheritable Class clsDbProductType
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
                 "WHERE [fldProductTypeID] = @fldProductTypeID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -946,7 +945,7 @@ Partial Friend NotInheritable Class clsDbProductType
             strSqlCmd = "SELECT " & _
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -1106,7 +1105,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' This runs after the parameter-name checks and before the command is created, so
             ' either error is raised before any SQL is sent.
             CheckOrderBy(strOrderBy)
-            strSqlCmd &= " ORDER BY " & strOrderBy
+            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
