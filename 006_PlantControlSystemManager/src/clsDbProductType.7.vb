@@ -108,8 +108,7 @@ Partial Friend NotInheritable Class clsDbProductType
                                                   As SqlParameter()) As clsDsProductType
         ' Same filtering rules as GetDataSetLike, plus strOrderBy appended as raw SQL after the
         ' WHERE clause. It must be a valid ORDER BY list such as "[fldProductTypeOrder],
-        ' [fldProductTypeDescription] DESC". An empty string leaves a bare ORDER BY, which fails
-        ' and is wrapped below
+        ' [fldProductTypeDescription] DESC".
         Dim sSql As String
         Dim sWhereParams As New List(Of String)
 
@@ -143,7 +142,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & strOrderBy
+            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using cmdDbCommand As New SqlCommand(sSql, _
@@ -441,7 +440,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                    "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -571,7 +570,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & strOrderBy
+            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -715,7 +714,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & strOrderBy
+            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -812,7 +811,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                    "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & _
-                   strOrderBy
+                   If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -899,7 +898,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                     "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & _
-                    strOrderBy
+                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using cmdDbCommand As New SqlCommand(sSql, _
