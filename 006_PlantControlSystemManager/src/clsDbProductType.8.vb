@@ -529,12 +529,11 @@ Partial Friend NotInheritable Class clsDbProductType
     ' The sort text is spliced into the SQL, not passed as a parameter, so only letters, digits,
     ' underscores, whitespace, square brackets, commas and dots get through.
     ' "[fldProductTypeOrder] DESC, fldProductTypeID" passes, while anything with a semicolon,
-    ' hyphen, quote or parenthesis throws. Nothing passes unchanged and leaves "ORDER BY" with no
-    ' column, so the query then fails on the server.
-    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+    ' hyphen, quote or parenthesis throws.
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
 #End Region
