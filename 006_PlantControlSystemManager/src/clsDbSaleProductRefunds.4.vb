@@ -867,7 +867,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         ' semicolon, hyphen or parenthesis throws. The expression is returned unchanged and pasted
         ' into the SQL text, so every column it names must exist in SaleProductRefunds or the
         ' server rejects the query.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         Return strOrderBy
