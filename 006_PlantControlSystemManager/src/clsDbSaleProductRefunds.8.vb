@@ -43,9 +43,8 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
 
-            ' strOrderBy goes into the SQL unchanged, e.g. "[SaleID] DESC". An empty string leaves
-            ' "ORDER BY " with nothing after it, and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy goes into the SQL unchanged, e.g. "[SaleID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using cmSelect As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -179,7 +178,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
             ' Inserted verbatim; an empty strOrderBy makes the query fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmSelect As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 '  Fetch the data.
 
