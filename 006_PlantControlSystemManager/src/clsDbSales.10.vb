@@ -108,11 +108,9 @@ Partial Friend NotInheritable Class clsDbSales
                                     ByVal scConnection As SqlConnection, _
                                     ByVal lngfldSaleID As Long) As clsDtSales
 
-        ' The pattern uses "*", so an empty or Nothing sort text passes the check and leaves the
-        ' statement ending in " ORDER BY " with no columns. The server rejects that statement, and
-        ' the error reaches the caller through the catch below. A rejected sort text is thrown
-        ' inside this Try, so it too reaches the caller wrapped in the method's
-        ' ApplicationException, with the "Invalid ORDER BY clause" exception as InnerException.
+        ' A rejected sort text is thrown inside this Try, so it too reaches the caller wrapped in
+        ' the method's ApplicationException, with the "Invalid ORDER BY clause" exception as
+        ' InnerException.
         Try
             ' The sort text is pasted into the SQL rather than passed as a parameter, because SQL
             ' Server cannot take column names as parameters, so this pattern is the only check on
@@ -124,7 +122,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -137,7 +135,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -279,7 +277,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -291,7 +289,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], " & _
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales]" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -524,11 +522,11 @@ Partial Friend NotInheritable Class clsDbSales
                 cmdSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add ORDER BY clause to SQL statement
-            cmdSql &= " ORDER BY " & strOrderBy
+            cmdSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -767,11 +765,11 @@ Partial Friend NotInheritable Class clsDbSales
                 cmdSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add ORDER BY clause to SQL statement
-            cmdSql &= " ORDER BY " & strOrderBy
+            cmdSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -917,7 +915,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "^[\w\s\[\],\.]*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -930,7 +928,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
