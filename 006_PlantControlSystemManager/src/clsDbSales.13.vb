@@ -169,12 +169,10 @@ Partial Friend NotInheritable Class clsDbSales
             Next
             ' ORDER BY must come after the WHERE clause, so it is appended last. strOrderBy is
             ' inserted as raw text and must be a valid sort list such as "[fldSaleDateTime] DESC".
-            ' An empty or Nothing value leaves "ORDER BY " bare, and the query fails with a syntax
-            ' error that is wrapped below.
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the connection using the sales connection string.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -287,7 +285,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the connection using the sales connection string.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -391,7 +389,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSalePostcode], [fldSaleComplete], [fldSaleInTender], " & _
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -549,7 +547,7 @@ Partial Friend NotInheritable Class clsDbSales
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -714,7 +712,7 @@ Partial Friend NotInheritable Class clsDbSales
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -815,7 +813,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -914,7 +912,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSalePostcode], [fldSaleComplete], [fldSaleInTender], " & _
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)
