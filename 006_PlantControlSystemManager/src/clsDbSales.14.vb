@@ -135,9 +135,8 @@ Partial Friend NotInheritable Class clsDbSales
                 strSQL &= " WHERE " & Join(lstrParamCriteria.ToArray, " AND ")
             End If
 
-            ' ORDER BY has to follow the WHERE clause, so it is appended last. An empty or Nothing
-            ' strOrderBy leaves a bare ORDER BY, which the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' ORDER BY has to follow the WHERE clause, so it is appended last.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SQL command object
             Using scmdTemp As SqlCommand = _
@@ -291,9 +290,7 @@ Partial Friend NotInheritable Class clsDbSales
                 strSQL &= " WHERE " & Join(lstrParamCriteria.ToArray, " AND ")
             End If
 
-            ' Appended after the WHERE clause; an empty strOrderBy leaves a bare ORDER BY that the
-            ' server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create SQL command object
             Using scmdTemp As SqlCommand = _
