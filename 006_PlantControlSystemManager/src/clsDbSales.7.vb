@@ -307,9 +307,8 @@ Partial Friend NotInheritable Class clsDbSales
         Dim tblTable As clsDtSales
         Try
             ' strOrderBy is inserted into the statement as written, not as a parameter. It must be
-            ' a valid ORDER BY list such as "[fldSaleDateTime] DESC". An empty string leaves a
-            ' bare "ORDER BY " and the server rejects the statement.
-            Dim selectstr As String = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " & strOrderBy
+            ' a valid ORDER BY list such as "[fldSaleDateTime] DESC".
+            Dim selectstr As String = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnDb As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdSql As New System.Data.SqlClient.SqlCommand(selectstr, cnDb)
@@ -395,7 +394,7 @@ Partial Friend NotInheritable Class clsDbSales
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the filters
             ' are in place. strOrderBy follows the same rules as in the other GetDataTableSort.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnDb As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdSql As New System.Data.SqlClient.SqlCommand(strSQL, cnDb)
