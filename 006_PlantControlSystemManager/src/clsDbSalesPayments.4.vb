@@ -53,10 +53,8 @@ Partial Friend NotInheritable Class clsDbSalesPayments
                 strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
             ' strOrderBy goes in as written, after the WHERE clause, because T-SQL needs ORDER BY
-            ' last. It must be a column list such as "[fldSaleID], [fldPaymentID] DESC". An empty
-            ' string leaves "ORDER BY " with nothing after it, which the server rejects, and that
-            ' error comes back wrapped below.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' last. It must be a column list such as "[fldSaleID], [fldPaymentID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 ' Thirty seconds is the SqlCommand default; every command here sets it explicitly.
                 cmdSelect.CommandTimeout = 30
@@ -128,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' clause.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
@@ -187,7 +185,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' This loads the whole table, sorted by strOrderBy.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 Using daTable As New SqlDataAdapter(cmdSelect)
@@ -271,7 +269,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -370,7 +368,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -431,7 +429,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' This runs the key lookup with a sort appended after the WHERE clause.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
