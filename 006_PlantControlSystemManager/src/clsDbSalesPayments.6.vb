@@ -17,8 +17,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         Dim lstWhere As List(Of String)
 
         ' strOrderBy is appended verbatim after ORDER BY. It must therefore be a non-empty column
-        ' list such as "[fldPaymentID] DESC". An empty string leaves a bare ORDER BY, and the
-        ' query then fails as an ApplicationException.
+        ' list such as "[fldPaymentID] DESC".
         Try
 
             '-- Create list of WHERE clauses.
@@ -56,7 +55,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -376,7 +375,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         Try
 
             '-- Generate SQL query.
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -499,7 +498,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -606,8 +605,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         Dim spParam As SqlParameter
         Dim strSQL As String
 
-        ' This combines FillLike's LIKE-for-strings rule with a verbatim ORDER BY. strOrderBy must
-        ' be a non-empty, valid column list.
+        ' This combines FillLike's LIKE-for-strings rule with a verbatim ORDER BY.
         Try
 
             '-- Create list of WHERE clauses.
@@ -637,7 +635,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -715,14 +713,12 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         '-- Initialise variables.
         Dim strSQL As String
 
-        ' strOrderBy follows the fixed WHERE clause verbatim and must be a valid, non-empty column
-        ' list.
         Try
 
             '-- Generate SQL query.
             strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] " & _
                      "WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -794,12 +790,11 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         '-- Initialise variables.
         Dim strSQL As String
 
-        ' There is no transaction here either. strOrderBy is appended verbatim and must be
-        ' non-empty.
+        ' There is no transaction here either.
         Try
 
             '-- Generate SQL query.
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & strOrderBy
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -911,7 +906,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
