@@ -155,11 +155,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
         Dim dtSalesProducts As clsDtSalesProducts
         ' strOrderBy is appended verbatim as SQL text after ORDER BY, so it must be a sort list
-        ' the server accepts, such as "[fldSaleID], [fldSaleProductID] DESC". An empty string
-        ' leaves a bare ORDER BY, and the call fails with an ApplicationException.
+        ' the server accepts, such as "[fldSaleID], [fldSaleProductID] DESC".
         Try
             ' SQL statement used to create the reader
-            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the data command
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -305,7 +304,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             If listWhere.Count > 0 Then _
                 strSQL &= " WHERE " & Join(listWhere.ToArray, " AND ")
             ' Finally add the ORDER BY clause onto the SQL string
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the data command
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 ' The caller's SqlParameter objects join this command's collection and stay there.
@@ -460,7 +459,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             If listWhere.Count > 0 Then _
                 strSQL &= " WHERE " & Join(listWhere.ToArray, " AND ")
             ' Finally add the ORDER BY clause onto the SQL string
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the data command
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 ' The caller's parameters are attached here and cannot then be reused in another
@@ -569,7 +568,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Dim dtSalesProducts As clsDtSalesProducts
         Try
             ' SQL statement used to create the reader
-            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the data command
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 ' The timeout is fixed at 30 seconds, whatever order strOrderBy asks for.
@@ -671,7 +670,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Dim dsSalesProducts As clsDsSalesProducts
         Try
             ' SQL statement used to create the reader
-            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the data command
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
