@@ -110,11 +110,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & strOrderBy
+      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' strOrderBy was inserted into the SQL text as is, not as a parameter. It must be a valid
-      ' ORDER BY list such as "[fldSaleProductID] DESC". An empty or Nothing value leaves a bare
-      ' ORDER BY, which fails as a syntax error when Fill runs.
+      ' ORDER BY list such as "[fldSaleProductID] DESC".
       Using scConn As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConn.Open()
         Using scCmd As SqlClient.SqlCommand = New SqlClient.SqlCommand(stSql, scConn)
@@ -207,7 +206,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[ProductPLU] " & _
               "FROM [SalesProducts] " & _
               "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID" & _
-              " ORDER BY " & strOrderBy
+              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConn.Open()
@@ -290,7 +289,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], " & _
               "[ProductPLU] " & _
               "FROM [SalesProducts]" & _
-              " ORDER BY " & strOrderBy
+              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
         Using sdaAdapter As New SqlClient.SqlDataAdapter(scCmd)
@@ -390,7 +389,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & strOrderBy
+      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
@@ -494,7 +493,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & strOrderBy
+      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' A pending transaction on scConnection makes this command fail, because none is set on it.
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
@@ -585,7 +584,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[ProductPLU] " & _
               "FROM [SalesProducts] " & _
               "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID" & _
-              " ORDER BY " & strOrderBy
+              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
         scCmd.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
