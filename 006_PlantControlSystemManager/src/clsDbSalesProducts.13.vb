@@ -17,11 +17,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 		)
 
 		' strOrderBy is appended as SQL text, not as a parameter, so it must be a valid ORDER BY
-		' list such as "[fldSaleProductID] DESC". An empty value leaves ORDER BY with no column,
-		' and the query fails.
+		' list such as "[fldSaleProductID] DESC".
 		Try
 			' Define the SQL command which will return the requested row(s). Use [SELECT *] for all columns.
-			Dim struSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & strOrderBy
+			Dim struSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)
@@ -140,7 +139,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 			If aslWhere.Count > 0 Then struSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 
 			' Append the ORDER BY statement.
-			struSQL &= " ORDER BY " & strOrderBy
+			struSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)
@@ -244,7 +243,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 			If aslWhere.Count > 0 Then struSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 
 			' Append the ORDER BY statement.
-			struSQL &= " ORDER BY " & strOrderBy
+			struSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)
