@@ -151,15 +151,13 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Try
 
             ' strOrderBy goes into the statement as SQL text, not as a parameter. It must be a
-            ' valid ORDER BY list, such as "[fldSaleProductID] DESC". An empty string or
-            ' Nothing leaves "ORDER BY " with nothing after it, and that statement fails with
-            ' an ApplicationException.
+            ' valid ORDER BY list, such as "[fldSaleProductID] DESC".
             Dim strSQL As String
 
             ' build SQL statement
             strSQL = ("SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] " & _
                       "FROM [SalesProducts] " & _
-                      "ORDER BY " & strOrderBy)
+                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -317,7 +315,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' add "ORDER BY" clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' ORDER BY must come after WHERE, so the WHERE text is completed before strOrderBy
             ' is appended. Any condition added after this point would produce invalid SQL.
@@ -483,7 +481,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' add "ORDER BY" clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strOrderBy is SQL text here too and must be a valid ORDER BY list; an empty
             ' value makes the statement fail.
@@ -599,7 +597,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                     "FROM [SalesProducts] " & _
                     "WHERE [fldSaleID] = @fldSaleID " & _
                         "AND [fldSaleProductID] = @fldSaleProductID " & _
-                    "ORDER BY " & strOrderBy)
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -703,7 +701,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
             ' build SQL statement
             strSQL = ("SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] " & _
-                      "ORDER BY " & strOrderBy)
+                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
