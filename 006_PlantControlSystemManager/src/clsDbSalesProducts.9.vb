@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The pattern accepts only letters, digits, underscore, square brackets, dots,
                 ' whitespace and commas. "[fldSaleID] DESC, fldSaleProductID" passes, but text
                 ' containing a quote, semicolon, dash or parenthesis is rejected before the query
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Add order by clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -266,14 +266,14 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Only names, brackets, dots, whitespace and commas pass. The error is raised
                 ' inside the Try and reaches callers wrapped once more.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 
             ' Add order by clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Try
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\.\s,]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw is caught by the generic handler below and returned as an
                 ' ApplicationException whose InnerException holds this one.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 & "" _
                 & "FROM [SalesProducts] " _
                 & "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID " _
-                & "ORDER BY " & strOrderBy
+                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
