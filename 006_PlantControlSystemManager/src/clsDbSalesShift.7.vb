@@ -10,9 +10,8 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' <returns>String: The checked sort order.</returns>
     ''' <remarks>If the sort order is not valid, ApplicationException is thrown.</remarks>
     Private Shared Function CheckSalesShiftOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty text is handed back without any check, and callers append it after "
-        ' ORDER BY " as it is.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Terms are split on commas and checked one by one. "fldSalesShiftClosed,
         ' fldSalesShiftOpenDate DESC" passes because both terms pass, while an empty term, as
         ' from a trailing comma, fails.
