@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
         Dim dtData As clsDtSalesShiftPayments = Nothing
         Try
             'Create SQL statement
-            Dim strSQL As String = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create connection
             Using scData As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -729,7 +729,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             End If
             ' ORDER BY must come after the optional WHERE clause. strOrderBy is not checked, so an
             ' empty string produces "ORDER BY " and fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create connection
             Using scData As New SqlClient.SqlConnection(Connection.PcsConnectionString)
