@@ -329,7 +329,7 @@ Partial Friend Class clsDbSalesShiftPayments
       ' "[fldPaymentID], fldSalesShiftID DESC" passes, but quotes, semicolons, dashes and
       ' parentheses are rejected. An empty string also fails, and Nothing makes IsMatch throw.
       ' Both reach the caller wrapped in ApplicationException, not as ArgumentException.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
@@ -337,7 +337,7 @@ Partial Friend Class clsDbSalesShiftPayments
       ' The sort text is concatenated into the SQL rather than passed as a parameter, which is why
       ' it is checked first. Any column it names must still exist, or the server rejects the
       ' query.
-      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
@@ -439,12 +439,12 @@ Partial Friend Class clsDbSalesShiftPayments
         strSQL += " WHERE " & Join(asParamList.ToArray(), " AND ")
       End If
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
       ' ORDER BY has to follow the WHERE clause, so it is appended last.
-      strSQL += " ORDER BY " & strOrderBy
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
 
@@ -555,11 +555,11 @@ Partial Friend Class clsDbSalesShiftPayments
         strSQL += " WHERE " & Join(asParamList.ToArray(), " AND ")
       End If
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
-      strSQL += " ORDER BY " & strOrderBy
+      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
 
@@ -624,12 +624,12 @@ Partial Friend Class clsDbSalesShiftPayments
 
     Try
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
       Dim strSQL As String
-      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
