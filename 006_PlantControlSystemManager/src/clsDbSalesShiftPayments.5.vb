@@ -656,19 +656,17 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
     ' Allow only column names, brackets, commas, dots and sort keywords in an ORDER BY clause
     Private Shared Function ValidateSortExpression(ByVal strOrderBy As String) As String
-        ' Nothing and "" are returned unchanged, so every caller must pass a non-empty expression,
-        ' or the statement ends in a bare ORDER BY and SQL Server rejects it. The pattern admits
-        ' only word characters, square brackets, whitespace, commas and dots. "[fldPaymentID]
-        ' DESC, fldSalesShiftID" passes; any text with a quote, semicolon, dash or parenthesis is
-        ' refused.
+        ' The pattern admits only word characters, square brackets, whitespace, commas and dots.
+        ' "[fldPaymentID] DESC, fldSalesShiftID" passes; any text with a quote, semicolon, dash or
+        ' parenthesis is refused.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so this exception reaches the caller
             ' wrapped in the "Error retrieving data" ApplicationException, with this one as
             ' InnerException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
