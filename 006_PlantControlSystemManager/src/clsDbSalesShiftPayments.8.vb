@@ -30,9 +30,8 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' strOrderBy is appended as raw SQL text after any WHERE clause, so it must be a valid
-            ' sort list for this table, for example "[fldPaymentID] DESC". An empty string leaves
-            ' a bare ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' sort list for this table, for example "[fldPaymentID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' The timeout is in seconds. 30 matches SqlCommand's default, and a timeout
@@ -131,8 +130,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            ' strOrderBy is raw SQL text and must be a valid, non-empty sort list.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -186,7 +184,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                     "[fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
                     "FROM [SalesShiftPayments] " & _
                     "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -239,7 +237,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             strSQL = "SELECT " & _
                     "[fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
                     "FROM [SalesShiftPayments] " & _
-                    "ORDER BY " & strOrderBy
+                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30
@@ -311,8 +309,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            ' An empty strOrderBy leaves a bare ORDER BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30
@@ -398,8 +395,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            ' strOrderBy is raw SQL text and must be a valid, non-empty sort list.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30
