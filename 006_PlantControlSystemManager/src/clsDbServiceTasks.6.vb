@@ -14,8 +14,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
             ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtServiceTasks
         ' Builds a filtered and sorted query from the caller's parameters. strOrderBy is appended
         ' verbatim after ORDER BY, so it must be a complete sort expression such as
-        ' "[fldServiceTasksPriority] DESC". An empty strOrderBy leaves a bare ORDER BY, which SQL
-        ' Server rejects.
+        ' "[fldServiceTasksPriority] DESC".
         Try
             'Declarations
             Dim strSQL As String
@@ -64,7 +63,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -155,7 +154,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -221,15 +220,13 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' <returns>clsDsServiceTasks containing the entire ServiceTasks table</returns>
     ''' <remarks>Automatically generated.</remarks>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsServiceTasks
-        ' Returns the whole table ordered by strOrderBy, which is appended verbatim and must not
-        ' be empty.
         Try
             'Build the SQL string
             Dim strSQL As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], " & _
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -323,8 +320,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' <remarks>Automatically generated.</remarks>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsServiceTasks
-        ' Exact-match filtering as in GetDataSet, followed by ORDER BY strOrderBy. strOrderBy is
-        ' appended verbatim and must not be empty.
+        ' Exact-match filtering as in GetDataSet, followed by ORDER BY strOrderBy.
         Try
             'Declarations
             Dim strSQL As String
@@ -353,7 +349,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -451,8 +447,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     ''' <remarks>Automatically generated.</remarks>
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsServiceTasks
-        ' Same filtering as GetDataSetLike, followed by ORDER BY strOrderBy. strOrderBy is
-        ' appended verbatim and must not be empty.
+        ' Same filtering as GetDataSetLike, followed by ORDER BY strOrderBy.
         Try
             'Declarations
             Dim strSQL As String
@@ -485,7 +480,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -562,7 +557,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
