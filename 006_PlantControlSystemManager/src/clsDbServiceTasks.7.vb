@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksPriority]" & _
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
-                    " FROM [ServiceTasks] ORDER BY " & strOrderBy
+                    " FROM [ServiceTasks] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -583,9 +583,8 @@ Partial Friend NotInheritable Class clsDbServiceTasks
             Next
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY must come after the WHERE clause, so it is appended last. strOrderBy is
-            ' inserted as given. An empty value leaves nothing after ORDER BY, and the query then
-            ' fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' inserted as given.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -761,8 +760,8 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 End If
             Next
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            ' Must follow the WHERE clause. strOrderBy must be a non-empty, valid sort list.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Must follow the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -898,7 +897,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
                     " FROM [ServiceTasks]" & _
-                    " WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " & strOrderBy
+                    " WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1031,7 +1030,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksPriority]" & _
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
-                    " FROM [ServiceTasks] ORDER BY " & strOrderBy
+                    " FROM [ServiceTasks] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
