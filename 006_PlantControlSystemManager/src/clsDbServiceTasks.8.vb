@@ -876,7 +876,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         ' Returned unmodified, neither trimmed nor quoted. Keywords and column names are not
         ' checked here and are left for the server to accept or reject.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
