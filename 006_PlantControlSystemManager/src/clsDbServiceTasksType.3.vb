@@ -12,8 +12,8 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     ''' <returns>the unchanged column list</returns>
     ''' <remarks></remarks>
     Private Shared Function CheckSqlOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned as it is, without any check.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' The list is split on commas, and each item is trimmed before matching, so spaces around
         ' the commas are allowed.
         For Each strItem As String In strOrderBy.Split(","c)
