@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID" & " ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -854,7 +854,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
