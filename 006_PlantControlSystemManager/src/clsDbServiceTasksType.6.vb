@@ -115,9 +115,8 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             End If
             ' strOrderBy is appended verbatim after the WHERE clause, because SQL requires ORDER
             ' BY last. It must be a valid ORDER BY list such as "[fldServiceTasksTypeDescription]
-            ' DESC". An empty or Nothing value leaves a bare "ORDER BY", which fails when executed
-            ' and is reported through the wrapped exception.
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            ' DESC".
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -177,9 +176,8 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldServiceTasksTypeID As Long) As clsDtServiceTasksType
         Dim strSQLStatement As String
         Try
-            ' strOrderBy follows the fixed WHERE clause verbatim. An empty value leaves a bare
-            ' "ORDER BY" that fails when executed.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & strOrderBy
+            ' strOrderBy follows the fixed WHERE clause verbatim.
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
 
@@ -240,7 +238,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         Dim strSQLStatement As String
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & strOrderBy
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -335,7 +333,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                 strSQLStatement &= " WHERE " & Join(asWhere.ToArray, " AND ")
             End If
             ' ORDER BY must come after WHERE, so it is appended last.
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -437,7 +435,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             If asWhere.Count > 0 Then
                 strSQLStatement &= " WHERE " & Join(asWhere.ToArray, " AND ")
             End If
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -673,9 +671,8 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         Dim strSQLStatement As String
 
         Try
-            ' strOrderBy is appended verbatim and must be a valid ORDER BY list. An empty value
-            ' leaves a bare "ORDER BY" that fails when executed.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & strOrderBy
+            ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scDb As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scDb.Open()
