@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & strOrderBy
+					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database connection.
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -213,8 +213,8 @@ Partial Friend NotInheritable Class clsDbSex
 
             ' ORDER BY has to follow the WHERE for the statement to be valid. strOrderBy goes into
             ' the text as is, so it must be a column list of [Sex] such as "[fldSexDescription]
-            ' DESC". Nothing or "" leaves a bare ORDER BY and the query fails.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            ' DESC".
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the database connection.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbSex
                 strSelect = strSelect & " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create the database connection.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & strOrderBy
+					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database connection.
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & strOrderBy
+					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -637,7 +637,7 @@ Partial Friend NotInheritable Class clsDbSex
 				strSelect = strSelect & " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
 
-			strSelect = strSelect & " ORDER BY " & strOrderBy
+			strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -756,7 +756,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			' This must follow the WHERE. strOrderBy is inserted unchanged, so Nothing or "" makes
 			' the statement fail.
-			strSelect = strSelect & " ORDER BY " & strOrderBy
+			strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -824,7 +824,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & strOrderBy
+					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -892,7 +892,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & strOrderBy
+					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection, stTransaction)
