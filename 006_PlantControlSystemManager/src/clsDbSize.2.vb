@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbSize
             "[fldSizeActive], " & _
             "[fldSizeValue] " & _
             "FROM [Size] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnect As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnect.Open()
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsDbSize
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions are built.
-            strSqlStatement &= " ORDER BY " & strOrderBy
+            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnect As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnect.Open()
