@@ -1057,13 +1057,13 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDrSize
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         'Allow only column names, brackets, dots, commas, spaces and sort directions
-        If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\., ]+$") Then
+        If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller calls this inside its Try, so this exception reaches callers wrapped in
             ' that caller's "Error retrieving data" ApplicationException, with this one as
             ' InnerException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
