@@ -193,12 +193,12 @@ Partial Friend NotInheritable Class clsDbSize
         ' first test.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
                                  & "FROM [Size] " _
-                                 & "ORDER BY " & strOrderBy
+                                 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' fails without touching the database.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' through parameters.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The ORDER BY is checked here too, even though the ID filter already narrows the result.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbSize
                                  & "WHERE [fldSizeID] = @fldSizeID"
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -641,12 +641,12 @@ Partial Friend NotInheritable Class clsDbSize
         ' before a command is built.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
                                  & "FROM [Size] " _
-                                 & "ORDER BY " & strOrderBy
+                                 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The clause is validated before anything else, because it is concatenated into the SQL.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -866,7 +866,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The sort clause is checked before the filter is built. Nothing skips the check.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
