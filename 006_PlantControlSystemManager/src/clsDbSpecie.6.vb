@@ -104,10 +104,8 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			' ORDER BY has to follow the WHERE clause. strOrderBy is inserted verbatim, so it must
-			' be a valid ORDER BY list such as "[fldSpecieDescription] DESC"; an empty string
-			' leaves a bare ORDER BY and the command fails.
-			strSql &= " ORDER BY " & strOrderBy
+			' ORDER BY has to follow the WHERE clause.
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -229,7 +227,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -300,7 +298,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 			" [fldSpeciesButtonsSet], [fldSpecieActive]," & _
 			" [fldAdditionCode]" & _
 			" FROM [Specie]" & _
-			" WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & strOrderBy
+			" WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 		Try
 
@@ -369,7 +367,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 			" [fldSpeciesButtonsSet], [fldSpecieActive]," & _
 			" [fldAdditionCode]" & _
 			" FROM [Specie]" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 		Try
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -469,7 +467,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -583,7 +581,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
