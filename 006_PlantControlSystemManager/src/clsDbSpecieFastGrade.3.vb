@@ -22,9 +22,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             Next
             If lstrWhere.Count > 0 Then scmdSelect &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
             ' strOrderBy is appended as given and must be a valid ORDER BY list, such as
-            ' "[fldGradeCode] DESC". An empty string leaves a bare ORDER BY, and the query fails
-            ' with the wrapped error below.
-            scmdSelect &= " ORDER BY " & strOrderBy
+            ' "[fldGradeCode] DESC".
+            scmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' The Using block closes and disposes the connection on every exit, including a
@@ -125,7 +124,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
                 End If
             Next
             If lstrWhere.Count > 0 Then scmdSelect &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
-            scmdSelect &= " ORDER BY " & strOrderBy
+            scmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -186,7 +185,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal shtfldSpecieCode As Int16, ByVal shtfldSpeciesFastGradeID As Int16) As clsDsSpecieFastGrade
         Try
-            Dim scmdSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & strOrderBy
+            Dim scmdSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -492,7 +491,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtSpecieFastGrade
         Try
-            Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & strOrderBy
+            Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdCommand As New SqlClient.SqlCommand(strSelect, scConnection)
                 scmdCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmdCommand)
