@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Only letters, digits, underscores, whitespace, square brackets, commas and dots pass. So
         ' "[fldGradeCode] DESC, fldSpecieCode" is accepted, while quotes, semicolons, dashes and
         ' parentheses are rejected. A Nothing value is let through without being checked.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This is thrown inside the callers' Try blocks, so callers receive it wrapped in that
             ' method's own ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The sort list cannot be sent as a parameter, so it is added to the SQL text and must
             ' pass CheckOrderByClause first. ORDER BY follows the WHERE clause, as SQL requires.
-            strSELECTCmd &= " ORDER BY " & strOrderBy
+            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The sort list goes into the SQL text unparameterised, so it has been checked by the
             ' line above.
-            strSELECTCmd &= " ORDER BY " & strOrderBy
+            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' At most the rows matching both keys are sorted here. The ORDER BY text has passed
             ' the check above.
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & strOrderBy
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
             CheckOrderByClause(strOrderBy)
             ' The sort list is added to the text only after CheckOrderByClause has accepted it.
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & strOrderBy
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The ORDER BY text cannot be parameterised, so it must pass the check on the line
             ' above.
-            strSELECTCmd &= " ORDER BY " & strOrderBy
+            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' This is the same rule as the other sorted methods: the column list is added as text
             ' only after the check.
-            strSELECTCmd &= " ORDER BY " & strOrderBy
+            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -819,7 +819,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             ' The check runs before the text is built, so nothing reaches the server if the list
             ' is rejected.
             CheckOrderByClause(strOrderBy)
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & strOrderBy
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
