@@ -82,13 +82,12 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         Try
             ' The pattern admits only letters, digits, underscores, whitespace, square
             ' brackets, commas and dots. "[fldGradeCode] DESC, fldSpecieCode" passes, while
-            ' quotes, parentheses, semicolons and dashes are refused. Nothing is treated as an
-            ' empty string and passes, which leaves a bare ORDER BY that the server rejects.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            ' quotes, parentheses, semicolons and dashes are refused.
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
                     "FROM [SpecieFastGrade] " & _
-                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & strOrderBy
+                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -170,11 +169,11 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Reads every row on the caller's connection, sorted by strOrderBy after the same
         ' character check.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             ' With no WHERE clause, ORDER BY follows the table name directly.
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
-                    "FROM [SpecieFastGrade] ORDER BY " & strOrderBy
+                    "FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
@@ -267,7 +266,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like the parameter Fill, with the sort expression checked first and ORDER BY
         ' appended after the optional WHERE clause.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -286,7 +285,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters
             ' are joined.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -383,7 +382,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like FillLike, with the sort expression checked first and ORDER BY appended
         ' last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -406,7 +405,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             End If
             ' The sort expression is placed after the optional WHERE clause and so sorts only
             ' the filtered rows.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -485,11 +484,11 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Performs the key lookup on the caller's connection, sorted by the checked
         ' expression.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
                     "FROM [SpecieFastGrade] " & _
-                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & strOrderBy
+                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
@@ -563,10 +562,10 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     Friend Shared Sub FillSort(dsDataSet As DataSet, ByVal strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction)
         ' Reads every row inside the caller's transaction, sorted by the checked expression.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
-                    "FROM [SpecieFastGrade] ORDER BY " & strOrderBy
+                    "FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -651,7 +650,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     Friend Shared Sub FillSort(dsDataSet As DataSet, ByVal strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter)
         ' Filters with equality tests inside the caller's transaction and sorts last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -668,7 +667,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
@@ -761,7 +760,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like the transactional FillLike, with the sort expression checked first and
         ' ORDER BY appended last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -782,7 +781,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
