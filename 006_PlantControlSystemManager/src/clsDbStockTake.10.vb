@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -247,12 +247,11 @@ Partial Friend NotInheritable Class clsDbStockTake
       Next
       'Add the filter paramters if any exist.
       If aryLstParamsFilter.Count > 0 Then
-        ' The WHERE clause must precede the ORDER BY appended next. An empty strOrderBy leaves
-        ' "ORDER BY" with nothing after it, and SQL Server rejects the statement.
+        ' The WHERE clause must precede the ORDER BY appended next.
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -336,9 +335,8 @@ Partial Friend NotInheritable Class clsDbStockTake
 
       Dim strSQL As String
 
-      ' strOrderBy follows the WHERE clause directly. An empty value leaves "ORDER BY" with
-      ' nothing after it, and SQL Server rejects the statement.
-      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & strOrderBy
+      ' strOrderBy follows the WHERE clause directly.
+      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -410,7 +408,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
       ' strOrderBy is appended verbatim, for example "[fldStockTakeLocationID],
       ' [fldStockTakeDate]".
-      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] ORDER BY " & strOrderBy
+      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         sqlCmdSelect.CommandTimeout = 30 'SECONDS
@@ -522,7 +520,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -648,7 +646,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
