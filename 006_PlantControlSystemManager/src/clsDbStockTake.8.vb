@@ -891,7 +891,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
         End If
 
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
