@@ -122,10 +122,8 @@ Partial Friend NotInheritable Class clsDbStockTake
                 strSQL &= " WHERE " & Join(_strParameters.ToArray, " AND ")
             End If
             ' strOrderBy is added to the SQL text exactly as given and is not a parameter. It must
-            ' be a valid ORDER BY list such as "[fldStockTakeDate] DESC". An empty string leaves a
-            ' bare ORDER BY, which SQL Server rejects, and that surfaces as the
-            ' ApplicationException below.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' be a valid ORDER BY list such as "[fldStockTakeDate] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -208,7 +206,7 @@ Partial Friend NotInheritable Class clsDbStockTake
                             "[fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], " & _
                             "[fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] " & _
                             "FROM [StockTake] " & _
-                            "WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & strOrderBy
+                            "WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldStockTakeID", lngfldStockTakeID)
@@ -654,7 +652,7 @@ Partial Friend NotInheritable Class clsDbStockTake
                             "[fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], " & _
                             "[fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], " & _
                             "[fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] " & _
-                            "FROM [StockTake] ORDER BY " & strOrderBy
+                            "FROM [StockTake] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 
