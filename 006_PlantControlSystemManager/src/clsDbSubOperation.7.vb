@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ' Allows letters, digits, underscore, whitespace, square brackets, commas and dots, and
     ' nothing else, so "[fldSubOperationDate] DESC, fldSubOperationID" passes while quotes,
     ' semicolons, parentheses and dashes are rejected. Nothing skips the test altogether.
-    If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       ' gets it wrapped by the general handler, with the sort error as InnerException.
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & strOrderBy
+      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperation] " & _
         "WHERE " & _
           "[fldSubOperationID] = @fldSubOperationID " & _
-        "ORDER BY " & strOrderBy
+        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperationMachineName] " & _
         "FROM " & _
           "[SubOperation] " & _
-        "ORDER BY " & strOrderBy
+        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & strOrderBy
+      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & strOrderBy
+      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -875,7 +875,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperation] " & _
         "WHERE " & _
           "[fldSubOperationID] = @fldSubOperationID " & _
-        "ORDER BY " & strOrderBy
+        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
