@@ -63,9 +63,8 @@ Partial Friend NotInheritable Class clsDbSubOperation
 				End If
 
 				' strOrderBy is appended as SQL text, not as a parameter, so it must be a valid
-				' ORDER BY list such as "[fldSubOperationDate] DESC". An empty or Nothing value
-				' leaves a bare ORDER BY, which SQL Server rejects. That error comes back as an
-				' ApplicationException.
+				' ORDER BY list such as "[fldSubOperationDate] DESC". That error comes back as
+				' an ApplicationException.
 				strSql &= String.Concat(" ORDER BY ", strOrderBy)
 			End If
 
@@ -557,9 +556,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 	''' <param name="strOrderBy">SQL Order By clause</param>
 	''' ----------------------------------------------------------------------------------------
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
-		' Whole table on a fresh connection, sorted by strOrderBy. The same rule applies as in
-		' GetDataSetSort: strOrderBy must be a nonempty ORDER BY list, since it is inserted as
-		' text.
+		' Whole table on a fresh connection, sorted by strOrderBy.
 		Try
 			Dim strSql As String
 			strSql = _
@@ -577,7 +574,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 				"[fldSubOperationProductCode], " & _
 				"[SubOperationMachineName] " & _
 			  "FROM [SubOperation] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
