@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' trailing ORDER BY and the error arrives wrapped.
     ''' </summary>
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        Return Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],.]*$")
+        Return Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
     ''' <summary>
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
