@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbSupplier
         End If
         ' The expression is used as raw SQL text, so columns must be written as they appear in the
         ' query, e.g. "[fldSupplierName] DESC, [fldSupplierCode]".
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
     ''' <summary>
