@@ -1179,17 +1179,15 @@ Partial Friend NotInheritable Class clsDbSupplier
         ' The pattern admits only word characters, whitespace, square brackets, dots and
         ' commas. So "[fldSupplierName] DESC, fldSupplierCity" passes, while any clause
         ' containing a semicolon, quote, parenthesis or hyphen throws before any SQL is built.
-        ' Nothing and an empty string both pass the check. They leave nothing after ORDER BY,
-        ' so the server rejects the query and the caller sees that error wrapped in
-        ' ApplicationException. Column names are not checked here, so an unknown column also
-        ' fails only at the server.
+        ' Nothing and an empty string both pass the check. Column names are not checked here,
+        ' so an unknown column also fails only at the server.
         If strOrderBy IsNot Nothing AndAlso _
-            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\].,]*$") Then _
+            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
         ' The clause is returned exactly as passed. Brackets, case and spacing are not
         ' normalised, so the server sees the caller's text verbatim.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function 'SafeOrderBy
 
