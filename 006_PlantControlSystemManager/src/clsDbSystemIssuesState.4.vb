@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			' ORDER BY must come after WHERE in the statement, which is why it is appended last.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & strOrderBy
+			strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmCommand.CommandTimeout = 30
