@@ -91,10 +91,8 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            ' ORDER BY is placed after any WHERE clause, as SQL requires. It is always appended,
-            ' so strOrderBy must hold at least one column, or the query fails and the error is
-            ' wrapped below.
-            strSQL += " ORDER BY " + strOrderBy
+            ' ORDER BY is placed after any WHERE clause, as SQL requires.
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -201,9 +199,8 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            ' The sort is appended after the LIKE and = criteria. The same requirement applies:
-            ' strOrderBy must not be empty.
-            strSQL += " ORDER BY " + strOrderBy
+            ' The sort is appended after the LIKE and = criteria.
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -263,7 +260,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         Try
             Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
                                     " WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID" + _
-                                    " ORDER BY " + strOrderBy
+                                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -320,7 +317,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             Dim strSQL As String
 
             strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
-                        " ORDER BY " + strOrderBy
+                        " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -400,7 +397,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -491,7 +488,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            strSQL += " ORDER BY " + strOrderBy
+            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -538,7 +535,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         Try
             Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
                                     " WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID" + _
-                                    " ORDER BY " + strOrderBy
+                                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -592,7 +589,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             Dim strSQL As String
 
             strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
-                        " ORDER BY " + strOrderBy
+                        " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The transaction is passed for the same reason as in Fill. The connection must be the
             ' one the transaction was started on.
