@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageButtonSet], " & _
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
-					"ORDER BY " & strOrderBy
+					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -221,9 +221,8 @@ Partial Friend NotInheritable Class clsDbTradePackage
 			End If
 
 			' strOrderBy is appended exactly as given after the WHERE clause, so it must be a
-			' complete ORDER BY list such as "[fldTradePackageDescription] DESC". An empty string
-			' leaves a bare ORDER BY and the query fails.
-			strSelectCmd &= " ORDER BY " & strOrderBy
+			' complete ORDER BY list such as "[fldTradePackageDescription] DESC".
+			strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -412,7 +411,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 				strSelectCmd &= " WHERE " & Join(aryWhereList.ToArray, " AND ")
 			End If
 
-			strSelectCmd &= " ORDER BY " & strOrderBy
+			strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -547,7 +546,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
 					"WHERE [fldTradePackageCode] = @fldTradePackageCode" & _
-					" ORDER BY " & strOrderBy
+					" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -1235,7 +1234,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageButtonSet], " & _
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
-					"ORDER BY " & strOrderBy
+					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' get a configured DbCommand object
 			Using cmCommand As New SqlCommand(strSelectCmd, scConnection)
