@@ -776,10 +776,10 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' name at least one column.
         ''' </summary>
         Private Shared Function SafeTradePackageOrderBy(ByVal strOrderBy As String) As String
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\.\s,]*$") Then
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            Return strOrderBy
+            Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
         End Function
 
     End Class
