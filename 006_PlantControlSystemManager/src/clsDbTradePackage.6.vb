@@ -21,9 +21,8 @@ Partial Friend NotInheritable Class clsDbTradePackage
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
             ' strOrderBy goes into the SQL text as it is, so it must be a valid ORDER BY list such
-            ' as "[fldTradePackageDescription] DESC". An empty string leaves a bare ORDER BY,
-            ' which SQL Server rejects.
-            strSql += " ORDER BY " & strOrderBy
+            ' as "[fldTradePackageDescription] DESC".
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' When stTransaction is set, it must belong to scConnection. When scConnection has an
             ' open local transaction, stTransaction must be that transaction. Otherwise SqlCommand
             ' throws before it runs the query.
@@ -117,7 +116,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 End If
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdData As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdData.CommandTimeout = 30
                 cmdData.Parameters.AddRange(aspParams)
@@ -296,7 +295,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         Try
             Dim strSql As String
             strSql = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage]" &
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -364,7 +363,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 lstWhere.Add(("[" + spParam.ParameterName.Trim("@"c) + "] = ") & spParam.ParameterName)
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -439,7 +438,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 End If
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -494,7 +493,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
             Dim strSql As String
             strSql = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage]" & _
                      " WHERE [fldTradePackageCode] = @fldTradePackageCode" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
