@@ -984,9 +984,9 @@ Partial Friend NotInheritable Class clsDbTradePackage
   ''' <returns>The unchanged clause</returns>
   ''' <exclude/>
   Private Shared Function ValidateTradePackageOrderBy(strOrderBy As String) As String
-    ' A null or empty clause is returned unchanged without any check.
+    ' Null or empty text gives a term that leaves the rows unsorted.
     If String.IsNullOrEmpty(strOrderBy) Then
-      Return strOrderBy
+      Return "(SELECT NULL)"
     End If
 
     ' Each comma-separated term is checked on its own. For example, "fldTradePackageCode," splits
