@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbTransaction
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
              "FROM [Transaction] " + _
              "WHERE [fldTransactionID] = @fldTransactionID " + _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             Dim strSQL As String = "SELECT " + _
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
              "FROM [Transaction] " + _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -324,8 +324,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <date>2009-09-22 17:13:30</date>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsTransaction
 
-        ' Equality filter plus ORDER BY. strOrderBy must not be empty: with an empty string the
-        ' statement ends in "ORDER BY " and the server rejects it.
+        ' Equality filter plus ORDER BY.
         Try
 
             ' Form the SQL statement.
@@ -347,7 +346,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             ' Example: strOrderBy "[fldTransactionDateTime] DESC" with one parameter @fldBatchID
             ' gives "... FROM [Transaction] WHERE [fldBatchID] = @fldBatchID ORDER BY
             ' [fldTransactionDateTime] DESC".
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -518,7 +517,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             If strCriteria.Count > 0 Then strSQL &= " WHERE " & Join(strCriteria.ToArray(), " AND ")
             ' ORDER BY is added even when there are no parameters, so the whole table then comes
             ' back sorted.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -931,15 +930,14 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' <date>2009-09-22 17:13:30</date>
     Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String)
 
-        ' Same as Fill with an ORDER BY. strOrderBy goes into the SQL text as written and must not
-        ' be empty. A server error from it is raised by Fill and wrapped with the prefix
-        ' "clsDbTransaction.Fill".
+        ' Same as Fill with an ORDER BY. A server error from it is raised by Fill and wrapped with
+        ' the prefix "clsDbTransaction.Fill".
         Try
 
             ' Form the SQL statement.
             Dim strSQL As String = "SELECT " + _
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
-             "FROM [Transaction] ORDER BY " & strOrderBy
+             "FROM [Transaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new SqlConnection object.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
