@@ -183,8 +183,8 @@ Partial Friend NotInheritable Class clsDbTransaction
 			If aryWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aryWhereClause.ToArray, " AND ")
 
 			' strOrderBy is appended verbatim as SQL text, for example "[fldTransactionDateTime]
-			' DESC". An empty value leaves a bare ORDER BY and the command fails.
-			strSQL &= " ORDER BY " & strOrderBy
+			' DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 
 			If aryWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aryWhereClause.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 
