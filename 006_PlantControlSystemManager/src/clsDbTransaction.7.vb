@@ -500,14 +500,14 @@ Partial Friend Class clsDbTransaction
         Try
 
             'Accept only column names, brackets, commas and sort keywords
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],.]+$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             'Create the select command
             Dim strSelect As String = _
               "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction]" & _
-              " ORDER BY " & strOrderBy
+              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Open the database
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -659,12 +659,12 @@ Partial Friend Class clsDbTransaction
               " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             'Accept only column names, brackets, commas and sort keywords
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "^[\w\s\[\],.]+$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             strSelect &= _
-              " ORDER BY " & strOrderBy
+              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Open the database
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
