@@ -599,17 +599,15 @@ Partial Friend NotInheritable Class clsDbTransaction
 
     ' Allows only column names, brackets, dots, commas and whitespace (e.g. "[fldA] DESC, fldB")
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing or an empty string comes back unchanged. Every caller appends the result
-        ' straight after " ORDER BY ", so a runnable query needs a non-empty sort string. Without
-        ' one the server rejects the statement, and the caller sees the wrapped error.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 
         ' \w accepts letters, digits and underscore, so keywords such as ASC and DESC pass as
         ' words. For example, "[fldTransactionDateTime] DESC, fldTransactionID" passes. Any string
         ' with a quote, semicolon, hyphen or parenthesis fails, so functions, literals and comment
         ' markers cannot reach the query. Column names are not checked against the table: an
         ' unknown name passes here and fails at the server.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 
