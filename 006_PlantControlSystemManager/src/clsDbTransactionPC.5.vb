@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 		' because this text is pasted into the SQL rather than sent as a parameter.
 		' "[fldTransactionPCName] DESC, fldTransactionPC" passes; text holding a semicolon, quote,
 		' dash or parenthesis throws below.
-		If strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+		If strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Return strOrderBy
 		End If
 		Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
