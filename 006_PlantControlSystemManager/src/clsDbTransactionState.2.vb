@@ -454,9 +454,8 @@ Partial Friend NotInheritable Class clsDbTransactionState
 		Try
 			
 			' strOrderBy is appended verbatim, so it must be the body of an ORDER BY clause such
-			' as "fldTransactionStateDescription DESC". An empty string leaves "ORDER BY "
-			' dangling, and the query fails.
-			Dim strSql As String = "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] FROM [TransactionState] ORDER BY " & strOrderBy
+			' as "fldTransactionStateDescription DESC".
+			Dim strSql As String = "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] FROM [TransactionState] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -560,7 +559,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 			End If
 
 			' ORDER BY has to follow WHERE, so this append must stay after the filter is built.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -677,7 +676,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 			End If
 			
 			' Same ordering rule: ORDER BY is appended only after the WHERE clause.
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
