@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
             Dim strSQL As String = "" & _
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
             ' ORDER BY has to follow the WHERE clause, so this step must stay after the filter is
             ' built.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
                 "WHERE [fldTransactionStateID] = @fldTransactionStateID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
             Dim strSQL As String = "" & _
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -615,7 +615,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
