@@ -76,10 +76,8 @@ Partial Friend NotInheritable Class clsDbVouchers
             Next
 
             If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
-            ' strOrderBy goes into the SQL text as given. It must be a non-empty ORDER BY list of
-            ' Vouchers columns, e.g. "[DateCreated] DESC"; an empty string leaves a bare ORDER BY
-            ' that SQL Server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy goes into the SQL text as given.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
