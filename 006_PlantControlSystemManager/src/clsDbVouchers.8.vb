@@ -6,9 +6,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' Return a strongly typed DataTable.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intID As Integer) As clsDtVouchers
-        ' Loads the row or rows with the given ID. strOrderBy is appended after ORDER BY exactly
-        ' as passed, so it must be a non-empty sort list that is valid for this table, such as
-        ' "[Number] DESC". An empty string leaves a bare ORDER BY, and the query fails.
+        ' Loads the row or rows with the given ID.
         Try
             Dim strSQL As String = "SELECT " & _
                 "[ID], " & _
@@ -29,7 +27,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Notes] " & _
                 "FROM [Vouchers] " & _
                 "WHERE [ID] = @ID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 '30 seconds command timeout
@@ -118,8 +116,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' Return a clsDsVouchers.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsVouchers
-        ' Same as the unfiltered load, but strOrderBy is appended exactly as passed. It must be a
-        ' non-empty, valid ORDER BY list.
+        ' Same as the unfiltered load, but strOrderBy is appended exactly as passed.
         Try
             Dim strSQL As String = "SELECT " & _
                 "[ID], " & _
@@ -139,7 +136,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Value], " & _
                 "[Notes] " & _
                 "FROM [Vouchers]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 '30 seconds command timeout
@@ -275,9 +272,8 @@ Partial Friend NotInheritable Class clsDbVouchers
             Next
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
-            ' ORDER BY has to follow WHERE in the statement. strOrderBy is appended exactly as
-            ' passed and must not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' ORDER BY has to follow WHERE in the statement.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a new SqlCommand, assign parameters
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -425,8 +421,8 @@ Partial Friend NotInheritable Class clsDbVouchers
             Next
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
-            ' Appended after WHERE. strOrderBy must be a non-empty ORDER BY list.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Appended after WHERE.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Define a new SqlCommand, assign parameters
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -742,8 +738,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ''' Fill a clsDsVouchers.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
-        ' Own connection, no caller transaction, and strOrderBy appended exactly as passed. It
-        ' must be a non-empty, valid ORDER BY list.
+        ' Own connection, no caller transaction, and strOrderBy appended exactly as passed.
         Try
             Dim strSQL As String = "SELECT " & _
                 "[ID], " & _
@@ -763,7 +758,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Value], " & _
                 "[Notes] " & _
                 "FROM [Vouchers]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new connection
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -906,9 +901,8 @@ Partial Friend NotInheritable Class clsDbVouchers
             Next
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
-            ' Must come after the WHERE clause. An empty strOrderBy leaves a bare ORDER BY, and
-            ' the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' Must come after the WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a new connection
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
