@@ -82,9 +82,8 @@ Partial Friend NotInheritable Class clsDbVouchers
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
       ' strOrderBy is inserted as SQL text, not as a parameter, so it must be a valid ORDER BY
-      ' list such as "[DateIssued] DESC, [Number]". An empty string leaves "ORDER BY " and the
-      ' query fails.
-      sbSql &= " ORDER BY " & strOrderBy
+      ' list such as "[DateIssued] DESC, [Number]".
+      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using conMain As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         conMain.Open()
         Using cmdMain As New SqlCommand(sbSql, conMain)
@@ -139,7 +138,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     Try
       Dim sbSql As String
       ' strOrderBy follows the WHERE clause verbatim and must be a valid ORDER BY list.
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & strOrderBy
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using conMain As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         conMain.Open()
         Using cmdMain As New SqlCommand(sbSql, conMain)
@@ -188,7 +187,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & strOrderBy
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         Using adpMain As New SqlDataAdapter(cmdMain)
@@ -253,7 +252,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         aParams.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & strOrderBy
+      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)
@@ -323,7 +322,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         End If
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & strOrderBy
+      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)
@@ -367,7 +366,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intID As Integer)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & strOrderBy
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddWithValue("@ID", intID)
@@ -412,7 +411,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & strOrderBy
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection, stTransaction)
         cmdMain.CommandTimeout = 30
         Using adpMain As New SqlDataAdapter(cmdMain)
@@ -476,7 +475,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         aParams.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & strOrderBy
+      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection, stTransaction)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)
