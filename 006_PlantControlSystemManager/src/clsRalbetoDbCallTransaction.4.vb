@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			Dim strSelect As String = _
 				"SELECT" & _
 				" [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID]" & _
-				" FROM [CallTransaction] WHERE [CallTransactionID] = @CallTransactionID ORDER BY " + strOrderBy
+				" FROM [CallTransaction] WHERE [CallTransactionID] = @CallTransactionID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			Dim strSelect As String = _
 				"SELECT" & _
 				" [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID]" & _
-				" FROM [CallTransaction] ORDER BY " + strOrderBy
+				" FROM [CallTransaction] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			End If
 
 			' Add ORDER BY to select statement
-			strSelect += " ORDER BY " + strOrderBy
+			strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -882,7 +882,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			End If
 
 			' Add ORDER BY to select statement
-			strSelect += " ORDER BY " + strOrderBy
+			strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)
