@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyConsumerSecret], " &
                  "[CompanyABN] " &
                  "FROM [Company] " &
-                 "ORDER BY " & strOrderBy
+                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using cnnDatabase As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -450,10 +450,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
          End If
 
          ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria.
-         ' strOrderBy is inserted as given and must be a non-empty list of columns and
-         ' directions such as "CompanyName DESC". An empty value leaves "ORDER BY" with nothing
-         ' after it, and the query fails.
-         strSelectCmd &= " ORDER BY " & strOrderBy
+         strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -718,9 +715,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             strSelectCmd &= " WHERE " & Join(asFieldCriteria.ToArray, " AND ")
          End If
 
-         ' Appended after the WHERE clause, as SQL requires. strOrderBy must be a non-empty
-         ' column list with optional directions.
-         strSelectCmd &= " ORDER BY " & strOrderBy
+         ' Appended after the WHERE clause, as SQL requires.
+         strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -923,7 +919,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyABN] " &
                  "FROM [Company] " &
                  "WHERE [CompanyID] = @CompanyID " &
-                 "ORDER BY " & strOrderBy
+                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -1128,7 +1124,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyConsumerSecret], " &
                  "[CompanyABN] " &
                  "FROM [Company] " &
-                 "ORDER BY " & strOrderBy
+                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using cnnDatabase As New SqlConnection(Connection.RalbetoConnectionString)
 
