@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             End If
 
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' The sort text goes into the SQL as it stands. The same four sequences are rejected
             ' here, and the ArgumentException reaches the caller wrapped by the catch below.
             If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                         "[CompanyABN] " & _
                     "FROM [Company] " & _
                         "WHERE [CompanyID] = @CompanyID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
