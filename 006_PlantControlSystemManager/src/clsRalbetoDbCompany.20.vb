@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' or parenthesis is rejected. An empty string fails because the pattern needs at least
             ' one character, and Nothing makes Regex.IsMatch throw ArgumentNullException, which is
             ' also wrapped below.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This is thrown inside the Try, so the general Catch wraps it again. The caller
                 ' sees "clsRalbetoDbCompany.GetDataTable: Error retrieving data from table "Company":
                 ' Invalid ORDER BY clause: ..." with this exception as InnerException.
@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strSQLSelect = strSQLSelect & " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
             ' ORDER BY must come after any WHERE clause, so it is appended last.
-            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
+            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The Using blocks dispose the command and adapter only; the connection passed in is
             ' not closed or disposed here.
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Try
             ' Same character check as in the other sorted overloads, because strOrderBy is
             ' concatenated into the SQL text.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The order of clauses is fixed by SQL: FROM, then WHERE, then ORDER BY. Each appended
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 "[CompanyABN] " & _
                 "FROM [Company]" & _
                 " WHERE [CompanyID] = @CompanyID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim strSQLSelect As String
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 "[CompanyConsumerSecret], " & _
                 "[CompanyABN] " & _
                 "FROM [Company]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim listWhere As New List(Of String)
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             End If
             ' This is appended after the WHERE clause, which is only present if at least one
             ' parameter was given.
-            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
+            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -911,7 +911,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim listWhere As New List(Of String)
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _
@@ -984,7 +984,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             End If
             ' strOrderBy has already passed the character check at the top, before any SQL was
             ' built.
-            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
+            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
