@@ -102,9 +102,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 		If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
 		' strOrderBy is appended verbatim after any WHERE clause, so it must be a complete SQL
-		' sort list such as "[CompanyName] DESC". An empty string or Nothing leaves a bare ORDER
-		' BY, which fails as a syntax error and surfaces as an ApplicationException.
-		strSQL &= " ORDER BY " & strOrderBy
+		' sort list such as "[CompanyName] DESC".
+		strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 		Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 			cmdSelect.CommandTimeout = 15
 			cmdSelect.Parameters.AddRange(aspParams)
@@ -213,8 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
 		If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-		' Same rule as in GetDataTableSort: strOrderBy must be a non-empty SQL sort list.
-		strSQL &= " ORDER BY " & strOrderBy
+		strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 		Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 			cmdSelect.CommandTimeout = 15
 			cmdSelect.Parameters.AddRange(aspParams)
@@ -288,9 +286,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 		' Filters on CompanyID like the overload above, then sorts by strOrderBy. The sort only
 		' changes the result when more than one row shares this CompanyID.
 		Try
-		' strOrderBy follows the WHERE clause verbatim and must be a non-empty SQL sort list.
 		strSQL = "SELECT [CompanyID], [SuburbID], [CompanyName], [CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], [CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], [CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], [CompanyStatus], [CompanyEditDate], [CompanyRebate], [GroupID], [CompanyCreditDays], [CompanyRequiresOrderNo], [CompanyEmailAddress], [CompanyFax], [CompanyTel], [CompanyCustomText3], [CompanyCustomText2], [CompanyCustomText1], [CompanyCustomText5], [CompanyCustomText4], [CompanyStandingOrderNoDate], [CompanyStandingOrderNo], [CompanyNote], [CompanyIsSynch], [CompanyIsEnableCarton], [HQID], [CompanyReferenceCode], [HooksOnLoan], [CompanyDiscount], [CompanyOrderNote], [CompanySalesNote], [CompanyEntity], [CompanyPostcode], [CompanyContact], [CountryID], [ExcludeExport], [CompanyNotifyBackOrder], [CompanyReqCtnPacking], [SiteID], [CompanyModified], [CompanyEmailOnExport], [CompanyMargin], [CompanyExoAccNo], [CompanyConsumerKey], [CompanyConsumerSecret], [CompanyABN]" & _
-		" FROM [Company] WHERE [CompanyID] = @CompanyID ORDER BY " & strOrderBy
+		" FROM [Company] WHERE [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 		Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -359,11 +356,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 	ByVal scConnection As SqlConnection,
 	ByVal stTransaction As SqlTransaction) As clsRalbetoDsCompany
 		Dim strSQL As String
-		' Loads the whole table into the typed dataset, sorted by strOrderBy. The same non-empty
-		' sort list rule applies.
+		' Loads the whole table into the typed dataset, sorted by strOrderBy.
 		Try
 		strSQL = "SELECT [CompanyID], [SuburbID], [CompanyName], [CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], [CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], [CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], [CompanyStatus], [CompanyEditDate], [CompanyRebate], [GroupID], [CompanyCreditDays], [CompanyRequiresOrderNo], [CompanyEmailAddress], [CompanyFax], [CompanyTel], [CompanyCustomText3], [CompanyCustomText2], [CompanyCustomText1], [CompanyCustomText5], [CompanyCustomText4], [CompanyStandingOrderNoDate], [CompanyStandingOrderNo], [CompanyNote], [CompanyIsSynch], [CompanyIsEnableCarton], [HQID], [CompanyReferenceCode], [HooksOnLoan], [CompanyDiscount], [CompanyOrderNote], [CompanySalesNote], [CompanyEntity], [CompanyPostcode], [CompanyContact], [CountryID], [ExcludeExport], [CompanyNotifyBackOrder], [CompanyReqCtnPacking], [SiteID], [CompanyModified], [CompanyEmailOnExport], [CompanyMargin], [CompanyExoAccNo], [CompanyConsumerKey], [CompanyConsumerSecret], [CompanyABN]" & _
-		" FROM [Company] ORDER BY " & strOrderBy
+		" FROM [Company] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 		Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
