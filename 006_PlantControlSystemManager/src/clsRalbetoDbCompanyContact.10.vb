@@ -183,14 +183,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
 				' strOrderBy goes into the SQL text exactly as written. It is screened here for a
 				' statement separator, a quote and comment markers, and a plain list such as
-				' "[CompanyContactLastName], [CompanyContactFirstName] DESC" passes. It must also
-				' be non-empty: Nothing passes this check but leaves ORDER BY with no columns, and
-				' SQL Server then rejects the statement.
+				' "[CompanyContactLastName], [CompanyContactFirstName] DESC" passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & strOrderBy
+			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create command objects
 			Using cmdSelect As New SqlCommand(sSql, scConnection, stTransaction)
@@ -566,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 				", [CompanyContactSaturday], [CompanyContactCompleted], [CompanyContactWednesday], [CompanyContactAnotherCallDateTime]" & _
 				", [CompanyContactCallTime], [CompanyContactMobile]" & _
 				" FROM [CompanyContact]" & _
-				" ORDER BY " & strOrderBy
+				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _
@@ -720,7 +718,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & strOrderBy
+			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _
@@ -884,7 +882,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & strOrderBy
+			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _
