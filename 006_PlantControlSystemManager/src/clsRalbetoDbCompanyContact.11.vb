@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         ' The accepted text is returned exactly as given, so DESC and comma-separated column lists
         ' survive. Whether the names are real columns is left to the server, which fails the query
         ' otherwise.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
