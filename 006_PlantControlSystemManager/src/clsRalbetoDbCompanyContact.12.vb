@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Only allow column names, brackets, dots, commas and sort directions in the sort order
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				' The pattern admits only letters, digits, underscores, brackets, dots, commas and
 				' whitespace. "[CompanyContactLastName] DESC, CompanyContactFirstName" passes, but
 				' anything holding a quote, semicolon, dash or parenthesis is rejected before it
@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Add the SORT ORDER to the sql 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Setup SELECT command.
 			Using cmd As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
