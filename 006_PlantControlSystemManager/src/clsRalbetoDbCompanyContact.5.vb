@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                  "[CompanyContactCallTime], " & _
                  "[CompanyContactMobile] " & _
                 "FROM [CompanyContact] " & _
-				 "ORDER BY " & strOrderBy
+				 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 			' ORDER BY is appended only after the optional WHERE clause, because SQL requires it
 			' to come last.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 			' ORDER BY is appended after the WHERE clause for the same reason as in
 			' GetDataTableSort, and strOrderBy follows the same rules.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -836,7 +836,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			"FROM [CompanyContact] " & _
 			"WHERE " & _
 			"[CompanyContactID] = @CompanyContactID " & _
-			 "ORDER BY " & strOrderBy
+			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
