@@ -146,10 +146,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' strOrderBy is appended exactly as given, so it must be a valid SQL Server ORDER BY
-            ' list, such as "[CompanyContactLastName], [CompanyContactFirstName]". An empty string
-            ' leaves a bare ORDER BY, which fails and is reported through the ApplicationException
-            ' below.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' list, such as "[CompanyContactLastName], [CompanyContactFirstName]".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15
@@ -298,7 +296,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list. An empty
             ' string makes the query fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15
@@ -404,7 +402,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                         "[CompanyContactMobile] " & _
                         "FROM [CompanyContact] " & _
                         "WHERE [CompanyContactID] = @CompanyContactID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15
