@@ -149,8 +149,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
         ' strOrderBy is spliced verbatim after "ORDER BY". It must be a complete sort list such as
         ' "[CompanyContactLastName], [CompanyContactFirstName] DESC". It is SQL text rather than a
-        ' parameter, so it can name only columns and directions, never values. An empty value
-        ' leaves a bare "ORDER BY", which the server rejects and the handler wraps.
+        ' parameter, so it can name only columns and directions, never values.
         Try
 
             ' Build the SQL SELECT statement.
@@ -174,7 +173,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactCallTime], " & _
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -344,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -462,8 +461,6 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         Dim spParam As SqlClient.SqlParameter
         Dim hdDt As clsRalbetoDbCompanyContact.clsRalbetoDtCompanyContact
 
-        ' strOrderBy is inserted verbatim after the WHERE clause and must be a non-empty column
-        ' list.
         Try
 
             Dim aryWhere As New List(Of String)
@@ -510,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -605,7 +602,6 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         Dim strSql As String
         Dim hdDt As clsRalbetoDbCompanyContact.clsRalbetoDtCompanyContact
 
-        ' Here strOrderBy follows the WHERE clause; it must still be a non-empty column list.
         Try
 
             ' Build the SQL SELECT statement.
@@ -630,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
                      "WHERE [CompanyContactID] = @CompanyContactID " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -745,7 +741,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactCallTime], " & _
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
-                     "ORDER BY " & strOrderBy
+                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -890,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & strOrderBy
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
