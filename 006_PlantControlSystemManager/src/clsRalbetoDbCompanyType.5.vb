@@ -479,14 +479,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' <remarks>If an error occurs, an exception is thrown</remarks>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtCompanyType
         ' The whole table is read, sorted by strOrderBy, which is appended to the SQL as written.
-        ' It must be a valid ORDER BY list over the selected columns; Nothing or an empty value
-        ' leaves a bare ORDER BY that fails on the server.
         Dim strSql As String            '  SQL statement
         Dim dtCompanyType As clsRalbetoDtCompanyType         '  CompanyType DataTable
 
         Try
             '  Set up the SQL SELECT statement
-            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & strOrderBy
+            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -599,9 +597,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY must come after any WHERE clause, so it is appended last. strOrderBy goes
-            ' in as written, for example "[CompanyTypeDesc] DESC". An empty value leaves a bare
-            ' ORDER BY, which fails on the server.
-            strSql &= " ORDER BY " & strOrderBy
+            ' in as written, for example "[CompanyTypeDesc] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -725,7 +722,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY is added after the WHERE clause, which SQL requires.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -814,7 +811,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 
         Try
             '  Set up the SQL SELECT statement
-            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] WHERE [CompanyTypeID] = @CompanyTypeID ORDER BY " & strOrderBy
+            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] WHERE [CompanyTypeID] = @CompanyTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
