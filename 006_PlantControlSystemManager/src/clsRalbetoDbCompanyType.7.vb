@@ -17,14 +17,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal shtCompanyTypeID As Short)
         Try
-            ' strOrderBy is appended as raw SQL text, not as a parameter. It must be a complete
-            ' sort list such as "[CompanyTypeDesc] DESC", and an empty string leaves a bare ORDER
-            ' BY that fails to parse.
+            ' strOrderBy is appended as raw SQL text, not as a parameter.
             Dim strSqlSelect As String = _
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
   "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -90,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlSelect As String = _
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection)
                 scCommand.CommandTimeout = 15
@@ -171,7 +169,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -251,7 +249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -307,7 +305,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
   "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection)
                 '..Set command timeout
@@ -363,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlSelect As String = _
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -429,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -502,7 +500,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
