@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 		' parentheses and hyphens fail. Nothing and "" both throw, because + needs at least one
 		' character. A value of only spaces passes here and is rejected by the server as an
 		' incomplete ORDER BY.
-		If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]+$") Then
+		If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 		Return strOrderBy
