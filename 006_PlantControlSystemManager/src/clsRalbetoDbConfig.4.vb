@@ -117,17 +117,15 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
             End If
 
             'Only column names, brackets, commas and sort keywords are allowed in the sort clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The pattern allows only letters, digits, underscore, whitespace, brackets,
                 ' commas and dots. So "[fldConfigKey] DESC, fldConfigValue" passes, while
-                ' anything containing a quote, semicolon, parenthesis or dash is refused. A
-                ' Nothing list skips this check, but ORDER BY is still appended, so callers
-                ' must always pass at least one column.
+                ' anything containing a quote, semicolon, parenthesis or dash is refused.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             'Append Order By to SQL
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Build command
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -254,12 +252,12 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
             End If
 
             'Only column names, brackets, commas and sort keywords are allowed in the sort clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             'Append Order By to SQL
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Build command
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -338,12 +336,12 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
         Try
             'Only column names, brackets, commas and sort keywords are allowed in the sort clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             'Build parameterized query
-            strSql = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & strOrderBy
+            strSql = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Build command
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -815,12 +813,12 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
         Try
             'Only column names, brackets, commas and sort keywords are allowed in the sort clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             'Build query
-            strSelect = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] ORDER BY " & strOrderBy
+            strSelect = "SELECT [fldConfigKey], [fldConfigValue] FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Build command
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
