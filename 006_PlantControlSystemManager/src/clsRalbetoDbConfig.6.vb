@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
         ' DESC, fldConfigValue" passes, while "fldConfigKey; x" fails on the semicolon. Only the
         ' characters are checked, not whether the names are columns of Config, so an unknown
         ' column is reported by the server when the query runs.
-        If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "^[\w\s,\.\[\]]+$") Then
+        If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Return strOrderBy
         End If
         ' The overloads in this file call this inside their Try blocks, so their callers receive
@@ -115,9 +115,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="strOrderBy">The sort expression.</param>
     ''' <param name="aspParams">An array of data parameters for filtering.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
-        ' Filters follow the same rules as Fill. The ORDER BY clause is always appended after any
-        ' WHERE clause, so strOrderBy must name at least one column for the SQL to be valid, since
-        ' CheckConfigOrderBy lets an empty value through.
+        ' Filters follow the same rules as Fill.
         Try
             ' Load the table Config
             Dim lstrWhere As New List(Of String)
@@ -356,8 +354,6 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="strOrderBy">The sort expression.</param>
     ''' <param name="strfldConfigKey">The primary  key.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal strfldConfigKey As String)
-        ' The ORDER BY clause follows the fixed WHERE on fldConfigKey, and strOrderBy must name at
-        ' least one column.
         Try
             ' Load the table Config
             ' Build the SELECT clause.
@@ -738,8 +734,6 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="scConnection">The connection to the database.</param>
     ''' <param name="strfldConfigKey">The primary  key.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldConfigKey As String)
-        ' This reads by key on the caller's connection and sorts by strOrderBy, which must name at
-        ' least one column.
         Try
             ' Load the table Config
             ' Build the SELECT clause.
@@ -811,8 +805,6 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' <param name="scConnection">The connection to the database.</param>
     ''' <param name="stTransaction">The transaction to be used.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
-        ' This reads every row inside stTransaction, sorted by strOrderBy, which must name at
-        ' least one column.
         Try
             ' Load the table Config
             ' Build the SELECT clause.
