@@ -754,9 +754,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
 
     ' Accepts only column names (optionally bracketed) with ASC or DESC, separated by commas.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input comes back unchecked. Every caller appends it after "ORDER BY", so
-        ' an empty value leaves a bare ORDER BY that the server rejects.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Each comma-separated part is checked on its own. An empty part, as in
         ' "CreditID,,ProductID", fails the pattern.
         For Each strPart As String In strOrderBy.Split(","c)
