@@ -968,15 +968,15 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     '''*******************************************************************************
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
 
-        ' Nothing or an empty string is passed back unchanged, with no pattern check.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
 
         ' The pattern allows letters, digits, underscore, whitespace, brackets, dots and commas,
         ' and nothing else. "[ProductID] DESC, CreditLineID" passes. Anything with a semicolon,
         ' quote, hyphen or parenthesis, such as "ProductID; DELETE", fails.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]+$") Then
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
 
