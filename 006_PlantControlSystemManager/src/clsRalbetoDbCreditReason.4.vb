@@ -1033,14 +1033,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
         'Outputs:       sort order unchanged
 
         If strOrderBy IsNot Nothing AndAlso _
-         Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[A-Za-z0-9_\[\]\.,\s]*$") Then
+         Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try block, so the caller sees this exception
             ' wrapped as the InnerException of that method's ApplicationException.
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
         ' The text is returned exactly as given, with no brackets or quoting added. An empty
-        ' string or Nothing also passes. Every caller ends its SQL with "ORDER BY ", so callers
-        ' must give at least one column or the server rejects the command.
+        ' string or Nothing also passes.
         Return strOrderBy
 
     End Function
