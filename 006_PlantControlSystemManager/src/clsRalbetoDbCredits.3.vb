@@ -391,10 +391,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Allowed characters are letters, digits, underscore, whitespace, commas, square
             ' brackets and dots. For example, "[RequestedDate] DESC, CreditID" passes, while
             ' parentheses, quotes, semicolons and hyphens are rejected. Nothing is checked as
-            ' an empty string. An empty expression passes this check, but the server then
-            ' rejects the bare ORDER BY.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s,\[\]\.]*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & strOrderBy
+            ' an empty string.
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using cmdTemp As New SqlCommand(strSQL, scConnection)
