@@ -449,8 +449,6 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         Dim sSQL As String
         Dim dtDataReturn As clsRalbetoDtCredits
 
-        ' Nothing or an empty string passes the check but leaves ORDER BY with no column. The
-        ' server rejects that, and the error comes back wrapped in an ApplicationException.
         Try
             ' Initialise the string with the select statement
             sSQL = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & CheckCreditsOrderBy(strOrderBy)
@@ -1017,14 +1015,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         ' "[RequestedDate] DESC, CreditID" is accepted, while any text with parentheses, quotes,
         ' semicolons or hyphens is rejected. Nothing and the empty string skip or match the test
         ' and are returned unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Thrown before any SQL runs, but the calling method's Try block wraps it again in its
             ' own "Error retrieving data" exception.
             Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
         ' The text is returned unchanged and placed in the SQL as written. Column names are not
         ' checked, so an unknown column fails at the server.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
