@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
            (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
             Throw New ApplicationException("Invalid ORDER BY clause.")
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function 'CheckOrderBy
 
     ''' <summary>
