@@ -17,9 +17,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
             ' strOrderBy is appended as is and must be valid ORDER BY text, such as
-            ' "[RequestedDate] DESC". An empty string leaves a bare "ORDER BY " and the query
-            ' fails.
-            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & strOrderBy
+            ' "[RequestedDate] DESC".
+            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' When scConnection has a pending transaction, stTransaction must be that
             ' transaction, or SqlClient rejects the command.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -116,8 +115,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' The rows are written to the dataset table called "Credits". If this table does not exist yet, it is added.
     ''' </remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
-        ' strOrderBy is appended as is after the WHERE clause. An empty string leaves a bare
-        ' "ORDER BY " and the fill fails.
+        ' strOrderBy is appended as is after the WHERE clause.
         Try
             Dim strSQL As String
             Dim aspParam As SqlParameter
@@ -138,7 +136,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
 
             'Sort
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create SqlCommand
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -253,7 +251,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
 
             'Sort
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create SqlCommand
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
