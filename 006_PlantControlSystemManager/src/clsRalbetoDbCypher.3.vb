@@ -293,9 +293,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
         ) As clsRalbetoDtCypher
     Try
       ' strOrderBy is inserted into the SQL text exactly as given and must be a valid ORDER BY
-      ' list, for example "[CyhperType] DESC". An empty string leaves a bare "ORDER BY", which
-      ' fails when the query runs.
-      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & strOrderBy
+      ' list, for example "[CyhperType] DESC".
+      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         Using sqlDataAdapter As New SqlDataAdapter(sqlCommand)
@@ -384,7 +383,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       End If
       ' ORDER BY must come after the WHERE clause, so it is appended last. Example: "SELECT ...
       ' WHERE [CyhperType] = @CyhperType ORDER BY [CyhperType]".
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
@@ -480,9 +479,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       If alsWhereConditions.Count > 0 Then
         strSQL &= " WHERE " & Join(alsWhereConditions.ToArray, " AND ")
       End If
-      ' strOrderBy goes in as given and must be a valid ORDER BY list. An empty string leaves a
-      ' bare "ORDER BY" and the query fails.
-      strSQL &= " ORDER BY " & strOrderBy
+      ' strOrderBy goes in as given and must be a valid ORDER BY list.
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
@@ -544,7 +542,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       As clsRalbetoDtCypher
     Try
       ' The order text comes after the fixed WHERE clause and is used exactly as given.
-      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & strOrderBy
+      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         sqlCommand.Parameters.AddWithValue("@CyhperType", strCyhperType)
@@ -610,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       Dim strSQL As String
       ' strOrderBy is appended unchanged. Text that is empty or not a valid ORDER BY list makes
       ' the query fail.
-      strSQL = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & strOrderBy
+      strSQL = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         Using sqlDataAdapter As New SqlDataAdapter(sqlCommand)
@@ -702,7 +700,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       End If
       ' Appended after the WHERE clause, as SQL requires. strOrderBy must be a valid ORDER BY
       ' list.
-      strSQL &= " ORDER BY " & strOrderBy
+      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
