@@ -13,9 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
         ' Return value declaration.
         Dim dtDataTable As clsRalbetoDtCypher
         ' Returns the rows of [Cypher] matching every parameter as a typed table, sorted by
-        ' strOrderBy. strOrderBy is appended as is after ORDER BY, so it must be a non-empty SQL
-        ' sort list such as "[CyhperType] DESC". Anything else fails on the server and comes back
-        ' wrapped.
+        ' strOrderBy. Anything else fails on the server and comes back wrapped.
         Dim strCommandText As String
         Dim aspParam As SqlParameter
         Dim aListWheres As New List(Of String)
@@ -55,7 +53,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 strCommandText = strCommandText & " WHERE " & Join(aListWheres.ToArray(), " AND ")
             End If
             ' Build the ORDER BY clause
-            strCommandText &= " ORDER BY " & strOrderBy
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -146,7 +144,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & strOrderBy
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -223,7 +221,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & strOrderBy
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -331,7 +329,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             End If
             ' The ORDER BY must come after the WHERE, so it is added only once the conditions are
             ' in place.
-            strCommandText &= " ORDER BY " & strOrderBy
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -446,7 +444,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 strCommandText &= " WHERE " & Join(listWheres.ToArray(), " AND ")
             End If
             ' Build the ORDER BY clause
-            strCommandText &= " ORDER BY " & strOrderBy
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -707,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & strOrderBy
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the connection object.
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -809,7 +807,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             End If
 
             ' Append the sorted clause
-            strCommandText = strCommandText & " ORDER BY " & strOrderBy
+            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialize the connection object.
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
