@@ -144,8 +144,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
 			' The sort is spliced into the SQL text rather than passed as a parameter, because SQL
 			' Server takes no parameters for column names. SafeCypherOrderBy limits the characters
-			' it may hold. An empty or Nothing value passes that check but leaves "ORDER BY" with
-			' no column, so at least one column is required.
+			' it may hold.
 			strSqlSelect &= " ORDER BY " & SafeCypherOrderBy(strOrderBy)
 
 			Using scConnection As System.Data.SqlClient.SqlConnection = New System.Data.SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -1034,14 +1033,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 	''' <param name="strOrderBy">ORDER BY clause.</param>
 	''' <exception cref="System.ApplicationException">Thrown if the clause holds any other character.</exception>
 	Private Shared Function SafeCypherOrderBy(ByVal strOrderBy As String) As String
-		' Nothing and "" are returned unchanged, and callers append them as they are. See the
-		' ORDER BY note in the callers.
-		If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+		' Null or empty text gives a term that leaves the rows unsorted.
+		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 		' \w takes letters, digits and underscore; \s takes any white space; [ ] . and , are also
 		' allowed. Example: "[CyhperType] DESC, Id" passes, but "LEN(CyhperType)" fails on the
 		' parentheses. Quotes, semicolons and hyphens also fail, so the text cannot end the
 		' statement or open a string or comment.
-		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			' Raised inside the callers' Try blocks, so it reaches them wrapped in their
 			' ApplicationException, with this one as InnerException.
 			Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
