@@ -842,11 +842,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             ' DESC" passes; text with a quote, semicolon or dash is rejected. Null or empty
             ' text skips the check.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-               Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+               Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            Dim strSql As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
