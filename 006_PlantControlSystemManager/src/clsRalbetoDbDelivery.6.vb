@@ -750,9 +750,9 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
 
     ' Accepts only a comma separated list of this table's columns, each optionally followed by ASC or DESC.
     Private Shared Function CheckDeliveryOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned unchanged.
+        ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
 
         Dim strItem As String
