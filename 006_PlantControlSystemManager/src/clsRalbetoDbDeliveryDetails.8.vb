@@ -95,9 +95,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
             End If
 
             ' strOrderBy goes into the SQL text as it is, not as a parameter, so it must be a
-            ' valid ORDER BY list such as "[DeliveryPriority] DESC". An empty string leaves "
-            ' ORDER BY " with nothing after it, and the query fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' valid ORDER BY list such as "[DeliveryPriority] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand to run the query with.
             Using scmd As New SqlCommand(strSql, scConnection, stTransaction)
@@ -203,7 +202,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
                 strSql &= " WHERE " & Join(ilstParams.ToArray(), " AND ")
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the SqlCommand to run the query with.
             Using scmd As New SqlCommand(strSql, scConnection, stTransaction)
