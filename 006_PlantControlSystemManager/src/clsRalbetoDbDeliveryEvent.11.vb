@@ -78,9 +78,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         Try
             Const strSQLbase As String = _
                 "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] ORDER BY "
-            ' The sort clause is appended exactly as given and must be a valid column list. An
-            ' empty string leaves a bare ORDER BY, and the query fails with the wrapped error
-            ' below.
+            ' The sort clause is appended exactly as given and must be a valid column list.
             Dim strSQL As String = strSQLbase & strOrderBy
 
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -194,9 +192,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             If aconditions.Count > 0 Then
                 strSQLbase &= " WHERE " & Join(aconditions.ToArray(), " AND ")
             End If
-            ' The sort clause is appended as given after any WHERE clause. An empty string leaves
-            ' a bare ORDER BY and the query fails.
-            Dim strSQL As String = strSQLbase & " ORDER BY " & strOrderBy
+            ' The sort clause is appended as given after any WHERE clause.
+            Dim strSQL As String = strSQLbase & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -317,9 +314,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             If aconditions.Count > 0 Then
                 strSQLbase &= " WHERE " & Join(aconditions.ToArray(), " AND ")
             End If
-            ' The sort clause is appended as given after any WHERE clause. An empty string leaves
-            ' a bare ORDER BY and the query fails.
-            Dim strSQL As String = strSQLbase & " ORDER BY " & strOrderBy
+            ' The sort clause is appended as given after any WHERE clause.
+            Dim strSQL As String = strSQLbase & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
