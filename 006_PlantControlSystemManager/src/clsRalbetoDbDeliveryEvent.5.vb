@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         End If
         ' Null or empty skips the check and is handed back unchanged. Non-empty text is only
         ' returned when the whole string matched.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #Region "Get - DataTable"
