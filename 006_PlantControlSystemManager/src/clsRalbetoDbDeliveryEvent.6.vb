@@ -63,10 +63,10 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             ' pattern limits it to word characters, whitespace, brackets, commas and dots.
             ' "[OrderID] DESC, [DeliveryID]" passes. Quotes, semicolons, dashes and parentheses
             ' fail, and so does an empty string. The check runs before any connection is opened.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
-            strbSQL.Append(" ORDER BY " & strOrderBy)
+            strbSQL.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             'Create and fill the dataset
             Using cnnDbConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -144,10 +144,10 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         Try
             ' Validated before the SQL is built or a connection opened, so a bad sort string costs
             ' no round trip.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
-            Dim strSQL As String = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create and fill the dataset
             Using cnnDbConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -536,10 +536,10 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         Try
             ' Checked before the SQL text is built. The pattern is the same as in the other
             ' sorting methods.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
-            Dim strSQL As String = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] ORDER BY " + strOrderBy
+            Dim strSQL As String = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create and fill the datatable
             Using cmdDbCommand As New SqlCommand(strSQL, scConnection)
