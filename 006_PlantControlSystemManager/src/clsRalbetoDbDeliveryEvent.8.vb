@@ -438,10 +438,8 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
         Try
             ' Allows only word characters, whitespace, square brackets, commas and dots, e.g.
             ' "[PaymentAmount] DESC, [DeliveryID]". Quotes, semicolons, parentheses and dashes
-            ' are rejected before the text reaches the query. Nothing or an empty string
-            ' passes the check but leaves ORDER BY with no items, which SQL Server rejects, so
-            ' callers must name at least one column.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            ' are rejected before the text reaches the query.
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -460,7 +458,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
                 "[GpsLongitude], " & _
                 "[GpsLatitude], " & _
                 "[DeviceID] " & _
-                "FROM [DeliveryEvent] ORDER BY " & strOrderBy
+                "FROM [DeliveryEvent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 scSelect.CommandTimeout = 15
 
@@ -545,7 +543,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
         Try
             ' The check runs before any SQL is built, so an invalid clause fails without a
             ' database round trip.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -573,7 +571,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
             If astrWheres.Count > 0 Then strSelect &= " WHERE " & Join(astrWheres.ToArray, " AND ")
             ' The sort text goes after the WHERE clause because ORDER BY must come last. It is
             ' appended as text because column names cannot be passed as parameters.
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)
@@ -663,7 +661,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Dim dtOutput As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Try
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -693,7 +691,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
                 End If
             Next
             If astrWheres.Count > 0 Then strSelect &= " WHERE " & Join(astrWheres.ToArray, " AND ")
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)
