@@ -700,15 +700,14 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         ' Declare variables
         Dim strSql As String
         ' strOrderBy is placed after ORDER BY exactly as written, so it must be a valid SQL order
-        ' list such as "[ItemIdentifier] DESC". An empty or Nothing value leaves a bare ORDER BY,
-        ' which the server rejects.
+        ' list such as "[ItemIdentifier] DESC".
         Dim dtTable As clsRalbetoDbDeliveryEventItems.clsRalbetoDtDeliveryEventItems
 
         ' Retrieve the data
         Try
 
             ' Build the sql
-            strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & strOrderBy
+            strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -890,7 +889,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             End If
             ' ORDER BY has to come after the optional WHERE, because SQL Server requires the
             ' clauses in that order. It is appended even when no filter was added.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -1047,8 +1046,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
         ' Declare variables
         Dim strParamName As String
-        ' This combines the LIKE filter with a sort. An empty or Nothing order text leaves a bare
-        ' ORDER BY, and the server rejects the query.
+        ' This combines the LIKE filter with a sort.
         Dim strSql As String
         Dim dtTable As clsRalbetoDbDeliveryEventItems.clsRalbetoDtDeliveryEventItems
         Dim aszArguments As New List(Of String)
@@ -1086,7 +1084,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             End If
             ' The sort is appended after the WHERE, for example " WHERE [ItemIdentifier] LIKE
             ' @ItemIdentifier ORDER BY [ItemIdentifier]".
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
