@@ -688,8 +688,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ''' <param name="strOrderBy">A string containing the ORDER BY clause.</param>
     ''' <returns>The unchanged ORDER BY clause.</returns>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' A null or empty clause skips every check below and is handed back exactly as passed.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' These names must match the SELECT column list used throughout this class. A column added
         ' to the queries cannot be sorted on until it is added here too.
         Dim astrColumns() As String = {"DeliveryEventItemID", "DeliveryEventID", "ItemIdentifier"}
