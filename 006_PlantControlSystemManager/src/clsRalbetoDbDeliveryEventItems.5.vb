@@ -58,10 +58,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         strSql &= " WHERE " & Microsoft.VisualBasic.Join(lstWhere.ToArray, " AND ")
       End If
 
-      ' strOrderBy is appended exactly as written and must be a non-empty column list such as
-      ' "[DeliveryEventID], [ItemIdentifier] DESC". An empty value or Nothing leaves a bare ORDER
-      ' BY, and the query then fails and reaches the caller wrapped.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' This command carries no transaction, so it fails if the connection already has a pending
       ' local transaction. Use the overloads that take stTransaction in that case.
@@ -159,7 +156,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       ' The ORDER BY only orders rows that share the given DeliveryEventItemID. strOrderBy follows
       ' the same rules as in GetDataSetLikeSort.
       strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID" & _
-          " ORDER BY " & strOrderBy
+          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -646,9 +643,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       '  Generate SELECT Command SQL
       Dim strSql As String
 
-      ' ORDER BY comes straight after the FROM clause because there is no filter. strOrderBy must
-      ' not be empty.
-      strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & strOrderBy
+      ' ORDER BY comes straight after the FROM clause because there is no filter.
+      strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
@@ -772,7 +768,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, _
           scConnection, _
