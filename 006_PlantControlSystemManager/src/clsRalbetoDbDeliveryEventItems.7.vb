@@ -38,9 +38,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
 			' strOrderBy is appended verbatim after the WHERE clause, so it must be a valid ORDER
-			' BY list such as "[ItemIdentifier] DESC". An empty string leaves a bare ORDER BY, and
-			' the query fails with the wrapped error below.
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			' BY list such as "[ItemIdentifier] DESC".
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -148,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			' This must follow the WHERE clause, because SQL Server rejects ORDER BY placed before
 			' WHERE.
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -207,7 +206,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 	''' </summary>
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, intDeliveryEventItemID As Int32)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & strOrderBy
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -256,7 +255,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & strOrderBy
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -327,7 +326,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -406,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -447,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection, intDeliveryEventItemID As Int32)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & strOrderBy
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -488,7 +487,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & strOrderBy
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
@@ -563,7 +562,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & strOrderBy
+			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
