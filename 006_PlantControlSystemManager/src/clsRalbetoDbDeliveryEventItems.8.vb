@@ -157,10 +157,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         strSelectCmd &= " WHERE " & Join(alWhere.ToArray(), " AND ")
       End If
 
-      ' ORDER BY is always appended after any WHERE, so strOrderBy must name at least one column.
-      ' An empty string leaves a bare ORDER BY and the query fails. It goes into the SQL text as
-      ' written, not as a parameter.
-      strSelectCmd &= " ORDER BY " & strOrderBy
+      ' It goes into the SQL text as written, not as a parameter.
+      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create SqlCommand to select records
       Using cmSelect As New SqlCommand(strSelectCmd, scConnection, stTransaction)
