@@ -5,8 +5,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
     ' Only known columns with an optional direction may be used for sorting
     Private Shared Function CheckedDeltaUpdatesOrderBy(ByVal strOrderBy As String) As String
-        ' A null or empty order is returned unchanged and unchecked.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         For Each strPart As String In strOrderBy.Split(","c)
             ' A part is one of the four columns, bracketed or not, then optionally ASC or DESC in
             ' any case. "PrimaryKey desc, [DeltaID]" passes, but "DeltaID DESC, 1" or any
