@@ -33,9 +33,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
                  strSQL &= " WHERE " & String.Join(" AND ", astrWhere.ToArray)
             End If
 
-            ' strOrderBy is appended exactly as given. An empty string leaves a bare ORDER BY,
-            ' which SQL Server rejects, and that error is returned wrapped.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended exactly as given.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -158,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             End If
 
             ' strOrderBy is appended as given, and an empty string makes the statement invalid.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 
