@@ -45,11 +45,10 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strSql now ends with ORDER BY followed by strOrderBy as given. It must be a complete
-            ' sort list such as "[EmployeeLastName], [EmployeeFirstName]". An empty string leaves
-            ' a bare ORDER BY, which the server rejects.
+            ' sort list such as "[EmployeeLastName], [EmployeeFirstName]".
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 ' The timeout is in seconds. A query running longer than 15 seconds raises
                 ' SqlException, which the handler below wraps.
@@ -177,7 +176,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -255,7 +254,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             ' strOrderBy follows the fixed ID filter and is appended unchanged, as in the other
             ' sort overloads.
-            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & strOrderBy
+            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -327,9 +326,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             Dim strSql As String
 
-            ' strOrderBy is appended unchanged and must be a complete sort list. An empty string
-            ' leaves a bare ORDER BY, which the server rejects.
-            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & strOrderBy
+            ' strOrderBy is appended unchanged and must be a complete sort list.
+            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -431,7 +429,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' At this point the statement ends with "ORDER BY " followed by strOrderBy as
             ' supplied.
@@ -551,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The statement has the form SELECT ... WHERE ... ORDER BY strOrderBy, and the command
             ' is enlisted in stTransaction.
