@@ -541,8 +541,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
         Dim dtEmployee As clsRalbetoDtEmployee
         ' strOrderBy is placed after ORDER BY as it is, so it must be valid sort text such as
-        ' "[EmployeeLastName], [EmployeeFirstName] DESC". An empty string leaves ORDER BY without
-        ' a column, and the statement fails with the wrapped ApplicationException.
+        ' "[EmployeeLastName], [EmployeeFirstName] DESC".
         Try
             ' strSQL string will contain the SQL statement that retrieves the values.
             ' It begins with the SELECT keyword, and then indicates which columns 
@@ -564,7 +563,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                 "[EmployeeCode], " & _
                 "[EmployeePassword] " & _
             "FROM [Employee] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Next, execute the command and fill a strongtyped datatable
             ' (based on the Employee table using the SqlAdapter).
@@ -713,7 +712,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' With no parameters the statement is the whole table sorted by strOrderBy. An empty
             ' strOrderBy makes the statement invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -877,7 +876,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' Appended after WHERE because SQL requires ORDER BY last. An empty strOrderBy leaves
             ' the statement invalid.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -992,7 +991,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                 "[EmployeePasswordSalt], " & _
                 "[EmployeeCode], " & _
                 "[EmployeePassword] " & _
-            "FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & strOrderBy
+            "FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
