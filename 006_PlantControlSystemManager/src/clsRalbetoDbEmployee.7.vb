@@ -16,9 +16,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
         Try
             ' strOrderBy is pasted into the SQL text as it stands and is not sent as a
             ' parameter, so it must already be a valid ORDER BY list such as
-            ' "[EmployeeLastName], [EmployeeFirstName]". An empty string leaves a bare ORDER
-            ' BY, which the server rejects; that error reaches the caller wrapped in the
-            ' ApplicationException below.
+            ' "[EmployeeLastName], [EmployeeFirstName]".
             Dim strSql As String
 
             'prepare command string
@@ -157,7 +155,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place. strOrderBy is raw SQL text here, as in the unfiltered
             ' overload.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
@@ -283,7 +281,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
             ' Appended after the WHERE clause, with strOrderBy taken as SQL text rather than a
             ' parameter.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
@@ -361,7 +359,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             'prepare command string
             strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID" _
-                & " ORDER BY " & strOrderBy
+                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
