@@ -31,9 +31,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended as SQL text, not as a parameter, so it must be an ORDER BY
-            ' list the server accepts, such as "[EmployeePosition] DESC". An empty string leaves
-            ' "ORDER BY " with nothing after it, and the query fails.
-            strSql = strSql & " ORDER BY " & strOrderBy
+            ' list the server accepts, such as "[EmployeePosition] DESC".
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -100,7 +99,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intEmployeePositionID As Int32) As clsRalbetoDtEmployeePosition
         Try
             ' Only strOrderBy is inserted as text. The ID still goes through @EmployeePositionID.
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -158,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsEmployeePosition
         Try
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -238,7 +237,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
             ' The sort is appended after the WHERE clause, so it must be the last part of the
             ' statement.
-            strSql = strSql & " ORDER BY " & strOrderBy
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -326,7 +325,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSql = strSql & " ORDER BY " & strOrderBy
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -381,7 +380,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intEmployeePositionID As Int32) As clsRalbetoDsEmployeePosition
         Try
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
