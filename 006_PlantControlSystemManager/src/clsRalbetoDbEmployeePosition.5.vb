@@ -114,9 +114,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' strOrderBy is placed into the SQL text unchanged, so it must be a valid ORDER BY
-            ' list such as "[EmployeePosition] DESC". An empty string leaves a bare ORDER BY and
-            ' the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' list such as "[EmployeePosition] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -214,7 +213,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -285,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ) As clsRalbetoDtEmployeePosition
 
         Try
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -343,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ) As clsRalbetoDsEmployeePosition
 
         Try
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -434,7 +433,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -667,7 +666,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' strOrderBy is appended unchanged, so it must be a valid ORDER BY list.
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scnConnection.Open()
