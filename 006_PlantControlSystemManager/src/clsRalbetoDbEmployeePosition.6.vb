@@ -130,9 +130,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
       End If
 
       ' strOrderBy is pasted into the SQL as text, not sent as a parameter. It must be a valid
-      ' ORDER BY list such as "[EmployeePosition] DESC". An empty string leaves a bare ORDER BY,
-      ' which SQL Server rejects.
-      strSql &= " ORDER BY " & strOrderBy
+      ' ORDER BY list such as "[EmployeePosition] DESC".
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -273,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -375,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
                " WHERE [EmployeePositionID] = @EmployeePositionID" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -469,7 +468,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePosition], " & _
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -585,7 +584,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -709,7 +708,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -798,7 +797,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
                " WHERE [EmployeePositionID] = @EmployeePositionID" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -885,7 +884,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePosition], " & _
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
-               " ORDER BY " & strOrderBy
+               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
