@@ -444,12 +444,11 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
       ' Only word characters, square brackets, whitespace, commas and dots pass. For example,
       ' "[FreightCompanyDescription] DESC, FreightCompanyID" is accepted, while a semicolon,
       ' quote, hyphen or parenthesis is rejected.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      ' Nothing skips the check and an empty string matches it. Both leave ORDER BY with no
-      ' column, which the server rejects.
-      strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & strOrderBy
+      ' Nothing skips the check and an empty string matches it.
+      strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -552,11 +551,11 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         strSql &= " WHERE " & Join(arlParamList.ToArray, " AND ")
       End If
       ' Checked before the sort text is appended, so a rejected sort never reaches the statement.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
       ' The sort always follows the WHERE clause, so this order of appending must be kept.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -667,10 +666,10 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         strSql &= " WHERE " & Join(arlParamList.ToArray, " AND ")
       End If
       ' Same allowed characters as GetDataTableSort; Nothing and empty strings pass here too.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
