@@ -425,13 +425,12 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                     As clsRalbetoDbFreightCompany.clsRalbetoDtFreightCompany
             Try
                 ' strOrderBy goes into the SQL text as given. It must be a valid ORDER BY list for
-                ' these columns, e.g. "[FreightCompanyDescription] DESC". An empty string leaves
-                ' "ORDER BY " dangling, and the query fails.
+                ' these columns, e.g. "[FreightCompanyDescription] DESC".
                 Dim strSQL As String = _
                         "SELECT " & _
                                 "[FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] " & _
                         "FROM [FreightCompany] " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -540,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
                 ' ORDER BY has to follow the WHERE clause, so it is appended only after the
                 ' filters.
-                strSQL &= " ORDER BY " & strOrderBy
+                strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -656,7 +655,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
                 ' Appended after the WHERE clause, which SQL requires. strOrderBy goes into the
                 ' SQL text as given.
-                strSQL &= " ORDER BY " & strOrderBy
+                strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -731,7 +730,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                                 "[FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] " & _
                         "FROM [FreightCompany] " & _
                         "WHERE [FreightCompanyID] = @FreightCompanyID " & _
-                        "ORDER BY " & strOrderBy
+                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
