@@ -40,11 +40,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
         strSql &= " WHERE " & Join(aList.ToArray, " AND ")
       End If
 
-      ' strOrderBy goes into the SQL text as written, so it must be a non-empty ORDER BY list
-      ' such as "[TimeStampUTC] DESC". An empty or malformed value fails at Fill and comes back
-      ' as the ApplicationException below. It is appended after the WHERE clause because SQL
-      ' requires that order.
-      strSql &= " ORDER BY " & strOrderBy
+      ' An empty or malformed value fails at Fill and comes back as the ApplicationException
+      ' below. It is appended after the WHERE clause because SQL requires that order.
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -165,7 +163,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
 
 
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -229,7 +227,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       Dim strSql As String     ' The SQL statement to be used
 
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-         " FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & strOrderBy
+         " FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -606,7 +604,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       Dim strSql As String
 
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-         " FROM [Gps] ORDER BY " & strOrderBy
+         " FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -702,9 +700,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
 
 
-      ' strOrderBy is inserted as written after any WHERE clause, so an empty value leaves a
-      ' bare ORDER BY that fails at Fill.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
