@@ -17,10 +17,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		' they come back unchanged. Word characters, whitespace, brackets, commas and dots are
 		' allowed. So "[TimeStampUTC] DESC, DeviceName" passes, while "Latitude -- x" fails on the
 		' hyphens.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 		End If
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 
 	'Get the datatable with a WHERE clause. Uses LIKE for all string comparisons.
