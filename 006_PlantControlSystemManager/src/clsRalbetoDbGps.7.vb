@@ -87,9 +87,8 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
 			' ORDER BY has to follow the WHERE clause, so it is appended last. strOrderBy is
-			' inserted as raw SQL text, for example "[TimeStampUTC] DESC, [GpsID]". An empty value
-			' leaves a bare "ORDER BY", the query fails, and the error is wrapped below.
-			strSql += " ORDER BY " & strOrderBy
+			' inserted as raw SQL text, for example "[TimeStampUTC] DESC, [GpsID]".
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
@@ -182,7 +181,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
@@ -242,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & strOrderBy
+					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
 				Using sqlCmd As New SqlCommand(strSql, sqlConn)
@@ -294,7 +293,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] ORDER BY " & strOrderBy
+					" FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				Using sqlDA As New SqlDataAdapter(sqlCmd)
@@ -362,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddRange(aspParams)
@@ -435,7 +434,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & strOrderBy
+			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddRange(aspParams)
@@ -480,7 +479,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & strOrderBy
+					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddWithValue("@GpsID", intGpsID)
@@ -527,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] ORDER BY " & strOrderBy
+					" FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection, stTransaction)
 				sqlCmd.CommandTimeout = 15
 				Using sqlDA As New SqlDataAdapter(sqlCmd)
