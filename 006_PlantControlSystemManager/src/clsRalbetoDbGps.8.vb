@@ -42,9 +42,8 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 strSQL &= " WHERE " & Join(astrConditions.ToArray(), " AND ")
             End If
 
-            ' strOrderBy is appended as written, for example "[TimeStampUTC] DESC". It must name
-            ' at least one column, or "ORDER BY" alone is a syntax error.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' strOrderBy is appended as written, for example "[TimeStampUTC] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -160,7 +159,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 strSQL &= " WHERE " & Join(astrConditions.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
