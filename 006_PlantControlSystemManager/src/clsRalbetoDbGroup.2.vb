@@ -14,13 +14,13 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     ' Nothing passes through unchanged. Letters, digits, underscores, whitespace, commas, dots and
     ' square brackets are allowed, so "GroupName DESC, [GroupID]" passes, while quotes,
     ' semicolons, dashes and parentheses are rejected.
-    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Callers build their SQL inside a Try before opening a connection. This is raised before
       ' any connection is opened and reaches the caller wrapped in that method's
       ' ApplicationException.
       Throw New ApplicationException("Invalid sort order: " & strOrderBy)
     End If
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
   ''' <summary>
