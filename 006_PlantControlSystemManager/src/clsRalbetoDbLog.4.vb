@@ -554,13 +554,11 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
         ' Only word characters, brackets, dots, commas and white space are allowed, so
         ' "fldLogID DESC" passes while quotes, semicolons, dashes and parentheses fail.
-        ' Nothing and "" pass unchecked, so callers must give at least one column, since ORDER
-        ' BY cannot be empty.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged, without trimming or quoting.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
