@@ -827,12 +827,12 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' characters, brackets, dots, whitespace and commas pass. "[fldLogTypeDescription] DESC,
         ' fldLogTypeID" passes; any quote, semicolon, parenthesis or dash fails. Nothing skips the
         ' check and is returned as it came.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged; it is either Nothing or made only of the allowed
         ' characters.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
