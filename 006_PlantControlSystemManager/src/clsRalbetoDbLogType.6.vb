@@ -106,10 +106,8 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Next
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' The sort text is appended exactly as given, so it has to be valid ORDER BY syntax,
-            ' e.g. "[fldLogTypeDescription], [fldLogTypeID] DESC". An empty or Nothing value
-            ' leaves a bare "ORDER BY", which SQL Server rejects; that surfaces as the wrapped
-            ' ApplicationException.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' e.g. "[fldLogTypeDescription], [fldLogTypeID] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -213,7 +211,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY is appended only after the WHERE clause, because SQL Server requires WHERE
             ' to come first.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -438,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], " & _
                 "[fldLogTypeActive] FROM [LogType]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As New SqlCommand(strSQL, cnMain)
@@ -524,7 +522,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Next
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' Appended after the WHERE clause, which SQL Server requires to come first.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -619,7 +617,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         spParam.ParameterName)
             Next
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -686,7 +684,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], " & _
                 "[fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As New SqlCommand(strSQL, cnMain)
