@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' (three words) and "Name" (unknown column) throw.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 
         ' Stored upper-case because the candidate word is upper-cased before lookup, which makes
         ' matching case-insensitive. Adding a column to the SELECT lists below does not make it
