@@ -129,11 +129,10 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             If lstWhere.Count > 0 Then strSqlStatement &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             'Add order by clause
-            strSqlStatement &= " ORDER BY " & strOrderBy
+            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strOrderBy is appended unchanged after the WHERE clause and must be a valid sort
-            ' list such as "[OrderTemplateDescription] DESC". An empty string leaves a bare
-            ' ORDER BY and fails at the server.
+            ' list such as "[OrderTemplateDescription] DESC".
             Using scCommand As New SqlCommand(strSqlStatement, scConnection)
                 scCommand.CommandTimeout = 15
 
@@ -220,10 +219,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             'Return dataset
             'SELECT [columnname] FROM [table] WHERE [columnname] = @param
 
-            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & strOrderBy
+            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
-            ' strOrderBy is appended unchanged and must be a non-empty sort list. An empty
-            ' string leaves a bare ORDER BY and the query fails.
             Using scCommand As New SqlCommand(strSqlStatement, scConnection)
                 scCommand.CommandTimeout = 15
 
@@ -689,9 +686,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDbOrderTemplates.clsRalbetoDtOrderTemplates
 
         Try
-            ' strOrderBy is appended unchanged and must be a non-empty sort list, or the
-            ' statement fails at the server.
-            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & strOrderBy
+            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -803,10 +798,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             If lstWhere.Count > 0 Then strSqlStatement &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             'Add order by clause
-            strSqlStatement &= " ORDER BY " & strOrderBy
+            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
-            ' strOrderBy must be a non-empty sort list. An empty one leaves a bare ORDER BY
-            ' and the query fails.
             Using scCommand As New SqlCommand(strSqlStatement, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
 
