@@ -34,10 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
-            ' strOrderBy is appended verbatim, so it must be a non-empty, valid ORDER BY
-            ' expression such as "[OrderTemplateDescription]". An empty value leaves a bare ORDER
-            ' BY and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -139,7 +136,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
