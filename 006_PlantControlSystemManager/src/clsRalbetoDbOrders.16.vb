@@ -21,8 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                                                    ByVal stTransaction As SqlClient.SqlTransaction, _
                                                    ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsOrders
       ' Returns rows matching every parameter by equality, ordered by strOrderBy. strOrderBy is
-      ' inserted into the SQL text as written, for example "[OrderedDate] DESC, [OrderNo]". An
-      ' empty value leaves a bare ORDER BY, which the server rejects as a syntax error.
+      ' inserted into the SQL text as written, for example "[OrderedDate] DESC, [OrderNo]".
       Try
          ' Build the SQL SELECT command
          Dim strSQL As String
@@ -64,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Place optional ORDER BY clause at the end of the SELECT command
-         strSQL = strSQL & " ORDER BY " & strOrderBy
+         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create the data adapter using the SQL SELECT command and database connection
          Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -183,8 +182,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                                                        ByVal scConnection As SqlClient.SqlConnection, _
                                                        ByVal stTransaction As SqlClient.SqlTransaction, _
                                                        ByVal ParamArray aspParams As SqlClient.SqlParameter()) As clsRalbetoDsOrders
-      ' Combines the LIKE filtering of GetDataSetLike with the caller's ORDER BY text. strOrderBy
-      ' must be non-empty for the same reason as in GetDataSetSort.
+      ' Combines the LIKE filtering of GetDataSetLike with the caller's ORDER BY text.
       Try
          ' Build the SQL SELECT command
          Dim strSQL As String
@@ -217,7 +215,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Place optional ORDER BY clause at the end of the SELECT command
-         strSQL = strSQL & " ORDER BY " & strOrderBy
+         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create the data adapter using the SQL SELECT command and database connection
          Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -548,8 +546,6 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
       Try
          ' Build the SQL SELECT command
          Dim strSQL As String
-         ' The ORDER BY text goes straight into the SQL, so strOrderBy must be valid SQL column
-         ' ordering text and must not be empty.
          strSQL = "SELECT [OrderID], [EmployeeID], [OrderedDate], [OrderInstructions], [OrderPackaged], " & _
                   "[OrderPickup], [OrderCheckoutDate], [OrderInactive], [OrderNo], [OrderHalfPackaged], " & _
                   "[CompanyID], [OrderNote], [OrderDelivery], [OrderAccountID], [OrderReady], " & _
@@ -560,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                   "[OrderSource], [OrderTotalInc], [OrderCreditID], [OrderFreshCarton], [OrderFrozenCarton], " & _
                   "[OrderPalletCount], [OrderIsFromStore] " & _
                   "FROM [Orders] " & _
-                  "ORDER BY " & strOrderBy
+                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create the data connection using the SQL connection string
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -706,7 +702,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Add optional ORDER BY clause to the SQL SELECT command
-         strSQL = strSQL & " ORDER BY " & strOrderBy
+         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Create the data connection using the SQL connection string
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
