@@ -452,8 +452,6 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtOrdersDetails
         Dim dtReturn As clsRalbetoDtOrdersDetails
         Try
-            ' Nothing or an empty string passes this loop but leaves "ORDER BY " with no
-            ' expression, which the server rejects.
             For Each chrOrderBy As Char In If(strOrderBy, String.Empty)
                 If Not (Char.IsLetterOrDigit(chrOrderBy) OrElse " ,_[].".IndexOf(chrOrderBy) >= 0) Then
                     ' This ArgumentException is caught below and reaches the caller wrapped in an
@@ -469,7 +467,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                         & ", [OrderItemNote], [OrderItemQuantity]" _
                         & ", [OrderDetailsID], [OrderItemPickInfo]" _
                         & ", [OrderItemStatusCode], [OrderItemReady]" _
-                        & " FROM [OrdersDetails] ORDER BY " & strOrderBy
+                        & " FROM [OrdersDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnMain As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As SqlCommand = New SqlCommand(strCommand, cnMain)
