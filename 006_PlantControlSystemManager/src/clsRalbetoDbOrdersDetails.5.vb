@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                               "[OrderItemStatusCode], " & _
                               "[OrderItemReady] " & _
                            "FROM [OrdersDetails] " & _
-                           "ORDER BY " & strOrderBy
+                           "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -749,7 +749,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
       ' If we have something, add it to the SQL.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' Add the 'order by' clause
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -887,7 +887,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
       ' If we have something, add it to the SQL.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' Add the order by
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)
