@@ -16,14 +16,14 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
 
 		' Only allow column names, brackets, dots, commas and sort keywords.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			' This is raised inside the caller's Try block, so it reaches the caller wrapped in
 			' the caller's own ApplicationException, with this message appended.
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 
 		' Nothing is returned unchanged, and an empty string also matches the pattern.
-		Return strOrderBy
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 	End Function
 
