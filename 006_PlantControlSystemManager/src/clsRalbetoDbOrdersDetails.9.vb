@@ -63,9 +63,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
             ' The sort text is appended as given and must be a valid ORDER BY list, such as
-            ' "[OrderID], [ProductID] DESC". An empty string leaves a bare ORDER BY and the query
-            ' fails.
-            strSql &= " ORDER BY " & strOrderBy
+            ' "[OrderID], [ProductID] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -208,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 " FROM [OrdersDetails]" & _
                 " WHERE [OrderID] = @OrderID" & _
                 " AND [ProductID] = @ProductID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -324,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ", [OrderItemStatusCode]" & _
                 ", [OrderItemReady]" & _
                 " FROM [OrdersDetails]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -450,7 +449,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -586,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -696,7 +695,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 " FROM [OrdersDetails]" & _
                 " WHERE [OrderID] = @OrderID" & _
                 " AND [ProductID] = @ProductID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -804,7 +803,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ", [OrderItemStatusCode]" & _
                 ", [OrderItemReady]" & _
                 " FROM [OrdersDetails]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -931,7 +930,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
