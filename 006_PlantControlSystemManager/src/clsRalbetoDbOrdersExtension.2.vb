@@ -185,9 +185,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             Dim strSelect As String
 
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list, such as
-            ' "[OrderID] DESC". An empty string leaves a bare "ORDER BY", which fails as a syntax
-            ' error and is reported as an ApplicationException.
-            strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension] ORDER BY " & strOrderBy
+            ' "[OrderID] DESC".
+            strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -295,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria are
             ' joined.
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -406,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 strSelect = strSelect & " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -483,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
             strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension]" & _
                         " WHERE [OrderExtensionID] = @OrderExtensionID" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -559,7 +558,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             Dim strSelect As String
 
             strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension]" & _
-                        " ORDER BY " & strOrderBy
+                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -661,7 +660,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 strSelect = strSelect & " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & strOrderBy
+            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
