@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 End If
             Next c
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function 'ValidateOrderBy
 
     ''' <summary>
