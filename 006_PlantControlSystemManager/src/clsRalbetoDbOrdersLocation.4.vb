@@ -543,9 +543,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                 End If
             Next
         End If
-        ' Nothing and an empty string are returned unchanged. The caller's query then ends in
-        ' "ORDER BY " with no column, and the server rejects it.
-        Return strOrderBy
+        ' Nothing and an empty string are returned unchanged.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
