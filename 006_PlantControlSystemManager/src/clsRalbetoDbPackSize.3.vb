@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 				", [PackSizeEnabled]" & _
 				 " FROM [PackSize]" & _
 				 " WHERE [PackSizeID] = @PackSizeID" & _
-				 " ORDER BY " & strOrderBy
+				 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 			", [PackSizeDescription]" & _
 			", [PackSizeEnabled]" & _
 			" FROM [PackSize]" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Try
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -272,9 +272,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 				' ORDER BY must come after the WHERE clause. strOrderBy is placed in the statement
 				' as given and must be a valid ORDER BY list, such as "[PackSizeDescription]
-				' DESC". An empty string leaves a bare ORDER BY, which fails when executed and
-				' reaches the caller as ApplicationException.
-				strSQL &= " ORDER BY " & strOrderBy
+				' DESC".
+				strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 					cnConnection.Open()
@@ -407,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 				End If
 
 				' Appended last so the ORDER BY follows any WHERE clause.
-				strSQL &= " ORDER BY " & strOrderBy
+				strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 					cnConnection.Open()
@@ -508,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 			", [PackSizeEnabled]" & _
 			" FROM [PackSize]" & _
 			" WHERE [PackSizeID] = @PackSizeID" & _
-			" ORDER BY " & strOrderBy
+			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
 			Try
