@@ -631,8 +631,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         ' "PaymentName DESC, [PaymentTypeID]" is accepted and returned as is, while text holding a
         ' semicolon, quote, dash or parenthesis throws before any query is built. An empty string
         ' also matches.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        Return strOrderBy
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
