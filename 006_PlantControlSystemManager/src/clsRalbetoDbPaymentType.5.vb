@@ -351,10 +351,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             ' fails the "+", and Nothing makes IsMatch throw; both come back wrapped by the catch
             ' below. The pattern does not check that the columns exist, so an unknown name fails
             ' at the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy
+            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -462,10 +462,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             End If
             ' This is the same pattern check as the other sort routines. It runs before any
             ' command is created, so a rejected order string never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -582,10 +582,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             End If
             ' The order string is checked only after the WHERE clause is built. Either check can
             ' still reject the call before the query runs.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -658,11 +658,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         Try
             Dim strSql As String
             ' Sorting applies only among the rows that carry this one ID.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType]" & _
-                     " WHERE [PaymentTypeID] = @PaymentTypeID ORDER BY " & strOrderBy
+                     " WHERE [PaymentTypeID] = @PaymentTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -732,10 +732,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             Dim strSql As String
             ' This is the same order-string rule as GetDataTableSort: word characters, brackets,
             ' dots, commas and spaces only.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\., ]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy
+            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
