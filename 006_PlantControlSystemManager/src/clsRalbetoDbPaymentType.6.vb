@@ -934,11 +934,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         ' parenthesis raises an ArgumentException. The clause is spliced into the SQL text as it
         ' stands, and this pattern is the only check it gets, so widen it with care. Nothing is
         ' returned without being checked.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\]\.,]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged. It is not rewritten, bracketed or quoted.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
