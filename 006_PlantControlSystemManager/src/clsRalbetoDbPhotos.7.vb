@@ -71,9 +71,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             ' clauses.
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' strOrderBy is appended as raw SQL text, not as a parameter, so it must be a valid
-            ' column list such as "[TimeStamp] DESC". Nothing or an empty string leaves a bare
-            ' ORDER BY, and the query fails when executed.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' column list such as "[TimeStamp] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' stTransaction may be Nothing. When it is given, it must belong to scConnection and
             ' that connection must be open, or executing the command throws
             ' InvalidOperationException.
@@ -175,7 +174,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[CompanyName] " & _
                                    "FROM [Photos] " & _
                                    "WHERE [PhotoID] = @PhotoID " & _
-                                   "ORDER BY " & strOrderBy
+                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 ' An ID with no row returns an empty table, not Nothing.
@@ -255,7 +254,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[ReturnID], " & _
                                         "[CompanyName] " & _
                                     "FROM [Photos] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 Using sdaFill As New SqlDataAdapter(scmdFill)
@@ -367,7 +366,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' The sort text is added after the WHERE clause. It is raw SQL and must name valid
             ' columns.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 scmdFill.Parameters.AddRange(aspParams)
@@ -484,9 +483,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
-            ' strOrderBy must be a valid, non-empty column list, because it is appended as SQL
-            ' text.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 scmdFill.Parameters.AddRange(aspParams)
@@ -742,8 +739,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
     ''' <param name="strOrderBy">Columns to sort by.</param>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
-            ' strOrderBy is appended as raw SQL text after FROM. Nothing or an empty string leaves
-            ' a bare ORDER BY that fails.
+            ' strOrderBy is appended as raw SQL text after FROM.
             Dim strSQL As String = "SELECT " & _
                                         "[PhotoID], " & _
                                         "[VehicleID], " & _
@@ -756,7 +752,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[ReturnID], " & _
                                         "[CompanyName] " & _
                                     "FROM [Photos]" & _
-                                    " ORDER BY " & strOrderBy
+                                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' This is a separate connection that is not tied to any caller transaction.
             Using scnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scnConnection.Open()
