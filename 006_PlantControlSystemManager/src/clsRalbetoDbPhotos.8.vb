@@ -34,9 +34,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             ' column included. Each extra parameter is joined with AND and narrows the result.
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
             ' strOrderBy is pasted into the SQL text as-is and must be a valid ORDER BY list such
-            ' as "[TimeStamp] DESC". An empty or Nothing value leaves a bare ORDER BY, and the
-            ' server rejects the query.
-            strSql &= " ORDER BY " & strOrderBy
+            ' as "[TimeStamp] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -138,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -199,7 +198,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
                           & " WHERE [PhotoID] = @PhotoID" _
-                          & " ORDER BY " & strOrderBy
+                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -259,7 +258,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         Try
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
-                          & " ORDER BY " & strOrderBy
+                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -322,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 lstrFields.Add("[" & parm.ParameterName.Trim(New Char() {"@"c}) & "] = " & parm.ParameterName)
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -397,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -447,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
                           & " WHERE [PhotoID] = @PhotoID" _
-                          & " ORDER BY " & strOrderBy
+                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@PhotoID", intPhotoID)
@@ -502,7 +501,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         Try
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
-                          & " ORDER BY " & strOrderBy
+                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -571,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 lstrFields.Add("[" & parm.ParameterName.Trim(New Char() {"@"c}) & "] = " & parm.ParameterName)
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
