@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
             ' ORDER BY must follow WHERE in the statement. The check above runs first, so a
             ' rejected clause never reaches the server.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Create the command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
