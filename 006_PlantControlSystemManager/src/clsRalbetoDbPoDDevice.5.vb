@@ -21,14 +21,14 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             ' brackets, whitespace, commas and dots. "[DeviceName] DESC, [DeviceID]" passes, while
             ' text with a semicolon, quote, hyphen or parenthesis is rejected, and so is an empty
             ' string.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This throw is inside the Try, so the caller receives it wrapped in a second
                 ' ApplicationException by the general handler below.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] " & _
                      "WHERE [DeviceID] = @DeviceID" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 ' A query still running after 15 seconds fails with a timeout, which is wrapped
                 ' like any other error.
@@ -379,11 +379,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
             Dim strSQL As String
 
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice]" & _
-                     " ORDER BY " & strOrderBy
+                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 Using daDataAdapter As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -467,10 +467,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
             ' The sort text is checked after the WHERE clause is built but before anything is sent
             ' to the server.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -562,10 +562,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 strWhereClause = Join(lstrConditions.ToArray, " AND ")
                 strSQL = strSQL & " WHERE " & strWhereClause
             End If
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
