@@ -32,8 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
 
             ' strOrderBy goes into the statement exactly as given, so it must be a valid ORDER BY
-            ' list over these columns, such as "[DeviceName], [DeviceID] DESC". An empty string
-            ' leaves a bare ORDER BY and the command fails.
+            ' list over these columns, such as "[DeviceName], [DeviceID] DESC".
             Dim sSQLstring As String
 
             ' Set SQL SELECT to retrieve a typed DataTable to the database
@@ -46,7 +45,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLatitude] " & _
     "FROM [PoDDevice] " & _
     "WHERE [DeviceID] = @DeviceID " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand(sSQLstring, scConnection, stTransaction)
@@ -168,7 +167,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         ' transaction.
         Try
             ' strOrderBy is appended as given and must be a valid ORDER BY list of these columns.
-            ' An empty string leaves a bare ORDER BY and the command fails.
             Dim sSQLstring As String = _
 "SELECT " & _
         "[DeviceID], " & _
@@ -177,7 +175,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLongitude], " & _
         "[LastLatitude] " & _
     "FROM [PoDDevice] " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -367,7 +365,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & strOrderBy
+            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -562,7 +560,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & strOrderBy
+            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -993,7 +991,6 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         ' Like Fill, on its own connection, with the rows ordered by strOrderBy.
         Try
             ' strOrderBy is appended as given and must be a valid ORDER BY list of these columns.
-            ' An empty string leaves a bare ORDER BY and the command fails.
             Dim sSQLstring As String = _
 "SELECT " & _
         "[DeviceID], " & _
@@ -1002,7 +999,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLongitude], " & _
         "[LastLatitude] " & _
 "FROM [PoDDevice] " & _
-    "ORDER BY " & strOrderBy
+    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and open a connection
             Using scConnection As New SqlClient.SqlConnection( _
@@ -1183,7 +1180,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & strOrderBy
+            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create and open a connection
             Using scConnection As New SqlClient.SqlConnection( _
