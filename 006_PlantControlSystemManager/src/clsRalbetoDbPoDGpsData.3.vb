@@ -110,9 +110,8 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             End If
 
             ' The sort text is appended verbatim and must come after the WHERE clause. It must be
-            ' a valid sort list such as "[TimestampUTC] DESC". Nothing or an empty string leaves a
-            ' bare ORDER BY, and the query then fails with the wrapped ApplicationException.
-            strSQL &= " ORDER BY " + strOrderBy
+            ' a valid sort list such as "[TimestampUTC] DESC".
+            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -175,7 +174,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
 
             ' The sort text follows the key filter verbatim; the same rules for strOrderBy apply
             ' as in the filtered variants.
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + strOrderBy
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -238,7 +237,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
 
             ' With no filter, the whole table is sorted on the server and loaded into memory.
             ' Nothing or an empty strOrderBy makes the query fail.
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + strOrderBy
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -323,7 +322,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             If astrParamEntries.Count > 0 Then strSQL &= " WHERE " & Join(astrParamEntries.ToArray, " AND ")
             ' The sort must follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " + strOrderBy
+            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -414,7 +413,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             If astrParamEntries.Count > 0 Then strSQL &= " WHERE " & Join(astrParamEntries.ToArray, " AND ")
 
             ' The sort text is appended verbatim after the optional WHERE clause.
-            strSQL &= " ORDER BY " + strOrderBy
+            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -473,7 +472,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + strOrderBy
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
