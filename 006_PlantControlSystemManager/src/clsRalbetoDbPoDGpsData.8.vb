@@ -40,9 +40,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 			Next spParam
 			' With no parameters there is no WHERE clause, so every row of the table is loaded.
 			If aslWhere.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", aslWhere.ToArray)
-			' strOrderBy is appended as written, so it must be a complete ORDER BY expression. An
-			' empty string leaves "ORDER BY" with nothing after it, which SQL Server rejects.
-			strSql &= " ORDER BY " & strOrderBy
+			' strOrderBy is appended as written, so it must be a complete ORDER BY expression.
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create SQL command
 			Using cmData As New SqlCommand(strSql, scConnection, stTransaction)
@@ -148,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 				End If
 			Next spParam
 			If aslWhere.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", aslWhere.ToArray)
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create SQL command
 			Using cmData As New SqlCommand(strSql, scConnection, stTransaction)
