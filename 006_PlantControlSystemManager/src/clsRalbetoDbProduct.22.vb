@@ -98,9 +98,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' The ORDER BY must come after the WHERE clause, so it is appended only once the
             ' filter is built. strOrderBy is inserted as given and must be a valid list such as
-            ' "ProductDescription, ProductID DESC". An empty value leaves a bare ORDER BY, which
-            ' the server rejects.
-            strCommandText &= " ORDER BY " & strOrderBy
+            ' "ProductDescription, ProductID DESC".
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Disposing the command and adapter does not close or dispose scConnection; the caller
             ' keeps ownership of the connection and transaction.
@@ -236,8 +235,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
     As clsRalbetoDtProduct
 
         Try
-            ' Same single-ID filter as GetDataTable. strOrderBy is appended as given after the
-            ' WHERE clause, and an empty value leaves a bare ORDER BY that the server rejects.
+            ' Same single-ID filter as GetDataTable.
             Dim strCommandText As String = "SELECT " & _
                     "[ProductID], [ProductPLUCode], [ProductTypeID], " & _
                     "[ProductDescription], [ProductPackagingID], [ProductPrice], " & _
@@ -264,7 +262,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     "[ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] " & _
                     "FROM [Product] " & _
                     "WHERE [ProductID] = @ProductID" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -382,8 +380,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
         Try
 
-            ' Every row is loaded, sorted by strOrderBy as given. An empty value leaves a bare
-            ' ORDER BY that the server rejects.
+            ' Every row is loaded, sorted by strOrderBy as given.
             Dim strCommandText As String = "SELECT " & _
                     "[ProductID], [ProductPLUCode], [ProductTypeID], " & _
                     "[ProductDescription], [ProductPackagingID], [ProductPrice], " & _
@@ -409,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     "[ProductCustomText3], [ProductCustomText4], [ProductCustomText5], " & _
                     "[ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] " & _
                 "FROM [Product]" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -599,7 +596,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' The sort is appended after the WHERE clause. Adding it before the filter loop would
             ' put WHERE after ORDER BY and break the statement.
-            strCommandText &= " ORDER BY " & strOrderBy
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -804,7 +801,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' The ORDER BY is appended only after the WHERE clause is complete, because the server
             ' requires that order.
-            strCommandText &= " ORDER BY " & strOrderBy
+            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
