@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
       strSql = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], " &
        "[ProductAreaSortOrder] " &
        "FROM [ProductArea] " &
-       "ORDER BY " & strOrderBy
+       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
       If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
