@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' Only word characters, brackets, whitespace, commas and periods pass. Empty text,
                 ' quotes, semicolons, parentheses and operators are rejected. A Nothing strOrderBy
                 ' makes Regex.IsMatch throw ArgumentNullException, which is wrapped the same way.
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             ' Must follow the WHERE clause, since SQL requires ORDER BY last. Example:
             ' "[ProductAreaSortOrder] DESC, [ProductAreaDescription]" passes and is appended as
             ' written.
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Connect to the Database
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -220,12 +220,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Appended after the WHERE clause. Example: "ProductAreaSortOrder" sorts by that
             ' column ascending.
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Connect to the Database
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -295,10 +295,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & strOrderBy
+            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Connect to the Database
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -363,10 +363,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & strOrderBy
+            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Fill the DataSet
             Using scCommand As SqlCommand = New SqlCommand(strSQLStatement, scConnection)
                 scCommand.CommandTimeout = 15
@@ -458,10 +458,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Fill the DataSet
             Using scCommand As SqlCommand = New SqlCommand(strSQLStatement, scConnection)
                 scCommand.CommandTimeout = 15
@@ -547,10 +547,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement &= " ORDER BY " & strOrderBy
+            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Fill the DataSet
             Using scCommand As SqlCommand = New SqlCommand(strSQLStatement, scConnection)
                 scCommand.CommandTimeout = 15
@@ -610,10 +610,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & strOrderBy
+            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Fill the DataSet
             Using scCommand As SqlCommand = New SqlCommand(strSQLStatement, scConnection)
                 scCommand.CommandTimeout = 15
@@ -674,10 +674,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]+$") Then
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & strOrderBy
+            strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' Fill the DataSet
             Using scCommand As SqlCommand = New SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
