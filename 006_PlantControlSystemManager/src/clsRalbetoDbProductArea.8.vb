@@ -19,8 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                              ByVal scConnection As SqlClient.SqlConnection, _
                              ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
     ' Column names come from the parameter names, so each name minus "@" must be a ProductArea
-    ' column. strOrderBy is appended as given and must not be empty, or the query ends in a bare
-    ' ORDER BY and fails.
+    ' column.
     Try
       '
       ' Create the fields and join them together with AND
@@ -55,7 +54,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
       End If
       '
       'add order by
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         cmdTemp.CommandTimeout = 15
@@ -168,7 +167,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
                            ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
-    ' Same filter rules as FillLike, followed by ORDER BY. strOrderBy must not be empty.
+    ' Same filter rules as FillLike, followed by ORDER BY.
     Try
       '
       ' Create the fields and join them together with AND
@@ -200,7 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         strSql &= " WHERE " & Join(astrFields.ToArray(), " AND ")
       End If
       'add sort order
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         cmdTemp.CommandTimeout = 15
