@@ -23,9 +23,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' The Nothing test comes first because Regex.IsMatch throws on Nothing. The pattern
             ' allows only word characters, brackets, whitespace, commas and dots. "[CompanyID]
-            ' DESC, ProductID" passes, while quotes, semicolons, hyphens and parentheses fail. An
-            ' empty string also passes and leaves a bare "ORDER BY", which the server rejects.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            ' DESC, ProductID" passes, while quotes, semicolons, hyphens and parentheses fail.
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw sits inside the Try, so the general Catch below wraps it again.
                 ' Callers receive an ApplicationException whose InnerException is this one.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -134,7 +133,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' Same ORDER BY rule as GetDataTableSort: Nothing is rejected, and an empty string
             ' passes but fails at the server.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " _
@@ -276,7 +275,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             End If
             ' This check runs after the WHERE text is built, so a bad parameter name is reported
             ' before a bad sort clause.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Example: strOrderBy "CompanyID, ProductID" with one parameter "@ProductID" gives
@@ -420,7 +419,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 strSQL = String.Concat(strSQL, " WHERE ", Join(liConditions.ToArray, " AND "))
             End If
             ' Checked after the WHERE text is built, as in GetDataSetSort.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = String.Concat(strSQL, " ORDER BY ", strOrderBy)
@@ -523,7 +522,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
         Try
 
             ' The sort is applied only to the rows matching both keys.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " _
