@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & strOrderBy
+            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The connection is disposed at End Using even when Open or Fill throws.
             Using myConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns the matching records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & strOrderBy
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 myConnection.Open()
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns all records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & strOrderBy
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & strOrderBy
+            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & strOrderBy
+            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns the matching records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & strOrderBy
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns all records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & strOrderBy
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 myCommand.CommandTimeout = 15
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & strOrderBy
+            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 myCommand.CommandTimeout = 15
