@@ -30,12 +30,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          Dim strSql As String
 
          ' strOrderBy is inserted as literal SQL text, not as a parameter, so it must be a
-         ' valid sort list such as "[ProductGroupDescription] ASC". An empty string or Nothing
-         ' leaves a bare ORDER BY, which SQL Server rejects as a syntax error.
+         ' valid sort list such as "[ProductGroupDescription] ASC".
          strSql = _
             "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] " & _
             "FROM [ProductGroup] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -218,9 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          End If
 
          ' T-SQL requires ORDER BY after WHERE, so it is appended only after the filters.
-         ' strOrderBy is literal text; an empty value leaves a bare ORDER BY and the command
-         ' fails.
-         strSql = strSql & " ORDER BY " & strOrderBy
+         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -403,9 +400,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             strSql = strSql & " WHERE " & Join(strTempList, " AND ")
          End If
 
-         ' The ORDER BY must come after the WHERE clause. strOrderBy is inserted verbatim, so
-         ' an empty value produces a bare ORDER BY that SQL Server rejects.
-         strSql = strSql & " ORDER BY " & strOrderBy
+         ' The ORDER BY must come after the WHERE clause.
+         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -848,12 +844,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
          Dim strSql As String
 
-         ' strOrderBy is literal SQL text, for example "[ProductGroupDescription]"; an empty
-         ' value leaves a bare ORDER BY that SQL Server rejects.
          strSql = _
             "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] " & _
             "FROM [ProductGroup] " & _
-            "ORDER BY " & strOrderBy
+            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' Disposing the connection at End Using closes it on every path, including failures
          ' inside Fill.
@@ -1028,7 +1022,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
          ' ORDER BY has to follow WHERE. strOrderBy is inserted verbatim, so it must be a valid
          ' sort list and not empty.
-         strSql = strSql & " ORDER BY " & strOrderBy
+         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' The connection belongs only to this call and is closed by disposal even when Fill
          ' throws.
@@ -1214,9 +1208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             strSql = strSql & " WHERE " & Join(strTempList, " AND ")
          End If
 
-         ' The ORDER BY comes after the WHERE clause as T-SQL requires; an empty strOrderBy
-         ' leaves a bare ORDER BY and the call fails.
-         strSql = strSql & " ORDER BY " & strOrderBy
+         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          ' End Using closes the connection on every path, so a failed Fill leaves nothing open.
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
