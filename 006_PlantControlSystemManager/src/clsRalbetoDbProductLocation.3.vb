@@ -42,8 +42,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 #Region "CheckedOrderBy"
 
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
-        ' A null or empty order is returned as it is, without any check.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty text gives a term that leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         For Each strTerm As String In strOrderBy.Split(","c)
             ' Each comma-separated term must be one column name, bare or in brackets (brackets
             ' also allow spaces), optionally prefixed by one dotted qualifier and followed by ASC
