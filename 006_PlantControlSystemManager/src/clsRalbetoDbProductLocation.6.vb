@@ -815,12 +815,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
         ' Allowed are word characters (including underscore), whitespace, commas, dots and square
         ' brackets. "[ProductLocationDescription] DESC, ProductLocationID" passes. Anything
         ' containing ';', quotes, parentheses or '-' is rejected. Nothing is not checked.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s,\.\[\]]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged, not rebuilt or escaped, and is concatenated straight
         ' into the SQL.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
