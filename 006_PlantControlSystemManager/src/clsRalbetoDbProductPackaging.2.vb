@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
         Try
             'Define the SQL command:
-            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
 
             'Add the ORDER BY clause:
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
 
             'Add the ORDER BY clause:
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -853,7 +853,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] " & _
                 "FROM [ProductPackaging] " & _
                 "WHERE [ProductPackagingID] = @ProductPackagingID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -958,7 +958,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
         Try
             'Define the SQL command:
-            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
