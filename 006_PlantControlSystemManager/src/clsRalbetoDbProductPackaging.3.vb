@@ -11,9 +11,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <param name="strOrderBy">The ORDER BY clause to check.</param>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
 
-        ' Nothing and an empty string both pass this check. The Sort methods still append " ORDER
-        ' BY " with no column after it, and the server rejects that query. Callers must pass a
-        ' non-empty clause.
+        ' Nothing and an empty string both pass this check. Callers must pass a non-empty clause.
         If strOrderBy Is Nothing Then Return
 
         For Each chrChar As Char In strOrderBy
@@ -146,7 +144,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If sbWhere.Count > 0 Then strQuery &= " WHERE " & Join(sbWhere.ToArray, " AND ")
             ' Appended after the WHERE clause because SQL requires ORDER BY to come last. A filter
             ' that matches nothing still gives an empty, sorted table.
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -272,7 +270,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Next
 
             If sbWhere.Count > 0 Then strQuery &= " WHERE " & Join(sbWhere.ToArray, " AND ")
-            strQuery &= " ORDER BY " & strOrderBy
+            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -365,7 +363,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             CheckOrderByClause(strOrderBy)
 
             Dim strQuery As String
-            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID ORDER BY " & strOrderBy
+            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -812,7 +810,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             CheckOrderByClause(strOrderBy)
 
             Dim strQuery As String
-            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & strOrderBy
+            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmCommand As New SqlCommand(strQuery, scConnection)
                 cmCommand.CommandTimeout = 15
