@@ -90,10 +90,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended as written, so it must be a complete ORDER BY list such as
-            ' "[ProductPackaging] DESC". An empty value or Nothing leaves a bare ORDER BY, which
-            ' the server rejects; that error reaches the caller wrapped in an
-            ' ApplicationException.
-            strSql &= " ORDER BY " & strOrderBy
+            ' "[ProductPackaging] DESC".
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -189,7 +187,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -255,7 +253,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             "FROM [ProductPackaging] " & _
             "WHERE " & _
                 "[ProductPackagingID] = @ProductPackagingID " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -317,7 +315,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 "[ProductPackagingID], " & _
                 "[ProductPackaging] " & _
             "FROM [ProductPackaging]" & " " & _
-               "ORDER BY " & strOrderBy
+               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -408,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -507,7 +505,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -569,7 +567,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             "FROM [ProductPackaging] " & _
             "WHERE " & _
                 "[ProductPackagingID] = @ProductPackagingID " & _
-             "ORDER BY " & strOrderBy
+             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
