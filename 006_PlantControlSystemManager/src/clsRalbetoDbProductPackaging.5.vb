@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             ' "[ProductPackaging] DESC, ProductPackagingID" passes. An empty string, quotes,
             ' parentheses, semicolons and hyphens fail. A Nothing value makes IsMatch throw,
             ' and that is wrapped below.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Dim strSQL As String
             ' Only the characters are checked here. An unknown column name fails when the
             ' server runs the query, and that error is wrapped below.
-            strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & strOrderBy
+            strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -626,12 +626,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' This check runs after the parameter loop, so a parameter missing its @ is
             ' reported before a bad ORDER BY text.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE in SQL, so this append must stay after the WHERE
             ' clause is built.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -770,12 +770,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' Same character check as the other sort variants. It runs after the WHERE clause
             ' is built, so a bad parameter name is reported first.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The rows sort after LIKE filtering, and the order applies to the whole filtered
             ' result.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' The check comes before any SQL is built, so a rejected ORDER BY text never
             ' reaches the server.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             'Do the Select.
             strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]" & _
              " WHERE [ProductPackagingID] = @ProductPackagingID" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -1003,14 +1003,14 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' Same allowed characters as the other sort variants. A failure here becomes the
             ' wrapped ApplicationException below, not an ArgumentException.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             'Do the Select.
             Dim strSQL As String
             strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
