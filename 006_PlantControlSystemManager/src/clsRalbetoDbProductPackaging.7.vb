@@ -94,10 +94,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      ' strOrderBy is appended as given, after any WHERE clause. It must be a valid ORDER BY list,
-      ' for example "[ProductPackaging] DESC"; an empty string leaves a bare ORDER BY and the
-      ' query fails.
-      strProc = strProc & " ORDER BY " & strOrderBy
+      ' strOrderBy is appended as given, after any WHERE clause.
+      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -191,7 +189,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & strOrderBy
+      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -248,7 +246,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                         " [ProductPackaging]" + _
                 " FROM [ProductPackaging]" + _
                 " WHERE [ProductPackagingID] = @ProductPackagingID" + _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddWithValue("@ProductPackagingID", intProductPackagingID)
@@ -302,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                         " [ProductPackagingID]," + _
                         " [ProductPackaging]" + _
                 " FROM [ProductPackaging]" + _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         Using sdaAdapter As New SqlDataAdapter(cmdCommand)
@@ -382,7 +380,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & strOrderBy
+      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -469,7 +467,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & strOrderBy
+      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
