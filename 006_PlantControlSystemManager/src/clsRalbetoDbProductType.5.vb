@@ -951,7 +951,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
         ' "[ProductType] DESC, ProductTypeID" passes, while quotes, semicolons, hyphens and
         ' parentheses are rejected. Nothing and an empty string pass the check and are returned
         ' unchanged.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try block, so this exception reaches the caller's
             ' caller wrapped in a second ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
