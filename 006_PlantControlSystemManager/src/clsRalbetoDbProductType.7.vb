@@ -75,9 +75,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                 lsSql = lsSql & " WHERE " & Join(lsSqlWhere.ToArray, " AND ")
             End If
             ' strOrderBy is inserted as raw SQL text and must be a valid ORDER BY list such as
-            ' "[ProductType] DESC". Nothing or an empty string leaves "ORDER BY" with nothing
-            ' after it. The query then fails with a syntax error, which is wrapped below.
-            lsSql = lsSql & " ORDER BY " & strOrderBy
+            ' "[ProductType] DESC".
+            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection)
                 ' This is 15 seconds instead of the SqlClient default of 30. A slower query raises
                 ' a timeout SqlException, which is wrapped below.
@@ -181,7 +180,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             lsSql = "SELECT [ProductTypeID], [ProductType] " & _
                 "FROM [ProductType] " & _
                 "WHERE [ProductTypeID] = @ProductTypeID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters to the select statement.
@@ -273,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             Dim lsSql As String
             lsSql = "SELECT [ProductTypeID], [ProductType] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 Using sdaDataAdapter As New SqlDataAdapter(scmCommand)
@@ -397,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             End If
             ' The sort text is appended after the WHERE clause, so it applies to the filtered
             ' rows. It must not be Nothing or empty.
-            lsSql = lsSql & " ORDER BY " & strOrderBy
+            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters
@@ -531,7 +530,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             If lsSqlWhere.Count > 0 Then
                 lsSql = lsSql & " WHERE " & Join(lsSqlWhere.ToArray, " AND ")
             End If
-            lsSql = lsSql & " ORDER BY " & strOrderBy
+            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters
