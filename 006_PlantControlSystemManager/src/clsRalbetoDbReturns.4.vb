@@ -12,12 +12,12 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ' DESC, [ReturnID]" is accepted while quotes, semicolons, dashes and parentheses throw. An
     ' empty string matches because of the * quantifier. Nothing skips the check and is returned as
     ' it is.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Every caller builds its SQL inside its own Try, so this exception reaches the caller
       ' wrapped in a second ApplicationException, with this one as InnerException.
       Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
     End If
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
   ''' <summary>
