@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         '   Only column names with an optional sort direction, separated by commas, are allowed
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Each item is either a bracketed name that contains no "]" or a run of word characters.
         ' Digits count as word characters, so an ordinal such as "1" also passes.
         Dim strItem As String = "\s*(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))*(\s+(ASC|DESC))?\s*"
