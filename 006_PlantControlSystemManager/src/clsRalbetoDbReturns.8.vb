@@ -46,10 +46,8 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
             ' strOrderBy becomes the ORDER BY clause as-is and must be a valid column list
-            ' such as "[TimeStamp] DESC". An empty string or Nothing leaves "ORDER BY " with
-            ' nothing after it. SQL Server rejects that as a syntax error, which reaches the
-            ' caller wrapped in ApplicationException.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            ' such as "[TimeStamp] DESC".
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -164,7 +162,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -228,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & strOrderBy
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -288,7 +286,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & strOrderBy
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -369,7 +367,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
             ' Appended after the WHERE clause, because SQL requires ORDER BY to follow WHERE.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -461,7 +459,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -515,7 +513,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & strOrderBy
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -572,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & strOrderBy
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -654,7 +652,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
