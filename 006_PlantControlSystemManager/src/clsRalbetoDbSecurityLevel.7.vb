@@ -62,9 +62,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 			End If
 
 			' strOrderBy goes into the SQL text unchanged, so it must be a valid ORDER BY list
-			' such as "[SecurityLevelDescription] DESC". An empty string leaves a bare ORDER BY,
-			' the query fails, and the error comes back wrapped.
-			strSQL &= " ORDER BY " & strOrderBy
+			' such as "[SecurityLevelDescription] DESC".
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the connection
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -152,7 +151,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 			' strOrderBy is placed after the WHERE clause exactly as given. It must be a valid
 			' ORDER BY list, as in FillLikeSort.
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Open the connection
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -230,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -333,7 +332,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -447,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 
 			' The ORDER BY must follow the WHERE clause, so it is appended only after all
 			' conditions are joined.
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -522,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -594,7 +593,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -698,7 +697,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -814,7 +813,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
