@@ -46,9 +46,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' strOrderBy is inserted into the SQL text unchanged and must be a valid ORDER BY
             ' list, such as "[SecurityLevelForm], [SecurityLevelID] DESC". It comes after the
-            ' WHERE clause because SQL requires that order. An empty string leaves a bare ORDER BY
-            ' and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' WHERE clause because SQL requires that order.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 ' Because the connection is already open, Fill leaves it open until Close. Using
                 ' disposes it even when Fill throws.
@@ -173,9 +172,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                 End If
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
-            ' strOrderBy is inserted unchanged. An empty value leaves a bare ORDER BY and the
-            ' query fails.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            ' strOrderBy is inserted unchanged.
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -257,7 +255,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
                             "FROM [SecurityLevelDetails] " & _
-                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & strOrderBy
+                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -329,12 +327,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
             Dim strSQL As String
 
-            ' An empty strOrderBy leaves "ORDER BY" with nothing after it, and the query fails.
             strSQL = "SELECT " & _
                             "[SecurityLevelID], " & _
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
-                            "FROM [SecurityLevelDetails] ORDER BY " & strOrderBy
+                            "FROM [SecurityLevelDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -414,7 +411,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' ORDER BY must follow WHERE, so it is appended after the conditions.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -509,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' strOrderBy is inserted unchanged after the WHERE clause.
-            strSQL = strSQL & " ORDER BY " & strOrderBy
+            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -578,7 +575,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
                             "FROM [SecurityLevelDetails] " & _
-                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & strOrderBy
+                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
@@ -649,7 +646,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelID], " & _
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
-                            "FROM [SecurityLevelDetails] ORDER BY " & strOrderBy
+                            "FROM [SecurityLevelDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             ' The transaction must belong to scConnection, or SqlCommand rejects it.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
