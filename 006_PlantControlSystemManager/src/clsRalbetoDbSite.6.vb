@@ -512,12 +512,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
 
 
             ' strOrderBy goes into the SQL text as given, not as a parameter. It must be a
-            ' complete column list such as "[Name], [SiteID] DESC". An empty or Nothing value
-            ' leaves a bare "ORDER BY ", which fails as a syntax error and surfaces as
-            ' ApplicationException.
+            ' complete column list such as "[Name], [SiteID] DESC".
             Dim strSQL As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " _
                 & "FROM [Site] " _
-                & "ORDER BY " & strOrderBy
+                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmSelect)
@@ -633,7 +631,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 strSQL &= " WHERE " & Join(leWhere.ToArray, " AND ")
             End If
             ' ORDER BY must follow WHERE, so it is appended only after the conditions.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
@@ -758,9 +756,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If leWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(leWhere.ToArray, " AND ")
             End If
-            ' strOrderBy follows the same rules as in GetDataTableSort: it is inserted as text
-            ' and must not be empty.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
@@ -853,7 +849,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             Dim strSQL As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " _
                 & "FROM [Site] " _
                 & "WHERE [SiteID] = @SiteID " _
-                & "ORDER BY " & strOrderBy
+                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
                 ' @SiteID is bound after the text is built; the name must match the
