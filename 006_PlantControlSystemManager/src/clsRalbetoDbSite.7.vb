@@ -49,9 +49,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDsSite
     Try
       ' strOrderBy is appended to the SQL text verbatim, not bound as a parameter, so it must be a
-      ' valid T-SQL sort list such as "[Name] ASC, [SiteID]". An empty or Nothing value leaves a
-      ' bare "ORDER BY", which SQL Server rejects, and the caller gets an ApplicationException.
-      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & strOrderBy
+      ' valid T-SQL sort list such as "[Name] ASC, [SiteID]".
+      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(QUERY_TEXT, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
@@ -168,7 +167,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & strOrderBy
+      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
@@ -286,7 +285,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & strOrderBy
+      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
@@ -528,7 +527,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     ' SQL Server. End Using closes the connection even when Fill throws, so the error path also
     ' releases it.
     Try
-      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & strOrderBy
+      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' Create connection.
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         ' Open connection.
@@ -643,7 +642,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & strOrderBy
+      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' Create connection.
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
