@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         ' below is the only thing in this method that limits what that text may contain.
         Try
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Reached when strOrderBy holds any character other than letters, digits,
                 ' underscore, whitespace, square brackets, commas and periods. For example,
                 ' "[CompanyID] DESC, SpecialID" passes, while a semicolon, quote, dash or
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 & " FROM [SpecialsCompany]" _
                 & " WHERE [SpecialID] = @SpecialID" _
                 & " AND [CompanyID] = @CompanyID" _
-                & " ORDER BY " & strOrderBy
+                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Get a connection.
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -799,7 +799,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         ' exists, so a rejected strOrderBy never reaches the server.
         Try
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The general Catch below wraps this throw, so the message reads
                 ' "clsRalbetoDbSpecialsCompany.GetDataTable: Error retrieving data from table
                 ' "SpecialsCompany": Invalid ORDER BY clause: ...".
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 & "[SpecialID]" _
                 & ", [CompanyID]" _
                 & " FROM [SpecialsCompany]" _
-                & " ORDER BY " & strOrderBy
+                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -959,7 +959,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Checked after the WHERE clause is built but before the command is created, so a
                 ' rejected strOrderBy sends nothing to the server. Nothing is treated as empty
                 ' text, so it passes the pattern.
@@ -967,7 +967,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' ORDER_BY
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -1125,14 +1125,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],.]*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' Reached for any character outside letters, digits, underscore, whitespace,
                 ' brackets, commas and periods. It is wrapped below with the GetDataTable prefix.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' ORDER_BY
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
