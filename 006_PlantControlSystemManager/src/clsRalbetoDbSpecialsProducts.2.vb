@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                         "[ProductID], " & _
                                         "[SpecialPrice] " & _
                                     "FROM [SpecialsProducts] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             ' WHERE is built first because ORDER BY must follow it in the statement. The clause is
             ' still checked before the connection opens, so a bad clause never reaches the server.
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & strOrderBy
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 strSql = strSql & " WHERE " & Join(listWhere.ToArray(), " AND ")
             End If
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & strOrderBy
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                     "FROM [SpecialsProducts] " & _
                                     "WHERE [SpecialID] = @SpecialID " & _
                                     "AND [ProductID] = @ProductID " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                         "[ProductID], " & _
                                         "[SpecialPrice] " & _
                                     "FROM [SpecialsProducts] " & _
-                                    "ORDER BY " & strOrderBy
+                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 strSql = strSql & " WHERE " & Join(listWhere.ToArray(), " AND ")
             End If
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & strOrderBy
+            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
         ' null or empty clause throws too. Only word characters, square brackets, whitespace,
         ' commas and dots may appear: "[ProductID] DESC, SpecialPrice" passes, while any clause
         ' holding a semicolon, quote, dash or parenthesis is refused.
-        If Not Regex.IsMatch(If(strOrderBy, ""), "^[\w\[\]\s,\.]+$") Then
+        If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
