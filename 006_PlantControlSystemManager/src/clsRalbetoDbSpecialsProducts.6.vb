@@ -39,8 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
             aiParamList = New List(Of String)
             ' strOrderBy is appended as it stands after " ORDER BY ", so it must be a valid column
-            ' list such as "[ProductID] DESC". Nothing or an empty string leaves a bare ORDER BY,
-            ' the query fails, and the error is wrapped below.
+            ' list such as "[ProductID] DESC".
             strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts]"
 
             ' if any parameters have been passed to the routine, add them to the SqlDataAdapater
@@ -68,7 +67,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -431,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & strOrderBy
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -582,7 +581,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -741,7 +740,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -857,7 +856,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] WHERE [SpecialID] = @SpecialID AND [ProductID] = @ProductID ORDER BY " & strOrderBy
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] WHERE [SpecialID] = @SpecialID AND [ProductID] = @ProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -960,7 +959,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & strOrderBy
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection)
@@ -1090,7 +1089,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & strOrderBy
+            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection)
