@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' generate SQL statement
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
-                         "ORDER BY " & strOrderBy
+                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             End If
 
             ' ORDER BY goes after the WHERE clause, as SQL requires, so it is appended last.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -290,7 +290,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 
             ' The sort is appended after the optional WHERE clause, so it also applies when no
             ' parameters are given.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
                          "WHERE [SpecieCode] = @SpecieCode " & _
-                         "ORDER BY " & strOrderBy
+                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -844,7 +844,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' generate SQL statement
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
-                         "ORDER BY " & strOrderBy
+                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create command and associate it with scConnection
             Using scCommand As New SqlCommand(strSQL, scConnection)
