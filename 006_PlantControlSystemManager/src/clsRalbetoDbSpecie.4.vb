@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         ' and ASC and DESC pass as ordinary words. For example, "[SpecieDescription] DESC,
         ' SpecieCode" is accepted, but "LEN(SpecieDescription)" is rejected because of the
         ' parentheses.
-        If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort order: " + strOrderBy)
         End If
         Return strOrderBy
