@@ -116,9 +116,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
 
             ' strOrderBy is appended as given, so it must be valid ORDER BY text such as
-            ' "[DeliveryDate] DESC". Nothing or an empty string leaves a bare ORDER BY, which
-            ' fails on the server and reaches the caller as the wrapped ApplicationException.
-            strSelect &= " ORDER BY " & strOrderBy
+            ' "[DeliveryDate] DESC".
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters
@@ -248,7 +247,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 
             ' strOrderBy follows the same rules as in GetDataSetSort and comes after the WHERE
             ' clause.
-            strSelect &= " ORDER BY " & strOrderBy
+            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters
@@ -331,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
              "[Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], " & _
              "[BuyerPartID], [SpotlessRequestID], [Created]" & _
              " FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID" & _
-             " ORDER BY " & strOrderBy
+             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters
