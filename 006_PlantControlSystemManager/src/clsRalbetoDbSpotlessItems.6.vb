@@ -73,8 +73,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
      As clsRalbetoDtSpotlessItems
         Try
             ' strOrderBy is appended exactly as given. It must be a complete ORDER BY list, for
-            ' example "[DeliveryDate] DESC, [Quantity]". An empty string leaves a bare "ORDER BY"
-            ' that fails to parse.
+            ' example "[DeliveryDate] DESC, [Quantity]".
             Dim strSQL As String = "SELECT [SpotlessItemID], " & _
                     "[DeliveryDate], " & _
                     "[SupplierPartID], " & _
@@ -90,7 +89,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[BuyerPartID], " & _
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
-              "FROM [SpotlessItems] ORDER BY " & strOrderBy
+              "FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -239,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
             ' are joined.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -402,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
             ' Appended last, so the sort applies to the filtered rows. strOrderBy must be valid
             ' ORDER BY text.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -508,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
               "FROM [SpotlessItems] " & _
-                    "WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+                    "WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -591,8 +590,6 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                           ByVal scConnection As SqlConnection) _
      As clsRalbetoDsSpotlessItems
-        ' strOrderBy is appended verbatim, and an empty value gives a bare "ORDER BY" that fails
-        ' to parse.
         Try
             Dim strSQL As String = "SELECT [SpotlessItemID], " & _
                     "[DeliveryDate], " & _
@@ -609,7 +606,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[BuyerPartID], " & _
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
-              "FROM [SpotlessItems] ORDER BY " & strOrderBy
+              "FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -750,7 +747,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
             ' Must stay after the WHERE clause is added, or the SQL is invalid.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -900,7 +897,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
             ' The sort is appended after the filter, and an empty strOrderBy leaves invalid SQL.
-            strSQL += " ORDER BY " & strOrderBy
+            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
