@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			End If
 			' strOrderBy must hold at least one sort expression, e.g. "DeliveryDate DESC,
 			' Quantity". It is appended exactly as written.
-			strSQL_d += " ORDER BY " & strOrderBy
+			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -230,7 +230,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & strOrderBy
+			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"ORDER BY " & strOrderBy
+				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & strOrderBy
+			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & strOrderBy
+			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
