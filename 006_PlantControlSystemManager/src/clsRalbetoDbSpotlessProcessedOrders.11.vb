@@ -17,8 +17,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
      ByVal guidSpotlessOrderID As Guid)
         Try
             ' strOrderBy is appended to the WHERE clause as written. It must name columns of
-            ' this table, with optional ASC or DESC. An empty value leaves a bare "ORDER BY",
-            ' which the server rejects.
+            ' this table, with optional ASC or DESC.
             Dim strSQL As String = _
                 "SELECT " & _
                 "[SpotlessID], " & _
@@ -38,7 +37,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
                 "WHERE [SpotlessOrderID] = @SpotlessOrderID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' This is the only overload that opens and disposes its own connection, from
             ' Connection.RalbetoConnectionString. For that reason it cannot join a caller's
@@ -152,7 +151,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Sender_UserAgent], " & _
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -289,9 +288,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 strSQL &= " WHERE " & Join(astrClauses.ToArray, " AND ")
             End If
             ' ORDER BY is added only after the optional WHERE clause, since SQL requires WHERE
-            ' first. strOrderBy is inserted as written, so an empty value leaves a bare "ORDER
-            ' BY" that fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' first.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -428,9 +426,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             If astrClauses.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrClauses.ToArray, " AND ")
             End If
-            ' The sort follows the optional WHERE clause. An empty strOrderBy leaves a bare
-            ' "ORDER BY" that fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' The sort follows the optional WHERE clause.
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -529,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
                 "WHERE [SpotlessOrderID] = @SpotlessOrderID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -630,7 +627,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Sender_UserAgent], " & _
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' The command has to carry stTransaction, or it cannot run while that transaction
             ' is pending on scConnection.
@@ -764,7 +761,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             End If
             ' ORDER BY must come after the optional WHERE clause. strOrderBy is used as
             ' written.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
