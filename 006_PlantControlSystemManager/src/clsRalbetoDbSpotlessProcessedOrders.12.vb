@@ -67,9 +67,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 				strSql &= " WHERE " & Join(arlWhereClauses.ToArray, " AND ")
 			End If
 
-			' strOrderBy is appended verbatim. An empty value leaves a bare "ORDER BY", which SQL
-			' Server rejects, so callers must always supply at least one column.
-			strSql &= " ORDER BY " & strOrderBy
+			' strOrderBy is appended verbatim.
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdSql As New SqlCommand(strSql, scConnection, stTransaction)
 				' 15 seconds, half the SqlCommand default of 30. A longer query fails with a
