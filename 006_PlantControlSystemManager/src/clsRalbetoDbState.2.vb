@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         ' matches, because the pattern allows zero characters. Callers append the result after
         ' "ORDER BY ", so both leave the SELECT ending in that keyword, and SQL Server rejects it.
         If strOrderBy IsNot Nothing AndAlso _
-           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\[\]\s,\.]*$") Then
+           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this check inside its own Try block. The ArgumentException
             ' therefore reaches their callers as the InnerException of an ApplicationException.
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
         ' The clause goes into the SQL text exactly as given; this check only rejects and never
         ' rewrites.
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 #End Region
