@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             Const strSQL As String = "SELECT [StateID], [StateName] FROM [State] ORDER BY "
 
             ' strOrderBy is appended as it stands and must be a valid sort list such as
-            ' "[StateName] DESC". An empty string leaves a bare "ORDER BY", and the query fails.
+            ' "[StateName] DESC".
             Using cmData As New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
@@ -181,9 +181,8 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             End If
 
             ' ORDER BY has to come after the WHERE clause. strOrderBy is appended as it stands and
-            ' must be a valid sort list such as "[StateName] DESC". An empty string leaves a bare
-            ' "ORDER BY", and the query fails with the wrapped exception.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' must be a valid sort list such as "[StateName] DESC".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddRange(aspParams)
@@ -277,7 +276,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
@@ -465,7 +464,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddRange(aspParams)
@@ -554,7 +553,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
