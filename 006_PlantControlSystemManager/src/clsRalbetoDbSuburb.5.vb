@@ -50,15 +50,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             ' strOrderBy is pasted into the SQL text rather than passed as a parameter, so it may
             ' only contain letters, digits, underscores, whitespace, square brackets, commas and
             ' dots. "[SuburbName] DESC, SuburbPostcode" passes, but "SuburbName;" fails on the
-            ' semicolon. Nothing is treated as an empty string, which passes this check but leaves
-            ' a bare ORDER BY that the server rejects.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then
+            ' semicolon.
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so the caller receives an ApplicationException
                 ' with this ArgumentException as its InnerException.
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & strOrderBy
+            Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection)
                 cmdQuery.CommandTimeout = 15
@@ -375,11 +374,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction as SqlTransaction) As clsRalbetoDtSuburb
         Try
 
-        If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then
+        If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
 
-        Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & strOrderBy
+        Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
@@ -452,11 +451,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
             ' Here the sort is validated after the WHERE clause is built, but still before any SQL
             ' is sent.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
@@ -536,11 +535,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "^[\w\s\[\],\.]*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
