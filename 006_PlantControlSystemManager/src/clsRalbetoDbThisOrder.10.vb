@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 		Dim dt As clsRalbetoDtThisOrder
 
 		Try
-			Dim sSql As String = "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & strOrderBy
+			Dim sSql As String = "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -339,8 +339,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
  ByVal stTransaction As SqlTransaction, _
  ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtThisOrder
 
-		' Exact-match filter plus caller-supplied sort order. strOrderBy must not be empty,
-		' because " ORDER BY " is always appended.
+		' Exact-match filter plus caller-supplied sort order.
 		Dim dt As clsRalbetoDtThisOrder
 
 		Try
@@ -359,7 +358,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			' ORDER BY is appended only after the WHERE clause, as SQL requires that order.
-			sSql &= " ORDER BY " & strOrderBy
+			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -435,8 +434,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
  ByVal stTransaction As SqlTransaction, _
  ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtThisOrder
 
-		' LIKE filter plus caller-supplied sort order. strOrderBy is inserted into the SQL
-		' unchanged and must not be empty.
+		' LIKE filter plus caller-supplied sort order.
 		Dim dt As clsRalbetoDtThisOrder
 
 		Try
@@ -459,7 +457,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			' The sort follows the WHERE clause because the SQL text must end with ORDER BY.
-			sSql &= " ORDER BY " & strOrderBy
+			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				cmdToExecute.Parameters.AddRange(aspParams)
