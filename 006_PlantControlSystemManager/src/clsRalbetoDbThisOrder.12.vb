@@ -115,14 +115,12 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
 			'Add WHERE clause to sql statement
 			If saWhere.Count > 0 Then
-				' The WHERE clause must be in place before ORDER BY is appended next. strOrderBy
-				' is added as given and must be a non-empty ORDER BY list such as "[plucodes]
-				' DESC". An empty string leaves a bare ORDER BY and the query fails.
+				' The WHERE clause must be in place before ORDER BY is appended next.
 				strSql &= " WHERE " & Join(saWhere.ToArray, " AND ")
 			End If
 
 			'Add Order By
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString) 'New connection
@@ -182,13 +180,12 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
 		' Loads every row on the caller's connection, sorted by strOrderBy.
 		Try
-			' There is no WHERE clause here, so strOrderBy follows FROM directly. It must be a
-			' non-empty ORDER BY list.
+			' There is no WHERE clause here, so strOrderBy follows FROM directly.
 			Dim strSql As String 'Sql statement
 
 			'Fields
 			strSql = _
-			 "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & strOrderBy
+			 "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -291,7 +288,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			'Add Order By
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -400,7 +397,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			'Add Order By
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -457,13 +454,11 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 	'-Derived from base Fill() function with addition of transaction.
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 		Try
-			' strOrderBy follows FROM directly and runs under the caller's transaction; it must be
-			' a non-empty ORDER BY list.
 			Dim strSql As String 'Sql statement
 
 			'Fields
 			strSql = _
-			 "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & strOrderBy
+			 "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -563,13 +558,11 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
 			'Add WHERE clause to sql statement
 			If saWhere.Count > 0 Then
-				' strOrderBy is appended after this WHERE clause, so it must be a non-empty ORDER
-				' BY list.
 				strSql &= " WHERE " & Join(saWhere.ToArray, " AND ")
 			End If
 
 			'Add Order By
-			strSql &= " ORDER BY " & strOrderBy
+			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Execute query
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
