@@ -157,13 +157,10 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & strOrderBy
+            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
-                ' If strOrderBy is empty or Nothing, the text ends in "ORDER BY " with nothing
-                ' after it. The server rejects that, and the error reaches the caller through the
-                ' handler below.
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
                 Using scAdapter As New System.Data.SqlClient.SqlDataAdapter(scCommand)
@@ -335,7 +332,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & strOrderBy
+            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -419,8 +416,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         As clsRalbetoDsThisOrder
 
         ' There is no WHERE clause here, so the sort list follows FROM [ThisOrder] directly. For
-        ' example, strOrderBy "[plucodes]" gives "... FROM [ThisOrder] ORDER BY [plucodes]". Empty
-        ' or Nothing leaves a dangling ORDER BY, which the server rejects.
+        ' example, strOrderBy "[plucodes]" gives "... FROM [ThisOrder] ORDER BY [plucodes]".
         Dim stSql As String                                 ' SELECT statement
 
         Try
@@ -434,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
                 "[thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], " & _
                 "[dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], " & _
                 "[birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] " & _
-                "FROM [ThisOrder] ORDER BY " & strOrderBy
+                "FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' No parameters are attached, so the statement must not contain any "@" names.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -588,13 +584,11 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
             'Add the WHERE statement/clauses, if any.
             If asWheres.Count > 0 Then
-                ' Without the Count test, an empty parameter list would produce "WHERE  ORDER BY",
-                ' which the server rejects.
                 stSql = stSql & " WHERE " & Join(asWheres.ToArray, " AND ")
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & strOrderBy
+            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -766,7 +760,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & strOrderBy
+            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
