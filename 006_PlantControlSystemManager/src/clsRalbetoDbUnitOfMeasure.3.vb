@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
   ''' expression.
   ''' </summary>
   Private Shared Function ValidateUnitOfMeasureOrderBy(ByVal strOrderBy As String) As String
-    If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+    If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
     For Each strTerm As String In strOrderBy.Split(","c)
       ' RemoveEmptyEntries lets repeated spaces pass, so "UnitOfMeasureID   desc" gives two parts.
       ' An empty term, such as the one a trailing comma in "UnitOfMeasureID," produces, gives zero
