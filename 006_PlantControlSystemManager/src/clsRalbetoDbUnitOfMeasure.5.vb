@@ -106,13 +106,13 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
       If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
       'Add sort
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       ' ORDER BY must come after the WHERE clause. The expression is inserted as text, not as a
       ' parameter, so only what the pattern above admits reaches the statement.
       ' "UnitOfMeasureDescription DESC, [UnitOfMeasureID]" passes. Quotes, semicolons, dashes and
       ' parentheses fail. An empty string also fails, because the pattern needs at least one
       ' character.
-      strSql &= " ORDER BY " & strOrderBy
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -190,8 +190,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     Try
 
       'Create the select statement
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = @UnitOfMeasureID ORDER BY " & strOrderBy
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = @UnitOfMeasureID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -602,8 +602,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     Try
 
       'Create the select statement
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] ORDER BY " & strOrderBy
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -704,8 +704,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
       If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
       'Add sort
-      If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      strSql &= " ORDER BY " & strOrderBy
+      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
