@@ -50,13 +50,13 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' and dots. "[CarPlate] DESC, VehicleID" passes, while a quote, semicolon, parenthesis
             ' or empty string fails. The ArgumentException is raised inside the Try, so callers
             ' receive it wrapped in an ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
                 "FROM [Vehicle] " & _
                 "WHERE [VehicleID] = @VehicleID " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -376,12 +376,12 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
         Try
             ' Same character rule for the sort text as in GetDataSetSort. A rejected or Nothing
             ' sort text reaches the caller wrapped in an ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
                 "FROM [Vehicle] " & _
-                "ORDER BY " & strOrderBy
+                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -451,8 +451,8 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' The sort check runs after the WHERE clause is built, so a parameter name without '@'
             ' is reported before a bad sort text. ORDER BY must follow WHERE in the SQL, so this
             ' append stays last.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & strOrderBy
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -530,8 +530,8 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If lstWhere.Count > 0 Then strSql += " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Same sort rule as GetDataTableSort. The ORDER BY is appended only after the WHERE
             ' clause.
-            If Not Regex.IsMatch(strOrderBy, "^[\w\[\]\s,.]+$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & strOrderBy
+            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
