@@ -114,7 +114,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Try
             ' strOrderBy is inserted unchanged and must be a complete ORDER BY list, e.g.
             ' "[VehicleModel], [CarPlate]". An empty string makes the statement invalid.
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -220,9 +220,8 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
             ' The sort clause is appended after the WHERE clause so the statement keeps the
             ' order SELECT, WHERE, ORDER BY. strOrderBy is inserted unchanged and must be a
-            ' complete ORDER BY list, e.g. "[CarPlate] DESC, [VehicleID]". An empty string
-            ' leaves "ORDER BY " with nothing after it, and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' complete ORDER BY list, e.g. "[CarPlate] DESC, [VehicleID]".
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -335,7 +334,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
             ' The sort clause must come after the WHERE clause, and strOrderBy must be a valid
             ' ORDER BY list.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -405,9 +404,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Dim dtVehicle As clsRalbetoDtVehicle
 
         Try
-            ' The ID filter comes before ORDER BY, and strOrderBy must still be a valid,
-            ' non-empty sort list.
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] WHERE [VehicleID] = @VehicleID ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] WHERE [VehicleID] = @VehicleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -477,7 +474,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Dim dsVehicle As clsRalbetoDsVehicle
 
         Try
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & strOrderBy
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -566,7 +563,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
             Next
             If aslConditions.Count > 0 Then strSQL &= " WHERE " & Join(aslConditions.ToArray(), " AND ")
 
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -669,7 +666,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
             ' The sort clause follows the WHERE clause, and an empty strOrderBy makes the
             ' query fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
