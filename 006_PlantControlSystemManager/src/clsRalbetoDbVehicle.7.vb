@@ -199,8 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
         Try
             Dim strSql As String
             ' strOrderBy goes into the SQL as written and must be a valid ordering list, for
-            ' example "[VehicleCapacity] DESC, [CarPlate]". An empty string leaves a bare ORDER BY
-            ' that the server rejects.
+            ' example "[VehicleCapacity] DESC, [CarPlate]".
             strSql = _
                     "SELECT " & _
                         "[VehicleID], " & _
@@ -211,7 +210,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                         "[VehicleCapacity], " & _
                         "[Modified] " & _
                     "FROM [Vehicle]" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -307,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter block.
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -412,7 +411,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If astrSql.Count > 0 Then
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -485,7 +484,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                     "[VehicleCapacity], " & _
                     "[Modified] " & _
                 "FROM [Vehicle] WHERE [VehicleID] = @VehicleID" & _
-                " ORDER BY " & strOrderBy
+                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -557,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                         "[VehicleCapacity], " & _
                         "[Modified] " & _
                     "FROM [Vehicle]" & _
-                    " ORDER BY " & strOrderBy
+                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 sccCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(sccCommand)
@@ -644,7 +643,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If astrSql.Count > 0 Then
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & strOrderBy
+            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using sccCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 sccCommand.CommandTimeout = 15
                 sccCommand.Parameters.AddRange(aspParams)
