@@ -238,14 +238,11 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtsOperator
-        ' strOrderBy is appended as it is after "ORDER BY", so it must be a valid, non-empty
-        ' column list such as "[EmployeeID] DESC". An empty string leaves the statement ending in
-        ' "ORDER BY" and fails as a syntax error.
         Try
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & strOrderBy
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -342,7 +339,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' ORDER BY must follow the WHERE clause in SQL, so this append has to stay after the
             ' filters are added.
-            strSelectCommand &= " ORDER BY " & strOrderBy
+            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -451,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' Must stay after the WHERE clause is added, because SQL requires ORDER BY to come
             ' last.
-            strSelectCommand &= " ORDER BY " & strOrderBy
+            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -514,13 +511,11 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="guidOperatorID">The primary key.</param>
     ''' <returns>clsRalbetoDbsOperator.clsRalbetoDtsOperator</returns>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal guidOperatorID As Guid) As clsRalbetoDtsOperator
-        ' strOrderBy goes after the key filter as it is, so it must be a valid, non-empty sort
-        ' list.
         Try
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & strOrderBy
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -587,12 +582,11 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
     ''' <param name="stTransaction">The transaction to use.</param>
     ''' <returns>clsRalbetoDssOperator</returns>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDssOperator
-        ' Same as GetDataSet, sorted by strOrderBy, which must be a valid, non-empty sort list.
         Try
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & strOrderBy
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -695,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' Appended after the optional WHERE clause, so it works both with filters and with an
             ' empty parameter list.
-            strSelectCommand &= " ORDER BY " & strOrderBy
+            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Let's execute and fill into a DSS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
