@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 			ValidateOrderByClause(strOrderBy)
 			' strOrderBy is joined into the SQL text as is rather than sent as a parameter, so the
 			' validation call above must stay ahead of this line.
-			strSelect += " ORDER BY " & strOrderBy
+			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & strOrderBy
+			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 			' Specify the SELECT command.
 			ValidateOrderByClause(strOrderBy)
-			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & strOrderBy
+			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 			' Specify the SELECT command.
 			ValidateOrderByClause(strOrderBy)
-			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & strOrderBy
+			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & strOrderBy
+			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & strOrderBy
+			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -622,12 +622,11 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 	' Allows only column names, brackets, dots, commas, spaces and sort keywords in an ORDER BY clause.
 	Private Shared Sub ValidateOrderByClause(ByVal strOrderBy As String)
-		' Nothing and the empty string both pass this check. An empty value still leaves a bare "
-		' ORDER BY ", which the server rejects, and that error comes back as the wrapped
-		' ApplicationException. The pattern admits only word characters, brackets, dots,
-		' whitespace and commas, so "[EmployeeID] DESC, OperatorCreated" passes, while any text
-		' with a quote, semicolon, dash or parenthesis is refused.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]*$") Then
+		' Nothing and the empty string both pass this check. The pattern admits only word
+		' characters, brackets, dots, whitespace and commas, so "[EmployeeID] DESC,
+		' OperatorCreated" passes, while any text with a quote, semicolon, dash or parenthesis is
+		' refused.
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 	End Sub
