@@ -163,6 +163,12 @@ Public Class SimpleScreensTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AdvertsReadWithNoSortColumnComeBackUnsorted()
+        clsDbPosAdvert.Insert(Guid.NewGuid, Date.Today, 0.1, 0, "a.mp4", True)
+        Assert.Equal(1, clsDbPosAdvert.GetDataTableSort("").Rows.Count)
+    End Sub
+
 #End Region
 
 #Region " Hot Cashiers "
