@@ -496,8 +496,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
     ''' <summary>
     ''' strOrderBy is appended verbatim as SQL text, for example "[fldAccessDescription] DESC", so
-    ''' it must be a valid ORDER BY list. An empty string leaves a bare ORDER BY and the query
-    ''' fails.
+    ''' it must be a valid ORDER BY list. An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbAccess.clsDtAccess
 
