@@ -7,7 +7,7 @@ Partial Friend Class clsDbBatch
     ''' <summary>
     ''' Returns every Batch row as a typed table, sorted by strOrderBy. That text is placed after
     ''' ORDER BY exactly as given, so it must be a complete sort list such as "[fldBatchDate] DESC".
-    ''' An empty string leaves a bare ORDER BY, and the query fails with a wrapped exception.
+    ''' An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(strOrderBy As String) As clsDtBatch
         Try
