@@ -373,8 +373,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
     ''' <summary>
     ''' strOrderBy goes into the SQL text as written, so it must be a valid ORDER BY list such as
-    ''' "[fldKillNumber] DESC". An empty string leaves ORDER BY with nothing after it, and the query
-    ''' fails.
+    ''' "[fldKillNumber] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtBatchDetails
         Dim dtDataTable As clsDtBatchDetails
