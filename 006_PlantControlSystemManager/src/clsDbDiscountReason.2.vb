@@ -335,8 +335,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     End Function
     ''' <summary>
     ''' strOrderBy is placed into the SQL as text, not as a parameter. It must be a valid ORDER BY
-    ''' list, such as "[fldDiscountResonDescription] DESC". An empty string leaves a bare ORDER BY,
-    ''' which the server rejects.
+    ''' list, such as "[fldDiscountResonDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtDiscountReason
         Dim dtReturn As clsDtDiscountReason
