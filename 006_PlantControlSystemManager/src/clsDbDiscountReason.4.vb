@@ -61,8 +61,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     End Function
     ''' <summary>
     ''' strOrderBy is inserted into the SQL text exactly as given, so it must be a valid ORDER BY
-    ''' list such as "[fldDiscountResonDescription] DESC". An empty string leaves a bare ORDER BY,
-    ''' which fails and is reported as an ApplicationException.
+    ''' list such as "[fldDiscountResonDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtDiscountReason
         Dim ptDiscountReason As clsDtDiscountReason
