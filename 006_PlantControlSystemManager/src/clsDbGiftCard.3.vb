@@ -130,8 +130,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
 	''' <summary>
 	''' strOrderBy is appended as is after ORDER BY, so it must be a valid sort list over GiftCard
-	''' columns, for example "[Code] DESC". An empty string leaves a bare ORDER BY, which SQL Server
-	''' rejects, and the caller gets an ApplicationException.
+	''' columns, for example "[Code] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbGiftCard.clsDtGiftCard
 
