@@ -97,8 +97,7 @@ Friend Partial NotInheritable Class clsDbOperator
 
 	''' <summary>
 	''' strOrderBy is inserted as literal SQL rather than as a parameter, so it must hold valid
-	''' column names with an optional ASC or DESC. An empty string leaves a bare ORDER BY, which
-	''' fails and comes back wrapped in ApplicationException.
+	''' column names with an optional ASC or DESC. An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsOperator
 
