@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 	''' <summary>
 	''' Returns every PosAdvert row in the order given by strOrderBy. strOrderBy goes into the SQL
 	''' text exactly as passed, so it must be a valid ORDER BY list over the selected columns, for
-	''' example "[AdvertFileName] DESC". An empty value leaves a bare ORDER BY, and the query fails.
+	''' example "[AdvertFileName] DESC". An empty value leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDsPosAdvert
 		Try
