@@ -144,8 +144,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
     ''' <summary>
     ''' strOrderBy is appended to the SQL as text, not as a parameter, so it must be a valid ORDER
-    ''' BY list such as "[ReceiptSortOrder], [ReceiptName]". An empty string leaves a bare ORDER BY
-    ''' and the query fails.
+    ''' BY list such as "[ReceiptSortOrder], [ReceiptName]". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtPosReceipts
 
