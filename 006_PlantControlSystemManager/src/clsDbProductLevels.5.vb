@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <summary>
   ''' Returns every row in the order given by strOrderBy. That text is appended verbatim after ORDER
   ''' BY, so it must be a complete sort list such as "[fldProductCode], [fldProductLevelsDate]
-  ''' DESC". An empty string leaves ORDER BY with nothing after it, and the query fails.
+  ''' DESC". An empty string leaves the rows unsorted.
   ''' </summary>
   Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProductLevels
     Try
