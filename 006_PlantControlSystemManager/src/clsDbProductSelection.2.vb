@@ -215,8 +215,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
     ''' <summary>
     ''' strOrderBy is appended exactly as given after ORDER BY, so it must be complete sort text,
-    ''' e.g. "[fldProductSelectionCode] DESC, [fldProductSelectionIndex]". An empty string leaves
-    ''' ORDER BY with nothing after it and the query fails.
+    ''' e.g. "[fldProductSelectionCode] DESC, [fldProductSelectionIndex]". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbProductSelection.clsDtProductSelection
         Dim odtProductSelection As clsDbProductSelection.clsDtProductSelection
