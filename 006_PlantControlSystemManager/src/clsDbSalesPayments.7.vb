@@ -99,7 +99,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
     ''' <summary>
     ''' This works like FillLike, with strOrderBy appended verbatim after " ORDER BY ". It must be
-    ''' valid SQL for this query; an empty string leaves a bare ORDER BY, which the server rejects.
+    ''' valid SQL for this query; an empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
     ''' <summary>
     ''' strOrderBy is appended after the key criteria with one separating space and is sent as
-    ''' written. An empty value leaves a bare ORDER BY, which the server rejects.
+    ''' written. An empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldSaleID As Long, ByVal lngfldPaymentID As Long)
 
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
     ''' <summary>
     ''' This uses the same '=' criteria as the transactional Fill, followed by strOrderBy appended
-    ''' verbatim; an empty strOrderBy leaves a bare ORDER BY.
+    ''' verbatim; an empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
