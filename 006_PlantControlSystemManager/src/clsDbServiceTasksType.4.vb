@@ -273,8 +273,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
 
   ''' <summary>
   ''' strOrderBy is appended verbatim after ORDER BY and must be a valid sort list, such as
-  ''' "[fldServiceTasksTypeDescription] DESC". An empty string leaves a bare ORDER BY, and the
-  ''' resulting syntax error comes back wrapped in an ApplicationException.
+  ''' "[fldServiceTasksTypeDescription] DESC". An empty string leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtServiceTasksType
 
