@@ -66,8 +66,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 	''' <summary>
 	''' strOrderBy is placed in the SQL text unchanged and must be a valid ORDER BY list such as
-	''' "[fldSexDescription], [fldSexCode]". Nothing or "" leaves a bare ORDER BY, which the server
-	''' rejects.
+	''' "[fldSexDescription], [fldSexCode]". Nothing or "" leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
