@@ -49,8 +49,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
     ''' <summary>
     ''' Same as Fill, but sorted. strOrderBy is appended to the SQL text as is, so it must be a
-    ''' valid ORDER BY list such as "[fldTransactionStateDescription] DESC". An empty string leaves
-    ''' a bare ORDER BY and the query fails.
+    ''' valid ORDER BY list such as "[fldTransactionStateDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort( _
             ByVal dsDataSet As DataSet, _
