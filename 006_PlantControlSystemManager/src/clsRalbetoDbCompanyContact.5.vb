@@ -376,8 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 	''' <summary>
 	''' strOrderBy is inserted into the SQL text as written, so it must be a valid ORDER BY list
-	''' such as "[CompanyContactLastName], [CompanyContactFirstName] DESC". An empty string leaves a
-	''' bare ORDER BY, and the query then fails.
+	''' such as "[CompanyContactLastName], [CompanyContactFirstName] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtCompanyContact
 		Dim dtReturn As clsRalbetoDtCompanyContact
