@@ -598,8 +598,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
   ''' <summary>
   ''' strOrderBy is placed into the SQL text as written, not passed as a parameter. It must
   ''' therefore be a valid ORDER BY list over this table's columns, e.g. "[OrderID], [ProductID]
-  ''' DESC". An empty string leaves a bare ORDER BY, and the query fails with a wrapped
-  ''' ApplicationException.
+  ''' DESC". An empty string leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDbOrdersDetails.clsRalbetoDtOrdersDetails
 
