@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
   ''' <summary>
   ''' Returns a typed table, not a data set, holding the rows for one DeviceID. strOrderBy is
   ''' appended to the SQL text unchanged, so it must be a complete ORDER BY list such as
-  ''' "[DeviceName] DESC". An empty string leaves a bare ORDER BY and the query fails.
+  ''' "[DeviceName] DESC". An empty string leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                           ByVal intDeviceID As Integer) As clsRalbetoDtPoDDevice
