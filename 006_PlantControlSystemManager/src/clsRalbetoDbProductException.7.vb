@@ -111,8 +111,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
     ''' <summary>
     ''' Same as the product and company Fill above, with strOrderBy appended verbatim after ORDER
-    ''' BY. It must be valid ORDER BY text such as "[ExceptionStartDate] DESC". An empty string
-    ''' leaves a bare ORDER BY, which the server rejects.
+    ''' BY. It must be valid ORDER BY text such as "[ExceptionStartDate] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intProductID As Integer, ByVal intCompanyID As Integer)
         Try
