@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 	''' <summary>
 	''' Filters the same way as GetDataTable, then sorts. strOrderBy is inserted into the SQL text
 	''' exactly as given, so it must be a valid ORDER BY list for this table, such as
-	''' "[POSMarkdownName] DESC". An empty string leaves a bare ORDER BY, which the server rejects.
+	''' "[POSMarkdownName] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(
 		ByVal strOrderBy As String, _
