@@ -84,8 +84,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 
 	''' <summary>
 	''' Same as GetDataSet, but sorted. strOrderBy is copied into the SQL as given, so it must
-	''' already be a valid ORDER BY list such as "[fldProductRetailLevel] DESC". An empty string
-	''' leaves a bare ORDER BY and the query fails.
+	''' already be a valid ORDER BY list such as "[fldProductRetailLevel] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductRetail
 		Try
