@@ -347,8 +347,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     End Function
 
     ''' <summary>
-    ''' strOrderBy is validated before the SQL is built, and Nothing or an empty value still
-    ''' produces a bare ORDER BY that SQL Server rejects. Ordering only has an effect if several
+    ''' strOrderBy is validated before the SQL is built, and Nothing or an empty value leaves the
+    ''' rows unsorted. Ordering only has an effect if several
     ''' rows share the ID.
     ''' </summary>
     Friend Shared Function GetDataSetSort( _
