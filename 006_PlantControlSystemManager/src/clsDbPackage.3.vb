@@ -99,7 +99,7 @@ Partial Friend NotInheritable Class clsDbPackage
   ''' Calling this with only strOrderBy binds to the ParamArray overload with no parameters, so
   ''' every row comes back sorted. strOrderBy goes into the SQL text exactly as given, so it must
   ''' be valid ORDER BY text over the Package columns, e.g. "[fldPackageDescription] DESC". An
-  ''' empty string leaves a bare ORDER BY, which the server rejects.
+  ''' empty string leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataSetSort( _
       ByVal strOrderBy As String, _
