@@ -108,8 +108,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 	''' <summary>
 	''' Same criteria rules as FillLike, then strOrderBy is appended as written, e.g. "[SortIndex],
-	''' [Name]". An empty strOrderBy leaves a bare ORDER BY, which is a syntax error wrapped by the
-	''' catch.
+	''' [Name]". An empty strOrderBy leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 		'************************************************************************************************************
