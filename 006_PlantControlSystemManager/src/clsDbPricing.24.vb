@@ -10,8 +10,8 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' <summary>
     ''' Fills the Pricing table of dsDataSet with the rows where every named column equals its
     ''' parameter's value, sorted by strOrderBy. strOrderBy is appended to the SQL text as given, so
-    ''' it must be a valid ORDER BY list such as "[fldPricingName] DESC". An empty string leaves a
-    ''' bare ORDER BY, which the server rejects.
+    ''' it must be a valid ORDER BY list such as "[fldPricingName] DESC". An empty string leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         ' Every overload repeats this column list, and they all fill the same "Pricing" DataTable.
