@@ -4,8 +4,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' <summary>
     ''' Selects rows matching every parameter with equality, sorted by strOrderBy, on a connection
     ''' of its own. strOrderBy is added as SQL text, not as a parameter. It must be a valid sort
-    ''' list, such as "[fldPricingOtherDescription] DESC". An empty value leaves a bare ORDER BY,
-    ''' and the query fails.
+    ''' list, such as "[fldPricingOtherDescription] DESC". An empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOther
         Try
