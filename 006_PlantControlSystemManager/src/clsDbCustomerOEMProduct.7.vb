@@ -115,8 +115,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
     ''' <summary>
     ''' strOrderBy goes into the SQL text as it stands. It must be valid ORDER BY text over this
-    ''' table's columns, e.g. "[fldProductCode] DESC". An empty string leaves a bare ORDER BY, which
-    ''' SQL Server rejects, and that surfaces as the ApplicationException.
+    ''' table's columns, e.g. "[fldProductCode] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
