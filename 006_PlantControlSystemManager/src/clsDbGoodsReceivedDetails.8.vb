@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    End Sub
 
    ''' <summary>
-   ''' strOrderBy is appended as raw SQL text and must be a non-empty ORDER BY list.
+   ''' strOrderBy is appended as raw SQL text; an empty one leaves the rows unsorted.
    ''' </summary>
    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
       Try
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
    End Sub
 
    ''' <summary>
-   ''' LIKE filter as in FillLike, sorted by strOrderBy, which must be non-empty.
+   ''' LIKE filter as in FillLike, sorted by strOrderBy; empty text leaves the rows unsorted.
    ''' </summary>
    Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
       Try
