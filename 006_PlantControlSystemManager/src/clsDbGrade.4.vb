@@ -656,8 +656,8 @@ Partial Friend NotInheritable Class clsDbGrade	'Gets data from & save to Grade t
     End Function
 
     ''' <summary>
-    ''' Exact-match filter plus sort on the caller's connection; ORDER BY is always added, so
-    ''' strOrderBy must name at least one column.
+    ''' Exact-match filter plus sort on the caller's connection; ORDER BY is always added, but
+    ''' an empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort( _
          ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
