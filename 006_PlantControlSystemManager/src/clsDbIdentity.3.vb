@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbIdentity
   ''' <summary>
   ''' Returns the rows for one table name in the given order. strOrderBy is appended to the SQL text
   ''' as it stands, so it must be a valid ORDER BY list such as "[fldIdentityNumber] DESC"; an empty
-  ''' string leaves a bare ORDER BY and the query fails.
+  ''' string leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
       ByVal strfldIdentityTable As String) As clsDsIdentity
