@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbKill
 
     ''' <summary>
     ''' Returns the rows for one kill number in the given sort order, filled straight into a
-    ''' clsDtKill rather than a data set. strOrderBy must name at least one column.
+    ''' clsDtKill rather than a data set. An empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldKillNumber As Long) As clsDtKill
         Try
