@@ -216,9 +216,8 @@ Partial Friend NotInheritable Class clsDbLot
 
 
     ''' <summary>
-    ''' Loads all lots ordered by strOrderBy on the caller's connection. strOrderBy must name at
-    ''' least one column. An empty string or Nothing passes ValidateOrderBy but leaves a bare "ORDER
-    ''' BY", which the server rejects, and that arrives as an ApplicationException.
+    ''' Loads all lots ordered by strOrderBy on the caller's connection. An empty string or
+    ''' Nothing leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
 
@@ -429,8 +428,8 @@ Partial Friend NotInheritable Class clsDbLot
 
 
     ''' <summary>
-    ''' Same filtering as the equality Fill overload, plus a sort. strOrderBy must hold at least one
-    ''' column, and an empty value produces invalid SQL.
+    ''' Same filtering as the equality Fill overload, plus a sort. An empty strOrderBy leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
@@ -664,7 +663,7 @@ Partial Friend NotInheritable Class clsDbLot
 
     ''' <summary>
     ''' Pattern filter as in FillLike, followed by the ORDER BY built from strOrderBy. strOrderBy
-    ''' must contain at least one column.
+    ''' may be empty, which leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
 
@@ -1074,7 +1073,7 @@ Partial Friend NotInheritable Class clsDbLot
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged, so letter case and spacing reach the SQL exactly as
-        ' given. Nothing is returned unchanged as Nothing.
+        ' given. Nothing or blank text becomes "(SELECT NULL)".
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 #End Region
