@@ -611,8 +611,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             Dim strSQL As String
 
-            ' An empty or Nothing order text passes the check but leaves a bare ORDER BY, which
-            ' fails at the server.
+            ' An empty or Nothing order text fails the check and throws.
             strSQL = "SELECT [fldOrderID], [fldProductCode], [fldOrderDetailsUnitPrice], [fldOrderDetailsQTYOrdered], [fldOrderDetailsQTYReceived], [fldOrderDetailsItemNote], [fldOrderDetailsQTYWeightOrdered], [fldOrderDetailsQTYWeightReceived], [fldOrderDetailsQTY], [fldOrderDetailsItemType], [fldOrderDetailsItemWeightBase], [fldOrderDetailsItemPicked], [fldOrderDetailsItemTax] FROM [OrderDetails] ORDER BY " & CheckOrderBy(strOrderBy)
 
             ' Execute the command
