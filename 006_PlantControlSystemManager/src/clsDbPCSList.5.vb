@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                 ' opens, so a rejected sort costs no round trip.
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            ' Callers must name at least one column, e.g. "[fldProducerName] ASC, fldProducerCode
+            ' Empty text leaves the rows unsorted; else e.g. "[fldProducerName] ASC, fldProducerCode
             ' DESC". Quotes, semicolons, dashes and parentheses are refused by the check above.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
