@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPackage
 	#End Region
 	#Region "Fill All Data Sort"
 	''' <summary>
-	''' strOrderBy goes in as raw SQL and must be a valid, non-empty ORDER BY list.
+	''' strOrderBy goes in as raw SQL; empty text leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
