@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     ''' <summary>
     ''' strOrderBy is appended verbatim after ORDER BY rather than passed as a parameter. It must
     ''' therefore be valid ORDER BY text, for example "[fldPalletStockDateTime] DESC". An empty
-    ''' string leaves ORDER BY with nothing after it, and the query fails.
+    ''' string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection) As clsDtPalletStock
 
