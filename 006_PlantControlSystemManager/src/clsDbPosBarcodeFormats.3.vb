@@ -53,8 +53,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
     ''' <summary>
     ''' Same as the unfiltered GetDataTable, but sorted. strOrderBy is inserted verbatim after ORDER
     ''' BY, so it must be a valid sort list for this table, such as "[PrefixMatch] DESC, [ID]". An
-    ''' empty string leaves a bare ORDER BY, which the server rejects, and that surfaces as the
-    ''' wrapped ApplicationException.
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort( _
             ByVal strOrderBy As String, _
