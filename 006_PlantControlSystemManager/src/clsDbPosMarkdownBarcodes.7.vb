@@ -198,8 +198,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         End Try
     End Sub
     ''' <summary>
-    ''' Combines FillLike's LIKE matching with FillSort's ORDER BY. strOrderBy must be a non-empty
-    ''' ORDER BY list.
+    ''' Combines FillLike's LIKE matching with FillSort's ORDER BY. An empty strOrderBy
+    ''' leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
 
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     End Sub
     ''' <summary>
     ''' Loads the row for intID, sorted by strOrderBy. strOrderBy is inserted as SQL text, and an
-    ''' empty string makes the query fail.
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intID As Integer)
 
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     End Sub
     ''' <summary>
     ''' Loads the whole table over the caller's open or closed connection, sorted by strOrderBy.
-    ''' strOrderBy must be a non-empty ORDER BY list.
+    ''' An empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
 
