@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbProducer
     ''' <summary>
     ''' Returns every producer row sorted by strOrderBy. The text is placed verbatim after ORDER BY,
     ''' so it must be a valid column list such as "[fldProducerName], [fldProducerCode] DESC". An
-    ''' empty string leaves a bare ORDER BY, which fails as an ApplicationException.
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProducer
         Dim dtTemp As clsDtProducer
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbProducer
 
     ''' <summary>
     ''' Same matching as GetDataTableLike, with strOrderBy placed verbatim after ORDER BY. It must
-    ''' therefore be valid SQL and not empty.
+    ''' therefore be valid SQL; empty text leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtProducer
         Dim dtTemp As clsDtProducer
@@ -563,8 +563,8 @@ Partial Friend NotInheritable Class clsDbProducer
     End Function
 
     ''' <summary>
-    ''' Whole table sorted by strOrderBy, inserted verbatim after ORDER BY, so an empty or invalid
-    ''' value fails as an ApplicationException.
+    ''' Whole table sorted by strOrderBy, inserted verbatim after ORDER BY, so an invalid
+    ''' value fails as an ApplicationException; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProducer
         Dim dsTemp As clsDsProducer
