@@ -612,8 +612,8 @@ Partial Friend NotInheritable Class clsDbProduct
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
                If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The check is the same as in FillSort. Only letters, digits, underscores, whitespace,
-            ' brackets, dots and commas are allowed, and the expression must name at least one
-            ' column. The exception is wrapped by the Catch below.
+            ' brackets, dots and commas are allowed; an empty expression leaves the rows unsorted.
+            ' The exception is wrapped by the Catch below.
             Throw New ApplicationException( _
                   "Invalid ORDER BY expression: " & strOrderBy)
          End If
@@ -1053,8 +1053,7 @@ Partial Friend NotInheritable Class clsDbProduct
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
                If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The same character check as the other sort methods applies, and an empty expression
-            ' still passes it. At least one column must be given for the final statement to be
-            ' accepted.
+            ' still passes it and leaves the rows unsorted.
             Throw New ApplicationException( _
                   "Invalid ORDER BY expression: " & strOrderBy)
          End If
