@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbProductType
 
     ''' <summary>
     ''' Same as Fill, but strOrderBy is appended as raw SQL and must be a valid ORDER BY list. An
-    ''' empty string leaves a bare ORDER BY, which fails and is wrapped
+    ''' empty string leaves the rows unsorted
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         'Implements the Fill method for the [ProductType] table
