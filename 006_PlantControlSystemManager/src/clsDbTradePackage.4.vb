@@ -772,8 +772,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' is checked first. Only letters, digits, underscore, square brackets, dot, whitespace and
         ''' comma pass. "[fldTradePackageDescription] DESC, fldTradePackageCode" is accepted;
         ''' quotes, semicolons, hyphens and parentheses make it throw. Nothing or an empty string
-        ''' comes back unchanged and the statement would then end at ORDER BY, so Sort callers must
-        ''' name at least one column.
+        ''' leaves the rows unsorted.
         ''' </summary>
         Private Shared Function SafeTradePackageOrderBy(ByVal strOrderBy As String) As String
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
