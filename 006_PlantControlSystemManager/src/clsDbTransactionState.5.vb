@@ -422,8 +422,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
     ''' <summary>
     ''' strOrderBy is spliced into the SQL text rather than sent as a parameter, which is why it
-    ''' goes through ValidateOrderBy. A null or empty value passes that check but leaves a bare
-    ''' ORDER BY, which the server rejects.
+    ''' goes through ValidateOrderBy. A null or empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
@@ -772,8 +771,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
     End Function
 
     ''' <summary>
-    ''' Same as GetDataSet with a validated ORDER BY. A null or empty sort leaves a bare ORDER BY
-    ''' that the server rejects.
+    ''' Same as GetDataSet with a validated ORDER BY. A null or empty sort leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal scConnection As SqlConnection, _
@@ -820,7 +818,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' The value comes back unchanged, including when it is null or empty.
+        ' The value comes back unchanged; a null or blank one becomes (SELECT NULL), unsorted.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
