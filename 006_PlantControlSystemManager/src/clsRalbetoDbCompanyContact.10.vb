@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 	''' <summary>
 	''' This reads the whole table on its own connection, sorted by strOrderBy. The expression is
-	''' screened before the SQL is built and must name at least one column.
+	''' screened before the SQL is built; an empty one leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Dim sSql As String
