@@ -208,8 +208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
 			' ValidateOrderBy runs inside the Try, so a rejected sort clause reaches the
 			' caller as an ApplicationException wrapping the one it threw. An empty clause
-			' leaves a bare ORDER BY, which the server rejects, and that error surfaces the
-			' same way.
+			' leaves the rows unsorted.
 			strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension] ORDER BY " & ValidateOrderBy(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
