@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
 
     ''' <summary>
     ''' Same as Fill by id, with strOrderBy appended as raw SQL after the WHERE clause. An empty
-    ''' value leaves a bare ORDER BY and the query fails.
+    ''' value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intSiteID As Integer)
 
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
 
     ''' <summary>
     ''' Loads a single site by id with a verbatim ORDER BY on the caller's connection. An empty
-    ''' strOrderBy makes the query fail.
+    ''' strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intSiteID As Integer)
 
