@@ -5,8 +5,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ''' <summary>
     ''' Loads rows matching every supplied parameter, sorted by strOrderBy. String values compare
     ''' with LIKE and all others with =. With no parameters all rows load. strOrderBy is appended as
-    ''' SQL text, not bound as a parameter, so it must be a valid non-empty ORDER BY list such as
-    ''' "[CompanyID] DESC".
+    ''' SQL text, not bound as a parameter, so it must be a valid ORDER BY list such as
+    ''' "[CompanyID] DESC"; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
         Try
