@@ -284,37 +284,31 @@ Friend Class DatabaseUpgrade
 
         Dim intSaleReceiptSortOrder As Integer
 
-        ' Any exception during the copy is rethrown here, so it reaches the rollback in
-        ' UpgradeDatabase.
-        Try
-            ' Without a "Sale Receipt" template or its XSLT there is nothing to copy.
-            If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Sale Receipt") Then
-                Return
-            End If
+        ' Without a "Sale Receipt" template or its XSLT there is nothing to copy.
+        If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Sale Receipt") Then
+            Return
+        End If
 
-            Dim strSaleReceiptXslt As String = clsDbPosReceipts.GetReceiptXslt(scConnection, stTransaction, "Sale Receipt")
-            If strSaleReceiptXslt Is Nothing Then
-                Return
-            End If
+        Dim strSaleReceiptXslt As String = clsDbPosReceipts.GetReceiptXslt(scConnection, stTransaction, "Sale Receipt")
+        If strSaleReceiptXslt Is Nothing Then
+            Return
+        End If
 
-            ' Each copy is skipped if its name already exists, so a repeat run adds no duplicates.
-            If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Sale Receipt 2") Then
-                ' The sort order is read again before each insert, so each copy gets the value
-                ' current at its own insert.
-                intSaleReceiptSortOrder = clsDbPosReceipts.GetNextReceiptSortOrder(scConnection, stTransaction)
-                clsDbPosReceipts.Insert(scConnection, stTransaction, "Sale Receipt 2", intSaleReceiptSortOrder, strSaleReceiptXslt)
-                ' Options come from the original "Sale Receipt", not from a copy made earlier.
-                clsDbPosReceiptOptions.CopyReceiptOptions(scConnection, stTransaction, "Sale Receipt", "Sale Receipt 2")
-            End If
+        ' Each copy is skipped if its name already exists, so a repeat run adds no duplicates.
+        If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Sale Receipt 2") Then
+            ' The sort order is read again before each insert, so each copy gets the value
+            ' current at its own insert.
+            intSaleReceiptSortOrder = clsDbPosReceipts.GetNextReceiptSortOrder(scConnection, stTransaction)
+            clsDbPosReceipts.Insert(scConnection, stTransaction, "Sale Receipt 2", intSaleReceiptSortOrder, strSaleReceiptXslt)
+            ' Options come from the original "Sale Receipt", not from a copy made earlier.
+            clsDbPosReceiptOptions.CopyReceiptOptions(scConnection, stTransaction, "Sale Receipt", "Sale Receipt 2")
+        End If
 
-            If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Serial Receipt") Then
-                intSaleReceiptSortOrder = clsDbPosReceipts.GetNextReceiptSortOrder(scConnection, stTransaction)
-                clsDbPosReceipts.Insert(scConnection, stTransaction, "Serial Receipt", intSaleReceiptSortOrder, strSaleReceiptXslt)
-                clsDbPosReceiptOptions.CopyReceiptOptions(scConnection, stTransaction, "Sale Receipt", "Serial Receipt")
-            End If
-        Catch
-            Throw
-        End Try
+        If Not clsDbPosReceipts.DoesSaleReceiptTemplateExist(scConnection, stTransaction, "Serial Receipt") Then
+            intSaleReceiptSortOrder = clsDbPosReceipts.GetNextReceiptSortOrder(scConnection, stTransaction)
+            clsDbPosReceipts.Insert(scConnection, stTransaction, "Serial Receipt", intSaleReceiptSortOrder, strSaleReceiptXslt)
+            clsDbPosReceiptOptions.CopyReceiptOptions(scConnection, stTransaction, "Sale Receipt", "Serial Receipt")
+        End If
     End Sub
 
     ''' <summary>
