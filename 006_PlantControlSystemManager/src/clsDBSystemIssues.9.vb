@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             End If
 
             Dim strSql As String _
-                = "SELECT [fldSystemIssuesID], [fldSystemIssuesDate], [fldSystemIssuesRaisedBy], [fldSystemIssuesDescription], [fldSystemIssuesStateID], [fldSystemIssuesComments], [fldSystemIssuesPriority], [fldSystemIssuesCompleteDate] FROM [SystemIssues] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                = "SELECT [fldSystemIssuesID], [fldSystemIssuesDate], [fldSystemIssuesRaisedBy], [fldSystemIssuesDescription], [fldSystemIssuesStateID], [fldSystemIssuesComments], [fldSystemIssuesPriority], [fldSystemIssuesCompleteDate] FROM [SystemIssues] ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSql, _
             scConnection, stTransaction)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSql, _
             scConnection, stTransaction)

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 		' The input is returned unchanged rather than rebuilt, so the SQL gets the text exactly as
 		' the caller wrote it. A part that fails the pattern throws before any SQL is built or
 		' sent.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 	''' <summary>

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
         Next
 
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

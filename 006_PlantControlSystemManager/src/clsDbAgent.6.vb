@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbAgent
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
             ' are built.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'Create a SQLCommand and SQLAdapter to connect to the DB.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' The clause is checked before the SQL string is built. A failure is wrapped by the
             ' catch below like any other error.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] WHERE [fldAgentID] = @fldAgentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] WHERE [fldAgentID] = @fldAgentID ORDER BY " & strOrderBy
 
             'Create a SQLCommand and SQLAdapter to connect to the DB.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' Same ORDER BY check as the other sorting methods; the SQL is only built once it
             ' passes.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & strOrderBy
 
             'Create a SQLCommand and SQLAdapter to connect to the DB.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)

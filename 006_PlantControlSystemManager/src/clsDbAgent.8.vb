@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ValidateAgentOrderBy(strOrderBy)
 
             Dim strSql As String = _
-                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & strOrderBy
 
             'Create connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
             ' ORDER BY is appended after the WHERE clause because T-SQL requires it to follow
             ' WHERE.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbAgent
             If aliConditionals.Count > 0 Then strSQL &= " WHERE " & Join(aliConditionals.ToArray, " AND ")
 
             ' ORDER BY is appended only after the optional WHERE clause, which T-SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ValidateAgentOrderBy(strOrderBy)
 
             Dim strSql As String = _
-                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] WHERE [fldAgentID] = @fldAgentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] WHERE [fldAgentID] = @fldAgentID ORDER BY " & strOrderBy
 
             'Create connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ValidateAgentOrderBy(strOrderBy)
 
             Dim strSql As String = _
-                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & strOrderBy
 
             'Create command.
             Using sCommand As New SqlCommand(strSql, scConnection)
@@ -756,7 +756,7 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
 
             ' ORDER BY follows the optional WHERE clause, as T-SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create command.
             Using scCommand As New SqlCommand(strSQL, scConnection)

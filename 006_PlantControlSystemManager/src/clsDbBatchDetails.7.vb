@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		' The caller's string is returned as given, not rebuilt, and spliced straight into ORDER
 		' BY. Any new accepted form must be checked above, because nothing after this point looks
 		' at it again.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 #Region "Fill methods."

@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			   "FROM [BatchDetails] ORDER BY " & strOrderBy
 
 			' The checked sort text is concatenated into the statement, so only the pattern above
 			' limits what reaches the ORDER BY clause. Unknown column names are rejected by the
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' ORDER BY must follow the WHERE clause in the statement. For example: "... WHERE
 			' [fldBatchID] = @fldBatchID ORDER BY fldKillNumber".
-			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strStatement &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' The sort applies to the filtered rows. For example: "... WHERE [fldKillNumber] LIKE
 			' @fldKillNumber ORDER BY fldBatchDetailsWeight DESC".
-			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strStatement &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			   "FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & strOrderBy
 
 			' The key filter comes before ORDER BY in the statement text. The sort text is checked
 			' above, before the command is created.
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			   "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], " & _
 			   "[fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], " & _
 			   "[BatchDetailsStatus], [BatchDetailsHotWgt] " & _
-			   "FROM [BatchDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			   "FROM [BatchDetails] ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -950,7 +950,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 			' The sort is appended after the WHERE clause, and only once the pattern check above
 			' has passed.
-			strStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strStatement &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strStatement, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30

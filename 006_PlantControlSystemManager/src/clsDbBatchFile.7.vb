@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             CheckBatchFileOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], " & _
                                    "[fldBatchFileDescription] " & _
-                                   "FROM [BatchFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "FROM [BatchFile] ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmd As New SqlCommand(strSQL, scConnection)
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             ' The sort check runs after the WHERE loop, so a bad parameter name is reported before
             ' a bad sort. Both checks happen before the connection opens.
             CheckBatchFileOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmd As New SqlCommand(strSQL, scConnection)
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             CheckBatchFileOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmd As New SqlCommand(strSQL, scConnection)
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             Dim strSQL As String = "SELECT [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], " & _
                                    "[fldBatchFileDescription] " & _
                                    "FROM [BatchFile] " & _
-                                   "WHERE [fldBatchFileID] = @fldBatchFileID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "WHERE [fldBatchFileID] = @fldBatchFileID ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmd As New SqlCommand(strSQL, scConnection)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             CheckBatchFileOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], " & _
                                    "[fldBatchFileDescription] " & _
-                                   "FROM [BatchFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "FROM [BatchFile] ORDER BY " & strOrderBy
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 30
                 Using da As New SqlDataAdapter(cmd)
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             CheckBatchFileOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 30
                 cmd.Parameters.AddRange(aspParams)
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             CheckBatchFileOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 30
                 cmd.Parameters.AddRange(aspParams)
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             Dim strSQL As String = "SELECT [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], " & _
                                    "[fldBatchFileDescription] " & _
                                    "FROM [BatchFile] " & _
-                                   "WHERE [fldBatchFileID] = @fldBatchFileID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "WHERE [fldBatchFileID] = @fldBatchFileID ORDER BY " & strOrderBy
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 30
                 cmd.Parameters.AddWithValue("@fldBatchFileID", lngfldBatchFileID)
@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
             CheckBatchFileOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], " & _
                                    "[fldBatchFileDescription] " & _
-                                   "FROM [BatchFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "FROM [BatchFile] ORDER BY " & strOrderBy
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 30
                 Using da As New SqlDataAdapter(cmd)

@@ -635,6 +635,6 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
 		' The input is returned unchanged rather than rebuilt, so the text that passed the
 		' check is exactly the text that goes into the query.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 End Class

@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
 
 			' Reached only when every part of strOrderBy passed the check above.
 			Dim strProc As String = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal]" & _
-			" FROM [BatchProductTemplateItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" FROM [BatchProductTemplateItems] ORDER BY " & strOrderBy
 
 			Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
 

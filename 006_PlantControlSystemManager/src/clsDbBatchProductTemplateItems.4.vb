@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             ' so it has to pass CheckOrderBy before it is appended.
             CheckOrderBy(strOrderBy)
 
-            strSelectCommand = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems] ORDER BY " & strOrderBy
 
             ' Initialize SqlCommand and SqlDataAdapter object
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             ' The check runs before the ORDER BY is appended. If it fails, the
             ' ApplicationException is wrapped by the Catch below and the query never runs.
             CheckOrderBy(strOrderBy)
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & strOrderBy
 
             ' Initialize SqlCommand and SqlDataAdapter object
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             End If
 
             CheckOrderBy(strOrderBy)
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & strOrderBy
 
             ' Initialize SqlCommand and SqlDataAdapter object
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)

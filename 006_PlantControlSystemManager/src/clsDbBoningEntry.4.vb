@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
              "[fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], " & _
              "[fldBoningEntryStatusID], [fldBoningEntrySize] " & _
              "FROM [BoningEntry] " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE, which is why it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' Appended after the WHERE clause, as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
              "[fldBoningEntryStatusID], [fldBoningEntrySize] " & _
              "FROM [BoningEntry] " & _
              "WHERE [fldBoningEntryID] = @fldBoningEntryID" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
                                     "FROM [BoningEntry] " & _
                                     "WHERE [fldBoningEntryID] = @fldBoningEntryID " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
 
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
             strSelectStatement = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                                    "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "FROM [BoningEntry] ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 
@@ -784,7 +784,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
 

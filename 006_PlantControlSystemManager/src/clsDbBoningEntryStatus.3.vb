@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' below.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
             ' Appended after WHERE, since ORDER BY must come last in the statement.
-            strSelectQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Validated before the query text is built, so the clause is only concatenated once it
             ' has passed. An empty clause throws here.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
-            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Validated before the query text is built. An empty clause throws here and is wrapped
             ' by the catch below.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
-            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Checked only after the parameter names have passed their own '@' check, so a bad
             ' name is reported before a bad sort clause.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
-            strSelectQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Checked only after the parameter names have passed their own '@' check, so a bad
             ' name is reported before a bad sort clause.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
-            strSelectQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Validated before the query text is built, so the clause is only concatenated once it
             ' has passed.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ArgumentException("Invalid order by clause: " & strOrderBy)
-            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectQuery = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

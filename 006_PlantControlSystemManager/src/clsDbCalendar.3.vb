@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbCalendar
             ' opened yet.
             Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Create instance of Connection and Command Object
-            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open Connection.
                 scConnection.Open()
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
             ' The pattern allows leading and trailing whitespace in strOrderBy, so the text is
             ' appended as given.
-            lstrCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrCommand &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open Connection.
                 scConnection.Open()
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbCookType
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
 
-            lstrCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrCommand &= " ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open Connection.
                 scConnection.Open()
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Create instance of Connection and Command Object
-            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open Connection.
                 scConnection.Open()
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Create instance of Connection and Command Object
-            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & strOrderBy
 
             ' Create Command Object to retrieve CookType data
             Using cmdCommand As New SqlCommand(lstrCommand, scConnection)
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbCookType
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
 
-            lstrCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrCommand &= " ORDER BY " & strOrderBy
             ' Create Command Object to retrieve CookType data
             Using cmdCommand As New SqlCommand(lstrCommand, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -738,7 +738,7 @@ Partial Friend NotInheritable Class clsDbCookType
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
 
-            lstrCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrCommand &= " ORDER BY " & strOrderBy
             ' Create Command Object to retrieve CookType data
             Using cmdCommand As New SqlCommand(lstrCommand, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Create instance of Command Object
-            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim lstrCommand As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & strOrderBy
 
             ' Create Command Object to retrieve CookType data
             Using cmdCommand As New SqlCommand(lstrCommand, scConnection)

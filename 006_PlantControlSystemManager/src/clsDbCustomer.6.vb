@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Next
         ' The input is returned unchanged, brackets and casing included. It is not rebuilt from
         ' the whitelist.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #Region "GetDataTable[Like]([params SqlParameter[]] aspParams)"

@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
 			End If
 		Next
 
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 
 	End Function
 

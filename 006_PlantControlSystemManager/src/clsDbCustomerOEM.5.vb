@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
         ' The caller's text is returned unchanged once every part has passed, so
         ' "[fldCustomerOEMID] asc, fldCustomerOEMDescription" goes into the query exactly as
         ' written.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

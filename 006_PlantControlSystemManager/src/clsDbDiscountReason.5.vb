@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             Dim strSQL As String = _
                   "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] " & _
                   "FROM [DiscountReason] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & strOrderBy
 
             Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             End If
 
             ' ORDER BY has to follow WHERE in the statement, so it is appended last.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             End If
 
             ' ORDER BY has to follow WHERE in the statement, so it is appended last.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                   "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] " & _
                   "FROM [DiscountReason] " & _
                   "WHERE [fldDiscountResonID] = @fldDiscountResonID " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & strOrderBy
 
             Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			' The sort is checked before any SQL is built or sent. A bad sort expression therefore
 			' fails without touching the database and arrives wrapped in ApplicationException.
 			strOrderBy = OrderByClause(strOrderBy)
-			Dim strSql As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & strOrderBy
 			' stTransaction must be the transaction open on scConnection, or Nothing when none is
 			' pending. Otherwise the command cannot run on that connection.
 			Using sqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
 			' complete.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using sqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				sqlCommand.CommandTimeout = 30
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 				strSql &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using sqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				sqlCommand.CommandTimeout = 30
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
 			strOrderBy = OrderByClause(strOrderBy)
-			Dim strSql As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & strOrderBy
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqlConnection.Open()
 				Using sqlCommand As New SqlCommand(strSql, sqlConnection)
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 				strSql &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqlConnection.Open()
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 				strSql &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqlConnection.Open()

@@ -664,7 +664,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             Dim strSqlStatement As String = _
                 "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage]" _
                 & " FROM [DiscountType]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

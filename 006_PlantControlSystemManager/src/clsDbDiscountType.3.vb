@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
         End If
         ' The text is returned unchanged. Column names are not checked against the table, so an
         ' unknown name passes here and only fails when the server runs the query.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

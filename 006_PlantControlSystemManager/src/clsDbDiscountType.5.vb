@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			' dots, e.g. "[fldDiscountTypeDescription] DESC, fldDiscountTypeID". An empty string
 			' fails the pattern, and Nothing makes Regex.IsMatch throw. Either way the catch below
 			' wraps the error.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			' The caller's SqlParameter objects join this command's collection. ADO.NET refuses a
 			' parameter that already belongs to another collection, so every call needs fresh
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
 			'add order by statement
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			'Now create and execute the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
 			'add order by statement
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			'Now create and execute the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
 			'add order by statement
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			'Create the command
 			Using cmCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

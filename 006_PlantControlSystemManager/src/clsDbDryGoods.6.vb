@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Next
         ' The caller's text is returned, not a rebuilt list, so brackets and spacing reach the SQL
         ' as written. This is only acceptable because every item was checked above.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 #End Region
 

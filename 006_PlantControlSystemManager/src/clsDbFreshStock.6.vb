@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         Next
 
         ' The original string is returned, not the trimmed terms.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

@@ -472,6 +472,6 @@ Partial Friend NotInheritable Class clsDbFreshStock
         ' The match is anchored at both ends and case-insensitive, so the whole string must be a
         ' comma-separated list of items, with whitespace allowed around commas and at the ends.
         If Not Regex.IsMatch(strOrderBy, "^\s*" & strItem & "(\s*,\s*" & strItem & ")*\s*$", RegexOptions.IgnoreCase) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 End Class

@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             End If
 
             ' Enclose field names in brackets to allow for special characters.
-            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] FROM [FreshStockType] ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -818,7 +818,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Set up command object.
             Using cmdSelect As New SqlCommand(strSql, scConnection)

@@ -912,7 +912,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 		' The input comes back unchanged rather than rebuilt, so the server receives exactly the
 		' text that passed the checks. For example "FreshStockType.[fldFreshStockTypeDescription]
 		' desc, fldFreshStockTypeID" is returned as given.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 
 	End Function 'CheckOrderBy
 

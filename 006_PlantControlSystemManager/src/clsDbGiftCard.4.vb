@@ -894,7 +894,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
         ' The input is returned exactly as given, brackets and case included, and only after every
         ' term has passed. For example "Code DESC, [Created]" comes back unchanged.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
         ' Once every term has passed, the caller's string is returned unchanged, including its
         ' spacing.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

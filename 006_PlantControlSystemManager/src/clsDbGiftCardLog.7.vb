@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
             strSelectQuery &= _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cnConnection As New SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelectQuery &= _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cnConnection As New SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
 
             strSelectQuery = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog] WHERE " & _
-            "[GiftCardLogID] = @GiftCardLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "[GiftCardLogID] = @GiftCardLogID ORDER BY " & strOrderBy
 
             Using cnConnection As New SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelectQuery = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog]" & _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cmCommand As New SqlCommand(
                 strSelectQuery,
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelectQuery &= _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cmCommand As New SqlCommand(
                 strSelectQuery,
@@ -975,7 +975,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelectQuery &= _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cmCommand As New SqlCommand(
                 strSelectQuery,
@@ -1079,7 +1079,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             Dim strSelectQuery As String
 
             strSelectQuery = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog] WHERE " & _
-                "[GiftCardLogID] = @GiftCardLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[GiftCardLogID] = @GiftCardLogID ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand( _
                 strSelectQuery, _
@@ -1190,7 +1190,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelectQuery = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog]" & _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strOrderBy
 
             Using cmCommand As New SqlCommand(
                 strSelectQuery,

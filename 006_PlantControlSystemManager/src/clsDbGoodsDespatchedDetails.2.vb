@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             strSQL = _
                 "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed]" & _
                 " FROM [GoodsDespatchedDetails]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & strOrderBy
 
             ' Create and open a database connection.
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)

@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
         Next
         ' The original text is returned unchanged, including brackets, spacing and case, and it is
         ' spliced into the query verbatim.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

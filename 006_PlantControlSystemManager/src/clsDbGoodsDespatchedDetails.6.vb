@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
         ' The input is returned unchanged rather than rebuilt, so once every item has passed, it
         ' reaches the SQL exactly as the caller wrote it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             ' ORDER BY must follow WHERE, so it is appended after the filter. Example:
             ' "[fldGoodsReceivedDate] DESC" with one parameter gives "... WHERE
             ' [fldOperatorCode] = @fldOperatorCode ORDER BY [fldGoodsReceivedDate] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             ' The check runs after the WHERE is built but before the clause is appended, so a
             ' rejected sort still throws before any command is created.
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                      "[fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], [fldGoodsReceivedProcessed] " &
                      "FROM [GoodsReceived] " &
                      "WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID " &
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldGoodsReceivedID", lngfldGoodsReceivedID)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], [fldGoodsReceivedNote], " &
                      "[fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], [fldGoodsReceivedProcessed] " &
                      "FROM [GoodsReceived] " &
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             End If
             ' Applied after the WHERE so ORDER BY lands at the end of the statement.
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             End If
             ' The clause is text in the SQL, so it is checked before being appended.
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)

@@ -1461,7 +1461,7 @@ Partial Friend NotInheritable Class clsDbGrade
         Next
         ' The input is returned unchanged, with no trimming or normalising, once every item has
         ' passed.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 #End Region
 

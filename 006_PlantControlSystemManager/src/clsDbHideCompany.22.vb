@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                     "[fldHideCompanyContact1], [fldHideCompanyContact2], [fldHideCompanyActive], " & _
                     "[fldHideCompanyWeight1Min], [fldHideCompanyWeight1Price], [fldHideCompanyWeight2Min], [fldHideCompanyWeight2Max], [fldHideCompanyWeight2Price], [fldHideCompanyWeight3Min], [fldHideCompanyWeight3Max], [fldHideCompanyWeight3Price], [fldHideCompanyWeight4Min], [fldHideCompanyWeight4Max], [fldHideCompanyWeight4Price], [fldHideCompanyWeight5Min], [fldHideCompanyWeight5Max], [fldHideCompanyWeight5Price], [fldHideCompanyWeight6Min], [fldHideCompanyWeight6Max], [fldHideCompanyWeight6Price], [fldHideCompanyWeight7Min], [fldHideCompanyWeight7Max], [fldHideCompanyWeight7Price], [fldHideCompanyWeight8Min], [fldHideCompanyWeight8Max], [fldHideCompanyWeight8Price], [fldHideCompanyWeight9Min], [fldHideCompanyWeight9Max], [fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                     "FROM [HideCompany] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & strOrderBy
             '---- create a command object in the database ----
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 With scCommand
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             '---- rebuild the sort text from column names and directions ----
             strOrderBy = FormatOrderBy(strOrderBy)
             '---- add the SORT clause to the SQL statement ----
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             '---- create a command object in the database ----
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 With scCommand
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             '---- rebuild the sort text from column names and directions ----
             strOrderBy = FormatOrderBy(strOrderBy)
             '---- add the SORT clause to the SQL statement ----
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             '---- create a command object in the database ----
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 With scCommand

@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 
-			sbSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sbSQL &= " ORDER BY " & strOrderBy
 
 			'	Create SqlCommand
 			Using cmCommand As New SqlCommand(sbSQL, scConnection, stTransaction)

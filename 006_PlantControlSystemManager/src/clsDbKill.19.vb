@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbKill
              & " [fldKillLeftCondemedReason], [fldKillLeftCondemed], [fldKillRightCondemedReason], [fldKillRightCondemed], [fldKillTailtag], [fldKillTareWeight], [fldKillDataModified], [fldMSAGradeCode], [fldMSARib], [fldMSARibFat], [fldMSAEMA], [fldMSAFatColour], [fldMSALoinTemp], [fldMSAGrader], [fldKillSex], [fldMSAChainNo], [fldMSAHidePullerDamage], [fldMSAFailMisc], [fldMSAButtShape], [fldMSAWeightClass], [fldMSAIndex], [fldMSAFatClass], [fldKillDamageNote]," _
              & " [fldKillDestinationID], [fldKillLiveWgt], [KillRFIDRight], [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode]" _
              & " FROM [Kill]" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & strOrderBy
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbKill
             If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbKill
             If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbKill
              & " [fldKillDestinationID], [fldKillLiveWgt], [KillRFIDRight], [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode]" _
              & " FROM [Kill]" _
              & " WHERE [fldKillNumber] = @fldKillNumber" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & strOrderBy
             Using sqlConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSql, sqlConnection)

@@ -1045,7 +1045,7 @@ Partial Friend NotInheritable Class clsDbKill
 				"[fldKillStampHalal], " & _
 				"[fldKillStampAA], " & _
 				"[fldKillGroupCode] " & _
-			"FROM [Kill] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			"FROM [Kill] ORDER BY " & strOrderBy
 
 			' create command
 			Using scCommand As New SqlCommand(strSQLCmd, scConnection)

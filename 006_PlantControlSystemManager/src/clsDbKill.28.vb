@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbKill
         "[fldKillDestinationID], [fldKillLiveWgt], [KillRFIDRight], [KillRFIDLeft], [fldKillStampHalal], " & _
         "[fldKillStampAA], [fldKillGroupCode] " & _
         "FROM [Kill] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & strOrderBy
 
       ' stTransaction may be Nothing; otherwise it must belong to scConnection. If the connection
       ' holds a pending transaction and Nothing is passed, the command fails.
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbKill
       If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & strOrderBy
 
       Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbKill
       If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & strOrderBy
 
       Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             Dim strSql As String
             ' The sort text is joined into the statement as written, not passed as a parameter, so
             ' it reaches the server exactly as ValidateOrderBy accepted it.
-            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 Using sqlDataAdapter As New SqlClient.SqlDataAdapter(sqlCmd)
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 
             ' ORDER BY must follow WHERE in the statement, so it is appended only after the filter
             ' loop.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 strSql &= " WHERE " & Join(lststrClauses.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             Dim strSql As String
             ' The key filter limits the rows to that id, so the sort only orders rows sharing it.
             ' An invalid clause still throws.
-            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID" & " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddWithValue("@fldKillDamageID", lngfldKillDamageID)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim strSql As String
-            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 Using sqlDataAdapter As New SqlClient.SqlDataAdapter(sqlCmd)
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 strSql &= " WHERE " & Join(lststrClauses.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
                 strSql &= " WHERE " & Join(lststrClauses.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
         Try
             ValidateOrderBy(strOrderBy)
             Dim strSql As String
-            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive] FROM [KillDamage] WHERE [fldKillDamageID] = @fldKillDamageID" & " ORDER BY " & strOrderBy
             Using sqlCmd As New SqlClient.SqlCommand(strSql, scConnection)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddWithValue("@fldKillDamageID", lngfldKillDamageID)

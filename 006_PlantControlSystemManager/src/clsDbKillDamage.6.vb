@@ -940,7 +940,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
         ' The input is returned unchanged rather than rebuilt from the match, so the caller's
         ' spacing and letter case go into the ORDER BY text as given. Only strings whose every
         ' term passed the check get this far.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

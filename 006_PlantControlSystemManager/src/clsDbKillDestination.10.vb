@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
              "[fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
              "FROM [KillDestination] " & _
              "WHERE [fldKillDestinationID] = @fldKillDestinationID" & _
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & strOrderBy
 
             ' Open connection.
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
              "[fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], " & _
              "[fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
              "FROM [KillDestination]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 
             ' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
             ' step.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             If aryWhereList.Count > 0 Then strSQL &= " WHERE " & Join(aryWhereList.ToArray, " AND ")
 
             ' The ORDER BY goes after the WHERE clause, as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
              "[fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
              "FROM [KillDestination] " & _
              "WHERE [fldKillDestinationID] = @fldKillDestinationID" & _
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
              "[fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], " & _
              "[fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] " & _
              "FROM [KillDestination]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             If aryWhereList.Count > 0 Then strSQL &= " WHERE " & Join(aryWhereList.ToArray, " AND ")
 
             ' The ORDER BY must follow the WHERE clause built above.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create command and add parameters.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

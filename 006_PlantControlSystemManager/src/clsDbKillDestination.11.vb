@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				' Timeout in seconds for the query.

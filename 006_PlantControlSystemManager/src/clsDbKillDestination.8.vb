@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     Next
     ' The input is returned unchanged, so the text that reaches the SQL is exactly the text that
     ' passed the check.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
   End Function
 
   ''' --------------------------------------------------------------------------------

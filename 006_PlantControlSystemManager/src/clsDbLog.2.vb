@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbLog
             End If
 
             ' Set up the SQL statement and open a connection to the database.
-            Dim strSQL As String = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & strOrderBy
 
             ' Open a connection to the database.
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)

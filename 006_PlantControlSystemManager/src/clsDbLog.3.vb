@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbLog
                 s &= " WHERE " & Join(os.ToArray(), " AND ")
             End If
             ' ORDER BY comes after the optional WHERE clause, as SQL requires.
-            s &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            s &= " ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbLog
                 s &= " WHERE " & Join(os.ToArray(), " AND ")
             End If
             ' ORDER BY follows the optional WHERE clause.
-            s &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            s &= " ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbLog
                     "[fldLogDescription], [fldLogTypeID] " & _
                 "FROM [Log] " & _
                 "WHERE [fldLogID] = @fldLogID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbLog
             s = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], " & _
                     "[fldLogDescription], [fldLogTypeID] " & _
                 "FROM [Log] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbLog
                 s &= " WHERE " & Join(os.ToArray(), " AND ")
             End If
             ' ORDER BY follows the optional WHERE clause.
-            s &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            s &= " ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsDbLog
                 s &= " WHERE " & Join(os.ToArray(), " AND ")
             End If
             ' ORDER BY follows the optional WHERE clause.
-            s &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            s &= " ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbLog
                     "[fldLogDescription], [fldLogTypeID] " & _
                 "FROM [Log] " & _
                 "WHERE [fldLogID] = @fldLogID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()

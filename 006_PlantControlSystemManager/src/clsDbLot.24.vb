@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' CheckOrderBy before it is appended. An empty or Nothing value is rejected, so
             ' callers that want no ordering must use GetDataSetLike instead.
             CheckOrderBy(strOrderBy)
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & strOrderBy
 
             ' Create new SqlCommand
             Using sqlCommand As New SqlCommand(strCommandText, scConnection)
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsDbLot
                     "[fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit] " & _
                     "FROM [Lot] " & _
                     "WHERE [fldLotID] = @fldLotID" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & strOrderBy
 
             ' Create new SqlCommand
             Using sqlCommand As New SqlCommand(strCommandText, scConnection)

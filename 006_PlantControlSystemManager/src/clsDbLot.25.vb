@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbLot
                 + "[fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned], " _
                 + "[fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed], " _
                 + "[fldMSAVendorDecCount], [fldMSAVendorDecSerial], [fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit] " _
-                + "FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                + "FROM [Lot] ORDER BY " & strOrderBy
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scmdSelect)
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbLot
             End If
             ' ORDER BY must come after the WHERE clause, so it is appended only once the criteria
             ' are in place.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 scmdSelect.Parameters.AddRange(aspParams)
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbLot
             If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdSelect.CommandTimeout = 30
                 scmdSelect.Parameters.AddRange(aspParams)

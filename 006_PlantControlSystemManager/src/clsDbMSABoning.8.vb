@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' below and wrapped in a second one, so callers see the ORDER BY message as the inner
             ' exception.
             CheckMSABoningOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
             '-----------------------------------
 
             Using scmCommand As New SqlCommand(strSelect, scConnection)
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' This check runs before the query string is built, because strOrderBy is concatenated
             ' straight into it.
             CheckMSABoningOrderBy(strOrderBy)
-            strSelect = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSelect, scConnection)
                 scmCommand.CommandTimeout = 30	     'timeout limit before the .net cancels the process

@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                     "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID " & _
                         "AND [fldMSAMuscleCode] = @fldMSAMuscleCode " & _
                         "AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & strOrderBy
 
             ' This command has no transaction. If the supplied connection has a pending local
             ' transaction, SqlClient refuses to run the command, so callers in a transaction must
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 "[fldMSABoningDataMuscleSSB], " & _
                 "[fldMSABoningDataMuscleYAK] " & _
                 "FROM [MSABoningData] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' The clause is appended last because ORDER BY must follow WHERE in the statement.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             ' parameter-name errors are reported first.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             ' The order list is checked after the WHERE text is built but before any command
             ' exists, so a bad order fails without touching the database.
             CheckOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 ' Timeout is in seconds. A slow sort or a wide LIKE scan past 30 seconds fails
                 ' here and is wrapped below.
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             ' The order list is validated before the SQL is built, so no command is created from
             ' an invalid sort.
             CheckOrderBy(strOrderBy)
-            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 sccmdSelectCommand.CommandTimeout = 30
                 sccmdSelectCommand.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         Try
             Dim strSQL As String
             CheckOrderBy(strOrderBy)
-            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 sccmdSelectCommand.CommandTimeout = 30
                 Using sdadapter As New System.Data.SqlClient.SqlDataAdapter(sccmdSelectCommand)
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 sccmdSelectCommand.CommandTimeout = 30
                 sccmdSelectCommand.Parameters.AddRange(aspParams)
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 sccmdSelectCommand.CommandTimeout = 30
                 sccmdSelectCommand.Parameters.AddRange(aspParams)
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         Try
             Dim strSQL As String
             CheckOrderBy(strOrderBy)
-            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & strOrderBy
             Using sccmdSelectCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 sccmdSelectCommand.CommandTimeout = 30
                 sccmdSelectCommand.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
 		' The text is returned unchanged, only checked, because ORDER BY cannot take a SQL
 		' parameter and is concatenated into the statement.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, _

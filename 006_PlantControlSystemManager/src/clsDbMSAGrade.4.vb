@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 		Next
 		' The string is returned unchanged, with its whitespace and brackets, because ORDER BY
 		' cannot take a SQL parameter and this text is concatenated into the query.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 	'RetrieveOne datarow from a key

@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                      "[fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] " & _
                      "FROM [MSAMuscle] " & _
                      "ORDER BY " & _
-                     If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     strOrderBy
 
             ' Setup the command object.
             Using scmdCommandObject As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 
     ' The input comes back unchanged, with its own spacing and case, because it is only validated,
     ' never rebuilt.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
 
   End Function
 

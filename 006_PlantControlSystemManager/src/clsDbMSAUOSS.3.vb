@@ -917,7 +917,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
         Next
         ' The caller's text is returned as given, not rebuilt, so the ORDER BY clause holds
         ' exactly what was passed in.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			' define the sql statement to select all rows
 			Dim strSql As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType]," & _
 			 " [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode]," & _
-			 " [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data table
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			If colWhere.Count > 0 Then strSql += " WHERE " & Join(colWhere.ToArray, " AND ")
 			' ORDER BY has to come after the WHERE clause, so it is appended only once the
 			' filters are in place.
-			strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data table
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			Next
 			If colWhere.Count > 0 Then strSql += " WHERE " & Join(colWhere.ToArray, " AND ")
 			' The sort is applied after the LIKE and "=" filters.
-			strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data table
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			 " [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode]," & _
 			 " [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions]" & _
 			  " WHERE [fldNLISExceptionID] = @fldNLISExceptionID" & _
-			  " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data table
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			Dim strSql As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType]," & _
 			 " [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode]," & _
 			 " [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions]" & _
-			  " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data set
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			If colWhere.Count > 0 Then strSql += " WHERE " & Join(colWhere.ToArray, " AND ")
 			' The sort order was checked at the start of the method. It is appended last so
 			' that it follows any WHERE clause.
-			strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data set
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 				End If
 			Next
 			If colWhere.Count > 0 Then strSql += " WHERE " & Join(colWhere.ToArray, " AND ")
-			strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data set
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
 			 " [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode]," & _
 			 " [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions]" & _
 			  " WHERE [fldNLISExceptionID] = @fldNLISExceptionID" & _
-			  " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " + strOrderBy
 
 			' execute SELECT query, filling typed data set
 			Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand

@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' The clause is returned unchanged rather than rebuilt, so the caller's spacing,
         ' brackets and letter case reach the SQL text as given. This check is the only thing
         ' standing between strOrderBy and the concatenated query.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' The ORDER BY is added after the WHERE, as SQL requires. The parameter checks above
             ' run first, so a bad parameter name is reported before a bad sort clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                                         "[fldNLISTestingInstructions] " & _
                                     "FROM [NLISTesting] " & _
                                     "WHERE [fldNLISTestingID] = @fldNLISTestingID " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldNLISTestingID", lngfldNLISTestingID)
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                                         "[fldNLISTestingAction], " & _
                                         "[fldNLISTestingInstructions] " & _
                                     "FROM [NLISTesting] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlClient.SqlDataAdapter(scmCommand)

@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
         ' Example: "fldOperatorCode, fldAccessID DESC" passes and is appended as is. Callers raise
         ' any rejection inside their Try blocks, so it reaches their callers as an
         ' ApplicationException with this ArgumentException as the inner exception.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 

@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsDbOrder
       ' Conditions are only ever joined with AND.
       If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
       ' The sort text is placed after the WHERE clause without brackets or any other change.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
       ' stTransaction must be Nothing or a transaction begun on scConnection, or SqlClient
       ' refuses to execute. If scConnection is closed, the adapter opens it for the fill and
       ' closes it again.
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbOrder
         End If
       Next
       If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbOrder
       ' Runs before the connection is opened, so a rejected sort expression causes no round
       ' trip.
       CheckOrderBy(strOrderBy)
-      strSql = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [OrderID], [OrderDate], [OrderRequiredDate], [OrderReceivedDate], [OperatorCode], [OrderIsCompleted], [OrderNote], [OrderIsExported], [OrderIsLocked], [OrderLockDatetime], [OrderIsInactive], [SupplierCode], [OrderNumber], [OrderInvoiceNumber], [OrderBillTo], [OrderShipTo], [OrderShippingCost], [OrderOtherCost], [OrderInternalNote], [OrderShipTo1], [OrderShipTo2], [OrderShipTo3], [OrderIsCollect], [OrderTemperature] FROM [Order] ORDER BY " & strOrderBy
       Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
         Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbOrder
         asWhere.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
       Next
       If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
       Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
         Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbOrder
         End If
       Next
       If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
       Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
         Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)

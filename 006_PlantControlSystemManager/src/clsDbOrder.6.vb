@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Next
         ' The input is returned unchanged rather than rebuilt, so the SQL keeps the caller's
         ' spacing, brackets and casing.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -716,7 +716,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Next
         ' The caller's text is returned unchanged, with its own brackets, spacing and case, and is
         ' placed directly after ORDER BY.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 

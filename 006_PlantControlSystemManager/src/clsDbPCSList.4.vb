@@ -734,7 +734,7 @@ Partial Friend NotInheritable Class clsDbPCSList
         Next
         ' The text is returned unchanged. Whatever passes the check reaches the SQL exactly as the
         ' caller wrote it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -956,7 +956,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
     ' The text is returned exactly as passed in and spliced straight into the ORDER BY clause, so
     ' the check above is the only thing that limits it to column names and a sort direction.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
   End Function
 #End Region
 

@@ -593,6 +593,6 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         Next
         ' Every term has been checked, so the caller's string is returned unchanged, including its
         ' casing, brackets and whitespace.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 End Class 'clsDbPalletDetails

@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         Next
         ' The caller's text is returned as given, with its brackets and spacing, so this method
         ' only checks the text and never rewrites it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 
@@ -172,7 +172,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 
         Try
 
-            ' GetDataSet returns the same rows with no ORDER BY.
+            ' This method requires a valid, non-empty sort order. GetDataSet returns the same rows
+            ' with no ORDER BY.
             Dim strSQL As String = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation] ORDER BY " & SafeOrderBy(strOrderBy)
 
             Using cnLocal As New SqlConnection(Connection.PcsConnectionString)

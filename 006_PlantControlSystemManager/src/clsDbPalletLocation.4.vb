@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             CheckOrderBy(strOrderBy)
             Dim strSql As String _
                     = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation]" _
-                    & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    & " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             ' rejected sort string never reaches the server. The resulting exception is
             ' rewrapped by the catch below.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             Next
             If listWhere.Count > 0 Then strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             CheckOrderBy(strOrderBy)
             Dim strSql As String _
                     = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation]" _
-                    & " WHERE [fldPalletLocationID] = @fldPalletLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    & " WHERE [fldPalletLocationID] = @fldPalletLocationID ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldPalletLocationID", lngfldPalletLocationID)
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             CheckOrderBy(strOrderBy)
             Dim strSql As String _
                     = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation]" _
-                    & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    & " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             Next
             If listWhere.Count > 0 Then strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             Next
             If listWhere.Count > 0 Then strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             CheckOrderBy(strOrderBy)
             Dim strSql As String _
                     = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation]" _
-                    & " WHERE [fldPalletLocationID] = @fldPalletLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    & " WHERE [fldPalletLocationID] = @fldPalletLocationID ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldPalletLocationID", lngfldPalletLocationID)

@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             Dim strSQL As String = ("" _
                         + "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive]" _
                         + " FROM [PalletLocation]" _
-                        + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        + " ORDER BY " + strOrderBy)
             Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
                 scmdSelect.CommandTimeout = 30
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             End If
 
             ' ORDER BY must follow WHERE, so it is appended only after all conditions are in.
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + strOrderBy
 
             Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             End If
 
             ' ORDER BY must follow WHERE, so it is appended only after all conditions are in.
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + strOrderBy
 
             Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
                         + "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive]" _
                         + " FROM [PalletLocation]" _
                         + " WHERE [fldPalletLocationID] = @fldPalletLocationID" _
-                        + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        + " ORDER BY " + strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 

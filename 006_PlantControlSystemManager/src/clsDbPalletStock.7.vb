@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
         ' The caller's text is returned unchanged, not rebuilt from the column list, so every
         ' character that reaches ORDER BY has passed the checks above. Any syntax this
         ' function starts to allow goes straight into the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

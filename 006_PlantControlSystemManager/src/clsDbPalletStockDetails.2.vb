@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             ' and is only used after the check above passes.
             Dim strCommand As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime]" & _
                     " FROM [PalletStockDetails]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & strOrderBy
 
             Using cnDatabase As New SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             ' in the ApplicationException below. The ORDER BY must come after the WHERE clause.
             If Not IsSafeSortClause(strOrderBy) Then _
                     Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & strOrderBy
 
             ' Execute command
             Using cnDatabase As New SqlConnection(Connection.PcsConnectionString)
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                     strCommand &= " WHERE " & Join(strParameters.ToArray(), " AND ")
             If Not IsSafeSortClause(strOrderBy) Then _
                     Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & strOrderBy
 
             ' Execute command
             Using cnDatabase As New SqlConnection(Connection.PcsConnectionString)

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
         Next
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

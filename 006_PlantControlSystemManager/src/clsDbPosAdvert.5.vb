@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             ' The sort text is concatenated into the statement rather than passed as a parameter,
             ' so it must pass the character check before it is appended.
             CheckOrderBy(strOrderBy)
-            strSql = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert] ORDER BY " & strOrderBy
 
             '
             ' Create and fill data set and table
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             ' The check runs after the WHERE clause is built, so a bad sort text is reported only
             ' after all parameter names have been validated.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
 #End Region
 
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             ' ORDER BY must come after the WHERE clause; the check guards the sort text, which is
             ' concatenated rather than parameterised.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
 #End Region
 
@@ -770,7 +770,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             ' Filtering on a single identifier normally yields at most one row, so the sort only
             ' matters if the identifier is not unique in the table.
             CheckOrderBy(strOrderBy)
-            strSql = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert] WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert] WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & strOrderBy
 
             '
             ' Create and fill data set and table

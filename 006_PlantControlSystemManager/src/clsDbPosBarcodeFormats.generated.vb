@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			' Regex.IsMatch throw, and that error is wrapped below as well.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			Dim strSql As String = "SELECT [ID], [PrefixMatch], [DataFormat] " &
-				"FROM [PosBarcodeFormats] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"FROM [PosBarcodeFormats] ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				adoConnection.Open()
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			' Checked after the WHERE clause is built but still before any connection opens,
 			' with the same pattern rule as the sort-only overload.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				adoConnection.Open()
@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			Next
 			If aryWhere.Count > 0 Then strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				adoConnection.Open()
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 		Try
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			Dim strSql As String = "SELECT [ID], [PrefixMatch], [DataFormat] " &
-				"FROM [PosBarcodeFormats] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"FROM [PosBarcodeFormats] WHERE [ID] = @ID ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				adoConnection.Open()

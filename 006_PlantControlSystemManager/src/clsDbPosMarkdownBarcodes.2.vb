@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 			' must pass IsValidOrderBy first. The ApplicationException thrown here is caught below
 			' and rethrown wrapped, so callers find it as the InnerException.
 			If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strSQL = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & strOrderBy
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdParameterized As New SqlCommand(strSQL, cnConnection)
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 			' Same check as the unfiltered overload. It must stay ahead of the concatenation on
 			' the next line.
 			If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()

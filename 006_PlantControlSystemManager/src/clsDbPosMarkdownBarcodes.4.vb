@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' SQL SELECT statement
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add orderby clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add orderby clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
                                    "WHERE [ID] = @ID " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataTable
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -779,7 +779,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' SQL SELECT statement
             Dim strSQL As String = "SELECT [ID], [Barcode], [Amount], [Enabled] " & _
                                    "FROM [PosMarkdownBarcodes] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataSet
             Using scmdSelect As New SqlCommand(strSQL, scConnection)
@@ -910,7 +910,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add OrderBy clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create new DataAdapter & DataSet
             Using scmdSelect As New SqlCommand(strSQL, scConnection)

@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                     ", [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed]" & _
                     ", [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded]" & _
                     " FROM [PosPaymentsTransaction]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnDb.Open()

@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ValidateOrderBy(strOrderBy)
 
             ' Build command line.
-            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & strOrderBy
 
             ' Create command.
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ' ORDER BY must follow WHERE in the SQL text, so the sort is appended after the
             ' filters. Validation happens after the filters are built, and a failure is wrapped
             ' like any other error.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & strOrderBy
 
             ' Create command.
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ValidateOrderBy(strOrderBy)
             ' The sort is appended after the WHERE clause and validated first, as in
             ' GetDataTableSort with filters.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & strOrderBy
 
             ' Create command.
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ValidateOrderBy(strOrderBy)
 
             ' Build command line.
-            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] WHERE [TransactionGuid] = @TransactionGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] WHERE [TransactionGuid] = @TransactionGuid ORDER BY " & strOrderBy
 
             ' Create command.
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
@@ -761,7 +761,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ValidateOrderBy(strOrderBy)
 
             ' Build command line.
-            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & strOrderBy
 
             ' Create command.
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)

@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 			' so it is checked before the command is built. Nothing, an empty string, and text
 			' holding quotes, semicolons, dashes or parentheses are all refused.
 			If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			' This method owns the connection. End Using disposes it, which also closes it when
 			' Fill throws and the Close below is skipped.
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 						"[TransactionAmountRounded] " & _
 					"FROM [PosPaymentsTransaction] " & _
 					"WHERE [TransactionGuid] = @TransactionGuid " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & strOrderBy
 					
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 						"[TransactionReversalOf], " & _
 						"[TransactionAmountRounded] " & _
 					"FROM [PosPaymentsTransaction] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & strOrderBy
 					
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 30
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 
 			If aWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aWhereClause.ToArray, " AND ")
 			If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 30
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 
 			If aWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aWhereClause.ToArray, " AND ")
 			If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 30
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 						"[TransactionAmountRounded] " & _
 					"FROM [PosPaymentsTransaction] " & _
 					"WHERE [TransactionGuid] = @TransactionGuid " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & strOrderBy
 					
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 30
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 						"[TransactionReversalOf], " & _
 						"[TransactionAmountRounded] " & _
 					"FROM [PosPaymentsTransaction] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & strOrderBy
 					
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 
 			If aWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aWhereClause.ToArray, " AND ")
 			If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
     ' The caller's text is returned unchanged rather than rebuilt from the checked parts. Apart
     ' from the accepted words, it can hold only commas, spaces and whitespace at the ends of
     ' terms.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
 
   End Function
 

@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & strOrderBy
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & strOrderBy
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
     " FROM [PosPriceBreak]" & _
     " WHERE " & _
     "[PriceBreakID] = @PriceBreakID" & _
-    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    " ORDER BY " & strOrderBy
 
     Try
 

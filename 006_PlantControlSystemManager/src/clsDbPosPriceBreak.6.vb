@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "^\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSql = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], " & _
 					"[Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], " & _
-					"[Active] FROM [PosPriceBreak] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"[Active] FROM [PosPriceBreak] ORDER BY " & strOrderBy
 			Using cmdSql As New System.Data.SqlClient.SqlCommand(strSql, scConnection, _
 					stTransaction)
 				cmdSql.CommandTimeout = 30
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "^\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
 			' ORDER BY has to follow the WHERE clause, which is why it is appended only after the
 			' filter loop.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using cmdSql As New System.Data.SqlClient.SqlCommand(strSql, scConnection, _
 					stTransaction)
 				cmdSql.CommandTimeout = 30
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			Next
 			If aWhere.Count > 0 Then strSql &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "^\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\.\[?\w+\]?)*(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using cmdSql As New System.Data.SqlClient.SqlCommand(strSql, scConnection, _
 					stTransaction)
 				cmdSql.CommandTimeout = 30
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			' The sort applies only to rows sharing the one requested PriceBreakID.
 			strSql = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], " & _
 					"[Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], " & _
-					"[Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"[Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & strOrderBy
 			Using cmdSql As New System.Data.SqlClient.SqlCommand(strSql, scConnection, _
 					stTransaction)
 				cmdSql.CommandTimeout = 30

@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
             "[AvailableDays], " &
             "[Active]" &
             " FROM [PosPriceBreak]" &
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & strOrderBy
 
             'Create SQL Command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
             ' because ORDER BY must follow WHERE in the statement.
             If Not Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, RegexOptions.IgnoreCase) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create SQL Command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
                 strSQL &= " WHERE " & Join(arlWhere.ToArray, " AND ")
             If Not Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, RegexOptions.IgnoreCase) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create SQL Command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
             "[AvailableDays], " &
             "[Active]" &
             " FROM [PosPriceBreak]" &
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & strOrderBy
 
             'Create connection
             Using cnToExecute As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
                 strSQL &= " WHERE " & Join(arlWhere.ToArray, " AND ")
             If Not Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, RegexOptions.IgnoreCase) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create connection
             Using cnToExecute As SqlConnection = New SqlConnection(Connection.PcsConnectionString)

@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ' checked before the text is built. The ApplicationException raised by the check is
             ' caught by the handler below and wrapped in another one.
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             CheckOrderBy(strOrderBy)
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter is
             ' built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdDb As New SqlClient.SqlCommand(strSQL, cnDb)
@@ -591,7 +591,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             CheckOrderBy(strOrderBy)
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter is
             ' built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdDb As New SqlClient.SqlCommand(strSQL, cnDb)
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             CheckOrderBy(strOrderBy)
             ' Both key columns are filtered, so the sort only orders rows that share this key
             ' pair.
-            Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] FROM [PosReceiptOptions] WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()

@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                                    "FROM [PosReceiptOptions] " & _
                                    "WHERE [ReceiptName] = @ReceiptName " & _
                                    "AND [ReceiptOptionName] = @ReceiptOptionName " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 ' Thirty seconds is the SqlCommand default, set here explicitly.
                 scmCommand.CommandTimeout = 30
@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                                        "[ReceiptOptionSortOrder], " & _
                                        "[ReceiptOptionValue] " & _
                                    "FROM [PosReceiptOptions] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scmCommand)
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If slParams.Count > 0 Then strSQL &= " WHERE " & Join(slParams.ToArray(), " AND ")
 
             ' WHERE must be appended before ORDER BY; in the other order the SQL is invalid.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If slParams.Count > 0 Then strSQL &= " WHERE " & Join(slParams.ToArray(), " AND ")
 
             ' WHERE must be appended before ORDER BY; in the other order the SQL is invalid.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                          "[ReceiptOptionSortOrder], " & _
                          "[ReceiptOptionValue] " & _
                      "FROM [PosReceiptOptions] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & strOrderBy
 
             Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If slParams.Count > 0 Then strSQL &= " WHERE " & Join(slParams.ToArray(), " AND ")
 
             ' WHERE must be appended before ORDER BY; in the other order the SQL is invalid.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()

@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
             ' ORDER BY has to come after the WHERE clause, so it is appended only once all filters
             ' are joined.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 ' The value is in seconds. A query running longer throws a SqlException, which is
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             ValidateSortExpression(strOrderBy)
             ' The validated sort expression follows the fixed WHERE clause. At most one row can
             ' match a primary key, so the order only matters if the key does not hold.
-            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@ReceiptName", strReceiptName)
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
         Try
 
             ValidateSortExpression(strOrderBy)
-            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSql &= " WHERE " & Join(aliWhere.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSql &= " WHERE " & Join(aliWhere.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
         Try
 
             ValidateSortExpression(strOrderBy)
-            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@ReceiptName", strReceiptName)

@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 "[SafeDropTerminal], " & _
                 "[SafeDropAmount] " & _
             "FROM [PosSafeDrop] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             ' strOrderBy is joined into the query text as given, which is why it must pass the
             ' check above.
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
@@ -802,7 +802,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             If Not IsValidOrderByClause(strOrderBy) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
 

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 End If
                 ' The sort list is appended after the WHERE clause, which SQL requires. The key
                 ' filter and the sort therefore always apply together.
-                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSqlStatement &= " ORDER BY " & strOrderBy
             End If
 
             ' This overload takes no transaction, so it cannot be used on a connection that has a
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 End If
                 ' Here the sort list is the whole tail of the statement. The server sorts the
                 ' rows, and the table receives them in that order.
-                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSqlStatement &= " ORDER BY " & strOrderBy
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 End If
                 ' The ORDER BY must come after the WHERE text. Building the sort first would
                 ' produce a statement the server rejects.
-                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSqlStatement &= " ORDER BY " & strOrderBy
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -1157,7 +1157,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 End If
                 ' This must stay after the WHERE clause, because SQL requires ORDER BY to come
                 ' last.
-                strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSqlStatement &= " ORDER BY " & strOrderBy
             End If
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStatement, scConnection, stTransaction)

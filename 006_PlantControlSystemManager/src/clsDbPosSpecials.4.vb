@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             strSelect = "SELECT [SpecialID], [SpecialName], [SpecialTotal], " & _
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             ' ORDER BY must follow the WHERE clause, so the sort text is checked and added only
             ' after all filters are in place.
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
                         "WHERE [SpecialID] = @SpecialID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             strSelect = "SELECT [SpecialID], [SpecialName], [SpecialTotal], " & _
                         "[SpecialEnabled] " & _
                         "FROM [PosSpecials] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)
@@ -782,7 +782,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 strSelect &= " WHERE " & Join(objParams.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Set up the Select command object.
             Using objCommand As New SqlCommand(strSelect, scConnection)

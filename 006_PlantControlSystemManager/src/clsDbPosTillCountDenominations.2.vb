@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             ' For example, "SortIndex, [Name] DESC" passes the check and is appended as written.
             ' Column names are not compared with the table, so an unknown column fails on the
             ' server.
-            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & strOrderBy
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' Only text that passed IsValidOrderBy is appended.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

@@ -1181,7 +1181,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
         ' The input comes back unchanged, with its spacing and brackets, so the server sorts
         ' exactly as the caller wrote it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region 'Helpers

@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
       Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] " & _
         "FROM [PosTillCountDenominations] " & _
         "WHERE [DenominationID] = @DenominationID " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & strOrderBy
       Using cmdRecords As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
         cmdRecords.CommandTimeout = 30
         cmdRecords.Parameters.AddWithValue("@DenominationID", intDenominationID)
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
       If Not IsSafeOrderBy(strOrderBy) Then Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] " & _
         "FROM [PosTillCountDenominations] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & strOrderBy
       Using cmdRecords As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdRecords.CommandTimeout = 30
         Using daRecords As New System.Data.SqlClient.SqlDataAdapter(cmdRecords)

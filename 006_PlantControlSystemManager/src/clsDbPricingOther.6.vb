@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSql &= " WHERE " & Join(asWhereValues.ToArray(), " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			Dim strSql As String
 
 
-			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSql &= " WHERE " & Join(asWhereValues.ToArray(), " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSql &= " WHERE " & Join(asWhereValues.ToArray(), " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			Dim strSql As String
 
 
-			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -856,7 +856,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			Dim strSql As String
 
 
-			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] ORDER BY " & strOrderBy
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 

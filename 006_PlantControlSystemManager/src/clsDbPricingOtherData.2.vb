@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
       ' ORDER BY cannot be sent as a parameter, so the text is checked against the column list
       ' before it becomes part of the statement.
       If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-      Dim strSQL As String = "SELECT [fldPricingOtherCode], [fldPricingOtherMinFat], [fldPricingOtherMaxFat], [fldPricingOtherMinWeight], [fldPricingOtherMaxWeight], [fldPricingOtherPenalty] FROM [PricingOtherData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldPricingOtherCode], [fldPricingOtherMinFat], [fldPricingOtherMaxFat], [fldPricingOtherMinWeight], [fldPricingOtherMaxWeight], [fldPricingOtherPenalty] FROM [PricingOtherData] ORDER BY " & strOrderBy
       Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, cnConnection)
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
       ' An invalid sort fails here, before any connection is opened.
       If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & strOrderBy
 
       Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
         cnConnection.Open()

@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             End If
             ' strOrderBy is appended as text rather than as a parameter, since a column list
             ' cannot be passed as a parameter. It is only reached after passing the check above.
-            strSqlScript &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlScript &= " ORDER BY " & strOrderBy
 
             'Build the Sql command
             Using scmSelSql As New SqlCommand(strSqlScript, scConnection, stTransaction)
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             strSqlScript = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], " &
                 "[fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], " &
                 "[fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], " &
-                "[fldProcessorActive] FROM [Processor] WHERE [fldProcessorID] = @fldProcessorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProcessorActive] FROM [Processor] WHERE [fldProcessorID] = @fldProcessorID ORDER BY " & strOrderBy
 
             'Build the Sql command
             Using scmSelSql As New SqlCommand(strSqlScript, scConnection, stTransaction)
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             strSqlScript = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], " & _
                 "[fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], " & _
                 "[fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], " & _
-                "[fldProcessorActive] FROM [Processor] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProcessorActive] FROM [Processor] ORDER BY " & strOrderBy
 
             'Build the Sql command
             Using scmSelSql As New SqlCommand(strSqlScript, scConnection, stTransaction)
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             If Not IsSafeProcessorOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSqlScript &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlScript &= " ORDER BY " & strOrderBy
 
             'Build the Sql command
             Using scmSelSql As New SqlCommand(strSqlScript, scConnection, stTransaction)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             If Not IsSafeProcessorOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSqlScript &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlScript &= " ORDER BY " & strOrderBy
 
             'Build the Sql command
             Using scmSelSql As New SqlCommand(strSqlScript, scConnection, stTransaction)
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             strSqlScript = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], " & _
                 "[fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], " & _
                 "[fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], " & _
-                "[fldProcessorActive] FROM [Processor] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProcessorActive] FROM [Processor] ORDER BY " & strOrderBy
 
             'Open a connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)

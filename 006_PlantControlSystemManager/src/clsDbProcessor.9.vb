@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' The check must stay ahead of the concatenation on the next line, since strOrderBy
             ' goes into the SQL text unchanged.
             CheckProcessorOrderBy(strOrderBy)
-            Dim strSqlOrderBy As String = " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlOrderBy As String = " ORDER BY " & strOrderBy
 
             ' Setup the connection.
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             Const strSql As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor]"
             ' Checked before the text is appended to the SQL.
             CheckProcessorOrderBy(strOrderBy)
-            Dim strSqlOrderBy As String = " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlOrderBy As String = " ORDER BY " & strOrderBy
 
             ' Setup the command.
             Using cmdSelect As New SqlCommand(strSql & strSqlOrderBy, scConnection)
@@ -1015,7 +1015,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             Const strSql As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor] WHERE [fldProcessorID] = @fldProcessorID"
             ' Must run before the next line, which pastes strOrderBy into the SQL.
             CheckProcessorOrderBy(strOrderBy)
-            Dim strSqlOrderBy As String = " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlOrderBy As String = " ORDER BY " & strOrderBy
 
             ' Setup the command.
             Using cmdSelect As New SqlCommand(strSql & strSqlOrderBy, scConnection)

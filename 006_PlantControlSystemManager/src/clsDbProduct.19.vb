@@ -1080,7 +1080,7 @@ Partial Friend NotInheritable Class clsDbProduct
             End If
         Next
         ' Returns the caller's text, so its spacing and bracket style reach the server as written.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

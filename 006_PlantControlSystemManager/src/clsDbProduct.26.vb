@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbProduct
                         "[ProductMinPrice] " & _
                         "FROM [Product] " & _
                         "WHERE [fldProductCode] = @fldProductCode " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             'create and execute the command
             Using scConnection As New SqlConnection( _
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbProduct
                         "[ProductPosSortOrder], " & _
                         "[ProductMinPrice] " & _
                         "FROM [Product] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             'create and execute the command
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -980,7 +980,7 @@ Partial Friend NotInheritable Class clsDbProduct
             If alParams.Count > 0 Then strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause. For example: "... FROM [Product] WHERE
             ' [fldSpecieCode] = @fldSpecieCode ORDER BY fldProductDescription".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             'create and execute the command
             Using scCommand As New SqlCommand(strSql, scConnection)

@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             Dim strQuery As String
             ' For example, strOrderBy "fldProductCode, fldProductAltSupplier DESC" ends the query
             ' with "FROM [ProductBarcodes] ORDER BY fldProductCode, fldProductAltSupplier DESC".
-            strQuery = "SELECT " & "[fldProductCode], " & "[fldProductAltBarcodes], " & "[fldProductAltSupplier], " & "[fldProductAltSupplierCode] " & "FROM [ProductBarcodes] " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT " & "[fldProductCode], " & "[fldProductAltBarcodes], " & "[fldProductAltSupplier], " & "[fldProductAltSupplierCode] " & "FROM [ProductBarcodes] " & "ORDER BY " & strOrderBy
 
             ' Create and fill the data table.
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter has
             ' been added.
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & strOrderBy
 
             ' Create and fill the data table.
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             If lstrWhere.Count > 0 Then
                 strQuery &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & strOrderBy
 
             ' Create and fill the data table.
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
             ' Build the query string
             Dim strQuery As String
-            strQuery = "SELECT " & "[fldProductCode], " & "[fldProductAltBarcodes], " & "[fldProductAltSupplier], " & "[fldProductAltSupplierCode] " & "FROM [ProductBarcodes] " & "WHERE " & "[fldProductCode] = @fldProductCode AND " & "[fldProductAltBarcodes] = @fldProductAltBarcodes " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT " & "[fldProductCode], " & "[fldProductAltBarcodes], " & "[fldProductAltSupplier], " & "[fldProductAltSupplierCode] " & "FROM [ProductBarcodes] " & "WHERE " & "[fldProductCode] = @fldProductCode AND " & "[fldProductAltBarcodes] = @fldProductAltBarcodes " & "ORDER BY " & strOrderBy
 
             ' Create and fill the data table.
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)

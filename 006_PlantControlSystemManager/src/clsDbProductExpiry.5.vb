@@ -734,7 +734,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
         Dim astrColumns() As String = {"fldProductCode", "fldProductFresh", _
                                        "fldPackageCode", "fldProductBestBeforeOffset"}
         ' Nothing is treated as empty, and an empty string gives one term with no words, so it
-        ' throws.
+        ' throws. Every Sort method therefore needs at least one column.
         If strOrderBy Is Nothing Then strOrderBy = ""
         For Each strTerm As String In strOrderBy.Split(","c)
             ' Runs of spaces and tabs count as one separator, so "fldPackageCode    DESC" is two
@@ -751,7 +751,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
         Next
         ' The input is returned unchanged, not rebuilt, so its spacing, brackets and case reach
         ' the SQL exactly as the caller wrote them.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 #End Region
 

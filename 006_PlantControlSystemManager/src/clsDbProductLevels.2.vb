@@ -1346,7 +1346,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
         ' The input is returned unchanged rather than rebuilt, so it is concatenated into the
         ' command text exactly as the caller wrote it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' create SQL to run
-            strSQL = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], [fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], [fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & strOrderBy
 
             'open connection
             Using cnTemp As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             ' check sort order
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'open connection
             Using cnTemp As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             ' check sort order
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'open connection
             Using cnTemp As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' create SQL to run
-            strSQL = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], [fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], [fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine ORDER BY " & strOrderBy
 
             'open connection
             Using cnTemp As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
         Next
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
         Next
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

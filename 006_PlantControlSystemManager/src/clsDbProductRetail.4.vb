@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
         End If
         ' The text is returned unchanged. The check does not confirm that the named columns
         ' exist, so an unknown column only fails when the query runs, as a SqlException.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

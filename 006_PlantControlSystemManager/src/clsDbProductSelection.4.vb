@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' Only text that passed CheckProductSelectionOrderBy reaches this line.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 & "FROM [ProductSelection] " _
                 & "WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex" _
                 & " AND [fldProductSelectionCode] = @fldProductSelectionCode" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                     & "[fldProductSelectionCode], " _
                     & "[fldProductSelectionDescription] " _
                 & "FROM [ProductSelection]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 strSQL = strSQL & " WHERE " & Join(lstrWHERE.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 strSQL = strSQL & " WHERE " & Join(lstrWHERE.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 & "FROM [ProductSelection] " _
                 & "WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex" _
                 & " AND [fldProductSelectionCode] = @fldProductSelectionCode" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30

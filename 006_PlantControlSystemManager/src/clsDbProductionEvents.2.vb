@@ -848,7 +848,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             Dim strSQL As String = _
               "SELECT [fldProductionEventID], [fldProductionEventDate], [fldOperatorCode], [fldProductionEventNote], [fldProductionEventAcknowledged]" & _
               " FROM [ProductionEvents]" & _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & strOrderBy
 
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 

@@ -122,9 +122,9 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             If aspWhere.Count > 0 Then
                 ' ORDER BY must follow WHERE, so it is appended after the filter when there is one
                 ' and straight after the FROM clause otherwise.
-                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & strOrderBy
             Else
-                strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " ORDER BY " & strOrderBy
             End If
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -219,9 +219,9 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                 End If
             Next
             If aspWhere.Count > 0 Then
-                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & strOrderBy
             Else
-                strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " ORDER BY " & strOrderBy
             End If
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                     "[fldProductionEventAcknowledged] " & _
                 "FROM [ProductionEvents] " & _
                 "WHERE [fldProductionEventID] = @fldProductionEventID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
                 Using sqlCmd As New SqlCommand(strSQL, sqlConn)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                     "[fldOperatorCode], " & _
                     "[fldProductionEventNote], " & _
                     "[fldProductionEventAcknowledged] " & _
-                "FROM [ProductionEvents] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductionEvents] ORDER BY " & strOrderBy
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
                 Using sqlCmd As New SqlCommand(strSQL, sqlConn)
@@ -450,9 +450,9 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                 aspWhere.Add("[" & objParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & objParam.ParameterName)
             Next
             If aspWhere.Count > 0 Then
-                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & strOrderBy
             Else
-                strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " ORDER BY " & strOrderBy
             End If
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -544,9 +544,9 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                 End If
             Next
             If aspWhere.Count > 0 Then
-                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " WHERE " & Join(aspWhere.ToArray, " AND ") & " ORDER BY " & strOrderBy
             Else
-                strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL += " ORDER BY " & strOrderBy
             End If
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                     "[fldProductionEventAcknowledged] " & _
                 "FROM [ProductionEvents] " & _
                 "WHERE [fldProductionEventID] = @fldProductionEventID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
                 sqlConn.Open()
                 Using sqlCmd As New SqlCommand(strSQL, sqlConn)

@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			 "[fldProductionEventNote], " & _
 			 "[fldProductionEventAcknowledged]" & _
 			 " FROM [ProductionEvents]" & _
-			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " ORDER BY " & strOrderBy
 
 			Using cmdDatabase As New SqlCommand(strSql, scConnection)
 				cmdDatabase.CommandTimeout = 30
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			 Then strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filters.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using cmdDatabase As New SqlCommand(strSql, scConnection)
 				cmdDatabase.CommandTimeout = 30
@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			If astrWhere.Count > 0 _
 			 Then strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			Using cmdDatabase As New SqlCommand(strSql, scConnection)
 				cmdDatabase.CommandTimeout = 30
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			 "[fldProductionEventAcknowledged]" & _
 			 " FROM [ProductionEvents]" & _
 			 " WHERE [fldProductionEventID] = @fldProductionEventID" & _
-			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " ORDER BY " & strOrderBy
 
 			Using cmdDatabase As New SqlCommand(strSql, scConnection)
 				cmdDatabase.CommandTimeout = 30
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			 "[fldProductionEventNote], " & _
 			 "[fldProductionEventAcknowledged]" & _
 			 " FROM [ProductionEvents]" & _
-			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " ORDER BY " & strOrderBy
 
 			Using cmdDatabase As New SqlCommand(strSql, scConnection)
 				cmdDatabase.CommandTimeout = 30

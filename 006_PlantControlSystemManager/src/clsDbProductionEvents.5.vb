@@ -866,7 +866,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
         ' The caller's text is returned unchanged, not rebuilt, so it goes into ORDER BY exactly
         ' as given. Every term has already passed the checks above, so any change to those checks
         ' changes what can reach the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             ' strOrderBy is appended as raw text. It is concatenated only after AssertSafeOrderBy
             ' has accepted it, and it cannot be passed as a parameter.
             Dim strSQL As String = "SELECT [fldProductionEventID], [fldProductionEventDate], [fldOperatorCode], [fldProductionEventNote], [fldProductionEventAcknowledged] " & _
-                "FROM [ProductionEvents] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductionEvents] ORDER BY " & strOrderBy
 
             'Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
                 strSQL &= " WHERE " & Join(colWhere.ToArray(), " AND ")
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             If colWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(colWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             Dim strSQL As String = "SELECT [fldProductionEventID], [fldProductionEventDate], [fldOperatorCode], [fldProductionEventNote], [fldProductionEventAcknowledged] " & _
                 "FROM [ProductionEvents] " & _
                 "WHERE [fldProductionEventID] = @fldProductionEventID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             'Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             'Build SQL command
             AssertSafeOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldProductionEventID], [fldProductionEventDate], [fldOperatorCode], [fldProductionEventNote], [fldProductionEventAcknowledged] " & _
-                "FROM [ProductionEvents] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductionEvents] ORDER BY " & strOrderBy
 
             'Create data command
             Using cmdDataCommand As New SqlCommand(strSQL, scConnection)
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             If colWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(colWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create data command
             Using cmdDataCommand As New SqlCommand(strSQL, scConnection)
@@ -776,7 +776,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             If colWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(colWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             'Create data command
             Using cmdDataCommand As New SqlCommand(strSQL, scConnection)

@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 
             Dim strSql As String = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] " & _
                                    "FROM [SaleProductRefunds] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & strOrderBy
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -754,7 +754,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
             ' ORDER BY is appended after the WHERE clause because SQL requires it to come last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 

@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbSales
           "[fldSaleExported], " & _
           "[SaleNotes], " & _
           "[SaleInTenderTimestampUtc] " & _
-        "FROM [Sales] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "FROM [Sales] ORDER BY " & strOrderBy
 
       ' Execute the SELECT command.
       Using scmSelect As New SqlCommand(strSql, scConnection)
@@ -972,7 +972,7 @@ Partial Friend NotInheritable Class clsDbSales
       End If
 
       ' Add the order by clause to the SQL statement.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
 
       ' Execute the SELECT command.
       Using scmSelect As New SqlCommand(strSql, scConnection)
@@ -1201,7 +1201,7 @@ Partial Friend NotInheritable Class clsDbSales
       End If
 
       ' Add the order by clause to the SQL statement.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
 
       ' Execute the SELECT command.
       Using scmSelect As New SqlCommand(strSql, scConnection)

@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
                             "[fldPaymentID], " & _
                             "[fldPaymentAmount] " & _
                         "FROM [SalesPayments] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
             ' ORDER BY must come after the optional WHERE. Appending it before the filter loop
             ' would place WHERE after ORDER BY and break the statement.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
             ' Appended last so it follows the WHERE clause. It was validated at the top of the
             ' method.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
                         "FROM [SalesPayments] " & _
                         "WHERE [fldSaleID] = @fldSaleID " & _
                         "AND [fldPaymentID] = @fldPaymentID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
                             "[fldPaymentID], " & _
                             "[fldPaymentAmount] " & _
                         "FROM [SalesPayments] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()
@@ -764,7 +764,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
                 strSQL += " WHERE " & Join(lTblParam.ToArray, " AND ")
             End If
             ' Must follow the optional WHERE clause; the order of these two appends matters.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
 
             Using cnn As New SqlConnection(Connection.PcsConnectionString)
                 cnn.Open()

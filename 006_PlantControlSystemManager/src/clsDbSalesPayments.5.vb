@@ -910,7 +910,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
 		' The text is returned unchanged and appended after ORDER BY, so the checks above are all
 		' that stand between the caller's string and the command.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function 'CheckOrderBy
 
 #End Region

@@ -59,7 +59,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         ' The input is returned unchanged, brackets, case and spacing included, so the caller's
         ' own text is what follows ORDER BY. Every part is checked before this point, so one bad
         ' part rejects the whole list.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

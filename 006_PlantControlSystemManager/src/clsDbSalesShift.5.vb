@@ -43,7 +43,7 @@ Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConn
 
         ' strOrderBy goes into the SQL text as given. CheckOrderBy above is what limits it to
         ' listed columns and directions.
-        strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSQL &= " ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             ' The timeout is in seconds. A timeout raises a SqlException from Fill, and the Catch
@@ -170,7 +170,7 @@ Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal sc
             strSQL &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
         End If
 
-        strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSQL &= " ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30
@@ -242,7 +242,7 @@ Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConn
             "[fldSalesShiftNote] " & _
             "FROM [SalesShift] " & _
             "WHERE [fldSalesShiftID] = @fldSalesShiftID " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30
@@ -315,7 +315,7 @@ Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnec
             "[fldSalesShiftClosed], " & _
             "[fldSalesShiftComputerName], " & _
             "[fldSalesShiftNote] " & _
-            "FROM [SalesShift] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [SalesShift] ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30
@@ -418,7 +418,7 @@ Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnec
             strSQL &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
         End If
 
-        strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSQL &= " ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30
@@ -531,7 +531,7 @@ Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scCo
             strSQL &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
         End If
 
-        strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSQL &= " ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30
@@ -603,7 +603,7 @@ Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnec
             "[fldSalesShiftNote] " & _
             "FROM [SalesShift] " & _
             "WHERE [fldSalesShiftID] = @fldSalesShiftID " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & strOrderBy
 
         Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
             scCommand.CommandTimeout = 30

@@ -337,7 +337,7 @@ Partial Friend Class clsDbSalesShiftPayments
       ' The sort text is concatenated into the SQL rather than passed as a parameter, which is why
       ' it is checked first. Any column it names must still exist, or the server rejects the
       ' query.
-      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & strOrderBy
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
@@ -444,7 +444,7 @@ Partial Friend Class clsDbSalesShiftPayments
       End If
 
       ' ORDER BY has to follow the WHERE clause, so it is appended last.
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & strOrderBy
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
 
@@ -559,7 +559,7 @@ Partial Friend Class clsDbSalesShiftPayments
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & strOrderBy
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
 
@@ -629,7 +629,7 @@ Partial Friend Class clsDbSalesShiftPayments
       End If
 
       Dim strSQL As String
-      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30

@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         ' The text is returned exactly as given, untrimmed. It reaches the query only after every
         ' item has matched, and callers append it straight after ORDER BY.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

@@ -591,7 +591,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         Next    ' strTerm
         ' The input is returned as given, not rebuilt, so callers depend on the check above
         ' throwing rather than on any cleaning.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

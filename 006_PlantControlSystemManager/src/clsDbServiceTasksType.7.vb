@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
 
             ' ORDER BY must follow the WHERE clause. strOrderBy reaches the SQL text as given,
             ' which is why VerifyOrderBy has to pass first.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cnDataConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDataConnection.Open()
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             If lstConditions.Count > 0 Then strSQL &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             ' Appended after the WHERE clause as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cnDataConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDataConnection.Open()
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                          "[fldServiceTasksTypeDescription], " & _
                          "[fldServiceTasksTypeActive] " & _
                         "FROM [ServiceTasksType] " & _
-                        "WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & strOrderBy
 
             Using cnDataConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDataConnection.Open()
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                          "[fldServiceTasksTypeID], " & _
                          "[fldServiceTasksTypeDescription], " & _
                          "[fldServiceTasksTypeActive] " & _
-                        "FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [ServiceTasksType] ORDER BY " & strOrderBy
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             If lstConditions.Count > 0 Then strSQL &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             ' Appended last so ORDER BY follows WHERE.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
 
             If lstConditions.Count > 0 Then strSQL &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                          "[fldServiceTasksTypeDescription], " & _
                          "[fldServiceTasksTypeActive] " & _
                         "FROM [ServiceTasksType] " & _
-                        "WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & strOrderBy
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdDataCommand.CommandTimeout = 30
@@ -725,7 +725,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                          "[fldServiceTasksTypeID], " & _
                          "[fldServiceTasksTypeDescription], " & _
                          "[fldServiceTasksTypeActive] " & _
-                        "FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [ServiceTasksType] ORDER BY " & strOrderBy
 
             Using cmdDataCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDataCommand.CommandTimeout = 30

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbSex
 			Dim strSql = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " _
 						 & "FROM [Sex] " _
 						 & "WHERE [fldSexCode] = @fldSexCode " _
-						 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						 & "ORDER BY " & strOrderBy
 
 			' Using SqlConnection connecion scope...
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			Dim strSql = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " _
 						 & "FROM [Sex] " _
-						 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						 & "ORDER BY " & strOrderBy
 
 			' Using SqlCommand cmdCommand scope...
 			Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsDbSex
 			End If
 			' ORDER BY must follow the WHERE clause in SQL, so it is appended only after the
 			' criteria.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			' Using SqlCommand cmdCommand scope...
 			Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -916,7 +916,7 @@ Partial Friend NotInheritable Class clsDbSex
 			End If
 			' ORDER BY must follow the WHERE clause in SQL, so it is appended only after the
 			' criteria.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & strOrderBy
 
 			' Using SqlCommand cmdCommand scope...
 			Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -1010,7 +1010,7 @@ Partial Friend NotInheritable Class clsDbSex
 			Dim strSql = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " _
 						 & "FROM [Sex] " _
 						 & "WHERE [fldSexCode] = @fldSexCode " _
-						 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						 & "ORDER BY " & strOrderBy
 
 			' Using SqlCommand cmdCommand scope...
 			Using cmdCommand As New SqlCommand(strSql, scConnection)

@@ -1063,7 +1063,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDrSize
             ' InnerException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The input is returned unchanged, not rebuilt from the column list, so the SQL text gets
         ' exactly the terms that were checked. For example, " fldSizeValue
         ' DESC,[fldSizeDescription]" comes back as it was passed in.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
     '---------------------------------------------------------------------
     Friend Shared Function GetDataSetSort(strOrderBy As String,

@@ -754,7 +754,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         ' The caller's text is returned unchanged, with its brackets and spacing, and only after
         ' every term has passed. Any failure throws before ORDER BY is appended, so no query runs
         ' with an unchecked sort.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' -------------------------------------------------------------------------------

@@ -921,7 +921,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     End If
     ' The text comes back unchanged and is concatenated into the SQL, so only text this pattern
     ' accepts ever reaches an ORDER BY clause.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
   End Function
 
 #End Region

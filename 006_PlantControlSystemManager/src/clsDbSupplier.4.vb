@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbSupplier
 
             ' Create the SQL query 
             Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] WHERE [fldSupplierCode] = @fldSupplierCode" &
- " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ " ORDER BY " & strOrderBy
 
             ' Create a new Sql Connection (Connection.PcsConnectionString in Module modGlobals)
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             CheckOrderBy(strOrderBy)
 
             ' Create the SQL query 
-            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & strOrderBy
 
             ' Create a new Sql Connection (Connection.PcsConnectionString in Module modGlobals)
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
             ' are built. CheckOrderBy runs before the connection opens, so a rejected clause never
             ' reaches the database.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
 
             ' Create a new Sql Connection (Connection.PcsConnectionString in Module modGlobals)
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbSupplier
 
             ' ORDER BY goes after the WHERE clause. A rejected clause throws before any connection
             ' is opened.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & strOrderBy
 
             ' Create a new Sql Connection (Connection.PcsConnectionString in Module modGlobals)
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbSupplier
 
             ' Create the SQL query 
             Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] WHERE [fldSupplierCode] = @fldSupplierCode" &
- " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ " ORDER BY " & strOrderBy
 
             ' Create a new Sql Connection (Connection.PcsConnectionString in Module modGlobals)
             Using cnPcs As New SqlConnection(Connection.PcsConnectionString)

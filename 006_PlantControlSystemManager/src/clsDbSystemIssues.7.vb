@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     Next
     ' The text is returned exactly as given, brackets and spacing included, and is placed after
     ' ORDER BY as it stands.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
   End Function
 
 #End Region

@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
             If Not Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using cmdSelect As New SqlCommand(strSQL, scnConnection)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
             If Not Regex.IsMatch(strOrderBy, ORDER_BY_PATTERN, RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using cmdSelect As New SqlCommand(strSQL, scnConnection)
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
                                     " FROM [SystemIssuesDetails]" & _
                                     " WHERE [fldSystemIssuesID] = @fldSystemIssuesID" & _
                                     " AND [fldSystemIssuesDetailsDate] = @fldSystemIssuesDetailsDate" & _
-                                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    " ORDER BY " & strOrderBy
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using cmdSelect As New SqlCommand(strSQL, scnConnection)

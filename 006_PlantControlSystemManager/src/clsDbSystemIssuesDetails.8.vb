@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
             ' This is reached only after the pattern check above, so nothing but column names
             ' and directions is joined onto the statement.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + strOrderBy
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             ' the catch below, with its message appended to the outer one.
             CheckOrderBy(strOrderBy)
             ' The sort text must name columns of this query, optionally followed by ASC or DESC.
-            Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState] ORDER BY " & strOrderBy
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             ' The sort is checked and appended after the WHERE clause, since ORDER BY must follow
             ' it in the statement.
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 

@@ -507,7 +507,7 @@ Partial Friend Class clsDbTransaction
             'Create the select command
             Dim strSelect As String = _
               "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction]" & _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & strOrderBy
 
             'Open the database
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -664,7 +664,7 @@ Partial Friend Class clsDbTransaction
             End If
 
             strSelect &= _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & strOrderBy
 
             'Open the database
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

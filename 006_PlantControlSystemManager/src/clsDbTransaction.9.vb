@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 			' The sort text is pasted into the SQL verbatim, so it is only appended after the
 			' pattern check above. Sorting on anything beyond column names and directions needs
 			' that pattern widened.
-			Dim strSQL As String = "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction] ORDER BY " & strOrderBy
 			Using cmdNew As New SqlCommand(strSQL, scConnection)
 				cmdNew.CommandTimeout = 30
 
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 			' The ORDER BY text is concatenated, not parameterized, so it is checked before being
 			' appended. It must come after the WHERE clause in the SQL text.
 			If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strBaseSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strBaseSQL &= " ORDER BY " & strOrderBy
 			Using cmdNew As New SqlCommand(strBaseSQL, scConnection)
 				cmdNew.CommandTimeout = 30
 				cmdNew.Parameters.AddRange(aspParams)

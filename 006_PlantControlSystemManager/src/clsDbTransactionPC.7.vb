@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
             Dim strSql As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] " & _
                 "FROM [TransactionPC] " & _
                 "WHERE [fldTransactionPC] = @fldTransactionPC " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
             CheckOrderBy(strOrderBy)
             Dim strSql As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] " & _
                 "FROM [TransactionPC] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the filter
             ' terms are in place.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
                 strSql &= " WHERE " & Join(liParameters.ToArray(), " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
             Dim strSql As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] " & _
                 "FROM [TransactionPC] " & _
                 "WHERE [fldTransactionPC] = @fldTransactionPC " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
             CheckOrderBy(strOrderBy)
             Dim strSql As String = "SELECT [fldTransactionPC], [fldTransactionPCName], [fldTransactionPCActive], [fldTransactionPCIsRequestPC] " & _
                 "FROM [TransactionPC] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
                 strSql &= " WHERE " & Join(liParameters.ToArray(), " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
                 strSql &= " WHERE " & Join(liParameters.ToArray(), " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Fill the DataSet.
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

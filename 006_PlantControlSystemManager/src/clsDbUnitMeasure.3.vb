@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
                 "[fldUnitMeasureActive] " & _
                 "FROM [UnitMeasure] " & _
                 "WHERE [fldUnitMeasure] = @fldUnitMeasure" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & strOrderBy
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
                     "[fldUnitMeasure], " & _
                     "[fldUnitMeasureActive] " & _
                     "FROM [UnitMeasure]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & strOrderBy
 
             Using cmSelect As New SqlCommand(strSQL, scConnection)
                 cmSelect.CommandTimeout = 30
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmSelect As New SqlCommand(strSQL, scConnection)
                 cmSelect.CommandTimeout = 30
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmSelect As New SqlCommand(strSQL, scConnection)
                 cmSelect.CommandTimeout = 30

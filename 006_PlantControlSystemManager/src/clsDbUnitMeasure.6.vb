@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' names in ORDER BY cannot be passed as parameters. An invalid expression throws here,
       ' before any connection is opened.
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " & strOrderBy
 
       'Open a connection to the database
       Using lscnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' SQL Server requires ORDER BY to follow WHERE, so the sort is appended only after the
       ' criteria.
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL &= " ORDER BY " & strOrderBy
 
       'Open a connection to the database
       Using lscnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' The sort is checked and appended last, after the LIKE criteria, for the same ordering
       ' reason as in FillSort.
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL &= " ORDER BY " & strOrderBy
 
       'Open a connection to the database
       Using lscnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       CheckUnitMeasureOrderBy(strOrderBy)
       ' The WHERE and ORDER BY clauses are fixed in a single literal, so only the checked sort
       ' text varies between calls.
-      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] WHERE [fldUnitMeasure] = @fldUnitMeasure ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] WHERE [fldUnitMeasure] = @fldUnitMeasure ORDER BY " & strOrderBy
       'Open a connection to the database
       Using lscnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         lscnConnection.Open()
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' The check runs before the command touches the caller's connection, so a rejected sort
       ' expression leaves the connection as it was.
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " & strOrderBy
 
       'Fill the dataset
       Using lcmdCommand As New SqlCommand(lstrSQL, scConnection)
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' The sort is validated only after the criteria have been built, so a bad parameter name is
       ' reported before a bad sort expression.
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL &= " ORDER BY " & strOrderBy
 
       'Fill the dataset
       Using lcmdCommand As New SqlCommand(lstrSQL, scConnection)
@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       ' SQL, and it sorts the whole table.
       If lstrFields.Count > 0 Then lstrSQL &= " WHERE " & Join(lstrFields.ToArray, " AND ")
       CheckUnitMeasureOrderBy(strOrderBy)
-      lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL &= " ORDER BY " & strOrderBy
 
       'Fill the dataset
       Using lcmdCommand As New SqlCommand(lstrSQL, scConnection)
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
       CheckUnitMeasureOrderBy(strOrderBy)
       ' The sort text is spliced in only after CheckUnitMeasureOrderBy has accepted it, and the
       ' key stays a parameter.
-      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] WHERE [fldUnitMeasure] = @fldUnitMeasure ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      lstrSQL = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] WHERE [fldUnitMeasure] = @fldUnitMeasure ORDER BY " & strOrderBy
       'Fill the dataset
       Using lcmdCommand As New SqlCommand(lstrSQL, scConnection)
         lcmdCommand.CommandTimeout = 30

@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 			' expression is caught below and rethrown wrapped in this method's
 			' ApplicationException.
 			ValidateOrderBy(strOrderBy)
-			Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & strOrderBy
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using cmd As New SqlCommand(strSql, scConnection)
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 			' Validation runs before the connection is opened, so an invalid sort expression never
 			' reaches the database.
 			ValidateOrderBy(strOrderBy)
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using cmd As New SqlCommand(strSql, scConnection)

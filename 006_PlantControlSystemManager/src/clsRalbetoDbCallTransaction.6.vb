@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                   & "[EmployeeID], " _
                   & "[CompanyContactID] " _
                   & "FROM [CallTransaction] " _
-                  & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & "ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                   & "[CompanyContactID] " _
                   & "FROM [CallTransaction] " _
                   & "WHERE [CallTransactionID] = @CallTransactionID" _
-                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                   & "[EmployeeID], " _
                   & "[CompanyContactID] " _
                   & "FROM [CallTransaction] " _
-                  & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & "ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 

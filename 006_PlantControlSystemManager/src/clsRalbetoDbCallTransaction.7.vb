@@ -697,7 +697,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             End If
         Next
 
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strSQLSelect = strSQLSelect & " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
             ' ORDER BY must come after any WHERE clause, so it is appended last.
-            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
 
             ' The Using blocks dispose the command and adapter only; the connection passed in is
             ' not closed or disposed here.
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 "[CompanyABN] " & _
                 "FROM [Company]" & _
                 " WHERE [CompanyID] = @CompanyID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & strOrderBy
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 "[CompanyConsumerSecret], " & _
                 "[CompanyABN] " & _
                 "FROM [Company]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & strOrderBy
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             End If
             ' This is appended after the WHERE clause, which is only present if at least one
             ' parameter was given.
-            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout
@@ -984,7 +984,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             End If
             ' strOrderBy has already passed the character check at the top, before any SQL was
             ' built.
-            strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect = strSQLSelect & " ORDER BY " & strOrderBy
 
             Using scmdSelectCommand As New SqlCommand(strSQLSelect, scConnection)
                 scmdSelectCommand.CommandTimeout = 15 ' seconds, default due to laptop/netbook; seemingly connection timeout

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                     Throw New ApplicationException("Invalid sort order: " & strOrderBy)
                 End If
                 ' ORDER BY must remain the last clause, after the WHERE on CompanyID.
-                strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSql &= " ORDER BY " & strOrderBy
             End If
 
             '  populate a dataset from the database
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 End If
                 ' Appended last. With no sort text, rows come back in whatever order SQL Server
                 ' returns them.
-                strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSql &= " ORDER BY " & strOrderBy
             End If
 
             '  populate a data table from the database

@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         ' The original string is returned untrimmed. It is only checked, never rewritten, and
         ' column names are not matched against the table here, so an unknown column fails later at
         ' SQL Server.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlQuery As String = _
                 "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
                 "FROM [CompanyType] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
                 Using adtCompanyTypes As New SqlDataAdapter(cmdSelect)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             ' The sort text is checked only after the WHERE list is built, so a bad parameter name
             ' is reported before a bad sort expression.
             ValidateOrderBy(strOrderBy)
-            strSqlQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlQuery &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If alsWhere.Count > 0 Then strSqlQuery &= " WHERE " & Join(alsWhere.ToArray, " AND ")
             ValidateOrderBy(strOrderBy)
-            strSqlQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlQuery &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
                 "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
                 "FROM [CompanyType] " & _
                 "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
                 cmdSelect.Parameters.AddWithValue("@CompanyTypeID", shtCompanyTypeID)
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlQuery As String = _
                 "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
                 "FROM [CompanyType] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
                 Using adtCompanyTypes As New SqlDataAdapter(cmdSelect)
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If alsWhere.Count > 0 Then strSqlQuery &= " WHERE " & Join(alsWhere.ToArray, " AND ")
             ValidateOrderBy(strOrderBy)
-            strSqlQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlQuery &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If alsWhere.Count > 0 Then strSqlQuery &= " WHERE " & Join(alsWhere.ToArray, " AND ")
             ValidateOrderBy(strOrderBy)
-            strSqlQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlQuery &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
                 "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
                 "FROM [CompanyType] " & _
                 "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using cmdSelect As New SqlCommand(strSqlQuery, scConnection)
                 cmdSelect.CommandTimeout = 15
                 cmdSelect.Parameters.AddWithValue("@CompanyTypeID", shtCompanyTypeID)

@@ -766,7 +766,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
 		' The caller's text is returned unchanged, spacing and brackets included, once it has
 		' passed the check.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 #End Region

@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
             ' The validated text is appended as given. Each comma-separated part may be a column
             ' name with optional brackets and an optional trailing ASC or DESC. For example,
             ' "[fldConfigKey] DESC, fldConfigValue" passes.
-            sbSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sbSQL &= " ORDER BY " & strOrderBy
 
             Using cmDataAdapter As New SqlCommand(sbSQL, scConnection, stTransaction)
 

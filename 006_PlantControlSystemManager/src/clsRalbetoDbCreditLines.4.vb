@@ -16,7 +16,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
     '                   each optionally followed by ASC or DESC, and returns it unchanged
     ' *********************************************************************************
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' A trailing comma fails the same way.
+        ' A Nothing or empty sort order becomes a single empty item, which fails the check below,
+        ' so every sort overload needs at least one column. A trailing comma fails the same way.
         For Each strItem As String In If(strOrderBy, "").Split(","c)
             ' Splitting on spaces and tabs with empty entries removed lets "ProductID   DESC"
             ' through as two parts. The split is used only for checking; the original text is what
@@ -43,7 +44,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         Next
         ' The order is returned exactly as given, brackets and spacing included, not rebuilt from
         ' the parsed parts.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 #End Region
 #Region "GetDataSet"

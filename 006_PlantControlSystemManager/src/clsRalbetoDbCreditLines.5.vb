@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Validation runs before the text is appended, so a rejected expression never
             ' reaches the server. The sort is inserted as text because column names cannot be
             ' passed as SQL parameters.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Put together the command object
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' Appended only after IsSafeOrderBy accepts the text. A rejected expression is
             ' rethrown wrapped by the general handler.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Put together the command object
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' Only the id is parameterized. The sort text is concatenated after IsSafeOrderBy
             ' accepts it.
-            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID ORDER BY " & strOrderBy
             ' Connection handling follows Fill: it opens the connection only if closed and
             ' restores that state afterwards.
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Put together the command object
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' There is no WHERE clause, so the whole table is returned in the requested order.
-            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] ORDER BY " & strOrderBy
             ' Rows go into the "CreditLines" table of a new DataSet, as in the unsorted
             ' overload.
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' The sort is appended after the WHERE clause and only once IsSafeOrderBy has
             ' accepted it.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Put together the command object
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -879,7 +879,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Sort the DataTable
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' Appended after the WHERE clause, since ORDER BY must close the statement.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & strOrderBy
 
             ' Put together the command object
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -991,7 +991,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Put together the command object
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' The id is parameterized and the sort text is concatenated only after validation.
-            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSelect As String = "SELECT [CreditLineID], [CreditID], [ProductID], [RequestedQuantity], [RequestedLineTotalExTax], [AcceptedQuantity], [AcceptedLineTotalExTax] FROM [CreditLines] WHERE [CreditLineID] = @CreditLineID ORDER BY " & strOrderBy
             Using scCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 
                 ' Set the timeout period

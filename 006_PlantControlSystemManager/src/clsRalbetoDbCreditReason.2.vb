@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             ' Declare variables
             Dim strSql As String = "SELECT [" & FieldNameCreditReasonID & "], [" & FieldNameCreditReasonDescription & "], [" & FieldNameCreditReasonActive & "] " & _
                 "FROM [CreditReason] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             ' Open connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             ' ORDER BY must come after the WHERE clause built above, so this append has to stay
             ' last before the command is created.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Open connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
             ' Check sort order
             If Not IsValidOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Open connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)

@@ -1281,7 +1281,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 		' rebuilt clause. The text SQL Server receives is therefore exactly the string that
 		' passed every check above. Example: "[RequestedDate] desc, CreditID" passes and comes
 		' back as typed.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 
 	End Function
 

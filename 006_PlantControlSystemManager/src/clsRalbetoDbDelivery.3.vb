@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
     Next strTerm
     ' The caller's string is returned as given, whitespace included. Nothing is rebuilt from the
     ' whitelist.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return strOrderBy
   End Function
 
   ''' <summary>

@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             ' wrapped in the GetDataTable message below.
             CheckOrderBy(strOrderBy)
             ' The sort text is concatenated only after CheckOrderBy above has accepted it.
-            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdSql)
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             ' ORDER BY has to come after the WHERE clause, so the sort is checked and appended
             ' only once the filter is built.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 scmdSql.Parameters.AddRange(aspParams)
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             ' As in GetDataTableSort, the sort is checked only after the filter loop. A bad
             ' parameter name is therefore reported before a bad sort expression.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 scmdSql.Parameters.AddRange(aspParams)
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
         Try
             CheckOrderBy(strOrderBy)
             ' The sort applies only to rows with this DeliveryID.
-            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] WHERE [DeliveryID] = @DeliveryID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] WHERE [DeliveryID] = @DeliveryID ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 scmdSql.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
         Dim dsResult As clsRalbetoDsDelivery
         Try
             CheckOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] FROM [Delivery] ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdSql)
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
             ' The sort is checked after the filter loop, so a bad parameter name is reported
             ' before a bad sort expression.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmdSql As New SqlCommand(strSql, scConnection)
                 scmdSql.CommandTimeout = 15
                 scmdSql.Parameters.AddRange(aspParams)

@@ -901,7 +901,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
 		' The caller's text is returned unchanged, not rebuilt, so its casing, brackets and
 		' spacing reach the SQL; only text that passed every check above gets this far.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 
 	End Function
 

@@ -23,6 +23,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
         ' because the empty term after the trailing comma has no words.
         Dim strTerm As String
         ' Nothing is turned into "", so it fails the check the same way an empty string does.
+        ' Every Sort method therefore needs a non-empty sort order.
         For Each strTerm In If(strOrderBy, "").Split(","c)
             ' Spaces and tabs both separate words, and runs of them collapse, so "Updated   desc"
             ' splits into exactly two words.
@@ -47,7 +48,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
         Next
         ' The text is returned exactly as given, so the caller's casing, brackets and spacing go
         ' into the ORDER BY clause unchanged.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ' *********************************************************************

@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             ' The sort text goes into the SQL verbatim, so the pattern above is the only limit on
             ' it. Column names are not checked against the table; an unknown name fails at the
             ' server.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort clause.", "strOrderBy")
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             strSQL = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], " &
                         "[PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], " &
                         "[DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " &
-                        "FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             strSQL = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], " &
                         "[PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], " &
                         "[DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " &
-                        "FROM [DeliveryEvent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [DeliveryEvent] ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort clause.", "strOrderBy")
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
                 Throw New ArgumentException("Invalid sort clause.", "strOrderBy")
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             strSQL = "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], " &
                         "[PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], " &
                         "[DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " &
-                        "FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [DeliveryEvent] WHERE [DeliveryEventID] = @DeliveryEventID ORDER BY " & strOrderBy
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15

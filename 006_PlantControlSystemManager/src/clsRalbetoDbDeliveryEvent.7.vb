@@ -616,7 +616,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         Next
         ' The caller's string is returned exactly as passed, not a rebuilt one, so it goes into
         ' the ORDER BY with its original spacing and case.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

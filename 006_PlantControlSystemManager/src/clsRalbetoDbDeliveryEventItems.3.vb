@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
                 "FROM [DeliveryEventItems] " & _
-                "WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDb.Open()
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         Try
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDb.Open()
                 Using cmDb As New SqlClient.SqlCommand(strSql, cnDb)
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             ' The sort text is checked only after the filter loop, so a bad parameter name is
             ' reported before a bad sort expression.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDb.Open()
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             Next
             If aWhere.Count > 0 Then strSql += " WHERE " & Join(aWhere.ToArray, " AND ")
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDb.Open()
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         Try
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] " & _
-            "FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & strOrderBy
 
             Using cnDb As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDb.Open()

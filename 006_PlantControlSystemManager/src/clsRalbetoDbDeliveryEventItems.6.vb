@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 			End If
 		Next
 
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 
 	End Function
 

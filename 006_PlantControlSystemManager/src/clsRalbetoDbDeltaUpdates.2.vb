@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         Next
         ' The input is returned unchanged, not rebuilt, so any brackets and the letter case the
         ' caller used go into the ORDER BY as written.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         ' The input is returned unchanged and spliced into the query text as it is, so every token
         ' it may contain has to pass the checks above; accepting any new word here widens what
         ' reaches the query.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

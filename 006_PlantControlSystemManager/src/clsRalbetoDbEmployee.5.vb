@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
         ' The string is returned unchanged, spacing and case included, and goes straight after
         ' ORDER BY. Column names are not checked against the Employee table, so an unknown column
         ' fails at the server instead of here.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             strOrderBy = FormatOrderBy(strOrderBy)
             Dim strProc As String
 
-            strProc = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strProc = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
 
             ' ORDER BY must follow WHERE in the SQL, so it is appended only after the filter.
-            strProc &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strProc &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Appended after the optional WHERE clause, so this also works when no parameters are
             ' given.
-            strProc &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strProc &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             strProc = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & " WHERE " & _
                 "[EmployeePositionID] = @EmployeePositionID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             strOrderBy = FormatOrderBy(strOrderBy)
             Dim strProc As String
 
-            strProc = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strProc = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15
@@ -710,7 +710,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                 strProc &= " WHERE " & Join(alParamFields.ToArray, " AND ")
             End If
 
-            strProc &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strProc &= " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strProc, scConnection)
                 scCommand.CommandTimeout = 15

@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 			If Not IsSafeOrderBy(strOrderBy) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				' CommandTimeout is in seconds. A query running longer raises a SqlException,
 				' which is wrapped below.
@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 			If Not IsSafeOrderBy(strOrderBy) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)

@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
             End If
 
             ' Only the sort text is pasted into the SQL. The ID is always sent as a parameter.
-            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 

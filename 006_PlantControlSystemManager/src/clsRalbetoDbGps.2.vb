@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
             End If
             ' Only text that matched the whitelist above reaches this concatenation, so the check
             ' must stay in front of it.
-            Dim strSQL As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)

@@ -1059,7 +1059,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
         Next
         ' The text comes back unchanged, with the caller's spacing and case, once every term has
         ' passed.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 End Class

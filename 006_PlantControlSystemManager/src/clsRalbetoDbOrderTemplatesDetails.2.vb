@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            Dim strSQL As String = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' ORDER BY follows WHERE, so it is appended last.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             If Not IsValidOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()

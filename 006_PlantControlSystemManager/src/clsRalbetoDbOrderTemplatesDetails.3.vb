@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         ' stripped column names. Every comma-separated item has passed the checks above, so the
         ' query only ever receives listed column names, brackets, ASC, DESC, commas and
         ' whitespace.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

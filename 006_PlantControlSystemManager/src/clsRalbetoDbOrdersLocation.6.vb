@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
             strSql = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive]" & _
                       " FROM [OrdersLocation]" & _
                       " WHERE [OrdersLocationID] = @OrdersLocationID" & _
-                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      " ORDER BY " & strOrderBy
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             strSql = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive]" & _
                       " FROM [OrdersLocation]" & _
-                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      " ORDER BY " & strOrderBy
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             ' ORDER BY is appended after the WHERE clause because SQL requires it to come last.
             strSql = strSql & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
             If lstCriteria.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", lstCriteria.ToArray())
 
             strSql = strSql & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             strSql = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive]" & _
                       " FROM [OrdersLocation]" & _
-                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      " ORDER BY " & strOrderBy
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
             If lstCriteria.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", lstCriteria.ToArray())
 
             strSql = strSql & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 

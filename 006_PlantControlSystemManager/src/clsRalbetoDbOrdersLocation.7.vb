@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       If asWhere.Count > 0 Then sbSqlFillDataSetSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
       ' Add ORDER BY clause.
-      sbSqlFillDataSetSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSqlFillDataSetSelect &= " ORDER BY " & strOrderBy
 
       ' Open connection.
       Using cnRalbetoDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] " & _
                                 "FROM [OrdersLocation] " & _
                                 "WHERE [OrdersLocationID] = @OrdersLocationID " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & strOrderBy
 
       ' Open connection.
       Using cnRalbetoDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       Dim strSqlFillDataSetSelect As String
 
       ' Build SQL Select string.
-      strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection)
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       If asWhere.Count > 0 Then strSqlFillDataSetSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
       ' Add ORDER BY clause.
-      strSqlFillDataSetSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect &= " ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection)
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       If asWhere.Count > 0 Then strSqlFillDataSetSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
       ' Add ORDER BY clause.
-      strSqlFillDataSetSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect &= " ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection)
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] " & _
                                 "FROM [OrdersLocation] " & _
                                 "WHERE [OrdersLocationID] = @OrdersLocationID " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection)
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       Dim strSqlFillDataSetSelect As String
 
       ' Build SQL Select string.
-      strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection, stTransaction)
@@ -788,7 +788,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       If asWhere.Count > 0 Then strSqlFillDataSetSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
       ' Add ORDER BY clause.
-      strSqlFillDataSetSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect &= " ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection, stTransaction)
@@ -916,7 +916,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
       If asWhere.Count > 0 Then strSqlFillDataSetSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
       ' Add ORDER BY clause.
-      strSqlFillDataSetSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlFillDataSetSelect &= " ORDER BY " & strOrderBy
 
       ' Create SqlDataAdapter and SqlCommand.
       Using cmdSelect As New SqlClient.SqlCommand(strSqlFillDataSetSelect, scConnection, stTransaction)

@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType]" & _
-                     " WHERE [PaymentTypeID] = @PaymentTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " WHERE [PaymentTypeID] = @PaymentTypeID ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -735,7 +735,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy
 
             Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             ' wrapped in a second ApplicationException with the method prefix.
             If Not blnValid Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         Next
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             ' invalid expression therefore fails as ApplicationException before any query
             ' runs.
             strOrderBy = BuildOrderByClause(strOrderBy)
-            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & strOrderBy
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
 
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If aList.Count > 0 Then strSQL = strSQL & " WHERE " & Join(aList.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all filter
             ' conditions.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 End If
             Next
             If aList.Count > 0 Then strSQL = strSQL & " WHERE " & Join(aList.ToArray, " AND ")
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             strOrderBy = BuildOrderByClause(strOrderBy)
             ' The ID stays a parameter. Only the sort expression rebuilt by BuildOrderByClause
             ' is concatenated into the SQL text.
-            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & strOrderBy
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
                 sqlComm.Parameters.AddWithValue("@DeviceID", intDeviceID)
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsPoDDevice
         Try
             strOrderBy = BuildOrderByClause(strOrderBy)
-            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & strOrderBy
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
 
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 aList.Add("[" & sqlPar.ParameterName.Trim("@"c) & "] = " & sqlPar.ParameterName)
             Next
             If aList.Count > 0 Then strSQL = strSQL & " WHERE " & Join(aList.ToArray, " AND ")
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 End If
             Next
             If aList.Count > 0 Then strSQL = strSQL & " WHERE " & Join(aList.ToArray, " AND ")
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
 
             Using sqlComm As New SqlCommand(strSQL, scConnection)
                 sqlComm.CommandTimeout = 15

@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
             strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] " & _
                      "WHERE [DeviceID] = @DeviceID" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 ' A query still running after 15 seconds fails with a timeout, which is wrapped
                 ' like any other error.
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice]" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 Using daDataAdapter As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -565,7 +565,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & strOrderBy
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

@@ -802,7 +802,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             End If
 
             ' Any change to IsValidOrderBy changes what can reach this statement text.
-            strSql = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & strOrderBy
 
             ' Create a new connection to the database
             Using cnDatabase As New SqlConnection(Connection.RalbetoConnectionString)
@@ -969,7 +969,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             End If
 
             ' Add any ORDER BY
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             ' Create a new connection to the database
             Using cnDatabase As New SqlConnection(Connection.RalbetoConnectionString)

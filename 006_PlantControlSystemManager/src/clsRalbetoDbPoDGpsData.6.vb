@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             CheckOrderBy(strOrderBy)
             ' The clause is spliced in as text after the WHERE clause, so ORDER BY always comes
             ' last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             ' part of a command.
             CheckOrderBy(strOrderBy)
             Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData]" _
-                     & " WHERE [GpsDataID] = @GpsDataID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     & " WHERE [GpsDataID] = @GpsDataID ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddWithValue("@GpsDataID", intGpsDataID)
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             ' The clause is checked before the SQL is built, so a rejected clause never becomes
             ' part of a command.
             CheckOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             ' This runs after the name checks, so a bad parameter name is reported before a bad
             ' ORDER BY.
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             Next
             If astrConditions.Count > 0 Then strSql &= " WHERE " & Join(astrConditions.ToArray, " AND ")
             CheckOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
         ' trip.
         Try
             CheckOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & strOrderBy
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)

@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             Dim strSQL As String = _
                     "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] " & _
                     "FROM [ProductArea] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             End If
             ' SQL requires ORDER BY to come after WHERE, so it is appended only once the filter is
             ' complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' ORDER BY is appended after any WHERE clause, as SQL grammar requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] " & _
                 "FROM [ProductArea] " & _
                 "WHERE [ProductAreaID] = @ProductAreaID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             Dim strSQL As String = _
                     "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] " & _
                     "FROM [ProductArea] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15
@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             If alWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using sqlCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 sqlCommand.CommandTimeout = 15

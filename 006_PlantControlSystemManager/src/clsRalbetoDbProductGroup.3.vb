@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
         ' The caller's string comes back unchanged, with spacing and case kept. This function
         ' only checks it and never rewrites it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ' **

@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 		Next
 		' The input is returned unchanged, so accepted text goes into the statement exactly as the
 		' caller wrote it.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return strOrderBy
 	End Function
 
 

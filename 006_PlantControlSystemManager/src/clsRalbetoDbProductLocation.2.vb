@@ -500,7 +500,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
     Private Shared Function ValidateProductLocationOrderBy(ByVal strOrderBy As String) As String
 
         ' Appending "" turns Nothing into an empty string, which splits into one empty item that
-        ' fails the pattern, so Nothing and "" both throw.
+        ' fails the pattern, so Nothing and "" both throw. Callers of the Sort methods therefore
+        ' always need a non-empty sort.
         For Each strItem As String In Split(strOrderBy & "", ",")
             ' Each comma-separated item must be one column name of this table, optionally in
             ' brackets, optionally followed by ASC or DESC, in any case.
@@ -515,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             End If
         Next
 
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
 
     End Function
 

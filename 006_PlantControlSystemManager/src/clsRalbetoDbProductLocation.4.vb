@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 
             ' Create the statement
             Dim strSql As String = "SELECT [ProductLocationID], [ProductLocationDescription], [ProductLocationActive] FROM [ProductLocation]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             End If
 
             'Add the order by
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             End If
 
             'Add the order by
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             ' Create the statement
             Dim strSql As String = "SELECT [ProductLocationID], [ProductLocationDescription], [ProductLocationActive] FROM [ProductLocation]" _
                 & " WHERE [ProductLocationID] = @ProductLocationID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 
             ' Create the statement
             Dim strSql As String = "SELECT [ProductLocationID], [ProductLocationDescription], [ProductLocationActive] FROM [ProductLocation]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -797,7 +797,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             End If
 
             'Add the order by
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -937,7 +937,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             End If
 
             'Add the order by
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -1032,7 +1032,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
             ' Create the statement
             Dim strSql As String = "SELECT [ProductLocationID], [ProductLocationDescription], [ProductLocationActive] FROM [ProductLocation]" _
                 & " WHERE [ProductLocationID] = @ProductLocationID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & strOrderBy
 
             ' Create the command
             Using sqlCmd As SqlCommand = New SqlCommand(strSql, scConnection)

@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
         Next
         ' Once every term passes, the text is returned unchanged, with its brackets and spacing as
         ' given.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #End Region

@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Dim strSQL As String
             ' Only the characters are checked here. An unknown column name fails when the
             ' server runs the query, and that error is wrapped below.
-            strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & strOrderBy
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
             ' ORDER BY has to follow WHERE in SQL, so this append must stay after the WHERE
             ' clause is built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
             ' The rows sort after LIKE filtering, and the order applies to the whole filtered
             ' result.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             'Do the Select.
             strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]" & _
              " WHERE [ProductPackagingID] = @ProductPackagingID" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & strOrderBy
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)
@@ -1010,7 +1010,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             'Do the Select.
             Dim strSQL As String
             strSQL = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & strOrderBy
 
             Using sccmdSelect As New SqlClient.SqlCommand(strSQL, _
              scConnection, stTransaction)

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
         Next
         ' Only the trimmed items were tested, and surrounding spaces do no harm in the SQL, so the
         ' input is returned as given.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ''' <summary>

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
         Next
         ' The input comes back exactly as given, not rebuilt from the matched parts, so callers
         ' get their own spacing and casing in the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ' Retrieve the entire table as a DataTable object

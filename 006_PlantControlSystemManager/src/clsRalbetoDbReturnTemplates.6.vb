@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			 & "[ReturnTemplateText] " _
 			 & "FROM " _
 			 & "[ReturnTemplates] " _
-			 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "ORDER BY " & strOrderBy
 			'create command and connect to database
 			Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
 				' Fifteen seconds, half the SqlCommand default. A query that runs longer raises a
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			End If
 			' Appended only after the pattern check passes. The WHERE is built first because SQL
 			' Server requires ORDER BY to be the last clause.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & strOrderBy
 			'create command and connect to database
 			Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			If Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
 				Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & strOrderBy
 			'create command and connect to database
 			Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			 & "[ReturnTemplateText] " _
 			 & "FROM " _
 			 & "[ReturnTemplates] " _
-			 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "ORDER BY " & strOrderBy
 			'connect to connection
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			If Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
 				Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & strOrderBy
 			'connect to connection
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -804,7 +804,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 			If Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
 				Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & strOrderBy
 			'connect to connection
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()

@@ -18,8 +18,8 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
         ' unknown column passes here and only fails when SQL Server runs the query.
         Const strOrderByPattern As String = "^\s*\[?[A-Za-z_][A-Za-z0-9_]*\]?(\s+(ASC|DESC))?\s*(,\s*\[?[A-Za-z_][A-Za-z0-9_]*\]?(\s+(ASC|DESC))?\s*)*$"
         ' Nothing is turned into an empty string, and an empty or whitespace-only clause does not
-        ' match the pattern. IgnoreCase lets "asc" and "Desc" through as well as the upper case
-        ' keywords.
+        ' match the pattern. Every Sort function therefore needs a non-empty order by. IgnoreCase
+        ' lets "asc" and "Desc" through as well as the upper case keywords.
         If Not Regex.IsMatch(If(strOrderBy, ""), strOrderByPattern, RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause.")
         End If
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             ' exception and callers see "Invalid ORDER BY clause." after the "Error retrieving
             ' data" prefix rather than on its own.
             CheckReturnsOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scmDataAccess As New SqlCommand(strSql, scConnection)
                 ' Fifteen seconds instead of the 30-second SqlCommand default. A query that runs
@@ -867,7 +867,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             ' The WHERE clause is built and every parameter name checked first, so a bad parameter
             ' name is reported before a bad order by clause.
             CheckReturnsOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using scmDataAccess As New SqlCommand(strSql, scConnection, stTransaction)
                 scmDataAccess.CommandTimeout = 15

@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' ApplicationException that wraps the one thrown by ValidateOrderBy. It runs before
             ' any connection is opened.
             ValidateOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & strOrderBy
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using cmCommand As New SqlCommand(strSql, scConnection)
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' text is appended as it stands because ORDER BY column names cannot be passed as
             ' parameters.
             ValidateOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             'Get a table reader
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' Same order as GetDataTableSort: filters first, then the sort check, then the
             ' connection.
             ValidateOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
             'Get a table reader
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()

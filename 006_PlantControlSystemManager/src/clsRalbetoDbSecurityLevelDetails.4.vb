@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         ' The caller's text is returned unchanged, not rebuilt, so brackets, case and spacing pass
         ' into the ORDER BY exactly as given. Every comma-separated part has already passed the
         ' checks above.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
 #Region " ADO.NET Parameter Add Datatier Methods "

@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			ValidateSecurityLevelDetailsOrderBy(strOrderBy)
 			Dim strSql As String
 			strSql = "SELECT [SecurityLevelID], [SecurityLevelForm], [SecurityLevelFieldsEnabled] FROM [SecurityLevelDetails] WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & _
-			If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strOrderBy
 
 			Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 15
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 		Try
 			ValidateSecurityLevelDetailsOrderBy(strOrderBy)
 			Dim strSql As String = "SELECT [SecurityLevelID], [SecurityLevelForm], [SecurityLevelFieldsEnabled] FROM [SecurityLevelDetails] ORDER BY " & _
-				If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				strOrderBy
 
 			Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 15
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' appended. A rejected clause reaches the caller as the ApplicationException
 			' raised by the Catch below, wrapping the validation error.
 			ValidateSecurityLevelDetailsOrderBy(strOrderBy)
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 15
 				cmdCommand.Parameters.AddRange(aspParams)
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 				strSql = strSql & " WHERE " & Strings.Join(lstWhere.ToArray, " AND ")
 			End If
 			ValidateSecurityLevelDetailsOrderBy(strOrderBy)
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 			Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 15
 				cmdCommand.Parameters.AddRange(aspParams)
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 			' error message below.
 			ValidateSecurityLevelDetailsOrderBy(strOrderBy)
 			Dim strSql = "SELECT [SecurityLevelID], [SecurityLevelForm], [SecurityLevelFieldsEnabled] FROM [SecurityLevelDetails] ORDER BY " & _
-				If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				strOrderBy
 			Using conConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				conConnection.Open()
 				Using cmdCommand As New SqlCommand(strSql, conConnection)

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
                 End If
             Next
-            strProcedure.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strProcedure.Append(" ORDER BY " & strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = strProcedure.ToString
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
                 End If
             Next
-            strProcedure.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strProcedure.Append(" ORDER BY " & strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = strProcedure.ToString

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
         Next
         ' Brackets are stripped only for the comparison. The string is returned exactly as given,
         ' so the accepted text goes into the SQL unchanged.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ' Parameter names become column names in the SQL text, so only plain identifiers are allowed.

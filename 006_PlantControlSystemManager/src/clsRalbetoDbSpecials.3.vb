@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       ' Build SELECT string.
       Dim strSqlSelect As String = _
           "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] FROM [Specials] ORDER BY " & _
-          If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
       ' At this point strOrderBy holds the rebuilt clause, not the caller's text. ORDER BY must
       ' follow the WHERE clause.
-      strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlSelect &= " ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       End If
 
       ' ORDER BY follows the WHERE clause; strOrderBy is already rebuilt from the column list.
-      strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlSelect &= " ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
       ' Build SELECT string.
       Dim strSqlSelect As String = _
-         "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] FROM [Specials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] FROM [Specials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       End If
 
       ' ORDER BY follows the WHERE clause; strOrderBy is already rebuilt from the column list.
-      strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlSelect &= " ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -925,7 +925,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       End If
 
       ' ORDER BY follows the WHERE clause; strOrderBy is already rebuilt from the column list.
-      strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlSelect &= " ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -1031,7 +1031,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
       ' Build SELECT string.
       Dim strSqlSelect As String = _
-         "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] FROM [Specials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] FROM [Specials] WHERE [SpecialID] = @SpecialID ORDER BY " & strOrderBy
 
       ' Create connection.
       Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)

@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
         End If
         ' The input is returned as given, with no change of case or spacing, because it is only
         ' appended after ORDER BY.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 #End Region
 

@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                         "[ProductID], " & _
                                         "[SpecialPrice] " & _
                                     "FROM [SpecialsProducts] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             ' WHERE is built first because ORDER BY must follow it in the statement. The clause is
             ' still checked before the connection opens, so a bad clause never reaches the server.
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 strSql = strSql & " WHERE " & Join(listWhere.ToArray(), " AND ")
             End If
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                     "FROM [SpecialsProducts] " & _
                                     "WHERE [SpecialID] = @SpecialID " & _
                                     "AND [ProductID] = @ProductID " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                                         "[ProductID], " & _
                                         "[SpecialPrice] " & _
                                     "FROM [SpecialsProducts] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 strSql = strSql & " WHERE " & Join(listWhere.ToArray(), " AND ")
             End If
             CheckOrderByClause(strOrderBy)
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & strOrderBy
             Using sqlConnect = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnect.Open()
                 Using sqlCommand = New SqlClient.SqlCommand(strSql, sqlConnect)

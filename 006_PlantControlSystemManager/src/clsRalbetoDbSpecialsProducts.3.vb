@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' ORDER BY must follow WHERE in the statement, which is why it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create a connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             strSQL = "SELECT [SpecialID], [ProductID], [SpecialPrice]" & _
                      " FROM [SpecialsProducts]" & _
                      " WHERE [SpecialID] = @SpecialID AND [ProductID] = @ProductID" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
 
             ' Create a connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
             strSQL = "SELECT [SpecialID], [ProductID], [SpecialPrice]" & _
                      " FROM [SpecialsProducts]" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & strOrderBy
 
             ' Create a command
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -964,7 +964,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             ' Create a command
             Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -79,7 +79,7 @@ Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, _
         If listCriteria.Count > 0 Then strSql &= " WHERE " & Join(listCriteria.ToArray, " AND ")
         ' ORDER BY has to follow the WHERE clause, so this append must stay after the criteria are
         ' added.
-        strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSql &= " ORDER BY " & strOrderBy
 
         ' stTransaction may be Nothing, but when the connection has an open transaction, SqlClient
         ' requires the command to carry it. The SqlParameter objects are added to this command's
@@ -191,7 +191,7 @@ Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                     "[UnitPrice], [Description], [UnitOfMeasure], " & _
                     "[Domain], [ItemAction], [ItemCategory], [PriceUnit], " & _
                     "[ItemValue], [BuyerPartID], " & _
-                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
 
         Using scmdSelectCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -287,7 +287,7 @@ Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                     "[UnitPrice], [Description], [UnitOfMeasure], " & _
                     "[Domain], [ItemAction], [ItemCategory], [PriceUnit], " & _
                     "[ItemValue], [BuyerPartID], " & _
-                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & strOrderBy
 
         Using scmdSelectCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -409,7 +409,7 @@ Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
         Next
         If listCriteria.Count > 0 Then strSql &= " WHERE " & Join(listCriteria.ToArray, " AND ")
 
-        strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSql &= " ORDER BY " & strOrderBy
 
         Using scmdSelectCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -545,7 +545,7 @@ Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
         Next
         If listCriteria.Count > 0 Then strSql &= " WHERE " & Join(listCriteria.ToArray, " AND ")
 
-        strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strSql &= " ORDER BY " & strOrderBy
 
         Using scmdSelectCommand As New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -879,7 +879,7 @@ Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As Strin
                     "[UnitPrice], [Description], [UnitOfMeasure], " & _
                     "[Domain], [ItemAction], [ItemCategory], [PriceUnit], " & _
                     "[ItemValue], [BuyerPartID], " & _
-                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "[SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & strOrderBy
 
         Using scnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 

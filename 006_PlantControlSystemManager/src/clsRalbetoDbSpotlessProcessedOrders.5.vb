@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                     "[Sender_UserAgent], " & _
                     "[Created] " & _
                   "FROM [SpotlessProcessedOrders] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             ' never reaches the server. The failure is then wrapped again by the Catch, so the
             ' caller sees this message inside the outer one.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -725,7 +725,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             ' must match on the same row.
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -846,7 +846,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                     "[Created] " & _
                   "FROM [SpotlessProcessedOrders] " & _
                   "WHERE [SpotlessOrderID] = @SpotlessOrderID " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()

@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Next
         ' The input is returned unchanged, brackets and spacing included. For example, "OrderID
         ' DESC, [Created]" passes and is appended as written.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return strOrderBy
     End Function
 
     ' Typed dataset filled with table data

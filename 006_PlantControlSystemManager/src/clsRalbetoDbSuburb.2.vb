@@ -600,7 +600,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
 			Dim strSql As String = _
 				"SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb]" & _
-				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" ORDER BY " & strOrderBy
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using cmCommand As New SqlCommand( _
@@ -715,7 +715,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 			If Not IsValidOrderBy(strOrderBy) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()

@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 			' wrapped in a second ApplicationException. Its InnerException carries the
 			' "Invalid ORDER BY clause" message.
 			CheckSuburbOrderBy(strOrderBy)
-               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & strOrderBy
 			Using cmdGetTable As New SqlCommand(strSql, scConnection)
 				cmdGetTable.CommandTimeout = 15
 				Using daThis As New SqlDataAdapter(cmdGetTable)
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 			' so a bad sort string still stops the query from running. ORDER BY is appended
 			' last because SQL requires it after WHERE.
 			CheckSuburbOrderBy(strOrderBy)
-			sbSql.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+			sbSql.Append(" ORDER BY " & strOrderBy)
 			Using cmdThis As New SqlCommand(sbSql.ToString, scConnection)
 				cmdThis.CommandTimeout = 15
 				cmdThis.Parameters.AddRange(aspParams)
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 				sbSql.Append(Join(aspCols.ToArray, " AND "))
 			End If
 			CheckSuburbOrderBy(strOrderBy)
-			sbSql.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+			sbSql.Append(" ORDER BY " & strOrderBy)
 			Using cmdThis As New SqlCommand(sbSql.ToString, scConnection)
 				cmdThis.CommandTimeout = 15
 				cmdThis.Parameters.AddRange(aspParams)
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 		Dim dtData As clsRalbetoDtSuburb
 		Try
 			CheckSuburbOrderBy(strOrderBy)
-               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & strOrderBy
 			Using cmdGetTable As New SqlCommand(strSql, scConnection)
 				cmdGetTable.CommandTimeout = 15
                    cmdGetTable.Parameters.AddWithValue("@SuburbID", intSuburbID)
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 		Dim dsData As clsRalbetoDsSuburb
 		Try
 			CheckSuburbOrderBy(strOrderBy)
-               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & strOrderBy
 			Using cmdGetTable As New SqlCommand(strSql, scConnection)
 				cmdGetTable.CommandTimeout = 15
 				Using daThis As New SqlDataAdapter(cmdGetTable)
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                    sbSql.Append(Join(aspCols.ToArray, " AND "))
                End If
                CheckSuburbOrderBy(strOrderBy)
-               sbSql.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+               sbSql.Append(" ORDER BY " & strOrderBy)
                Using cmdThis As New SqlCommand(sbSql.ToString, scConnection)
                    cmdThis.CommandTimeout = 15
                    cmdThis.Parameters.AddRange(aspParams)
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                    sbSql.Append(Join(aspCols.ToArray, " AND "))
                End If
                CheckSuburbOrderBy(strOrderBy)
-               sbSql.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+               sbSql.Append(" ORDER BY " & strOrderBy)
                Using cmdThis As New SqlCommand(sbSql.ToString, scConnection)
                    cmdThis.CommandTimeout = 15
                    cmdThis.Parameters.AddRange(aspParams)

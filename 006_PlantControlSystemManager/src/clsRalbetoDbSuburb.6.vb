@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             End If
             ' The expression is returned unchanged, leading and trailing spaces included; the
             ' regex only accepts or rejects it.
-            Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Return strOrderBy
         End Function
 
 #End Region

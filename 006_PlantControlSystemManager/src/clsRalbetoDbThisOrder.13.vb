@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
             ' strOrderBy is appended as text, which is why each term is checked above. ORDER BY is
             ' always added, so a null or empty value always ends in an ApplicationException.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdTemp As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdTemp.CommandTimeout = 15

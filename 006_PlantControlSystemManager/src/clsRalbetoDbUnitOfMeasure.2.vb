@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 			' Create dataset
 			Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] " & _
 			 "FROM [UnitOfMeasure] " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & strOrderBy
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
@@ -773,7 +773,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
 			' The sort text is checked above before it is appended here. The check must stay ahead
 			' of this concatenation.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & strOrderBy
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()

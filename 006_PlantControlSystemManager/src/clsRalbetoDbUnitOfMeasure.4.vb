@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             CheckUnitOfMeasureOrderBy(strOrderBy)
 
             Dim strSQL As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure]" & " " &
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             ' so a bad expression fails without any query being sent.
             CheckUnitOfMeasureOrderBy(strOrderBy)
             strSQL &= " " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             ' that order.
             CheckUnitOfMeasureOrderBy(strOrderBy)
             strSQL &= " " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
             strSQL = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure]" & " " & _
                              "WHERE [UnitOfMeasureID] = @UnitOfMeasureID" & " " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             CheckUnitOfMeasureOrderBy(strOrderBy)
 
             Dim strSQL As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure]" & " " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15
@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
             CheckUnitOfMeasureOrderBy(strOrderBy)
             strSQL &= " " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & strOrderBy
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 15

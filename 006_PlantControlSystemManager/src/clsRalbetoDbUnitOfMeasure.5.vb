@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
       ' "UnitOfMeasureDescription DESC, [UnitOfMeasureID]" passes. Quotes, semicolons, dashes and
       ' parentheses fail. An empty string also fails, because the pattern needs at least one
       ' character.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
       'Create the select statement
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = @UnitOfMeasureID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] WHERE [UnitOfMeasureID] = @UnitOfMeasureID ORDER BY " & strOrderBy
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
       'Create the select statement
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSql As String = "SELECT [UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive] FROM [UnitOfMeasure] ORDER BY " & strOrderBy
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
       'Add sort
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & strOrderBy
 
       'Create command and adapter
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)

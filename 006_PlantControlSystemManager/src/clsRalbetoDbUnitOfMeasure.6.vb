@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             ' The sort order is checked before it is appended, so no unchecked text ever reaches
             ' the command.
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
                      "[UnitOfMeasureActive] " & _
                      "FROM [UnitOfMeasure] " & _
                      "WHERE [UnitOfMeasureID] = @UnitOfMeasureID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
                      "[UnitOfMeasureDescription], " & _
                      "[UnitOfMeasureActive] " & _
                      "FROM [UnitOfMeasure] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             End If
 
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
             End If
 
             CheckOrderBy(strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & strOrderBy
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15

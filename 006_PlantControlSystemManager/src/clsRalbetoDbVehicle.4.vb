@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
                 "FROM [Vehicle] " & _
                 "WHERE [VehicleID] = @VehicleID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
                 "FROM [Vehicle] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' is reported before a bad sort text. ORDER BY must follow WHERE in the SQL, so this
             ' append stays last.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' Same sort rule as GetDataTableSort. The ORDER BY is appended only after the WHERE
             ' clause.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
