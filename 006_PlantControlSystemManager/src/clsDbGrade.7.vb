@@ -51,9 +51,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
 			' ORDER BY has to follow the WHERE clause. The sort text is checked here, before the
 			' command is created.
-			If Not String.IsNullOrEmpty(strOrderBy) Then
-				strSELECT &= " ORDER BY " & CheckGradeOrderBy(strOrderBy)
-			End If
+			strSELECT &= " ORDER BY " & CheckGradeOrderBy(strOrderBy)
 
 			' Execute query
 			Using cmdCommand As New SqlCommand(strSELECT, scConnection, stTransaction)
@@ -835,7 +833,7 @@ Partial Friend NotInheritable Class clsDbGrade
 	'''</summary>
 	Private Shared Function CheckGradeOrderBy(ByVal strOrderBy As String) As String
 
-		' Null or empty input skips the check and comes back unchanged. Anything else must be a
+		' Null or empty input skips the check and comes back as (SELECT NULL). Anything else must be a
 		' comma-separated list of names made of word characters, dots and square brackets, each
 		' optionally followed by ASC or DESC in any case. For example "fldSpecieCode,
 		' [fldMinWeight] desc" passes, while a semicolon, quote, parenthesis or a space inside a

@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbKill
                 ", [KillRFIDLeft], [fldKillStampHalal], [fldKillStampAA], [fldKillGroupCode] FROM [Kill]"
             ' The sort text goes into the SQL as plain text rather than as a parameter, so it must
             ' pass CheckOrderBy first.
-            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbKill
             If slWhere.Count > 0 Then strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so this append must stay after the filter
             ' is built.
-            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' AND before the sort is appended.
             If slWhere.Count > 0 Then strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             ' The sort is appended after the WHERE clause for the same reason as in FillSort.
-            If Not String.IsNullOrWhiteSpace(strOrderBy) Then strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
             Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConnection.Open()
                 Using sqlCommand As New SqlClient.SqlCommand(strSQL, sqlConnection)
@@ -578,7 +578,8 @@ Partial Friend NotInheritable Class clsDbKill
         ' The pattern admits only letters, digits, underscores, square brackets, dots, whitespace
         ' and commas. For example "[fldKillDate] DESC, fldKillNumber" passes, while any text
         ' holding a quote, semicolon, parenthesis or hyphen is rejected. Nothing is tested as an
-        ' empty string, so it passes, and the argument is returned exactly as it was supplied.
+        ' empty string, so it passes; a blank argument comes back as (SELECT NULL), unsorted, and
+        ' any other is returned exactly as it was supplied.
         If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
