@@ -462,8 +462,8 @@ Partial Friend NotInheritable Class clsDbFreshStock
     ''' as a parameter; on success the input is returned as given.
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned unchanged without the pattern check.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty input skips the pattern check and leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Each sort item is a bare word or a bracketed name, optionally dotted, optionally
         ' followed by ASC or DESC; "[FreshStock].[fldFreshStockDateTime] DESC, fldProductCode"
         ' matches, while parentheses, quotes, semicolons or operators outside square brackets make

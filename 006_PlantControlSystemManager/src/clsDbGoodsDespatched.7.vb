@@ -683,8 +683,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
     ' Accepts only column names, optionally qualified and bracketed, each with an optional ASC or DESC
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Null or empty passes without error.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty passes without error and leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' Each item is an optional qualifier and dot, a name of word characters with optional
         ' brackets, and an optional ASC or DESC, separated by commas. For example,
         ' "fldGoodsDespatchedDate DESC, [fldOperatorCode]" passes. Function calls, expressions,

@@ -1121,9 +1121,9 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     ''' <param name="strOrderBy">ORDER BY expression</param>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' Nothing is returned unchanged without being checked, and callers place it directly after
-        ' "ORDER BY".
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' Nothing is not checked; callers place the result directly after "ORDER BY", so it
+        ' comes back as (SELECT NULL) and leaves the rows unsorted.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
 
         ' Only word characters, whitespace, square brackets, commas and dots pass. Quotes,
         ' semicolons, hyphens and parentheses are rejected, so the text cannot close the statement

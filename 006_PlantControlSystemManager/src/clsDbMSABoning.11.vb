@@ -695,8 +695,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
     ''' </summary>
     ''' ----------------------------------------------------------------------------------------
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is not checked against the pattern and is returned unchanged.
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' Nothing is not checked against the pattern and leaves the rows unsorted.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         ' \w covers letters, digits and underscore, and whitespace lets ASC and DESC through. For
         ' example, "fldMSABoningGroupMCMin ASC, fldMSABoningGroupPHMin DESC" passes. Quotes,
         ' semicolons, hyphens and parentheses are all rejected, so text such as

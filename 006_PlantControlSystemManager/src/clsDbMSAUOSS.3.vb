@@ -894,12 +894,12 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 
     ''' <summary>Checks that a sort expression names only columns of the MSAUOSS table, each optionally followed by ASC or DESC.</summary>
     ''' <param name="strOrderBy">The sort expression to check.</param>
-    ''' <returns>The unchanged sort expression.</returns>
+    ''' <returns>The unchanged sort expression, or (SELECT NULL) for Nothing.</returns>
     Private Shared Function CheckSortExpression(ByVal strOrderBy As String) As String
 
-        ' A Nothing expression is passed back unchecked. An empty string is not: splitting it
-        ' yields one empty part, and that part fails the pattern below.
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' A Nothing expression is not checked and leaves the rows unsorted. An empty string is
+        ' checked: splitting it yields one empty part, and that part fails the pattern below.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         ' Each comma-separated part is trimmed and checked on its own. "fldMSAOSSC DESC,
         ' [MSAUOSS].[fldMSAUOSS]" passes as two parts, while a part such as "2" or "NEWID()" fails
         ' and rejects the whole expression.

@@ -719,8 +719,8 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
     ' Accepts only a list of this table's columns, each optionally followed by ASC or DESC.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Null or empty input is returned unchanged, without any checks.
-        If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+        ' Null or empty input skips the checks and leaves the rows unsorted.
+        If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
         ' These are the only column names allowed in a sort term. They match the SELECT list of
         ' every query in this class.
         Dim astrColumns() As String = {"ID", "ProductCode", "DateStart", "DateEnd", "PriceIncTax", "Enabled", "IsDeleted"}

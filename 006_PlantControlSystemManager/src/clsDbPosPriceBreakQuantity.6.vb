@@ -812,11 +812,11 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
     ''' Check that a sort clause holds only column names, commas and sort directions
     ''' </summary>
     ''' <param name="strOrderBy">SQL Sort by clause</param>
-    ''' <returns>The unchanged sort clause</returns>
+    ''' <returns>The unchanged sort clause, or (SELECT NULL) for Nothing</returns>
     Private Shared Function CheckedPriceBreakQuantityOrderBy(strOrderBy As String) As String
-        ' A Nothing sort clause is handed back without checking; only a non-Nothing string goes
-        ' through the character test below.
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' A Nothing sort clause is not checked and leaves the rows unsorted; only a non-Nothing
+        ' string goes through the character test below.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         For Each chrChar As Char In strOrderBy
             ' Only letters, digits, white space, commas, periods, underscores and square brackets
             ' pass. "[BreakQuantity] DESC, PriceEachIncGst ASC" is accepted, while any clause with

@@ -8,8 +8,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
 
   ' Build an ORDER BY list from column names of the Delivery table with optional ASC/DESC.
   Private Shared Function BuildOrderBy(ByVal strOrderBy As String) As String
-    ' Nothing is passed through unchanged; only a non-Nothing string is checked below.
-    If strOrderBy Is Nothing Then Return strOrderBy
+    ' Nothing leaves the rows unsorted; only a non-Nothing string is checked below.
+    If strOrderBy Is Nothing Then Return "(SELECT NULL)"
     Dim astrColumns() As String = {FieldNameDeliveryID, FieldNameVehicleID, FieldNameEmployeeID, FieldNameDeliveryDate, FieldNameDeliveryInactive}
     Dim aryItems As New List(Of String)
     For Each strItem As String In strOrderBy.Split(","c)

@@ -624,9 +624,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' Accepts an ORDER BY clause only if it holds column names, commas and sort directions.
     ''' </summary>
     Private Shared Function ValidatedPaymentTypeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is handed back unchanged rather than tested, because Regex.IsMatch throws on a
+        ' Nothing leaves the rows unsorted rather than being tested, because Regex.IsMatch throws on a
         ' null input.
-        If strOrderBy Is Nothing Then Return strOrderBy
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         ' Only letters, digits, underscores, whitespace, square brackets, dots and commas pass, so
         ' "PaymentName DESC, [PaymentTypeID]" is accepted and returned as is, while text holding a
         ' semicolon, quote, dash or parenthesis throws before any query is built. An empty string

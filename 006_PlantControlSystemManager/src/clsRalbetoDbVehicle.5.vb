@@ -719,11 +719,11 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
     ''' Checks that an ORDER BY list only holds column names with an optional ASC or DESC
     ''' </summary>
     ''' <param name="strOrderBy">The order you want the data returned in</param>
-    ''' <returns>The ORDER BY list as passed in</returns>
+    ''' <returns>The ORDER BY list as passed in, or (SELECT NULL) for Nothing</returns>
     Private Shared Function CheckVehicleOrderBy(strOrderBy As String) As String
         Dim strTerm As String
 
-        If strOrderBy Is Nothing Then Return strOrderBy
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         ' An empty string splits into one empty term, which the pattern rejects, so an empty sort
         ' order throws here instead of being sent to the server.
         For Each strTerm In strOrderBy.Split(","c)
