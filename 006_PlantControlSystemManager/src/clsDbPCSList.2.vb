@@ -238,7 +238,8 @@ Partial Friend NotInheritable Class clsDbPCSList
               "[fldProducerContact2] = @fldProducerContact2, " & _
               "[fldProducerActive] = @fldProducerActive, " & _
               "[fldProducerABN] = @fldProducerABN, " & _
-              "[fldProducerAttacheCode] = @fldProducerAttacheCode"
+              "[fldProducerAttacheCode] = @fldProducerAttacheCode " & _
+              "WHERE [fldProducerID] = @fldProducerID"
 
             ' The Using disposes the connection even when the command throws. The Close below
             ' runs only on success.
@@ -384,7 +385,8 @@ Partial Friend NotInheritable Class clsDbPCSList
               "[fldProducerContact2] = @fldProducerContact2, " & _
               "[fldProducerActive] = @fldProducerActive, " & _
               "[fldProducerABN] = @fldProducerABN, " & _
-              "[fldProducerAttacheCode] = @fldProducerAttacheCode"
+              "[fldProducerAttacheCode] = @fldProducerAttacheCode " & _
+              "WHERE [fldProducerID] = @fldProducerID"
 
             Using cnToExecute As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnToExecute.Open()
