@@ -247,13 +247,14 @@ Partial Friend NotInheritable Class clsDbPCSList
                 "[fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], " & _
                 "[fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList]"
 
-            ' Builds one equality condition per parameter, the same way as GetDataRow.
+            ' Builds one equality condition per parameter, as in GetDataRow, except that a null
+            ' value matches every row.
             Dim aryParams As New List(Of String)
             For Each sp As SqlParameter In aspParams
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
             Next
             ' With no parameters there is no WHERE clause, and every row is returned.
             If aryParams.Count > 0 Then strSQL &= " WHERE " & Join(aryParams.ToArray, " AND ")
@@ -304,13 +305,14 @@ Partial Friend NotInheritable Class clsDbPCSList
                 "[fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], " & _
                 "[fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList]"
 
-            ' Builds one equality condition per parameter, the same way as GetDataRow.
+            ' Builds one equality condition per parameter, as in GetDataRow, except that a null
+            ' value matches every row.
             Dim aryParams As New List(Of String)
             For Each sp As SqlParameter In aspParams
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
             Next
             ' WHERE must be appended before ORDER BY. Reversing these two steps produces invalid
             ' SQL.
@@ -370,12 +372,13 @@ Partial Friend NotInheritable Class clsDbPCSList
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                ' Only String values get LIKE. Other values, including DBNull, use '='.
+                ' Only String values get LIKE. Other values use '=', and a null value matches
+                ' every row.
                 If TypeOf sp.Value Is String Then
                     ' The caller supplies any wildcards. Without them, this matches like '='.
                     aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
                 Else
-                    aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                    aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
                 End If
             Next
             If aryParams.Count > 0 Then strSQL &= " WHERE " & Join(aryParams.ToArray, " AND ")
@@ -431,11 +434,12 @@ Partial Friend NotInheritable Class clsDbPCSList
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                ' Only String values get LIKE. Other values use '='.
+                ' Only String values get LIKE. Other values use '=', and a null value matches
+                ' every row.
                 If TypeOf sp.Value Is String Then
                     aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
                 Else
-                    aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                    aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
                 End If
             Next
             ' WHERE must come before ORDER BY in the final text.
@@ -563,13 +567,14 @@ Partial Friend NotInheritable Class clsDbPCSList
                 "[fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], " & _
                 "[fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList]"
 
-            ' Builds one equality condition per parameter, the same way as GetDataRow.
+            ' Builds one equality condition per parameter, as in GetDataRow, except that a null
+            ' value matches every row.
             Dim aryParams As New List(Of String)
             For Each sp As SqlParameter In aspParams
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
             Next
             ' With no parameters there is no WHERE clause, and every row is returned.
             If aryParams.Count > 0 Then strSQL &= " WHERE " & Join(aryParams.ToArray, " AND ")
@@ -624,7 +629,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
             Next
             ' WHERE is appended first and ORDER BY second. SQL requires this order.
             If aryParams.Count > 0 Then strSQL &= " WHERE " & Join(aryParams.ToArray, " AND ")
@@ -681,12 +686,13 @@ Partial Friend NotInheritable Class clsDbPCSList
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
                 End If
-                ' Only String values get LIKE. Other values use '='.
+                ' Only String values get LIKE. Other values use '=', and a null value matches
+                ' every row.
                 If TypeOf sp.Value Is String Then
                     ' The caller supplies any wildcards. Without them, this matches like '='.
                     aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
                 Else
-                    aryParams.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+                    aryParams.Add("([" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName & " OR " & sp.ParameterName & " IS NULL)")
                 End If
             Next
             If aryParams.Count > 0 Then strSQL &= " WHERE " & Join(aryParams.ToArray, " AND ")
