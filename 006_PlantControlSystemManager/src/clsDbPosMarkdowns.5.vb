@@ -545,6 +545,10 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
                 Throw New ApplicationException("Invalid character in sort order: " & strOrderBy)
             End If
         Next
+        ' Each comma-separated item must be one column name, optionally followed by ASC or DESC.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+        End If
         ' The checked text is returned unchanged, with no quoting or reformatting, and is
         ' concatenated into the SQL as written.
         Return strOrderBy
