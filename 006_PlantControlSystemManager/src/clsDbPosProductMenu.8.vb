@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbPosProductMenu
 
@@ -1030,6 +1031,12 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                 Throw New ApplicationException("Invalid character in sort order: " + strOrderBy)
             End If
         Next
+        ' The clause must be a comma-separated list of column names, each optionally followed by
+        ' ASC or DESC, so no further keywords can follow a name.
+        Dim strName As String = "(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?"
+        If Not Regex.IsMatch(strOrderBy, "^\s*(?:" + strName + "(?:\s*,\s*" + strName + ")*)?\s*$", RegexOptions.IgnoreCase) Then
+            Throw New ApplicationException("Invalid sort order: " + strOrderBy)
+        End If
     End Sub
 
 #End Region
