@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsDbPosSpecialProducts
 
@@ -492,20 +493,19 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 	End Function
 
 	''' <summary>
-	''' Allows only column names, brackets, commas, dots and spaces in a sort expression
+	''' Allows only comma-separated column names, each optionally followed by ASC or DESC, in a sort expression
 	''' </summary>
 	Private Shared Function ValidateSortExpression(ByVal strOrderBy As String) As String
-		' A Nothing sort expression skips the character check and is returned as it is.
+		' A Nothing sort expression skips the check. It and an empty one leave the rows unsorted.
 		If strOrderBy IsNot Nothing Then
-			For Each chrSort As Char In strOrderBy
-				' Only letters, digits, space, comma, square brackets, underscore and dot pass, so
-				' "[SpecialProductQuantity] DESC, SpecialProductProductCode" is accepted, while a
-				' quote, semicolon, dash or parenthesis throws before the text is joined into the
-				' ORDER BY.
-				If Not (Char.IsLetterOrDigit(chrSort) OrElse " ,[]_.".IndexOf(chrSort) >= 0) Then
-					Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
-				End If
-			Next
+			' Each comma-separated item must be one column name (plain or bracketed, optionally
+			' dot-qualified) followed at most by ASC or DESC, so
+			' "[SpecialProductQuantity] DESC, SpecialProductProductCode" is accepted, while a
+			' quote, semicolon, dash, parenthesis or any further word throws before the text is
+			' joined into the ORDER BY.
+			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+				Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
+			End If
 		End If
 		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
