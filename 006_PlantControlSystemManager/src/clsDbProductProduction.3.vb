@@ -31,6 +31,8 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 ' follow the order of aspParams.
                 aList.Add("[" & spParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & spParam.ParameterName)
             Next
+            ' With no fields to set there is nothing to update.
+            If aList.Count = 0 Then Exit Sub
 
             ' create SQL to run
             strSQL = "UPDATE [ProductProduction] SET " & String.Join(", ", aList.ToArray) & " WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine"
