@@ -181,7 +181,8 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 					cmdCommand.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
 
 					'' Execute Command
-					GetTotal = CDec(cmdCommand.ExecuteScalar)
+					Dim value As Object = cmdCommand.ExecuteScalar()
+					If value IsNot Nothing AndAlso TypeOf value Is DBNull = False Then GetTotal = CDec(value)
 
 				End Using
 
@@ -209,7 +210,9 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 				cmdCommand.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
 
 				'' Execute Command
-				Return CDec(cmdCommand.ExecuteScalar)
+				Dim value As Object = cmdCommand.ExecuteScalar()
+				If value Is Nothing OrElse TypeOf value Is DBNull Then Return 0D
+				Return CDec(value)
 
 			End Using
 
@@ -236,7 +239,9 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 				cmdCommand.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
 
 				'' Execute Command
-				Return CDec(cmdCommand.ExecuteScalar)
+				Dim value As Object = cmdCommand.ExecuteScalar()
+				If value Is Nothing OrElse TypeOf value Is DBNull Then Return 0D
+				Return CDec(value)
 
 			End Using
 
