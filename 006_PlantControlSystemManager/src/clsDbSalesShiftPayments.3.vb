@@ -30,9 +30,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
             ' Only a String value switches to LIKE, so % and _ inside the value act as wildcards;
-            ' "12%" matches any value starting with 12. DBNull.Value, Nothing and numeric values
-            ' are not String and take the "=" branch.
-            If TypeOf sp.Value Is String Then
+            ' "12%" matches any value starting with 12. DBNull.Value gives IS NULL. Nothing and
+            ' numeric values are not String and take the "=" branch.
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            ElseIf TypeOf sp.Value Is String Then
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
             Else
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
@@ -99,7 +101,9 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            If TypeOf sp.Value Is String Then
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            ElseIf TypeOf sp.Value Is String Then
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
             Else
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
@@ -297,9 +301,14 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            ' Unlike the Like methods, every parameter is compared with "=". A String value is
-            ' matched exactly, and % or _ in it are compared as literal characters.
-            aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            ' Unlike the Like methods, every parameter other than DBNull.Value (IS NULL) is compared
+            ' with "=". A String value is matched exactly, and % or _ in it are compared as literal
+            ' characters.
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            Else
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            End If
          Next
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -344,9 +353,14 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            ' As in GetDataSet with parameters, all values compare with "=". The sort text is
-            ' checked only after the filters are built, so a bad parameter name is reported first.
-            aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            ' As in GetDataSet with parameters, DBNull.Value gives IS NULL and all other values
+            ' compare with "=". The sort text is checked only after the filters are built, so a bad
+            ' parameter name is reported first.
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            Else
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            End If
          Next
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          strSQL &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
@@ -392,9 +406,11 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            ' Same rule as GetDataTableLike: String values use LIKE with wildcards, and all others
-            ' use "=".
-            If TypeOf sp.Value Is String Then
+            ' Same rule as GetDataTableLike: DBNull.Value gives IS NULL, String values use LIKE with
+            ' wildcards, and all others use "=".
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            ElseIf TypeOf sp.Value Is String Then
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
             Else
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
@@ -443,7 +459,9 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            If TypeOf sp.Value Is String Then
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            ElseIf TypeOf sp.Value Is String Then
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] LIKE " & sp.ParameterName)
             Else
                aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
@@ -605,9 +623,14 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                Throw New ApplicationException(
                   "Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
             End If
-            ' Every value is compared with "=" and all matching rows are returned, so a filter on
-            ' one column can yield many rows. No parameters returns the whole table.
-            aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            ' Every value other than DBNull.Value (IS NULL) is compared with "=" and all matching
+            ' rows are returned, so a filter on one column can yield many rows. No parameters
+            ' returns the whole table.
+            If TypeOf sp.Value Is DBNull Then
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] IS NULL")
+            Else
+               aspFilters.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
+            End If
          Next
          If aspFilters.Count > 0 Then strSQL &= " WHERE " & Join(aspFilters.ToArray, " AND ")
          Using oscn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
