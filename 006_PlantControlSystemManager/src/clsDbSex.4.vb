@@ -692,10 +692,10 @@ Partial Friend NotInheritable Class clsDbSex
     'Accepts only a comma separated list of the table's columns, each optionally in brackets and followed by ASC or DESC
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' Null or empty input is handed back unchecked; any other text must pass every rule below
+        ' Null or empty input leaves the rows unsorted; any other text must pass every rule below
         ' or the method throws.
         If String.IsNullOrEmpty(strOrderBy) Then
-            Return strOrderBy
+            Return "(SELECT NULL)"
         End If
 
         Dim astrColumns() As String = {"fldSexCode", "fldSexDescription", "fldSexActive"}
