@@ -274,8 +274,10 @@ Partial Friend NotInheritable Class clsDbStockTake
         Try
 
             ' This is the same statement as the other overload, with fldStockTakeID added first to
-            ' both lists. Both lists must keep their pairwise order.
+            ' both lists, and with identity insert switched on around it so the given key is
+            ' accepted. Both lists must keep their pairwise order.
             strSQL = _
+                    "SET IDENTITY_INSERT [StockTake] ON; " & _
                     "INSERT INTO [StockTake] " & _
                             "(" & _
                             "[fldStockTakeID], " & _
@@ -319,7 +321,8 @@ Partial Friend NotInheritable Class clsDbStockTake
                             "@fldStockTakeSerial, " & _
                             "@fldStockTakeLocationID, " & _
                             "@StockTakeScannedCode" & _
-                            ")"
+                            ")" & _
+                    "; SET IDENTITY_INSERT [StockTake] OFF"
 
 
             Using cnnToUse As New SqlConnection(modGlobals.Connection.PcsConnectionString)
