@@ -174,7 +174,8 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' the database rejects that number, the insert fails and surfaces as ApplicationException.
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrTransaction)
-        Const StrSql As String = "INSERT INTO [Transaction] " & _
+        Const StrSql As String = "SET IDENTITY_INSERT [Transaction] ON; " & _
+                                 "INSERT INTO [Transaction] " & _
                                      "(" & _
                                      "[fldTransactionID], " & _
                                      "[fldProductCode], " & _
@@ -229,7 +230,8 @@ Partial Friend NotInheritable Class clsDbTransaction
                                      "@fldTransactionCustomer, " & _
                                      "@fldTransactionTareWeight, " & _
                                      "@fldExternalSerial" & _
-                                     ")"
+                                     ")" & _
+                                 "; SET IDENTITY_INSERT [Transaction] OFF"
 
         Try
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
