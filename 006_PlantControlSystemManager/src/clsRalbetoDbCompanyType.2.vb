@@ -593,7 +593,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
         For Each chrItem As Char In strOrderBy
             If Not (Char.IsLetterOrDigit(chrItem) OrElse Char.IsWhiteSpace(chrItem) OrElse "_,[].".IndexOf(chrItem) >= 0) Then Return False
         Next
-        Return True
+        ' Each comma-separated item must be one column reference, optionally followed by ASC or DESC.
+        Return Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 #End Region
