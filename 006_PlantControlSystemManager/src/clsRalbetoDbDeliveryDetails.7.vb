@@ -17,8 +17,11 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         ' The match must cover the whole string because the pattern is anchored at both ends. A
-        ' null or empty sort order is returned unchanged without a check.
-        If String.IsNullOrEmpty(strOrderBy) OrElse rxOrderBy.IsMatch(strOrderBy) Then
+        ' null or empty sort order becomes a constant expression, so no particular order is
+        ' imposed.
+        If String.IsNullOrEmpty(strOrderBy) Then
+            Return "(SELECT NULL)"
+        ElseIf rxOrderBy.IsMatch(strOrderBy) Then
             Return strOrderBy
         End If
 
