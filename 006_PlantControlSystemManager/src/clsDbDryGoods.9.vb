@@ -192,7 +192,7 @@ LookupDataRowFromTable(ByVal dtTable As clsDtDryGoods, _
 				ElseIf TypeOf (spParam.Value) Is DateTime Then
 					lstrParamClauses.Add( _
 					 String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-					  spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					  spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant culture keeps "." as the decimal separator. On a machine whose
 					' culture uses a comma, 12.5 would otherwise be written as "12,5" and break
@@ -259,7 +259,7 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 				ElseIf TypeOf (spParam.Value) Is DateTime Then
 					lstrParamClauses.Add( _
 					 String.Format(CultureInfo.InvariantCulture.DateTimeFormat, _
-					  spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					  spParam.ParameterName.Substring(1) & " = #{0:MM/dd/yyyy HH:mm:ss.fffffff}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					lstrParamClauses.Add( _
 					 String.Format(CultureInfo.InvariantCulture.NumberFormat, _
