@@ -537,8 +537,8 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     ' LookupDataTableFromTable Function
     Friend Shared Function LookupDataTableFromTable(ByVal dtTable As clsDtPosSafeDrop, ByVal ParamArray aspParams As SqlParameter()) As clsDtPosSafeDrop
         ' Uses the same filter rules as LookupDataRowFromTable. Dates are written with the
-        ' invariant pattern as #MM/dd/yyyy HH:mm:ss#. Numbers use a '.' decimal point whatever
-        ' the current culture, so 12.5 gives "SafeDropAmount = 12.5".
+        ' invariant pattern as #MM/dd/yyyy HH:mm:ss.fffffff#. Numbers use a '.' decimal point
+        ' whatever the current culture, so 12.5 gives "SafeDropAmount = 12.5".
         Dim aryWhere As New List(Of String) ' Array to store WHERE filters
         Dim dtReturn As clsDtPosSafeDrop ' Return value
 
