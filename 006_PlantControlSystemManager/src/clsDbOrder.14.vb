@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbOrder
             ' in % wildcards for a contains search: "50%" becomes "%50[%]%". An empty string gives
             ' "%%", which matches every non-NULL value. This method has no Nothing branch, so the
             ' caller must pass a string, because calling Replace on Nothing throws.
-            .Value = "%" & strOrderShipTo.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderShipTo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
     End Function
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Same contains pattern as the ship-to search: "a%b" becomes "%a[%]b%". The caller
             ' must pass a string here, because Nothing makes Replace throw.
-            .Value = "%" & strOrderInternalNote.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderInternalNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
     End Function
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo1.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderShipTo1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
     End Function
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo2.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderShipTo2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
     End Function
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo3.Replace("%", "[%]") & "%"
+            .Value = "%" & strOrderShipTo3.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
     End Function
