@@ -280,13 +280,21 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' Every name needs a leading "@", because the trimmed name is used as the column in
             ' the condition.
+            Dim lstParams As New List(Of SqlParameter)
             For Each spParam As SqlParameter In aspParams
                 If Not spParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 End If
 
-                ' Only a String Value is compared with LIKE. Any other type, including Nothing and
-                ' DBNull, falls through to "=". Wildcards must be part of the value itself:
+                ' A Nothing or DBNull Value leaves the condition out, and the parameter is not
+                ' sent.
+                If spParam.Value Is Nothing OrElse IsDBNull(spParam.Value) Then
+                    Continue For
+                End If
+                lstParams.Add(spParam)
+
+                ' Only a String Value is compared with LIKE. Any other type falls through to "=".
+                ' Wildcards must be part of the value itself:
                 ' "Cola%" matches any text that starts with Cola, while "Cola" alone matches only
                 ' the exact text.
                 If TypeOf spParam.Value Is String Then
@@ -306,7 +314,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
-                cmdSQL.Parameters.AddRange(aspParams)
+                cmdSQL.Parameters.AddRange(lstParams.ToArray)
 
                 Using adpDb As New SqlDataAdapter(cmdSQL)
                     dtReturn = New clsDtPosProductMenu()
@@ -345,14 +353,21 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             strSql = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu]"
 
+            Dim lstParams As New List(Of SqlParameter)
             For Each spParam As SqlParameter In aspParams
                 If Not spParam.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 End If
 
-                ' Only a String Value is compared with LIKE. Any other type, including Nothing and
-                ' DBNull, is compared with "=". The caller supplies wildcards such as "%" inside
-                ' the value.
+                ' A Nothing or DBNull Value leaves the condition out, and the parameter is not
+                ' sent.
+                If spParam.Value Is Nothing OrElse IsDBNull(spParam.Value) Then
+                    Continue For
+                End If
+                lstParams.Add(spParam)
+
+                ' Only a String Value is compared with LIKE. Any other type is compared with "=".
+                ' The caller supplies wildcards such as "%" inside the value.
                 If TypeOf spParam.Value Is String Then
                     asList.Add("[" & spParam.ParameterName.Trim("@"c) & "] LIKE " & spParam.ParameterName)
 
@@ -372,7 +387,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
-                cmdSQL.Parameters.AddRange(aspParams)
+                cmdSQL.Parameters.AddRange(lstParams.ToArray)
 
                 Using adpDb As New SqlDataAdapter(cmdSQL)
                     dtReturn = New clsDtPosProductMenu()
