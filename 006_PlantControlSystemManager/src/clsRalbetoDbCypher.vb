@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     Friend Shared Sub Update(ByVal strCyhperType As String)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     Friend Shared Sub Update(ByVal drRow As clsRalbetoDrCypher)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                              ByVal strCyhperType As String)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                              ByVal drRow As clsRalbetoDrCypher)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                              ByVal strCyhperType As String)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                              ByVal drRow As clsRalbetoDrCypher)
 
         Try
-            Const strSql As String = "UPDATE [Cypher] SET  " & _
+            Const strSql As String = "UPDATE [Cypher] SET [CyhperType] = @CyhperType " & _
                                      "WHERE [CyhperType] = @CyhperType"
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
