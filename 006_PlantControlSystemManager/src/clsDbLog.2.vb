@@ -71,8 +71,8 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             ' Each parameter names its own column: "@fldLogDescription" produces
             ' "[fldLogDescription] = @fldLogDescription". Every name must therefore equal a column
-            ' of the Log table, or the server rejects the statement. With no parameters the SET
-            ' list is empty and the statement cannot run, so at least one field must be passed.
+            ' of the Log table, or the server rejects the statement. With no parameters there is
+            ' nothing to set, so nothing is updated.
             For Each sp As SqlParameter In aspParams
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
@@ -83,6 +83,7 @@ Partial Friend NotInheritable Class clsDbLog
                     strSet.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
                 End If
             Next
+            If strSet.Count = 0 Then Exit Sub
 
             ' Set up the SQL statement.
             strSQL = "UPDATE [Log] SET " & String.Join(", ", strSet.ToArray()) & " WHERE [fldLogID] = @fldLogID"
@@ -232,7 +233,7 @@ Partial Friend NotInheritable Class clsDbLog
         Dim strSet As New List(Of String)
         Try
             ' Same column-from-name rule as the overload that opens its own connection. An empty
-            ' aspParams leaves the SET list empty and the server rejects the statement.
+            ' aspParams updates nothing.
             For Each sp As SqlParameter In aspParams
                 If Not sp.ParameterName.StartsWith("@") Then
                     Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & sp.ParameterName)
@@ -240,6 +241,7 @@ Partial Friend NotInheritable Class clsDbLog
                     strSet.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
                 End If
             Next
+            If strSet.Count = 0 Then Exit Sub
 
             ' Set up the SQL statement.
             strSQL = "UPDATE [Log] SET " & String.Join(", ", strSet.ToArray()) & " WHERE [fldLogID] = @fldLogID"
@@ -391,6 +393,7 @@ Partial Friend NotInheritable Class clsDbLog
                     strSet.Add("[" & sp.ParameterName.TrimStart("@"c) & "] = " & sp.ParameterName)
                 End If
             Next
+            If strSet.Count = 0 Then Exit Sub
 
             ' Set up the SQL statement.
             strSQL = "UPDATE [Log] SET " & String.Join(", ", strSet.ToArray()) & " WHERE [fldLogID] = @fldLogID"
