@@ -31,9 +31,8 @@ Partial Friend NotInheritable Class clsDbTransactionState
 				strFldValues.Add("[" & spParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & spParam.ParameterName)
 			Next spParam
 			
-			' At least one parameter is required. With none, the SET list is empty, the statement
-			' "UPDATE [TransactionState] SET  WHERE ..." fails on the server, and the error
-			' reaches the caller wrapped as ApplicationException.
+			' With no parameters there is nothing to set, so nothing is updated.
+			If strFldValues.Count = 0 Then Exit Sub
 			strSql = "UPDATE [TransactionState] SET " & String.Join(", ", strFldValues.ToArray()) & " WHERE [fldTransactionStateID] = @fldTransactionStateID"
 			
 			' No transaction is attached here, so scConnection must not have a pending local
@@ -160,8 +159,8 @@ Partial Friend NotInheritable Class clsDbTransactionState
 				strFldValues.Add("[" & spParam.ParameterName.TrimStart(New Char() {"@"c}) & "] = " & spParam.ParameterName)
 			Next spParam
 			
-			' Same rule: an empty aspParams leaves the SET list empty, and the statement fails
-			' when executed.
+			' Same rule: an empty aspParams updates nothing.
+			If strFldValues.Count = 0 Then Exit Sub
 			strSql = "UPDATE [TransactionState] SET " & String.Join(", ", strFldValues.ToArray()) & " WHERE [fldTransactionStateID] = @fldTransactionStateID"
 			
 			Using cmCommand As New SqlCommand(strSql, scConnection, stTransaction)
