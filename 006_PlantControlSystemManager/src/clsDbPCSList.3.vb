@@ -7,7 +7,7 @@ Imports System.Reflection
 Partial Friend NotInheritable Class clsDbPCSList
 	
 	''' <summary>
-	''' Overwrites all 16 columns of every row through the caller's connection, which must already
+	''' Overwrites all 16 columns of the producer's row through the caller's connection, which must already
 	''' be open and is neither opened nor closed here. A string that is Nothing, or a Double? with
 	''' no value, stores NULL. An empty string stores an empty string, not NULL. This cannot run on
 	''' a connection with a pending transaction; use the overload that takes a SqlTransaction.
@@ -15,10 +15,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal dblfldProducerID As Double?, ByVal strfldProducerCode As String, ByVal strfldProducerName As String, ByVal strfldProducerAddress As String, ByVal strfldProducerCity As String, ByVal strfldProducerState As String, ByVal strfldProcucerPostcode As String, ByVal strfldProducerTel As String, ByVal strfldProducerFax As String, ByVal strfldPRoducerEmail As String, ByVal strfldProducerWeb As String, ByVal strfldProducerContact1 As String, ByVal strfldProducerContact2 As String, ByVal blnfldProducerActive As Boolean, ByVal strfldProducerABN As String, ByVal strfldProducerAttacheCode As String)
 		
 		Try 
-			' There is no WHERE clause, so every row in PCSList is overwritten, fldProducerID
-			' included. This is why the table should hold exactly one row; GetDataRow reads only
-			' the first.
-			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode"
+			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode WHERE [fldProducerID] = @fldProducerID"
 			
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 				
@@ -138,14 +135,14 @@ Partial Friend NotInheritable Class clsDbPCSList
 	End Sub
 	
 	''' <summary>
-	''' Copies all 16 columns from drRow into every row. Values pass through as the row holds them,
+	''' Copies all 16 columns from drRow into that producer's row. Values pass through as the row holds them,
 	''' so DBNull in the row stores NULL. drRow must expose every column named by the constants
 	''' above. A drRow of Nothing fails here and is rethrown as an ApplicationException.
 	''' </summary>
 	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal drRow As clsDrPCSList)
 		
 		Try 
-			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode"
+			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode WHERE [fldProducerID] = @fldProducerID"
 			
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 				
@@ -258,7 +255,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal dblfldProducerID As Double?, ByVal strfldProducerCode As String, ByVal strfldProducerName As String, ByVal strfldProducerAddress As String, ByVal strfldProducerCity As String, ByVal strfldProducerState As String, ByVal strfldProcucerPostcode As String, ByVal strfldProducerTel As String, ByVal strfldProducerFax As String, ByVal strfldPRoducerEmail As String, ByVal strfldProducerWeb As String, ByVal strfldProducerContact1 As String, ByVal strfldProducerContact2 As String, ByVal blnfldProducerActive As Boolean, ByVal strfldProducerABN As String, ByVal strfldProducerAttacheCode As String)
 		
 		Try 
-			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode"
+			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode WHERE [fldProducerID] = @fldProducerID"
 			
 			' SqlClient rejects any command on a connection with a pending transaction unless the
 			' command carries that transaction.
@@ -377,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 	Friend Shared Sub Update(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal drRow As clsDrPCSList)
 		
 		Try 
-			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode"
+			Const strSql As String = "UPDATE [PCSList] SET [fldProducerID] = @fldProducerID, [fldProducerCode] = @fldProducerCode, " & "[fldProducerName] = @fldProducerName, [fldProducerAddress] = @fldProducerAddress, " & "[fldProducerCity] = @fldProducerCity, [fldProducerState] = @fldProducerState, " & "[fldProcucerPostcode] = @fldProcucerPostcode, [fldProducerTel] = @fldProducerTel, " & "[fldProducerFax] = @fldProducerFax, [fldPRoducerEmail] = @fldPRoducerEmail, " & "[fldProducerWeb] = @fldProducerWeb, [fldProducerContact1] = @fldProducerContact1, " & "[fldProducerContact2] = @fldProducerContact2, [fldProducerActive] = @fldProducerActive, " & "[fldProducerABN] = @fldProducerABN, [fldProducerAttacheCode] = @fldProducerAttacheCode WHERE [fldProducerID] = @fldProducerID"
 			
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 				
