@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-''' <summary>clsDbConfig keeps the [Config] table through the SQL Server stand-in.</summary>
+''' <summary>clsDbConfig keeps the [Config] table, and clsDbPCSList the producers, through the SQL Server stand-in.</summary>
 Public Class SqlServerConfigTests
     Implements IClassFixture(Of SqlServerFixture)
 
@@ -41,6 +41,22 @@ Public Class SqlServerConfigTests
             End Using
         End Using
         Assert.Null(clsDbConfig.GetDataRow("Pending"))
+    End Sub
+
+    <Fact>
+    Public Sub UpdatingOneProducerLeavesTheOtherAsItWas()
+        SchemaTables.CreateTables(modGlobals.Connection.PcsConnectionString, "PCS", "PCSList")
+        clsDbPCSList.Insert(1, "P1", "First Farm", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing)
+        clsDbPCSList.Insert(2, "P2", "Second Farm", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing)
+
+        clsDbPCSList.Update(1, "P1", "First Farm Renamed", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, False, Nothing, Nothing)
+
+        Assert.Equal("First Farm Renamed", clsDbPCSList.GetDataRow(clsDbPCSList.ParamfldProducerID(1)).fldProducerName)
+        Dim drOther As clsDbPCSList.clsDrPCSList = clsDbPCSList.GetDataRow(clsDbPCSList.ParamfldProducerID(2))
+        Assert.NotNull(drOther)
+        Assert.Equal("P2", drOther.fldProducerCode)
+        Assert.Equal("Second Farm", drOther.fldProducerName)
+        Assert.True(drOther.fldProducerActive)
     End Sub
 
 End Class
