@@ -107,7 +107,9 @@ Friend Class SqlEngine
         ElseIf Regex.IsMatch(strStatement, "^SET\s+NOCOUNT\s+(ON|OFF)$", Opts) Then
             m_blnNoCount = strStatement.EndsWith("ON", StringComparison.OrdinalIgnoreCase)
         ElseIf Regex.IsMatch(strStatement, "^SET\s", Opts) Then
-            ' Session options (isolation level, ANSI settings...) change nothing here.
+            ' Session options (isolation level, ANSI settings...) change nothing here. That includes
+            ' SET IDENTITY_INSERT [t] ON|OFF: SQLite takes an explicit value for an identity (rowid)
+            ' column anyway.
         Else
             m = Regex.Match(strStatement, "^SELECT\s+(@@IDENTITY|SCOPE_IDENTITY\s*\(\s*\))(\s+(AS\s+)?(\S+))?$", Opts)
             If m.Success Then
