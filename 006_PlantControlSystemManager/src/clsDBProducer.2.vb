@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbProducer
 
     ' Columns and VALUES placeholders pair up by position, so both lists must be edited together.
     ' The Add calls match parameters by name, so their order does not matter.
-    Const strINSERTsql As String = "INSERT INTO [Producer] ([fldProducerID], [fldProducerCode], [fldProducerName], " & _
+    Const strINSERTsql As String = "SET IDENTITY_INSERT [Producer] ON; INSERT INTO [Producer] ([fldProducerID], [fldProducerCode], [fldProducerName], " & _
      "[fldProducerAddress], " & _
      "[fldProducerCity], " & _
      "[fldProducerState], " & _
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbProducer
      "@fldProducerPICCode, " & _
      "@fldProducerTaxExempt, " & _
      "@fldProducerFile, " & _
-     "@fldProducerLevyBioExempt)"
+     "@fldProducerLevyBioExempt); SET IDENTITY_INSERT [Producer] OFF"
 
     Try
 
