@@ -104,11 +104,11 @@ Partial Friend NotInheritable Class clsDbAccess
                 ByVal blnfldAccessActive As Boolean?)
 
         Try
-            ' An explicit value for an identity column is accepted only while IDENTITY_INSERT is
-            ' ON for [Access] in the session running the statement.
-            Const strINSERT As String = "INSERT INTO [Access]" & _
+            ' IDENTITY_INSERT is switched on for [Access] around the insert, so the identity column
+            ' takes the explicit value.
+            Const strINSERT As String = "SET IDENTITY_INSERT [Access] ON; INSERT INTO [Access]" & _
                         " ([fldAccessID], [fldAccessDescription], [fldAccessActive])" & _
-                        " VALUES (@fldAccessID, @fldAccessDescription, @fldAccessActive)"
+                        " VALUES (@fldAccessID, @fldAccessDescription, @fldAccessActive); SET IDENTITY_INSERT [Access] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -200,9 +200,9 @@ Partial Friend NotInheritable Class clsDbAccess
 
         Try
             ' The row supplies fldAccessID itself, and nothing is read back into it afterwards.
-            Const strINSERT As String = "INSERT INTO [Access]" & _
+            Const strINSERT As String = "SET IDENTITY_INSERT [Access] ON; INSERT INTO [Access]" & _
                         " ([fldAccessID], [fldAccessDescription], [fldAccessActive])" & _
-                        " VALUES (@fldAccessID, @fldAccessDescription, @fldAccessActive)"
+                        " VALUES (@fldAccessID, @fldAccessDescription, @fldAccessActive); SET IDENTITY_INSERT [Access] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -472,8 +472,8 @@ Partial Friend NotInheritable Class clsDbAccess
                 ByVal blnfldAccessActive As Boolean?)
 
         Try
-            ' This has the same IDENTITY_INSERT condition as the other explicit-ID inserts, within
-            ' the caller's connection and transaction.
+            ' This has the same IDENTITY_INSERT condition as the other explicit-ID insert on a
+            ' caller's connection, within the caller's connection and transaction.
             Const strINSERT As String = "INSERT INTO [Access]" & _
                         " ([fldAccessID], [fldAccessDescription], [fldAccessActive])" & _
                         " VALUES (@fldAccessID, @fldAccessDescription, @fldAccessActive)"
