@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbAgent
         ' reject the row, which surfaces as ApplicationException.
         Try
             '' If SQL schema has been changed, then please regenerate this Insert() function
-            Dim strSQL As String = "INSERT INTO [Agent] ([fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode]) VALUES (@fldAgentID, @fldAgentCode, @fldAgentName, @fldAgentAddress, @fldAgentCity, @fldAgentState, @fldAgentPostcode, @fldAgentTel, @fldAgentFax, @fldAgentEmail, @fldAgentWeb, @fldAgentABN, @fldAgentContact1, @fldAgentContact2, @fldAgentActive, @fldAgentAttacheCode)"
+            Dim strSQL As String = "SET IDENTITY_INSERT [Agent] ON; INSERT INTO [Agent] ([fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode]) VALUES (@fldAgentID, @fldAgentCode, @fldAgentName, @fldAgentAddress, @fldAgentCity, @fldAgentState, @fldAgentPostcode, @fldAgentTel, @fldAgentFax, @fldAgentEmail, @fldAgentWeb, @fldAgentABN, @fldAgentContact1, @fldAgentContact2, @fldAgentActive, @fldAgentAttacheCode); SET IDENTITY_INSERT [Agent] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbAgent
         ' as NULL and the outcome depends on the table's rules for that column.
         Try
             '' If SQL schema has been changed, then please regenerate this Insert() function
-            strSQL = "INSERT INTO [Agent] ([fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode]) VALUES (@fldAgentID, @fldAgentCode, @fldAgentName, @fldAgentAddress, @fldAgentCity, @fldAgentState, @fldAgentPostcode, @fldAgentTel, @fldAgentFax, @fldAgentEmail, @fldAgentWeb, @fldAgentABN, @fldAgentContact1, @fldAgentContact2, @fldAgentActive, @fldAgentAttacheCode)"
+            strSQL = "SET IDENTITY_INSERT [Agent] ON; INSERT INTO [Agent] ([fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode]) VALUES (@fldAgentID, @fldAgentCode, @fldAgentName, @fldAgentAddress, @fldAgentCity, @fldAgentState, @fldAgentPostcode, @fldAgentTel, @fldAgentFax, @fldAgentEmail, @fldAgentWeb, @fldAgentABN, @fldAgentContact1, @fldAgentContact2, @fldAgentActive, @fldAgentAttacheCode); SET IDENTITY_INSERT [Agent] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
