@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsDbBatch
     ' VALUES lists must stay aligned with that one. A key the table rejects arrives as the wrapped
     ' exception.
     strSql = _
-            "INSERT INTO [Batch] (" & _
+            "SET IDENTITY_INSERT [Batch] ON; INSERT INTO [Batch] (" & _
             "[fldBatchID], " & _
             "[fldBatchNo], " & _
             "[fldBatchDate], " & _
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbBatch
             "@fldBatchActive, " & _
             "@fldBatchOperator, " & _
             "@fldBatchOverheads" & _
-            ")"
+            "); SET IDENTITY_INSERT [Batch] OFF"
 
     Try
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbBatch
 
     Dim strSql As String
     strSql = _
-            "INSERT INTO [Batch] (" & _
+            "SET IDENTITY_INSERT [Batch] ON; INSERT INTO [Batch] (" & _
             "[fldBatchID], " & _
             "[fldBatchNo], " & _
             "[fldBatchDate], " & _
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbBatch
             "@fldBatchActive, " & _
             "@fldBatchOperator, " & _
             "@fldBatchOverheads" & _
-            ")"
+            "); SET IDENTITY_INSERT [Batch] OFF"
 
     Try
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
