@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
         Try
             ' Same as the insert above, but with fldBatchDetailsID first in both lists.
-            sSql = "INSERT INTO [BatchDetails] " & _
+            sSql = "SET IDENTITY_INSERT [BatchDetails] ON; INSERT INTO [BatchDetails] " & _
                         "([fldBatchDetailsID], " & _
                         "[fldBatchDetailsDate], " & _
                         "[fldKillNumber], " & _
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
                         "@fldBatchDetailsHideRabate, " & _
                         "@fldBatchDetailsOffalCharge, " & _
                         "@BatchDetailsStatus, " & _
-                        "@BatchDetailsHotWgt)"
+                        "@BatchDetailsHotWgt); SET IDENTITY_INSERT [BatchDetails] OFF"
 
             sConnectionString = Connection.PcsConnectionString
 
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
 
         Try
-            sSql = "INSERT INTO [BatchDetails] " & _
+            sSql = "SET IDENTITY_INSERT [BatchDetails] ON; INSERT INTO [BatchDetails] " & _
                         "([fldBatchDetailsID], " & _
                         "[fldBatchDetailsDate], " & _
                         "[fldKillNumber], " & _
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
                         "@fldBatchDetailsHideRabate, " & _
                         "@fldBatchDetailsOffalCharge, " & _
                         "@BatchDetailsStatus, " & _
-                        "@BatchDetailsHotWgt)"
+                        "@BatchDetailsHotWgt); SET IDENTITY_INSERT [BatchDetails] OFF"
 
             sConnectionString = Connection.PcsConnectionString
 
