@@ -91,10 +91,9 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	Friend Shared Sub Insert(ByVal lngfldBatchFileID As Long, ByVal lngfldBatchID As Long, ByVal strfldBatchFileName As String, ByVal blnfldBatchFileActive As Boolean, ByVal strfldBatchFileDescription As String)
 
 		Try 
-			' The caller supplies fldBatchFileID. If that column is an identity column, SQL Server
-			' rejects an explicit value unless IDENTITY_INSERT is ON for BatchFile in this
-			' session.
-			Dim strInsertCmd As String = "INSERT INTO [BatchFile] ([fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchFileID, @fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription)"
+			' The caller supplies fldBatchFileID. IDENTITY_INSERT is switched on for BatchFile
+			' around the insert, so the identity column takes it.
+			Dim strInsertCmd As String = "SET IDENTITY_INSERT [BatchFile] ON; INSERT INTO [BatchFile] ([fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchFileID, @fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription); SET IDENTITY_INSERT [BatchFile] OFF"
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -171,7 +170,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 		Try 
 			' The key comes from the row, so it must be set before the call.
-			Dim strInsertCmd As String = "INSERT INTO [BatchFile] ([fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchFileID, @fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription)"
+			Dim strInsertCmd As String = "SET IDENTITY_INSERT [BatchFile] ON; INSERT INTO [BatchFile] ([fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription]) VALUES (@fldBatchFileID, @fldBatchID, @fldBatchFileName, @fldBatchFileActive, @fldBatchFileDescription); SET IDENTITY_INSERT [BatchFile] OFF"
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
