@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     Friend Shared Sub Insert(ByVal lngfldBatchLocationID As Int64, ByVal strfldBatchLocationDescription As String, ByVal blnfldBatchLocationActive As Boolean)
 		
 		Try
-			Dim strSQL As String = "INSERT INTO [BatchLocation] ([fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive]) VALUES (@fldBatchLocationID, @fldBatchLocationDescription, @fldBatchLocationActive)"
+			Dim strSQL As String = "SET IDENTITY_INSERT [BatchLocation] ON; INSERT INTO [BatchLocation] ([fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive]) VALUES (@fldBatchLocationID, @fldBatchLocationDescription, @fldBatchLocationActive); SET IDENTITY_INSERT [BatchLocation] OFF"
 			Using scnInsert As New SqlConnection(Connection.PcsConnectionString)
 				scnInsert.Open()
 				Using cmdInsert As New SqlCommand(strSQL, scnInsert)
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbBatchLocation.clsDrBatchLocation)
 		
 		Try
-			Dim strSQL As String = "INSERT INTO [BatchLocation] ([fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive]) VALUES (@fldBatchLocationID, @fldBatchLocationDescription, @fldBatchLocationActive)"
+			Dim strSQL As String = "SET IDENTITY_INSERT [BatchLocation] ON; INSERT INTO [BatchLocation] ([fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive]) VALUES (@fldBatchLocationID, @fldBatchLocationDescription, @fldBatchLocationActive); SET IDENTITY_INSERT [BatchLocation] OFF"
 			Using scnInsert As New SqlConnection(Connection.PcsConnectionString)
 				scnInsert.Open()
 				Using cmdInsert As New SqlCommand(strSQL, scnInsert)
