@@ -90,9 +90,9 @@ Partial Friend NotInheritable Class clsDbBatchProduct
 
         Try
 
-            Dim strSQL As String = "INSERT INTO [BatchProduct] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [BatchProduct] ON; INSERT INTO [BatchProduct] " & _
                         "([fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy]) " & _
-                        "VALUES (@fldBatchProductID, @fldBatchID, @fldProductCode, @fldBatchProductQuantity, @fldBatchProductWeight, @fldBatchProductBatchNo, @fldBatchProductUsedBy)"
+                        "VALUES (@fldBatchProductID, @fldBatchID, @fldProductCode, @fldBatchProductQuantity, @fldBatchProductWeight, @fldBatchProductBatchNo, @fldBatchProductUsedBy); SET IDENTITY_INSERT [BatchProduct] OFF"
             ' Own connection, as in the other self-contained overloads. The explicit key is not
             ' read back.
             Using cnSQL As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -174,9 +174,9 @@ Partial Friend NotInheritable Class clsDbBatchProduct
 
         Try
 
-            Dim strSQL As String = "INSERT INTO [BatchProduct] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [BatchProduct] ON; INSERT INTO [BatchProduct] " & _
                         "([fldBatchProductID], [fldBatchID], [fldProductCode], [fldBatchProductQuantity], [fldBatchProductWeight], [fldBatchProductBatchNo], [fldBatchProductUsedBy]) " & _
-                        "VALUES (@fldBatchProductID, @fldBatchID, @fldProductCode, @fldBatchProductQuantity, @fldBatchProductWeight, @fldBatchProductBatchNo, @fldBatchProductUsedBy)"
+                        "VALUES (@fldBatchProductID, @fldBatchID, @fldProductCode, @fldBatchProductQuantity, @fldBatchProductWeight, @fldBatchProductBatchNo, @fldBatchProductUsedBy); SET IDENTITY_INSERT [BatchProduct] OFF"
             ' Own connection, so the row is written outside any transaction held by the caller.
             Using cnSQL As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnSQL.Open()
@@ -392,7 +392,8 @@ Partial Friend NotInheritable Class clsDbBatchProduct
 
     ''' <summary>
     ''' Runs inside the caller's transaction on the caller's open connection. The explicit key is
-    ''' sent as given, under the same IDENTITY_INSERT condition as the other explicit-key overloads.
+    ''' sent as given, under the same IDENTITY_INSERT condition as the other caller-connection
+    ''' explicit-key overloads.
     ''' </summary>
     Friend Shared Overloads Sub Insert(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal lngfldBatchProductID As Long, ByVal lngfldBatchID As Long, ByVal strfldProductCode As String, ByVal decfldBatchProductQuantity As Decimal, ByVal decfldBatchProductWeight As Decimal, ByVal strfldBatchProductBatchNo As String, ByVal dtfldBatchProductUsedBy As DateTime)
 
