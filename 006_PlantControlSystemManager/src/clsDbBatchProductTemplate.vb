@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             'Create an INSERT SQL query:
             'Syntax:
             '	INSERT INTO [TableName] ([FieldName1], [FieldName2], ...) VALUES (@FieldName1, @FieldName2, ...)
-            Dim strSQLQuery As String = "INSERT INTO [BatchProductTemplate] ([fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]) VALUES (@fldBatchProductTemplateID, @fldBatchProductTemplateName, @fldBatchProductTemplateActive, @fldBatchProductTemplateProductCode, @BatchProductTemplateButtonOrder, @BatchProductTemplateTotal, @BatchProductTemplatePerKilo)"
+            Dim strSQLQuery As String = "SET IDENTITY_INSERT [BatchProductTemplate] ON; INSERT INTO [BatchProductTemplate] ([fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]) VALUES (@fldBatchProductTemplateID, @fldBatchProductTemplateName, @fldBatchProductTemplateActive, @fldBatchProductTemplateProductCode, @BatchProductTemplateButtonOrder, @BatchProductTemplateTotal, @BatchProductTemplatePerKilo); SET IDENTITY_INSERT [BatchProductTemplate] OFF"
 
             'Create a connection to the database:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             'Create an INSERT SQL query:
             'Syntax:
             '	INSERT INTO [TableName] ([KeyName1], [KeyName2], ..., [FieldName1], [FieldName2], ...) VALUES (@KeyName1, @KeyName2, ..., @FieldName1, @FieldName2, ...)
-            Dim strSQLQuery As String = "INSERT INTO [BatchProductTemplate] ([fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]) VALUES (@fldBatchProductTemplateID, @fldBatchProductTemplateName, @fldBatchProductTemplateActive, @fldBatchProductTemplateProductCode, @BatchProductTemplateButtonOrder, @BatchProductTemplateTotal, @BatchProductTemplatePerKilo)"
+            Dim strSQLQuery As String = "SET IDENTITY_INSERT [BatchProductTemplate] ON; INSERT INTO [BatchProductTemplate] ([fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]) VALUES (@fldBatchProductTemplateID, @fldBatchProductTemplateName, @fldBatchProductTemplateActive, @fldBatchProductTemplateProductCode, @BatchProductTemplateButtonOrder, @BatchProductTemplateTotal, @BatchProductTemplatePerKilo); SET IDENTITY_INSERT [BatchProductTemplate] OFF"
 
             'Create a connection to the database:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
