@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 		Try
 			' The key column is included, so the caller must supply a value that is not already in
 			' BoningEntry.
-			Dim strSql As String = "INSERT INTO [BoningEntry] ([fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize]) VALUES (@fldBoningEntryID, @fldBoningEntryDate, @fldOperatorCode, @fldBoningEntryWeight, @fldBoningEntryBodyNumber, @fldBoningEntryStatusID, @fldBoningEntrySize)"
+			Dim strSql As String = "SET IDENTITY_INSERT [BoningEntry] ON; INSERT INTO [BoningEntry] ([fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize]) VALUES (@fldBoningEntryID, @fldBoningEntryDate, @fldOperatorCode, @fldBoningEntryWeight, @fldBoningEntryBodyNumber, @fldBoningEntryStatusID, @fldBoningEntrySize); SET IDENTITY_INSERT [BoningEntry] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				' Open the connection for execution
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbBoningEntry.clsDrBoningEntry)
 		' Every value, including the key, comes from drRow, and the row is not changed.
 		Try
-			Dim strSql As String = "INSERT INTO [BoningEntry] ([fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize]) VALUES (@fldBoningEntryID, @fldBoningEntryDate, @fldOperatorCode, @fldBoningEntryWeight, @fldBoningEntryBodyNumber, @fldBoningEntryStatusID, @fldBoningEntrySize)"
+			Dim strSql As String = "SET IDENTITY_INSERT [BoningEntry] ON; INSERT INTO [BoningEntry] ([fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize]) VALUES (@fldBoningEntryID, @fldBoningEntryDate, @fldOperatorCode, @fldBoningEntryWeight, @fldBoningEntryBodyNumber, @fldBoningEntryStatusID, @fldBoningEntrySize); SET IDENTITY_INSERT [BoningEntry] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				' Open the connection for execution
