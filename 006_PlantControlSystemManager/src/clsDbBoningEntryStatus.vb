@@ -75,8 +75,8 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
         Try
 
-            Const strSQL As String = "INSERT INTO [BoningEntryStatus] ([fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive]) " & _
-                                     "VALUES (@fldBoningEntryStatusID, @fldBoningEntryStatusDescription, @fldBoningEntryStatusActive)"
+            Const strSQL As String = "SET IDENTITY_INSERT [BoningEntryStatus] ON; INSERT INTO [BoningEntryStatus] ([fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive]) " & _
+                                     "VALUES (@fldBoningEntryStatusID, @fldBoningEntryStatusDescription, @fldBoningEntryStatusActive); SET IDENTITY_INSERT [BoningEntryStatus] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -151,8 +151,8 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
         Try
 
-            Const strSQL As String = "INSERT INTO [BoningEntryStatus] ([fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive]) " & _
-                                     "VALUES (@fldBoningEntryStatusID, @fldBoningEntryStatusDescription, @fldBoningEntryStatusActive)"
+            Const strSQL As String = "SET IDENTITY_INSERT [BoningEntryStatus] ON; INSERT INTO [BoningEntryStatus] ([fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive]) " & _
+                                     "VALUES (@fldBoningEntryStatusID, @fldBoningEntryStatusDescription, @fldBoningEntryStatusActive); SET IDENTITY_INSERT [BoningEntryStatus] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
