@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     Dim strSQL As String
 
     Try
-      strSQL = "INSERT INTO [Calendar] ([CalendarID], [CalendarDate], [Name], [IsPublicHoliday]) VALUES (@CalendarID, @CalendarDate, @Name, @IsPublicHoliday)"
+      strSQL = "SET IDENTITY_INSERT [Calendar] ON; INSERT INTO [Calendar] ([CalendarID], [CalendarDate], [Name], [IsPublicHoliday]) VALUES (@CalendarID, @CalendarDate, @Name, @IsPublicHoliday); SET IDENTITY_INSERT [Calendar] OFF"
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()
         Using cmdDB As New SqlClient.SqlCommand(strSQL, cnDB)
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     Dim strSQL As String
 
     Try
-      strSQL = "INSERT INTO [Calendar] ([CalendarID], [CalendarDate], [Name], [IsPublicHoliday]) VALUES (@CalendarID, @CalendarDate, @Name, @IsPublicHoliday)"
+      strSQL = "SET IDENTITY_INSERT [Calendar] ON; INSERT INTO [Calendar] ([CalendarID], [CalendarDate], [Name], [IsPublicHoliday]) VALUES (@CalendarID, @CalendarDate, @Name, @IsPublicHoliday); SET IDENTITY_INSERT [Calendar] OFF"
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()
         Using cmdDB As New SqlClient.SqlCommand(strSQL, cnDB)
