@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
         Try
             ' The caller supplies the ID. If it is the primary key, passing an existing ID makes
             ' the server reject the insert, and that error is wrapped below.
-            Dim strSQL As String = "INSERT INTO [CustomerOEM] ([fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive]) VALUES (@fldCustomerOEMID, @fldCustomerOEMDescription, @fldCustomerOEMActive)"
+            Dim strSQL As String = "SET IDENTITY_INSERT [CustomerOEM] ON; INSERT INTO [CustomerOEM] ([fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive]) VALUES (@fldCustomerOEMID, @fldCustomerOEMDescription, @fldCustomerOEMActive); SET IDENTITY_INSERT [CustomerOEM] OFF"
             Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlCommand = New SqlCommand(strSQL, cnConnection)
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     ''' --------------------------------------------------------
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbCustomerOEM.clsDrCustomerOEM)
         Try
-            Dim strSQL As String = "INSERT INTO [CustomerOEM] ([fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive]) VALUES (@fldCustomerOEMID, @fldCustomerOEMDescription, @fldCustomerOEMActive)"
+            Dim strSQL As String = "SET IDENTITY_INSERT [CustomerOEM] ON; INSERT INTO [CustomerOEM] ([fldCustomerOEMID], [fldCustomerOEMDescription], [fldCustomerOEMActive]) VALUES (@fldCustomerOEMID, @fldCustomerOEMDescription, @fldCustomerOEMActive); SET IDENTITY_INSERT [CustomerOEM] OFF"
             Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlCommand = New SqlCommand(strSQL, cnConnection)
