@@ -109,8 +109,8 @@ Partial Friend NotInheritable Class clsDbDelivery
 		ByVal lngfldCustomerID As Int64, _
 		ByVal strfldDeliveryNote As String, _
 		ByVal dtfldDeliveryDespatchDate As DateTime)
-		Const strCommandText As String = "INSERT INTO [Delivery] ([fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate]) " & _
-			"VALUES (@fldDeliveryID, @fldDeliveryTruckRegNo, @fldOperatorCode, @fldCustomerID, @fldDeliveryNote, @fldDeliveryDespatchDate)"
+		Const strCommandText As String = "SET IDENTITY_INSERT [Delivery] ON; INSERT INTO [Delivery] ([fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate]) " & _
+			"VALUES (@fldDeliveryID, @fldDeliveryTruckRegNo, @fldOperatorCode, @fldCustomerID, @fldDeliveryNote, @fldDeliveryDespatchDate); SET IDENTITY_INSERT [Delivery] OFF"
 
 		Try
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -188,8 +188,8 @@ Partial Friend NotInheritable Class clsDbDelivery
 	''' to the row.
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrDelivery)
-		Const strCommandText As String = "INSERT INTO [Delivery] ([fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate]) " & _
-			"VALUES (@fldDeliveryID, @fldDeliveryTruckRegNo, @fldOperatorCode, @fldCustomerID, @fldDeliveryNote, @fldDeliveryDespatchDate)"
+		Const strCommandText As String = "SET IDENTITY_INSERT [Delivery] ON; INSERT INTO [Delivery] ([fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate]) " & _
+			"VALUES (@fldDeliveryID, @fldDeliveryTruckRegNo, @fldOperatorCode, @fldCustomerID, @fldDeliveryNote, @fldDeliveryDespatchDate); SET IDENTITY_INSERT [Delivery] OFF"
 
 		Try
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
