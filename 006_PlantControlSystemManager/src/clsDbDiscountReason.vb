@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' </summary>
     Friend Shared Sub Insert(ByVal lngfldDiscountResonID As Long, ByVal strfldDiscountResonDescription As String, ByVal blnfldDiscountResonActive As Boolean)
         Try
-            Const sSqlInsert As String = "INSERT INTO [DiscountReason] ([fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive]) VALUES (@fldDiscountResonID, @fldDiscountResonDescription, @fldDiscountResonActive)"
+            Const sSqlInsert As String = "SET IDENTITY_INSERT [DiscountReason] ON; INSERT INTO [DiscountReason] ([fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive]) VALUES (@fldDiscountResonID, @fldDiscountResonDescription, @fldDiscountResonActive); SET IDENTITY_INSERT [DiscountReason] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrDiscountReason)
         Try
-            Const sSqlInsert As String = "INSERT INTO [DiscountReason] ([fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive]) VALUES (@fldDiscountResonID, @fldDiscountResonDescription, @fldDiscountResonActive)"
+            Const sSqlInsert As String = "SET IDENTITY_INSERT [DiscountReason] ON; INSERT INTO [DiscountReason] ([fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive]) VALUES (@fldDiscountResonID, @fldDiscountResonDescription, @fldDiscountResonActive); SET IDENTITY_INSERT [DiscountReason] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
