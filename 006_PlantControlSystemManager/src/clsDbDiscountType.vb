@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 	''' </summary>
 	Friend Shared Sub Insert(lngfldDiscountTypeID As Long, strfldDiscountTypeDescription As String, blnfldDiscountTypeActive As Boolean, decfldDiscountTypePercentage As Decimal?)
 		Try
-			Dim strSql As String = "INSERT INTO [DiscountType] ([fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage]) VALUES (@fldDiscountTypeID, @fldDiscountTypeDescription, @fldDiscountTypeActive, @fldDiscountTypePercentage)"
+			Dim strSql As String = "SET IDENTITY_INSERT [DiscountType] ON; INSERT INTO [DiscountType] ([fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage]) VALUES (@fldDiscountTypeID, @fldDiscountTypeDescription, @fldDiscountTypeActive, @fldDiscountTypePercentage); SET IDENTITY_INSERT [DiscountType] OFF"
 			Using cnDb As New SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
 				Using cmdDb As New SqlCommand(strSql, cnDb)
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(drRow As clsDrDiscountType)
 		Try
-			Dim strSql As String = "INSERT INTO [DiscountType] ([fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage]) VALUES (@fldDiscountTypeID, @fldDiscountTypeDescription, @fldDiscountTypeActive, @fldDiscountTypePercentage)"
+			Dim strSql As String = "SET IDENTITY_INSERT [DiscountType] ON; INSERT INTO [DiscountType] ([fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage]) VALUES (@fldDiscountTypeID, @fldDiscountTypeDescription, @fldDiscountTypeActive, @fldDiscountTypePercentage); SET IDENTITY_INSERT [DiscountType] OFF"
 			Using cnDb As New SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
 				Using cmdDb As New SqlCommand(strSql, cnDb)
