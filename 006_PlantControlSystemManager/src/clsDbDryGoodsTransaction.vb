@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
                               strfldDryGoodsTransactionOrderNo As String)
 
     Const SQL_INSERT As String = _
-      "INSERT INTO [DryGoodsTransaction] (" & _
+      "SET IDENTITY_INSERT [DryGoodsTransaction] ON; INSERT INTO [DryGoodsTransaction] (" & _
       "[fldDryGoodTransactionID], " & _
       "[fldDryGoodCode], " & _
       "[fldOperatorCode], " & _
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       "@fldDryGoodTransactionWeight, " & _
       "@fldDryGoodTransactionInOut, " & _
       "@fldDryGoodsTransactionOrderNo" & _
-      ")"
+      "); SET IDENTITY_INSERT [DryGoodsTransaction] OFF"
 
     Try
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
   Friend Shared Sub InsertManualKeys(drRow As clsDbDryGoodsTransaction.clsDrDryGoodsTransaction)
 
     Const SQL_INSERT As String = _
-      "INSERT INTO [DryGoodsTransaction] (" & _
+      "SET IDENTITY_INSERT [DryGoodsTransaction] ON; INSERT INTO [DryGoodsTransaction] (" & _
       "[fldDryGoodTransactionID], " & _
       "[fldDryGoodCode], " & _
       "[fldOperatorCode], " & _
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       "@fldDryGoodTransactionWeight, " & _
       "@fldDryGoodTransactionInOut, " & _
       "@fldDryGoodsTransactionOrderNo" & _
-      ")"
+      "); SET IDENTITY_INSERT [DryGoodsTransaction] OFF"
 
     Try
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
