@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
 
             ' The key column is listed here, so the key value comes from the caller rather than
             ' the server.
-            Const strSQL As String = "INSERT INTO [FreshStock] " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [FreshStock] ON; INSERT INTO [FreshStock] " & _
                 "([fldFreshStockID], " & _
                 "[fldFreshStockQuantity], " & _
                 "[fldFreshStockDateTime], " & _
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 "[fldFreshStockBarcode], " & _
                 "[fldFreshStockTypeID], " & _
                 "[fldProductCode]) " & _
-                "VALUES (@fldFreshStockID, @fldFreshStockQuantity, @fldFreshStockDateTime, @fldOperatorCode, @fldFreshStockState, @fldFreshStockBarcode, @fldFreshStockTypeID, @fldProductCode)"
+                "VALUES (@fldFreshStockID, @fldFreshStockQuantity, @fldFreshStockDateTime, @fldOperatorCode, @fldFreshStockState, @fldFreshStockBarcode, @fldFreshStockTypeID, @fldProductCode); SET IDENTITY_INSERT [FreshStock] OFF"
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrFreshStock)
         Try
 
-            Const strSQL As String = "INSERT INTO [FreshStock] " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [FreshStock] ON; INSERT INTO [FreshStock] " & _
                 "([fldFreshStockID], " & _
                 "[fldFreshStockQuantity], " & _
                 "[fldFreshStockDateTime], " & _
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 "[fldFreshStockBarcode], " & _
                 "[fldFreshStockTypeID], " & _
                 "[fldProductCode]) " & _
-                "VALUES (@fldFreshStockID, @fldFreshStockQuantity, @fldFreshStockDateTime, @fldOperatorCode, @fldFreshStockState, @fldFreshStockBarcode, @fldFreshStockTypeID, @fldProductCode)"
+                "VALUES (@fldFreshStockID, @fldFreshStockQuantity, @fldFreshStockDateTime, @fldOperatorCode, @fldFreshStockState, @fldFreshStockBarcode, @fldFreshStockTypeID, @fldProductCode); SET IDENTITY_INSERT [FreshStock] OFF"
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
