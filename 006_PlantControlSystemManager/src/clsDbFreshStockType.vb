@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     Friend Shared Sub Insert(ByVal lngfldFreshStockTypeID As Long, ByVal strfldFreshStockTypeDescription As String, ByVal blnfldFreshStockTypeActive As Boolean)
 
         Try
-            Dim strSQLStatement As String = "INSERT INTO [FreshStockType] ([fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive]) VALUES (@fldFreshStockTypeID, @fldFreshStockTypeDescription, @fldFreshStockTypeActive)"
+            Dim strSQLStatement As String = "SET IDENTITY_INSERT [FreshStockType] ON; INSERT INTO [FreshStockType] ([fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive]) VALUES (@fldFreshStockTypeID, @fldFreshStockTypeDescription, @fldFreshStockTypeActive); SET IDENTITY_INSERT [FreshStockType] OFF"
 
             Using cnSQLConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 cnSQLConnection.Open()
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbFreshStockType.clsDrFreshStockType)
         Try
-            Dim strSQLStatement As String = "INSERT INTO [FreshStockType] ([fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive]) VALUES (@fldFreshStockTypeID, @fldFreshStockTypeDescription, @fldFreshStockTypeActive)"
+            Dim strSQLStatement As String = "SET IDENTITY_INSERT [FreshStockType] ON; INSERT INTO [FreshStockType] ([fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive]) VALUES (@fldFreshStockTypeID, @fldFreshStockTypeDescription, @fldFreshStockTypeActive); SET IDENTITY_INSERT [FreshStockType] OFF"
 
             Using cnSQLConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 cnSQLConnection.Open()
