@@ -110,8 +110,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
 	Friend Shared Sub Insert(ByVal intGiftCardID As Integer, ByVal strCode As String, ByVal dtCreated As DateTime, ByVal dtActivated As Nullable(Of DateTime), ByVal decInitialValue As Nullable(Of Decimal), ByVal decCurrentValue As Nullable(Of Decimal), ByVal blnActive As Boolean)
 		Try
 			' Build the INSERT statement.
-			Const strSQL As String = "INSERT INTO [GiftCard] ([GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active])" & _
-			 " VALUES (@GiftCardID, @Code, @Created, @Activated, @InitialValue, @CurrentValue, @Active)"
+			Const strSQL As String = "SET IDENTITY_INSERT [GiftCard] ON; INSERT INTO [GiftCard] ([GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active])" & _
+			 " VALUES (@GiftCardID, @Code, @Created, @Activated, @InitialValue, @CurrentValue, @Active); SET IDENTITY_INSERT [GiftCard] OFF"
 
 			' Define Connection to database.
 			Using cnDb As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -222,8 +222,8 @@ Partial Friend NotInheritable Class clsDbGiftCard
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrGiftCard)
 		Try
 			' Build the INSERT statement.
-			Const strSQL As String = "INSERT INTO [GiftCard] ([GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active])" & _
-			 " VALUES (@GiftCardID, @Code, @Created, @Activated, @InitialValue, @CurrentValue, @Active)"
+			Const strSQL As String = "SET IDENTITY_INSERT [GiftCard] ON; INSERT INTO [GiftCard] ([GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active])" & _
+			 " VALUES (@GiftCardID, @Code, @Created, @Activated, @InitialValue, @CurrentValue, @Active); SET IDENTITY_INSERT [GiftCard] OFF"
 
 			' Use this connection to the database.
 			Using cnDb As New SqlConnection(modGlobals.Connection.PcsConnectionString)
