@@ -125,10 +125,10 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
         ' commits on its own.
         Try
 
-            Const strSQL As String = "INSERT INTO [GoodsDespatched] " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [GoodsDespatched] ON; INSERT INTO [GoodsDespatched] " & _
              "([fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]) " & _
              "VALUES " & _
-             "(@fldGoodsDespatchedID, @fldGoodsDespatchedDate, @fldGoodsDespatchedOrderNo, @fldGoodsDespatchedCustomerName, @fldGoodsDespatchedNote, @fldOperatorCode, @fldGoodsDespatchedProcessed)"
+             "(@fldGoodsDespatchedID, @fldGoodsDespatchedDate, @fldGoodsDespatchedOrderNo, @fldGoodsDespatchedCustomerName, @fldGoodsDespatchedNote, @fldOperatorCode, @fldGoodsDespatchedProcessed); SET IDENTITY_INSERT [GoodsDespatched] OFF"
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -244,10 +244,10 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
         ' reaches the table as NULL.
         Try
 
-            Const strSQL As String = "INSERT INTO [GoodsDespatched] " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [GoodsDespatched] ON; INSERT INTO [GoodsDespatched] " & _
              "([fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]) " & _
              "VALUES " & _
-             "(@fldGoodsDespatchedID, @fldGoodsDespatchedDate, @fldGoodsDespatchedOrderNo, @fldGoodsDespatchedCustomerName, @fldGoodsDespatchedNote, @fldOperatorCode, @fldGoodsDespatchedProcessed)"
+             "(@fldGoodsDespatchedID, @fldGoodsDespatchedDate, @fldGoodsDespatchedOrderNo, @fldGoodsDespatchedCustomerName, @fldGoodsDespatchedNote, @fldOperatorCode, @fldGoodsDespatchedProcessed); SET IDENTITY_INSERT [GoodsDespatched] OFF"
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
