@@ -178,11 +178,11 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         ' Same as the first Insert, except the caller supplies fldGoodsReceivedID. No identity is
         ' read back and nothing is returned.
         Try
-            Dim strSql As String = "INSERT INTO [GoodsReceived] ([fldGoodsReceivedID], [fldGoodsReceivedDate], " & _
+            Dim strSql As String = "SET IDENTITY_INSERT [GoodsReceived] ON; INSERT INTO [GoodsReceived] ([fldGoodsReceivedID], [fldGoodsReceivedDate], " & _
              "[fldOperatorCode], [fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], [fldGoodsReceivedProcessed]) " & _
              "VALUES (@fldGoodsReceivedID, @fldGoodsReceivedDate, " & _
              "@fldOperatorCode, @fldGoodsReceivedNote, @fldGoodsReceivedSupplierName, " & _
-             "@fldGoodsReceivedOrderNo, @fldGoodsReceivedProcessed)"
+             "@fldGoodsReceivedOrderNo, @fldGoodsReceivedProcessed); SET IDENTITY_INSERT [GoodsReceived] OFF"
 
             Using myConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 myConnection.Open()
@@ -318,11 +318,11 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         ' Row-based form of the manual-key insert. drRow's fldGoodsReceivedID must already hold
         ' the key, and the row is left unchanged.
         Try
-            Dim strSql As String = "INSERT INTO [GoodsReceived] ([fldGoodsReceivedID], " & _
+            Dim strSql As String = "SET IDENTITY_INSERT [GoodsReceived] ON; INSERT INTO [GoodsReceived] ([fldGoodsReceivedID], " & _
              "[fldGoodsReceivedDate], [fldOperatorCode], [fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo]" & ", [fldGoodsReceivedProcessed]) " & _
              "VALUES (@fldGoodsReceivedID, " & _
              "@fldGoodsReceivedDate, @fldOperatorCode, @fldGoodsReceivedNote, @fldGoodsReceivedSupplierName, " & _
-             "@fldGoodsReceivedOrderNo, @fldGoodsReceivedProcessed)"
+             "@fldGoodsReceivedOrderNo, @fldGoodsReceivedProcessed); SET IDENTITY_INSERT [GoodsReceived] OFF"
 
             Using myConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 myConnection.Open()
