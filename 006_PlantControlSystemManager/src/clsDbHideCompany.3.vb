@@ -192,17 +192,16 @@ Partial Friend NotInheritable Class clsDbHideCompany
   End Sub
 
   ''' <summary>
-  ''' Inserts the row with the key the caller placed in drRow, so the ID column is included. If
-  ''' fldHideCompanyID is an identity column, SQL Server rejects an explicit value unless
-  ''' IDENTITY_INSERT is ON for HideCompany in this session. Nothing here turns it on. The key is
-  ''' not read back, since the caller already has it.
+  ''' Inserts the row with the key the caller placed in drRow, so the ID column is included.
+  ''' IDENTITY_INSERT is switched on for HideCompany around the insert, so the identity column
+  ''' takes the key. The key is not read back, since the caller already has it.
   ''' </summary>
   Friend Shared Sub InsertManualKeys(drRow As clsDbHideCompany.clsDrHideCompany)
 
     Try
 
       '' 1. Insert record to database table.
-      Dim strSql As String = "INSERT INTO [HideCompany] " & _
+      Dim strSql As String = "SET IDENTITY_INSERT [HideCompany] ON; INSERT INTO [HideCompany] " & _
                              "([fldHideCompanyID], " & _
                              "[fldHideCompanyCode], " & _
                              "[fldHideCompanyName], " & _
@@ -288,7 +287,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                              "@fldHideCompanyWeight9Max, " & _
                              "@fldHideCompanyWeight9Price, " & _
                              "@fldHideCompanyWeight10Min, " & _
-                             "@fldHideCompanyWeight10Price)"
+                             "@fldHideCompanyWeight10Price); SET IDENTITY_INSERT [HideCompany] OFF"
 
       ' The manual-key path needs only one command, so no session state is relied on after the
       ' insert.
