@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbKill
         ' moved must change both lists at the same place. The parameters are matched by name, so
         ' the order of the Add calls below does not matter. Names such as KillRFIDRight,
         ' KillRFIDLeft and the Condemed columns are used exactly as the table spells them.
-        Const strSQL As String = "INSERT INTO [Kill] (" & _
+        Const strSQL As String = "SET IDENTITY_INSERT [Kill] ON; INSERT INTO [Kill] (" & _
                                  "[fldKillNumber], " & _
                                  "[fldKillNLISNo], " & _
                                  "[fldKillDate], " & _
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbKill
                                  "@KillRFIDLeft, " & _
                                  "@fldKillStampHalal, " & _
                                  "@fldKillStampAA, " & _
-                                 "@fldKillGroupCode)"
+                                 "@fldKillGroupCode); SET IDENTITY_INSERT [Kill] OFF"
         ' Both Using blocks close and dispose the connection and the command even when an
         ' exception leaves early, so a failed insert does not leave a connection open.
         Try
