@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' into both at the same place and also get a constant and a parameter. Values
             ' always travel as parameters and are never joined into this text.
             Dim strSQL As String = _
-                                "INSERT INTO [Kill] " & _
+                                "SET IDENTITY_INSERT [Kill] ON; INSERT INTO [Kill] " & _
                                      "([fldKillNumber], [fldKillNLISNo], [fldKillDate], [fldKillWeight], [fldKillFatScore], [fldOperatorCode], [fldKillNLISExported], " & _
                                      "[fldRFID], [fldGradeCode], [fldBruiseRight], [fldBruiseLeft], [fldBodyNo], [fldMSAOSS], [fldMSAFatDist], " & _
                                      "[fldMSAHumpHeight], [fldMSADNABarcode], [fldMSAMeatColour], [fldMSAPHU], [fldMSAAUSMB], [fldMSAMB], [fldKillTrim], " & _
@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsDbKill
                                         "@fldMSAGradeCode, @fldMSARib, @fldMSARibFat, @fldMSAEMA, @fldMSAFatColour, @fldMSALoinTemp, @fldMSAGrader, " & _
                                         "@fldKillSex, @fldMSAChainNo, @fldMSAHidePullerDamage, @fldMSAFailMisc, @fldMSAButtShape, @fldMSAWeightClass, " & _
                                         "@fldMSAIndex, @fldMSAFatClass, @fldKillDamageNote, @fldKillDestinationID, @fldKillLiveWgt, @KillRFIDRight, " & _
-                                        "@KillRFIDLeft, @fldKillStampHalal, @fldKillStampAA, @fldKillGroupCode)"
+                                        "@KillRFIDLeft, @fldKillStampHalal, @fldKillStampAA, @fldKillGroupCode); SET IDENTITY_INSERT [Kill] OFF"
             ' A new connection is opened for every call. ADO.NET connection pooling usually
             ' keeps this cheap.
             Using sqlConnection1 As New SqlConnection(modGlobals.Connection.PcsConnectionString)
