@@ -97,9 +97,9 @@ Partial Friend NotInheritable Class clsDbKillDamage
 		Try
 
 			Dim strSQL As String = _
-			 "INSERT INTO [KillDamage] " & _
+			 "SET IDENTITY_INSERT [KillDamage] ON; INSERT INTO [KillDamage] " & _
 			 "([fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]) " & _
-			 "VALUES (@fldKillDamageID, @fldKillDamageDescription, @fldKillDamageActive)"
+			 "VALUES (@fldKillDamageID, @fldKillDamageDescription, @fldKillDamageActive); SET IDENTITY_INSERT [KillDamage] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
@@ -175,9 +175,9 @@ Partial Friend NotInheritable Class clsDbKillDamage
 		Try
 
 			Dim strSQL As String = _
-				"INSERT INTO [KillDamage] " & _
+				"SET IDENTITY_INSERT [KillDamage] ON; INSERT INTO [KillDamage] " & _
 				"([fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]) " & _
-				"VALUES (@fldKillDamageID, @fldKillDamageDescription, @fldKillDamageActive)"
+				"VALUES (@fldKillDamageID, @fldKillDamageDescription, @fldKillDamageActive); SET IDENTITY_INSERT [KillDamage] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
