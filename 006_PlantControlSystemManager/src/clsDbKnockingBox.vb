@@ -208,9 +208,9 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
         Try
             Dim sSQL As String =
-                "INSERT INTO [KnockingBox] " &
+                "SET IDENTITY_INSERT [KnockingBox] ON; INSERT INTO [KnockingBox] " &
                 "([fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook]) " &
-                "VALUES (@fldKnockingBoxID, @fldKnockingBoxRFID, @fldKnockingBoxSex, @fldKnockingBoxDentition, @fldKnockingBoxEarTag, @fldKnockingBoxNotes, @fldKnockingBoxProcessed, @fldNLISException, @fldNLISTestingAction, @fldNLISTestingInstructions, @fldKnockingBoxDateTime, @fldKnockingBoxLiveWgt, @RFIDRightHook, @RFIDLeftHook)"
+                "VALUES (@fldKnockingBoxID, @fldKnockingBoxRFID, @fldKnockingBoxSex, @fldKnockingBoxDentition, @fldKnockingBoxEarTag, @fldKnockingBoxNotes, @fldKnockingBoxProcessed, @fldNLISException, @fldNLISTestingAction, @fldNLISTestingInstructions, @fldKnockingBoxDateTime, @fldKnockingBoxLiveWgt, @RFIDRightHook, @RFIDLeftHook); SET IDENTITY_INSERT [KnockingBox] OFF"
             Using SQLCn As New SqlConnection(Connection.PcsConnectionString)
 
                 SQLCn.Open()
@@ -381,9 +381,9 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
         Try
             Dim sSQL As String =
-                "INSERT INTO [KnockingBox] " &
+                "SET IDENTITY_INSERT [KnockingBox] ON; INSERT INTO [KnockingBox] " &
                 "([fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook]) " &
-                "VALUES (@fldKnockingBoxID, @fldKnockingBoxRFID, @fldKnockingBoxSex, @fldKnockingBoxDentition, @fldKnockingBoxEarTag, @fldKnockingBoxNotes, @fldKnockingBoxProcessed, @fldNLISException, @fldNLISTestingAction, @fldNLISTestingInstructions, @fldKnockingBoxDateTime, @fldKnockingBoxLiveWgt, @RFIDRightHook, @RFIDLeftHook)"
+                "VALUES (@fldKnockingBoxID, @fldKnockingBoxRFID, @fldKnockingBoxSex, @fldKnockingBoxDentition, @fldKnockingBoxEarTag, @fldKnockingBoxNotes, @fldKnockingBoxProcessed, @fldNLISException, @fldNLISTestingAction, @fldNLISTestingInstructions, @fldKnockingBoxDateTime, @fldKnockingBoxLiveWgt, @RFIDRightHook, @RFIDLeftHook); SET IDENTITY_INSERT [KnockingBox] OFF"
             Using SQLCn As New SqlConnection(Connection.PcsConnectionString)
 
                 SQLCn.Open()
