@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbLog
 		Const strDbMethod As String = "clsDbLog.Insert"
 
 		Try
-			Const strInsertCommand As String = "INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID]) VALUES (@fldLogID, @fldLogDateTime, @fldOperatorCode, @fldLogDescription, @fldLogTypeID)"
+			Const strInsertCommand As String = "SET IDENTITY_INSERT [Log] ON; INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID]) VALUES (@fldLogID, @fldLogDateTime, @fldOperatorCode, @fldLogDescription, @fldLogTypeID); SET IDENTITY_INSERT [Log] OFF"
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbLog
 		Const strDbMethod As String = "clsDbLog.Insert"
 
 		Try
-			Const strInsertCommand As String = "INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID]) VALUES (@fldLogID, @fldLogDateTime, @fldOperatorCode, @fldLogDescription, @fldLogTypeID)"
+			Const strInsertCommand As String = "SET IDENTITY_INSERT [Log] ON; INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID]) VALUES (@fldLogID, @fldLogDateTime, @fldOperatorCode, @fldLogDescription, @fldLogTypeID); SET IDENTITY_INSERT [Log] OFF"
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
