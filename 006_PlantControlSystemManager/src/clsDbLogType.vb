@@ -116,9 +116,9 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSQL As String
 
             strSQL = _
-                "INSERT INTO [LogType] " & _
+                "SET IDENTITY_INSERT [LogType] ON; INSERT INTO [LogType] " & _
                     "([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) " & _
-                    "VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive)"
+                    "VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive); SET IDENTITY_INSERT [LogType] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -214,9 +214,9 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSQL As String
 
             strSQL = _
-                "INSERT INTO [LogType] " & _
+                "SET IDENTITY_INSERT [LogType] ON; INSERT INTO [LogType] " & _
                     "([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) " & _
-                    "VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive)"
+                    "VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive); SET IDENTITY_INSERT [LogType] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
