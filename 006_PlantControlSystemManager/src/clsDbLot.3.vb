@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' each, matching the 61 arguments of Insert. Each @name must also match a parameter
             ' added below, because SqlClient binds parameters by name, not by position.
             Const strSQL As String = _
-                "INSERT INTO [Lot] " & _
+                "SET IDENTITY_INSERT [Lot] ON; INSERT INTO [Lot] " & _
                     "([fldLotID], " & _
                     "[fldDate], " & _
                     "[fldLotNumber], " & _
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbLot
                     "@fldMSAVendorDecSerial, " & _
                     "@fldMSANVDSNPrefix, " & _
                     "@fldLotLineNo, " & _
-                    "@fldEnableHideCredit)"
+                    "@fldEnableHideCredit); SET IDENTITY_INSERT [Lot] OFF"
 
             ' Each call opens its own connection and runs one INSERT with no explicit transaction.
             ' The row is therefore committed as soon as the statement succeeds, and nothing here
