@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
            Try
                ' Same statement as the generated-key overload, but with fldLotScheduleID added as
                ' the first column and first value.
-               Dim sCommand As String = "INSERT INTO [LotSchedule] " & _
+               Dim sCommand As String = "SET IDENTITY_INSERT [LotSchedule] ON; INSERT INTO [LotSchedule] " & _
                            "([fldLotScheduleID], " & _
                            "[fldLotScheduleDeliveryDate], " & _
                            "[fldLotScheduleKillDate], " & _
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                            "@fldLotScheduleBone, " & _
                            "@fldLotScheduleOver, " & _
                            "@fldSpecieCode, " & _
-                           "@fldGradeFedCode)"
+                           "@fldGradeFedCode); SET IDENTITY_INSERT [LotSchedule] OFF"
 
                Using cnLotSchedule As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                    cnLotSchedule.Open()
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
        ''' </summary>
        Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrLotSchedule)
            Try
-               Dim sCommand As String = "INSERT INTO [LotSchedule] " & _
+               Dim sCommand As String = "SET IDENTITY_INSERT [LotSchedule] ON; INSERT INTO [LotSchedule] " & _
                            "([fldLotScheduleID], " & _
                            "[fldLotScheduleDeliveryDate], " & _
                            "[fldLotScheduleKillDate], " & _
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                            "@fldLotScheduleBone, " & _
                            "@fldLotScheduleOver, " & _
                            "@fldSpecieCode, " & _
-                           "@fldGradeFedCode)"
+                           "@fldGradeFedCode); SET IDENTITY_INSERT [LotSchedule] OFF"
 
                Using cnLotSchedule As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                    cnLotSchedule.Open()
