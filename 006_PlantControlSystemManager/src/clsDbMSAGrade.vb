@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
  ByVal blnfldMSAGradeActive As Boolean)
 
         Try
-            Const mstrSQLINSERT As String = "INSERT INTO [MSAGrade] ([fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive]) VALUES (@fldMSAGradeID, @fldMSAGradeDescription, @fldMSAGradeActive)"
+            Const mstrSQLINSERT As String = "SET IDENTITY_INSERT [MSAGrade] ON; INSERT INTO [MSAGrade] ([fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive]) VALUES (@fldMSAGradeID, @fldMSAGradeDescription, @fldMSAGradeActive); SET IDENTITY_INSERT [MSAGrade] OFF"
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         ' The key is also taken from the row's ID item, and nothing here checks that it is set
         ' before the insert.
         Try
-            Const mstrSQLINSERT As String = "INSERT INTO [MSAGrade] ([fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive]) VALUES (@fldMSAGradeID, @fldMSAGradeDescription, @fldMSAGradeActive)"
+            Const mstrSQLINSERT As String = "SET IDENTITY_INSERT [MSAGrade] ON; INSERT INTO [MSAGrade] ([fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive]) VALUES (@fldMSAGradeID, @fldMSAGradeDescription, @fldMSAGradeActive); SET IDENTITY_INSERT [MSAGrade] OFF"
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
