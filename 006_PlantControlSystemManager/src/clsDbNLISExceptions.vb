@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Dim strSql As String
 
         Try
-            strSql = "INSERT INTO [NLISExceptions] (" & _
+            strSql = "SET IDENTITY_INSERT [NLISExceptions] ON; INSERT INTO [NLISExceptions] (" & _
                      "[fldNLISExceptionID], " & _
                      "[fldNLISExceptionType], " & _
                      "[fldNLISExceptionNLISID], " & _
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                      "@fldNLISExceptionType, " & _
                      "@fldNLISExceptionNLISID, " & _
                      "@fldNLISExceptionRFID, " & _
-                     "@fldNLISExceptionStatusCode, @fldNLISExceptionProgramCode, @fldNLISExceptionDate)"
+                     "@fldNLISExceptionStatusCode, @fldNLISExceptionProgramCode, @fldNLISExceptionDate); SET IDENTITY_INSERT [NLISExceptions] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Dim strSql As String
 
         Try
-            strSql = "INSERT INTO [NLISExceptions] (" & _
+            strSql = "SET IDENTITY_INSERT [NLISExceptions] ON; INSERT INTO [NLISExceptions] (" & _
                      "[fldNLISExceptionID], " & _
                      "[fldNLISExceptionType], " & _
                      "[fldNLISExceptionNLISID], " & _
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                      "@fldNLISExceptionRFID, " & _
                      "@fldNLISExceptionStatusCode, " & _
                      "@fldNLISExceptionProgramCode, " & _
-                     "@fldNLISExceptionDate)"
+                     "@fldNLISExceptionDate); SET IDENTITY_INSERT [NLISExceptions] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
