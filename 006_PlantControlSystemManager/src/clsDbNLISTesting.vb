@@ -132,9 +132,8 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
 
     ''' <summary>
-    ''' Sends the key explicitly on a new connection of its own. If fldNLISTestingID is an identity
-    ''' column, the server rejects this unless IDENTITY_INSERT is on for the table in that session,
-    ''' and this method does not set it. A key already present fails at the server and surfaces as
+    ''' Sends the key explicitly on a new connection of its own, with IDENTITY_INSERT switched on
+    ''' for the table around the insert. A key already present fails at the server and surfaces as
     ''' the ApplicationException below.
     ''' </summary>
     Friend Shared Sub Insert(ByVal lngfldNLISTestingID As Long, ByVal strfldNLISTestingType As String, ByVal strfldNLISTestingProgram As String, ByVal strfldNLISTestingstatusCode As String, ByVal strfldNLISTestingStateCode As String, ByVal strfldNLISTestingProcessorType As String, ByVal strfldNLISTestingRegim As String, ByVal strfldNLISTestingBasis As String, ByVal blnfldNLISTestingReportable As Boolean, ByVal blnfldNLISTestingCritical As Boolean, ByVal blnfldNLISTestingResidue As Boolean, ByVal strfldNLISTestingAction As String, ByVal strfldNLISTestingInstructions As String)
@@ -147,9 +146,9 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         Try
             '  Define the SQL command.
-            Const strSQL As String = "INSERT INTO [NLISTesting] " _
+            Const strSQL As String = "SET IDENTITY_INSERT [NLISTesting] ON; INSERT INTO [NLISTesting] " _
                     & "([fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions]) " _
-                    & "VALUES (@fldNLISTestingID, @fldNLISTestingType, @fldNLISTestingProgram, @fldNLISTestingstatusCode, @fldNLISTestingStateCode, @fldNLISTestingProcessorType, @fldNLISTestingRegim, @fldNLISTestingBasis, @fldNLISTestingReportable, @fldNLISTestingCritical, @fldNLISTestingResidue, @fldNLISTestingAction, @fldNLISTestingInstructions)"
+                    & "VALUES (@fldNLISTestingID, @fldNLISTestingType, @fldNLISTestingProgram, @fldNLISTestingstatusCode, @fldNLISTestingStateCode, @fldNLISTestingProcessorType, @fldNLISTestingRegim, @fldNLISTestingBasis, @fldNLISTestingReportable, @fldNLISTestingCritical, @fldNLISTestingResidue, @fldNLISTestingAction, @fldNLISTestingInstructions); SET IDENTITY_INSERT [NLISTesting] OFF"
 
             '  Create a connection and a command.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -275,9 +274,9 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         Try
             '  Define the SQL command.
-            Const strSQL As String = "INSERT INTO [NLISTesting] " _
+            Const strSQL As String = "SET IDENTITY_INSERT [NLISTesting] ON; INSERT INTO [NLISTesting] " _
                     & "([fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions]) " _
-                    & "VALUES (@fldNLISTestingID, @fldNLISTestingType, @fldNLISTestingProgram, @fldNLISTestingstatusCode, @fldNLISTestingStateCode, @fldNLISTestingProcessorType, @fldNLISTestingRegim, @fldNLISTestingBasis, @fldNLISTestingReportable, @fldNLISTestingCritical, @fldNLISTestingResidue, @fldNLISTestingAction, @fldNLISTestingInstructions)"
+                    & "VALUES (@fldNLISTestingID, @fldNLISTestingType, @fldNLISTestingProgram, @fldNLISTestingstatusCode, @fldNLISTestingStateCode, @fldNLISTestingProcessorType, @fldNLISTestingRegim, @fldNLISTestingBasis, @fldNLISTestingReportable, @fldNLISTestingCritical, @fldNLISTestingResidue, @fldNLISTestingAction, @fldNLISTestingInstructions); SET IDENTITY_INSERT [NLISTesting] OFF"
 
             '  Create a connection and a command.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
