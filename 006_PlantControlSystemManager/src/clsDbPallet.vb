@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ' The caller supplies the key, so nothing is returned. Apart from fldPalletID, the values
         ' map exactly as in the other Insert.
         Try
-            Const cstrInsert As String = "INSERT INTO [Pallet] ([fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake]) VALUES (@fldPalletID, @fldPalletQuantity, @fldPalletWeight, @fldPalletState, @fldPalletDateTime, @fldOperatorCode, @fldPalletProductCode, @fldPalletBatchNo, @fldPalletUsedBy, @fldPalletBayCode, @fldPalletLocationID, @fldPalletNote, @fldPalletCompleted, @fldPalletProductDescription, @PalletTotalQty, @PalletTotalWgt, @BrandID, @PalletIsStocktake)"
+            Const cstrInsert As String = "SET IDENTITY_INSERT [Pallet] ON; INSERT INTO [Pallet] ([fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake]) VALUES (@fldPalletID, @fldPalletQuantity, @fldPalletWeight, @fldPalletState, @fldPalletDateTime, @fldOperatorCode, @fldPalletProductCode, @fldPalletBatchNo, @fldPalletUsedBy, @fldPalletBayCode, @fldPalletLocationID, @fldPalletNote, @fldPalletCompleted, @fldPalletProductDescription, @PalletTotalQty, @PalletTotalWgt, @BrandID, @PalletIsStocktake); SET IDENTITY_INSERT [Pallet] OFF"
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -418,10 +418,10 @@ Partial Friend NotInheritable Class clsDbPallet
         ' Use only when the key is generated outside the database. Every column, key included, is
         ' read from the row.
         Try
-            ' fldPalletID is sent explicitly. If that column is an identity column, SQL Server
-            ' rejects the insert unless IDENTITY_INSERT is on for the table. A key that already
-            ' exists fails as a duplicate and is wrapped like any other error.
-            Const cstrInsert As String = "INSERT INTO [Pallet] ([fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake]) VALUES (@fldPalletID, @fldPalletQuantity, @fldPalletWeight, @fldPalletState, @fldPalletDateTime, @fldOperatorCode, @fldPalletProductCode, @fldPalletBatchNo, @fldPalletUsedBy, @fldPalletBayCode, @fldPalletLocationID, @fldPalletNote, @fldPalletCompleted, @fldPalletProductDescription, @PalletTotalQty, @PalletTotalWgt, @BrandID, @PalletIsStocktake)"
+            ' fldPalletID is sent explicitly, with IDENTITY_INSERT switched on for the table
+            ' around the insert. A key that already exists fails as a duplicate and is wrapped
+            ' like any other error.
+            Const cstrInsert As String = "SET IDENTITY_INSERT [Pallet] ON; INSERT INTO [Pallet] ([fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake]) VALUES (@fldPalletID, @fldPalletQuantity, @fldPalletWeight, @fldPalletState, @fldPalletDateTime, @fldOperatorCode, @fldPalletProductCode, @fldPalletBatchNo, @fldPalletUsedBy, @fldPalletBayCode, @fldPalletLocationID, @fldPalletNote, @fldPalletCompleted, @fldPalletProductDescription, @PalletTotalQty, @PalletTotalWgt, @BrandID, @PalletIsStocktake); SET IDENTITY_INSERT [Pallet] OFF"
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
