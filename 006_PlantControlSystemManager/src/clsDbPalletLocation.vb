@@ -69,9 +69,9 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 			ByVal strfldPalletLocationDescription As String, _
 			ByVal blnfldPalletLocationActive As Boolean)
 		Try
-			Dim strSQL As String = "INSERT INTO [PalletLocation] " & _
+			Dim strSQL As String = "SET IDENTITY_INSERT [PalletLocation] ON; INSERT INTO [PalletLocation] " & _
 				"([fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive]) " & _
-				"VALUES (@fldPalletLocationID, @fldPalletLocationDescription, @fldPalletLocationActive)"
+				"VALUES (@fldPalletLocationID, @fldPalletLocationDescription, @fldPalletLocationActive); SET IDENTITY_INSERT [PalletLocation] OFF"
 
 		Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 			scConnection.Open()
@@ -144,9 +144,9 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 	Friend Shared Sub InsertManualKeys( _
 			ByVal drRow As clsDrPalletLocation)
 		Try
-			Dim strSQL As String = "INSERT INTO [PalletLocation] " & _
+			Dim strSQL As String = "SET IDENTITY_INSERT [PalletLocation] ON; INSERT INTO [PalletLocation] " & _
 				"([fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive]) " & _
-				"VALUES (@fldPalletLocationID, @fldPalletLocationDescription, @fldPalletLocationActive)"
+				"VALUES (@fldPalletLocationID, @fldPalletLocationDescription, @fldPalletLocationActive); SET IDENTITY_INSERT [PalletLocation] OFF"
 
 		Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 			scConnection.Open()
