@@ -149,15 +149,14 @@ Partial Friend NotInheritable Class clsDbPayments
                  ByVal blnfldPaymentActive As Boolean, _
                  ByVal strfldPaymentProcess As String)
 
-        ' This overload inserts with a key chosen by the caller. If fldPaymentID is an identity
-        ' column, SQL Server rejects an explicit value unless IDENTITY_INSERT is on for Payments
-        ' in the same session. If the column is a key, an ID that already exists makes the insert
-        ' fail. Nothing is returned.
+        ' This overload inserts with a key chosen by the caller, with IDENTITY_INSERT switched on
+        ' for Payments around the insert. If the column is a key, an ID that already exists
+        ' makes the insert fail. Nothing is returned.
         Dim strSQL As String
 
         Try
             ' Create insert statement
-            strSQL = "INSERT INTO [Payments] " _
+            strSQL = "SET IDENTITY_INSERT [Payments] ON; INSERT INTO [Payments] " _
                      & "([fldPaymentID], " _
                      & "[fldPaymentDescription], " _
                      & "[fldPaymentActive], " _
@@ -165,7 +164,7 @@ Partial Friend NotInheritable Class clsDbPayments
                      & "VALUES (@fldPaymentID, " _
                      & "@fldPaymentDescription, " _
                      & "@fldPaymentActive, " _
-                     & "@fldPaymentProcess)"
+                     & "@fldPaymentProcess); SET IDENTITY_INSERT [Payments] OFF"
 
 
             'Create a connection
@@ -310,7 +309,7 @@ Partial Friend NotInheritable Class clsDbPayments
 
         Try
             ' Create insert statement
-            strSQL = "INSERT INTO [Payments] " _
+            strSQL = "SET IDENTITY_INSERT [Payments] ON; INSERT INTO [Payments] " _
                   & "([fldPaymentID], " _
                   & "[fldPaymentDescription], " _
                   & "[fldPaymentActive], " _
@@ -318,7 +317,7 @@ Partial Friend NotInheritable Class clsDbPayments
                   & "VALUES (@fldPaymentID, " _
                   & "@fldPaymentDescription, " _
                   & "@fldPaymentActive, " _
-                  & "@fldPaymentProcess)"
+                  & "@fldPaymentProcess); SET IDENTITY_INSERT [Payments] OFF"
 
 
             'Create a connection
