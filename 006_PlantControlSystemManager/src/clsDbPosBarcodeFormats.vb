@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
          'update the INSERT statement to ensure that anything saved does not exceed
          'the maximum allowable length of the column.
          Const strSqlInsert As String = _
-            "INSERT INTO [PosBarcodeFormats] " & _
+            "SET IDENTITY_INSERT [PosBarcodeFormats] ON; INSERT INTO [PosBarcodeFormats] " & _
                "(" & _
                "[ID], " & _
                "[PrefixMatch], " & _
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                "@ID, " & _
                "@PrefixMatch, " & _
                "@DataFormat" & _
-               ")"
+               "); SET IDENTITY_INSERT [PosBarcodeFormats] OFF"
 
          Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             cn.Open()
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
          'update the INSERT statement to ensure that anything saved does not exceed
          'the maximum allowable length of the column.
          Const strSqlInsert As String = _
-            "INSERT INTO [PosBarcodeFormats] " & _
+            "SET IDENTITY_INSERT [PosBarcodeFormats] ON; INSERT INTO [PosBarcodeFormats] " & _
                "(" & _
                "[ID], " & _
                "[PrefixMatch], " & _
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                "@ID, " & _
                "@PrefixMatch, " & _
                "@DataFormat" & _
-               ")"
+               "); SET IDENTITY_INSERT [PosBarcodeFormats] OFF"
 
          Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             cn.Open()
