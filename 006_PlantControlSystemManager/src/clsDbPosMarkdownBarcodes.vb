@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     Try
 
       Dim strSql As String
-      strSql = "INSERT INTO [PosMarkdownBarcodes] ([ID], [Barcode], [Amount], [Enabled]) VALUES (@ID, @Barcode, @Amount, @Enabled)"
+      strSql = "SET IDENTITY_INSERT [PosMarkdownBarcodes] ON; INSERT INTO [PosMarkdownBarcodes] ([ID], [Barcode], [Amount], [Enabled]) VALUES (@ID, @Barcode, @Amount, @Enabled); SET IDENTITY_INSERT [PosMarkdownBarcodes] OFF"
 
       ' Open connection.
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
     Try
 
       Dim strSql As String
-      strSql = "INSERT INTO [PosMarkdownBarcodes] ([ID], [Barcode], [Amount], [Enabled]) VALUES (@ID, @Barcode, @Amount, @Enabled)"
+      strSql = "SET IDENTITY_INSERT [PosMarkdownBarcodes] ON; INSERT INTO [PosMarkdownBarcodes] ([ID], [Barcode], [Amount], [Enabled]) VALUES (@ID, @Barcode, @Amount, @Enabled); SET IDENTITY_INSERT [PosMarkdownBarcodes] OFF"
 
       ' Open connection.
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
