@@ -130,16 +130,15 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     ByVal blnPOSMarkdownEnabled As Boolean _
     )
 
-        ' This writes the caller's ID into POSMarkdownID. If that column is an identity column,
-        ' SQL Server refuses an explicit value unless IDENTITY_INSERT is on for the table in the
-        ' same session, and this overload opens a fresh session.
+        ' This writes the caller's ID into POSMarkdownID. This overload opens a fresh session, so
+        ' it switches IDENTITY_INSERT on for the table around the insert itself.
         Try
 
             Dim strSql As String
 
-            strSql = "INSERT INTO [PosMarkdowns]" & _
+            strSql = "SET IDENTITY_INSERT [PosMarkdowns] ON; INSERT INTO [PosMarkdowns]" & _
                 " ([POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled])" & _
-                " VALUES (@POSMarkdownID, @POSMarkdownName, @POSMarkdownType, @POSMarkdownAmount, @POSMarkdownEnabled)"
+                " VALUES (@POSMarkdownID, @POSMarkdownName, @POSMarkdownType, @POSMarkdownAmount, @POSMarkdownEnabled); SET IDENTITY_INSERT [PosMarkdowns] OFF"
 
             Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
@@ -253,9 +252,9 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 
             Dim strSql As String
 
-            strSql = "INSERT INTO [PosMarkdowns]" & _
+            strSql = "SET IDENTITY_INSERT [PosMarkdowns] ON; INSERT INTO [PosMarkdowns]" & _
                 " ([POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled])" & _
-                " VALUES (@POSMarkdownID, @POSMarkdownName, @POSMarkdownType, @POSMarkdownAmount, @POSMarkdownEnabled)"
+                " VALUES (@POSMarkdownID, @POSMarkdownName, @POSMarkdownType, @POSMarkdownAmount, @POSMarkdownEnabled); SET IDENTITY_INSERT [PosMarkdowns] OFF"
 
             Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
