@@ -178,11 +178,11 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             ' Generate the INSERT SQL.
 
             strSQL =
-                "INSERT INTO [PosOnSpecial] (" &
+                "SET IDENTITY_INSERT [PosOnSpecial] ON; INSERT INTO [PosOnSpecial] (" &
                 "[ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted]" &
                 ") VALUES (" &
                 "@ID, @ProductCode, @DateStart, @DateEnd, @PriceIncTax, @Enabled, @IsDeleted" &
-                ")"
+                "); SET IDENTITY_INSERT [PosOnSpecial] OFF"
 
             ' Open connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -335,11 +335,11 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             ' Generate the INSERT SQL.
 
             strSQL =
-                "INSERT INTO [PosOnSpecial] (" &
+                "SET IDENTITY_INSERT [PosOnSpecial] ON; INSERT INTO [PosOnSpecial] (" &
                 "[ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted]" &
                 ") VALUES (" &
                 "@ID, @ProductCode, @DateStart, @DateEnd, @PriceIncTax, @Enabled, @IsDeleted" &
-                ")"
+                "); SET IDENTITY_INSERT [PosOnSpecial] OFF"
 
             ' Open connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
