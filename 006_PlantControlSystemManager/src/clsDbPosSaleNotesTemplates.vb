@@ -71,14 +71,13 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     End Function
 
     ''' <summary>
-    ''' The caller supplies the key, so no identity is read back. If SaleNotesTemplateID is an
-    ''' identity column, SQL Server accepts an explicit value only while IDENTITY_INSERT is ON for
-    ''' the table in that session.
+    ''' The caller supplies the key, so no identity is read back. IDENTITY_INSERT is switched on
+    ''' for the table around the insert, so the identity column SaleNotesTemplateID takes it.
     ''' </summary>
     Friend Shared Sub Insert(intSaleNotesTemplateID As Integer, _
      strSaleNotesTemplateText As String)
         Try
-            Const strSql As String = "INSERT INTO [PosSaleNotesTemplates] ([SaleNotesTemplateID], [SaleNotesTemplateText]) VALUES (@SaleNotesTemplateID, @SaleNotesTemplateText)"
+            Const strSql As String = "SET IDENTITY_INSERT [PosSaleNotesTemplates] ON; INSERT INTO [PosSaleNotesTemplates] ([SaleNotesTemplateID], [SaleNotesTemplateText]) VALUES (@SaleNotesTemplateID, @SaleNotesTemplateText); SET IDENTITY_INSERT [PosSaleNotesTemplates] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -153,7 +152,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     ''' </summary>
     Friend Shared Sub InsertManualKeys(drRow As clsDrPosSaleNotesTemplates)
         Try
-            Const strSql As String = "INSERT INTO [PosSaleNotesTemplates] ([SaleNotesTemplateID], [SaleNotesTemplateText]) VALUES (@SaleNotesTemplateID, @SaleNotesTemplateText)"
+            Const strSql As String = "SET IDENTITY_INSERT [PosSaleNotesTemplates] ON; INSERT INTO [PosSaleNotesTemplates] ([SaleNotesTemplateID], [SaleNotesTemplateText]) VALUES (@SaleNotesTemplateID, @SaleNotesTemplateText); SET IDENTITY_INSERT [PosSaleNotesTemplates] OFF"
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
