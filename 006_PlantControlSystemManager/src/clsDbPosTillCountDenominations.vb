@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	''' </summary>
 	Friend Shared Sub Insert(ByVal intDenominationID As Integer, ByVal strName As String, ByVal decValue As Decimal, ByVal intSortIndex As Integer)
 		Try
-			Dim strSql As String = "INSERT INTO [PosTillCountDenominations] ([DenominationID], [Name], [Value], [SortIndex]) VALUES (@DenominationID, @Name, @Value, @SortIndex)"
+			Dim strSql As String = "SET IDENTITY_INSERT [PosTillCountDenominations] ON; INSERT INTO [PosTillCountDenominations] ([DenominationID], [Name], [Value], [SortIndex]) VALUES (@DenominationID, @Name, @Value, @SortIndex); SET IDENTITY_INSERT [PosTillCountDenominations] OFF"
 			Using cnInsert As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnInsert.Open()
 				Using cmdInsert As New SqlClient.SqlCommand(strSql, cnInsert)
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbPosTillCountDenominations.clsDrPosTillCountDenominations)
 		Try
-			Dim strSql As String = "INSERT INTO [PosTillCountDenominations] ([DenominationID], [Name], [Value], [SortIndex]) VALUES (@DenominationID, @Name, @Value, @SortIndex)"
+			Dim strSql As String = "SET IDENTITY_INSERT [PosTillCountDenominations] ON; INSERT INTO [PosTillCountDenominations] ([DenominationID], [Name], [Value], [SortIndex]) VALUES (@DenominationID, @Name, @Value, @SortIndex); SET IDENTITY_INSERT [PosTillCountDenominations] OFF"
 			Using cnInsert As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnInsert.Open()
 				Using cmdInsert As New SqlClient.SqlCommand(strSql, cnInsert)
