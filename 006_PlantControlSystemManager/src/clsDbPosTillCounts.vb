@@ -74,9 +74,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 	''' </summary>
 	Friend Shared Sub Insert(ByVal intTillCountID As Integer, ByVal lngfldSalesShiftID As Long, ByVal intDenominationID As Integer, ByVal intCount As Integer, ByVal decValue As Decimal, ByVal decTotalValue As Decimal)
 		Try
-			Dim strSql As String = "INSERT INTO [PosTillCounts] " & _
+			Dim strSql As String = "SET IDENTITY_INSERT [PosTillCounts] ON; INSERT INTO [PosTillCounts] " & _
 										"([TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue]) " & _
-									"VALUES (@TillCountID, @fldSalesShiftID, @DenominationID, @Count, @Value, @TotalValue)"
+									"VALUES (@TillCountID, @fldSalesShiftID, @DenominationID, @Count, @Value, @TotalValue); SET IDENTITY_INSERT [PosTillCounts] OFF"
 			'create connection and command
 			Using cnAdd As New SqlConnection(Connection.PcsConnectionString)
 				cnAdd.Open()
@@ -149,9 +149,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrPosTillCounts)
 		Try
-			Dim strSql As String = "INSERT INTO [PosTillCounts] " & _
+			Dim strSql As String = "SET IDENTITY_INSERT [PosTillCounts] ON; INSERT INTO [PosTillCounts] " & _
 										"([TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue]) " & _
-									"VALUES (@TillCountID, @fldSalesShiftID, @DenominationID, @Count, @Value, @TotalValue)"
+									"VALUES (@TillCountID, @fldSalesShiftID, @DenominationID, @Count, @Value, @TotalValue); SET IDENTITY_INSERT [PosTillCounts] OFF"
 			'create connection and command
 			Using cnInsertManualKeys As New SqlConnection(Connection.PcsConnectionString)
 				cnInsertManualKeys.Open()
