@@ -128,9 +128,9 @@ Partial Friend NotInheritable Class clsDbProcessor
     ''' </summary>
     Friend Shared Overloads Sub Insert(ByVal lngfldProcessorID As Long, ByVal strfldProcessorCode As String, ByVal strfldProcessorName As String, ByVal strfldProcessorAddress As String, ByVal strfldProcessorCity As String, ByVal strfldProcessorState As String, ByVal strfldProcessorPostcode As String, ByVal strfldProcessorTel As String, ByVal strfldProcessorFax As String, ByVal strfldProcessorEmail As String, ByVal strfldProcessorWeb As String, ByVal strfldProcessorABN As String, ByVal strfldProcessorContact1 As String, ByVal strfldProcessorContact2 As String, ByVal blnfldProcessorActive As Boolean)
         Try
-            Dim strSQL As String = "INSERT INTO [Processor] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [Processor] ON; INSERT INTO [Processor] " & _
                     "([fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive]) " & _
-                    "VALUES (@fldProcessorID, @fldProcessorCode, @fldProcessorName, @fldProcessorAddress, @fldProcessorCity, @fldProcessorState, @fldProcessorPostcode, @fldProcessorTel, @fldProcessorFax, @fldProcessorEmail, @fldProcessorWeb, @fldProcessorABN, @fldProcessorContact1, @fldProcessorContact2, @fldProcessorActive)"
+                    "VALUES (@fldProcessorID, @fldProcessorCode, @fldProcessorName, @fldProcessorAddress, @fldProcessorCity, @fldProcessorState, @fldProcessorPostcode, @fldProcessorTel, @fldProcessorFax, @fldProcessorEmail, @fldProcessorWeb, @fldProcessorABN, @fldProcessorContact1, @fldProcessorContact2, @fldProcessorActive); SET IDENTITY_INSERT [Processor] OFF"
             Using cnInsert As New SqlConnection(Connection.PcsConnectionString)
                 cnInsert.Open()
 
@@ -226,9 +226,9 @@ Partial Friend NotInheritable Class clsDbProcessor
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrProcessor)
         Try
-            Dim strSQL As String = "INSERT INTO [Processor] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [Processor] ON; INSERT INTO [Processor] " & _
                     "([fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive]) " & _
-                    "VALUES (@fldProcessorID, @fldProcessorCode, @fldProcessorName, @fldProcessorAddress, @fldProcessorCity, @fldProcessorState, @fldProcessorPostcode, @fldProcessorTel, @fldProcessorFax, @fldProcessorEmail, @fldProcessorWeb, @fldProcessorABN, @fldProcessorContact1, @fldProcessorContact2, @fldProcessorActive)"
+                    "VALUES (@fldProcessorID, @fldProcessorCode, @fldProcessorName, @fldProcessorAddress, @fldProcessorCity, @fldProcessorState, @fldProcessorPostcode, @fldProcessorTel, @fldProcessorFax, @fldProcessorEmail, @fldProcessorWeb, @fldProcessorABN, @fldProcessorContact1, @fldProcessorContact2, @fldProcessorActive); SET IDENTITY_INSERT [Processor] OFF"
             Using cnInsert As New SqlConnection(Connection.PcsConnectionString)
                 cnInsert.Open()
 
