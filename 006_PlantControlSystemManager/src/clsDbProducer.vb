@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbProducer
             ' Identical to the auto key statement apart from the leading fldProducerID column and
             ' @fldProducerID value. Both lists must stay in step with each other and with the
             ' other two insert statements.
-            Const strSQL As String = "INSERT INTO [Producer] ([fldProducerID], " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [Producer] ON; INSERT INTO [Producer] ([fldProducerID], " & _
                 "[fldProducerCode], " & _
                 "[fldProducerName], " & _
                 "[fldProducerAddress], " & _
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbProducer
                 "@fldProducerPICCode, " & _
                 "@fldProducerTaxExempt, " & _
                 "@fldProducerFile, " & _
-                "@fldProducerLevyBioExempt)"
+                "@fldProducerLevyBioExempt); SET IDENTITY_INSERT [Producer] OFF"
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
