@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
 		Try
 			Dim strSQL As String
-			strSQL = "INSERT INTO [ProductCategory] ( " & _
+			strSQL = "SET IDENTITY_INSERT [ProductCategory] ON; INSERT INTO [ProductCategory] ( " & _
 				"[fldProductCategoryID], " & _
 				"[fldProductCategoryDescription], " & _
 				"[fldProductCategoryActive], " & _
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 				"@ProductCategoryDescription, " & _
 				"@ProductID, " & _
 				"@ProductCategoryActive" & _
-				")"
+				"); SET IDENTITY_INSERT [ProductCategory] OFF"
 
 
 			' Open connection.
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
 		Try
 			Dim strSQL As String
-			strSQL = "INSERT INTO [ProductCategory] ( " & _
+			strSQL = "SET IDENTITY_INSERT [ProductCategory] ON; INSERT INTO [ProductCategory] ( " & _
 				"[fldProductCategoryID], " & _
 				"[fldProductCategoryDescription], " & _
 				"[fldProductCategoryActive], " & _
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 				"@ProductCategoryDescription, " & _
 				"@ProductID, " & _
 				"@ProductCategoryActive" & _
-				")"
+				"); SET IDENTITY_INSERT [ProductCategory] OFF"
 
 
 			' Open connection.
