@@ -102,9 +102,9 @@ Partial Friend NotInheritable Class clsDbProductLocation
         Try
 
             ' The caller chooses fldProductLocationID here; the database does not assign it.
-            Const strSQL As String = "INSERT INTO [ProductLocation] ([fldProductLocationID], " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [ProductLocation] ON; INSERT INTO [ProductLocation] ([fldProductLocationID], " & _
                 "[fldProductLocationDescription], [fldProductLocationActive]) VALUES (@fldProductLocationID, " & _
-                "@fldProductLocationDescription, @fldProductLocationActive)"
+                "@fldProductLocationDescription, @fldProductLocationActive); SET IDENTITY_INSERT [ProductLocation] OFF"
 
             ' Create a new connection to the database.
             Using oConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -215,9 +215,9 @@ Partial Friend NotInheritable Class clsDbProductLocation
         Try
 
             ' The ID is read from the row, so the row must already hold its key before this call.
-            Const strSQL As String = "INSERT INTO [ProductLocation] ([fldProductLocationID], " & _
+            Const strSQL As String = "SET IDENTITY_INSERT [ProductLocation] ON; INSERT INTO [ProductLocation] ([fldProductLocationID], " & _
                 "[fldProductLocationDescription], [fldProductLocationActive]) VALUES (@fldProductLocationID, " & _
-                "@fldProductLocationDescription, @fldProductLocationActive)"
+                "@fldProductLocationDescription, @fldProductLocationActive); SET IDENTITY_INSERT [ProductLocation] OFF"
 
             ' Create a new connection to the database.
             Using oConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
