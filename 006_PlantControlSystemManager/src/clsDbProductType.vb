@@ -154,9 +154,9 @@ Partial Friend NotInheritable Class clsDbProductType
 		' This overload writes the caller's key value into fldProductTypeID and returns nothing.
 		Try
 
-            Dim strSQL As String = "INSERT INTO [ProductType] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [ProductType] ON; INSERT INTO [ProductType] " & _
                "([fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID]) " & _
-               "VALUES (@fldProductTypeID, @fldProductTypeDescription, @fldProductTypeActive, @fldProductTypeOrder, @fldProductTypeIsSubOp, @ProductExoGroupID)"
+               "VALUES (@fldProductTypeID, @fldProductTypeDescription, @fldProductTypeActive, @fldProductTypeOrder, @fldProductTypeIsSubOp, @ProductExoGroupID); SET IDENTITY_INSERT [ProductType] OFF"
 
             ' This uses a private connection that is opened and disposed within the call, so the
             ' insert commits on its own and takes part in no outer transaction.
@@ -283,9 +283,9 @@ Partial Friend NotInheritable Class clsDbProductType
 		' All six columns, including the key, come from drRow. The row is not changed.
 		Try
 
-			Dim strSQL As String = "INSERT INTO [ProductType] " & _
+			Dim strSQL As String = "SET IDENTITY_INSERT [ProductType] ON; INSERT INTO [ProductType] " & _
 			 "([fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID]) " & _
-             "VALUES (@fldProductTypeID, @fldProductTypeDescription, @fldProductTypeActive, @fldProductTypeOrder, @fldProductTypeIsSubOp, @ProductExoGroupID)"
+             "VALUES (@fldProductTypeID, @fldProductTypeDescription, @fldProductTypeActive, @fldProductTypeOrder, @fldProductTypeIsSubOp, @ProductExoGroupID); SET IDENTITY_INSERT [ProductType] OFF"
 
 			' This uses a private connection, so the row is committed independently of any other
 			' work the caller is doing.
