@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 		' Same as above, but the caller supplies the ID instead of letting the table generate it,
 		' and no identity is read back.
 		Try
-			Dim strSql As String = "INSERT INTO [ProductionEvents] " & _
+			Dim strSql As String = "SET IDENTITY_INSERT [ProductionEvents] ON; INSERT INTO [ProductionEvents] " & _
 			"([fldProductionEventID], " & _
 			"[fldProductionEventDate], " & _
 			"[fldOperatorCode], " & _
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			"@fldProductionEventDate, " & _
 			"@fldOperatorCode, " & _
 			"@fldProductionEventNote, " & _
-			"@fldProductionEventAcknowledged)"
+			"@fldProductionEventAcknowledged); SET IDENTITY_INSERT [ProductionEvents] OFF"
 			Using cnInsert As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnInsert.Open()
 				Using cmInsert As New SqlCommand(strSql, cnInsert)
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 	Friend Shared Sub InsertManualKeys(ByVal drRow As PlantControlSystemManager.clsDbProductionEvents.clsDrProductionEvents)
 		' Sends drRow's own ID, so the row must already carry its key before the call.
 		Try
-			Dim strSql As String = "INSERT INTO [ProductionEvents] " & _
+			Dim strSql As String = "SET IDENTITY_INSERT [ProductionEvents] ON; INSERT INTO [ProductionEvents] " & _
 			"([fldProductionEventID], " & _
 			"[fldProductionEventDate], " & _
 			"[fldOperatorCode], " & _
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			"@fldProductionEventDate, " & _
 			"@fldOperatorCode, " & _
 			"@fldProductionEventNote, " & _
-			"@fldProductionEventAcknowledged)"
+			"@fldProductionEventAcknowledged); SET IDENTITY_INSERT [ProductionEvents] OFF"
 			Using cnInsert As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnInsert.Open()
 				Using cmInsert As New SqlCommand(strSql, cnInsert)
