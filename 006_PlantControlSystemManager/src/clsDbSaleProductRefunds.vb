@@ -94,9 +94,9 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 
         Try
 
-            Dim strSQL As String = "INSERT INTO [SaleProductRefunds] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [SaleProductRefunds] ON; INSERT INTO [SaleProductRefunds] " & _
                                    "([SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason]) VALUES " & _
-                                   "(@SaleProductRefundID, @SaleID, @SaleProductID, @RefundReason)"
+                                   "(@SaleProductRefundID, @SaleID, @SaleProductID, @RefundReason); SET IDENTITY_INSERT [SaleProductRefunds] OFF"
 
             Using scData As New SqlConnection(Connection.PcsConnectionString)
                 scData.Open()
@@ -178,9 +178,9 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 
         Try
 
-            Dim strSQL As String = "INSERT INTO [SaleProductRefunds] " & _
+            Dim strSQL As String = "SET IDENTITY_INSERT [SaleProductRefunds] ON; INSERT INTO [SaleProductRefunds] " & _
                                    "([SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason]) VALUES " & _
-                                   "(@SaleProductRefundID, @SaleID, @SaleProductID, @RefundReason)"
+                                   "(@SaleProductRefundID, @SaleID, @SaleProductID, @RefundReason); SET IDENTITY_INSERT [SaleProductRefunds] OFF"
 
             Using scData As New SqlConnection(Connection.PcsConnectionString)
                 scData.Open()
