@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
   ''' </summary>
   Friend Shared Sub Insert(ByVal lngfldSalesShiftID As Long, ByVal dtfldSalesShiftOpenDate As DateTime, ByVal dtfldSalesShiftCloseDate As DateTime, ByVal blnfldSalesShiftClosed As Boolean, ByVal strfldSalesShiftComputerName As String, ByVal strfldSalesShiftNote As String)
     Try
-      Dim strSql As String = "INSERT INTO [SalesShift] ([fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote]) VALUES (@fldSalesShiftID, @fldSalesShiftOpenDate, @fldSalesShiftCloseDate, @fldSalesShiftClosed, @fldSalesShiftComputerName, @fldSalesShiftNote)"
+      Dim strSql As String = "SET IDENTITY_INSERT [SalesShift] ON; INSERT INTO [SalesShift] ([fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote]) VALUES (@fldSalesShiftID, @fldSalesShiftOpenDate, @fldSalesShiftCloseDate, @fldSalesShiftClosed, @fldSalesShiftComputerName, @fldSalesShiftNote); SET IDENTITY_INSERT [SalesShift] OFF"
       Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdInsert As New SqlCommand(strSql, cnConnection)
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
   ''' </summary>
   Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrSalesShift)
     Try
-      Dim strSql As String = "INSERT INTO [SalesShift] ([fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote]) VALUES (@fldSalesShiftID, @fldSalesShiftOpenDate, @fldSalesShiftCloseDate, @fldSalesShiftClosed, @fldSalesShiftComputerName, @fldSalesShiftNote)"
+      Dim strSql As String = "SET IDENTITY_INSERT [SalesShift] ON; INSERT INTO [SalesShift] ([fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote]) VALUES (@fldSalesShiftID, @fldSalesShiftOpenDate, @fldSalesShiftCloseDate, @fldSalesShiftClosed, @fldSalesShiftComputerName, @fldSalesShiftNote); SET IDENTITY_INSERT [SalesShift] OFF"
       Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdInsert As New SqlCommand(strSql, cnConnection)
