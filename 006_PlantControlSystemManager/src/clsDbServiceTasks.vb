@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 			)
 		Try
 			' The key column is listed explicitly, unlike the auto-key statements.
-			Const strSQL As String = "INSERT INTO [ServiceTasks] ([fldServiceTasksID]" & _
+			Const strSQL As String = "SET IDENTITY_INSERT [ServiceTasks] ON; INSERT INTO [ServiceTasks] ([fldServiceTasksID]" & _
 				", [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted]" & _
 				", [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID]" & _
 				", [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters]" & _
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 				", @fldServiceTasksSchedule, @fldServiceTasksExecuted, @fldServiceTasksActive" & _
 				", @fldServiceTasksDays, @fldServiceTasksTypeID, @fldServiceTasksPriority" & _
 				", @fldServiceTasksNote, @fldServiceTasksParameters" & _
-				")"
+				"); SET IDENTITY_INSERT [ServiceTasks] OFF"
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrServiceTasks)
 		Try
-			Const strSQL As String = "INSERT INTO [ServiceTasks] ([fldServiceTasksID]" & _
+			Const strSQL As String = "SET IDENTITY_INSERT [ServiceTasks] ON; INSERT INTO [ServiceTasks] ([fldServiceTasksID]" & _
 				", [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted]" & _
 				", [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID]" & _
 				", [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters]" & _
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 				", @fldServiceTasksSchedule, @fldServiceTasksExecuted, @fldServiceTasksActive" & _
 				", @fldServiceTasksDays, @fldServiceTasksTypeID, @fldServiceTasksPriority" & _
 				", @fldServiceTasksNote, @fldServiceTasksParameters" & _
-				")"
+				"); SET IDENTITY_INSERT [ServiceTasks] OFF"
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
