@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     '**********************************************************************************************
     Friend Shared Sub Insert(ByVal lngfldServiceTasksTypeID As Long, ByVal strfldServiceTasksTypeDescription As String, ByVal blnfldServiceTasksTypeActive As Boolean)
         Try 
-            Dim strSQL As String = "INSERT INTO [ServiceTasksType] ([fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive]) VALUES (@fldServiceTasksTypeID, @fldServiceTasksTypeDescription, @fldServiceTasksTypeActive)"
+            Dim strSQL As String = "SET IDENTITY_INSERT [ServiceTasksType] ON; INSERT INTO [ServiceTasksType] ([fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive]) VALUES (@fldServiceTasksTypeID, @fldServiceTasksTypeDescription, @fldServiceTasksTypeActive); SET IDENTITY_INSERT [ServiceTasksType] OFF"
             Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmdCommand As SqlCommand = New SqlCommand(strSQL, cnConnection)
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     '**********************************************************************************************
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDbServiceTasksType.clsDrServiceTasksType)
         Try 
-            Dim strSQL As String = "INSERT INTO [ServiceTasksType] ([fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive]) VALUES (@fldServiceTasksTypeID, @fldServiceTasksTypeDescription, @fldServiceTasksTypeActive)"
+            Dim strSQL As String = "SET IDENTITY_INSERT [ServiceTasksType] ON; INSERT INTO [ServiceTasksType] ([fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive]) VALUES (@fldServiceTasksTypeID, @fldServiceTasksTypeDescription, @fldServiceTasksTypeActive); SET IDENTITY_INSERT [ServiceTasksType] OFF"
             Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmdCommand As SqlCommand = New SqlCommand(strSQL, cnConnection)
