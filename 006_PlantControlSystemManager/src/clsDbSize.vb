@@ -127,10 +127,10 @@ Partial Friend NotInheritable Class clsDbSize
         ' The supplied key is written to fldSizeID as given, and no key is read back.
         Try
             Dim strSQL As String = _
-                "INSERT INTO [Size] " & _
+                "SET IDENTITY_INSERT [Size] ON; INSERT INTO [Size] " & _
                     "([fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue]) " & _
                 "VALUES " & _
-                    "(@fldSizeID, @fldSizeDescription, @fldSizeActive, @fldSizeValue)"
+                    "(@fldSizeID, @fldSizeDescription, @fldSizeActive, @fldSizeValue); SET IDENTITY_INSERT [Size] OFF"
 
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -228,10 +228,10 @@ Partial Friend NotInheritable Class clsDbSize
         ' unchanged.
         Try
             Dim strSQL As String = _
-                "INSERT INTO [Size] " & _
+                "SET IDENTITY_INSERT [Size] ON; INSERT INTO [Size] " & _
                     "([fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue]) " & _
                 "VALUES " & _
-                    "(@fldSizeID, @fldSizeDescription, @fldSizeActive, @fldSizeValue)"
+                    "(@fldSizeID, @fldSizeDescription, @fldSizeActive, @fldSizeValue); SET IDENTITY_INSERT [Size] OFF"
 
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
