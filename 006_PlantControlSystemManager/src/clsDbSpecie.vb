@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         '
         ' *************************************************************
 
-        Const strSQL As String = "INSERT " & _
+        Const strSQL As String = "SET IDENTITY_INSERT [Specie] ON; INSERT " & _
                                  "INTO [Specie] (" & _
                                      "[fldSpecieCode], " & _
                                      "[fldSpecieDescription], " & _
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbSpecie
                                      "@fldSpeciesButtonsSet, " & _
                                      "@fldSpecieActive, " & _
                                      "@fldAdditionCode" & _
-                                 ")"
+                                 "); SET IDENTITY_INSERT [Specie] OFF"
 
         Try
             ' Own connection: opened here and released at End Using, even on failure.
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         ' Returns     : Nothing
         ' *************************************************************
 
-        Const strSQL As String = "INSERT " & _
+        Const strSQL As String = "SET IDENTITY_INSERT [Specie] ON; INSERT " & _
                                  "INTO [Specie] (" & _
                                      "[fldSpecieCode], " & _
                                      "[fldSpecieDescription], " & _
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbSpecie
                                      "@fldSpeciesButtonsSet, " & _
                                      "@fldSpecieActive, " & _
                                      "@fldAdditionCode" & _
-                                 ")"
+                                 "); SET IDENTITY_INSERT [Specie] OFF"
 
         Try
             ' Own connection, so this insert commits on its own regardless of any transaction the
