@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
         Try
 
             Dim strSQL As String = _
-                "INSERT INTO [SubOperation] (" & _
+                "SET IDENTITY_INSERT [SubOperation] ON; INSERT INTO [SubOperation] (" & _
                     "[fldSubOperationID], " & _
                     "[fldSubOperationDate], " & _
                     "[fldSubOperationWeight], " & _
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                     "@fldSubOperationExported, " & _
                     "@fldSubOperationProductCode, " & _
                     "@SubOperationMachineName" & _
-                ")"
+                "); SET IDENTITY_INSERT [SubOperation] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -318,9 +318,8 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
                     scCommand.CommandTimeout = 30
 
-                    ' The caller's key is written into fldSubOperationID. If that column is an
-                    ' identity column, SQL Server accepts an explicit value only while
-                    ' IDENTITY_INSERT is ON for the table in the same session.
+                    ' The caller's key is written into fldSubOperationID; the batch switches
+                    ' IDENTITY_INSERT on for the table around the insert.
                     scCommand.Parameters.Add("@fldSubOperationID", _
                         SqlDbType.BigInt).Value = lngfldSubOperationID
 
@@ -582,7 +581,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
         Try
 
             Dim strSQL As String = _
-                "INSERT INTO [SubOperation] (" & _
+                "SET IDENTITY_INSERT [SubOperation] ON; INSERT INTO [SubOperation] (" & _
                     "[fldSubOperationID], " & _
                     "[fldSubOperationDate], " & _
                     "[fldSubOperationWeight], " & _
@@ -610,7 +609,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                     "@fldSubOperationExported, " & _
                     "@fldSubOperationProductCode, " & _
                     "@SubOperationMachineName" & _
-                ")"
+                "); SET IDENTITY_INSERT [SubOperation] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
