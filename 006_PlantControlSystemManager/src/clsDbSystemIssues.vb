@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     ''' </summary>
     Friend Shared Sub Insert(ByVal lngfldSystemIssuesID As Long, ByVal dtfldSystemIssuesDate As DateTime, ByVal strfldSystemIssuesRaisedBy As String, ByVal strfldSystemIssuesDescription As String, ByVal lngfldSystemIssuesStateID As Long, ByVal strfldSystemIssuesComments As String, ByVal intfldSystemIssuesPriority As Integer, ByVal dtfldSystemIssuesCompleteDate As DateTime)
         Try
-            Const cSQL As String = "INSERT INTO [SystemIssues] (" & _
+            Const cSQL As String = "SET IDENTITY_INSERT [SystemIssues] ON; INSERT INTO [SystemIssues] (" & _
             "[fldSystemIssuesID], " & _
             "[fldSystemIssuesDate], " & _
             "[fldSystemIssuesRaisedBy], " & _
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
              "@fldSystemIssuesComments, " & _
              "@fldSystemIssuesPriority, " & _
              "@fldSystemIssuesCompleteDate" & _
-             ")"
+             "); SET IDENTITY_INSERT [SystemIssues] OFF"
             Using cnSQL As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnSQL.Open()
                 Using cmSQL As New SqlCommand(cSQL, cnSQL)
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsDrSystemIssues)
         Try
-            Const cSQL As String = "INSERT INTO [SystemIssues] (" & _
+            Const cSQL As String = "SET IDENTITY_INSERT [SystemIssues] ON; INSERT INTO [SystemIssues] (" & _
             "[fldSystemIssuesID], " & _
             "[fldSystemIssuesDate], " & _
             "[fldSystemIssuesRaisedBy], " & _
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
              "@fldSystemIssuesComments, " & _
              "@fldSystemIssuesPriority, " & _
              "@fldSystemIssuesCompleteDate" & _
-             ")"
+             "); SET IDENTITY_INSERT [SystemIssues] OFF"
             Using cnSQL As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnSQL.Open()
                 Using cmSQL As New SqlCommand(cSQL, cnSQL)
