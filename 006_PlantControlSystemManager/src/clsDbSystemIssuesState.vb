@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
     ' error comes back wrapped in ApplicationException.
     Try
       'Create Insert Statement with Parameters
-      Dim strSQL As String = "INSERT INTO [SystemIssuesState] (" _
+      Dim strSQL As String = "SET IDENTITY_INSERT [SystemIssuesState] ON; INSERT INTO [SystemIssuesState] (" _
        & "[fldSystemIssuesStateID]" _
        & ", [fldSystemIssuesStateDescription]" _
        & ", [fldSystemIssuesStateActive]" _
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
        & "@fldSystemIssuesStateID" _
        & ", @fldSystemIssuesStateDescription" _
        & ", @fldSystemIssuesStateActive" _
-       & ")"
+       & "); SET IDENTITY_INSERT [SystemIssuesState] OFF"
 
       'Create Connection
       Using scConn As New SqlConnection(Connection.PcsConnectionString)
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
     ' after the insert.
     Try
       'Create Insert Statement with Parameters
-      Dim strSQL As String = "INSERT INTO [SystemIssuesState] (" _
+      Dim strSQL As String = "SET IDENTITY_INSERT [SystemIssuesState] ON; INSERT INTO [SystemIssuesState] (" _
        & "[fldSystemIssuesStateID]" _
        & ", [fldSystemIssuesStateDescription]" _
        & ", [fldSystemIssuesStateActive]" _
@@ -198,7 +198,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState  ' DbSystemIssuesStat
        & "@fldSystemIssuesStateID" _
        & ", @fldSystemIssuesStateDescription" _
        & ", @fldSystemIssuesStateActive" _
-       & ")"
+       & "); SET IDENTITY_INSERT [SystemIssuesState] OFF"
 
       'Create Connection
       Using scConn As New SqlConnection(Connection.PcsConnectionString)
