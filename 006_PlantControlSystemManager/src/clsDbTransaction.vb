@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 		Try
 			' fldTransactionID is listed first here. The column order and the placeholder order
 			' must still match.
-			Dim strSQLQuery_Insert As String = "INSERT INTO [Transaction] " & _
+			Dim strSQLQuery_Insert As String = "SET IDENTITY_INSERT [Transaction] ON; INSERT INTO [Transaction] " & _
 				"([fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], " & _
 				"[fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], " & _
 				"[fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], " & _
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 				"VALUES (@fldTransactionID, @fldProductCode, @fldGradeCode, @fldTransactionFresh, @fldPackageCode, @fldTransactionDateTime, @fldTransactionExpiryOffset, " & _
 				"@fldTransactionExpiryDate, @fldTransactionPieces, @fldTransactionNetWeight, @fldTransactionExport, @fldOperatorCode, @fldTransactionCarton, " & _
 				"@fldProductEAN, @fldTransactionStateID, @fldTransactionSold, @fldTransactionPC, @fldBatchID, @fldTrasnactionMark, @fldTrasnactionNote, " & _
-				"@fldTransactionSupplier, @fldTransactionPrice, @fldTransactionCustomer, @fldTransactionTareWeight, @fldExternalSerial)"
+				"@fldTransactionSupplier, @fldTransactionPrice, @fldTransactionCustomer, @fldTransactionTareWeight, @fldExternalSerial); SET IDENTITY_INSERT [Transaction] OFF"
 
 			Using sqlConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				sqlConnection.Open()
