@@ -125,14 +125,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
             '--- Build the SQL insert statement
             Dim strSql As String = _
-                "INSERT INTO [TransactionState] " & _
+                "SET IDENTITY_INSERT [TransactionState] ON; INSERT INTO [TransactionState] " & _
                 "([fldTransactionStateID], " & _
                 "[fldTransactionStateDescription], " & _
                 "[fldTransactionStateActive]) " & _
                 "VALUES " & _
                 "(@fldTransactionStateID, " & _
                 "@fldTransactionStateDescription, " & _
-                "@fldTransactionStateActive)"
+                "@fldTransactionStateActive); SET IDENTITY_INSERT [TransactionState] OFF"
 
             '--- Create and open the database connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -261,14 +261,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
             '--- Build the SQL insert statement
             Dim strSql As String = _
-                "INSERT INTO [TransactionState] " & _
+                "SET IDENTITY_INSERT [TransactionState] ON; INSERT INTO [TransactionState] " & _
                 "([fldTransactionStateID], " & _
                 "[fldTransactionStateDescription], " & _
                 "[fldTransactionStateActive]) " & _
                 "VALUES " & _
                 "(@fldTransactionStateID, " & _
                 "@fldTransactionStateDescription, " & _
-                "@fldTransactionStateActive)"
+                "@fldTransactionStateActive); SET IDENTITY_INSERT [TransactionState] OFF"
 
             '--- Create and open the database connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
