@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbVouchers
       ' ID is listed explicitly, so the database does not choose the key. The value in intID is
       ' stored as given, and any constraint error on it comes back wrapped as
       ' ApplicationException.
-      Dim strSQL As String = "INSERT INTO [Vouchers] " & _
+      Dim strSQL As String = "SET IDENTITY_INSERT [Vouchers] ON; INSERT INTO [Vouchers] " & _
                              "([ID], " & _
                              "[Number], " & _
                              "[DateCreated], " & _
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                              "@SaleID, " & _
                              "@Inactive, " & _
                              "@Value, " & _
-                             "@Notes)"
+                             "@Notes); SET IDENTITY_INSERT [Vouchers] OFF"
 
       Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     ' Row-based counterpart of the explicit-ID Insert. It opens its own connection and inserts
     ' every column of drRow, ID included.
     Try
-      Dim strSQL As String = "INSERT INTO [Vouchers] " & _
+      Dim strSQL As String = "SET IDENTITY_INSERT [Vouchers] ON; INSERT INTO [Vouchers] " & _
                              "([ID], " & _
                              "[Number], " & _
                              "[DateCreated], " & _
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                              "@SaleID, " & _
                              "@Inactive, " & _
                              "@Value, " & _
-                             "@Notes)"
+                             "@Notes); SET IDENTITY_INSERT [Vouchers] OFF"
 
       Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
