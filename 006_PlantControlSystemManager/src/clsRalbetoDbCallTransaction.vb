@@ -105,8 +105,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
         Try
 
-            Const strSQL As String = "INSERT INTO [CallTransaction] ([CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID])" & _
-                                     " VALUES (@CallTransactionID, @CallDate, @CallCompleted, @CallNote, @CallOrder, @EmployeeID, @CompanyContactID)"
+            Const strSQL As String = "SET IDENTITY_INSERT [CallTransaction] ON; INSERT INTO [CallTransaction] ([CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID])" & _
+                                     " VALUES (@CallTransactionID, @CallDate, @CallCompleted, @CallNote, @CallOrder, @EmployeeID, @CompanyContactID); SET IDENTITY_INSERT [CallTransaction] OFF"
 
             Using scConnectionRalbeto As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
@@ -203,8 +203,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
         Try
 
-            Const strSQL As String = "INSERT INTO [CallTransaction] ([CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID])" & _
-                                        " VALUES (@CallTransactionID, @CallDate, @CallCompleted, @CallNote, @CallOrder, @EmployeeID, @CompanyContactID)"
+            Const strSQL As String = "SET IDENTITY_INSERT [CallTransaction] ON; INSERT INTO [CallTransaction] ([CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID])" & _
+                                        " VALUES (@CallTransactionID, @CallDate, @CallCompleted, @CallNote, @CallOrder, @EmployeeID, @CompanyContactID); SET IDENTITY_INSERT [CallTransaction] OFF"
 
             Using scConnectionRalbeto As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnectionRalbeto.Open()
