@@ -90,18 +90,17 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 
     ''' <summary>
     ''' Inserts a row with a ProcessedFileID chosen by the caller. A duplicate key makes the server
-    ''' reject the INSERT, and that error is wrapped like the others. If the column is an identity
-    ''' column, SQL Server refuses an explicit value unless IDENTITY_INSERT is on for the table in
-    ''' this session. Nothing here turns it on.
+    ''' reject the INSERT, and that error is wrapped like the others. IDENTITY_INSERT is switched on
+    ''' for the table around the insert, so the identity column takes the explicit value.
     ''' </summary>
     Friend Shared Sub Insert(intProcessedFileID As Integer, intFileType As Integer, intSupplier As Integer, strIdentifier As String, strDisposition As String)
 
         Dim strSqlCommand As String
 
         Try
-            strSqlCommand = "INSERT INTO [CaterCareProcessedFile] " & _
+            strSqlCommand = "SET IDENTITY_INSERT [CaterCareProcessedFile] ON; INSERT INTO [CaterCareProcessedFile] " & _
                             "([ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition]) " & _
-                            "VALUES (@ProcessedFileID, @FileType, @Supplier, @Identifier, @Disposition)"
+                            "VALUES (@ProcessedFileID, @FileType, @Supplier, @Identifier, @Disposition); SET IDENTITY_INSERT [CaterCareProcessedFile] OFF"
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -177,9 +176,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         Dim strSqlCommand As String
 
         Try
-            strSqlCommand = "INSERT INTO [CaterCareProcessedFile] " & _
+            strSqlCommand = "SET IDENTITY_INSERT [CaterCareProcessedFile] ON; INSERT INTO [CaterCareProcessedFile] " & _
                             "([ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition]) " & _
-                            "VALUES (@ProcessedFileID, @FileType, @Supplier, @Identifier, @Disposition)"
+                            "VALUES (@ProcessedFileID, @FileType, @Supplier, @Identifier, @Disposition); SET IDENTITY_INSERT [CaterCareProcessedFile] OFF"
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
