@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' parameters added below, which are bound by name, so the order of the Add calls does
             ' not matter.
             Const RALBETO_INSERT As String = _
-                "INSERT INTO [Company] ([CompanyID], [SuburbID], [CompanyName], " & _
+                "SET IDENTITY_INSERT [Company] ON; INSERT INTO [Company] ([CompanyID], [SuburbID], [CompanyName], " & _
                 "[CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], " & _
                 "[CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], " & _
                 "[CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], " & _
@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 "@CompanyEmailAddress, @CompanyFax, @CompanyTel, @CompanyCustomText3, @CompanyCustomText2, @CompanyCustomText1, @CompanyCustomText5, @CompanyCustomText4, @CompanyStandingOrderNoDate, @CompanyStandingOrderNo, @CompanyNote, @CompanyIsSynch, " & _
                 "@CompanyIsEnableCarton, @HQID, @CompanyReferenceCode, @HooksOnLoan, @CompanyDiscount, @CompanyOrderNote, @CompanySalesNote, @CompanyEntity, @CompanyPostcode, " & _
                 "@CompanyContact, @CountryID, @ExcludeExport, @CompanyNotifyBackOrder, @CompanyReqCtnPacking, @SiteID, " & _
-                "@CompanyModified, @CompanyEmailOnExport, @CompanyMargin, @CompanyExoAccNo, @CompanyConsumerKey, @CompanyConsumerSecret, @CompanyABN)"
+                "@CompanyModified, @CompanyEmailOnExport, @CompanyMargin, @CompanyExoAccNo, @CompanyConsumerKey, @CompanyConsumerSecret, @CompanyABN); SET IDENTITY_INSERT [Company] OFF"
 
 
             ' insert query
