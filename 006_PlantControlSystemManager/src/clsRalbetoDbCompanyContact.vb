@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     Try
 
       ' Create instance of command supplying its text and connection.
-      strSQL = "INSERT INTO [CompanyContact] " & _
+      strSQL = "SET IDENTITY_INSERT [CompanyContact] ON; INSERT INTO [CompanyContact] " & _
       "(" & _
       "[CompanyContactID], " & _
       "[CompanyID], " & _
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
       "@CompanyContactAnotherCallDateTime, " & _
       "@CompanyContactCallTime, " & _
       "@CompanyContactMobile" & _
-      ")"
+      "); SET IDENTITY_INSERT [CompanyContact] OFF"
 
       ' Same connection handling as the Function Insert, but no identity is read, so the
       ' connection holds only the INSERT.
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     Try
 
       ' Create instance of command supplying its text and connection.
-      strSQL = "INSERT INTO [CompanyContact] " & _
+      strSQL = "SET IDENTITY_INSERT [CompanyContact] ON; INSERT INTO [CompanyContact] " & _
       "(" & _
       "[CompanyContactID], " & _
       "[CompanyID], " & _
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
       "@CompanyContactAnotherCallDateTime, " & _
       "@CompanyContactCallTime, " & _
       "@CompanyContactMobile" & _
-      ")"
+      "); SET IDENTITY_INSERT [CompanyContact] OFF"
 
       Using SqlConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
