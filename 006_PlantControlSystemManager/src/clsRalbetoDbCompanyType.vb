@@ -84,9 +84,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 		Dim strSQL As String
 
 		Try
-				strSQL = "INSERT INTO [CompanyType] " _
+				strSQL = "SET IDENTITY_INSERT [CompanyType] ON; INSERT INTO [CompanyType] " _
 				 & "([CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive]) " _
-				 & "VALUES (@CompanyTypeID, @CompanyTypeDesc, @CompanyTypeInactive)"
+				 & "VALUES (@CompanyTypeID, @CompanyTypeDesc, @CompanyTypeInactive); SET IDENTITY_INSERT [CompanyType] OFF"
 
 				Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 					scConnection.Open()
@@ -165,9 +165,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 		Dim strSQL As String
 
 		Try
-				strSQL = "INSERT INTO [CompanyType] " _
+				strSQL = "SET IDENTITY_INSERT [CompanyType] ON; INSERT INTO [CompanyType] " _
 				 & "([CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive]) " _
-				 & "VALUES (@CompanyTypeID, @CompanyTypeDesc, @CompanyTypeInactive)"
+				 & "VALUES (@CompanyTypeID, @CompanyTypeDesc, @CompanyTypeInactive); SET IDENTITY_INSERT [CompanyType] OFF"
 
 				Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 					scConnection.Open()
