@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' CreditLineID is written explicitly here, so the column list and the VALUES list each
             ' carry seven entries. Their order must stay in step.
             Dim sqlInsertCommand As String = _
-            "INSERT INTO [CreditLines] " & _
+            "SET IDENTITY_INSERT [CreditLines] ON; INSERT INTO [CreditLines] " & _
                "([CreditLineID], " & _
                "[CreditID], " & _
                "[ProductID], " & _
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                "@RequestedQuantity, " & _
                "@RequestedLineTotalExTax, " & _
                "@AcceptedQuantity, " & _
-               "@AcceptedLineTotalExTax)"
+               "@AcceptedLineTotalExTax); SET IDENTITY_INSERT [CreditLines] OFF"
 
             ' Same per-call connection as above, disposed on every path.
             Using cnSqlConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             ' Inserts the key already held in drRow and leaves the row unchanged. If the
             ' CreditLineID column holds DBNull, NULL is sent as the key.
             Dim sqlInsertCommand As String = _
-            "INSERT INTO [CreditLines] " & _
+            "SET IDENTITY_INSERT [CreditLines] ON; INSERT INTO [CreditLines] " & _
                "([CreditLineID], " & _
                "[CreditID], " & _
                "[ProductID], " & _
@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
                "@RequestedQuantity, " & _
                "@RequestedLineTotalExTax, " & _
                "@AcceptedQuantity, " & _
-               "@AcceptedLineTotalExTax)"
+               "@AcceptedLineTotalExTax); SET IDENTITY_INSERT [CreditLines] OFF"
 
             ' Own connection per call, disposed on every path.
             Using cnSqlConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
