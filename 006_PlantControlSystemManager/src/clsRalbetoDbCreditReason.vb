@@ -146,9 +146,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
             ' Build this SQL INSERT statement.
             Dim strSql As String = _
-                "INSERT INTO [CreditReason] " & _
+                "SET IDENTITY_INSERT [CreditReason] ON; INSERT INTO [CreditReason] " & _
                 "([CreditReasonID], [CreditReasonDescription], [CreditReasonActive]) " & _
-                "VALUES (@CreditReasonID, @CreditReasonDescription, @CreditReasonActive)"
+                "VALUES (@CreditReasonID, @CreditReasonDescription, @CreditReasonActive); SET IDENTITY_INSERT [CreditReason] OFF"
 
             ' Create the connection and command objects.  They will be
             ' dispose properly by this using block (end using block).
@@ -298,9 +298,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
             ' Build this SQL INSERT statement.
             Dim strSql As String = _
-                "INSERT INTO [CreditReason] " & _
+                "SET IDENTITY_INSERT [CreditReason] ON; INSERT INTO [CreditReason] " & _
                 "([CreditReasonID], [CreditReasonDescription], [CreditReasonActive]) " & _
-                "VALUES (@CreditReasonID, @CreditReasonDescription, @CreditReasonActive)"
+                "VALUES (@CreditReasonID, @CreditReasonDescription, @CreditReasonActive); SET IDENTITY_INSERT [CreditReason] OFF"
 
             ' Create the connection and command objects.  They will be
             ' dispose properly by this using block (end using block).
