@@ -192,11 +192,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim strSql As String
             ' The caller supplies CreditID. If the database rejects that value, for instance as a
             ' duplicate key, the failure is reported through the catch below.
-            strSql = "INSERT INTO [Credits] ([CreditID], [CustomerID], [RequestedDate], " & _
+            strSql = "SET IDENTITY_INSERT [Credits] ON; INSERT INTO [Credits] ([CreditID], [CustomerID], [RequestedDate], " & _
                         "[CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], " & _
                         "[ApprovedByID]) " & _
                      "VALUES (@CreditID, @CustomerID, @RequestedDate, " & _
-                        "@CustomerReference, @OrderID, @CreditReasonID, @Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID)"
+                        "@CustomerReference, @OrderID, @CreditReasonID, @Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID); SET IDENTITY_INSERT [Credits] OFF"
 
             ' Each call opens its own connection and releases it at End Using, including when the
             ' INSERT fails.
@@ -337,12 +337,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim strSql As String
             ' The caller supplies CreditID through the row. If the database rejects that value,
             ' for instance as a duplicate key, the failure is reported through the catch below.
-            strSql = "INSERT INTO [Credits] ([CreditID], [CustomerID], [RequestedDate], " & _
+            strSql = "SET IDENTITY_INSERT [Credits] ON; INSERT INTO [Credits] ([CreditID], [CustomerID], [RequestedDate], " & _
                         "[CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], " & _
                         "[CompanyID], [CreditApproved], [ApprovedByID]) " & _
                      "VALUES (@CreditID, @CustomerID, @RequestedDate, " & _
                         "@CustomerReference, @OrderID, @CreditReasonID, " & _
-                        "@Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID)"
+                        "@Comment, @Imported, @CompanyID, @CreditApproved, @ApprovedByID); SET IDENTITY_INSERT [Credits] OFF"
 
             ' Each call opens its own connection, and End Using releases it whether or not the
             ' insert succeeds.
