@@ -99,8 +99,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
     End Function
 
     ''' <summary>
-    ''' Inserts with a key supplied by the caller. A DeliveryID that already exists, or a table that
-    ''' refuses explicit key values, makes the server reject the row.
+    ''' Inserts with a key supplied by the caller, with IDENTITY_INSERT switched on around the
+    ''' insert. A DeliveryID that already exists makes the server reject the row.
     ''' </summary>
     Friend Shared Sub Insert( _
      ByVal intDeliveryID As Integer, _
@@ -110,8 +110,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
      ByVal blnDeliveryInactive As Boolean)
 
         Const strSqlInsert As String = _
-         "INSERT INTO [Delivery] ([DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive]) " & _
-           "VALUES (@DeliveryID, @VehicleID, @EmployeeID, @DeliveryDate, @DeliveryInactive)"
+         "SET IDENTITY_INSERT [Delivery] ON; INSERT INTO [Delivery] ([DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive]) " & _
+           "VALUES (@DeliveryID, @VehicleID, @EmployeeID, @DeliveryDate, @DeliveryInactive); SET IDENTITY_INSERT [Delivery] OFF"
 
         Try
             ' Insert the record.
@@ -201,8 +201,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrDelivery)
 
         Const strSqlInsert As String = _
-         "INSERT INTO [Delivery] ([DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive]) " & _
-           "VALUES (@DeliveryID, @VehicleID, @EmployeeID, @DeliveryDate, @DeliveryInactive)"
+         "SET IDENTITY_INSERT [Delivery] ON; INSERT INTO [Delivery] ([DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive]) " & _
+           "VALUES (@DeliveryID, @VehicleID, @EmployeeID, @DeliveryDate, @DeliveryInactive); SET IDENTITY_INSERT [Delivery] OFF"
 
         Try
             ' Insert the record.
