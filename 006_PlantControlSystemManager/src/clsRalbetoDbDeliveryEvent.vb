@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
 			ByVal intDeviceID As Nullable(Of Integer) _
 			)
 		Try
-			Const strSql As String = "INSERT INTO [DeliveryEvent] ([DeliveryEventID], " & _
+			Const strSql As String = "SET IDENTITY_INSERT [DeliveryEvent] ON; INSERT INTO [DeliveryEvent] ([DeliveryEventID], " & _
 				"[DeliveryID], " & _
 				"[OrderID], " & _
 				"[DeliveryAcceptPerson], " & _
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
 				"@GpsLongitude, " & _
 				"@GpsLatitude, " & _
 				"@DeviceID" & _
-				")"
+				"); SET IDENTITY_INSERT [DeliveryEvent] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrDeliveryEvent)
 
 		Try
-			Const strSql As String = "INSERT INTO [DeliveryEvent] ([DeliveryEventID], " & _
+			Const strSql As String = "SET IDENTITY_INSERT [DeliveryEvent] ON; INSERT INTO [DeliveryEvent] ([DeliveryEventID], " & _
 				"[DeliveryID], " & _
 				"[OrderID], " & _
 				"[DeliveryAcceptPerson], " & _
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
 				"@GpsLongitude, " & _
 				"@GpsLatitude, " & _
 				"@DeviceID" & _
-				")"
+				"); SET IDENTITY_INSERT [DeliveryEvent] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
