@@ -82,14 +82,14 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
         Try
             Dim strSql As String = "" & _
-                "INSERT INTO [DeliveryEventItems] (" & _
+                "SET IDENTITY_INSERT [DeliveryEventItems] ON; INSERT INTO [DeliveryEventItems] (" & _
                 "[DeliveryEventItemID], " & _
                 "[DeliveryEventID], " & _
                 "[ItemIdentifier]) " & _
                 "VALUES (" & _
                 "@DeliveryEventItemID, " & _
                 "@DeliveryEventID, " & _
-                "@ItemIdentifier)"
+                "@ItemIdentifier); SET IDENTITY_INSERT [DeliveryEventItems] OFF"
 
             Using scCommon As New SqlConnection(Connection.RalbetoConnectionString)
                 scCommon.Open()
@@ -175,14 +175,14 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
         Try
             Dim strSql As String = "" & _
-                "INSERT INTO [DeliveryEventItems] (" & _
+                "SET IDENTITY_INSERT [DeliveryEventItems] ON; INSERT INTO [DeliveryEventItems] (" & _
                 "[DeliveryEventItemID], " & _
                 "[DeliveryEventID], " & _
                 "[ItemIdentifier]) " & _
                 "VALUES (" & _
                 "@DeliveryEventItemID, " & _
                 "@DeliveryEventID, " & _
-                "@ItemIdentifier)"
+                "@ItemIdentifier); SET IDENTITY_INSERT [DeliveryEventItems] OFF"
 
             Using scCommon As New SqlConnection(Connection.RalbetoConnectionString)
                 scCommon.Open()
