@@ -67,8 +67,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 	''' </summary>
 	Friend Shared Sub Insert(ByVal intDeltaID As Integer, ByVal strUpdatedTable As String, ByVal intPrimaryKey As Integer, ByVal intOperation As Integer)
 		Try
-			Const strSql As String = "INSERT INTO [DeltaUpdates] ([DeltaID], [UpdatedTable], [PrimaryKey], [Operation])" & _
-									" VALUES (@DeltaID, @UpdatedTable, @PrimaryKey, @Operation)"
+			Const strSql As String = "SET IDENTITY_INSERT [DeltaUpdates] ON; INSERT INTO [DeltaUpdates] ([DeltaID], [UpdatedTable], [PrimaryKey], [Operation])" & _
+									" VALUES (@DeltaID, @UpdatedTable, @PrimaryKey, @Operation); SET IDENTITY_INSERT [DeltaUpdates] OFF"
 			Using cnDb As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnDb.Open()
 				Using cmdDb As SqlCommand = New SqlCommand(strSql, cnDb)
@@ -138,8 +138,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 	''' </summary>
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrDeltaUpdates)
 		Try
-			Const strSql As String = "INSERT INTO [DeltaUpdates] ([DeltaID], [UpdatedTable], [PrimaryKey], [Operation])" & _
-									" VALUES (@DeltaID, @UpdatedTable, @PrimaryKey, @Operation)"
+			Const strSql As String = "SET IDENTITY_INSERT [DeltaUpdates] ON; INSERT INTO [DeltaUpdates] ([DeltaID], [UpdatedTable], [PrimaryKey], [Operation])" & _
+									" VALUES (@DeltaID, @UpdatedTable, @PrimaryKey, @Operation); SET IDENTITY_INSERT [DeltaUpdates] OFF"
 			Using cnDb As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnDb.Open()
 				Using cmdDb As SqlCommand = New SqlCommand(strSql, cnDb)
