@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	Friend Overloads Shared Sub Insert(intEmployeeID As Integer, strEmployeeFirstName As String, strEmployeeLastName As String, strEmployeePhone As String, intEmployeePositionID As Integer, strEmployeeNote As String, blnEmployeeInactive As Boolean, strEmployeeDomainUser As String, blnEmployeeMaster As System.Nullable(Of Boolean), intSecurityLevelID As System.Nullable(Of Integer), abytEmployeePasswordHash As Byte(), abytEmployeePasswordSalt As Byte(), intEmployeeCode As System.Nullable(Of Integer), strEmployeePassword As String)
 
 		Try
-			Const strSQL As String = "INSERT INTO [Employee] ([EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword]) VALUES (@EmployeeID, @EmployeeFirstName, @EmployeeLastName, @EmployeePhone, @EmployeePositionID, @EmployeeNote, @EmployeeInactive, @EmployeeDomainUser, @EmployeeMaster, @SecurityLevelID, @EmployeePasswordHash, @EmployeePasswordSalt, @EmployeeCode, @EmployeePassword)"
+			Const strSQL As String = "SET IDENTITY_INSERT [Employee] ON; INSERT INTO [Employee] ([EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword]) VALUES (@EmployeeID, @EmployeeFirstName, @EmployeeLastName, @EmployeePhone, @EmployeePositionID, @EmployeeNote, @EmployeeInactive, @EmployeeDomainUser, @EmployeeMaster, @SecurityLevelID, @EmployeePasswordHash, @EmployeePasswordSalt, @EmployeeCode, @EmployeePassword); SET IDENTITY_INSERT [Employee] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbEmployee.clsRalbetoDrEmployee)
 
 		Try
-			Const strSQL As String = "INSERT INTO [Employee] ([EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword]) VALUES (@EmployeeID, @EmployeeFirstName, @EmployeeLastName, @EmployeePhone, @EmployeePositionID, @EmployeeNote, @EmployeeInactive, @EmployeeDomainUser, @EmployeeMaster, @SecurityLevelID, @EmployeePasswordHash, @EmployeePasswordSalt, @EmployeeCode, @EmployeePassword)"
+			Const strSQL As String = "SET IDENTITY_INSERT [Employee] ON; INSERT INTO [Employee] ([EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword]) VALUES (@EmployeeID, @EmployeeFirstName, @EmployeeLastName, @EmployeePhone, @EmployeePositionID, @EmployeeNote, @EmployeeInactive, @EmployeeDomainUser, @EmployeeMaster, @SecurityLevelID, @EmployeePasswordHash, @EmployeePasswordSalt, @EmployeeCode, @EmployeePassword); SET IDENTITY_INSERT [Employee] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
