@@ -83,9 +83,8 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     End Function
 
     ''' <summary>
-    ''' Supplies the key explicitly. This only works if FreightCompanyID is not an identity column,
-    ''' or if identity insert is enabled for the table. Any server error, such as a key conflict,
-    ''' comes back as ApplicationException.
+    ''' Supplies the key explicitly, with identity insert switched on for the table around the
+    ''' insert. Any server error, such as a key conflict, comes back as ApplicationException.
     ''' </summary>
     Friend Shared Sub Insert(intFreightCompanyID As Integer, _
      strFreightCompanyDescription As String, _
@@ -95,9 +94,9 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
         Try
 
-            Const strInsert As String = "INSERT INTO [FreightCompany] " & _
+            Const strInsert As String = "SET IDENTITY_INSERT [FreightCompany] ON; INSERT INTO [FreightCompany] " & _
              "([FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive]) " & _
-             "VALUES (@FreightCompanyID, @FreightCompanyDescription, @FreightCompanyActive)"
+             "VALUES (@FreightCompanyID, @FreightCompanyDescription, @FreightCompanyActive); SET IDENTITY_INSERT [FreightCompany] OFF"
 
             Using cnDb As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -197,9 +196,9 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
         Try
 
-            Const strInsert As String = "INSERT INTO [FreightCompany] " & _
+            Const strInsert As String = "SET IDENTITY_INSERT [FreightCompany] ON; INSERT INTO [FreightCompany] " & _
              "([FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive]) " & _
-             "VALUES (@FreightCompanyID, @FreightCompanyDescription, @FreightCompanyActive)"
+             "VALUES (@FreightCompanyID, @FreightCompanyDescription, @FreightCompanyActive); SET IDENTITY_INSERT [FreightCompany] OFF"
 
             Using cnDb As New SqlConnection(Connection.RalbetoConnectionString)
 
