@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       'Performs an ordinary insert of a record into [Gps]
       Try
         'Build Insert Statement
-        Dim strSQL As String = "INSERT INTO [Gps] ([GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]) VALUES (@GpsID, @DeviceName, @EmployeeID, @TimeStampUTC, @Latitude, @Longitude)"
+        Dim strSQL As String = "SET IDENTITY_INSERT [Gps] ON; INSERT INTO [Gps] ([GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]) VALUES (@GpsID, @DeviceName, @EmployeeID, @TimeStampUTC, @Latitude, @Longitude); SET IDENTITY_INSERT [Gps] OFF"
         Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
           scConnection.Open()
           'Insert Data[Gps]
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       'Performs an ordinary insert of a record into [Gps] without updating the autokey row member
       Try
         'Build Insert Statement
-        Dim strSQL As String = "INSERT INTO [Gps] ([GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]) VALUES (@GpsID, @DeviceName, @EmployeeID, @TimeStampUTC, @Latitude, @Longitude)"
+        Dim strSQL As String = "SET IDENTITY_INSERT [Gps] ON; INSERT INTO [Gps] ([GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]) VALUES (@GpsID, @DeviceName, @EmployeeID, @TimeStampUTC, @Latitude, @Longitude); SET IDENTITY_INSERT [Gps] OFF"
         Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
           scConnection.Open()
           'Insert Data [Gps]
