@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
 
     Try
       Dim strSQL As String = _
-        "INSERT " & _
+        "SET IDENTITY_INSERT [Group] ON; INSERT " & _
           "INTO [Group] " & _
           "(" & _
           "[GroupID], " & _
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
           "@GroupID, " & _
           "@GroupName, " & _
           "@GroupActive" & _
-          ")"
+          "); SET IDENTITY_INSERT [Group] OFF"
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
 
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
 
     Try
       Dim strSQL As String = _
-        "INSERT " & _
+        "SET IDENTITY_INSERT [Group] ON; INSERT " & _
           "INTO [Group] " & _
           "(" & _
           "[GroupID], " & _
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
           "@GroupID, " & _
           "@GroupName, " & _
           "@GroupActive" & _
-          ")"
+          "); SET IDENTITY_INSERT [Group] OFF"
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
 
