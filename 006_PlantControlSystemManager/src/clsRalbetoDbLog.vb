@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     ''' </summary>
     Friend Shared Sub Insert(ByVal lngfldLogID As Int64, ByVal dtfldLogDateTime As DateTime, ByVal intfldLogTypeID As Int32, ByVal strfldLogDescription As String, ByVal intEmployeeID As Int32)
         Try
-            Const strSqlStatement As String = "INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID]) VALUES (@fldLogID, @fldLogDateTime, @fldLogTypeID, @fldLogDescription, @EmployeeID)"
+            Const strSqlStatement As String = "SET IDENTITY_INSERT [Log] ON; INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID]) VALUES (@fldLogID, @fldLogDateTime, @fldLogTypeID, @fldLogDescription, @EmployeeID); SET IDENTITY_INSERT [Log] OFF"
             Using scSqlConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scSqlConnection.Open()
                 Using cmCommand As SqlCommand = New SqlCommand(strSqlStatement, scSqlConnection)
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrLog)
         Try
-            Const strSqlStatement As String = "INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID]) VALUES (@fldLogID, @fldLogDateTime, @fldLogTypeID, @fldLogDescription, @EmployeeID)"
+            Const strSqlStatement As String = "SET IDENTITY_INSERT [Log] ON; INSERT INTO [Log] ([fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID]) VALUES (@fldLogID, @fldLogDateTime, @fldLogTypeID, @fldLogDescription, @EmployeeID); SET IDENTITY_INSERT [Log] OFF"
             Using scSqlConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scSqlConnection.Open()
                 Using cmCommand As SqlCommand = New SqlCommand(strSqlStatement, scSqlConnection)
