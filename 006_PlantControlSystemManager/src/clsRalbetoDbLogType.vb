@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     Friend Shared Sub Insert(ByVal intfldLogTypeID As Integer, ByVal strfldLogTypeDescription As String, ByVal blnfldLogTypeActive As Boolean)
 
         Try
-            Dim strInsertSQL As String = "INSERT INTO [LogType] ([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive)"
+            Dim strInsertSQL As String = "SET IDENTITY_INSERT [LogType] ON; INSERT INTO [LogType] ([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive); SET IDENTITY_INSERT [LogType] OFF"
             Using cnInsert As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
                 cnInsert.Open()
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrLogType)
 
         Try
-            Dim strInsertSQL As String = "INSERT INTO [LogType] ([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive)"
+            Dim strInsertSQL As String = "SET IDENTITY_INSERT [LogType] ON; INSERT INTO [LogType] ([fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]) VALUES (@fldLogTypeID, @fldLogTypeDescription, @fldLogTypeActive); SET IDENTITY_INSERT [LogType] OFF"
             Using cnInsert As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
                 cnInsert.Open()
