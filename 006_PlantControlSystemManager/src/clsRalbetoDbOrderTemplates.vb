@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
 	''' </summary>
 	Friend Overloads Shared Sub Insert(ByVal intOrderTemplateID As Integer, ByVal blnOrderTemplateActive As Boolean, ByVal strOrderTemplateDescription As String, ByVal intCompanyID As Integer)
 		Try
-			Const SQL As String = "INSERT INTO [OrderTemplates] ([OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID]) VALUES (@OrderTemplateID, @OrderTemplateActive, @OrderTemplateDescription, @CompanyID)"
+			Const SQL As String = "SET IDENTITY_INSERT [OrderTemplates] ON; INSERT INTO [OrderTemplates] ([OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID]) VALUES (@OrderTemplateID, @OrderTemplateActive, @OrderTemplateDescription, @CompanyID); SET IDENTITY_INSERT [OrderTemplates] OFF"
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(SQL, scConnection)
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
 	''' </summary>
 	Friend Overloads Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrOrderTemplates)
 		Try
-			Const SQL As String = "INSERT INTO [OrderTemplates] ([OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID]) VALUES (@OrderTemplateID, @OrderTemplateActive, @OrderTemplateDescription, @CompanyID)"
+			Const SQL As String = "SET IDENTITY_INSERT [OrderTemplates] ON; INSERT INTO [OrderTemplates] ([OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID]) VALUES (@OrderTemplateID, @OrderTemplateActive, @OrderTemplateDescription, @CompanyID); SET IDENTITY_INSERT [OrderTemplates] OFF"
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(SQL, scConnection)
