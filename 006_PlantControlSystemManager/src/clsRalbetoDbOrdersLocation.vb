@@ -94,16 +94,16 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                 strOrdersLocationDescription As String,
                 blnOrdersLocationActive As Boolean)
 
-        ' The ID is sent explicitly. If OrdersLocationID is an identity column, SQL Server refuses
-        ' an explicit value unless IDENTITY_INSERT is ON for the table in this session. An ID
-        ' already in the table breaks the primary key. Both failures are wrapped below.
+        ' The ID is sent explicitly, with IDENTITY_INSERT switched on for the table around the
+        ' insert. An ID already in the table breaks the primary key, and that failure is wrapped
+        ' below.
         Try
 
             Const strSqlInsert As String = "" _
-                & "INSERT INTO [OrdersLocation] (" _
+                & "SET IDENTITY_INSERT [OrdersLocation] ON; INSERT INTO [OrdersLocation] (" _
                 & "[OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive]" _
                 & ") VALUES (" _
-                & "@OrdersLocationID, @OrdersLocationDescription, @OrdersLocationActive)"
+                & "@OrdersLocationID, @OrdersLocationDescription, @OrdersLocationActive); SET IDENTITY_INSERT [OrdersLocation] OFF"
 
             Using scCN = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scCN.Open()
@@ -211,10 +211,10 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
         Try
 
             Const strSqlInsert As String = "" _
-                & "INSERT INTO [OrdersLocation] (" _
+                & "SET IDENTITY_INSERT [OrdersLocation] ON; INSERT INTO [OrdersLocation] (" _
                 & "[OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive]" _
                 & ") VALUES (" _
-                & "@OrdersLocationID, @OrdersLocationDescription, @OrdersLocationActive)"
+                & "@OrdersLocationID, @OrdersLocationDescription, @OrdersLocationActive); SET IDENTITY_INSERT [OrdersLocation] OFF"
 
             Using scCN = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scCN.Open()
