@@ -82,11 +82,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     Friend Shared Sub Insert(intPackSizeID As Integer, strPackSizeDescription As String, blnPackSizeEnabled As Boolean)
 
         Try
-            Dim strInsert As String = "INSERT INTO " & _
+            Dim strInsert As String = "SET IDENTITY_INSERT [PackSize] ON; INSERT INTO " & _
             "[PackSize] ([PackSizeID], [PackSizeDescription], " & _
                 "[PackSizeEnabled]) " & _
             "VALUES (@PackSizeID, @PackSizeDescription, " & _
-                "@PackSizeEnabled)"
+                "@PackSizeEnabled); SET IDENTITY_INSERT [PackSize] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -164,11 +164,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     Friend Shared Sub InsertManualKeys(drRow As clsRalbetoDrPackSize)
 
         Try
-            Dim strInsert As String = "INSERT INTO " & _
+            Dim strInsert As String = "SET IDENTITY_INSERT [PackSize] ON; INSERT INTO " & _
             "[PackSize] ([PackSizeID], [PackSizeDescription], " & _
                 "[PackSizeEnabled]) " & _
             "VALUES (@PackSizeID, @PackSizeDescription, " & _
-                "@PackSizeEnabled)"
+                "@PackSizeEnabled); SET IDENTITY_INSERT [PackSize] OFF"
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
