@@ -63,8 +63,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     Friend Shared Sub Insert(ByVal intPaymentTypeID As Integer, ByVal strPaymentName As String)
         Try
             Const strSQL As String = _
-                "INSERT INTO [PaymentType] ([PaymentTypeID], [PaymentName]) " & _
-                "VALUES (@PaymentTypeID, @PaymentName)"
+                "SET IDENTITY_INSERT [PaymentType] ON; INSERT INTO [PaymentType] ([PaymentTypeID], [PaymentName]) " & _
+                "VALUES (@PaymentTypeID, @PaymentName); SET IDENTITY_INSERT [PaymentType] OFF"
 
             Using cnRalbeto As New SqlConnection(Connection.RalbetoConnectionString)
                 cnRalbeto.Open()
@@ -125,8 +125,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrPaymentType)
         Try
             Const strSQL As String = _
-                "INSERT INTO [PaymentType] ([PaymentTypeID], [PaymentName]) " & _
-                "VALUES (@PaymentTypeID, @PaymentName)"
+                "SET IDENTITY_INSERT [PaymentType] ON; INSERT INTO [PaymentType] ([PaymentTypeID], [PaymentName]) " & _
+                "VALUES (@PaymentTypeID, @PaymentName); SET IDENTITY_INSERT [PaymentType] OFF"
 
             Using cnRalbeto As New SqlConnection(Connection.RalbetoConnectionString)
                 cnRalbeto.Open()
