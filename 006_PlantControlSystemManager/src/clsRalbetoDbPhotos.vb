@@ -141,9 +141,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
         Try
             ' Insert the record
-            Const strSql As String = "INSERT INTO [Photos] " & _
+            Const strSql As String = "SET IDENTITY_INSERT [Photos] ON; INSERT INTO [Photos] " & _
                 "([PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]) " & _
-                "VALUES (@PhotoID, @VehicleID, @EmployeeID, @Source, @InvoiceNo, @TimeStamp, @Image, @DeliveryEventID, @ReturnID, @CompanyName)"
+                "VALUES (@PhotoID, @VehicleID, @EmployeeID, @Source, @InvoiceNo, @TimeStamp, @Image, @DeliveryEventID, @ReturnID, @CompanyName); SET IDENTITY_INSERT [Photos] OFF"
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -253,9 +253,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
         Try
             ' Insert the record
-            Const strSql As String = "INSERT INTO [Photos] " & _
+            Const strSql As String = "SET IDENTITY_INSERT [Photos] ON; INSERT INTO [Photos] " & _
                 "([PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]) " & _
-                "VALUES (@PhotoID, @VehicleID, @EmployeeID, @Source, @InvoiceNo, @TimeStamp, @Image, @DeliveryEventID, @ReturnID, @CompanyName)"
+                "VALUES (@PhotoID, @VehicleID, @EmployeeID, @Source, @InvoiceNo, @TimeStamp, @Image, @DeliveryEventID, @ReturnID, @CompanyName); SET IDENTITY_INSERT [Photos] OFF"
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
