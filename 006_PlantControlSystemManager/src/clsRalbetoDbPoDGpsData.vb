@@ -105,8 +105,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 
       Try
 
-         Dim strSqlInsert As String = "INSERT INTO [PoDGpsData] ([GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude])" & _
-                                      " VALUES (@GpsDataID, @DeviceID, @TimestampUTC, @Longitude, @Latitude)"
+         Dim strSqlInsert As String = "SET IDENTITY_INSERT [PoDGpsData] ON; INSERT INTO [PoDGpsData] ([GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude])" & _
+                                      " VALUES (@GpsDataID, @DeviceID, @TimestampUTC, @Longitude, @Latitude); SET IDENTITY_INSERT [PoDGpsData] OFF"
 
          'CommandTimeout extended to 15 for initial RALBETO transmission which was taking longer than 5 seconds.
          Using cnInsert As New SqlConnection(Connection.RalbetoConnectionString)
@@ -200,8 +200,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 
       Try
 
-         Dim strSqlInsert As String = "INSERT INTO [PoDGpsData] ([GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude])" & _
-                                      " VALUES (@GpsDataID, @DeviceID, @TimestampUTC, @Longitude, @Latitude)"
+         Dim strSqlInsert As String = "SET IDENTITY_INSERT [PoDGpsData] ON; INSERT INTO [PoDGpsData] ([GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude])" & _
+                                      " VALUES (@GpsDataID, @DeviceID, @TimestampUTC, @Longitude, @Latitude); SET IDENTITY_INSERT [PoDGpsData] OFF"
 
          'CommandTimeout extended to 15 for initial RALBETO transmission which was taking longer than 5 seconds.
          Using cnInsert As New SqlConnection(Connection.RalbetoConnectionString)
