@@ -99,9 +99,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
            ByVal blnProductAreaActive As Boolean, _
            ByVal intProductAreaSortOrder As System.Nullable(Of Int32))
         Try
-            Const cstrSqlInsertRecord As String = "INSERT INTO [ProductArea] " & _
+            Const cstrSqlInsertRecord As String = "SET IDENTITY_INSERT [ProductArea] ON; INSERT INTO [ProductArea] " & _
                 "([ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder]) " & _
-                "VALUES (@ProductAreaID, @ProductAreaDescription, @ProductAreaActive, @ProductAreaSortOrder)"
+                "VALUES (@ProductAreaID, @ProductAreaDescription, @ProductAreaActive, @ProductAreaSortOrder); SET IDENTITY_INSERT [ProductArea] OFF"
             Using scConn As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConn.Open()
                 Using cmdToExecute As SqlCommand = New SqlCommand(cstrSqlInsertRecord, scConn)
@@ -174,9 +174,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Friend Shared Sub InsertManualKeys( _
            ByVal drRow As clsRalbetoDbProductArea.clsRalbetoDrProductArea)
         Try
-            Const cstrSqlInsertRecord As String = "INSERT INTO [ProductArea] " & _
+            Const cstrSqlInsertRecord As String = "SET IDENTITY_INSERT [ProductArea] ON; INSERT INTO [ProductArea] " & _
                 "([ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder]) " & _
-                "VALUES (@ProductAreaID, @ProductAreaDescription, @ProductAreaActive, @ProductAreaSortOrder)"
+                "VALUES (@ProductAreaID, @ProductAreaDescription, @ProductAreaActive, @ProductAreaSortOrder); SET IDENTITY_INSERT [ProductArea] OFF"
             Using scConn As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConn.Open()
                 Using cmdToExecute As SqlCommand = New SqlCommand(cstrSqlInsertRecord, scConn)
