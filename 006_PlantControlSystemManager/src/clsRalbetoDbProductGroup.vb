@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
     ''' </summary>
     Friend Shared Sub Insert(ByVal intProductGroupID As Integer, ByVal strProductGroupDescription As String, ByVal blnProductGroupActive As Boolean)
         Try
-            Dim strSql As String = "INSERT INTO [ProductGroup] ([ProductGroupID], [ProductGroupDescription], [ProductGroupActive]) VALUES (@ProductGroupID, @ProductGroupDescription, @ProductGroupActive)"
+            Dim strSql As String = "SET IDENTITY_INSERT [ProductGroup] ON; INSERT INTO [ProductGroup] ([ProductGroupID], [ProductGroupDescription], [ProductGroupActive]) VALUES (@ProductGroupID, @ProductGroupDescription, @ProductGroupActive); SET IDENTITY_INSERT [ProductGroup] OFF"
             Using scLocal As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scLocal.Open()
                 Using cmdInsert As New SqlCommand(strSql, scLocal)
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
     ''' </summary>
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbProductGroup.clsRalbetoDrProductGroup)
         Try
-            Dim strSql As String = "INSERT INTO [ProductGroup] ([ProductGroupID], [ProductGroupDescription], [ProductGroupActive]) VALUES (@ProductGroupID, @ProductGroupDescription, @ProductGroupActive)"
+            Dim strSql As String = "SET IDENTITY_INSERT [ProductGroup] ON; INSERT INTO [ProductGroup] ([ProductGroupID], [ProductGroupDescription], [ProductGroupActive]) VALUES (@ProductGroupID, @ProductGroupDescription, @ProductGroupActive); SET IDENTITY_INSERT [ProductGroup] OFF"
             Using scLocal As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scLocal.Open()
                 Using cmdInsert As New SqlCommand(strSql, scLocal)
