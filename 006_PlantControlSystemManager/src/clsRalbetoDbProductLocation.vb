@@ -120,8 +120,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 
             ' The caller supplies the key instead of the database generating it, so no identity
             ' read follows and nothing is returned.
-            Const strNonQueryCommand As String = "INSERT INTO [ProductLocation] ([ProductLocationID], [ProductLocationDescription], [ProductLocationActive]) VALUES " & _
-                "(@ProductLocationID, @ProductLocationDescription, @ProductLocationActive)"
+            Const strNonQueryCommand As String = "SET IDENTITY_INSERT [ProductLocation] ON; INSERT INTO [ProductLocation] ([ProductLocationID], [ProductLocationDescription], [ProductLocationActive]) VALUES " & _
+                "(@ProductLocationID, @ProductLocationDescription, @ProductLocationActive); SET IDENTITY_INSERT [ProductLocation] OFF"
 
             Using mscnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
@@ -223,8 +223,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 
         Try
 
-            Const strNonQueryCommand As String = "INSERT INTO [ProductLocation] ([ProductLocationID], [ProductLocationDescription], [ProductLocationActive]) VALUES " & _
-                "(@ProductLocationID, @ProductLocationDescription, @ProductLocationActive)"
+            Const strNonQueryCommand As String = "SET IDENTITY_INSERT [ProductLocation] ON; INSERT INTO [ProductLocation] ([ProductLocationID], [ProductLocationDescription], [ProductLocationActive]) VALUES " & _
+                "(@ProductLocationID, @ProductLocationDescription, @ProductLocationActive); SET IDENTITY_INSERT [ProductLocation] OFF"
 
             Using mscnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 
