@@ -108,8 +108,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' </summary>
     Friend Shared Sub Insert(intProductPackagingID As Integer, strProductPackaging As String)
         Try
-            Const strSql As String = "INSERT INTO [ProductPackaging] ([ProductPackagingID], [ProductPackaging]) " & _
-             "VALUES (@ProductPackagingID, @ProductPackaging)"
+            Const strSql As String = "SET IDENTITY_INSERT [ProductPackaging] ON; INSERT INTO [ProductPackaging] ([ProductPackagingID], [ProductPackaging]) " & _
+             "VALUES (@ProductPackagingID, @ProductPackaging); SET IDENTITY_INSERT [ProductPackaging] OFF"
             Using scConn = New SqlConnection(Connection.RalbetoConnectionString)
                 scConn.Open()
                 Using cmd = New SqlCommand(strSql, scConn)
@@ -200,8 +200,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' </summary>
     Friend Shared Sub InsertManualKeys(drRow As clsRalbetoDrProductPackaging)
         Try
-            Const strSql As String = "INSERT INTO [ProductPackaging] ([ProductPackagingID], [ProductPackaging]) " & _
-             "VALUES (@ProductPackagingID, @ProductPackaging)"
+            Const strSql As String = "SET IDENTITY_INSERT [ProductPackaging] ON; INSERT INTO [ProductPackaging] ([ProductPackagingID], [ProductPackaging]) " & _
+             "VALUES (@ProductPackagingID, @ProductPackaging); SET IDENTITY_INSERT [ProductPackaging] OFF"
             Using scConn = New SqlConnection(Connection.RalbetoConnectionString)
                 scConn.Open()
                 Using cmd = New SqlCommand(strSql, scConn)
