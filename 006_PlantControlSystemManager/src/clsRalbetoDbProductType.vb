@@ -79,13 +79,13 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 		Try
 
 			Dim strSQLInsert As String
-			strSQLInsert = "INSERT INTO [ProductType] (" & _
+			strSQLInsert = "SET IDENTITY_INSERT [ProductType] ON; INSERT INTO [ProductType] (" & _
 			 "[ProductTypeID], " & _
 			 "[ProductType]" & _
 			") VALUES (" & _
 			 "@ProductTypeID, " & _
 			 "@ProductType" & _
-			")"
+			"); SET IDENTITY_INSERT [ProductType] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -170,13 +170,13 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 		Try
 
 			Dim strSQLInsert As String
-			strSQLInsert = "INSERT INTO [ProductType] (" & _
+			strSQLInsert = "SET IDENTITY_INSERT [ProductType] ON; INSERT INTO [ProductType] (" & _
 			 "[ProductTypeID], " & _
 			 "[ProductType]" & _
 			") VALUES (" & _
 			 "@ProductTypeID, " & _
 			 "@ProductType" & _
-			")"
+			"); SET IDENTITY_INSERT [ProductType] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
