@@ -80,12 +80,12 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 
     Try
       ' 2. insert new record
-      sqlQuery = "INSERT INTO [ReturnTemplates] " & _
+      sqlQuery = "SET IDENTITY_INSERT [ReturnTemplates] ON; INSERT INTO [ReturnTemplates] " & _
                  "([ReturnTemplateID], " & _
                  "[ReturnTemplateText]) " & _
                  "VALUES " & _
                  "(@ReturnTemplateID, " & _
-                 "@ReturnTemplateText)"
+                 "@ReturnTemplateText); SET IDENTITY_INSERT [ReturnTemplates] OFF"
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         ' open database connection 
         scConnection.Open()
@@ -170,12 +170,12 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
 
     Try
       ' 2. insert new record
-      sqlQuery = "INSERT INTO [ReturnTemplates] " & _
+      sqlQuery = "SET IDENTITY_INSERT [ReturnTemplates] ON; INSERT INTO [ReturnTemplates] " & _
                  "([ReturnTemplateID], " & _
                  "[ReturnTemplateText]) " & _
                  "VALUES " & _
                  "(@ReturnTemplateID, " & _
-                 "@ReturnTemplateText)"
+                 "@ReturnTemplateText); SET IDENTITY_INSERT [ReturnTemplates] OFF"
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         ' open database connection 
         scConnection.Open()
