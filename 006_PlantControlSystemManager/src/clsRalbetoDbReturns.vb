@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 	Friend Shared Sub Insert(ByVal intReturnID As Integer, ByVal intVehicleID As Integer, ByVal intEmployeeID As Integer, ByVal strInvoiceNo As String, ByVal dtTimeStamp As Date, ByVal intCartonCount As Integer, ByVal intHookCount As Integer, ByVal strNotes As String, ByVal blnEmailed As Boolean, ByVal strFailureReason As String, ByVal strCompanyName As String)
 		Try
 			Dim strSql_Insert As String
-			strSql_Insert = "INSERT INTO [Returns] ([ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName]) VALUES (@ReturnID, @VehicleID, @EmployeeID, @InvoiceNo, @TimeStamp, @CartonCount, @HookCount, @Notes, @Emailed, @FailureReason, @CompanyName)"
+			strSql_Insert = "SET IDENTITY_INSERT [Returns] ON; INSERT INTO [Returns] ([ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName]) VALUES (@ReturnID, @VehicleID, @EmployeeID, @InvoiceNo, @TimeStamp, @CartonCount, @HookCount, @Notes, @Emailed, @FailureReason, @CompanyName); SET IDENTITY_INSERT [Returns] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 		Try
 
 			Dim strSql_Insert As String
-			strSql_Insert = "INSERT INTO [Returns] ([ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName]) VALUES (@ReturnID, @VehicleID, @EmployeeID, @InvoiceNo, @TimeStamp, @CartonCount, @HookCount, @Notes, @Emailed, @FailureReason, @CompanyName)"
+			strSql_Insert = "SET IDENTITY_INSERT [Returns] ON; INSERT INTO [Returns] ([ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName]) VALUES (@ReturnID, @VehicleID, @EmployeeID, @InvoiceNo, @TimeStamp, @CartonCount, @HookCount, @Notes, @Emailed, @FailureReason, @CompanyName); SET IDENTITY_INSERT [Returns] OFF"
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
