@@ -80,13 +80,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 	  blnSecurityLevelActive As Boolean)
 		Try
 			Dim strSqlStatement As String = _
-			  "INSERT INTO [SecurityLevel] " & _
+			  "SET IDENTITY_INSERT [SecurityLevel] ON; INSERT INTO [SecurityLevel] " & _
 			  "([SecurityLevelID], " & _
 			  "[SecurityLevelDescription], " & _
 			  "[SecurityLevelActive]) " & _
 			  "VALUES (@SecurityLevelID, " & _
 			  "@SecurityLevelDescription, " & _
-			  "@SecurityLevelActive)"
+			  "@SecurityLevelActive); SET IDENTITY_INSERT [SecurityLevel] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -159,13 +159,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 	Friend Shared Sub InsertManualKeys(drRow As clsRalbetoDbSecurityLevel.clsRalbetoDrSecurityLevel)
 		Try
 			Dim strSqlStatement As String = _
-			  "INSERT INTO [SecurityLevel] " & _
+			  "SET IDENTITY_INSERT [SecurityLevel] ON; INSERT INTO [SecurityLevel] " & _
 			  "([SecurityLevelID], " & _
 			  "[SecurityLevelDescription], " & _
 			  "[SecurityLevelActive]) " & _
 			  "VALUES (@SecurityLevelID, " & _
 			  "@SecurityLevelDescription, " & _
-			  "@SecurityLevelActive)"
+			  "@SecurityLevelActive); SET IDENTITY_INSERT [SecurityLevel] OFF"
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
