@@ -118,9 +118,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
 	Friend Shared Sub Insert(ByVal intSiteID As Integer, ByVal strName As String, ByVal strSpotlessOrderUploadEndpoint As String, ByVal strSpotlessOrderUploadPassword As String, ByVal strWebOrderUploadEndpoint As String, ByVal strWebOrderUploadPassword As String, ByVal blnEnabled As Boolean)
 
 		Try
-			' SiteID is in the column list here. Whether the table accepts an explicit key is
-			' settled by the database, and a rejection surfaces as the ApplicationException.
-			Const mstrcInsertCommand As String = "INSERT INTO [Site] ([SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled]) VALUES (@SiteID, @Name, @SpotlessOrderUploadEndpoint, @SpotlessOrderUploadPassword, @WebOrderUploadEndpoint, @WebOrderUploadPassword, @Enabled)"
+			' SiteID is in the column list here, with IDENTITY_INSERT switched on around the
+			' insert. A rejected key surfaces as the ApplicationException.
+			Const mstrcInsertCommand As String = "SET IDENTITY_INSERT [Site] ON; INSERT INTO [Site] ([SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled]) VALUES (@SiteID, @Name, @SpotlessOrderUploadEndpoint, @SpotlessOrderUploadPassword, @WebOrderUploadEndpoint, @WebOrderUploadPassword, @Enabled); SET IDENTITY_INSERT [Site] OFF"
 
 			Using netConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				netConnection.Open()
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
 	Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrSite)
 
 		Try
-			Const mstrcInsertCommand As String = "INSERT INTO [Site] ([SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled]) VALUES (@SiteID, @Name, @SpotlessOrderUploadEndpoint, @SpotlessOrderUploadPassword, @WebOrderUploadEndpoint, @WebOrderUploadPassword, @Enabled)"
+			Const mstrcInsertCommand As String = "SET IDENTITY_INSERT [Site] ON; INSERT INTO [Site] ([SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled]) VALUES (@SiteID, @Name, @SpotlessOrderUploadEndpoint, @SpotlessOrderUploadPassword, @WebOrderUploadEndpoint, @WebOrderUploadPassword, @Enabled); SET IDENTITY_INSERT [Site] OFF"
 
 			Using netConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				netConnection.Open()
