@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
         Try
 
-            sSql = "INSERT INTO [Specials] " & _
+            sSql = "SET IDENTITY_INSERT [Specials] ON; INSERT INTO [Specials] " & _
                       "([SpecialID], " & _
                       "[SpecialDescription], " & _
                       "[SpecialStartDate], " & _
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                       "@SpecialEndDate, " & _
                       "@SpecialActive, " & _
                       "@SpecialAllLevels" & _
-                      ")"
+                      "); SET IDENTITY_INSERT [Specials] OFF"
 
             Using scConn As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
         Try
 
-            sSql = "INSERT INTO [Specials] " & _
+            sSql = "SET IDENTITY_INSERT [Specials] ON; INSERT INTO [Specials] " & _
                       "([SpecialID], " & _
                       "[SpecialDescription], " & _
                       "[SpecialStartDate], " & _
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                       "@SpecialEndDate, " & _
                       "@SpecialActive, " & _
                       "@SpecialAllLevels" & _
-                      ")"
+                      "); SET IDENTITY_INSERT [Specials] OFF"
 
             Using scConn As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 
