@@ -75,9 +75,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         ByVal strSpecieDescription As String, _
         ByVal blnSpecieActive As Boolean)
         Try
-            Const strSql As String = "INSERT INTO [Specie] " & _
+            Const strSql As String = "SET IDENTITY_INSERT [Specie] ON; INSERT INTO [Specie] " & _
                 "([SpecieCode], [SpecieDescription], [SpecieActive]) " & _
-                "VALUES (@SpecieCode, @SpecieDescription, @SpecieActive)"
+                "VALUES (@SpecieCode, @SpecieDescription, @SpecieActive); SET IDENTITY_INSERT [Specie] OFF"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -148,9 +148,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     Friend Shared Sub InsertManualKeys( _
         ByVal drRow As clsRalbetoDrSpecie)
         Try
-            Const strSql As String = "INSERT INTO [Specie] " & _
+            Const strSql As String = "SET IDENTITY_INSERT [Specie] ON; INSERT INTO [Specie] " & _
                 "([SpecieCode], [SpecieDescription], [SpecieActive]) " & _
-                "VALUES (@SpecieCode, @SpecieDescription, @SpecieActive)"
+                "VALUES (@SpecieCode, @SpecieDescription, @SpecieActive); SET IDENTITY_INSERT [Specie] OFF"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
