@@ -86,11 +86,11 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     Friend Shared Sub Insert(ByVal intStateID As Integer, ByVal strStateName As String)
         Try
             Dim strSQLInsert As String = "" & _
-                "INSERT INTO [State] " & _
+                "SET IDENTITY_INSERT [State] ON; INSERT INTO [State] " & _
                 "([StateID], [StateName]" & _
                 ") VALUES (" & _
                 "@StateID, @StateName" & _
-                ")"
+                "); SET IDENTITY_INSERT [State] OFF"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -168,11 +168,11 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDrState)
         Try
             Dim strSQLInsert As String = "" & _
-                "INSERT INTO [State] " & _
+                "SET IDENTITY_INSERT [State] ON; INSERT INTO [State] " & _
                 "([StateID], [StateName]" & _
                 ") VALUES (" & _
                 "@StateID, @StateName" & _
-                ")"
+                "); SET IDENTITY_INSERT [State] OFF"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
