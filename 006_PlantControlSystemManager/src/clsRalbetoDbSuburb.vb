@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     Friend Shared Sub Insert(ByVal intSuburbID As Integer, ByVal strSuburbName As String, ByVal strSuburbPostcode As String, ByVal strSuburbState As String)
         Try
             ' Build the SQL query.
-            Dim strSql As String = "INSERT INTO [Suburb] ([SuburbID], [SuburbName], [SuburbPostcode], [SuburbState]) VALUES (@SuburbID, @SuburbName, @SuburbPostcode, @SuburbState)"
+            Dim strSql As String = "SET IDENTITY_INSERT [Suburb] ON; INSERT INTO [Suburb] ([SuburbID], [SuburbName], [SuburbPostcode], [SuburbState]) VALUES (@SuburbID, @SuburbName, @SuburbPostcode, @SuburbState); SET IDENTITY_INSERT [Suburb] OFF"
 
             ' Create a connection.
             Using scConn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     Friend Shared Sub InsertManualKeys(ByVal drRow As clsRalbetoDbSuburb.clsRalbetoDrSuburb)
         Try
             ' Build the SQL query.
-            Dim strSql As String = "INSERT INTO [Suburb] ([SuburbID], [SuburbName], [SuburbPostcode], [SuburbState]) VALUES (@SuburbID, @SuburbName, @SuburbPostcode, @SuburbState)"
+            Dim strSql As String = "SET IDENTITY_INSERT [Suburb] ON; INSERT INTO [Suburb] ([SuburbID], [SuburbName], [SuburbPostcode], [SuburbState]) VALUES (@SuburbID, @SuburbName, @SuburbPostcode, @SuburbState); SET IDENTITY_INSERT [Suburb] OFF"
 
             ' Create a connection.
             Using scConn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
