@@ -130,8 +130,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
         Try
 
             Dim strSql As String = _
-                               "INSERT INTO [UnitOfMeasure] ([UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive]) " & _
-                               "VALUES (@UnitOfMeasureID, @UnitOfMeasureDescription, @UnitOfMeasureActive)"
+                               "SET IDENTITY_INSERT [UnitOfMeasure] ON; INSERT INTO [UnitOfMeasure] ([UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive]) " & _
+                               "VALUES (@UnitOfMeasureID, @UnitOfMeasureDescription, @UnitOfMeasureActive); SET IDENTITY_INSERT [UnitOfMeasure] OFF"
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -216,8 +216,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
         Try
 
             Dim strSql As String = _
-                               "INSERT INTO [UnitOfMeasure] ([UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive]) " & _
-                               "VALUES (@UnitOfMeasureID, @UnitOfMeasureDescription, @UnitOfMeasureActive)"
+                               "SET IDENTITY_INSERT [UnitOfMeasure] ON; INSERT INTO [UnitOfMeasure] ([UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive]) " & _
+                               "VALUES (@UnitOfMeasureID, @UnitOfMeasureDescription, @UnitOfMeasureActive); SET IDENTITY_INSERT [UnitOfMeasure] OFF"
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -459,7 +459,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
         Try
 
             ' The explicit key needs IDENTITY_INSERT ON in the caller's session, as in the other
-            ' keyed inserts. Setting it within the same transaction keeps it in the same session.
+            ' keyed inserts on a caller's connection. Setting it within the same transaction keeps
+            ' it in the same session.
             Dim strSql As String = _
                                "INSERT INTO [UnitOfMeasure] ([UnitOfMeasureID], [UnitOfMeasureDescription], [UnitOfMeasureActive]) " & _
                                "VALUES (@UnitOfMeasureID, @UnitOfMeasureDescription, @UnitOfMeasureActive)"
