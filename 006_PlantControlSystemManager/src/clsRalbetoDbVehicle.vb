@@ -94,12 +94,12 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
 
   ''' <summary>
-  ''' This inserts a caller-chosen VehicleID. The IDENTITY_INSERT and duplicate-key rules of
-  ''' InsertManualKeys apply here as well.
+  ''' This inserts a caller-chosen VehicleID, with IDENTITY_INSERT switched on around the insert
+  ''' as in InsertManualKeys. The duplicate-key rule of InsertManualKeys applies here as well.
   ''' </summary>
   Friend Shared Sub Insert (ByVal intVehicleID As Integer, ByVal strCarPlate As String, ByVal strVehicleModel As String, ByVal strVehicleNote As String, ByVal blnVehicleInactive As Boolean, ByVal intVehicleCapacity As Integer?, ByVal blnModified As Boolean)
     Try
-      Dim strSql As String = "INSERT INTO [Vehicle] ([VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified]) VALUES (@VehicleID, @CarPlate, @VehicleModel, @VehicleNote, @VehicleInactive, @VehicleCapacity, @Modified)"
+      Dim strSql As String = "SET IDENTITY_INSERT [Vehicle] ON; INSERT INTO [Vehicle] ([VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified]) VALUES (@VehicleID, @CarPlate, @VehicleModel, @VehicleNote, @VehicleInactive, @VehicleCapacity, @Modified); SET IDENTITY_INSERT [Vehicle] OFF"
       Using scConn As New SqlConnection (Connection.RalbetoConnectionString)
         scConn.Open
         Using sc As New SqlCommand (strSql, scConn)
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
   Friend Shared Sub InsertManualKeys (drRow As clsRalbetoDrVehicle)
     Try
-      Dim strSql As String = "INSERT INTO [Vehicle] ([VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified]) VALUES (@VehicleID, @CarPlate, @VehicleModel, @VehicleNote, @VehicleInactive, @VehicleCapacity, @Modified)"
+      Dim strSql As String = "SET IDENTITY_INSERT [Vehicle] ON; INSERT INTO [Vehicle] ([VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified]) VALUES (@VehicleID, @CarPlate, @VehicleModel, @VehicleNote, @VehicleInactive, @VehicleCapacity, @Modified); SET IDENTITY_INSERT [Vehicle] OFF"
       Using scConn As New SqlConnection (Connection.RalbetoConnectionString)
         scConn.Open
         Using sc As New SqlCommand (strSql, scConn)
@@ -222,8 +222,8 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
 
   ''' <summary>
-  ''' This inserts an explicit VehicleID on a caller-owned open connection. The IDENTITY_INSERT rule
-  ''' of InsertManualKeys applies.
+  ''' This inserts an explicit VehicleID on a caller-owned open connection, on which the caller
+  ''' must have IDENTITY_INSERT on for [Vehicle].
   ''' </summary>
   Friend Shared Sub Insert (scConnection As SqlConnection, ByVal intVehicleID As Integer, ByVal strCarPlate As String, ByVal strVehicleModel As String, ByVal strVehicleNote As String, ByVal blnVehicleInactive As Boolean, ByVal intVehicleCapacity As Integer?, ByVal blnModified As Boolean)
     Try
@@ -278,8 +278,8 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
   End Sub
 
   ''' <summary>
-  ''' This does the same as InsertManualKeys on a caller-owned open connection. The same
-  ''' IDENTITY_INSERT rule applies.
+  ''' This does the same as InsertManualKeys on a caller-owned open connection, on which the
+  ''' caller must have IDENTITY_INSERT on for [Vehicle].
   ''' </summary>
   Friend Shared Sub InsertManualKeys (scConnection As SqlConnection, drRow As clsRalbetoDrVehicle)
     Try
