@@ -5,12 +5,13 @@ Partial Friend NotInheritable Class clsDbSalesShift
 
     ''' <summary>
     ''' Guards the text that is spliced after ORDER BY, since a sort expression cannot be sent
-    ''' as a SqlParameter. Only word characters, whitespace, square brackets, dots and commas
-    ''' are accepted. For example, "[fldSalesShiftOpenDate] DESC, fldSalesShiftID" passes, while
+    ''' as a SqlParameter. Only a comma-separated list of names, each optionally bracketed,
+    ''' dotted and followed by ASC or DESC, is accepted. For example,
+    ''' "[fldSalesShiftOpenDate] DESC, fldSalesShiftID" passes, while
     ''' anything containing a quote, semicolon, hyphen or parenthesis is rejected.
     ''' </summary>
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing and the empty string skip the pattern test and are returned unchanged.
+        ' Nothing and the empty string skip the pattern test and leave the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller invokes this inside its own Try block, so this ArgumentException
             ' reaches the caller wrapped in an ApplicationException, with the original as
