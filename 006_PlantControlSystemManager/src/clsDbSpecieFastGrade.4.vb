@@ -12,9 +12,10 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     ''' </summary>
     ''' <param name="strOrderBy"> The comma delimited list of columns. </param>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
-        ' Only letters, digits, underscores, whitespace, square brackets, commas and dots pass. So
-        ' "[fldGradeCode] DESC, fldSpecieCode" is accepted, while quotes, semicolons, dashes and
-        ' parentheses are rejected. A Nothing value is let through without being checked.
+        ' Each comma separated item must be one column name, plain, dotted or in square brackets,
+        ' optionally followed by ASC or DESC. So "[fldGradeCode] DESC, fldSpecieCode" is
+        ' accepted, while other words, quotes, semicolons, dashes and parentheses are rejected. A
+        ' Nothing value is let through without being checked.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This is thrown inside the callers' Try blocks, so callers receive it wrapped in that
             ' method's own ApplicationException.
