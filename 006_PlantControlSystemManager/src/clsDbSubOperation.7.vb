@@ -3,9 +3,10 @@ Partial Friend NotInheritable Class clsDbSubOperation
   'Only allows column names, brackets, commas, dots and ASC/DESC keywords in a sort expression
   Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
 
-    ' Allows letters, digits, underscore, whitespace, square brackets, commas and dots, and
-    ' nothing else, so "[fldSubOperationDate] DESC, fldSubOperationID" passes while quotes,
-    ' semicolons, parentheses and dashes are rejected. Nothing skips the test altogether.
+    ' Allows only a comma-separated list of column names, each optionally bracketed or dotted and
+    ' optionally followed by ASC or DESC, so "[fldSubOperationDate] DESC, fldSubOperationID" passes
+    ' while quotes, semicolons, parentheses, dashes and other words are rejected. Nothing skips the
+    ' test altogether.
     If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
