@@ -15,11 +15,10 @@ Partial Friend NotInheritable Class clsDbSupplier
 #End Region
 
     ''' <summary>
-    ''' Accepts only word characters, whitespace, square brackets, commas and periods, so a sort
-    ''' such as "[fldSupplierName] DESC, fldSupplierCity" passes and anything with quotes,
-    ''' semicolons, dashes or parentheses is rejected. Nothing and an empty string both pass, so
-    ''' callers must still supply a non-empty expression; otherwise the server rejects the
-    ''' trailing ORDER BY and the error arrives wrapped.
+    ''' Accepts only a comma-separated list of plain, dotted or bracketed column names, each
+    ''' optionally followed by ASC or DESC, so a sort such as "[fldSupplierName] DESC,
+    ''' fldSupplierCity" passes and anything else is rejected. Nothing and an empty string both
+    ''' pass and leave the rows unsorted.
     ''' </summary>
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
         Return Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
