@@ -1173,14 +1173,15 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' </summary>
     ''' <param name="strOrderBy">A string that specifies the fields used to sort the
     ''' returned records.</param>
-    ''' <returns>The unchanged sort clause.</returns>
+    ''' <returns>The unchanged sort clause, or (SELECT NULL) for a blank one.</returns>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
 
-        ' The pattern admits only word characters, whitespace, square brackets, dots and
-        ' commas. So "[fldSupplierName] DESC, fldSupplierCity" passes, while any clause
+        ' The pattern admits only a comma-separated list of column names, each optionally
+        ' bracketed or dotted and followed by at most one ASC or DESC. So
+        ' "[fldSupplierName] DESC, fldSupplierCity" passes, while any clause
         ' containing a semicolon, quote, parenthesis or hyphen throws before any SQL is built.
-        ' Nothing and an empty string both pass the check. Column names are not checked here,
-        ' so an unknown column also fails only at the server.
+        ' Nothing and an empty string both pass the check and leave the rows unsorted. Column
+        ' names are not checked here, so an unknown column also fails only at the server.
         If strOrderBy IsNot Nothing AndAlso _
             Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
