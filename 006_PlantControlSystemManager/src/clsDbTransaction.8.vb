@@ -602,8 +602,9 @@ Partial Friend NotInheritable Class clsDbTransaction
         ' Null or empty text gives a term that leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 
-        ' \w accepts letters, digits and underscore, so keywords such as ASC and DESC pass as
-        ' words. For example, "[fldTransactionDateTime] DESC, fldTransactionID" passes. Any string
+        ' Each comma-separated item must be one column name, optionally dotted or bracketed, and
+        ' may be followed only by ASC or DESC. For example, "[fldTransactionDateTime] DESC,
+        ' fldTransactionID" passes, and any other words after a column name fail. Any string
         ' with a quote, semicolon, hyphen or parenthesis fails, so functions, literals and comment
         ' markers cannot reach the query. Column names are not checked against the table: an
         ' unknown name passes here and fails at the server.
