@@ -18,10 +18,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
         ' Build the SQL string.
         Try
             ' The ORDER BY text is pasted into the SQL rather than passed as a parameter, so it
-            ' may only contain letters, digits, underscores, whitespace, square brackets, commas
-            ' and periods. "[CompanyTypeDesc] DESC, CompanyTypeID" passes. Nothing, an empty
-            ' string, or text with quotes, semicolons, dashes or parentheses is refused before any
-            ' connection is opened.
+            ' may only be a comma-separated list of column names, plain or in square brackets and
+            ' optionally dotted, each optionally followed by ASC or DESC. "[CompanyTypeDesc] DESC,
+            ' CompanyTypeID" passes. Nothing, an empty string, other words, or text with quotes,
+            ' semicolons, dashes or parentheses is refused before any connection is opened.
             If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This exception is raised inside the Try, so the general Catch below wraps it in
                 ' a second ApplicationException. Callers see the table error message with "Invalid
