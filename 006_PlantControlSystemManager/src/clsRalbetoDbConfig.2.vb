@@ -529,12 +529,11 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
   End Function
 #End Region
 
-	'Allows only column names, brackets, dots, commas and white space in an ORDER BY list.
+	'Allows only comma-separated column names, each optionally followed by ASC or DESC, in an ORDER BY list.
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-		' \w covers letters, digits and underscore, so ASC and DESC pass. Quotes, semicolons,
-		' parentheses and hyphens fail. Nothing and "" both throw, because + needs at least one
-		' character. A value of only spaces passes here and is rejected by the server as an
-		' incomplete ORDER BY.
+		' \w covers letters, digits and underscore in names; only ASC or DESC may follow a name.
+		' Quotes, semicolons, parentheses and hyphens fail. Nothing, "" and a value of only
+		' spaces all throw, because each item needs a column name.
 		If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
