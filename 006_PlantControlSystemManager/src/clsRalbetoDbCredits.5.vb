@@ -913,7 +913,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 
     ''' <summary>
     ''' Returns the whole table in a new dataset, sorted by the checked ORDER BY text. An empty or
-    ''' Nothing sort fails at the server, as in GetDataTableSort.
+    ''' Nothing sort leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsCredits
 
@@ -1011,10 +1011,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 
     ' Allow only column names, brackets, commas, dots and sort keywords in an order by clause
     Private Shared Function CheckCreditsOrderBy(ByVal strOrderBy As String) As String
-        ' Only word characters, whitespace, square brackets, commas and dots pass.
+        ' Only a comma separated list of column names, each optionally bracketed or dot
+        ' qualified and followed by an optional ASC or DESC, passes.
         ' "[RequestedDate] DESC, CreditID" is accepted, while any text with parentheses, quotes,
         ' semicolons or hyphens is rejected. Nothing and the empty string skip or match the test
-        ' and are returned unchanged.
+        ' and leave the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Thrown before any SQL runs, but the calling method's Try block wraps it again in its
             ' own "Error retrieving data" exception.
