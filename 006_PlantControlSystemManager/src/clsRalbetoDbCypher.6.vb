@@ -1033,12 +1033,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 	''' <param name="strOrderBy">ORDER BY clause.</param>
 	''' <exception cref="System.ApplicationException">Thrown if the clause holds any other character.</exception>
 	Private Shared Function SafeCypherOrderBy(ByVal strOrderBy As String) As String
-		' Null or empty text gives a term that leaves the rows unsorted.
-		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
-		' \w takes letters, digits and underscore; \s takes any white space; [ ] . and , are also
-		' allowed. Example: "[CyhperType] DESC, Id" passes, but "LEN(CyhperType)" fails on the
-		' parentheses. Quotes, semicolons and hyphens also fail, so the text cannot end the
-		' statement or open a string or comment.
+		' Null, empty or blank text gives a term that leaves the rows unsorted.
+		If String.IsNullOrWhiteSpace(strOrderBy) Then Return "(SELECT NULL)"
+		' Each comma-separated item is a column name, plain or in brackets, optionally dotted,
+		' followed by an optional ASC or DESC. Example: "[CyhperType] DESC, Id" passes, but
+		' "LEN(CyhperType)" fails on the parentheses. Quotes, semicolons and hyphens also fail, so
+		' the text cannot end the statement or open a string or comment.
 		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			' Raised inside the callers' Try blocks, so it reaches them wrapped in their
 			' ApplicationException, with this one as InnerException.
