@@ -78,8 +78,9 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         Try
             Const strSQLbase As String = _
                 "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] ORDER BY "
-            ' The sort clause is appended exactly as given and must be a valid column list.
-            Dim strSQL As String = strSQLbase & strOrderBy
+            ' The sort clause is appended exactly as given and must be a valid column list; an
+            ' empty one leaves the rows unsorted.
+            Dim strSQL As String = strSQLbase & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
