@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             'prepare command string
             strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " _
-                & strOrderBy
+                & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
