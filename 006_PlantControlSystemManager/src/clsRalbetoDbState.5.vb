@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
             ' strOrderBy is appended as it stands and must be a valid sort list such as
             ' "[StateName] DESC".
-            Using cmData As New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection, stTransaction)
+            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
                     Dim dtReturn As New clsRalbetoDtState
@@ -330,8 +330,8 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             Const strSQL As String = "SELECT [StateID], [StateName] FROM [State] WHERE [StateID] = @StateID ORDER BY "
 
             ' strOrderBy follows the StateID filter and is appended as it stands. It must be a
-            ' valid sort list, and an empty string makes the query fail.
-            Using cmData As New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection, stTransaction)
+            ' valid sort list, and an empty string leaves the rows unsorted.
+            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddWithValue("@StateID", intStateID)
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
@@ -384,8 +384,8 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             Const strSQL As String = "SELECT [StateID], [StateName] FROM [State] ORDER BY "
 
             ' strOrderBy is appended as it stands and must be a valid sort list. An empty string
-            ' makes the query fail.
-            Using cmData As New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection, stTransaction)
+            ' leaves the rows unsorted.
+            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
                     Dim dsReturn As New clsRalbetoDsState
