@@ -13,9 +13,9 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 		' Only letters, digits, underscores, whitespace, square brackets, commas and dots pass,
 		' because this text is pasted into the SQL rather than sent as a parameter.
 		' "[fldTransactionPCName] DESC, fldTransactionPC" passes; text holding a semicolon, quote,
-		' dash or parenthesis throws below.
+		' dash or parenthesis throws below. Nothing or blank text leaves the rows unsorted.
 		If strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-			Return strOrderBy
+			Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 		End If
 		Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 	End Function
