@@ -629,8 +629,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
     Try
       ' The sort string is validated before the connection opens, so an empty or invalid string
-      ' fails without touching the database. Nothing still produces a bare "ORDER BY", which the
-      ' server rejects after connecting.
+      ' fails without touching the database. Nothing leaves the rows unsorted.
       strSql = "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] FROM [TransactionState] ORDER BY " & CheckTransactionStateOrderBy(strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -1088,15 +1087,14 @@ Partial Friend NotInheritable Class clsDbTransactionState
   '
   '   Parameters:                    strOrderBy        Comma delimited string for sorting
   '
-  '   Returns:                       The unchanged sort string
+  '   Returns:                       The unchanged sort string, or (SELECT NULL) for Nothing
   ' **********************************************************************************************
   Private Shared Function CheckTransactionStateOrderBy(ByVal strOrderBy As String) As String
 
-    ' Nothing is handed back unchanged, which leaves the statement ending in a bare "ORDER BY "
-    ' that the server rejects. An empty string fails the pattern below instead. Every sort variant
-    ' therefore needs a non-empty sort string.
+    ' Nothing is not checked and leaves the rows unsorted. An empty string fails the pattern
+    ' below instead.
     If strOrderBy Is Nothing Then
-      Return strOrderBy
+      Return "(SELECT NULL)"
     End If
 
     ' The string is returned as given, not rebuilt from the parts, so it goes into the SQL
