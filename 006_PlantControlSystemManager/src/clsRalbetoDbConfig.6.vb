@@ -8,13 +8,13 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ''' </summary>
     ''' <param name="strOrderBy">The sort expression.</param>
     Private Shared Function CheckConfigOrderBy(ByVal strOrderBy As String) As String
-        ' A null or empty expression is returned unchanged. Otherwise every character must be a
-        ' word character, whitespace, comma, dot or square bracket. For example, "[fldConfigKey]
-        ' DESC, fldConfigValue" passes, while "fldConfigKey; x" fails on the semicolon. Only the
-        ' characters are checked, not whether the names are columns of Config, so an unknown
-        ' column is reported by the server when the query runs.
+        ' A null or empty expression leaves the rows unsorted. Otherwise it must be a
+        ' comma-separated list of column names, each optionally followed by ASC or DESC. For
+        ' example, "[fldConfigKey] DESC, fldConfigValue" passes, while "fldConfigKey; x" fails. The
+        ' names are not checked against the columns of Config, so an unknown column is reported
+        ' by the server when the query runs.
         If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-            Return strOrderBy
+            Return If(String.IsNullOrEmpty(strOrderBy), "(SELECT NULL)", strOrderBy)
         End If
         ' The overloads in this file call this inside their Try blocks, so their callers receive
         ' this ArgumentException as the InnerException of an ApplicationException.
