@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             ' For strOrderBy "ExceptionStartDate DESC" the statement ends "... AND [CompanyID] =
             ' @CompanyID ORDER BY ExceptionStartDate DESC".
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " _
-            & strOrderBy
+            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -132,12 +132,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
         Try
 
             ' Same ORDER BY rule as GetDataTableSort: Nothing is rejected, and an empty string
-            ' passes but fails at the server.
+            ' leaves the rows unsorted.
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " _
-            & strOrderBy
+            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             End If
             ' Example: strOrderBy "CompanyID, ProductID" with one parameter "@ProductID" gives
             ' "... WHERE [ProductID] = @ProductID ORDER BY CompanyID, ProductID".
-            strSQL = String.Concat(strSQL, " ORDER BY ", strOrderBy)
+            strSQL = String.Concat(strSQL, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' execute
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL = String.Concat(strSQL, " ORDER BY ", strOrderBy)
+            strSQL = String.Concat(strSQL, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             ' execute
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " _
-            & strOrderBy
+            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
