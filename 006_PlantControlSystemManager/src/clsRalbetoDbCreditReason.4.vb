@@ -1039,8 +1039,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
         ' The text is returned exactly as given, with no brackets or quoting added. An empty
-        ' string or Nothing also passes.
-        Return strOrderBy
+        ' string or Nothing also passes and leaves the rows unsorted.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
