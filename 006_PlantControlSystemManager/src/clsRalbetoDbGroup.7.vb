@@ -692,11 +692,11 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     ''' Checks that a sort expression holds only column names, each optionally followed by ASC or DESC.
     ''' </summary>
     ''' <param name="strOrderBy">Comma separated list of field names to sort by</param>
-    ''' <returns>The unchanged sort expression</returns>
+    ''' <returns>The unchanged sort expression, or (SELECT NULL) for Nothing</returns>
     Private Shared Function ValidateGroupOrderBy(ByVal strOrderBy As String) As String
         Dim strItem As String
-        ' Nothing is passed back as it is, without being checked.
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' Nothing is not checked and leaves the rows unsorted.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         For Each strItem In strOrderBy.Split(","c)
             ' Each comma-separated item must be one column name, bare or in brackets and
             ' optionally dotted, followed by an optional ASC or DESC in any case. "GroupName DESC,
