@@ -949,14 +949,14 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
         ' The pattern allows word characters, square brackets, whitespace, commas and dots.
         ' "[ProductType] DESC, ProductTypeID" passes, while quotes, semicolons, hyphens and
-        ' parentheses are rejected. Nothing and an empty string pass the check and are returned
-        ' unchanged.
+        ' parentheses are rejected. Nothing and an empty string pass the check and leave the rows
+        ' unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try block, so this exception reaches the caller's
             ' caller wrapped in a second ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return strOrderBy
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 #End Region
 
