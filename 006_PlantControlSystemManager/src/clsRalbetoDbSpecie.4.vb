@@ -541,8 +541,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 
     ' Allows only column names, brackets, dots, commas, spaces and ASC/DESC in a sort clause
     Private Shared Function CheckSpecieOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy Is Nothing Then
-            Return strOrderBy
+        ' Nothing or blank text leaves the rows unsorted.
+        If String.IsNullOrWhiteSpace(strOrderBy) Then
+            Return "(SELECT NULL)"
         End If
         ' The pattern permits only word characters, square brackets, whitespace, commas and dots,
         ' and ASC and DESC pass as ordinary words. For example, "[SpecieDescription] DESC,
