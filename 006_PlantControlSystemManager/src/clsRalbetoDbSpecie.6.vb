@@ -995,12 +995,12 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 	''' Checks that a sort expression holds only column names, brackets, commas and sort directions.
 	'''</summary>
 	''' <param name="strOrderBy">Order by sort expression.</param>
-	''' <returns>The unchanged sort expression.</returns>
+	''' <returns>The unchanged sort expression, or (SELECT NULL) for an empty one.</returns>
 	Private Shared Function SafeSpecieOrderBy(ByVal strOrderBy As String) As String
 
-		' Nothing and empty strings skip the pattern check and come back as they were.
+		' Nothing and empty strings skip the pattern check and leave the rows unsorted.
 		If (String.IsNullOrEmpty(strOrderBy)) Then
-			Return strOrderBy
+			Return "(SELECT NULL)"
 		End If
 		' The pattern allows only letters, digits, underscore, whitespace, square brackets,
 		' periods and commas. "[SpecieDescription] DESC, SpecieCode" passes. Anything with a
