@@ -454,9 +454,9 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
   ''' <summary>Accepts an ORDER BY clause only if it consists of known THISORDER field names, each optionally followed by "ASC" or "DESC".</summary>
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    ' Nothing is returned as it came in; only a non-null clause goes through the checks below.
+    ' Nothing leaves the rows unsorted; only a non-null clause goes through the checks below.
     If strOrderBy Is Nothing Then
-      Return strOrderBy
+      Return "(SELECT NULL)"
     End If
     ' Each comma-separated item is checked on its own, so an empty string, a leading or trailing
     ' comma, or ",," gives an empty item and is rejected. For example, "bfqty DESC, [wqty]"
