@@ -861,21 +861,16 @@ Partial Friend NotInheritable Class clsDbServiceTasks
     '''</summary>
     Private Shared Function CheckOrderBy(strOrderBy As String) As String
 
-        ' Nothing and "" skip the loop and come back unchanged.
-        If strOrderBy IsNot Nothing Then
-            For Each chrChar As Char In strOrderBy
-                ' Example: "[fldServiceTasksPriority] DESC, fldServiceTasksID" passes because it
-                ' holds only letters, digits, spaces, brackets and a comma. Text containing ';', a
-                ' quote, '-', '(' or '@' is rejected. Char.IsLetterOrDigit also accepts non-ASCII
-                ' letters and digits.
-                If Not (Char.IsLetterOrDigit(chrChar) OrElse Char.IsWhiteSpace(chrChar) OrElse ",_[].".IndexOf(chrChar) >= 0) Then
-                    Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-                End If
-            Next
+        ' Nothing and "" skip the check and leave the rows unsorted.
+        ' Example: "[fldServiceTasksPriority] DESC, fldServiceTasksID" passes because it is a
+        ' list of column names, each optionally followed by ASC or DESC. Text containing ';', a
+        ' quote, '-', '(', '@' or other words is rejected.
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 
-        ' Returned unmodified, neither trimmed nor quoted. Keywords and column names are not
-        ' checked here and are left for the server to accept or reject.
+        ' Returned unmodified, neither trimmed nor quoted. Column names are not checked here and
+        ' are left for the server to accept or reject.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
