@@ -445,20 +445,18 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
     ''' <summary>
     ''' strOrderBy is appended to the SQL text as is, since ORDER BY cannot be sent as a parameter.
-    ''' The character check limits it to letters, digits, space, comma, underscore, square brackets
-    ''' and dot. For example, "[OrderID] DESC, ProductID" passes, while any quote, semicolon, hyphen
-    ''' or parenthesis is refused.
+    ''' The check limits it to a comma-separated list of column names, each optionally followed by
+    ''' ASC or DESC. For example, "[OrderID] DESC, ProductID" passes, while any other word, quote,
+    ''' semicolon, hyphen or parenthesis is refused.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtOrdersDetails
         Dim dtReturn As clsRalbetoDtOrdersDetails
         Try
-            For Each chrOrderBy As Char In If(strOrderBy, String.Empty)
-                If Not (Char.IsLetterOrDigit(chrOrderBy) OrElse " ,_[].".IndexOf(chrOrderBy) >= 0) Then
-                    ' This ArgumentException is caught below and reaches the caller wrapped in an
-                    ' ApplicationException, with the ArgumentException as InnerException.
-                    Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
-                End If
-            Next
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                ' This ArgumentException is caught below and reaches the caller wrapped in an
+                ' ApplicationException, with the ArgumentException as InnerException.
+                Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            End If
             Dim strCommand As String = "SELECT [OrderID], [ProductID]" _
                         & ", [OrderItemType], [ItemUnitPrice]" _
                         & ", [ItemQuantity], [OrderItemWeight]" _
