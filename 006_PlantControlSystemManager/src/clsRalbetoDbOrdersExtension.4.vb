@@ -16,21 +16,15 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
     ''' Checks that a sort expression holds only column names, separators and sort keywords.
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing is returned unchanged and skips the loop. An empty or whitespace-only string
-        ' also passes, because it holds no rejected character.
-        If strOrderBy IsNot Nothing Then
-            For Each c As Char In strOrderBy
-                ' Only letters, digits, whitespace and the characters _ , . [ ] are allowed. So
-                ' "[OrderID] DESC, OrderSource ASC" passes, and any quote, semicolon, dash or
-                ' parenthesis throws. This string is pasted into the SQL text as is, and this
-                ' check is the only test it gets before that.
-                If Not (Char.IsLetterOrDigit(c) OrElse Char.IsWhiteSpace(c) OrElse "_,.[]".IndexOf(c) >= 0) Then
-                    ' Callers call this inside their own Try, so this exception reaches their
-                    ' caller wrapped in a second ApplicationException that carries the retrieval
-                    ' message.
-                    Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
-                End If
-            Next c
+        ' Nothing skips the check; Nothing, an empty or a whitespace-only string leaves the rows
+        ' unsorted. Only a comma-separated list of column names, each optionally followed by ASC
+        ' or DESC, is allowed. So "[OrderID] DESC, OrderSource ASC" passes, and any other word,
+        ' quote, semicolon, dash or parenthesis throws. This string is pasted into the SQL text
+        ' as is, and this check is the only test it gets before that.
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            ' Callers call this inside their own Try, so this exception reaches their caller
+            ' wrapped in a second ApplicationException that carries the retrieval message.
+            Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
         End If
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function 'ValidateOrderBy
