@@ -529,21 +529,16 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
     ' Allow only column names, brackets, dots, commas and spaces in a sort expression.
     Private Shared Function CheckOrdersLocationOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy IsNot Nothing Then
-            For Each chrChar As Char In strOrderBy
-                ' Semicolons, quotes, dashes, parentheses and '@' are rejected, so the appended
-                ' text cannot end the statement, open a comment or name a variable. ASC and DESC
-                ' pass because they are letters. For example, "[OrdersLocationDescription] DESC,
-                ' OrdersLocationID" is accepted. Char.IsLetterOrDigit also accepts non-ASCII
-                ' letters and digits.
-                If Not (Char.IsLetterOrDigit(chrChar) OrElse "[]_., ".IndexOf(chrChar) >= 0) Then
-                    ' Every caller runs this check inside its Try block, so callers see this error
-                    ' wrapped in an ApplicationException.
-                    Throw New System.ArgumentException("Invalid character in sort expression: " & strOrderBy)
-                End If
-            Next
+        ' Only column names, each optionally followed by ASC or DESC, separated by commas pass;
+        ' semicolons, quotes, dashes, parentheses, '@' and other words are rejected, so the
+        ' appended text cannot end the statement, open a comment or name a variable. For example,
+        ' "[OrdersLocationDescription] DESC, OrdersLocationID" is accepted.
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            ' Every caller runs this check inside its Try block, so callers see this error
+            ' wrapped in an ApplicationException.
+            Throw New System.ArgumentException("Invalid character in sort expression: " & strOrderBy)
         End If
-        ' Nothing and an empty string are returned unchanged.
+        ' Nothing and an empty string leave the rows unsorted.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
