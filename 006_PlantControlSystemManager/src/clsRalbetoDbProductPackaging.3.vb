@@ -11,19 +11,18 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     ''' <param name="strOrderBy">The ORDER BY clause to check.</param>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
 
-        ' Nothing and an empty string both pass this check. Callers must pass a non-empty clause.
+        ' Nothing and an empty string both pass this check and leave the rows unsorted.
         If strOrderBy Is Nothing Then Return
 
-        For Each chrChar As Char In strOrderBy
-            ' Words are not checked against a keyword list, so any word passes here and an unknown
-            ' column fails only on the server. Quotes, semicolons, parentheses, hyphens and '@'
-            ' are rejected, so the clause cannot hold string literals, SQL comments, function
-            ' calls or parameter references. Example: "[ProductPackaging] DESC,
-            ' ProductPackagingID" passes, but "LEN(ProductPackaging)" throws on '('.
-            If Not (Char.IsLetterOrDigit(chrChar) OrElse Char.IsWhiteSpace(chrChar) OrElse "_[],.".IndexOf(chrChar) >= 0) Then
-                Throw New ArgumentException("Invalid character in ORDER BY clause: " & strOrderBy)
-            End If
-        Next
+        ' Each comma-separated item must be one column name, optionally followed by ASC or DESC.
+        ' Column names are not checked against the table, so an unknown column fails only on the
+        ' server. Other words, quotes, semicolons, parentheses, hyphens and '@' are rejected, so
+        ' the clause cannot hold a further statement, string literals, SQL comments, function
+        ' calls or parameter references. Example: "[ProductPackaging] DESC,
+        ' ProductPackagingID" passes, but "LEN(ProductPackaging)" throws.
+        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Throw New ArgumentException("Invalid character in ORDER BY clause: " & strOrderBy)
+        End If
 
     End Sub
 
