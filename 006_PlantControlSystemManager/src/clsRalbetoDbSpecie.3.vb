@@ -872,17 +872,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing passes the check without any test; the caller's text is used as it is.
         If strOrderBy Is Nothing Then Exit Sub
-        For Each chrOrderBy As Char In strOrderBy
-            ' Allowed characters are letters, digits, any whitespace, and the characters _ [ ] .
-            ' and ,. Char.IsLetterOrDigit also accepts non-ASCII letters, and IsWhiteSpace accepts
-            ' tabs and line breaks. Quotes, semicolons, dashes and parentheses fail, so
-            ' "SpecieCode DESC" passes and "SpecieCode--" does not.
-            If Not (Char.IsLetterOrDigit(chrOrderBy) OrElse Char.IsWhiteSpace(chrOrderBy) OrElse "_[].,".IndexOf(chrOrderBy) >= 0) Then
-                ' The whole clause is put in the message, so the caller can see which sort text
-                ' was refused.
-                Throw New ApplicationException("Invalid character in ORDER BY clause: " & strOrderBy)
-            End If
-        Next
+        ' Each comma-separated item must be one column name, optionally followed by ASC or DESC.
+        ' Other words, quotes, semicolons, dashes and parentheses fail, so "SpecieCode DESC"
+        ' passes and "SpecieCode--" does not.
+        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            ' The whole clause is put in the message, so the caller can see which sort text
+            ' was refused.
+            Throw New ApplicationException("Invalid character in ORDER BY clause: " & strOrderBy)
+        End If
     End Sub
 
 End Class
