@@ -866,20 +866,15 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 
     ' Allows only column names, brackets, commas, dots, underscores and spaces (e.g. "[SpecieDescription] DESC")
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        ' Nothing and empty both return True. The check looks only at characters, not at whether
-        ' the words are real columns or valid ordering syntax. Such errors fail on the server and
-        ' come back wrapped in the callers' ApplicationException.
+        ' Nothing and empty both return True. The check looks at the ordering syntax, a list of
+        ' column names each with an optional ASC or DESC, not at whether the words are real
+        ' columns. Such errors fail on the server and come back wrapped in the callers'
+        ' ApplicationException.
         If String.IsNullOrEmpty(strOrderBy) Then
             Return True
         End If
-        For Each chCurrent As Char In strOrderBy
-            ' Quotes, semicolons, hyphens, parentheses and all other symbols are rejected.
-            ' Char.IsLetterOrDigit accepts letters and digits of any script, not only ASCII.
-            If Not (Char.IsLetterOrDigit(chCurrent) OrElse Char.IsWhiteSpace(chCurrent) OrElse "[],_.".IndexOf(chCurrent) >= 0) Then
-                Return False
-            End If
-        Next
-        Return True
+        ' Quotes, semicolons, hyphens, parentheses, all other symbols and other words are rejected.
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 End Class
