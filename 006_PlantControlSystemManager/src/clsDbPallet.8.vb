@@ -620,16 +620,18 @@ Partial Friend NotInheritable Class clsDbPallet
     '    *************************************************************************************
     Private Shared Function ValidateOrderBy(strOrderBy As String) As String
 
-        ' Only word characters, whitespace, square brackets, commas and periods pass, so
-        ' "[fldPalletDateTime] DESC, fldPalletID" is accepted while any quote, semicolon, dash or
-        ' parenthesis throws. That error reaches the caller wrapped in ApplicationException.
+        ' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
+        ' passes, so "[fldPalletDateTime] DESC, fldPalletID" is accepted while any quote,
+        ' semicolon, dash, parenthesis or further word throws. That error reaches the caller
+        ' wrapped in ApplicationException.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort clause: " & strOrderBy)
         End If
 
         ' The clause is returned exactly as given, not quoted or rebuilt. A name that passes the
-        ' pattern but is not a Pallet column still reaches the server and fails there.
-        Return strOrderBy
+        ' pattern but is not a Pallet column still reaches the server and fails there. Nothing or
+        ' an empty clause gives a term that leaves the rows unsorted.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
 
