@@ -9,17 +9,18 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     ''' <summary>
     ''' Checks a caller-supplied sort expression before it is appended after " ORDER BY ". It
-    ''' returns the input unchanged when it passes the pattern.
+    ''' returns the input unchanged when it passes the pattern, and a term that leaves the rows
+    ''' unsorted for Nothing or an empty expression.
     ''' </summary>
     Private Shared Function ValidatePosSafeDropOrderBy(ByVal strOrderBy As String) As String
-        ' Allows only letters, digits, underscore, whitespace, square brackets, commas and
-        ' periods. "[SafeDropDate] DESC, [SafeDropAmount]" passes, while anything with quotes,
-        ' semicolons, parentheses or dashes throws. The value is then pasted into the SQL text,
-        ' because ORDER BY cannot take a parameter.
+        ' Allows only a comma-separated list of column names, each optionally followed by ASC or
+        ' DESC. "[SafeDropDate] DESC, [SafeDropAmount]" passes, while anything with quotes,
+        ' semicolons, parentheses, dashes or further words throws. The value is then pasted into
+        ' the SQL text, because ORDER BY cannot take a parameter.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        ValidatePosSafeDropOrderBy = strOrderBy
+        ValidatePosSafeDropOrderBy = If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
     ''' <summary>
