@@ -713,14 +713,15 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     'Allows only column names, brackets, commas, dots and sort keywords in a sort expression
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only word characters, whitespace, square brackets, commas and
-        ' dots. So "[SafeDropDate] DESC, SafeDropUser" passes, but a quote, semicolon,
-        ' parenthesis or hyphen is refused before any SQL is built. It checks characters only:
-        ' an unknown column name or a stray word passes here and then fails at SQL Server.
+        ' The pattern admits only a comma-separated list of column names, each optionally
+        ' followed by ASC or DESC. So "[SafeDropDate] DESC, SafeDropUser" passes, but a quote,
+        ' semicolon, parenthesis, hyphen or stray word is refused before any SQL is built. An
+        ' unknown column name passes here and then fails at SQL Server.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        ' Nothing or an empty expression gives a term that leaves the rows unsorted.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #End Region
