@@ -745,8 +745,8 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                 strSql += " WHERE " + Join(listWhere.ToArray, " AND ")
             End If
 
-            ' The sort text is validated before being appended. A null or empty clause is returned
-            ' unchanged.
+            ' The sort text is validated before being appended. A null or empty clause becomes a
+            ' term that leaves the rows unsorted.
             strSql += " ORDER BY " + ValidateSortColumns(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
