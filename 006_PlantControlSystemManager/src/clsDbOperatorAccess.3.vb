@@ -125,9 +125,9 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Reached when strOrderBy holds anything other than letters, digits, underscores,
-                ' whitespace, square brackets, commas or dots. "[fldAccessID] DESC,
-                ' fldOperatorCode" passes, but a semicolon, quote, dash or parenthesis fails.
+                ' Reached when strOrderBy is anything but a comma-separated list of column names,
+                ' each optionally followed by ASC or DESC. "[fldAccessID] DESC, fldOperatorCode"
+                ' passes, but a semicolon, quote, dash, parenthesis or further word fails.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -787,8 +787,8 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The same character rule applies as in GetDataSetLikeSort. Nothing or empty
-                ' passes here but leaves the ORDER BY without a column.
+                ' The same rule applies as in GetDataSetLikeSort. Nothing or empty passes here
+                ' and leaves the rows unsorted.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
