@@ -41,9 +41,9 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			' every row is read.
 			If (lst.Count > 0) Then strSql = strSql + " WHERE " + Join(lst.ToArray(), " AND ")
 
-			' The sort expression may hold only word characters, square brackets, dots, commas and
-			' whitespace. So "[SortIndex] DESC, Name" passes, while quotes, semicolons, hyphens or
-			' parentheses throw before any SQL runs.
+			' The sort expression may hold only a comma-separated list of column names, each
+			' optionally followed by ASC or DESC. So "[SortIndex] DESC, Name" passes, while quotes,
+			' semicolons, hyphens, parentheses or further words throw before any SQL runs.
 			If (strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " + strOrderBy)
 			strSql = strSql + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
