@@ -359,10 +359,10 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             Dim strSQL As String
 
-            ' The sort text is pasted into the SQL rather than passed as a parameter, so only word
-            ' characters, whitespace, square brackets, commas and dots are allowed.
-            ' "[fldPricingOtherPenalty] DESC, fldPricingOtherCode" passes, while anything with a
-            ' quote, semicolon, dash or parenthesis is refused.
+            ' The sort text is pasted into the SQL rather than passed as a parameter, so only a
+            ' comma-separated list of column names, each optionally followed by ASC or DESC, is
+            ' allowed. "[fldPricingOtherPenalty] DESC, fldPricingOtherCode" passes, while anything
+            ' with a quote, semicolon, dash, parenthesis or further word is refused.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
@@ -687,8 +687,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                 strSQL += " WHERE " & Join(lststrWhere.ToArray, " AND ")
             End If
 
-            ' Same sort check as the other sorted readers: only word characters, whitespace,
-            ' brackets, commas and dots are accepted.
+            ' Same sort check as the other sorted readers: only a list of column names, each
+            ' optionally followed by ASC or DESC, is accepted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
@@ -944,7 +944,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             Dim strSQL As String
 
             ' The sort text is checked before it is concatenated into the statement. Nothing or an
-            ' empty string passes the check but yields an invalid "ORDER BY" clause.
+            ' empty string passes the check and leaves the rows unsorted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
