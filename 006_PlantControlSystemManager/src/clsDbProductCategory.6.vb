@@ -14,11 +14,10 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ''' <param name="strOrderBy">SQL command ORDER BY clause.</param>
     ''' <returns>True if the clause can be added to the SQL statement.</returns>
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        ' Each character must be a word character (letter, digit or underscore), a square bracket,
-        ' whitespace, a comma or a dot. So "[ProductCategorySortOrder] DESC,
-        ' [fldProductCategoryID]" passes, and any clause with a quote, semicolon, hyphen,
-        ' parenthesis or @ fails. ASC and DESC pass because they are plain letters. Nothing or an
-        ' empty string returns True without the pattern being run.
+        ' The clause must be a comma-separated list of column names, each optionally followed by
+        ' ASC or DESC. So "[ProductCategorySortOrder] DESC, [fldProductCategoryID]" passes, and
+        ' any clause with a quote, semicolon, hyphen, parenthesis, @ or further word fails. Nothing
+        ' or an empty string returns True without the pattern being run.
         Return String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
