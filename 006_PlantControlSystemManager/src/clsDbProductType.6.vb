@@ -12,11 +12,12 @@ Partial Friend NotInheritable Class clsDbProductType
     ''' <param name="strOrderBy">The ORDER BY clause without the ORDER BY command</param>
     ''' <remarks></remarks>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Nothing passes this check without complaint. The pattern allows only word characters,
-        ' whitespace, square brackets, dots and commas, so "[fldProductTypeOrder] DESC,
-        ' fldProductTypeID" passes, while anything with quotes, semicolons, parentheses or hyphens
-        ' is rejected. An empty string also passes. Column names are not checked against the table
-        ' here, so an unknown column still fails later, when the query runs.
+        ' Nothing passes this check without complaint. The pattern allows only a comma-separated
+        ' list of column names, each optionally followed by ASC or DESC, so "[fldProductTypeOrder]
+        ' DESC, fldProductTypeID" passes, while anything with quotes, semicolons, parentheses,
+        ' hyphens or further words is rejected. An empty string also passes. Column names are not
+        ' checked against the table here, so an unknown column still fails later, when the query
+        ' runs.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try block, so the caller receives this
             ' ArgumentException wrapped in an ApplicationException.
