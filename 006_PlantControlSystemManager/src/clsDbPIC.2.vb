@@ -10,9 +10,10 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' Nothing passes unchanged.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Only word characters, square brackets, white space, commas and dots are allowed. For
-        ' example, "[fldPICName] DESC, fldPICCode" passes, while "fldPICName;" or any text
-        ' with a quote or a dash is refused. The empty string also passes.
+        ' Only a comma-separated list of column names, each optionally followed by ASC or DESC, is
+        ' allowed. For example, "[fldPICName] DESC, fldPICCode" passes, while "fldPICName;", a
+        ' further word or any text with a quote or a dash is refused. The empty string also passes
+        ' and, like Nothing, leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso _
                 Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This is raised inside the callers' Try blocks, so callers receive it as the
