@@ -14,10 +14,10 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' <param name="strOrderBy">A Sql ORDER BY condition without the ORDER BY keywords</param>
 	''' <returns>The unchanged <paramref name="strOrderBy"/></returns>
 	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-		' The ORDER BY text is joined straight into the SQL, so only letters, digits, underscores,
-		' square brackets, dots, commas and whitespace get through. "fldPalletDateTime DESC,
-		' [fldPalletID]" passes, and "LEN(fldPalletNote)" fails on the parentheses. Nothing skips
-		' the check and is returned as it is.
+		' The ORDER BY text is joined straight into the SQL, so only a comma-separated list of
+		' column names, each optionally followed by ASC or DESC, gets through. "fldPalletDateTime
+		' DESC, [fldPalletID]" passes, and "LEN(fldPalletNote)" fails on the parentheses. Nothing
+		' skips the check, and it and an empty text give a term that leaves the rows unsorted.
 		If (strOrderBy IsNot Nothing) AndAlso (Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False) Then
 			' Callers build their SQL inside their own Try block, so this exception reaches their
 			' caller wrapped in a second ApplicationException, with this one as the inner
