@@ -695,10 +695,10 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
   ''' Accepts only column names, brackets, commas, dots, spaces and sort directions in a sort expression.
   ''' </summary>
   Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-    ' The pattern admits only letters, digits, underscore, whitespace, square brackets, commas and
-    ' dots, so "[POSMarkdownName] DESC, POSMarkdownID" passes while semicolons, quotes, dashes and
-    ' parentheses throw. ASC and DESC pass as ordinary words. An empty string matches the pattern,
-    ' and Nothing skips the check entirely.
+    ' The pattern admits only a comma-separated list of column names, each optionally followed by
+    ' ASC or DESC, so "[POSMarkdownName] DESC, POSMarkdownID" passes while semicolons, quotes,
+    ' dashes, parentheses and further words throw. An empty string matches the pattern, and
+    ' Nothing skips the check entirely; both leave the rows unsorted.
     If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
     End If
