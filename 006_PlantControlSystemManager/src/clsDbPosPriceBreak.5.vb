@@ -10,9 +10,9 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 	''' </summary>
 	Private Shared Sub ValidateOrderBy(strOrderBy As String)
 
-		' Only word characters, whitespace, square brackets, commas and dots are allowed.
-		' "[StartDate] DESC, [Name]" passes, while any quote, semicolon, parenthesis or hyphen
-		' throws. Nothing skips the check entirely.
+		' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
+		' is allowed. "[StartDate] DESC, [Name]" passes, while any quote, semicolon, parenthesis,
+		' hyphen or further word throws. Nothing skips the check entirely.
 		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 		End If
