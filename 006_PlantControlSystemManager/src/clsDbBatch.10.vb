@@ -37,14 +37,13 @@ Partial Friend NotInheritable Class clsDbBatch
     End Sub
     ''' <summary>
     ''' strOrderBy is appended verbatim after ORDER BY, so it must be a valid column list such as
-    ''' "[fldBatchDate] DESC". An empty string produces invalid SQL and ends in the wrapped
-    ''' exception.
+    ''' "[fldBatchDate] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & strOrderBy, scConnection)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
                 scCommand.CommandTimeout = 30
                 ' Create the DataAdapter service process request and fill the DataSet.
                 Using da As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -266,7 +265,7 @@ Partial Friend NotInheritable Class clsDbBatch
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & strOrderBy, scConnection)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldBatchID", lngfldBatchID)
                 ' Create the DataAdapter service process request and fill the DataSet.
@@ -312,7 +311,7 @@ Partial Friend NotInheritable Class clsDbBatch
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & strOrderBy, scConnection, stTransaction)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 ' Create the DataAdapter service process request and fill the DataSet.
                 Using da As SqlDataAdapter = New SqlDataAdapter(scCommand)
