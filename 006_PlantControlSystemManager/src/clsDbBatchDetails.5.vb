@@ -21,12 +21,13 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
     ''' <summary>
     ''' Runs inside each caller's Try, so the ApplicationException it throws reaches the caller
-    ''' wrapped in a second ApplicationException. Nothing returns without a check. An empty string
-    ''' splits to one empty item with zero parts and throws.
+    ''' wrapped in a second ApplicationException. Nothing returns, without a check, a term that
+    ''' leaves the rows unsorted. An empty string splits to one empty item with zero parts and
+    ''' throws.
     ''' </summary>
     Private Shared Function CheckOrderBy(strOrderBy As String) As String
         ' Accept only a list of this table's columns, each optionally followed by ASC or DESC
-        If strOrderBy Is Nothing Then Return strOrderBy
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
         ' Each comma-separated item is checked on its own. A trailing or doubled comma, as in
         ' "fldSizeID," or "a,,b", yields an item with no parts, which is rejected.
         For Each strItem As String In strOrderBy.Split(","c)
