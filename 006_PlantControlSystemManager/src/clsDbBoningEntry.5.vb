@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntrySize] " _
             & "FROM [BoningEntry] " _
             & "WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " _
-            & strOrderBy
+            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
