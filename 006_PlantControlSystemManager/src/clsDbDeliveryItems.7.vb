@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ValidateOrderBy(strOrderBy)
             ' Appended after the WHERE clause because SQL Server requires ORDER BY to follow it.
             ' The expression was checked just above.
-            sbSQL.AppendFormat(" ORDER BY {0}", strOrderBy)
+            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
             'Add Order By clause
             ValidateOrderBy(strOrderBy)
-            sbSQL.AppendFormat(" ORDER BY {0}", strOrderBy)
+            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
             'Add Order By clause
             ValidateOrderBy(strOrderBy)
-            sbSQL.AppendFormat(" ORDER BY {0}", strOrderBy)
+            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
@@ -774,11 +774,11 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
     ''' </summary>
     ''' <param name="strOrderBy">The column name(s) with which to sort.</param>
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
-        ' Nothing passes this check, and so does an empty or all-whitespace string, because the
-        ' pattern uses *. Only letters, digits, underscore, whitespace, commas, dots and square
-        ' brackets are allowed. "[fldSide] DESC, ID" passes, while any quote, semicolon, hyphen or
-        ' parenthesis makes it throw. Column names are not checked here, so an unknown column
-        ' fails only at the server.
+        ' Nothing passes this check, and so does an empty or all-whitespace string, which leaves
+        ' the rows unsorted. Only a comma-separated list of column names, each optionally followed
+        ' by ASC or DESC, is allowed. "[fldSide] DESC, ID" passes, while any quote, semicolon,
+        ' hyphen, parenthesis or further word makes it throw. Column names are not checked here,
+        ' so an unknown column fails only at the server.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try, so the exception reaches the caller wrapped
             ' again with a "clsDbDeliveryItems.Fill" prefix, and this exception becomes the
