@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 ''' </summary>
 Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
 If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause.")
-Return strOrderBy
+Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 End Function
 
 ''' <summary>
