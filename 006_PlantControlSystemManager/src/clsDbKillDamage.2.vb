@@ -631,13 +631,14 @@ Partial Friend NotInheritable Class clsDbKillDamage
   '** Allows only column names, brackets, ASC/DESC and commas in an ORDER BY clause.
   '** 
   Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
-    ' The pattern accepts only word characters, brackets, dots, whitespace and commas.
-    ' "[fldKillDamageDescription] DESC, fldKillDamageID" passes, while any quote, semicolon,
-    ' parenthesis or hyphen fails. Nothing is rejected too.
+    ' The pattern accepts only a comma-separated list of column names, each optionally followed
+    ' by ASC or DESC. "[fldKillDamageDescription] DESC, fldKillDamageID" passes, while any quote,
+    ' semicolon, parenthesis, hyphen or further word fails. Nothing is rejected too, and an empty
+    ' clause leaves the rows unsorted.
     If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
-    Return strOrderBy
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
   End Function
 
 #End Region ' Methods: GetDataTable()
