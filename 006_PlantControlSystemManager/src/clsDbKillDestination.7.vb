@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
     ''' cannot be passed as a parameter.
     ''' </summary>
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
-        ' Null or empty passes without any check, and the caller still appends it after ORDER BY.
+        ' Null or empty passes without any check, and the caller then leaves the rows unsorted.
         If String.IsNullOrEmpty(strOrderBy) Then
             Return
         End If
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ' as a parameter.
             Using scmdCommand As _
              New SqlCommand( _
-             strSQL & strOrderBy, scConnection)
+             strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
                 ' The timeout is in seconds. Thirty matches SqlCommand's default, so this makes
                 ' the default explicit rather than changing it.
                 scmdCommand.CommandTimeout = 30
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ValidateOrderBy(strOrderBy)
             Const strSQL As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY "
             Using scmdCommand As _
-             New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection)
+             New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
                 scmdCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmdCommand)
                     Dim dsData As New clsDsKillDestination()
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ValidateOrderBy(strOrderBy)
             Const strSQL As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] WHERE [fldKillDestinationID] = @fldKillDestinationID ORDER BY "
             Using scmdCommand As _
-             New SqlClient.SqlCommand(strSQL & strOrderBy, scConnection)
+             New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
                 scmdCommand.CommandTimeout = 30
                 scmdCommand.Parameters.AddWithValue( _
                  "@fldKillDestinationID", lngfldKillDestinationID)
