@@ -109,10 +109,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                                       "FROM [LotSchedule] " & _
                                       "WHERE [fldLotScheduleID] = @fldLotScheduleID ORDER BY "
 
-    ' The pattern admits only letters, digits, underscore, brackets, dots, whitespace and commas.
-    ' "[fldAgentID] DESC, fldProducerID" passes, while "LEN(fldLotScheduleNote)" fails on its
-    ' parentheses. The check sits inside Try, so a rejected string reaches the caller as
-    ' ApplicationException wrapping the ArgumentException.
+    ' The pattern admits only a comma-separated list of column names, each optionally followed
+    ' by ASC or DESC. "[fldAgentID] DESC, fldProducerID" passes, while "LEN(fldLotScheduleNote)"
+    ' fails on its parentheses. The check sits inside Try, so a rejected string reaches the
+    ' caller as ApplicationException wrapping the ArgumentException.
     Try
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
 
       ' For example, "fldLotScheduleKillDate DESC" gives "... = @fldLotScheduleID ORDER BY
       ' fldLotScheduleKillDate DESC".
-      Dim strSql As String = strSqlNoOrderBy & strOrderBy
+      Dim strSql As String = strSqlNoOrderBy & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlCommand(strSql, scConnection)
@@ -802,7 +802,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
-      Dim strSql As String = strSqlNoOrderBy & strOrderBy
+      Dim strSql As String = strSqlNoOrderBy & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
