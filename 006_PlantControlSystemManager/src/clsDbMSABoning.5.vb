@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 ' strOrderBy is joined to the text unchanged. For example,
                 ' "[fldMSABoningGroupDescription]" gives "... FROM [MSABoning] ORDER BY
                 ' [fldMSABoningGroupDescription]".
-                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & strOrderBy, SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
                     ' The timeout is in seconds. A query that runs longer raises a
                     ' SqlException, which the catch wraps like any other failure.
                     SQLCmd.CommandTimeout = 30
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
 
-                Using SQLCmd As New SqlCommand(strSQL & strOrderBy, SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
                     SQLCmd.CommandTimeout = 30
                     SQLCmd.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
 
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
 
-                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & strOrderBy, SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
                     SQLCmd.CommandTimeout = 30
                     Using SQLAdapter As New SqlDataAdapter(SQLCmd)
                         Dim Results As New clsDsMSABoning
