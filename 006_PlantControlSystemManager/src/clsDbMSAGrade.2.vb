@@ -374,10 +374,10 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 	End Function
 
 	''' <summary>
-	''' strOrderBy is pasted into the SQL, so it is first limited to letters, digits, underscores,
-	''' whitespace, brackets, commas and dots. For example, "[fldMSAGradeDescription] DESC,
-	''' fldMSAGradeID" passes, while anything containing quotes, semicolons, dashes or parentheses
-	''' throws.
+	''' strOrderBy is pasted into the SQL, so it is first limited to a comma-separated list of
+	''' column names, each optionally followed by ASC or DESC. For example, "[fldMSAGradeDescription]
+	''' DESC, fldMSAGradeID" passes, while anything containing quotes, semicolons, dashes,
+	''' parentheses or further words throws. An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtMSAGrade
 		Dim dt As clsDtMSAGrade
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 				", [fldMSAGradeDescription]" & _
 				", [fldMSAGradeActive]" & _
 			 " FROM [MSAGrade]" & _
-			 " ORDER BY " & strOrderBy
+			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			' The sort check runs after the filter is built, so a bad parameter name is reported
 			' before a bad sort expression.
 			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 				strSQL &= " WHERE " & Join(aslFields.ToArray(), " AND ")
 			End If
 			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
