@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
                         ' The connection is opened here and disposed by the Using block on every
                         ' path, including when Fill throws. The connection string is read from
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30
@@ -818,7 +818,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
+                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30
