@@ -14,9 +14,9 @@ Partial Friend NotInheritable Class clsDbProcessor
             sbSelect.Append("SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive]")
             sbSelect.Append(" FROM [Processor] ORDER BY ")
             ' strOrderBy is inserted verbatim as the ORDER BY list, for example
-            ' "[fldProcessorName] ASC". It must be a valid column list, because an empty string
-            ' leaves the statement ending in "ORDER BY ".
-            sbSelect.Append(strOrderBy)
+            ' "[fldProcessorName] ASC". It must be a valid column list; an empty string leaves the
+            ' rows unsorted.
+            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString
                 cmdToExecute.CommandType = CommandType.Text
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' ORDER BY must follow the WHERE clause, so it is appended only after all filters have
             ' been added.
             sbSelect.Append(" ORDER BY ")
-            sbSelect.Append(strOrderBy)
+            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' ORDER BY must follow the WHERE clause, so it is appended only after all filters have
             ' been added.
             sbSelect.Append(" ORDER BY ")
-            sbSelect.Append(strOrderBy)
+            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString
