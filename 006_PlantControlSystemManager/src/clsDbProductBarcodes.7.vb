@@ -581,16 +581,17 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
     ' Accepts only column names, brackets, commas, dots and sort keywords in a sort expression
     Private Shared Function ValidatedOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only letters, digits, underscore, whitespace, square brackets, commas
-        ' and dots, so "[fldProductAltSupplier] DESC, fldProductCode" passes, while anything with
-        ' a quote, semicolon, parenthesis or hyphen is rejected.
+        ' The pattern allows only a comma-separated list of column names, each optionally followed
+        ' by ASC or DESC, so "[fldProductAltSupplier] DESC, fldProductCode" passes, while anything
+        ' with a quote, semicolon, parenthesis, hyphen or further word is rejected.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This runs while the SQL text is still being built, so a rejected expression never
             ' reaches the server; the caller's catch wraps this message in its own
             ' ApplicationException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return strOrderBy
+        ' Nothing or an empty expression gives a term that leaves the rows unsorted.
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
