@@ -735,16 +735,17 @@ Partial Friend NotInheritable Class clsDbProductCategory
   ''' --------------------------------------------------------------------------------
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-    ' The pattern allows only letters, digits, underscores, white space, square brackets, commas
-    ' and dots, which covers sort lists such as "[ProductCategorySortOrder] DESC,
-    ' [fldProductCategoryDescription]". A semicolon, quote, parenthesis or hyphen fails the match
-    ' and throws before any SQL is built.
+    ' The pattern allows only a comma-separated list of column names, each optionally followed by
+    ' ASC or DESC, which covers sort lists such as "[ProductCategorySortOrder] DESC,
+    ' [fldProductCategoryDescription]". A semicolon, quote, parenthesis, hyphen or further word
+    ' fails the match and throws before any SQL is built.
     If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
     End If
 
-    ' That surfaces as the caller's wrapped ApplicationException.
-    Return strOrderBy
+    ' That surfaces as the caller's wrapped ApplicationException. Nothing or an empty sort order
+    ' gives a term that leaves the rows unsorted.
+    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
   End Function
 
