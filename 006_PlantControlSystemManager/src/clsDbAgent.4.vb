@@ -6,16 +6,28 @@ Partial Friend NotInheritable Class clsDbAgent
 
     ''' <summary>
     ''' Guards text that goes straight into the SQL instead of being passed as a parameter, namely
-    ''' sort clauses and parameter names. Only letters, digits, underscore, brackets, dots, commas,
-    ''' @ and whitespace pass. So "[fldAgentName] DESC, [fldAgentCity]" is accepted, while text with
-    ''' a quote, semicolon, dash or parenthesis throws. Nothing and an empty string come back
-    ''' unchanged.
+    ''' parameter names. Only letters, digits, underscore, brackets, dots, commas, @ and whitespace
+    ''' pass, while text with a quote, semicolon, dash or parenthesis throws. Nothing and an empty
+    ''' string come back unchanged.
     ''' </summary>
     Private Shared Function CheckSqlText(strText As String) As String
         If strText IsNot Nothing AndAlso Not Regex.IsMatch(strText, "^[\w\[\]\.,@\s]*$") Then
             Throw New ApplicationException("Invalid characters in SQL text: " & strText)
         End If
         Return strText
+    End Function
+
+    ''' <summary>
+    ''' Guards a sort clause, which goes straight into the SQL after ORDER BY. Only a comma-separated
+    ''' list of column names, each optionally followed by ASC or DESC, passes, so
+    ''' "[fldAgentName] DESC, [fldAgentCity]" is accepted. Nothing and an empty string give a term
+    ''' that leaves the rows unsorted.
+    ''' </summary>
+    Private Shared Function CheckSortText(strOrderBy As String) As String
+        If Not IsSafeOrderBy(strOrderBy) Then
+            Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+        End If
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 #Region "GetDataTable Overloads"
@@ -74,8 +86,8 @@ Partial Friend NotInheritable Class clsDbAgent
                 scADONetConnection.Open()
 
                 ' The sort text is appended after the ORDER BY at the end of the constant.
-                ' CheckSqlText limits which characters it may contain.
-                Using scADONetCommand As New SqlCommand(strSQL & CheckSqlText(strOrderBy), scADONetConnection)
+                ' CheckSortText limits what it may contain.
+                Using scADONetCommand As New SqlCommand(strSQL & CheckSortText(strOrderBy), scADONetConnection)
                     scADONetCommand.CommandTimeout = 30
                     scADONetCommand.Parameters.AddWithValue("@fldAgentID", lngfldAgentID)
 
@@ -146,7 +158,7 @@ Partial Friend NotInheritable Class clsDbAgent
             Using scADONetConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scADONetConnection.Open()
 
-                Using scADONetCommand As New SqlCommand(strSQL & CheckSqlText(strOrderBy), scADONetConnection)
+                Using scADONetCommand As New SqlCommand(strSQL & CheckSortText(strOrderBy), scADONetConnection)
                     scADONetCommand.CommandTimeout = 30
                     
                     Using daADONetAdapter As New SqlDataAdapter(scADONetCommand)
@@ -247,9 +259,8 @@ Partial Friend NotInheritable Class clsDbAgent
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
 
-            ' An empty or Nothing sort text passes CheckSqlText but leaves a bare ORDER BY, which
-            ' the server rejects. That error comes back wrapped in the ApplicationException below.
-            strSQL += " ORDER BY " & CheckSqlText(strOrderBy)
+            ' An empty or Nothing sort text passes CheckSortText and leaves the rows unsorted.
+            strSQL += " ORDER BY " & CheckSortText(strOrderBy)
             Using scADONetConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scADONetConnection.Open()
 
@@ -364,7 +375,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
             ' Sort text is checked here, after the parameter names, so any rejection happens
             ' before the connection opens.
-            strSQL += " ORDER BY " & CheckSqlText(strOrderBy)
+            strSQL += " ORDER BY " & CheckSortText(strOrderBy)
             Using scADONetConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scADONetConnection.Open()
 
@@ -430,7 +441,7 @@ Partial Friend NotInheritable Class clsDbAgent
             Using scADONetConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scADONetConnection.Open()
 
-                Using scADONetCommand As New SqlCommand(strSQL & CheckSqlText(strOrderBy), scADONetConnection)
+                Using scADONetCommand As New SqlCommand(strSQL & CheckSortText(strOrderBy), scADONetConnection)
                     scADONetCommand.CommandTimeout = 30
                     scADONetCommand.Parameters.AddWithValue("@fldAgentID", lngfldAgentID)
 
