@@ -1079,8 +1079,8 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
         ' Nothing passes without error. An empty string also passes, because the loop below runs
-        ' zero times. In both cases the caller still builds a statement ending in "ORDER BY".
-        If strOrderBy Is Nothing Then Return strOrderBy
+        ' zero times. In both cases the rows are left unsorted.
+        If strOrderBy Is Nothing Then Return "(SELECT NULL)"
 
         ' Every character is checked, not just the first, because the whole string is pasted into
         ' the SQL after ORDER BY.
@@ -1100,7 +1100,13 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
         Next
 
-        Return strOrderBy
+        ' The string must also be a comma-separated list of column names, each optionally followed
+        ' by ASC or DESC, so no further word can follow a name.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Throw New ApplicationException("Invalid sort criteria: " & strOrderBy)
+        End If
+
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
 End Class
