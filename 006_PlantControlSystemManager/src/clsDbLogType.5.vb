@@ -630,10 +630,8 @@ Partial Friend NotInheritable Class clsDbLogType
 	' Accepts only column names, brackets, separators and sort keywords in a sort expression
 	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-		' A null or empty expression comes back unchanged, so the caller still appends it after "
-		' ORDER BY ". SQL Server then rejects the bare clause when Fill runs, and that error
-		' reaches the caller wrapped as an ApplicationException.
-		If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+		' A null or empty expression gives a term that leaves the rows unsorted.
+		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 		For Each chrCurrent As Char In strOrderBy
 			' Allowed characters are letters, digits, whitespace, underscore, square brackets,
 			' comma and period. For example, "[fldLogTypeDescription] DESC, fldLogTypeID" passes,
@@ -643,7 +641,12 @@ Partial Friend NotInheritable Class clsDbLogType
 				Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
 			End If
 		Next
-		Return strOrderBy
+		' The expression must also be a comma-separated list of column names, each optionally
+		' followed by ASC or DESC, so no further word can follow a name.
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+		End If
+		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 	End Function
 
