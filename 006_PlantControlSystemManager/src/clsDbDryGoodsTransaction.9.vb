@@ -769,8 +769,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
         If String.IsNullOrEmpty(strOrderBy) Then Return
 
-        If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse _
-            strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New System.ApplicationException("Invalid sort order.")
         End If
 
