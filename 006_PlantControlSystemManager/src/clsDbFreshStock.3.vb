@@ -5,13 +5,14 @@ Imports System.Collections.Generic
 Partial Friend NotInheritable Class clsDbFreshStock
 
   ''' <summary>
-  ''' Matches by substring, so a column name containing "--" is refused as well. Nothing returns
-  ''' without any check. A list such as "[fldFreshStockDateTime] DESC, [fldFreshStockID]" passes.
+  ''' Accepts only a comma-separated list of column names, each optionally followed by ASC or DESC.
+  ''' Nothing returns without any check. A list such as "[fldFreshStockDateTime] DESC,
+  ''' [fldFreshStockID]" passes.
   ''' </summary>
   Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
-    ' Rejects ORDER BY text that could end the statement or start a comment or literal.
+    ' Rejects ORDER BY text other than column names and sort directions.
     If strOrderBy Is Nothing Then Return
-    If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
+    If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
   End Sub
