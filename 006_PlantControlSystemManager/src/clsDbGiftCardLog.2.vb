@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
     Private Shared Function IsSafeOrderBy(strOrderBy As String) As Boolean
         If strOrderBy Is Nothing Then Return True
-        Return strOrderBy.IndexOfAny({";"c, "'"c}) < 0 AndAlso Not strOrderBy.Contains("--") AndAlso Not strOrderBy.Contains("/*")
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 #End Region
