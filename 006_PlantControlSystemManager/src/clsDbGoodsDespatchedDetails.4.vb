@@ -502,7 +502,9 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             ' calls and expressions cannot be used in a sort.
             If Not (Char.IsLetterOrDigit(chrValue) OrElse "_[], .".IndexOf(chrValue) >= 0) Then Return False
         Next
-        Return True
+        ' The expression must also be a comma-separated list of column names, each optionally
+        ' followed by ASC or DESC, so no further word can follow a name.
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 #End Region
