@@ -56,11 +56,11 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             If strWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
-            ' Only statement separators, comment markers and single quotes are rejected.
-            ' Everything else is pasted into the query as written, so strOrderBy must be a valid
-            ' ORDER BY list such as "[fldLotScheduleKillDate] DESC, [fldProducerID]".
+            ' Only a comma-separated list of column names, each optionally followed by ASC or
+            ' DESC, is let through and pasted into the query as written, such as
+            ' "[fldLotScheduleKillDate] DESC, [fldProducerID]".
             If strOrderBy IsNot Nothing AndAlso _
-                    System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(;|--|/\*|')") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw is inside the Try, so the caller receives it wrapped by the Catch
                 ' below, prefixed with "clsDbLotSchedule.GetDataSet: Error retrieving data from
                 ' table".
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             ' The same ORDER BY check as GetDataSetSort. A rejected value is wrapped by the Catch
             ' below.
             If strOrderBy IsNot Nothing AndAlso _
-                    System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(;|--|/\*|')") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         Try
 
             If strOrderBy IsNot Nothing AndAlso _
-                    System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(;|--|/\*|')") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
