@@ -88,9 +88,9 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If astrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
-            ' This only rejects statement separators and comment markers. The rest of strOrderBy
-            ' is appended as it stands, so it must be column text built in code, never user input.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+            ' Only a comma-separated list of column names, each optionally followed by ASC or
+            ' DESC, is let through; it is appended as it stands.
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
