@@ -875,6 +875,11 @@ Partial Friend NotInheritable Class clsDbPIC
                     Throw New ApplicationException("Invalid character in ORDER BY clause: " & strOrderBy)
                 End If
             Next
+            ' The clause must also be a comma-separated list of column names, each optionally
+            ' followed by ASC or DESC, so no further word can follow a name.
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            End If
         End If
 
         ' The clause is returned exactly as given, not trimmed or rebuilt, so whatever passed the
