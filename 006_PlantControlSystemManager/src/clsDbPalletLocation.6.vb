@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDsPalletLocation
 
         Try
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             'execute the query
             Dim strSql As String = "SELECT [fldPalletLocationID], " & _
                     "[fldPalletLocationDescription], " & _
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 
             ' The sort check runs after the WHERE clause is built, so a parameter name without '@'
             ' is reported before a bad sort expression.
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             ' The ORDER BY goes after the WHERE clause; putting it before would make the statement
             ' invalid.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             End If
             ' A rejected sort expression raises ArgumentException, which reaches the caller
             ' wrapped in ApplicationException.
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         Try
             ' This is the same sort check as in GetDataSetSort. It runs before the connection is
             ' opened, so a rejected expression never touches the database.
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             'execute the query
             Dim strSql As String = "SELECT [fldPalletLocationID], " & _
                     "[fldPalletLocationDescription], " & _
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If (aList.Count > 0) Then
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If (aList.Count > 0) Then
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
-            If strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "[;']|--|/\*") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'execute the query
