@@ -10,12 +10,10 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
         ' Null or empty passes this check, so an unset sort string does not throw here.
         If String.IsNullOrEmpty(strOrderBy) Then Return True
-        ' Letters, digits, underscore, whitespace, square brackets, commas, dots and parentheses
-        ' are allowed. Quotes, semicolons, hyphens, equals signs and '*' fail the match. For
-        ' example, "[fldPalletStockDateTime] DESC, [fldPalletStockID]" passes, but
-        ' "fldPalletStockID; SELECT 1" is rejected for its semicolon. DESC and ASC pass only as
-        ' ordinary word characters, so any word passes, not just sort keywords.
-        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.\(\)]*$")
+        ' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
+        ' passes. For example, "[fldPalletStockDateTime] DESC, [fldPalletStockID]" passes, but
+        ' "fldPalletStockID; SELECT 1" is rejected, and so is any further word.
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
 
