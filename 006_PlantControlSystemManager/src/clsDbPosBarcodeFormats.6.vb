@@ -995,6 +995,11 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
         Next
+        ' The expression must also be a comma-separated list of column names, each optionally
+        ' followed by ASC or DESC, so no further word can follow a name.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+        End If
     End Sub
 
 End Class
