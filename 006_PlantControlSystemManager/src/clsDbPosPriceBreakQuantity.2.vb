@@ -3,11 +3,12 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
   ''' <summary>
-  ''' Screens a caller-supplied ORDER BY expression before it is concatenated into a query. The
+  ''' Screens a caller-supplied ORDER BY expression before it is concatenated into a query: only a
+  ''' comma-separated list of column names, each optionally followed by ASC or DESC, passes. The
   ''' result is returned as given.
   ''' </summary>
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
     Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
