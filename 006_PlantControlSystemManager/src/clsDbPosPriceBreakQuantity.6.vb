@@ -827,6 +827,11 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
                 Throw New ArgumentException("Invalid character in ORDER BY clause: " & chrChar)
             End If
         Next
+        ' The clause must also be a comma-separated list of column names, each optionally
+        ' followed by ASC or DESC, so no further word can follow a name.
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+        End If
         ' The clause comes back unchanged. Column names and sort directions are not matched
         ' against the table here, so an unknown column only fails when SQL Server runs the query.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
