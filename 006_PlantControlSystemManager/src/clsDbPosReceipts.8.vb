@@ -169,8 +169,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 		Try
 			' Create Selection Criteria String
 			CheckOrderByClause(strOrderBy)
-			' The statement always ends in ORDER BY, so an empty sort expression fails on the
-			' server.
+			' An empty sort expression leaves the rows unsorted.
 			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' Create Command
@@ -413,9 +412,9 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 		' Nothing is not checked here and is passed straight back to the caller's string
 		' concatenation.
 		If strOrderBy Is Nothing Then Return
-		' Rejects statement separators, quotes and comment openers. Any other text, including
-		' unknown column names, reaches the server and fails there.
-		If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
+		' Accepts only a comma-separated list of column names, each optionally followed by ASC or
+		' DESC. Unknown column names reach the server and fail there.
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 		End If
 	End Sub ' CheckOrderByClause
