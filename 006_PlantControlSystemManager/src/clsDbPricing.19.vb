@@ -11,9 +11,9 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' passes while "fldPricingName;" throws. A Nothing clause is returned without any check.
     ''' </summary>
     Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
-        ' Reject sort clauses that could end the statement or start a comment or literal
+        ' Accept only a comma-separated list of column names, each optionally followed by ASC or DESC
         If strOrderBy IsNot Nothing Then
-            If strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The rejected clause is echoed in the message, and the calling method wraps this
                 ' exception again in its own ApplicationException.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
