@@ -7,14 +7,12 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsDbProducer
 
   ''' <summary>
-  ''' Only characters that could end the statement or open a comment or string literal are rejected.
-  ''' Column names, ASC, DESC and commas pass through. A Nothing value passes this check, but it
-  ''' leaves nothing after ORDER BY, so the server rejects the query.
+  ''' Only a comma-separated list of column names, each optionally followed by ASC or DESC, passes.
+  ''' A Nothing or empty value passes this check, and the caller then leaves the rows unsorted.
   ''' </summary>
   Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
     If strOrderBy IsNot Nothing AndAlso
-      (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse
-       strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
+      Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Every caller runs this check inside its Try block. The generic Catch there wraps this
       ' ArgumentException in an ApplicationException, so callers never see it with its own type.
       Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
