@@ -59,13 +59,13 @@ Partial Friend NotInheritable Class clsDbProduct
 
 	''' <summary>
 	''' Returns the same column list sorted by strOrderBy, which is inserted into the SQL text
-	''' verbatim. It must be a column expression such as "[fldProductCode] DESC" and may not contain
-	''' the characters refused below.
+	''' verbatim. It must be a list of column names such as "[fldProductCode] DESC", each with an
+	''' optional ASC or DESC, as checked below.
 	''' </summary>
 	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsProduct
 
 		Try
-			If (InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse InStr(strOrderBy, "'") > 0) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
 			' ORDER BY goes straight after the fixed SELECT, because this overload has no WHERE
 			' clause.
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
 			' The sort text is checked after the WHERE clause is built but before anything touches
 			' the database. ORDER BY is appended last because SQL Server requires it after WHERE.
-			If (InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse InStr(strOrderBy, "'") > 0) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbProduct
 			Next
 			If (lstWhere.Count > 0) Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-			If (InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 OrElse InStr(strOrderBy, "'") > 0) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
