@@ -838,7 +838,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 #Region "FillSort Sub for Table ""SaleProductRefunds"" [Access Level: Friend]"
     ''' <summary>
     ''' Same as Fill, with the rows sorted by strOrderBy. strOrderBy follows the same rule as in the
-    ''' other Sort methods, and an empty value makes the query fail.
+    ''' other Sort methods, and an empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
