@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
                 strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
 
-            ' Inserted verbatim; an empty strOrderBy makes the query fail.
+            ' Inserted verbatim; an empty strOrderBy leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmSelect As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 '  Fetch the data.
