@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbSales
                                                  scConnection As SqlConnection) As clsDsSales
 
         ' The sort text is checked before the SQL is built. An empty sort text passes the check
-        ' but then fails at the server.
+        ' and leaves the rows unsorted.
         Try
             Dim cmdSql As String
 
@@ -909,8 +909,8 @@ Partial Friend NotInheritable Class clsDbSales
                                         ByVal scConnection As SqlConnection, _
                                         ByVal lngfldSaleID As Long) As clsDsSales
 
-        ' The sort text is checked first, as in GetDataTableSort, and an empty sort text fails at
-        ' the server.
+        ' The sort text is checked first, as in GetDataTableSort, and an empty sort text leaves the
+        ' rows unsorted.
         Try
             Dim cmdSql As String
 
