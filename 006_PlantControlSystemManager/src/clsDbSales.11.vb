@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbSales
          Dim strSQL As String
 
          ' strOrderBy is appended verbatim after ORDER BY and must name columns of Sales, e.g.
-         ' "[fldSaleInvoiceNumber]". An empty value makes the statement fail.
+         ' "[fldSaleInvoiceNumber]". An empty value leaves the rows unsorted.
          strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -330,8 +330,8 @@ Partial Friend NotInheritable Class clsDbSales
             strSQL += " WHERE " + Join(abWhere.ToArray, " AND ")
          End If
          ' ORDER BY must follow the WHERE clause. strOrderBy is appended as given and must be a
-         ' complete sort list such as "[fldSaleDateTime] DESC". An empty string yields invalid
-         ' SQL, which surfaces as an ApplicationException.
+         ' complete sort list such as "[fldSaleDateTime] DESC". An empty string leaves the rows
+         ' unsorted.
          strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbSales
             strSQL += " WHERE " + Join(abWhere.ToArray, " AND ")
          End If
          ' strOrderBy is appended after the WHERE clause exactly as passed; an empty value
-         ' produces invalid SQL.
+         ' leaves the rows unsorted.
          strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
