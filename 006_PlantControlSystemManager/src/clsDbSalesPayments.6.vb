@@ -370,8 +370,8 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         '-- Initialise variables.
         Dim strSQL As String
 
-        ' strOrderBy is appended verbatim. An empty or malformed value makes the query fail, and
-        ' the failure is reported as ApplicationException.
+        ' strOrderBy is appended verbatim. An empty value leaves the rows unsorted. A malformed
+        ' value makes the query fail, and the failure is reported as ApplicationException.
         Try
 
             '-- Generate SQL query.
