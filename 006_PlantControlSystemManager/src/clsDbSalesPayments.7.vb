@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
     ''' <summary>
     ''' This reads every row of the table in the order given by strOrderBy, which is appended
-    ''' verbatim and must not be empty.
+    ''' verbatim. An empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
