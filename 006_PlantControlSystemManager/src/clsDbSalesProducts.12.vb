@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                              ByVal scConnection As SqlClient.SqlConnection, _
                              ByVal ParamArray aspParams() As SqlClient.SqlParameter)
     ' Equality-only filter as in Fill with parameters, then strOrderBy appended verbatim. An empty
-    ' order string fails with a syntax error.
+    ' order string leaves the rows unsorted.
     Try
       Dim stSql As String
       Dim lstFilter As New List(Of String)
