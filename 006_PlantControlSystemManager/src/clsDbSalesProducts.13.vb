@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 		)
 
 		' strOrderBy goes into the SQL text after the WHERE clause, so it must be a valid ORDER BY
-		' list. An empty value makes the statement invalid.
+		' list. An empty value leaves the rows unsorted.
 		Try
 			' Define the SQL command which will return the requested row(s). Use [SELECT *] for all columns.
 			Dim struSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts]"
