@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' strOrderBy is SQL text here too and must be a valid ORDER BY list; an empty
-            ' value makes the statement fail.
+            ' value leaves the rows unsorted.
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
 
