@@ -15,10 +15,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     ''' </summary>
     Private Shared Function IsSafeOrderByClause(ByVal strOrderBy As String) As Boolean
         ' Nothing and the empty string both pass, because the pattern allows zero characters.
-        ' Either one leaves the query ending in "ORDER BY ", which the server rejects, and that
-        ' error reaches the caller as the wrapped ApplicationException. \w admits letters, digits
-        ' and underscores, and \s admits spaces, tabs and line breaks. So "fldSaleID DESC, [Notes]
-        ' ASC" passes, while "LEN(Notes)" or "fldSaleID -- x" fails on the parentheses or hyphens.
+        ' Either one leaves the rows unsorted, as the callers then sort by "(SELECT NULL)". \w
+        ' admits letters, digits and underscores, and \s admits spaces, tabs and line breaks. So
+        ' "fldSaleID DESC, [Notes] ASC" passes, while "LEN(Notes)" or "fldSaleID -- x" fails on the
+        ' parentheses or hyphens.
         Return strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
