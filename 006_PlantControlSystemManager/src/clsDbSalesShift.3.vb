@@ -318,8 +318,8 @@ Partial Friend NotInheritable Class clsDbSalesShift
 		Dim dtReturn As clsDtSalesShift
 
 		' strOrderBy is appended as SQL text, not as a parameter, so it must be a valid ORDER BY
-		' list such as "[fldSalesShiftOpenDate] DESC". An empty or malformed value fails at Fill
-		' and comes back as an ApplicationException.
+		' list such as "[fldSalesShiftOpenDate] DESC". An empty value leaves the rows unsorted. A
+		' malformed value fails at Fill and comes back as an ApplicationException.
 		Try
 
 			' build select command
