@@ -344,8 +344,8 @@ Partial Friend NotInheritable Class clsDbSalesShift
         Try
             ' strOrderBy is placed into the SQL text as written, not as a parameter. It must be a
             ' valid ORDER BY list, such as "[fldSalesShiftOpenDate] DESC, [fldSalesShiftID]". An
-            ' empty or invalid string fails at execution and comes back as an
-            ' ApplicationException.
+            ' empty string leaves the rows unsorted. An invalid string fails at execution and comes
+            ' back as an ApplicationException.
             strSQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -625,8 +625,8 @@ Partial Friend NotInheritable Class clsDbSalesShift
 
             strSQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift]"
             strSQL &= " WHERE [fldSalesShiftID] = @fldSalesShiftID"
-            ' strOrderBy is still required and must be valid SQL even though the filter is a
-            ' single id. An empty string makes the query fail.
+            ' strOrderBy is still appended and must be valid SQL even though the filter is a
+            ' single id. An empty string leaves the rows unsorted.
             strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
         Try
             sQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift]"
             ' strOrderBy is inserted as raw SQL text, for example "[fldSalesShiftCloseDate] DESC".
-            ' An empty or invalid value fails at execution.
+            ' An empty value leaves the rows unsorted; an invalid value fails at execution.
             sQL = sQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(sQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
