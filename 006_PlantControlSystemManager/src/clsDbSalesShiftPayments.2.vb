@@ -599,7 +599,8 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
     ''' </remarks>
     Friend Shared Function GetDataTableSort(strOrderBy As String) As clsDtSalesShiftPayments
         ' strOrderBy goes into the statement text as it stands, so it must be a valid ORDER BY
-        ' list, such as "[fldPaymentID] DESC". An empty or invalid value fails as a syntax error.
+        ' list, such as "[fldPaymentID] DESC". An empty value leaves the rows unsorted, and an
+        ' invalid value fails as a syntax error.
         Dim dtData As clsDtSalesShiftPayments = Nothing
         Try
             'Create SQL statement
@@ -727,8 +728,8 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             If lstFields.Count > 0 Then
                 strSQL &= " WHERE " & String.Join(" AND ", lstFields.ToArray)
             End If
-            ' ORDER BY must come after the optional WHERE clause. strOrderBy is not checked, so an
-            ' empty string produces "ORDER BY " and fails.
+            ' ORDER BY must come after the optional WHERE clause. strOrderBy is not checked, and an
+            ' empty string leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create connection
