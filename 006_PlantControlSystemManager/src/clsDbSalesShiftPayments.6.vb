@@ -49,8 +49,8 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
 	''' <summary>
 	''' strOrderBy is appended as raw SQL text after ORDER BY, e.g. "[fldPaymentID] DESC". An
-	''' empty or malformed value makes the query fail, and that failure surfaces as the wrapped
-	''' exception below.
+	''' empty value leaves the rows unsorted. A malformed value makes the query fail, and that
+	''' failure surfaces as the wrapped exception below.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDtSalesShiftPayments
 
