@@ -1011,8 +1011,8 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         '*** Declarations
         Dim strSQL As String
-        ' Fills a new data set with all rows sorted by strOrderBy. An empty or malformed sort list
-        ' makes the query fail with an ApplicationException.
+        ' Fills a new data set with all rows sorted by strOrderBy. An empty sort list leaves the
+        ' rows unsorted; a malformed one makes the query fail with an ApplicationException.
         Dim setReturned As clsDsServiceTasks
 
         Try
