@@ -753,8 +753,8 @@ Partial Friend NotInheritable Class clsDbSex
 				strSelect = strSelect & " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
 
-			' This must follow the WHERE. strOrderBy is inserted unchanged, so Nothing or "" makes
-			' the statement fail.
+			' This must follow the WHERE. strOrderBy is inserted unchanged; Nothing or "" leaves
+			' the rows unsorted.
 			strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Create the database command for the select operation.
