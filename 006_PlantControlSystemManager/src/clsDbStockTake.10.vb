@@ -116,8 +116,8 @@ Partial Friend NotInheritable Class clsDbStockTake
       'Add the filter paramters if any exist.
       If aryLstParamsFilter.Count > 0 Then
         ' The WHERE clause has to be added before the ORDER BY below, because SQL Server requires
-        ' ORDER BY to come last. An empty or invalid strOrderBy makes SQL Server reject the whole
-        ' statement, and the error arrives wrapped.
+        ' ORDER BY to come last. An empty strOrderBy leaves the rows unsorted; an invalid one makes
+        ' SQL Server reject the whole statement, and the error arrives wrapped.
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
