@@ -13,8 +13,8 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' <returns>The unchanged ORDER BY expression</returns>
     Private Shared Function ValidateSupplierOrderBy(ByVal strOrderBy As String) As String
         ' Only these four sequences are refused. Anything else, including unknown column names, is
-        ' passed through unchanged and fails only when the query runs. Nothing passes through
-        ' unchanged.
+        ' passed through unchanged and fails only when the query runs. Nothing or blank text
+        ' leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse _
                 strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse _
                 strOrderBy.Contains("/*")) Then
