@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' Null or empty text skips the check and comes back unchanged. Otherwise only letters,
+        ' Null or empty text skips the check and leaves the rows unsorted. Otherwise only letters,
         ' digits, underscores, whitespace, square brackets, commas and dots are allowed. For
         ' example, "[fldSystemIssuesPriority] DESC, [fldSystemIssuesID]" passes, while
         ' anything holding a quote, semicolon, dash, parenthesis or "@" is rejected. The
