@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     ''' <summary>
     ''' strOrderBy is pasted into the SQL text. CheckOrderBy throws unless it is a plain list of
     ''' column names, and that throw happens inside the Try, so it arrives wrapped in an
-    ''' ApplicationException. A Nothing value also fails there.
+    ''' ApplicationException. A Nothing or empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtSystemIssues
 
