@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 		' strOrderBy is placed after ORDER BY exactly as written, so it must be a valid sort list
 		' of this table's columns, such as "[fldSystemIssuesDetailsDate] DESC". An empty string
-		' gives invalid SQL, which surfaces as the wrapped exception below.
+		' leaves the rows unsorted.
 		Dim dtReturn As clsDtSystemIssuesDetails
 
 		Try
