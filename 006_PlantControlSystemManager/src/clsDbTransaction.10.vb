@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbTransaction
            ByVal lngfldTransactionID As Long) As clsDtTransaction
 
         ' This is the same single-ID query as GetDataTable, with strOrderBy appended after the
-        ' WHERE clause as given; an empty strOrderBy makes the statement invalid.
+        ' WHERE clause as given; an empty strOrderBy leaves the rows unsorted.
         Try
 
             Dim strSQL As String
