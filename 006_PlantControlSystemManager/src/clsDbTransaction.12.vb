@@ -38,8 +38,8 @@ Partial Friend NotInheritable Class clsDbTransaction
         ' Runs the single-ID lookup with a caller-supplied ORDER BY and returns a typed DataTable
         ' rather than a DataSet. strOrderBy is placed into the SQL text as written, not as a
         ' parameter, so it must be a valid ORDER BY list such as "[fldTransactionDateTime] DESC".
-        ' An empty or malformed string makes the server reject the statement, and that error comes
-        ' back wrapped in ApplicationException.
+        ' An empty string leaves the rows unsorted. A malformed string makes the server reject the
+        ' statement, and that error comes back wrapped in ApplicationException.
         Try
 
             ' Form the SQL statement.
