@@ -864,7 +864,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
         ' "1", "fldA fldB" and any text with a semicolon, quote or parenthesis outside brackets
         ' fail. A bracketed name may hold any character except a closing bracket.
         Dim strItemPattern As String = "^\s*(\[[^\]]+\]|[A-Za-z_][A-Za-z0-9_]*)(\s*\.\s*(\[[^\]]+\]|[A-Za-z_][A-Za-z0-9_]*))?(\s+(ASC|DESC))?\s*$"
-        ' A Nothing sort order skips the check and is returned as it is.
+        ' A Nothing sort order skips the check and leaves the rows unsorted.
         If strOrderBy IsNot Nothing Then
             ' Splitting on commas means an empty string, a doubled comma or a trailing comma
             ' yields an empty item, which fails the pattern and throws. A comma inside a bracketed
