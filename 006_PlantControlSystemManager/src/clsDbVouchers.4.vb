@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsDbVouchers
 
   ''' <summary>
   ''' strOrderBy is appended as raw SQL text, e.g. "[DateIssued] DESC, [Number]". An empty string
-  ''' leaves "ORDER BY" with nothing after it, and the query fails.
+  ''' leaves the rows unsorted.
   ''' </summary>
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbVouchers.clsDtVouchers
 
