@@ -67,9 +67,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
 	''' <summary>
 	''' strOrderBy is appended to the statement as raw text, not as a parameter, so it must be a
-	''' valid ORDER BY list such as "[CallDate] DESC, [CallOrder]". An empty string leaves "ORDER BY
-	''' " with nothing after it and the query fails with a syntax error. Sorting only orders rows
-	''' that share the given CallTransactionID.
+	''' valid ORDER BY list such as "[CallDate] DESC, [CallOrder]". An empty string leaves the
+	''' rows unsorted. Sorting only orders rows that share the given CallTransactionID.
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCallTransactionID As Integer) As clsRalbetoDsCallTransaction
 
@@ -594,8 +593,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 	End Function
 
 	''' <summary>
-	''' strOrderBy is inserted as raw text and must be a valid ORDER BY list; an empty string makes
-	''' the statement fail to parse. Returns every row of the table in that order, using the
+	''' strOrderBy is inserted as raw text and must be a valid ORDER BY list; an empty string
+	''' leaves the rows unsorted. Returns every row of the table in that order, using the
 	''' caller's connection.
 	''' </summary>
 	Friend Shared Function GetDataTableSort( _
