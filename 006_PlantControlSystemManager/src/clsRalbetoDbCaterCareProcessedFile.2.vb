@@ -764,8 +764,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDtCaterCareProcessedFile
 		Dim dtTbl As clsRalbetoDbCaterCareProcessedFile.clsRalbetoDtCaterCareProcessedFile
 
-		' strOrderBy is placed after ORDER BY exactly as given, and it is required. Example
-		' value: "[Supplier], [Identifier] DESC".
+		' strOrderBy is placed after ORDER BY exactly as given; an empty one leaves the rows
+		' unsorted. Example value: "[Supplier], [Identifier] DESC".
 		Dim strSQL As String = "SELECT [ProcessedFileID], [FileType], " & _
 		"[Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
