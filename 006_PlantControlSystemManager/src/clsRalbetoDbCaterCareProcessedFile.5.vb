@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 	''' <summary>
 	''' Returns every row, sorted by strOrderBy. strOrderBy is placed verbatim after ORDER BY, so it
 	''' must be a valid sort list such as "[Supplier], [Identifier] DESC". An empty string leaves
-	''' "ORDER BY " incomplete, and the server rejects the query.
+	''' the rows unsorted.
 	''' </summary>
 	Friend Overloads Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection) As clsRalbetoDsCaterCareProcessedFile
 
