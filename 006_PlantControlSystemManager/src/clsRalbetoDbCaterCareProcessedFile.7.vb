@@ -132,8 +132,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     End Sub
     ''' <summary>
     ''' Works like Fill, but strOrderBy is inserted as SQL text after ORDER BY. It must be a
-    ''' valid sort list such as "[Supplier], [ProcessedFileID] DESC". An empty string produces
-    ''' invalid SQL, which surfaces as the wrapped error.
+    ''' valid sort list such as "[Supplier], [ProcessedFileID] DESC". An empty string leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
