@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
       Try
 
          ' strOrderBy is placed after ORDER BY as given and must name Company columns, for
-         ' example "CompanyName DESC". An empty value makes the query fail.
+         ' example "CompanyName DESC". An empty value leaves the rows unsorted.
          Dim strSelectCmd As String =
                  "SELECT [CompanyID], " &
                  "[SuburbID], " &
@@ -1066,8 +1066,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
       Try
 
-         ' strOrderBy is inserted as given after ORDER BY. An empty or invalid value makes the
-         ' query fail with ApplicationException.
+         ' strOrderBy is inserted as given after ORDER BY. An empty value leaves the rows
+         ' unsorted; an invalid value makes the query fail with ApplicationException.
          Dim strSelectCmd As String =
                  "SELECT [CompanyID], " &
                  "[SuburbID], " &
