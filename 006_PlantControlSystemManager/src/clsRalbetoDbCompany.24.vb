@@ -158,8 +158,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strCommand = strCommand & " WHERE " & Join(astrParams.ToArray(), " AND ")
             End If
 
-            ' This ORDER BY follows the WHERE clause. An empty strOrderBy makes the statement
-            ' invalid.
+            ' This ORDER BY follows the WHERE clause. An empty strOrderBy leaves the rows
+            ' unsorted.
             strCommand = strCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
@@ -364,8 +364,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strCommand = strCommand & " WHERE " & Join(astrParams.ToArray(), " AND ")
             End If
 
-            ' This ORDER BY follows the WHERE clause. An empty strOrderBy makes the statement
-            ' invalid.
+            ' This ORDER BY follows the WHERE clause. An empty strOrderBy leaves the rows
+            ' unsorted.
             strCommand = strCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strCommand, scConnection)
