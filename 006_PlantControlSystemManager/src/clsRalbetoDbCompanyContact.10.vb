@@ -837,8 +837,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 	''' <summary>
 	''' This uses LIKE matching for strings, as in FillLike, and then orders by strOrderBy. A
-	''' Nothing sort expression passes the check but leaves the ORDER BY empty, which SQL Server
-	''' rejects.
+	''' Nothing sort expression passes the check and leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams As SqlParameter())
 		Dim sSql As String
