@@ -324,8 +324,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' </summary>
     ''' <param name="strOrderBy">Contains the fields/direction to order the result in the form of "fieldname ASC|DESC [, ...]".</param>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intCompanyContactID As Int32) As clsRalbetoDsCompanyContact
-        ' The ID filter returns at most the rows for one ID, yet the sort text is still required
-        ' and checked, and an invalid one throws.
+        ' The ID filter returns at most the rows for one ID, yet the sort text is still checked,
+        ' and an invalid one throws. An empty one leaves the rows unsorted.
         Try
             Dim strSQL As String = "SELECT [CompanyContactID], [CompanyID], [CompanyContactFirstName], [CompanyContactLastName], [CompanyContactNo], [CompanyFaxNo], [CompanyEmail], [CompanyContactInactive], [CompanyContactSunday], [CompanyContactMonday], [CompanyContactTuesday], [CompanyContactThursday], [CompanyContactFriday], [CompanyContactSaturday], [CompanyContactCompleted], [CompanyContactWednesday], [CompanyContactAnotherCallDateTime], [CompanyContactCallTime], [CompanyContactMobile] FROM [CompanyContact] WHERE [CompanyContactID] = @CompanyContactID ORDER BY " & CheckOrderBy(strOrderBy)
 
