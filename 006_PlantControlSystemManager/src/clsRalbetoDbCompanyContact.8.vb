@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list. An empty
-            ' string makes the query fail.
+            ' string leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
