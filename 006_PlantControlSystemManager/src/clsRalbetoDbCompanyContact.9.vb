@@ -716,8 +716,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
         Dim strSql As String
         Dim hdDs As clsRalbetoDsCompanyContact
 
-        ' strOrderBy is inserted verbatim after "ORDER BY"; an empty value makes the statement
-        ' fail.
+        ' strOrderBy is inserted verbatim after "ORDER BY"; an empty value leaves the rows
+        ' unsorted.
         Try
 
             ' Build the SQL SELECT statement.
