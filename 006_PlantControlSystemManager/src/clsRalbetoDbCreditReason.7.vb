@@ -6,8 +6,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
     ''' <summary>
     ''' Opens and closes its own connection from Connection.RalbetoConnectionString, so it cannot take
     ''' part in a caller's transaction. strOrderBy is appended to the SQL text as given. It must be
-    ''' a complete ORDER BY list over the selected columns, and an empty value leaves a bare ORDER
-    ''' BY that fails.
+    ''' a complete ORDER BY list over the selected columns, and an empty value leaves the rows
+    ''' unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
 		ByVal strOrderBy As String, _
