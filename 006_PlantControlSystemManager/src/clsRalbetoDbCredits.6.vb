@@ -3,9 +3,9 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsRalbetoDbCredits
 #Region "Methods"
     ''' <summary>
-    ''' Rejects an ORDER BY text that contains a statement separator or a comment opener. Anything
-    ''' else, including Nothing, is returned unchanged and appended to the SQL as written, so
-    ''' callers should pass only column names and ASC/DESC.
+    ''' Rejects an ORDER BY text that contains a statement separator or a comment opener. Nothing
+    ''' or blank text leaves the rows unsorted. Anything else is returned unchanged and appended to
+    ''' the SQL as written, so callers should pass only column names and ASC/DESC.
     ''' </summary>
     Private Shared Function CheckOrderBy(strOrderBy As String) As String
         If strOrderBy IsNot Nothing AndAlso _
