@@ -606,8 +606,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     ' .NET 4 no longer returns rows when the DataSet Load method is used
     Try
       Dim strSQL As String
-      ' strOrderBy is appended unchanged. Text that is empty or not a valid ORDER BY list makes
-      ' the query fail.
+      ' strOrderBy is appended unchanged. Empty text leaves the rows unsorted; text that is not a
+      ' valid ORDER BY list makes the query fail.
       strSQL = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
