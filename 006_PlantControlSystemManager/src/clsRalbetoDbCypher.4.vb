@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             ' '(' is rejected before it reaches the command text.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' Nothing and an empty string are returned unchanged without being tested.
+        ' Nothing and an empty string skip the test and leave the rows unsorted.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
@@ -707,8 +707,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     End Function
 
     ''' <summary>
-    ''' Returns every row in the order given by strOrderBy. An empty or Nothing strOrderBy reaches
-    ''' the server as a bare "ORDER BY".
+    ''' Returns every row in the order given by strOrderBy. An empty or Nothing strOrderBy leaves
+    ''' the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDtCypher
 
