@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
             ' ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' Null or empty skips the check and is handed back unchanged. Non-empty text is only
+        ' Null or empty skips the check and leaves the rows unsorted. Non-empty text is only
         ' returned when the whole string matched.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
