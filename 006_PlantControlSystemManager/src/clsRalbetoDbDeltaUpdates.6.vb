@@ -69,8 +69,8 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 
     ''' <summary>
     ''' Filters like GetDataTableLike. strOrderBy is added to the SQL exactly as written, so it must
-    ''' be a valid ORDER BY list of these columns such as "[DeltaID] DESC"; an empty string makes
-    ''' the statement fail.
+    ''' be a valid ORDER BY list of these columns such as "[DeltaID] DESC"; an empty string leaves
+    ''' the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtDeltaUpdates
         Try
