@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
                  strSQL &= " WHERE " & String.Join(" AND ", astrWhere.ToArray)
             End If
 
-            ' strOrderBy is appended as given, and an empty string makes the statement invalid.
+            ' strOrderBy is appended as given, and an empty string leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
