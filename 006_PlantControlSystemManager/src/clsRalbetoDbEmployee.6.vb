@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             ' conditions.
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' With no parameters the statement is the whole table sorted by strOrderBy. An empty
-            ' strOrderBy makes the statement invalid.
+            ' strOrderBy leaves the rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -875,7 +875,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             Next
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' Appended after WHERE because SQL requires ORDER BY last. An empty strOrderBy leaves
-            ' the statement invalid.
+            ' the rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -975,7 +975,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
         Dim dtEmployee As clsRalbetoDtEmployee
         Try
             ' The WHERE clause limits the result to one ID, so strOrderBy only orders rows that
-            ' share that ID. An empty strOrderBy makes the statement fail.
+            ' share that ID. An empty strOrderBy leaves the rows unsorted.
             Dim strSql As String = "SELECT " & _
                 "[EmployeeID], " & _
                 "[EmployeeFirstName], " & _
