@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters.
             ' strOrderBy goes in as raw SQL text, e.g. "[EmployeeLastName], [EmployeeFirstName]".
-            ' An empty string leaves invalid SQL that fails at Fill and is wrapped by the catch.
+            ' An empty string leaves the rows unsorted.
             stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Create command.
