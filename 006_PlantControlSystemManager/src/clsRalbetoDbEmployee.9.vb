@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	''' passes, while anything holding a semicolon, quote, parenthesis or dash fails.
 	''' </summary>
 	Private Shared Function SafeEmployeeOrderBy(ByVal strOrderBy As String) As String
-		' Nothing skips the pattern test and is returned as is.
+		' Nothing skips the pattern test and leaves the rows unsorted.
 		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, _
 				"^\s*\[?\w+\]?(\.\[?\w+\]?)?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\.\[?\w+\]?)?(\s+(ASC|DESC))?)*\s*$", _
 				RegexOptions.IgnoreCase) Then
