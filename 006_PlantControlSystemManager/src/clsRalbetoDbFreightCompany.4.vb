@@ -231,8 +231,8 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
             ' strOrderBy is appended verbatim after the WHERE clause. It must be a bare list
             ' such as "[FreightCompanyDescription] DESC", without the ORDER BY keywords. An
-            ' empty or malformed value makes the server reject the whole statement, and that
-            ' SqlException is rewrapped.
+            ' empty value leaves the rows unsorted. A malformed value makes the server reject the
+            ' whole statement, and that SqlException is rewrapped.
             strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
