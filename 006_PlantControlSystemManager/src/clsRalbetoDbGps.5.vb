@@ -40,8 +40,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
         strSql &= " WHERE " & Join(aList.ToArray, " AND ")
       End If
 
-      ' An empty or malformed value fails at Fill and comes back as the ApplicationException
-      ' below. It is appended after the WHERE clause because SQL requires that order.
+      ' An empty value leaves the rows unsorted. A malformed value fails at Fill and comes back
+      ' as the ApplicationException below. It is appended after the WHERE clause because SQL
+      ' requires that order.
       strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       'Setup the command
