@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' in any case. "fldLogTypeDescription desc, [LogType].[fldLogTypeID]" passes. A
         ' semicolon, quote, parenthesis, dash or a space inside brackets fails, because only
         ' word characters, brackets, dots, commas and whitespace fit the pattern. Null or
-        ' empty skips the check and is returned as given.
+        ' empty skips the check and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
            Not Regex.IsMatch(strOrderBy, "^\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*(\[?\w+\]?\.)?\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", RegexOptions.IgnoreCase) Then
             ' Every caller calls this inside its own Try, so the caller sees an
