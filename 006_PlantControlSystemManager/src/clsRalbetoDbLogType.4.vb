@@ -826,12 +826,12 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' The sort text is spliced into the SQL rather than sent as a parameter, so only word
         ' characters, brackets, dots, whitespace and commas pass. "[fldLogTypeDescription] DESC,
         ' fldLogTypeID" passes; any quote, semicolon, parenthesis or dash fails. Nothing skips the
-        ' check and is returned as it came.
+        ' check and leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        ' The text is returned unchanged; it is either Nothing or made only of the allowed
-        ' characters.
+        ' The text is returned unchanged and is made only of the allowed characters; Nothing or
+        ' blank text becomes (SELECT NULL).
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
