@@ -44,8 +44,8 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 	End Sub
 
 	''' <summary>
-	''' Same as Fill, but sorted by the caller's clause once it passes SafeOrderBy. A clause that is
-	''' Nothing or rejected throws before any query runs.
+	''' Same as Fill, but sorted by the caller's clause once it passes SafeOrderBy. A rejected
+	''' clause throws before any query runs; Nothing leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
 		Try
