@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     ''' <summary>
     ''' Checks a caller-supplied sort expression before it is appended to ORDER BY, and returns the
     ''' input unchanged when every comma-separated term is one of the four OrderTemplates columns,
-    ''' optionally followed by ASC or DESC. Null or empty input is returned as is without any check.
+    ''' optionally followed by ASC or DESC. Null or empty input leaves the rows unsorted.
     ''' Example: "OrderTemplateDescription desc, [CompanyID]" passes, but "CompanyID DESC NULLS"
     ''' (three words) and "Name" (unknown column) throw.
     ''' </summary>
