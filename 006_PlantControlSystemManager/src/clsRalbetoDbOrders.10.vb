@@ -295,8 +295,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
     End Function
     ''' <summary>
     ''' strOrderBy is appended as SQL text and must be a complete ORDER BY list, for example
-    ''' "[OrderedDate] DESC, [OrderNo]". An empty string leaves "ORDER BY" with nothing after it,
-    ''' and the statement fails.
+    ''' "[OrderedDate] DESC, [OrderNo]". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtOrders
         Dim dtFound As clsRalbetoDtOrders
