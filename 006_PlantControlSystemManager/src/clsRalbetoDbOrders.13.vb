@@ -212,7 +212,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
             ' parameter name is therefore reported before a bad sort string is checked.
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             ' This is the same sort-text rule as in the unfiltered sort overloads: the same
-            ' characters are allowed, and an empty or Nothing value fails in the same way.
+            ' characters are allowed, an empty value leaves the rows unsorted, and Nothing fails in
+            ' the same way.
             If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
