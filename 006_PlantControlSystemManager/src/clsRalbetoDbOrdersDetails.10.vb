@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' <summary>
     ''' Same filter as FillLike, plus a sort. strOrderBy is appended to the SQL text verbatim, so it
     ''' must be a valid ORDER BY list, for example "[OrderID], [ProductID] DESC". An empty string
-    ''' leaves "ORDER BY" with nothing after it, and the query fails.
+    ''' leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
         Try
