@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 
-		' Nothing is returned unchanged, and an empty string also matches the pattern.
+		' Nothing and an empty string, which also matches the pattern, leave the rows unsorted.
 		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 	End Function
