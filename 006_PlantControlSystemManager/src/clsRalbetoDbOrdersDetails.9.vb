@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter)
 
         ' Pattern filter on the caller's connection, then sorted by strOrderBy. An empty sort text
-        ' makes the query fail.
+        ' leaves the rows unsorted.
         Try
 
             Dim strSql As String
@@ -896,7 +896,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
         ' Equality filter inside the caller's transaction, then sorted by strOrderBy. An empty
-        ' sort text makes the query fail and the error is wrapped.
+        ' sort text leaves the rows unsorted.
         Try
 
             Dim strSql As String
