@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
             Dim strCmd As String
 
             ' strOrderBy is inserted verbatim after ORDER BY, so it must be a valid sort list such
-            ' as "[OrdersLocationDescription] DESC". An empty string makes the statement invalid.
+            ' as "[OrdersLocationDescription] DESC". An empty string leaves the rows unsorted.
             strCmd = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
