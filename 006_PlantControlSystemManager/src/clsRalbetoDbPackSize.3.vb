@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 			Try
 
 				' strOrderBy follows the same rule as every sorted overload: it must be a valid
-				' ORDER BY list, and an empty string makes the statement fail.
+				' ORDER BY list, and an empty string leaves the rows unsorted.
 				Dim strSQL As String = "SELECT " & _
 				 "[PackSizeID]" & _
 				", [PackSizeDescription]" & _
