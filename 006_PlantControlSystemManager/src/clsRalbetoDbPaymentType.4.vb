@@ -17,8 +17,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ' semicolons, parentheses and quotes fit no item.
     Const strItem As String = "(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))*(\s+(ASC|DESC))?"
     ' The ^ and $ anchors make the whole string match, not just a valid start of it. IgnoreCase
-    ' lets asc and desc be written in any case. A null or empty expression skips the match and is
-    ' handed back unchanged.
+    ' lets asc and desc be written in any case. A null or empty expression skips the match and
+    ' leaves the rows unsorted.
     If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
        Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*" & strItem & "(\s*,\s*" & strItem & ")*\s*$", _
                                                  Text.RegularExpressions.RegexOptions.IgnoreCase) Then
