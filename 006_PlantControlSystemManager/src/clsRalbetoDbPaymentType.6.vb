@@ -933,7 +933,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         ' "[PaymentName] DESC, PaymentTypeID" is accepted, while any quote, semicolon, dash or
         ' parenthesis raises an ArgumentException. The clause is spliced into the SQL text as it
         ' stands, and this pattern is the only check it gets, so widen it with care. Nothing is
-        ' returned without being checked.
+        ' not checked and leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
