@@ -37,8 +37,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             End If
 
             ' strOrderBy is appended as raw SQL text after the WHERE clause. It must be a valid
-            ' ORDER BY list such as "[TimeStamp] DESC"; an empty string makes the statement
-            ' invalid.
+            ' ORDER BY list such as "[TimeStamp] DESC"; an empty string leaves the rows
+            ' unsorted.
             strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
