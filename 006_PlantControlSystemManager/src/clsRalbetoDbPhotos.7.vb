@@ -240,8 +240,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                      ByVal stTransaction As SqlTransaction) _
                                      As clsRalbetoDsPhotos
         Try
-            ' strOrderBy is inserted verbatim after ORDER BY. An empty value leaves the statement
-            ' incomplete, and the failure comes back wrapped in an ApplicationException.
+            ' strOrderBy is inserted verbatim after ORDER BY. An empty value leaves the rows
+            ' unsorted.
             Dim strSQL As String = "SELECT " & _
                                         "[PhotoID], " & _
                                         "[VehicleID], " & _
