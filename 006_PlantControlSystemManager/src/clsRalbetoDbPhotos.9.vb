@@ -96,8 +96,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
     ''' <summary>
     ''' Applies the same filter rules as FillLike, then appends strOrderBy after ORDER BY as raw SQL
-    ''' text. It must be a column list such as "[TimeStamp] DESC". An empty strOrderBy leaves ORDER
-    ''' BY with nothing after it, and the server rejects the statement.
+    ''' text. It must be a column list such as "[TimeStamp] DESC". An empty strOrderBy leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 
