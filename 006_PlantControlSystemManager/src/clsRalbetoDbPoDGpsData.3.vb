@@ -236,7 +236,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             Dim strSQL As String
 
             ' With no filter, the whole table is sorted on the server and loaded into memory.
-            ' Nothing or an empty strOrderBy makes the query fail.
+            ' Nothing or an empty strOrderBy leaves the rows unsorted.
             strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
