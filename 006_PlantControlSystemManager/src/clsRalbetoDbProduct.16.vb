@@ -199,8 +199,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
       Dim strSelectCmd As String
       ' The sort text is appended to the SQL as it is and is not a parameter. It must be a valid
       ' ORDER BY list using the column names of this table, for example "ProductDescription,
-      ' ProductPrice DESC". An empty or invalid value makes the query fail, and the caller
-      ' receives an ApplicationException.
+      ' ProductPrice DESC". An empty value leaves the rows unsorted; an invalid value makes the
+      ' query fail, and the caller receives an ApplicationException.
       strSelectCmd = "SELECT [ProductID], [ProductPLUCode], [ProductTypeID], " & _
                             "[ProductDescription], [ProductPackagingID], [ProductPrice], [PriceLvl1], " & _
                             "[PriceLvl2], [PriceLvl3], [PriceLvl4], [PriceLvl5], [PriceLvl6], " & _
