@@ -76,8 +76,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
 
     ''' <summary>
     ''' strOrderBy is appended verbatim after the WHERE clause, so it must be valid ORDER BY text
-    ''' such as "[ProductAreaSortOrder], [ProductAreaDescription]". An empty string leaves a bare
-    ''' ORDER BY that the server rejects, which surfaces as the wrapped ApplicationException.
+    ''' such as "[ProductAreaSortOrder], [ProductAreaDescription]". An empty string leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtProductArea
         Try
