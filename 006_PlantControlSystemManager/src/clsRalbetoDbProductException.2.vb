@@ -369,8 +369,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     ''' <summary>
     ''' strOrderBy is checked against the allowed character set before it is concatenated, and a
     ''' rejected value surfaces as an ApplicationException whose InnerException holds the validation
-    ''' error. An empty or Nothing value passes the check, leaving "ORDER BY" with no column, which
-    ''' the server rejects.
+    ''' error. An empty or Nothing value passes the check and leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductException
         Dim dtTable As clsRalbetoDtProductException
