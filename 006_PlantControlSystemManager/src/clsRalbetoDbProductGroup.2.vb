@@ -441,8 +441,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
     ''' <summary>
     ''' strOrderBy is placed into the SQL exactly as given. It must be valid ORDER BY text such as
-    ''' "[ProductGroupDescription] DESC". An empty string leaves "ORDER BY" with nothing after it,
-    ''' and the query fails.
+    ''' "[ProductGroupDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductGroup
         Dim dt As clsRalbetoDtProductGroup
@@ -544,7 +543,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
     ''' <summary>
     ''' Filters as GetDataTable with parameters, then sorts by strOrderBy. The same rule applies:
-    ''' the ORDER BY text is used verbatim and must not be empty.
+    ''' the ORDER BY text is used verbatim, and an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDtProductGroup
         Dim dt As clsRalbetoDtProductGroup
