@@ -432,8 +432,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     End Function
     ''' <summary>
     ''' strOrderBy is placed into the statement text as written, so it must be a valid ORDER BY
-    ''' list, such as "[ProductPackaging] DESC". An empty string leaves a bare "ORDER BY", which the
-    ''' server rejects. That error is wrapped like any other failure.
+    ''' list, such as "[ProductPackaging] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtProductPackaging
 
@@ -950,7 +949,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
     End Function
     ''' <summary>
     ''' strOrderBy is inserted as written after the FROM clause, so it must be a valid ORDER BY
-    ''' list. An empty string makes the statement fail and the error is wrapped.
+    ''' list. An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsProductPackaging
 
