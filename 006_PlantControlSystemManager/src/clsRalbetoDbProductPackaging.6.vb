@@ -55,8 +55,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
 
             ' The sort text is appended verbatim, not passed as a parameter, so it must be a
-            ' complete ORDER BY list such as "[ProductPackaging] DESC". An empty string makes the
-            ' statement invalid and reaches the caller as the wrapped exception below.
+            ' complete ORDER BY list such as "[ProductPackaging] DESC". An empty string leaves the
+            ' rows unsorted.
             strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Pass Nothing for stTransaction only when scConnection has no pending local
