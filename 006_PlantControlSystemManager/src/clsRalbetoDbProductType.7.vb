@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Data is available in the DataSet after successful completion of this method. DataSet must not be nothing.
     ''' </param>
     ''' <param name="strOrderBy">
-    ''' The order in which to add records to DataSet. Must not be <b>Nothing</b>.
+    ''' The order in which to add records to DataSet. <b>Nothing</b> leaves the rows unsorted.
     ''' </param>
     ''' <param name="scConnection">
     ''' SQLConnection object.
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Data is available in the DataSet after successful completion of this method. DataSet must not be nothing.
     ''' </param>
     ''' <param name="strOrderBy">
-    ''' The order in which to add records to DataSet. Must not be <b>Nothing</b>.
+    ''' The order in which to add records to DataSet. <b>Nothing</b> leaves the rows unsorted.
     ''' </param>
     ''' <param name="scConnection">
     ''' SQLConnection object.
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Data is available in the DataSet after successful completion of this method. DataSet must not be nothing.
     ''' </param>
     ''' <param name="strOrderBy">
-    ''' The order in which to add records to DataSet. Must not be <b>Nothing</b>.
+    ''' The order in which to add records to DataSet. <b>Nothing</b> leaves the rows unsorted.
     ''' </param>
     ''' <param name="scConnection">
     ''' SQLConnection object.
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Data is available in the DataSet after successful completion of this method. DataSet must not be nothing.
     ''' </param>
     ''' <param name="strOrderBy">
-    ''' The order in which to add records to DataSet. Must not be <b>Nothing</b>.
+    ''' The order in which to add records to DataSet. <b>Nothing</b> leaves the rows unsorted.
     ''' </param>
     ''' <param name="scConnection">
     ''' SQLConnection object.
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                 lsSql = lsSql & " WHERE " & Join(lsSqlWhere.ToArray, " AND ")
             End If
             ' The sort text is appended after the WHERE clause, so it applies to the filtered
-            ' rows. It must not be Nothing or empty.
+            ' rows. Nothing or an empty string leaves the rows unsorted.
             lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Data is available in the DataSet after successful completion of this method. DataSet must not be nothing.
     ''' </param>
     ''' <param name="strOrderBy">
-    ''' The order in which to add records to DataSet. Must not be <b>Nothing</b>.
+    ''' The order in which to add records to DataSet. <b>Nothing</b> leaves the rows unsorted.
     ''' </param>
     ''' <param name="scConnection">
     ''' SQLConnection object.
