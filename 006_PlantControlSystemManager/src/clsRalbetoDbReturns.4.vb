@@ -10,8 +10,8 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
     ' Only word characters, whitespace, square brackets, commas and dots pass, so "[TimeStamp]
     ' DESC, [ReturnID]" is accepted while quotes, semicolons, dashes and parentheses throw. An
-    ' empty string matches because of the * quantifier. Nothing skips the check and is returned as
-    ' it is.
+    ' empty string matches because of the * quantifier. Nothing skips the check. Both leave the
+    ' rows unsorted.
     If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Every caller builds its SQL inside its own Try, so this exception reaches the caller
       ' wrapped in a second ApplicationException, with this one as InnerException.
