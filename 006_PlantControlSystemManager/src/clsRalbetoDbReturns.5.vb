@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' Accepts only a comma-separated list of column names, each optionally dotted and optionally
     ''' followed by ASC or DESC, because the result is pasted straight into the ORDER BY clause. For
     ''' example, "VehicleID, [TimeStamp] DESC" passes, while "VehicleID DESC NULLS" fails and
-    ''' throws. A null or empty value is returned unchanged without being checked.
+    ''' throws. A null or empty value is not checked and leaves the rows unsorted.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         '   Only column names with an optional sort direction, separated by commas, are allowed
