@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     ''' <summary>
     ''' Same as GetDataSet() but sorted. strOrderBy is put into the SQL text exactly as written, so
     ''' it must be a valid ORDER BY list over the selected columns, e.g. "[Name] ASC, [SiteID]". An
-    ''' empty string leaves "ORDER BY" with nothing after it and the query fails.
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsSite
 
