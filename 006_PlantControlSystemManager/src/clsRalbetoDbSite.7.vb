@@ -523,9 +523,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   ''' <param name="dsDataSet">DataSet to fill.</param>
   ''' <param name="strOrderBy">The sort order of the DataSet.</param>
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
-    ' The sort list is appended verbatim, as in GetDataSetSort, so an empty strOrderBy fails at
-    ' SQL Server. End Using closes the connection even when Fill throws, so the error path also
-    ' releases it.
+    ' The sort list is appended verbatim, as in GetDataSetSort, and an empty strOrderBy leaves
+    ' the rows unsorted. End Using closes the connection even when Fill throws, so the error
+    ' path also releases it.
     Try
       Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       ' Create connection.
