@@ -149,8 +149,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
     ''' <summary>
     ''' strOrderBy is inserted into the SQL text as given. It must be a valid ORDER BY list,
-    ''' such as "[SpecialStartDate] DESC, [SpecialID]". An empty string leaves "ORDER BY "
-    ''' incomplete, and the query fails.
+    ''' such as "[SpecialStartDate] DESC, [SpecialID]". An empty string leaves the rows
+    ''' unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
