@@ -54,8 +54,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
 
   ''' <summary>
   ''' Same load as Fill, but sorted. strOrderBy is placed after ORDER BY exactly as given, so it
-  ''' must be a valid list such as "[SpecialStartDate] DESC". Empty text gives a syntax error from
-  ''' the server, which is wrapped below.
+  ''' must be a valid list such as "[SpecialStartDate] DESC". Empty text leaves the rows
+  ''' unsorted.
   ''' </summary>
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
