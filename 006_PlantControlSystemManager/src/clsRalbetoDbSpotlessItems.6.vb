@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
      ByVal guidSpotlessItemID As Guid _
     ) As clsRalbetoDtSpotlessItems
         ' Same single-ID filter as the unsorted overload. strOrderBy follows the WHERE clause
-        ' verbatim, and an empty string leaves invalid SQL.
+        ' verbatim, and an empty string leaves the rows unsorted.
         Try
             Dim strSQL As String = "SELECT [SpotlessItemID], " & _
                     "[DeliveryDate], " & _
@@ -896,7 +896,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             If strWhere.Count > 0 Then
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
-            ' The sort is appended after the filter, and an empty strOrderBy leaves invalid SQL.
+            ' The sort is appended after the filter, and an empty strOrderBy leaves the rows
+            ' unsorted.
             strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
