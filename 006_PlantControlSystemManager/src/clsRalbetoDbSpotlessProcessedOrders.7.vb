@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Dim dsReturnSet As clsRalbetoDsSpotlessProcessedOrders	'Returned dataset
 		Try
 			' strOrderBy is appended as SQL text and must hold a valid ORDER BY list. An empty
-			' value makes the statement invalid.
+			' value leaves the rows unsorted.
 			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
