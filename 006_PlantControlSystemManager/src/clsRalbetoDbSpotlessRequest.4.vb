@@ -338,8 +338,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
 	''' <summary>
 	''' strOrderBy is appended to the SQL as raw text, not as a parameter, so it must be a valid
-	''' ORDER BY list such as "[Created] DESC". An empty string leaves a bare "ORDER BY", which the
-	''' server rejects.
+	''' ORDER BY list such as "[Created] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtSpotlessRequest
 
