@@ -377,8 +377,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
     End Sub
 
     ''' <summary>
-    ''' strOrderBy is appended to the SQL as written. An empty value leaves a bare ORDER BY, which
-    ''' the server rejects.
+    ''' strOrderBy is appended to the SQL as written. An empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
