@@ -9,14 +9,14 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     '*
     '* Inputs: strOrderBy: The ORDER BY clause.
     '*
-    '* Returns: The unchanged ORDER BY clause.
+    '* Returns: The unchanged ORDER BY clause, or "(SELECT NULL)" when it is empty.
     '*
     '********************************************************************************
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' A Nothing clause skips the pattern test and is returned unchanged. An empty string also
-        ' matches, because the pattern allows zero characters. Callers append the result after
-        ' "ORDER BY ", so both leave the SELECT ending in that keyword, and SQL Server rejects it.
+        ' A Nothing clause skips the pattern test. An empty string also matches, because the
+        ' pattern allows zero characters. Both come back as "(SELECT NULL)", which callers append
+        ' after "ORDER BY ", so the rows are left unsorted.
         If strOrderBy IsNot Nothing AndAlso _
            Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this check inside its own Try block. The ArgumentException
@@ -24,8 +24,8 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 
-        ' The clause goes into the SQL text exactly as given; this check only rejects and never
-        ' rewrites.
+        ' Any other clause goes into the SQL text exactly as given; this check only rejects and
+        ' never rewrites it.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
     End Function
