@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
     End Function
 
     ''' <summary>
-    ''' strOrderBy is appended verbatim after ORDER BY. An empty value makes the statement invalid.
+    ''' strOrderBy is appended verbatim after ORDER BY. An empty value leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtState
         Try
