@@ -261,8 +261,9 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
  ByVal stTransaction As SqlTransaction) As clsRalbetoDtThisOrder
 
 		' strOrderBy is appended to the SQL text as is. It must be a valid ORDER BY list of
-		' columns from the select list, such as "[plucodes] DESC". An empty or malformed value
-		' fails at execution and surfaces as the ApplicationException below.
+		' columns from the select list, such as "[plucodes] DESC". An empty value leaves the rows
+		' unsorted; a malformed value fails at execution and surfaces as the ApplicationException
+		' below.
 		Dim dt As clsRalbetoDtThisOrder
 
 		Try
