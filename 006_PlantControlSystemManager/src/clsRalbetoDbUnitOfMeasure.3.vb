@@ -15,8 +15,8 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
 
   ''' <summary>
   ''' Checks a caller's ORDER BY text against the column list and returns the same text unchanged,
-  ''' so spacing and brackets reach SQL exactly as given. Null or empty input is returned without
-  ''' any check. Each comma-separated term must be a listed column, optionally followed by ASC or
+  ''' so spacing and brackets reach SQL exactly as given. Null or empty input leaves the rows
+  ''' unsorted. Each comma-separated term must be a listed column, optionally followed by ASC or
   ''' DESC, matched without regard to case. Any other term raises ArgumentException for the whole
   ''' expression.
   ''' </summary>
