@@ -113,7 +113,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
         Try
             ' strOrderBy is inserted unchanged and must be a complete ORDER BY list, e.g.
-            ' "[VehicleModel], [CarPlate]". An empty string makes the statement invalid.
+            ' "[VehicleModel], [CarPlate]". An empty string leaves the rows unsorted.
             Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -664,8 +664,8 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
             Next
             If aslConditions.Count > 0 Then strSQL &= " WHERE " & Join(aslConditions.ToArray(), " AND ")
 
-            ' The sort clause follows the WHERE clause, and an empty strOrderBy makes the
-            ' query fail.
+            ' The sort clause follows the WHERE clause, and an empty strOrderBy leaves the rows
+            ' unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
