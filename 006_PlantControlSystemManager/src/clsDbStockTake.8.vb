@@ -880,8 +880,7 @@ Partial Friend NotInheritable Class clsDbStockTake
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
         If strOrderBy IsNot Nothing AndAlso _
-            (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse _
-             strOrderBy.Contains("/*") OrElse strOrderBy.Contains("'")) Then
+            Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 
             ' Every caller calls this inside its Try, so this exception reaches the caller wrapped
             ' in the outer ApplicationException. That wrapper carries the clsDbStockTake message,
