@@ -12,12 +12,11 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' <param name="strOrderBy">The ORDER BY expression</param>
     ''' <returns>The unchanged ORDER BY expression</returns>
     Private Shared Function ValidateSupplierOrderBy(ByVal strOrderBy As String) As String
-        ' Only these four sequences are refused. Anything else, including unknown column names, is
-        ' passed through unchanged and fails only when the query runs. Nothing or blank text
-        ' leaves the rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse _
-                strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse _
-                strOrderBy.Contains("/*")) Then
+        ' Only a comma-separated list of column names, each optionally followed by ASC or DESC, is
+        ' accepted. Unknown column names are passed through unchanged and fail only when the query
+        ' runs. Nothing or blank text leaves the rows unsorted.
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, _
+                "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this check inside its Try block, so the caller receives this
             ' wrapped in an ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
