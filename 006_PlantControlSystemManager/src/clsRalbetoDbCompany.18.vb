@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create Connection & Adaptors
@@ -425,9 +425,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            ' The sort text goes into the SQL as it stands. The same four sequences are rejected
+            ' The sort text goes into the SQL as it stands. The same column-list check is made
             ' here, and the ArgumentException reaches the caller wrapped by the catch below.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Create Connection & Adaptors
@@ -548,10 +548,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Try
             Dim strSQL As String
 
-            ' This check runs before the SQL is built and rejects the same four sequences as the
+            ' This check runs before the SQL is built and makes the same column-list check as the
             ' parameter overloads. It is still inside the Try, so the caller sees an
             ' ApplicationException rather than the ArgumentException.
-            If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL = "SELECT " & _
                 "[CompanyID], " & _
                 "[SuburbID], " & _
