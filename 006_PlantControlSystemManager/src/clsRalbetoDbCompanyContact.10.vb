@@ -180,9 +180,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-				' strOrderBy goes into the SQL text exactly as written. It is screened here for a
-				' statement separator, a quote and comment markers, and a plain list such as
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+				' strOrderBy goes into the SQL text exactly as written. It must be a list of column
+				' names, each with an optional ASC or DESC, so a plain list such as
 				' "[CompanyContactLastName], [CompanyContactFirstName] DESC" passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
@@ -552,9 +552,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 		Try
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-				' strOrderBy is placed into the SQL text as written. Semicolons, quotes and
-				' comment markers are refused, while column names with ASC or DESC pass.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+				' strOrderBy is placed into the SQL text as written. Only column names, each with
+				' an optional ASC or DESC, pass.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
@@ -711,9 +711,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-				' The sort text is placed into the SQL as written, and only these separator, quote
-				' and comment patterns are refused.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+				' The sort text is placed into the SQL as written, and only a list of column names,
+				' each with an optional ASC or DESC, passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
@@ -874,9 +874,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
-				' The sort text goes into the SQL as written. Semicolons, quotes and comment
-				' markers are refused.
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+				' The sort text goes into the SQL as written. Only a list of column names, each
+				' with an optional ASC or DESC, passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
