@@ -643,10 +643,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 #End Region
 
-    ''' <summary>Rejects ORDER BY clauses that could carry further SQL statements or comments.</summary>
+    ''' <summary>Rejects ORDER BY clauses that are not a list of column names, each with an optional ASC or DESC.</summary>
     ''' <param name="strOrderBy">The sort to be checked.</param>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy IsNot Nothing AndAlso (strOrderBy.Contains(";") OrElse strOrderBy.Contains("'") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The accepted text is returned exactly as given, so DESC and comma-separated column lists
