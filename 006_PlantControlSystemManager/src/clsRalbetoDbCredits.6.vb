@@ -3,13 +3,13 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsRalbetoDbCredits
 #Region "Methods"
     ''' <summary>
-    ''' Rejects an ORDER BY text that contains a statement separator or a comment opener. Nothing
-    ''' or blank text leaves the rows unsorted. Anything else is returned unchanged and appended to
-    ''' the SQL as written, so callers should pass only column names and ASC/DESC.
+    ''' Rejects an ORDER BY text that is not a list of column names, each with an optional ASC or
+    ''' DESC. Nothing or blank text leaves the rows unsorted. Anything else is returned unchanged
+    ''' and appended to the SQL as written.
     ''' </summary>
     Private Shared Function CheckOrderBy(strOrderBy As String) As String
         If strOrderBy IsNot Nothing AndAlso _
-           (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause.")
         End If
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
