@@ -125,8 +125,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
             If (aiCriteria.Count > 0) Then strSQL &= " WHERE " & Join(aiCriteria.ToArray, " AND ")
 
-            ' Reject ORDER BY text that could end or extend the statement
-            If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then
+            ' Reject ORDER BY text that is not a list of column names, each with an optional ASC or DESC
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
