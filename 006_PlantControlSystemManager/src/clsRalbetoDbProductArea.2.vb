@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Dim dt As clsRalbetoDtProductArea
 
     Try
-      If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
       strSql = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], " &
@@ -504,9 +504,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         aWhereSqlList.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
       Next
       If aWhereSqlList.Count > 0 Then strSql &= " WHERE " & Join(aWhereSqlList.ToArray, " AND ")
-      ' The ORDER BY text gets the same character check as in the parameterless overload. It is
+      ' The ORDER BY text gets the same column-list check as in the parameterless overload. It is
       ' appended after the WHERE clause so the clauses stay in SQL order.
-      If InStr(strOrderBy, ";") > 0 OrElse InStr(strOrderBy, "'") > 0 OrElse InStr(strOrderBy, "--") > 0 OrElse InStr(strOrderBy, "/*") > 0 Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
       strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
