@@ -99,7 +99,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			' strOrderBy must hold at least one sort expression, e.g. "DeliveryDate DESC,
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			End If
 			' This is checked only after the WHERE clause is built, but it still runs before any
 			' connection is opened.
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' The clause is checked before the statement text is built, because strOrderBy is
 			' concatenated straight into the string below.
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the SELECT SQL statement to get records		
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' With no WHERE clause, the ORDER BY directly follows the table name, so the whole
 			' table is returned sorted.
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the select SQL string.
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -684,7 +684,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' The clause is checked before the statement text is built, because strOrderBy is
 			' concatenated straight into the string below.
-			If strOrderBy IsNot Nothing AndAlso (strOrderBy.IndexOfAny(New Char() {";"c, "'"c}) >= 0 OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("/*")) Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the SELECT SQL statement to get records		
