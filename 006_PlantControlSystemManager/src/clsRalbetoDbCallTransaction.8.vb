@@ -97,8 +97,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                                              ByVal scConnection As SqlConnection, _
                                              ByVal ParamArray aspParams() As SqlParameter)
 
-        ' Same filtering as FillLike. ORDER BY is always appended, so strOrderBy must name at
-        ' least one column. Sort names are quoted by QuoteOrderBy, while filter columns come from
+        ' Same filtering as FillLike. ORDER BY is always appended; an empty strOrderBy leaves the
+        ' rows unsorted. Sort names are quoted by QuoteOrderBy, while filter columns come from
         ' the parameter names.
         Try
             'Local variables
@@ -900,9 +900,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     Private Shared Function QuoteOrderBy(ByVal strOrderBy As String) As String
         ' Turns a comma-separated sort list into bracket-quoted column names, so each entry is
         ' only ever used as one identifier. Example: "CallDate desc, [Call]]Note]" becomes
-        ' "[CallDate] DESC, [Call]]Note]". A Nothing argument fails at Split with a
-        ' NullReferenceException, which every caller rethrows as ApplicationException. An empty
-        ' string yields "[]".
+        ' "[CallDate] DESC, [Call]]Note]". A Nothing or empty argument gives "(SELECT NULL)", which
+        ' leaves the rows unsorted.
+        If String.IsNullOrWhiteSpace(strOrderBy) Then Return "(SELECT NULL)"
         Dim aItems As New List(Of String)
         ' Every comma splits, even inside brackets, so a column whose name contains a comma cannot
         ' be named here.
