@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 	''' Checks the caller's sort text before the Sort variants append it after ORDER BY.
 	''' </summary>
 	Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-		' Only letters, digits, underscores, whitespace, square brackets, commas and dots pass,
+		' Only a comma-separated list of column names, each with an optional ASC or DESC, passes,
 		' because this text is pasted into the SQL rather than sent as a parameter.
 		' "[fldTransactionPCName] DESC, fldTransactionPC" passes; text holding a semicolon, quote,
 		' dash or parenthesis throws below. Nothing or blank text leaves the rows unsorted.
