@@ -12,8 +12,8 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsPosMarkdowns
         ' strOrderBy is appended to the statement as SQL text, not passed as a parameter. It must
         ' be a valid ORDER BY list of columns from PosMarkdowns, such as "[POSMarkdownName] DESC".
-        ' An empty or malformed value makes the whole statement fail, and that failure comes back
-        ' as ApplicationException.
+        ' An empty value leaves the rows unsorted; a malformed value makes the whole statement
+        ' fail, and that failure comes back as ApplicationException.
         Try
 
             'Create the command used to retrieve a dataset from the database
