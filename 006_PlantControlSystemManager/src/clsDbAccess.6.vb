@@ -74,8 +74,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	End Function
 	''' <summary>
-	''' Same as GetDataSetLike, but the rows are sorted by strOrderBy, which must be a non-empty
-	''' list of column names with optional ASC or DESC.
+	''' Same as GetDataSetLike, but the rows are sorted by strOrderBy, which must be a list of
+	''' column names with optional ASC or DESC; an empty one leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataSetLikeSort(ByVal [strOrderBy] As String, ByVal [scConnection] As SqlConnection, ByVal [stTransaction] As SqlTransaction, ParamArray ByVal [aspParams]() As SqlParameter) As clsDsAccess
 
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			If asClauses.Count > 0 Then
 				sSQL = sSQL & " WHERE " & Join(asClauses.ToArray, " AND ")
 			End If
-			' CheckOrderBy returns null or empty input unchanged.
+			' CheckOrderBy turns null or empty input into a term that leaves the rows unsorted.
 			sSQL = sSQL & " ORDER BY " & CheckOrderBy([strOrderBy])
 
 			'' Create the command object and parameters
@@ -329,8 +329,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	End Sub
 	''' <summary>
-	''' Loads every Access row sorted by strOrderBy, on a connection opened by this call. strOrderBy
-	''' must not be empty.
+	''' Loads every Access row sorted by strOrderBy, on a connection opened by this call. An empty
+	''' strOrderBy leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal [dsDataSet] As Data.DataSet, ByVal [strOrderBy] As String)
 
@@ -406,8 +406,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	End Sub
 	''' <summary>
-	''' Exact-match filter with a sort, on a connection opened by this call. strOrderBy must not be
-	''' empty.
+	''' Exact-match filter with a sort, on a connection opened by this call. An empty strOrderBy
+	''' leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal [dsDataSet] As Data.DataSet, ByVal [strOrderBy] As String, ParamArray ByVal [aspParams]() As SqlParameter)
 
@@ -500,8 +500,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	End Sub
 	''' <summary>
-	''' Pattern filter with a sort, on a connection opened by this call. strOrderBy must not be
-	''' empty.
+	''' Pattern filter with a sort, on a connection opened by this call. An empty strOrderBy
+	''' leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillLikeSort(ByVal [dsDataSet] As Data.DataSet, ByVal [strOrderBy] As String, ParamArray ByVal [aspParams]() As SqlParameter)
 
@@ -643,7 +643,8 @@ Partial Friend NotInheritable Class clsDbAccess
 
 	End Sub
 	''' <summary>
-	''' Sorted load on the caller's connection, with no transaction. strOrderBy must not be empty.
+	''' Sorted load on the caller's connection, with no transaction. An empty strOrderBy leaves the
+	''' rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal [dsDataSet] As Data.DataSet, ByVal [strOrderBy] As String, ByVal [scConnection] As SqlConnection)
 
