@@ -294,8 +294,8 @@ Partial Friend NotInheritable Class clsDbAccess
     End Sub
 
     ''' <summary>
-    ''' Reads every row inside stTransaction, sorted by strOrderBy. An empty strOrderBy makes the
-    ''' SQL invalid.
+    ''' Reads every row inside stTransaction, sorted by strOrderBy. An empty strOrderBy leaves the
+    ''' rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                ByVal strOrderBy As String, _
