@@ -285,8 +285,8 @@ Partial Friend NotInheritable Class clsDbBatchFile
     End Function
 
     ''' <summary>
-    ''' The sort applies only to the rows that carry this one ID. strOrderBy must still be
-    ''' non-empty.
+    ''' The sort applies only to the rows that carry this one ID. An empty strOrderBy leaves them
+    ''' unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
             lngfldBatchFileID As Long) As clsDsBatchFile
@@ -772,8 +772,8 @@ Partial Friend NotInheritable Class clsDbBatchFile
     End Function
 
     ''' <summary>
-    ''' Returns every row ordered by strOrderBy, which must be a non-empty expression of the allowed
-    ''' characters.
+    ''' Returns every row ordered by strOrderBy, which must be an expression of the allowed
+    ''' characters; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, _
             stTransaction As SqlClient.SqlTransaction) As clsDtBatchFile
@@ -883,7 +883,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
     ''' <summary>Allows only column names, brackets, commas, dots and ASC/DESC words in a sort expression.</summary>
     Private Shared Function CheckOrderByClause(strOrderBy As String) As String
-        ' A null or empty sort expression skips the check and comes back unchanged.
+        ' A null or empty sort expression skips the check and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
                 Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' The pattern admits only letters, digits, underscore, whitespace, square brackets,
