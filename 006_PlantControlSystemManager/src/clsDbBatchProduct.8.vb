@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
 
     ''' <summary>
     ''' Sorting a lookup by a single ID only orders rows that share that ID. The sort expression is
-    ''' still checked, and an empty one is still rejected by the server.
+    ''' still checked, and an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldBatchProductID As Int64)
 
