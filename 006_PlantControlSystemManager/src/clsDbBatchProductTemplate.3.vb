@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbBatchProductTemplate.clsDtBatchProductTemplate
         Dim dtBatchProductTemplate As clsDtBatchProductTemplate
 
-        ' strOrderBy must not be Nothing.
+        ' Nothing in strOrderBy leaves the rows unsorted.
         Try
             'Only accept column names with an optional sort direction
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
