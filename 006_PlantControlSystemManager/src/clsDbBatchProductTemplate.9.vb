@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                                ByVal strOrderBy As String, _
                                ByVal scConnection As SqlConnection, _
                                ByVal lngfldBatchProductTemplateID As Int64)
-        ' Same as the ID Fill, plus a required ORDER BY clause. The clause is checked before the
+        ' Same as the ID Fill, plus an ORDER BY clause. The clause is checked before the
         ' command is built, so a rejected clause never reaches the server.
         Try
             ' Build the SELECT query
@@ -941,7 +941,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             ' own ApplicationException with this one as InnerException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' Null or empty comes back unchanged.
+        ' Null or empty comes back as a term that leaves the rows unsorted.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
