@@ -575,8 +575,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
         ' the second selected column. Semicolons, quotes, parentheses and comment markers never
         ' match. An empty or blank string fails, because at least one name is required.
         Const strPattern As String = "^\s*(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))?(\s+(ASC|DESC))?(\s*,\s*(\[[^\]]+\]|\w+)(\.(\[[^\]]+\]|\w+))?(\s+(ASC|DESC))?)*\s*$"
-        ' Only a non-Nothing string is tested against the pattern. Nothing skips the check and is
-        ' returned as is.
+        ' Only a non-Nothing string is tested against the pattern. Nothing skips the check and
+        ' leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, strPattern, RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
