@@ -344,7 +344,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     End Sub
 
     ''' <summary>
-    ''' Whole table, sorted by strOrderBy. That string is inserted verbatim and must not be empty.
+    ''' Whole table, sorted by strOrderBy. That string is inserted verbatim; an empty one leaves
+    ''' the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
