@@ -653,7 +653,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' <summary>
     ''' Combines equality filtering with sorting. WHERE is built first and ORDER BY is appended
     ''' after it, because SQL requires that order. The same rules for strOrderBy apply: the allowed
-    ''' characters, and failure on an empty value or Nothing.
+    ''' characters, and an empty value or Nothing leaves the rows unsorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDtBoningEntry
 
