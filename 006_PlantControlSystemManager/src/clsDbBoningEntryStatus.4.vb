@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         Dim dtData As clsDtBoningEntryStatus
 
         ' strOrderBy goes into the SQL text as given. It must be a valid column list of this
-        ' table; an empty string produces a syntax error, which is wrapped below.
+        ' table; an empty string leaves the rows unsorted.
         Try
             ' Build the query.
             Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus]" + _
