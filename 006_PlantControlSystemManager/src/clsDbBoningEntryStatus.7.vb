@@ -90,8 +90,8 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
       ' Add the WHERE command.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' strOrderBy is inserted as SQL text, not as a parameter. It must be a valid ordering such
-      ' as "[fldBoningEntryStatusDescription] DESC", and an empty string makes the statement fail
-      ' with a syntax error.
+      ' as "[fldBoningEntryStatusDescription] DESC", and an empty string leaves the rows
+      ' unsorted.
       strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
       Using cnView As New SqlClient.SqlConnection(Connection.PcsConnectionString)
