@@ -49,8 +49,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
 			' strOrderBy is added to the SQL text unchanged and is not a parameter. It must be a
 			' valid ORDER BY list such as "[fldBoningEntryStatusDescription] DESC". An empty
-			' string makes the statement fail, and that error comes back as an
-			' ApplicationException.
+			' string leaves the rows unsorted.
 			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			' After AddRange the parameter objects belong to this command's collection. Passing
