@@ -89,8 +89,8 @@ Partial Friend NotInheritable Class clsDbCalendar
             Next
             If alstParams.Count > 0 Then strSQL = strSQL & " WHERE " & Join(alstParams.ToArray, " AND ")
             ' strOrderBy is appended as raw SQL text, so it must be a valid ORDER BY list of
-            ' column names, such as "[CalendarDate] DESC". An empty string makes the statement
-            ' invalid, and the server error is wrapped below.
+            ' column names, such as "[CalendarDate] DESC". An empty string leaves the rows
+            ' unsorted.
             strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlCommand As New SqlCommand(strSQL, scConnection, stTransaction)
