@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbConfig
     End Function
     ''' <summary>
     ''' strOrderBy is appended to the statement as written. It must be a valid ORDER BY list, such
-    ''' as "[fldConfigKey] DESC". An empty string gives a syntax error, which is wrapped below.
+    ''' as "[fldConfigKey] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtConfig
 
