@@ -13,8 +13,7 @@ Partial Friend NotInheritable Class clsDbConfig
     ''' <summary>
     ''' Loads every Config row into the "Config" table of dsDataSet, ordered by strOrderBy.
     ''' strOrderBy is inserted as SQL text after ORDER BY, so it must be a valid sort list such as
-    ''' "[fldConfigKey] DESC". An empty string makes the query fail, and the error is wrapped in
-    ''' ApplicationException.
+    ''' "[fldConfigKey] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
