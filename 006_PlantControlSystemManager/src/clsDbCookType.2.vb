@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <summary>
 	''' Retrieves all CookType data.
 	''' </summary>
-	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
+	''' <param name="strOrderBy">ORDER BY clause (or empty for no sort order)</param>
 	''' <returns>clsDtCookType</returns>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCookType
 		' strOrderBy is inserted as raw SQL text and must be a valid ORDER BY list, such as
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves a set of CookType data, based on the parameters provided.
 	'''	WHERE clauses are auto-generated in this method!
 	''' </summary>
-	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
+	''' <param name="strOrderBy">ORDER BY clause (or empty for no sort order)</param>
 	''' <returns>clsDtCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDtCookType
@@ -546,11 +546,11 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <summary>
 	''' Retrieves a single row of CookType data, based on the code provided.
 	''' </summary>
-	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
+	''' <param name="strOrderBy">ORDER BY clause (or empty for no sort order)</param>
 	''' <returns>clsDtCookType</returns>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal strfldCookTypeCode As String) As clsDtCookType
-		' Sorts the rows matching a single code. strOrderBy is required, and its text is placed
-		' after the WHERE clause.
+		' Sorts the rows matching a single code. strOrderBy is placed after the WHERE clause; an
+		' empty one leaves the rows unsorted.
 		Dim dtData As clsDtCookType
 
 		Try
@@ -640,10 +640,10 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' <summary>
 	''' Retrieves all CookType data.
 	''' </summary>
-	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
+	''' <param name="strOrderBy">ORDER BY clause (or empty for no sort order)</param>
 	''' <returns>clsDsCookType</returns>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsCookType
-		' The sort text is appended raw. An empty strOrderBy fails when the query runs.
+		' The sort text is appended raw. An empty strOrderBy leaves the rows unsorted.
 		Dim dsData As clsDsCookType
 
 		Try
@@ -748,7 +748,7 @@ Partial Friend NotInheritable Class clsDbCookType
 	''' Retrieves a set of CookType data, based on the parameters provided.
 	'''	WHERE clauses are auto-generated in this method!
 	''' </summary>
-	''' <param name="strOrderBy">ORDER BY clause (required!)</param>
+	''' <param name="strOrderBy">ORDER BY clause (or empty for no sort order)</param>
 	''' <returns>clsDsCookType</returns>
 	''' <remarks>Each parameter name must match the corresponding column to be searched.</remarks>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsDsCookType
