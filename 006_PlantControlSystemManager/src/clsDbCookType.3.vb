@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbCookType
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldCookTypeCode As String) _
          As clsDsCookType
         ' One code matched with "=", then sorted by the caller's clause, which is added to the SQL
-        ' as given. An empty strOrderBy fails when the command runs.
+        ' as given. An empty strOrderBy leaves the rows unsorted.
         Try
             ' Build SELECT statement
             Dim strSelect As String = _
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbCookType
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) _
          As clsDtCookType
         ' strOrderBy is added to the SQL as given and must name columns of CookType. An empty
-        ' string fails when the command runs.
+        ' string leaves the rows unsorted.
         Try
             ' Build SELECT statement
             Dim strSelect As String = "SELECT" _
@@ -799,7 +799,7 @@ Partial Friend NotInheritable Class clsDbCookType
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) _
          As clsDtCookType
         ' Same LIKE and "=" rules as GetDataTableLike, with strOrderBy added after the WHERE as
-        ' given. An empty strOrderBy fails when the command runs.
+        ' given. An empty strOrderBy leaves the rows unsorted.
         Try
             ' Build SELECT statement
             Dim strSelect As String = _
