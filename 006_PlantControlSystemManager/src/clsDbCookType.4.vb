@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbCookType
                                             ByVal strfldCookTypeCode As String) As clsDsCookType
 
         ' Key lookup in the data set form with ORDER BY appended last. The sort only matters when
-        ' more than one row has the code. An empty strOrderBy makes the statement invalid.
+        ' more than one row has the code. An empty strOrderBy leaves the rows unsorted.
         Try
             '-------------------------------------------------------------------------------------------------------------------
             'Sql statement.
