@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
         As clsDtCustomerOEMProduct
 
         ' The sort list is checked by CheckOrderByClause before it is concatenated. An empty list
-        ' makes the query fail.
+        ' leaves the rows unsorted.
         Dim dtData As clsDtCustomerOEMProduct
 
         Try
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSQL &= " WHERE " & Join(alstrFilters.ToArray, " AND ")
             End If
 
-            ' Appended after the WHERE clause. A null or empty list makes the query fail.
+            ' Appended after the WHERE clause. A null or empty list leaves the rows unsorted.
             strSQL &= " ORDER BY " & CheckOrderByClause(strOrderBy)
 
             ' ** Execute query: **
@@ -820,8 +820,8 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
         ByVal strfldProductCode As String) _
         As clsDtCustomerOEMProduct
 
-        ' Performs the key lookup with a checked sort list. The list must be non-empty and hold
-        ' only column names and directions.
+        ' Performs the key lookup with a checked sort list. The list must hold only column names
+        ' and directions; an empty one leaves the rows unsorted.
         Dim dtData As clsDtCustomerOEMProduct
 
         Try
