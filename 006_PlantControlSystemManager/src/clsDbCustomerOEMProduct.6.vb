@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
             If alWhereClauses.Count > 0 Then strSQL &= (" WHERE " & Join(alWhereClauses.ToArray(), " AND "))
             ' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy is
             ' inserted as SQL text rather than as a parameter, so it has to be a valid list such
-            ' as "[fldProductCode] DESC". An empty string makes the statement fail.
+            ' as "[fldProductCode] DESC". An empty string leaves the rows unsorted.
             strSQL &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
