@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim strSQL As String
 		Try
 			' strOrderBy goes into the SQL text unchanged. It must be a valid ORDER BY list, and
-			' an empty value makes the query fail.
+			' an empty value leaves the rows unsorted.
 			strSQL = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], " & _
 				"[fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], " & _
 				"[fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
