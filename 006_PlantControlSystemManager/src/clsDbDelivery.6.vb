@@ -1297,7 +1297,7 @@ Partial Friend NotInheritable Class clsDbDelivery
     ''' column names, brackets, commas, dots and whitespace
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' Callers must pass a non-empty clause. Only word characters, whitespace, square
+        ' An empty clause leaves the rows unsorted. Only word characters, whitespace, square
         ' brackets, commas and dots are allowed. So "[fldDeliveryDespatchDate] DESC,
         ' [fldDeliveryID]" passes, but "LEN(fldDeliveryNote)" fails on its parentheses. A
         ' quote, semicolon, '@' or hyphen also fails, even inside brackets. The
