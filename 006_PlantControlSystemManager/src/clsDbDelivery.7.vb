@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbDelivery
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, _
                                ByVal strOrderBy As String)
         ' Uses its own connection, like Fill. strOrderBy follows FROM [Delivery] exactly as given,
-        ' so it must be a valid ORDER BY list; an empty string fails on the server.
+        ' so it must be a valid ORDER BY list; an empty string leaves the rows unsorted.
         Try
             ' SQL command string
             Dim strSQLCommand As String
