@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
          End If
 
          ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions are
-         ' added. An empty strOrderBy makes the query fail.
+         ' added. An empty strOrderBy leaves the rows unsorted.
          strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
