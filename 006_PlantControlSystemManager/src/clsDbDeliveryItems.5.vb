@@ -199,8 +199,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
       If lstWhereClauses.Count > 0 Then
         strSQL &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
       End If
-      ' strOrderBy is appended as-is after the WHERE clause. It must be a non-empty column list
-      ' such as "[fldKillNumber] DESC".
+      ' strOrderBy is appended as-is after the WHERE clause. It must be a column list such as
+      ' "[fldKillNumber] DESC"; an empty one leaves the rows unsorted.
       strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
