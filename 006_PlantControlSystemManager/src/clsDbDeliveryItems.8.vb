@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         Dim strSQL As String        ' SQL SELECT Statement
 
         ' Performs the same key lookup as Fill, with strOrderBy appended verbatim after the WHERE
-        ' clause. An empty strOrderBy makes the statement invalid.
+        ' clause. An empty strOrderBy leaves the rows unsorted.
         Try
             ' ** Create the SQL string.
             strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -396,8 +396,8 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' strOrderBy is appended verbatim after the WHERE clause. An empty value breaks the
-            ' statement.
+            ' strOrderBy is appended verbatim after the WHERE clause. An empty value leaves the
+            ' rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
