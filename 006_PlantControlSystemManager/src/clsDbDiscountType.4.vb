@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' <summary>
     ''' strOrderBy goes into the command text exactly as written, not as a parameter. It must be a
     ''' valid ORDER BY list such as "[fldDiscountTypeDescription] DESC". An empty string leaves
-    ''' "ORDER BY" with nothing after it, and the query fails.
+    ''' the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
