@@ -804,7 +804,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
   ''' </remarks>
   Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
     ' Works like FillLike, then appends strOrderBy verbatim after the WHERE clause. An empty
-    ' strOrderBy makes the query fail.
+    ' strOrderBy leaves the rows unsorted.
     Try
       ' Build select statement
       Dim strSql As String
