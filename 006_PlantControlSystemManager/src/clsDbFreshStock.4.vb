@@ -1068,7 +1068,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
             ' Build the SQL SELECT statement.
             Dim strSQL As String
             ' There is no WHERE clause, so strOrderBy follows FROM directly. It must be a complete
-            ' column list and not empty.
+            ' column list; an empty one leaves the rows unsorted.
             strSQL = "SELECT " & _
                      "[fldFreshStockID], " & _
                      "[fldFreshStockQuantity], " & _
