@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' strOrderBy is appended verbatim, with the same rules as in FillSort. It must name
-            ' columns of GiftCard, and must not be empty or Nothing.
+            ' columns of GiftCard; an empty value or Nothing leaves the rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intGiftCardID As Int32)
 
         ' Only one GiftCardID is selected, so strOrderBy affects row order only when more than one
-        ' row matches. It is still required, because an empty value breaks the SQL.
+        ' row matches. An empty value leaves the rows unsorted.
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
                 "[CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID " & _
