@@ -1110,8 +1110,8 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                 strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
             End If
 
-            ' ORDER BY must stay after the WHERE clause. Its text is inserted as given and must
-            ' not be empty.
+            ' ORDER BY must stay after the WHERE clause. Its text is inserted as given; an empty
+            ' one leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
