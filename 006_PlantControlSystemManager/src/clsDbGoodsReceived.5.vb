@@ -287,9 +287,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
     ''' <summary>
     ''' strOrderBy is appended as SQL text, not passed as a parameter, so it must be a complete
-    ''' ORDER BY list such as "[fldGoodsReceivedDate] DESC". An empty string leaves " ORDER BY "
-    ''' with nothing after it, which the server rejects and which arrives here as a wrapped
-    ''' exception.
+    ''' ORDER BY list such as "[fldGoodsReceivedDate] DESC". An empty string leaves the rows
+    ''' unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtGoodsReceived
 
