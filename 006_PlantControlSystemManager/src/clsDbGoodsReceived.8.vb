@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             ' The pattern admits only word characters, square brackets, whitespace, commas and
             ' dots, so "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Quotes,
             ' semicolons, parentheses and comment dashes are rejected before the text is added to
-            ' the SQL. Callers must pass a non-empty order.
+            ' the SQL. An empty order leaves the rows unsorted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
