@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Populates a DataSet with records matching the provided WHERE clause
     ''' </summary>
     ''' <param name="dsDataSet">Receives the typed DataSet containing the retrieved data</param>
-    ''' <param name="strOrderBy">Specifies the sort orders for the retrieved data. This must not be NULL - at least provide the primary key</param>
+    ''' <param name="strOrderBy">Specifies the sort orders for the retrieved data. NULL or an empty value leaves the rows unsorted</param>
     ''' <param name="scConnection">An existing SqlConnection object to use when retrieving data</param>
     ''' <param name="stTransaction">An existing SqlTransaction object to use when retrieving data</param>
     ''' <param name="aspParams">The parameter(s) to apply in the SQL WHERE clause. Each may specify NULL values where necessary</param>
