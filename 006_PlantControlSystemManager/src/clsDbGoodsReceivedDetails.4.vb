@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' Returns the rows for one delivery and product code pair in the typed table, sorted by
     ''' strOrderBy. strOrderBy is appended to the SQL text as is, not passed as a parameter, so it
     ''' must be a valid ORDER BY list such as "[fldGoodsReceivedBatchNo] DESC". An empty string
-    ''' leaves the statement ending in ORDER BY, and SQL Server rejects it.
+    ''' leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                                 ByVal lngfldGoodsReceivedID As Long, _
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
 
     ''' <summary>
     ''' Same as the GetDataSet with no arguments, but sorted. strOrderBy is concatenated into the
-    ''' SQL text, so it must hold column names and must not be empty.
+    ''' SQL text, so it must hold column names; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsGoodsReceivedDetails
         Dim dsGoodsReceivedDetails As clsDsGoodsReceivedDetails
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
 
     ''' <summary>
     ''' Filters like the GetDataSet that takes parameters, then sorts. strOrderBy goes in as raw SQL
-    ''' text and must not be empty.
+    ''' text; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
             ByVal ParamArray aspParams() As SqlParameter) As clsDsGoodsReceivedDetails
