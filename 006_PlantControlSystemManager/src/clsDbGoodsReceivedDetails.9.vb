@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     End Sub
     ''' <summary>
     ''' Returns the whole table sorted by strOrderBy, which follows the same rules as in the key
-    ''' overload: inserted as-is and required to be non-empty.
+    ''' overload: inserted as-is, and an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
