@@ -178,8 +178,8 @@ Partial Friend NotInheritable Class clsDbGrade
         Try
             Dim strSQL As String
             ' strOrderBy is appended verbatim after ORDER BY and must be a complete sort list, for
-            ' example "[fldGradeDescription], [fldGradeCode]". An empty value makes the query
-            ' fail.
+            ' example "[fldGradeDescription], [fldGradeCode]". An empty value leaves the rows
+            ' unsorted.
             strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
