@@ -174,8 +174,8 @@ Partial Friend NotInheritable Class clsDbGrade
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            ' strOrderBy is appended after the WHERE clause exactly as given. It must be
-            ' non-empty, and any column names in it are not bracketed.
+            ' strOrderBy is appended after the WHERE clause exactly as given. An empty one leaves
+            ' the rows unsorted, and any column names in it are not bracketed.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
