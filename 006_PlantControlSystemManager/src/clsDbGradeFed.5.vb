@@ -134,8 +134,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
     ''' <summary>
     ''' strOrderBy is appended to the SQL text exactly as written, so it must be a valid ORDER BY
-    ''' list such as "[fldGradeFedDescription] DESC". An empty string makes the statement invalid,
-    ''' and the resulting error comes back wrapped.
+    ''' list such as "[fldGradeFedDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
@@ -578,8 +577,8 @@ Partial Friend NotInheritable Class clsDbGradeFed
             If strWhere.Count > 0 Then
                 strSQL &= " WHERE " & String.Join(" AND ", strWhere.ToArray())
             End If
-            ' The sort text must be a valid ORDER BY list; an empty or malformed value fails at
-            ' the server and comes back wrapped.
+            ' The sort text must be a valid ORDER BY list; an empty value leaves the rows unsorted,
+            ' and a malformed value fails at the server and comes back wrapped.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'run the query
