@@ -7,8 +7,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     ''' <summary>
     ''' Returns every row of HideCompany sorted by strOrderBy. strOrderBy is appended to the SQL
     ''' exactly as given, so it must be a valid ORDER BY list such as "[fldHideCompanyName]" or
-    ''' "[fldHideCompanyCode] DESC". An empty string leaves "ORDER BY" with nothing after it, and
-    ''' the resulting SQL error comes back wrapped in ApplicationException.
+    ''' "[fldHideCompanyCode] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsHideCompany
 
