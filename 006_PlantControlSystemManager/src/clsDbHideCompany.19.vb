@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             strSQL &= "[fldHideCompanyWeight10Price] "
             strSQL &= "FROM [HideCompany]"
             ' The sort text is appended unchanged once CheckOrderBy accepts it. A null or empty
-            ' value throws.
+            ' value leaves the rows unsorted.
             strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
 
             ' Now run the sql.
