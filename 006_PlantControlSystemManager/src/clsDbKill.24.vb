@@ -350,8 +350,7 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <summary>
     ''' Returns every row of [Kill], sorted by strOrderBy. That text goes into the SQL unchanged, so
     ''' it must be a full ORDER BY list in SQL Server syntax, such as "[fldKillDate] DESC,
-    ''' [fldKillNumber]". An empty string leaves "ORDER BY" with nothing after it, and the resulting
-    ''' SQL error is wrapped below.
+    ''' [fldKillNumber]". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                             ByVal scConnection As SqlClient.SqlConnection, _
