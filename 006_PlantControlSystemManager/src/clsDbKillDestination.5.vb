@@ -382,8 +382,8 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			Next
 
 			If lstrWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-			' ORDER BY is appended after the WHERE clause. A rejected or empty sort expression
-			' reaches the caller as an ApplicationException.
+			' ORDER BY is appended after the WHERE clause. A rejected sort expression reaches the
+			' caller as an ApplicationException; an empty one leaves the rows unsorted.
 			strQuery &= " ORDER BY " & ValidatedOrderBy(strOrderBy)
 
 			Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -508,8 +508,8 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Private Shared Function ValidatedOrderBy(strOrderBy As String) As String
 		' Allowed characters are word characters, brackets, whitespace, commas and dots. So
 		' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a semicolon,
-		' quote, hyphen or parenthesis fails. Nothing and "" skip or pass the check and are
-		' returned unchanged.
+		' quote, hyphen or parenthesis fails. Nothing and "" skip or pass the check and leave the
+		' rows unsorted.
 		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 		End If
