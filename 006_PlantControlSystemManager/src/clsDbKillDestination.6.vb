@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
                 strSQL &= " WHERE " & Join(colWhere.ToArray(), " AND ")
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort. An empty
-            ' strOrderBy makes the query fail.
+            ' strOrderBy leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
