@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		    End If
 		    ' strOrderBy goes into the SQL as written, without brackets or a parameter. It must be
 		    ' a valid ORDER BY list such as "[fldKnockingBoxDateTime] DESC", and an empty string
-		    ' makes the statement invalid.
+		    ' leaves the rows unsorted.
 		    strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection)
 			    scCommand.CommandTimeout = 30
