@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox".
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection.</param>
     ''' <returns>clsDtKnockingBox</returns>
     ''' <remarks>
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             "[fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], " & _
             "[fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook]"
 
-        ' strOrderBy is appended exactly as given and is required.
+        ' strOrderBy is appended exactly as given; an empty one leaves the rows unsorted.
         Dim strSQL As String = _
             "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox" for a given WHERE clause.
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection.</param>
     ''' <param name="aspParams">One or more SqlParameters containing column names and values</param>
     ''' <returns>clsDtKnockingBox</returns>
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 strSQL &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all the
-            ' conditions are built. An empty strOrderBy makes the statement fail.
+            ' conditions are built. An empty strOrderBy leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox" for the LIKE clause(s).
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection.</param>
     ''' <param name="aspParams">One or more SqlParameters containing column names and values</param>
     ''' <returns>clsDtKnockingBox</returns>
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox" for key [fldKnockingBoxID].
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection</param>
     ''' <param name="lngfldKnockingBoxID"></param>
     ''' <returns>clsDtKnockingBox</returns>
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox".
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection.</param>
     ''' <returns>clsDsKnockingBox</returns>
     ''' <remarks>
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             "[fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], " & _
             "[fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook]"
 
-        ' strOrderBy is used verbatim after ORDER BY and is required.
+        ' strOrderBy is used verbatim after ORDER BY; an empty one leaves the rows unsorted.
         Dim strSQL As String = _
             "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ''' <summary>
     ''' Selects rows from table "KnockingBox" for a given WHERE clause.
     ''' </summary>
-    ''' <param name="strOrderBy">Required. ORDER BY clause (exluding the words "ORDER BY").</param>
+    ''' <param name="strOrderBy">ORDER BY clause (exluding the words "ORDER BY"), or empty for no sort order.</param>
     ''' <param name="scConnection">Open SqlConnection.</param>
     ''' <param name="aspParams">One or more SqlParameters containing column names and values</param>
     ''' <returns>clsDsKnockingBox</returns>
