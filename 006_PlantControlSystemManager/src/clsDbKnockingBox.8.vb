@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
     ''' <summary>
     ''' Whole table inside the caller's transaction, sorted by strOrderBy. strOrderBy must be a
-    ''' non-empty column list, or the SQL is invalid.
+    ''' column list; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
     ByVal scConnection As SqlClient.SqlConnection, _
