@@ -412,8 +412,8 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			, ByVal scConnection As SqlConnection _
 			, ByVal stTransaction As SqlTransaction) As clsDsKnockingBox
 
-		' Returns every row, ordered by strOrderBy. That text is inserted unchanged into the SQL
-		' and must not be empty.
+		' Returns every row, ordered by strOrderBy. That text is inserted unchanged into the SQL;
+		' an empty one leaves the rows unsorted.
 		Try
 
 			Dim strSQL As String
