@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class clsDbLog
             ' Create the Command and Adapter objects
             Dim strSelect As String
             ' strOrderBy is appended to the SQL text as given, so it must be a valid ORDER BY list
-            ' of Log columns; an empty value makes the query fail.
+            ' of Log columns; an empty value leaves the rows unsorted.
             strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scmSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 30
