@@ -494,8 +494,8 @@ Partial Friend NotInheritable Class clsDbLog
 
         Dim strSelect As String
         Try
-            ' strOrderBy is inserted verbatim. An empty or invalid value makes the query fail, and
-            ' the error is wrapped below.
+            ' strOrderBy is inserted verbatim. An empty value leaves the rows unsorted; an invalid
+            ' value makes the query fail, and the error is wrapped below.
             strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
