@@ -9,8 +9,8 @@ Partial Friend NotInheritable Class clsDbLotDestination
 
   ''' <summary>
   ''' Returns every row ordered by strOrderBy. That text is appended to the SQL as given, so it must
-  ''' be a valid ORDER BY list such as "[fldLotID] DESC". An empty string leaves "ORDER BY " with
-  ''' nothing after it, and the call fails with an ApplicationException.
+  ''' be a valid ORDER BY list such as "[fldLotID] DESC". An empty string leaves the rows
+  ''' unsorted.
   ''' </summary>
   Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
                                           ByVal scConnection As SqlConnection, _
