@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
 
     ''' <summary>
     ''' Combines the LIKE filtering of GetDataSetLike with the ORDER BY handling of GetDataSetSort,
-    ''' including its rule that strOrderBy must be non-empty.
+    ''' where an empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlClient.SqlParameter) _
             As clsDsLotSchedule
