@@ -946,7 +946,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                             "FROM [LotSchedule]"
 
     ' The WHERE clause is built before ORDER BY is appended, because SQL requires that order. Here
-    ' too, Nothing or an empty sort string leaves "ORDER BY " bare.
+    ' too, Nothing or an empty sort string leaves the rows unsorted.
     Try
 
       ' - Iterate through the parameters.
