@@ -631,8 +631,8 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             If aspSupplied.Count > 0 Then
                 strSQL &= " WHERE " & Join(aspSupplied.ToArray, " AND ")
             End If
-            ' ORDER BY follows the WHERE clause, and an empty strOrderBy is rejected by the
-            ' server.
+            ' ORDER BY follows the WHERE clause, and an empty strOrderBy leaves the rows
+            ' unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
