@@ -20,8 +20,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Try
 
             ' strOrderBy is appended as is after ORDER BY, so it must be a valid sort list such as
-            ' "fldMSABoningGroupNo ASC". An empty or malformed value makes the query fail, and the
-            ' failure surfaces as the ApplicationException below.
+            ' "fldMSABoningGroupNo ASC". An empty value leaves the rows unsorted; a malformed value
+            ' makes the query fail, and the failure surfaces as the ApplicationException below.
             Dim strSQL As String = _
                 "SELECT " & _
                 "[fldMSABoningGroupID], " & _
