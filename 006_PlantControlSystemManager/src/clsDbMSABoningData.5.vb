@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
 			' The ORDER BY text is appended as it stands after the three exact-match filters, with
 			' the same rule as the other sort methods: it must be a column list, and an empty
-			' string fails on the server. Any failure other than a thread abort is rethrown as an
+			' string leaves the rows unsorted. Any failure other than a thread abort is rethrown as an
 			' ApplicationException that carries the original as InnerException.
 			Try
 
