@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     ''' throws ArgumentException.
     ''' </summary>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Nothing skips the check and is returned unchanged. The empty string also matches, since
+        ' Nothing skips the check and leaves the rows unsorted. The empty string also matches, since
         ' the pattern allows blank text. Each comma-separated item is a column reference with an
         ' optional ASC or DESC.
         Dim strItem As String = "\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*"
