@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         ' The pattern allows only letters, digits, underscore, square brackets, dots, whitespace
         ' and commas. So "[fldMSAGradeDescription] DESC, fldMSAGradeID" passes, while any text
         ' with a semicolon, quote, dash or parenthesis is rejected before it is put into the
-        ' statement. Null or empty input is not checked and is returned as given.
+        ' statement. Null or empty input is not checked and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New System.ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
