@@ -5,9 +5,8 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 #Region "Table Access Methods"
     ''' <summary>
     ''' Returns every row of MSAMasterTestFile sorted by strOrderBy, which is appended verbatim
-    ''' after ORDER BY, e.g. "[Killdate] DESC, [BodyNo]". An empty string leaves ORDER BY with
-    ''' nothing after it, and the server's syntax error comes back wrapped in an
-    ''' ApplicationException. This column list is repeated in the other three queries and is matched
+    ''' after ORDER BY, e.g. "[Killdate] DESC, [BodyNo]". An empty string leaves the rows
+    ''' unsorted. This column list is repeated in the other three queries and is matched
     ''' by name to the typed table, so a column change goes into all four.
     ''' </summary>
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String) As clsDsMSAMasterTestFile
@@ -284,8 +283,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             Next spParamerter
             If lasWhereClauses.Count > 0 Then strSqlString &= " WHERE " & Join(lasWhereClauses.ToArray, " AND ")
 
-            ' This stays after the WHERE clause. An empty strOrderBy makes the statement fail on
-            ' the server.
+            ' This stays after the WHERE clause. An empty strOrderBy leaves the rows unsorted.
             strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             'Execute Query (return DataSet):
