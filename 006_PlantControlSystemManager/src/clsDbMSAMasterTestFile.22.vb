@@ -150,8 +150,8 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsMSAMasterTestFile
 
         ' This combines the LIKE and = matching of GetDataSetLike with the raw ORDER BY of
-        ' GetDataSetSort. strOrderBy is not checked, so an empty or invalid sort list fails at the
-        ' server and is returned wrapped.
+        ' GetDataSetSort. strOrderBy is not checked, so an invalid sort list fails at the server
+        ' and is returned wrapped; an empty one leaves the rows unsorted.
         Try
             ' Load output table.
             Dim strSQL As String
