@@ -4,9 +4,8 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
     ''' <summary>
     ''' strOrderBy is appended to the SQL text as it is. It must be a valid ORDER BY list of this
-    ''' table's columns, such as "[Killdate], [BodyNo] DESC". An empty string leaves the statement
-    ''' ending in ORDER BY, and the query fails. This overload has no filter and returns every row,
-    ''' sorted.
+    ''' table's columns, such as "[Killdate], [BodyNo] DESC". An empty string leaves the rows
+    ''' unsorted. This overload has no filter and returns every row, sorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
                                             ByVal stTransaction As SqlClient.SqlTransaction) _
