@@ -8,8 +8,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
   ''' <summary>
   ''' Loads every row of MSAMasterTestFile, sorted by strOrderBy. strOrderBy goes into the SQL
   ''' text exactly as given, so it must be a valid ORDER BY list for this table, e.g. "[Killdate]
-  ''' DESC, [BodyNo]". An empty string or Nothing leaves the statement ending in ORDER BY, and the
-  ''' server rejects it.
+  ''' DESC, [BodyNo]". An empty string or Nothing leaves the rows unsorted.
   ''' </summary>
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
     Try
