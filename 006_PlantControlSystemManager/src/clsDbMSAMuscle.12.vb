@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 
 	''' <summary>
 	''' Loads the whole table, sorted by strOrderBy, through its own connection. strOrderBy goes
-	''' into the SQL as given and must not be empty.
+	''' into the SQL as given; an empty one leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
