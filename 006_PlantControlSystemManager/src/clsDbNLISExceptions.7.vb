@@ -618,8 +618,8 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
     ''' <param name="stTransaction">SqlTransaction object to use for retrieval of data</param>
     ''' <remarks>Retrieved data is placed in a table called "NLISExceptions"</remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
-        ' Returns every row within stTransaction, sorted by strOrderBy. An empty strOrderBy makes
-        ' the query fail.
+        ' Returns every row within stTransaction, sorted by strOrderBy. An empty strOrderBy leaves
+        ' the rows unsorted.
         Try
             'Create strSQL
             Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
