@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Dim strSQL As String
 
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
-            ' makes the statement fail.
+            ' leaves the rows unsorted.
             strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Setup the command object.
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Dim strSQL As String
 
             ' strOrderBy is appended as given. It must be valid ORDER BY text, and an empty value
-            ' makes the statement fail.
+            ' leaves the rows unsorted.
             strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Setup the command object.
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
-            ' makes the statement fail.
+            ' leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
-            ' makes the statement fail.
+            ' leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
