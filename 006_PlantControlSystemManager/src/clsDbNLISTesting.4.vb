@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
 
             ' The ORDER BY is added after the mixed LIKE filter. strOrderBy must be a valid
-            ' column list, and an empty string makes the query fail.
+            ' column list, and an empty string leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
