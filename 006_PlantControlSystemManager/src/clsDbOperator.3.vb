@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsDbOperator
     ''' holding a semicolon, quote or dash throws.
     ''' </summary>
     Private Shared Function ValidatedOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing and the empty string both pass and come back unchanged.
+        ' Nothing and the empty string both pass and leave the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
