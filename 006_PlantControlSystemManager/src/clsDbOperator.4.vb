@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbOperator
             Next
             If aWhere.Count > 0 Then strSql = strSql & " WHERE " & Join(aWhere.ToArray(), " AND ")
             ' Same rule as in GetDataSetSort: strOrderBy must be a valid column list, and an empty
-            ' value makes the statement fail.
+            ' value leaves the rows unsorted.
             strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Setup the connection and Data Adapter
