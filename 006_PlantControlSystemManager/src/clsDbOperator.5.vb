@@ -689,8 +689,8 @@ Partial Friend NotInheritable Class clsDbOperator
 	 , ByVal shtfldOperatorCode As Int16) As clsDtOperator
 
 		' The WHERE on the code comes before the caller's ORDER BY text, as SQL requires.
-		' strOrderBy must be valid SQL even though only one code is filtered; an empty value still
-		' breaks the statement.
+		' strOrderBy must be valid SQL even though only one code is filtered; an empty value leaves
+		' the rows unsorted.
 		Try
 
 
