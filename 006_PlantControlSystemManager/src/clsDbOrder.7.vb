@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbOrder
 	''' <remarks></remarks>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsOrder
 		' strOrderBy is appended as is and must be a valid ORDER BY list, for example
-		' "[OrderNumber], [OrderDate] DESC". An empty string makes the statement invalid.
+		' "[OrderNumber], [OrderDate] DESC". An empty string leaves the rows unsorted.
 		Try
 			' declare local variables
 			Dim strSel As String	' the select statement to query the database
