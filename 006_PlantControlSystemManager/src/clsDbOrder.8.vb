@@ -608,8 +608,8 @@ Partial Friend NotInheritable Class clsDbOrder
 	 ) As clsDbOrder.clsDtOrder
 
 		' strOrderBy goes into the SQL text unchanged after "ORDER BY", so it must be a valid sort
-		' list such as "[OrderDate] DESC, [OrderNumber]". An empty or invalid value fails at Fill
-		' and surfaces as an ApplicationException.
+		' list such as "[OrderDate] DESC, [OrderNumber]". An empty value leaves the rows unsorted;
+		' an invalid value fails at Fill and surfaces as an ApplicationException.
 		Dim dt As clsDtOrder		' Datatable to return
 
 		Try
@@ -1192,8 +1192,8 @@ Partial Friend NotInheritable Class clsDbOrder
 	 ByVal guidOrderID As Guid _
 	 ) As clsDbOrder.clsDtOrder
 
-		' The WHERE clause fixes a single OrderID, but strOrderBy is still required and is placed
-		' in the SQL text as is after the WHERE clause.
+		' The WHERE clause fixes a single OrderID, and strOrderBy is placed in the SQL text as is
+		' after the WHERE clause; an empty one leaves the rows unsorted.
 		Dim dt As clsDtOrder		' Datatable to return
 
 		Try
