@@ -856,8 +856,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             End If
 
             ' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
-            ' is added. strOrderBy goes in as literal SQL text, and an empty string makes the
-            ' statement invalid.
+            ' is added. strOrderBy goes in as literal SQL text, and an empty string leaves the
+            ' rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' Configure the Sql objects
