@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 
     ''' <summary>
     ''' The sort check runs before the statement is built, so a rejected order never reaches the
-    ''' server. Nothing leaves the rows unsorted; "" fails the check.
+    ''' server. Nothing or "" leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
       ByVal scConnection As SqlClient.SqlConnection)
