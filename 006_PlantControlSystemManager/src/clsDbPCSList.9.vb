@@ -116,8 +116,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 	''' <summary>
 	''' Same as FillLike, with an ORDER BY clause appended. strOrderBy is inserted into the SQL
 	''' exactly as given, so it must be a column list SQL Server accepts, such as "[fldProducerName]
-	''' DESC". If it is empty, nothing follows ORDER BY and the command fails with a wrapped
-	''' exception.
+	''' DESC". If it is empty, the rows are left unsorted.
 	''' </summary>
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
 	 ByVal strOrderBy As String, _
