@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbPIC
     ''' <summary>
     ''' Checks a caller's sort text before it is joined into the SQL, because an ORDER BY list
     ''' cannot be sent as a parameter. Text that passes is returned exactly as given, and
-    ''' Nothing passes unchanged.
+    ''' Nothing leaves the rows unsorted.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         ' Only a comma-separated list of column names, each optionally followed by ASC or DESC, is
