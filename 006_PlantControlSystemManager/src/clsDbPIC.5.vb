@@ -862,8 +862,8 @@ Partial Friend NotInheritable Class clsDbPIC
     ' *******************************************************************************************
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' Nothing skips the character check and is returned as Nothing. An empty string has no
-        ' characters, so it is returned unchanged.
+        ' Nothing skips the character check and leaves the rows unsorted. An empty string has no
+        ' characters, so it passes and leaves the rows unsorted too.
         If strOrderBy IsNot Nothing Then
             For Each chChar As Char In strOrderBy
                 ' Only letters, digits, underscore, square brackets, comma, space and period pass.
