@@ -11,8 +11,9 @@ Partial Friend NotInheritable Class clsDbPIC
 
     ''' <summary>
     ''' Appends the PIC rows that match all given criteria to dsDataSet, sorted by strOrderBy.
-    ''' strOrderBy is placed after ORDER BY as written and must be a non-empty column list, or
-    ''' the statement fails. With no parameters all rows are loaded.
+    ''' strOrderBy is placed after ORDER BY as written and must be a column list, or the
+    ''' statement fails; an empty one leaves the rows unsorted. With no parameters all rows are
+    ''' loaded.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, _
                                     ByVal strOrderBy As String, _
