@@ -833,8 +833,8 @@ Partial Friend NotInheritable Class clsDbPackage
                     End If
                 End If
             Next spParam
-            ' The WHERE clause must precede the appended ORDER BY. An empty strOrderBy makes the
-            ' query invalid.
+            ' The WHERE clause must precede the appended ORDER BY. An empty strOrderBy leaves the
+            ' rows unsorted.
             If aszQuery.Count > 0 Then
                 'Add a WHERE expression to the query to filter the returned results
                 strQuery &= " WHERE " & Join(aszQuery.ToArray, " AND ")
