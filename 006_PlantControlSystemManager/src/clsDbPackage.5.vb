@@ -322,8 +322,9 @@ Partial Friend NotInheritable Class clsDbPackage
         Dim dtData As clsDtPackage
 
         ' strOrderBy is placed after the ORDER BY keyword exactly as given, so it must hold only
-        ' the sort list, e.g. "[fldPackageDescription] DESC, [fldPackageCode]". An empty or
-        ' invalid list makes the query fail, and that error is wrapped below.
+        ' the sort list, e.g. "[fldPackageDescription] DESC, [fldPackageCode]". An empty list
+        ' leaves the rows unsorted; an invalid list makes the query fail, and that error is
+        ' wrapped below.
         Try
             ' create the command
             Dim strCommand As String
