@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbPackage
     ''' <summary>
     ''' Works like FillLike, with strOrderBy appended as the ORDER BY list, for example
     ''' "[fldPackageDescription] ASC". The text goes into the SQL unchanged, so it must be valid
-    ''' column syntax and must not be empty.
+    ''' column syntax; an empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter)
         Try
