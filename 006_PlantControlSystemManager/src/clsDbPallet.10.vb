@@ -296,7 +296,8 @@ Partial Friend NotInheritable Class clsDbPallet
     End Sub
 
     ''' <summary>
-    ''' Same as Fill but ordered by strOrderBy, which is inserted as SQL text and must not be empty.
+    ''' Same as Fill but ordered by strOrderBy, which is inserted as SQL text; an empty one
+    ''' leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
