@@ -571,7 +571,8 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         Try
             Dim strSQL As String
             ' With no filter, the order text is appended straight after the table name. It must be
-            ' a non-empty, valid column list, or the statement fails on the server.
+            ' a valid column list, or the statement fails on the server; an empty one leaves the
+            ' rows unsorted.
             strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
