@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ' The pattern accepts letters, digits, underscore, whitespace, brackets, commas and dots,
         ' and the * lets an empty string through. "[fldPalletID] DESC, [PalletDetailDatetime]"
         ' passes. Any quote, semicolon, hyphen or parenthesis makes it throw. Nothing skips the
-        ' check and is returned unchanged.
+        ' check and leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so the caller receives this exception as
             ' the InnerException of an ApplicationException.
