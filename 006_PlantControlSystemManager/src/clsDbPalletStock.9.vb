@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			' strOrderBy is appended as given and is required here.
+			' strOrderBy is appended as given; an empty one leaves the rows unsorted.
 			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			'Open a connection with the Database
