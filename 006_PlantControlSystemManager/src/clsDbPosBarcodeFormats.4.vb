@@ -632,8 +632,8 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 
     End Function
     ''' <summary>
-    ''' Sorts the rows for a single ID. The same strOrderBy rules apply, and a non-empty sort is
-    ''' still required.
+    ''' Sorts the rows for a single ID. The same strOrderBy rules apply, and an empty sort leaves
+    ''' the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
             ByVal stTransaction As SqlClient.SqlTransaction, _
