@@ -752,7 +752,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                     Join(lstSelect.ToArray(), " AND ")
             End If          ' If lstSelect.Count > 0 Then
             ' ORDER BY must come after the optional WHERE clause. It is appended even when no
-            ' filters were given, so strOrderBy is always required here.
+            ' filters were given; an empty strOrderBy leaves the rows unsorted.
             strFrom &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdCommand As New SqlCommand(strFrom, scConnection)
