@@ -488,9 +488,9 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 
     ''' <summary>
     ''' strOrderBy is appended after " ORDER BY " exactly as given, so it must hold only the sort
-    ''' list, such as "[TransactionTimestamp] DESC, [TransactionSaleID]". Repeating the keyword, or
-    ''' passing an empty string, produces SQL the server rejects, and that reaches the caller as an
-    ''' ApplicationException.
+    ''' list, such as "[TransactionTimestamp] DESC, [TransactionSaleID]". Repeating the keyword
+    ''' produces SQL the server rejects, and that reaches the caller as an ApplicationException. An
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosPaymentsTransaction
         ' *********************************************************************************
