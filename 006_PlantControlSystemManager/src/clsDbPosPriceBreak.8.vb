@@ -34,9 +34,9 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			' With no parameters there is no WHERE clause and every row is returned. Several
 			' parameters are joined with AND, so a row must match all of them.
 			If arrWhere.Count > 0 Then sSQL &= " WHERE " & Join(arrWhere.ToArray, " AND ")
-			' strOrderBy is placed after ORDER BY exactly as given. It must be a non-empty column
-			' list in SQL syntax, e.g. "[Name], [StartDate] DESC", or the server rejects the query
-			' and the ApplicationException below is raised.
+			' strOrderBy is placed after ORDER BY exactly as given. It must be a column list in
+			' SQL syntax, e.g. "[Name], [StartDate] DESC", or the server rejects the query and the
+			' ApplicationException below is raised. An empty value leaves the rows unsorted.
 			sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' This method opens and owns this connection. The Using block closes it even when
