@@ -46,8 +46,8 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosPriceBreakQuantity
         Try
             ' strOrderBy is appended as written. It must be a valid ORDER BY list in bracketed
-            ' column names, for example "[BreakQuantity] DESC". An empty string makes the
-            ' statement invalid, and the failure comes back as an ApplicationException.
+            ' column names, for example "[BreakQuantity] DESC". An empty string leaves the rows
+            ' unsorted.
             Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
