@@ -536,8 +536,8 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
     Try
 
-      ' strOrderBy is appended as written and must be a valid ORDER BY list; an empty string makes
-      ' the query fail.
+      ' strOrderBy is appended as written and must be a valid ORDER BY list; an empty string leaves
+      ' the rows unsorted.
       Dim strSql As String = _
         "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active]" & _
         " FROM [PosPriceBreakQuantity]" & _
