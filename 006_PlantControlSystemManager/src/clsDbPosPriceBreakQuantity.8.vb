@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 	End Sub
 	''' <summary>
 	''' strOrderBy is inserted verbatim after ORDER BY, so it must be valid SQL, such as
-	''' "[BreakQuantity] DESC". An empty string makes the statement invalid.
+	''' "[BreakQuantity] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter)
 		Const strTABLE As String = "PosPriceBreakQuantity"
