@@ -647,8 +647,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
 		Try
 
-			' strOrderBy is appended verbatim after ORDER BY. It must be a non-empty clause body
-			' such as "[ProductMenuPage]", or the query fails.
+			' strOrderBy is appended verbatim after ORDER BY. It must be a clause body such as
+			' "[ProductMenuPage]", or the query fails; an empty one leaves the rows unsorted.
 			Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
