@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
 
             ' This runs before the query is built; an empty or Nothing clause still passes and
-            ' fails at the server.
+            ' leaves the rows unsorted.
             ValidateOrderBy(strOrderBy)
             Dim strQuery As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" +
                     " FROM [PosProductMenu]" +
