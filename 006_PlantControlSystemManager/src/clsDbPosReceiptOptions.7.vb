@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If aswhereClauses.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
-            ' strOrderBy must be a valid ORDER BY list. An empty string makes the statement fail.
+            ' strOrderBy must be a valid ORDER BY list. An empty string leaves the rows unsorted.
             strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If aswhereClauses.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
-            ' strOrderBy is SQL text. An empty string makes the statement fail.
+            ' strOrderBy is SQL text. An empty string leaves the rows unsorted.
             strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             If aswhereClauses.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
-            ' strOrderBy must be a valid ORDER BY list. An empty string makes the statement fail.
+            ' strOrderBy must be a valid ORDER BY list. An empty string leaves the rows unsorted.
             strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection, stTransaction)
                 Cmd.CommandTimeout = 30
