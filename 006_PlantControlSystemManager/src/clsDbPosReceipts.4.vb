@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
     ''' <summary>
     ''' Exact-match criteria followed by ORDER BY. The ORDER BY is added even when there are no
-    ''' criteria, so strOrderBy must never be empty.
+    ''' criteria; an empty strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
                                          ByVal ParamArray aspParams() As SqlParameter) As clsDtPosReceipts
