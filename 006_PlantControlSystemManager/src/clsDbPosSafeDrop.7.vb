@@ -104,8 +104,8 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     ''' <summary>
     ''' Same as FillLike on a new connection, with strOrderBy appended verbatim after ORDER BY. It
-    ''' must be a valid sort list such as "[SafeDropDate] DESC". An empty string leaves "ORDER BY "
-    ''' with nothing after it, which fails on the server and is wrapped below.
+    ''' must be a valid sort list such as "[SafeDropDate] DESC". An empty string leaves the rows
+    ''' unsorted.
     ''' </summary>
     Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
@@ -924,8 +924,9 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 strSelect = strSelect & " WHERE " & Join(astrFilters.ToArray, " AND ")
             End If
 
-            ' strOrderBy is not checked here. An empty or invalid value only fails when the server
-            ' parses the statement, and that error comes back wrapped in an ApplicationException.
+            ' strOrderBy is not checked here. An empty value leaves the rows unsorted; an invalid
+            ' value only fails when the server parses the statement, and that error comes back
+            ' wrapped in an ApplicationException.
             strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection, stTransaction)
