@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' strOrderBy is inserted as raw SQL text, not as a parameter. It must be a
             ' complete sort list such as "[SaleNotesTemplateText] DESC". An empty string
-            ' produces a syntax error, which is reported through the catch below.
+            ' leaves the rows unsorted.
             strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
