@@ -42,8 +42,8 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             End If
 
             ' strOrderBy is placed into the SQL text unchanged and must be a valid ORDER BY list,
-            ' for example "[SaleNotesTemplateText] DESC". An empty string makes the statement
-            ' fail, and that failure is reported through the wrapped error below.
+            ' for example "[SaleNotesTemplateText] DESC". An empty string leaves the rows
+            ' unsorted.
             strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' If a transaction is pending on scConnection, it must be passed here or SqlCommand
