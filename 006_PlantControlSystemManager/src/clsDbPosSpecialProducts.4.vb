@@ -277,8 +277,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 
     ''' <summary>
     ''' strOrderBy is put into the SQL text as given and must be a valid ORDER BY list, for example
-    ''' "[SpecialProductQuantity] DESC". An empty string leaves "ORDER BY" with nothing after it;
-    ''' the server rejects that and the error is wrapped below.
+    ''' "[SpecialProductQuantity] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtPosSpecialProducts
 
