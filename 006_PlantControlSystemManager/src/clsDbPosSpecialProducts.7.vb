@@ -108,8 +108,9 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                                ByVal ParamArray aspParams() As SqlParameter)
 
         ' Same as Fill, plus strOrderBy appended verbatim after ORDER BY, e.g.
-        ' "[SpecialProductProductCode], [SpecialProductQuantity] DESC". An empty or malformed
-        ' value makes the statement fail at the server, and the error arrives wrapped.
+        ' "[SpecialProductProductCode], [SpecialProductQuantity] DESC". An empty value leaves
+        ' the rows unsorted; a malformed value makes the statement fail at the server, and the
+        ' error arrives wrapped.
         Try
 
             ' Declare local variables
@@ -292,7 +293,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                                    ByVal ParamArray aspParams() As SqlParameter)
 
         ' FillLike plus an ORDER BY built from strOrderBy exactly as given. An empty value
-        ' produces an invalid statement.
+        ' leaves the rows unsorted.
         Try
 
             ' Declare local variables
@@ -953,8 +954,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                                ByVal scConnection As SqlConnection, _
                                ByVal guidSpecialProductID As Guid)
 
-        ' Key lookup plus strOrderBy, on the caller's connection. An empty strOrderBy makes
-        ' the statement invalid.
+        ' Key lookup plus strOrderBy, on the caller's connection. An empty strOrderBy leaves
+        ' the rows unsorted.
         Try
 
             ' Declare local variables
