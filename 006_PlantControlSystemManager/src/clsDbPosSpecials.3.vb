@@ -180,7 +180,8 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 	'*------------------------------------------------------------------------------------------------
 	Friend Shared Function GetDataSetSort( _
 						   ByVal strOrderBy As String) As clsDsPosSpecials
-		' Every row, sorted by strOrderBy. An empty or malformed sort string makes the query fail.
+		' Every row, sorted by strOrderBy. An empty sort string leaves the rows unsorted; a
+		' malformed one makes the query fail.
 		Try
 			Dim strSQL As String 
 
