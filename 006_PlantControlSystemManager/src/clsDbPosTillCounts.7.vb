@@ -129,9 +129,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            ' strOrderBy is appended unchanged after the WHERE clause. It must be a non-empty
-            ' column list such as "[DenominationID] DESC"; otherwise the statement fails and the
-            ' SqlException arrives wrapped.
+            ' strOrderBy is appended unchanged after the WHERE clause. It must be a column list
+            ' such as "[DenominationID] DESC"; otherwise the statement fails and the SqlException
+            ' arrives wrapped. An empty one leaves the rows unsorted.
             strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
