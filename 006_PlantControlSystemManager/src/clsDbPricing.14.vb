@@ -354,8 +354,8 @@ Partial Friend NotInheritable Class clsDbPricing
          ByVal strOrderBy As System.String) As clsDtPricing
         ' strOrderBy is appended to the SQL text as it stands, not bound as a parameter. It must
         ' be a column list without the ORDER BY keyword, such as "[fldPricingName] DESC,
-        ' [fldPricingCode]". An empty or malformed value makes the query fail, and that surfaces
-        ' as ApplicationException.
+        ' [fldPricingCode]". An empty value leaves the rows unsorted; a malformed value makes the
+        ' query fail, and that surfaces as ApplicationException.
         Try
             Dim strSql As String = _
              "SELECT " & _
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsDbPricing
          ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsDtPricing
         ' This combines the "=" filters of GetDataTable(aspParams) with the raw ORDER BY text of
         ' GetDataTableSort(strOrderBy). The same rules for strOrderBy apply: a column list without
-        ' the keyword, and never empty.
+        ' the keyword, and an empty one leaves the rows unsorted.
         Try
             Dim strSql As String = _
              "SELECT " & _
