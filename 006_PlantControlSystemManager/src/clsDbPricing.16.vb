@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbPricing
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldPricingCode As String) As clsDsPricing
 
 		' This is the same single-code lookup as GetDataSet, with strOrderBy appended as written
-		' after the WHERE clause. It must be non-empty, as in GetDataSetLikeSort.
+		' after the WHERE clause. An empty one leaves the rows unsorted, as in GetDataSetLikeSort.
 		Try
 			Dim strGetDataSetSortSQL As String
 
