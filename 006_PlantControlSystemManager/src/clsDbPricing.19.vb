@@ -8,7 +8,8 @@ Partial Friend NotInheritable Class clsDbPricing
 #Region "Methods"
     ''' <summary>
     ''' Column lists and ASC/DESC pass through unchanged, e.g. "fldPricingName DESC, fldPricingCode"
-    ''' passes while "fldPricingName;" throws. A Nothing clause is returned without any check.
+    ''' passes while "fldPricingName;" throws. A Nothing clause skips the check and leaves the rows
+    ''' unsorted.
     ''' </summary>
     Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
         ' Accept only a comma-separated list of column names, each optionally followed by ASC or DESC
