@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbPricing
             Dim strSQL As String
 
             ' The check runs before the statement is built. It allows the same characters as in
-            ' GetDataTableLikeSort and likewise needs a non-empty value.
+            ' GetDataTableLikeSort, and an empty value leaves the rows unsorted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbPricing
 
             Dim strSQL As String
 
-            ' Same character check as GetDataTableLikeSort. A non-empty value is needed.
+            ' Same character check as GetDataTableLikeSort. An empty value leaves the rows unsorted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
