@@ -659,8 +659,8 @@ Partial Friend NotInheritable Class clsDbPricingOther
                 'Load the data
                 Using sdaTable As New SqlDataAdapter(scmSelect)
                     GetDataTableSort = New clsDtPricingOther
-                    ' An empty or invalid sort list makes this Fill fail, and the error is wrapped
-                    ' below.
+                    ' An empty sort list leaves the rows unsorted; an invalid one makes this Fill
+                    ' fail, and the error is wrapped below.
                     sdaTable.Fill(GetDataTableSort)
                 End Using
             End Using
