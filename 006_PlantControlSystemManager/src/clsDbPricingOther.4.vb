@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         ' whitespace, commas, square brackets and dots. For example, "[fldPricingOtherDescription]
         ' DESC, fldPricingOtherCode" passes, while "LEN(fldSpecieCode)" fails on the parentheses
         ' and a "--" fails on the hyphens. Nothing skips the check and an empty string matches the
-        ' pattern; both are returned unchanged.
+        ' pattern; both leave the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
