@@ -391,8 +391,8 @@ Partial Friend NotInheritable Class clsDbPricingOther
                                           ) As clsDbPricingOther.clsDtPricingOther
 
     ' strOrderBy follows "ORDER BY" exactly as given, so it must hold only the clause body, for
-    ' example "[fldPricingOtherDescription] DESC". An empty or invalid clause fails in SQL Server
-    ' and arrives wrapped.
+    ' example "[fldPricingOtherDescription] DESC". An empty clause leaves the rows unsorted; an
+    ' invalid one fails in SQL Server and arrives wrapped.
     Dim dtPricingOther As clsDbPricingOther.clsDtPricingOther
 
     Try
