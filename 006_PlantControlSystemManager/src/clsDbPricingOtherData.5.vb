@@ -116,8 +116,8 @@ Partial Friend NotInheritable  Class clsDbPricingOtherData
 		End Function
 
 		''' <summary>
-		''' Reads the whole table sorted by strOrderBy. An empty or Nothing sort leaves ORDER BY
-		''' with no column, and the query fails.
+		''' Reads the whole table sorted by strOrderBy. An empty or Nothing sort leaves the rows
+		''' unsorted.
 		''' </summary>
 		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsPricingOtherData
 			'*	Create the DataSet and fill with data
@@ -532,8 +532,7 @@ Partial Friend NotInheritable  Class clsDbPricingOtherData
 		''' The pattern allows letters, digits, underscore, whitespace, square brackets, dots and
 		''' commas. So "[fldPricingOtherCode] ASC, fldPricingOtherPenalty DESC" passes, while any
 		''' text with quotes, semicolons, dashes or parentheses is rejected. Nothing, an empty
-		''' string and plain whitespace pass this check, but they leave ORDER BY with no column and
-		''' the server rejects the query.
+		''' string and plain whitespace pass this check and leave the rows unsorted.
 		''' </summary>
 		Private Shared Function CheckPricingOtherOrderBy(ByVal strOrderBy As String) As String
 			'*	Only column names, brackets, commas, dots and sort directions are allowed in a sort expression
