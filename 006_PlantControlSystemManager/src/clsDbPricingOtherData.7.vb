@@ -147,8 +147,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
     End Function
 
     ''' <summary>
-    ''' Pattern filter as in GetDataSetLike, sorted by the checked ORDER BY list; strOrderBy
-    ''' must not be empty.
+    ''' Pattern filter as in GetDataSetLike, sorted by the checked ORDER BY list; an empty
+    ''' strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsDsPricingOtherData
         Try
@@ -385,8 +385,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
     End Sub
 
     ''' <summary>
-    ''' Loads every row sorted by the checked ORDER BY list on its own connection; strOrderBy
-    ''' must not be empty.
+    ''' Loads every row sorted by the checked ORDER BY list on its own connection; an empty
+    ''' strOrderBy leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
@@ -465,8 +465,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
     End Sub
 
     ''' <summary>
-    ''' Equality filter plus the checked ORDER BY, on its own connection; strOrderBy must not be
-    ''' empty.
+    ''' Equality filter plus the checked ORDER BY, on its own connection; an empty strOrderBy
+    ''' leaves the rows unsorted.
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter)
         Try
