@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 	''' <summary>
 	''' Same criteria rules as FillLike. strOrderBy is appended as given after ORDER BY, so it must
 	''' be a valid SQL sort list such as "[fldPricingOtherCode], [fldPricingOtherMinFat]". An empty
-	''' string makes the statement fail.
+	''' string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillLikeSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams As SqlParameter())
 		Try
