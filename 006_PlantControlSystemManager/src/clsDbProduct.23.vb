@@ -279,8 +279,8 @@ Partial Friend NotInheritable Class clsDbProduct
     End Function
 
     ''' <summary>
-    ''' Loads every product sorted by strOrderBy, which is inserted into the SQL text as written and
-    ''' must not be empty.
+    ''' Loads every product sorted by strOrderBy, which is inserted into the SQL text as written; an
+    ''' empty one leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDsProduct
 
