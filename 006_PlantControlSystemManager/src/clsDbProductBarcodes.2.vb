@@ -300,8 +300,8 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
     ''' <summary>
     ''' strOrderBy is inserted as SQL text, not as a parameter, so it must be an ORDER BY list the
-    ''' server accepts, such as "[fldProductAltBarcodes] DESC". An empty string leaves a bare ORDER
-    ''' BY and the query fails.
+    ''' server accepts, such as "[fldProductAltBarcodes] DESC". An empty string leaves the rows
+    ''' unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDbProductBarcodes.clsDtProductBarcodes
         Dim objProductBarcodes As clsDbProductBarcodes.clsDtProductBarcodes
