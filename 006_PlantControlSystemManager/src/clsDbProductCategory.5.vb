@@ -702,8 +702,8 @@ Partial Friend NotInheritable Class clsDbProductCategory
       If lstrSearchFor.Count > 0 Then
         strSQL &= " WHERE " & Join(lstrSearchFor.ToArray, " AND ")
       End If
-      ' Appended after the WHERE clause. A Nothing or empty sort order passes the check and then
-      ' fails at the server.
+      ' Appended after the WHERE clause. A Nothing or empty sort order passes the check and
+      ' leaves the rows unsorted.
       strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection)
