@@ -854,9 +854,8 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			' their ApplicationException, not as an ArgumentException.
 			Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
-		' Nothing and "" both pass unchanged, but every caller has already written " ORDER BY "
-		' before this text. Callers must pass a non-empty column list or the statement will not
-		' parse.
+		' Nothing and "" both pass, and because every caller has already written " ORDER BY "
+		' before this text, they come back as a term that leaves the rows unsorted.
 		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 	End Function
 
