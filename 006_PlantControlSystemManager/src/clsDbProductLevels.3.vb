@@ -368,8 +368,8 @@ Partial Friend NotInheritable Class clsDbProductLevels
 
     ' Returns All Records sorted 
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsDsProductLevels
-        ' strOrderBy is added verbatim, as in GetDataTableSort; an empty value makes the query
-        ' fail.
+        ' strOrderBy is added verbatim, as in GetDataTableSort; an empty value leaves the rows
+        ' unsorted.
         Try
             Dim strSQL As String = "SELECT " & _
                                     "[fldProductLevelsDate], " & _
