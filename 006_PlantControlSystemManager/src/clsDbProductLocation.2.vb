@@ -762,8 +762,8 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
         ' The pattern allows word characters, whitespace, square brackets, commas and dots, so
         ' "[fldProductLocationDescription] DESC, fldProductLocationID" passes while a ';', quote,
-        ' dash or parenthesis fails. Nothing skips the check and is returned as is. An empty
-        ' string matches.
+        ' dash or parenthesis fails. Nothing skips the check and leaves the rows unsorted. An
+        ' empty string matches.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
