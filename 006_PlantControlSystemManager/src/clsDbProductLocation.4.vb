@@ -45,8 +45,8 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
         Try
             ' strOrderBy is placed verbatim after ORDER BY, so it must be a list of this
-            ' table's columns with optional ASC or DESC. An empty value makes the statement
-            ' fail.
+            ' table's columns with optional ASC or DESC. An empty value leaves the rows
+            ' unsorted.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
