@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' ORDER BY follows the WHERE clause and is inserted as given. An empty strOrderBy
-            ' makes the statement invalid.
+            ' leaves the rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction) ' prepare command object 
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
         ' Every row, sorted, over a connection of its own that is outside any caller transaction.
         Try
             ' strOrderBy is appended as given and must be a valid ORDER BY list. An empty string
-            ' leaves the clause without columns and the query fails.
+            ' leaves the rows unsorted.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription]," & _
                                    " [fldProductLocationActive] FROM [ProductLocation]" & _
                                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -748,8 +748,8 @@ Partial Friend NotInheritable Class clsDbProductLocation
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' strOrderBy is inserted as given after the WHERE clause. An empty value makes the
-            ' statement invalid.
+            ' strOrderBy is inserted as given after the WHERE clause. An empty value leaves the
+            ' rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             ' create a new database connection:
