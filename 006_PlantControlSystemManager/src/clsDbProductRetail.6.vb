@@ -515,7 +515,8 @@ Partial Friend NotInheritable Class clsDbProductRetail
 
 	''' <summary>
 	''' Unfiltered load, sorted by strOrderBy. The order-by text is copied into the SQL as given, so
-	''' an empty or invalid value makes the query fail and surfaces as ApplicationException.
+	''' an invalid value makes the query fail and surfaces as ApplicationException; an empty one
+	''' leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
