@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Long)
         Try
             ' The ORDER BY follows the fixed WHERE, and strOrderBy is appended as given; an empty
-            ' value makes the statement fail.
+            ' value leaves the rows unsorted.
             Dim strSql As String = "SELECT [fldProductCode], " & _
                     "[fldProductRetailSpecialCompanyID], " & _
                     "[fldProductRetailSpecialStartDate], " & _
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                 strSql &= " WHERE " & Join(alstrColumnNames.ToArray, " AND ")
             End If
 
-            ' The sort phrase goes after the WHERE; an empty strOrderBy makes the statement fail.
+            ' The sort phrase goes after the WHERE; an empty strOrderBy leaves the rows unsorted.
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
