@@ -96,8 +96,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             End If
             ' strOrderBy is appended as SQL text, not as a parameter, and must come after the
             ' WHERE clause. It must hold valid column names, such as
-            ' "[fldProductRetailSpecialStartDate] DESC". An empty string gives a syntax error,
-            ' which is wrapped below.
+            ' "[fldProductRetailSpecialStartDate] DESC". An empty string leaves the rows unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
