@@ -3,7 +3,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' <summary>
     ''' Only word characters, whitespace, square brackets, commas and dots pass. A sort such as
     ''' "[fldProductCode], fldProductRetailSpecialPrice DESC" is accepted. Quotes, semicolons,
-    ''' parentheses and dashes are rejected. Nothing skips the check and is returned unchanged.
+    ''' parentheses and dashes are rejected. Nothing skips the check and leaves the rows unsorted.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
