@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
     ''' <summary>
     ''' Same filtering as GetDataSetLike, but sorted. strOrderBy is placed into the SQL text as
     ''' written, e.g. "[fldProductSelectionCode] DESC". It must be a valid ORDER BY list, and an
-    ''' empty string makes the statement fail.
+    ''' empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductSelection
 
