@@ -266,8 +266,7 @@ Partial Friend NotInheritable Class clsDbProductType
     ''' <summary>
     ''' strOrderBy is placed into the SQL text as it stands, because column names cannot be sent as
     ''' parameters. It must be a valid ORDER BY list, for example "[fldProductTypeOrder],
-    ''' [fldProductTypeDescription] DESC". An empty string leaves "ORDER BY" with nothing after it,
-    ''' and the query fails.
+    ''' [fldProductTypeDescription] DESC". An empty string leaves the rows unsorted.
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtProductType
         ' DESCRIPTION:
