@@ -376,8 +376,8 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSqlCmd As String
 
             ' This check runs before any SQL text is built, so a rejected clause never reaches the
-            ' server. When strOrderBy is Nothing or empty, the check passes but the statement ends
-            ' with "ORDER BY ", which fails at execution and is wrapped below.
+            ' server. When strOrderBy is Nothing or empty, the check passes and the rows are left
+            ' unsorted.
             CheckOrderBy(strOrderBy)
 
             ' strOrderBy is inserted as text. Only CheckOrderBy limits what it may contain.
@@ -940,7 +940,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSqlCmd As String
 
             ' This works the same way as in GetDataTableSort. Nothing or an empty clause passes
-            ' this check but fails at execution.
+            ' this check and leaves the rows unsorted.
             CheckOrderBy(strOrderBy)
 
             strSqlCmd = "SELECT " & _
