@@ -69,8 +69,8 @@ Partial Friend NotInheritable Class clsDbProductionEvents
             If aryWhere.Count > 0 Then strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 
             ' strOrderBy is inserted verbatim after the WHERE clause and must be valid ORDER BY
-            ' text, such as "[fldProductionEventDate] DESC". An empty string produces invalid SQL,
-            ' which fails when Fill executes.
+            ' text, such as "[fldProductionEventDate] DESC". An empty string leaves the rows
+            ' unsorted.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
             Using cmdToExecute = New SqlCommand(strSQL, scConnection, stTransaction)
