@@ -879,8 +879,8 @@ Partial Friend NotInheritable Class clsDbStockTake
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        If strOrderBy IsNot Nothing AndAlso _
-            Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        ' The column-list pattern is the class's rgxOrderBy; empty or blank text skips it.
+        If Not String.IsNullOrWhiteSpace(strOrderBy) AndAlso Not rgxOrderBy.IsMatch(strOrderBy) Then
 
             ' Every caller calls this inside its Try, so this exception reaches the caller wrapped
             ' in the outer ApplicationException. That wrapper carries the clsDbStockTake message,
