@@ -117,7 +117,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' exception... all column names should be valid
                 If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 '' if all checks out then add it to the WHERE clause
-                aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             '' check to see if we need to specify any WHERE conditions
             If aWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", aWhere.ToArray())
