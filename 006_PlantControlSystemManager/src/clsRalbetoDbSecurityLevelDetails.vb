@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         Try
 
             Const strSqlCommand As String = _
-                "UPDATE [SecurityLevelDetails] SET  WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
+                "UPDATE [SecurityLevelDetails] SET [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled WHERE [SecurityLevelID] = @SecurityLevelID AND " & _
                 "[SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled"
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
