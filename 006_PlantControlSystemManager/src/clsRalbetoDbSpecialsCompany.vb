@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSql As String = _
                 "UPDATE [SpecialsCompany]" & _
-                " SET " & _
+                " SET [SpecialID] = @SpecialID, [CompanyID] = @CompanyID" & _
                 " WHERE " & _
                     "[SpecialID] = @SpecialID AND " & _
                     "[CompanyID] = @CompanyID"
