@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
           GetRecord = New clsRalbetoDsUnitOfMeasure
 
           'Fill dataset
-          daAdapter.Fill(GetRecord, "UnitOfMeasure")
+          If daAdapter.Fill(GetRecord, "UnitOfMeasure") = 0 Then GetRecord = Nothing
 
         End Using
       End Using
