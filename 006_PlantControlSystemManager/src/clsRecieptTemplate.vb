@@ -35,9 +35,9 @@ Public Class clsRecieptTemplate
 
         strTransform = drReceipt("ReceiptXslt")
 
-        ' The stylesheet text is turned into bytes with the system ANSI code page. Characters that
-        ' code page cannot hold are replaced before parsing.
-        Using msTransform As New MemoryStream(Encoding.Default.GetBytes(strTransform))
+        ' The stylesheet text is read directly as characters, so no code page conversion takes
+        ' place before parsing.
+        Using msTransform As New StringReader(strTransform)
             Using xtrTransform As New XmlTextReader(msTransform)
                 xtrTransform.XmlResolver = Nothing
                 m_xctTranslator = New XslCompiledTransform
@@ -63,7 +63,7 @@ Public Class clsRecieptTemplate
 
         strTransform = drReceipt("ReceiptXslt")
 
-        Using msTransform As New MemoryStream(Encoding.Default.GetBytes(strTransform))
+        Using msTransform As New StringReader(strTransform)
             Using xtrTransform As New XmlTextReader(msTransform)
                 xtrTransform.XmlResolver = Nothing
                 m_xctTranslator = New XslCompiledTransform
