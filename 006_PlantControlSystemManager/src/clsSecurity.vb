@@ -100,11 +100,12 @@ Friend Class clsSecurity
     ''' <param name="abytPasswordSalt">The password salt.</param>
     ''' <returns>The password hash.</returns>
     Public Shared Function GeneratePasswordHash(ByVal strPassword As String, ByVal abytPasswordSalt As Byte()) As Byte()
-        Dim hashProvider As New MD5CryptoServiceProvider
-        Dim abytPassword() As Byte = Encoding.ASCII.GetBytes(strPassword)
-        Dim abytPasswordSaltedHash() As Byte = ConcatByteArrays(abytPassword, abytPasswordSalt)
+        Using hashProvider As New MD5CryptoServiceProvider
+            Dim abytPassword() As Byte = Encoding.ASCII.GetBytes(strPassword)
+            Dim abytPasswordSaltedHash() As Byte = ConcatByteArrays(abytPassword, abytPasswordSalt)
 
-        Return hashProvider.ComputeHash(abytPasswordSaltedHash)
+            Return hashProvider.ComputeHash(abytPasswordSaltedHash)
+        End Using
     End Function
 
 
@@ -141,11 +142,12 @@ Friend Class clsSecurity
     ''' <param name="strClearText">The clear text to hash.</param>
     ''' <returns>The temporal salted hash.</returns>
     Public Shared Function CreateTemporalSaltedHash(ByVal strClearText As String, ByVal dtTimestamp As Date) As String
-        Dim hashProvider As New SHA1CryptoServiceProvider
-        Dim abytClearTextSaltedHash() As Byte = ConcatByteArrays(Encoding.ASCII.GetBytes(strClearText), m_abytSalt, GetTemporalKey(dtTimestamp, 0))
-        Dim abytSaltedHash() As Byte = hashProvider.ComputeHash(abytClearTextSaltedHash)
+        Using hashProvider As New SHA1CryptoServiceProvider
+            Dim abytClearTextSaltedHash() As Byte = ConcatByteArrays(Encoding.ASCII.GetBytes(strClearText), m_abytSalt, GetTemporalKey(dtTimestamp, 0))
+            Dim abytSaltedHash() As Byte = hashProvider.ComputeHash(abytClearTextSaltedHash)
 
-        Return BitConverter.ToString(abytSaltedHash, 0, abytSaltedHash.Length).Replace("-", "").ToLower
+            Return BitConverter.ToString(abytSaltedHash, 0, abytSaltedHash.Length).Replace("-", "").ToLower
+        End Using
     End Function
 
 
@@ -157,21 +159,22 @@ Friend Class clsSecurity
     ''' <param name="dtTimestamp">The Timestamp the token claims to have been generated at. Expressed in UTC.</param>
     ''' <returns>True if the hash matches the clear text, false if it does not or has expired.</returns>
     Public Shared Function ValidateTemporalSaltedHash(ByVal strTestHash As String, ByVal strClearText As String, ByVal dtTimestamp As Date) As Boolean
-        Dim hashProvider As New SHA1CryptoServiceProvider
-        Dim abytClearTextSaltedHash() As Byte = ConcatByteArrays(Encoding.ASCII.GetBytes(strClearText), m_abytSalt)
-        Dim abytVariableTimeSaltedHash() As Byte
-        Dim lstValidTokenHashes As New List(Of String)
-        Dim dtWindowAge As TimeSpan = TimeSpan.FromSeconds(TEMPORAL_KEY_WINDOW)
+        Using hashProvider As New SHA1CryptoServiceProvider
+            Dim abytClearTextSaltedHash() As Byte = ConcatByteArrays(Encoding.ASCII.GetBytes(strClearText), m_abytSalt)
+            Dim abytVariableTimeSaltedHash() As Byte
+            Dim lstValidTokenHashes As New List(Of String)
+            Dim dtWindowAge As TimeSpan = TimeSpan.FromSeconds(TEMPORAL_KEY_WINDOW)
 
-        'Generate an array of temporal hashes for 3 windows before and after the timestamp. Account for possible client-server desync.
-        'Temporal keys are 'extra salt' that change inside of a time window. Keys from different time windows are hugely divergent and impossible to predetermine.
-        For i As Integer = (-TEMPORAL_LOOK_AROUND) To TEMPORAL_LOOK_AROUND
-            abytVariableTimeSaltedHash = hashProvider.ComputeHash(ConcatByteArrays(abytClearTextSaltedHash, GetTemporalKey(dtTimestamp, i)))
-            lstValidTokenHashes.Add(BitConverter.ToString(abytVariableTimeSaltedHash, 0, abytVariableTimeSaltedHash.Length).Replace("-", "").ToLower)
-        Next
+            'Generate an array of temporal hashes for 3 windows before and after the timestamp. Account for possible client-server desync.
+            'Temporal keys are 'extra salt' that change inside of a time window. Keys from different time windows are hugely divergent and impossible to predetermine.
+            For i As Integer = (-TEMPORAL_LOOK_AROUND) To TEMPORAL_LOOK_AROUND
+                abytVariableTimeSaltedHash = hashProvider.ComputeHash(ConcatByteArrays(abytClearTextSaltedHash, GetTemporalKey(dtTimestamp, i)))
+                lstValidTokenHashes.Add(BitConverter.ToString(abytVariableTimeSaltedHash, 0, abytVariableTimeSaltedHash.Length).Replace("-", "").ToLower)
+            Next
 
-        'Is one of the generated temporal hashes the token? If yes, the token is valid.
-        Return (lstValidTokenHashes.Contains(strTestHash.ToLower))
+            'Is one of the generated temporal hashes the token? If yes, the token is valid.
+            Return (lstValidTokenHashes.Contains(strTestHash.ToLower))
+        End Using
     End Function
 
 
