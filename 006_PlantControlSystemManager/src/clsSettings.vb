@@ -75,7 +75,7 @@ Imports Microsoft.Win32
         Dim SettingsLocation As FileInfo = New IO.FileInfo(strPath)
         If SettingsLocation.Directory.Exists = False Then SettingsLocation.Directory.Create()
         If SettingsLocation.Exists = True Then
-            Using fsGridSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Open)
+            Using fsGridSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Open, FileAccess.Read, FileShare.Read)
                 'Read in this settings file
                 Dim ser As New XmlSerializer(GetType(clsSettings))
                 LoadSettings = CType(ser.Deserialize(fsGridSettings), clsSettings)
