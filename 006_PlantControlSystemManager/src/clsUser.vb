@@ -46,7 +46,7 @@ Public Class clsUser
     ' New code 06/10/2016
     Public ReadOnly Property OperatorMSAGraderCode() As String
         Get
-            Return CStr(m_shtOperatorCode)
+            Return m_strOperatorMSAGraderCode
         End Get
     End Property
     ' End new code
@@ -114,7 +114,7 @@ Public Class clsUser
         Dim drUser As DataRow = clsDbOperator.GetDataRow(New SqlParameter() {New SqlParameter("@fldOperatorDomainUser", strDomainUser), _
                                                                              New SqlParameter("@fldOperatorActive", True)})
         If (Not drUser Is Nothing) Then
-            If Not String.IsNullOrEmpty(CStr(drUser("fldOperatorDomainIdentifier"))) AndAlso CStr(drUser("fldOperatorDomainIdentifier")) <> strSID Then
+            If Not drUser.IsNull("fldOperatorDomainIdentifier") AndAlso Not String.IsNullOrEmpty(CStr(drUser("fldOperatorDomainIdentifier"))) AndAlso CStr(drUser("fldOperatorDomainIdentifier")) <> strSID Then
                 Return False
             End If
 
@@ -151,7 +151,7 @@ Public Class clsUser
     ''' <param name="strPermission">The display name of the permission.</param>
     ''' <returns>True if the operator has the specified permission, false if not.</returns>
     <DebuggerStepThrough()> Public Function QueryPermission(ByVal strPermission As String) As Boolean
-        Return (m_blnOperatorIsMaster OrElse m_lstPermissions.Contains(strPermission.ToUpper()))
+        Return (m_blnOperatorIsMaster OrElse m_lstPermissions.Exists(Function(p As String) p.ToUpper() = strPermission.ToUpper()))
     End Function
 
     ''' <summary>
