@@ -115,7 +115,7 @@ Public Class clsXsltTextExtensions
     End Function
 
     Public Function FormatDate(ByVal dValue As Date) As String
-        Return dValue.ToString("dddd, dd/MM/yyyy  HH:mm tt")
+        Return dValue.ToString("dddd, dd/MM/yyyy  hh:mm tt")
     End Function
 
     Public Function FormatDateShort(ByVal dValue As Date) As String
@@ -159,7 +159,7 @@ Public Class clsXsltTextExtensions
         Dim blnOverflow As Boolean = True
         If m_intDocumentWidth - intIndent < 1 Then Return String.Empty
         Do While blnOverflow
-            strOutput &= New String(" ", intIndent) & MakeLine(strWords, m_intDocumentWidth, intStart, blnOverflow) & ControlChars.Cr
+            strOutput &= New String(" ", intIndent) & MakeLine(strWords, m_intDocumentWidth - intIndent, intStart, blnOverflow) & ControlChars.Cr
         Loop
         Return strOutput
     End Function

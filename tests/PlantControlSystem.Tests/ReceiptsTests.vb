@@ -169,4 +169,9 @@ Public Class ReceiptsTests
         Assert.Equal("ABCDE" & vbCr & "xy" & vbCr, New clsXsltTextExtensions(5, 3).DisplayBlockText("ABCDEFGH xy"))
     End Sub
 
+    <Fact>
+    Public Sub IndentedBlockTextWrapsWithinTheWidth()
+        Assert.Equal("  ab" & vbCr & "  cd" & vbCr & "  ef" & vbCr, New clsXsltTextExtensions(6, 3).DisplayBlockTextIndented("ab cd ef", 2))
+    End Sub
+
 End Class
