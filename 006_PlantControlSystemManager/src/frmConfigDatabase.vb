@@ -162,9 +162,9 @@ Public Class frmConfigDatabase
 	End Sub
 
 	Private Sub cmbPcsDatastore_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPcsDatastore.DropDown
-		' The database list is fetched only when a server, login and password are all filled in,
-		' and at most once until the server text changes.
-		If (cmbPcsServer.Text.Length > 0) AndAlso (txtPcsUsername.Text.Length > 0) AndAlso (txtPcsPassword.Text.Length > 0) AndAlso (Not m_blnPcsDatastoresValid) Then
+		' The database list is fetched only when a server is filled in, plus a login and password
+		' unless Windows Authentication is selected, and at most once until the server text changes.
+		If (cmbPcsServer.Text.Length > 0) AndAlso ((cmbPcsAuthentication.SelectedIndex = 0) OrElse ((txtPcsUsername.Text.Length > 0) AndAlso (txtPcsPassword.Text.Length > 0))) AndAlso (Not m_blnPcsDatastoresValid) Then
 			Cursor = Cursors.WaitCursor
 			Try
 				Cursor = Cursors.WaitCursor
@@ -209,7 +209,7 @@ Public Class frmConfigDatabase
 	End Sub
 
 	Private Sub cmbRalbetoDatastore_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbRalbetoDatastore.DropDown
-		If (cmbRalbetoServer.Text.Length > 0) AndAlso (txtRalbetoUsername.Text.Length > 0) AndAlso (txtRalbetoPassword.Text.Length > 0) AndAlso (Not m_blnRalbetoDatastoresValid) Then
+		If (cmbRalbetoServer.Text.Length > 0) AndAlso ((cmbRalbetoAuthentication.SelectedIndex = 0) OrElse ((txtRalbetoUsername.Text.Length > 0) AndAlso (txtRalbetoPassword.Text.Length > 0))) AndAlso (Not m_blnRalbetoDatastoresValid) Then
 			Cursor = Cursors.WaitCursor
 			Try
 				Cursor = Cursors.WaitCursor
