@@ -218,11 +218,15 @@ Public Class frmPodAllPhotos
         Dim drPhoto As clsRalbetoDbPhotos.clsRalbetoDrPhotos = clsRalbetoDbPhotos.GetDataRow(intPhotoID)
 
         'Show the image
+        Dim imgOld As System.Drawing.Image = pbImage.Image
         pbImage.Image = GetBitmapFromByteArray(drPhoto.Image)
+        If imgOld IsNot Nothing Then imgOld.Dispose()
     End Sub
 
     Private Sub ClearPhoto()
+        Dim imgOld As System.Drawing.Image = pbImage.Image
         pbImage.Image = Nothing
+        If imgOld IsNot Nothing Then imgOld.Dispose()
     End Sub
 #End Region
 
