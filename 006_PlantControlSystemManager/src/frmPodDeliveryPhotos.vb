@@ -508,8 +508,10 @@ Public Class frmPodDeliveryPhotos
                     ' white, and stored as 24-bit JPEG bytes.
                     drReport("Image") = GetByteArrayFromBitmap(ResizeBitmapFixAspectRatio(GetBitmapFromByteArray(drPhotos.Image), New Size(1128, 480), Imaging.PixelFormat.Format24bppRgb, Color.White), Drawing.Imaging.ImageFormat.Jpeg)
                     ' The raw signature bytes are replaced with the bitmap form made for Crystal
-                    ' Reports. The cast expects a Byte() value in the copied row.
-                    drReport("DeliveryAcceptSignature") = CreateCrystalReportsSignatureBitmap(CType(drReport("DeliveryAcceptSignature"), Byte()))
+                    ' Reports. A delivery without a signature keeps the null.
+                    If Not IsDBNull(drReport("DeliveryAcceptSignature")) Then
+                        drReport("DeliveryAcceptSignature") = CreateCrystalReportsSignatureBitmap(CType(drReport("DeliveryAcceptSignature"), Byte()))
+                    End If
                     drReport("LicensedAddressCountry") = dicConfig("LicensedAddressCountry")
                     drReport("LicensedAddressPostcode") = dicConfig("LicensedAddressPostcode")
                     drReport("LicensedAddressState") = dicConfig("LicensedAddressState")
