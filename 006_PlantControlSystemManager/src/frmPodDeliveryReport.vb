@@ -172,6 +172,8 @@ Public Class frmPodDeliveryReport
                 ' After the event is deleted, its columns are blanked in the loaded row, so the
                 ' grid shows the reset without a requery.
                 clsRalbetoDbDeliveryEvent.Delete(CInt(dr("DeliveryEventID")))
+                dr("DeliveryEventID") = DBNull.Value
+                utmManager.Tools("GenerateReport").SharedProps.Enabled = False
                 dr("DeliveryAcceptPerson") = DBNull.Value
                 dr("DeliveryAcceptSignature") = DBNull.Value
                 dr("PaymentType") = DBNull.Value
