@@ -96,13 +96,13 @@ Public Class frmPodImageViewer
                 ' Save the image by copying it into a new bitmap object
                 Using bmpImage As New Bitmap(Me.m_iImage.Width, Me.m_iImage.Height, Drawing.Imaging.PixelFormat.Format24bppRgb)
                     Using g As Graphics = Graphics.FromImage(bmpImage)
-                        g.DrawImageUnscaled(Me.m_iImage, 0, 0)
+                        g.DrawImage(Me.m_iImage, 0, 0, Me.m_iImage.Width, Me.m_iImage.Height)
                     End Using
                     bmpImage.Save(Me.sfdSave.FileName, ifFile)
                 End Using
             Catch ex As System.Exception
-                ' Unsuccessful; stop and debug
-                Stop
+                ' Unsuccessful; tell the user
+                MsgBox("Unable to save the image." & vbCrLf & ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Save Image")
             End Try
         End If
     End Sub
