@@ -273,11 +273,11 @@ Public Class frmPodReturns
             scSql.Close()
         End Using
 
-        ' The report button is enabled only when the query returned rows.
-        utmManager.Tools("GenerateReport").SharedProps.Enabled = m_dtData.Rows.Count > 0
-
         ' Columns that are not already in the designer band stay hidden.
         ugData.SetDataBinding(m_dtData, Nothing, True)
+
+        ' The report button is enabled only when the query returned rows and a data row is active.
+        utmManager.Tools("GenerateReport").SharedProps.Enabled = m_dtData.Rows.Count > 0 AndAlso ugData.ActiveRow IsNot Nothing AndAlso TypeOf ugData.ActiveRow IsNot UltraGridEmptyMessageRow
     End Sub
 
 #End Region
