@@ -113,33 +113,33 @@ Public Class frmPosAddEditSpecial
                     txtProductCode.Text = m_pProduct.Plu
                     lblProductDescription.Text = m_pProduct.Description
                     lblRegularPrice.Text = m_pProduct.Price.ToString("C2")
-                    ' Value must lie between the control's Minimum and Maximum, otherwise the
-                    ' assignment throws.
-                    nudSpecialPrice.Value = drSpecial.PriceIncTax
-
-                    ' The range is ticked only when both dates are stored. If only one date is
-                    ' set, the box loads unticked and saving writes both dates as null.
-                    cbDate.Checked = Not drSpecial.IsDateStartNull AndAlso Not drSpecial.IsDateEndNull
-
-                    ' Unset dates default to today, so ticking the box starts from a usable range.
-                    If drSpecial.IsDateStartNull Then
-                        dtpFrom.Value = Now.Date
-                    Else
-                        dtpFrom.Value = drSpecial.DateStart
-                    End If
-
-                    If drSpecial.IsDateEndNull Then
-                        dtpTo.Value = Now.Date
-                    Else
-                        dtpTo.Value = drSpecial.DateEnd
-                    End If
-
-                    cbEnabled.Checked = drSpecial.Enabled
-
-                    butOK.Enabled = True
-
-                    ValidateInputs()
                 End If
+                ' Value must lie between the control's Minimum and Maximum, otherwise the
+                ' assignment throws.
+                nudSpecialPrice.Value = drSpecial.PriceIncTax
+
+                ' The range is ticked only when both dates are stored. If only one date is
+                ' set, the box loads unticked and saving writes both dates as null.
+                cbDate.Checked = Not drSpecial.IsDateStartNull AndAlso Not drSpecial.IsDateEndNull
+
+                ' Unset dates default to today, so ticking the box starts from a usable range.
+                If drSpecial.IsDateStartNull Then
+                    dtpFrom.Value = Now.Date
+                Else
+                    dtpFrom.Value = drSpecial.DateStart
+                End If
+
+                If drSpecial.IsDateEndNull Then
+                    dtpTo.Value = Now.Date
+                Else
+                    dtpTo.Value = drSpecial.DateEnd
+                End If
+
+                cbEnabled.Checked = drSpecial.Enabled
+
+                butOK.Enabled = True
+
+                ValidateInputs()
 
                 scConnection.Close()
             End Using
@@ -226,6 +226,9 @@ Public Class frmPosAddEditSpecial
                 Else
                     epError.SetError(dtpTo, Nothing)
                 End If
+            Else
+                epError.SetError(dtpFrom, Nothing)
+                epError.SetError(dtpTo, Nothing)
             End If
         Else
             ' With no product there is no regular price to compare against, so the price warning
