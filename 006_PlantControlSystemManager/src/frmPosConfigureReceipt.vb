@@ -352,7 +352,7 @@ Public Class frmPosConfigureReceipt
         xeShiftPayments.AppendChild(xeShiftPayment)
 
         xeShiftPayment = xdReceipt.CreateElement("paymentitem")
-        xeShiftPayment.AppendChild(CreateTextElement(xdReceipt, "paymentid", "1"))
+        xeShiftPayment.AppendChild(CreateTextElement(xdReceipt, "paymentid", "3"))
         xeShiftPayment.AppendChild(CreateTextElement(xdReceipt, "paymentname", "VOUCHER"))
         xeShiftPayment.AppendChild(CreateTextElement(xdReceipt, "floatin", "0"))
         xeShiftPayment.AppendChild(CreateTextElement(xdReceipt, "floatout", "0"))
