@@ -3,6 +3,7 @@ Imports System.ComponentModel, System.IO, System.Security.Cryptography
 Public Class frmPosGenerateGiftCard
     Private WithEvents m_bwGenerate As System.ComponentModel.BackgroundWorker
     Private m_dtNewCards As clsDbGiftCard.clsDtGiftCard
+    Private m_blnCloseWhenDone As Boolean
 
     ''' <summary>
     ''' Holds the inputs read on the UI thread, so the worker never reads the form's controls.
@@ -43,10 +44,12 @@ Public Class frmPosGenerateGiftCard
     End Sub
 
     Private Sub frmPosGenerateGiftCards_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles MyBase.Closing
-        ' This only requests cancellation. The worker checks for it after each card and then rolls
-        ' back.
+        ' This requests cancellation and keeps the form open until the worker finishes. The worker
+        ' checks for it after each card and then rolls back.
         If Me.m_bwGenerate.IsBusy = True Then
             Me.m_bwGenerate.CancelAsync()
+            Me.m_blnCloseWhenDone = True
+            e.Cancel = True
         End If
     End Sub
 
@@ -161,7 +164,7 @@ Public Class frmPosGenerateGiftCard
         End Using
 
         'Export the file if desired
-        If Me.m_bwGenerate.CancellationPending = False AndAlso wpThisWork.ExportFile IsNot Nothing Then
+        If e.Cancel = False AndAlso wpThisWork.ExportFile IsNot Nothing Then
             ' The export runs only after the commit. If writing the file throws, the cards stay in
             ' the database and the error reaches RunWorkerCompleted.
             Using fsExportStream As New FileStream(wpThisWork.ExportFile, FileMode.Create, FileAccess.Write)
@@ -205,6 +208,10 @@ Public Class frmPosGenerateGiftCard
             Me.nudValue.Enabled = True
             Me.chkExport.Enabled = True
             Me.butOK.Enabled = True
+
+            If Me.m_blnCloseWhenDone = True Then
+                Me.Close()
+            End If
         End If
     End Sub
 
