@@ -160,7 +160,7 @@ Partial Class frmPosGiftCards
         Appearance8.Image = Global.PlantControlSystemManager.My.Resources.Resources.ArrowDown16
         ButtonTool12.SharedPropsInternal.AppearancesSmall.Appearance = Appearance8
         ButtonTool12.SharedPropsInternal.Caption = "Return to Stock"
-        Appearance14.Image = Global.PlantControlSystemManager.My.Resources.Resources.DataList16
+        Appearance14.Image = Global.PlantControlSystemManager.My.Resources.Resources.Export16
         ButtonTool10.SharedPropsInternal.AppearancesLarge.Appearance = Appearance14
         Appearance15.Image = Global.PlantControlSystemManager.My.Resources.Resources.Export16
         ButtonTool10.SharedPropsInternal.AppearancesSmall.Appearance = Appearance15
@@ -212,7 +212,7 @@ Partial Class frmPosGiftCards
         Me.ugData.DisplayLayout.Appearance = Appearance2
         UltraGridColumn8.Header.Caption = "ID"
         UltraGridColumn8.Header.VisiblePosition = 0
-        UltraGridColumn8.MinLength = 60
+        UltraGridColumn8.MinWidth = 60
         UltraGridColumn8.Width = 60
         UltraGridColumn1.Header.Caption = "Card Number"
         UltraGridColumn1.Header.VisiblePosition = 1
