@@ -35,8 +35,15 @@ Public Class frmPosLoyaltyApp
     Private Sub butTest_Click(sender As Object, e As EventArgs) Handles butTest.Click
         ' The text is read here on the UI thread and passed along, because DoWork runs on a pool
         ' thread and must not touch the text boxes.
+        ' While a check runs, it is cancelled and this one starts when it has ended.
+        If m_bwCheckCreds.IsBusy Then
+            m_ccpNextCheck = New CheckCredsParams(txtEmail.Text, txtPassword.Text, txtPin.Text)
+            m_bwCheckCreds.CancelAsync()
+            Exit Sub
+        End If
         m_bwCheckCreds.RunWorkerAsync(New CheckCredsParams(txtEmail.Text, txtPassword.Text, txtPin.Text))
     End Sub
+    Private m_ccpNextCheck As CheckCredsParams
     Private WithEvents m_bwCheckCreds As New System.ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
     Private Sub m_bwCheckCreds_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles m_bwCheckCreds.DoWork
         Dim params = CType(e.Argument, CheckCredsParams)
@@ -78,6 +85,11 @@ Public Class frmPosLoyaltyApp
     End Sub
 
     Private Sub m_bwCheckCreds_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles m_bwCheckCreds.RunWorkerCompleted
+        If m_ccpNextCheck IsNot Nothing Then
+            m_bwCheckCreds.RunWorkerAsync(m_ccpNextCheck)
+            m_ccpNextCheck = Nothing
+            Exit Sub
+        End If
         If e.Error IsNot Nothing Then
             lblStatus.Text = e.Error.Message
             lblStatus.ForeColor = Color.Red
