@@ -124,7 +124,7 @@ Public Class frmPosProductMenu
         <System.ComponentModel.Browsable(True)> _
         <System.ComponentModel.ReadOnly(False)> _
         <System.ComponentModel.Bindable(False)> _
-        <System.ComponentModel.DefaultValue(1.5F)> _
+        <System.ComponentModel.DefaultValue(GetType(Decimal), "1.5")> _
         <System.ComponentModel.DesignOnly(False)> _
         <System.ComponentModel.Description("The size, in pixels, to make the text outline on button captions.")> _
         Public Property TextOutlineSize As Decimal = 1.5D
@@ -639,7 +639,7 @@ Public Class frmPosProductMenu
                     Next
                 Next
             End If
-            If Not meDestItem Is Nothing Then
+            If Not meDestItem Is Nothing AndAlso meDestItem IsNot meSource Then
                 If blnSourceContainsDest Then
                     DeleteMenuEntry(meDestItem)
                     SetButton(m_aabButtons(meDestItem.X + (meDestItem.Y * 6)), Nothing)
@@ -745,9 +745,9 @@ Public Class frmPosProductMenu
         Else
             PopulateMenu(Nothing, m_intCurrentPage)
         End If
-        ' Stack.ToArray lists the most recently pushed name first, so the deepest sub-menu name
-        ' appears leftmost.
-        Me.lblPath.Text = "Path: \ " & String.Join(" \ ", m_strParentNames.ToArray)
+        ' Stack enumeration lists the most recently pushed name first, so it is reversed to put
+        ' the top-level sub-menu name leftmost.
+        Me.lblPath.Text = "Path: \ " & String.Join(" \ ", m_strParentNames.Reverse().ToArray())
     End Sub
 
     Private Sub PopulateMenu(ByVal gParent As Guid?, ByVal intPage As Integer)
