@@ -59,14 +59,13 @@ Public Class frmPosViewSale
         Dim lstSaleLines As New List(Of SaleLine)
         Dim dicParentItems As New Dictionary(Of Integer, SaleLine)
         lvSaleLines.Items.Clear()
-        ' The LEFT JOIN keeps lines whose barcode has no matching product. If two products share a
-        ' barcode, the line comes back twice, and the duplicate LineNumber makes
-        ' dicParentItems.Add throw.
+        ' The subquery gives NULL for lines whose barcode has no matching product. If two products
+        ' share a barcode, MAX takes one tax flag for them, so each line comes back once and
+        ' dicParentItems.Add sees each LineNumber once.
         Dim strSQL As String = "SELECT sp.[fldSaleID], sp.[fldSaleProductID], sp.[fldSaleProductCode], sp.[fldSaleProductWeight]," & vbNewLine &
             "sp.[fldSaleProductPrice], sp.[fldSaleProductQuantity], sp.[fldSaleProductDescription], sp.[fldSaleProductTax], sp.[fldSaleProductWeightBased]," & vbNewLine &
-            "p.[fldProductTax], sp.[ParentSaleProductID], sp.[Notes]" & vbNewLine &
+            "(SELECT MAX(CAST(p.[fldProductTax] AS INT)) FROM [Product] p WHERE p.[fldProductEANBarcode] = sp.[fldSaleProductCode]) AS [fldProductTax], sp.[ParentSaleProductID], sp.[Notes]" & vbNewLine &
             "FROM [SalesProducts] sp" & vbNewLine &
-            "LEFT JOIN [Product] p ON p.[fldProductEANBarcode] = sp.[fldSaleProductCode]" & vbNewLine &
             "WHERE sp.[fldSaleID] = @SaleID" & vbNewLine &
             "ORDER BY sp.[fldSaleProductID] ASC"
 
