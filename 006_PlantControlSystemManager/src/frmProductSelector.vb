@@ -44,7 +44,7 @@ Public Class frmProductSelector
 
         ' Empty values become Nothing, so no preselection is tried and row 0 is selected.
         strPluToSelect = If(Not String.IsNullOrEmpty(ProductPlu), ProductPlu.ToLower, Nothing)
-        strBarcodeToSelect = If(Not String.IsNullOrEmpty(ProductBarcode), ProductBarcode.ToLower, Nothing)
+        strBarcodeToSelect = If(Not String.IsNullOrEmpty(ProductBarcode), ProductBarcode, Nothing)
 
         m_lstProducts = ProductCache.ProductList
         m_lstFilteredProducts.AddRange(m_lstProducts)
