@@ -22,7 +22,7 @@ Module modCsv
                 ' Parse first line as header
                 Dim strLine As String = reader.ReadLine()
                 ' A repeated header name makes Columns.Add throw.
-                fields = ParseCsvLine(strLine)
+                fields = If(strLine Is Nothing, New List(Of String)(), ParseCsvLine(strLine))
 
                 For Each field As String In fields
                     ' Add columns
