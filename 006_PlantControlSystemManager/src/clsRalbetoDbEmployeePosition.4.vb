@@ -104,9 +104,9 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' The clause is pasted into the command text rather than passed as a parameter.
-                ' Only word characters, whitespace, brackets, commas and dots pass, so a quote,
-                ' semicolon, hyphen or parenthesis is rejected before any SQL is built. A clause
-                ' of Nothing is not checked.
+                ' Only column names, each with an optional ASC or DESC, pass, so a quote,
+                ' semicolon, hyphen, parenthesis or further word is rejected before any SQL is
+                ' built. A clause of Nothing is not checked.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
             End If
 
@@ -232,8 +232,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The clause becomes part of the command text, so only word characters,
-                ' whitespace, brackets, commas and dots are accepted.
+                ' The clause becomes part of the command text, so only column names, each
+                ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
             End If
 
@@ -767,8 +767,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The clause becomes part of the command text, so only word characters,
-                ' whitespace, brackets, commas and dots are accepted.
+                ' The clause becomes part of the command text, so only column names, each
+                ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
             End If
 
@@ -891,8 +891,8 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The clause becomes part of the command text, so only word characters,
-                ' whitespace, brackets, commas and dots are accepted.
+                ' The clause becomes part of the command text, so only column names, each
+                ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
             End If
 
