@@ -426,9 +426,9 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 	End Function
 
 	Friend Shared Function LikeParamEmployeePosition(ByVal strEmployeePosition As String) As SqlParameter
-		' The value is wrapped in '%' for a contains-match, and a literal '%' is bracketed so it
-		' matches itself. "50%" becomes "%50[%]%". Passing Nothing throws before any parameter is
-		' built.
+		' The value is wrapped in '%' for a contains-match, and a literal '%', '_' or '[' is
+		' bracketed so it matches itself. "50%" becomes "%50[%]%". Passing Nothing throws before
+		' any parameter is built.
 		Return New SqlParameter() With {.ParameterName = "@EmployeePosition", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strEmployeePosition.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
