@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 	'Checks that a sort order holds only column names, brackets, commas and sort directions
 	Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 		' Nothing and the empty string both pass, since the pattern allows zero characters, and
-		' they leave the rows unsorted. Word characters, whitespace, brackets, commas and dots are
+		' they leave the rows unsorted. Only column names, each with an optional ASC or DESC, are
 		' allowed. So "[TimeStampUTC] DESC, DeviceName" passes, while "Latitude -- x" fails on the
 		' hyphens.
 		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
