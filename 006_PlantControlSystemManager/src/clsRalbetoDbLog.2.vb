@@ -482,9 +482,9 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
 
         Try
             ' The sort text goes into the SQL as written, because ORDER BY cannot take a
-            ' parameter. The pattern admits only word characters, whitespace, brackets, commas and
-            ' periods. For example, "[fldLogDateTime] DESC, [fldLogID]" passes, while anything
-            ' containing quotes, semicolons or hyphens throws.
+            ' parameter. The pattern admits only a comma-separated list of column names, each
+            ' optionally followed by ASC or DESC. For example, "[fldLogDateTime] DESC, [fldLogID]"
+            ' passes, while anything containing quotes, semicolons, hyphens or further words throws.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             strSqlCommand = "SELECT [fldLogID], [fldLogDateTime], [fldLogTypeID], " & _
                             "[fldLogDescription], [EmployeeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
