@@ -1029,10 +1029,11 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
         ' Nothing is accepted without a pattern test, because Regex.IsMatch throws
         ' ArgumentNullException when given Nothing.
         If strOrderBy Is Nothing Then Return True
-        ' The allowed characters are word characters (letters, digits, underscore), square
-        ' brackets, whitespace, commas and dots. For example "fldLogDateTime DESC, [fldLogID] ASC"
-        ' passes, while any clause containing a quote, semicolon, dash or parenthesis fails. Only
-        ' characters are checked, not whether the names are columns of Log. An unknown name fails
+        ' The clause must be a comma-separated list of names, each a word or a bracketed name,
+        ' optionally dotted, and each optionally followed by ASC or DESC. For example
+        ' "fldLogDateTime DESC, [fldLogID] ASC" passes, while any clause containing a quote,
+        ' semicolon, dash, parenthesis or any other word after a name fails. Only the form is
+        ' checked, not whether the names are columns of Log. An unknown name fails
         ' at SQL Server and comes back wrapped by the caller's handler.
         Return Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
