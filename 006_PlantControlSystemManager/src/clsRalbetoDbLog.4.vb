@@ -552,12 +552,14 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     '''  Allows only column names, brackets, dots, commas and white space in an ORDER BY list.
     '''  </summary>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' Only word characters, brackets, dots, commas and white space are allowed, so
-        ' "fldLogID DESC" passes while quotes, semicolons, dashes and parentheses fail.
+        ' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
+        ' is allowed, so "fldLogID DESC" passes while quotes, semicolons, dashes, parentheses
+        ' and further words fail.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        ' The text is returned unchanged, without trimming or quoting.
+        ' The text is returned unchanged, without trimming or quoting. Nothing or blank text
+        ' leaves the rows unsorted.
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
