@@ -699,16 +699,17 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 
     ' only column names, brackets, commas, dots and sort keywords may be used in an ORDER BY clause
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' Accepts only word characters, whitespace, square brackets, commas and dots, and
-        ' needs at least one character. "[fldLogTypeDescription] DESC, fldLogTypeID" passes.
+        ' Accepts a comma-separated list of column names, each plain or in square brackets,
+        ' optionally dotted, and optionally followed by ASC or DESC.
+        ' "[fldLogTypeDescription] DESC, fldLogTypeID" passes.
         ' An empty string, Nothing, or text holding a semicolon, quote, dash or parenthesis
-        ' throws here. Only the characters are checked, so an unknown column name still passes
-        ' and fails later at the server.
+        ' throws here. Names are not checked against the table, so an unknown column name still
+        ' passes and fails later at the server.
         If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' Returned unchanged because the callers append it straight into the SQL text. Column
-        ' names in ORDER BY cannot be sent as SqlParameters, so this character check is the
+        ' names in ORDER BY cannot be sent as SqlParameters, so this check is the
         ' only gate on that part of the statement.
         Return strOrderBy
     End Function
