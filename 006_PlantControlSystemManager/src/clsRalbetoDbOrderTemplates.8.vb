@@ -560,8 +560,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     End Function
 
     ''' <summary>
-    ''' Wraps the text for a "contains" LIKE match and brackets any '%' so it matches a literal
-    ''' percent sign. For example, "50%" becomes "%50[%]%". Only FillLike and FillLikeSort use LIKE;
+    ''' Wraps the text for a "contains" LIKE match and brackets any '[', '%' or '_' so each matches
+    ''' literally. For example, "50%" becomes "%50[%]%". Only FillLike and FillLikeSort use LIKE;
     ''' the equality methods would compare this pattern literally. strOrderTemplateDescription must
     ''' not be Nothing, since Replace is called on it.
     ''' </summary>
