@@ -7,10 +7,10 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
 	''' <summary>
 	''' Checks the sort text that is pasted directly into the ORDER BY clause. Unlike filter values,
-	''' it cannot be sent as a parameter, so the allowed characters are limited instead. Letters,
-	''' digits, underscores, whitespace, square brackets, commas and dots pass, so "[ItemQuantity]
-	''' DESC, OrderID" is accepted. Text containing a semicolon, quote, parenthesis or hyphen is
-	''' rejected. Column names are not checked here, so an unknown name fails only when SQL Server
+	''' it cannot be sent as a parameter, so its shape is limited instead. Each comma-separated item
+	''' must be one column name, bare or in square brackets and optionally dotted, followed by an
+	''' optional ASC or DESC, so "[ItemQuantity] DESC, OrderID" is accepted. Text containing a
+	''' semicolon, quote, parenthesis, hyphen or further word is rejected. Column names are not checked here, so an unknown name fails only when SQL Server
 	''' runs the query.
 	''' </summary>
 	Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
