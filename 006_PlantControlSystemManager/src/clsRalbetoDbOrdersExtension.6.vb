@@ -39,10 +39,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             ' = 7 and @OrderSource = "X%" give "WHERE [OrderID] = @OrderID AND [OrderSource] LIKE
             ' @OrderSource". With no parameters there is no WHERE and all rows are read.
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
-            ' The sort text is pasted into the SQL as is. It may hold only letters, digits,
-            ' underscores, whitespace, square brackets, commas and dots, for example "[OrderID]
-            ' DESC, [OrderSource]". Quotes, semicolons, dashes and parentheses are rejected before
-            ' anything runs.
+            ' The sort text is pasted into the SQL as is. It may hold only column names, each with
+            ' an optional ASC or DESC, for example "[OrderID] DESC, [OrderSource]". Quotes,
+            ' semicolons, dashes, parentheses and further words are rejected before anything runs.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
