@@ -230,8 +230,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 		}
 	End Function
 	''' <summary>
-	''' The value is wrapped in '%' for a contains-match, and any '%' in the input is escaped as
-	''' '[%]'. For example, "50%" becomes "%50[%]%". The parameter is only meaningful in a LIKE
+	''' The value is wrapped in '%' for a contains-match, and any '[', '%' or '_' in the input is
+	''' bracketed. For example, "50%" becomes "%50[%]%". The parameter is only meaningful in a LIKE
 	''' comparison.
 	''' </summary>
 	Friend Shared Function LikeParamPackSizeDescription( strPackSizeDescription As String ) As SqlClient.SqlParameter
