@@ -622,9 +622,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 					' Unspecified kind, so ToUniversalTime always shifts it. At UTC+2, local 00:00
 					' becomes 22:00 UTC on the previous day.
 					cm.Parameters.Add("@FromTimestamp", SqlDbType.DateTime2).Value = DateTime.SpecifyKind(dtDay.Date, DateTimeKind.Local).ToUniversalTime()
-					' The end bound is the UTC start plus 24 hours and is exclusive ('<' in the
+					' The end bound is the next local midnight in UTC and is exclusive ('<' in the
 					' query). A reading exactly at that instant belongs to the next call.
-					cm.Parameters.Add("@ToTimestamp", SqlDbType.DateTime2).Value = DateTime.SpecifyKind(dtDay.Date, DateTimeKind.Local).ToUniversalTime.AddDays(1)
+					cm.Parameters.Add("@ToTimestamp", SqlDbType.DateTime2).Value = DateTime.SpecifyKind(dtDay.Date.AddDays(1), DateTimeKind.Local).ToUniversalTime()
 					Using sdaSqlDataAdapter As New SqlDataAdapter(cm)
 						dtResult = New clsRalbetoDtPoDGpsData
 						' Fill(DataTable) loads straight into the typed table and matches columns
