@@ -586,9 +586,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 #Region " Xtra Functions "
 
     ''' <summary>
-    ''' Returns the 24-hour window that starts at dDate converted to UTC. For example, local
-    ''' midnight at UTC+2 queries 22:00 UTC the day before up to 22:00 UTC, with the end excluded. A
-    ''' dDate of Kind Utc is not shifted. Unspecified is treated as local.
+    ''' Returns the window from dDate converted to UTC up to the same local time on the next day,
+    ''' so a daylight-saving day keeps its own 23 or 25 hours. For example, local midnight at UTC+2
+    ''' queries 22:00 UTC the day before up to 22:00 UTC, with the end excluded. A dDate of Kind Utc
+    ''' is not shifted. Unspecified is treated as local.
     ''' </summary>
     Friend Shared Function GetDataTableForDate(ByVal dDate As Date) As clsRalbetoDtGps
 
@@ -602,12 +603,13 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 "[Latitude], " & _
                 "[Longitude] " & _
               "FROM [Gps] " & _
-              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < DATEADD(d, 1, @TimeStampUTC)"
+              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < @ToTimeStampUTC"
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 15
                     scCommand.Parameters.AddWithValue("@TimeStampUTC", dDate.ToUniversalTime()) ' Date MUST be converted to UTC for TimeStampUTC lookup
+                    scCommand.Parameters.AddWithValue("@ToTimeStampUTC", dDate.ToUniversalTime().ToLocalTime().AddDays(1).ToUniversalTime())
                     Using sdaDataAdapter As New SqlDataAdapter(scCommand)
                         Dim dtGps As New clsRalbetoDtGps
                         sdaDataAdapter.Fill(dtGps)
@@ -641,12 +643,13 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 "[Latitude], " & _
                 "[Longitude] " & _
               "FROM [Gps] " & _
-              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < DATEADD(d, 1, @TimeStampUTC) AND [EmployeeID] = @EmployeeID"
+              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < @ToTimeStampUTC AND [EmployeeID] = @EmployeeID"
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 15
                     scCommand.Parameters.AddWithValue("@TimeStampUTC", dDate.ToUniversalTime()) ' Date MUST be converted to UTC for TimeStampUTC lookup
+                    scCommand.Parameters.AddWithValue("@ToTimeStampUTC", dDate.ToUniversalTime().ToLocalTime().AddDays(1).ToUniversalTime())
                     scCommand.Parameters.AddWithValue("@EmployeeID", intEmployeeID)
                     Using sdaDataAdapter As New SqlDataAdapter(scCommand)
                         Dim dtGps As New clsRalbetoDtGps
@@ -680,12 +683,13 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 "[Latitude], " & _
                 "[Longitude] " & _
               "FROM [Gps] " & _
-              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < DATEADD(d, 1, @TimeStampUTC) AND DeviceName = @DeviceName"
+              "WHERE [TimeStampUTC] >= @TimeStampUTC AND [TimeStampUTC] < @ToTimeStampUTC AND DeviceName = @DeviceName"
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
                     scCommand.CommandTimeout = 15
                     scCommand.Parameters.AddWithValue("@TimeStampUTC", dDate.ToUniversalTime()) ' Date MUST be converted to UTC for TimeStampUTC lookup
+                    scCommand.Parameters.AddWithValue("@ToTimeStampUTC", dDate.ToUniversalTime().ToLocalTime().AddDays(1).ToUniversalTime())
                     scCommand.Parameters.AddWithValue("@DeviceName", strDeviceName)
                     Using sdaDataAdapter As New SqlDataAdapter(scCommand)
                         Dim dtGps As New clsRalbetoDtGps
