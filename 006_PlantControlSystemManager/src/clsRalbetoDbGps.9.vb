@@ -5,19 +5,20 @@ Imports System.Data.SqlClient
 Partial Friend NotInheritable Class clsRalbetoDbGps
 
     ''' <summary>
-    ''' Returns every position for one employee on one device within the 24 hours from dDate.
+    ''' Returns every position for one employee on one device from dDate up to the same local time
+    ''' on the next day.
     ''' When nothing matches, the result is an empty typed table.
     ''' </summary>
     Friend Shared Function GetDataTableForDateEmployeeDevice(ByVal dDate As Date, ByVal intEmployeeID As Integer, ByVal strDeviceName As String) As clsRalbetoDtGps
         Try
-            ' The day window is half-open and 24 hours long, starting at the UTC form of
-            ' dDate, and one parameter feeds both bounds. For example, local midnight at UTC+2
-            ' selects 22:00 UTC of the previous day up to, but not including, 22:00 UTC of
-            ' that day.
+            ' The day window is half-open, from the UTC form of dDate to the UTC form of the
+            ' same local time next day, so a daylight-saving day keeps its 23 or 25 hours. For
+            ' example, local midnight at UTC+2 selects 22:00 UTC of the previous day up to, but
+            ' not including, 22:00 UTC of that day.
             Dim strSQL As String = "SELECT [" & FieldNameGpsID & "], [" & FieldNameDeviceName & "], [" & FieldNameEmployeeID & "], " &
                                       "[" & FieldNameTimeStampUTC & "], [" & FieldNameLatitude & "], [" & FieldNameLongitude & "] FROM [" & TableName & "] " &
                                       "WHERE [" & FieldNameTimeStampUTC & "] >= @" & FieldNameTimeStampUTC & " " &
-                                          "AND [" & FieldNameTimeStampUTC & "] < DATEADD(d, 1, @" & FieldNameTimeStampUTC & ") " &
+                                          "AND [" & FieldNameTimeStampUTC & "] < @To" & FieldNameTimeStampUTC & " " &
                                           "AND [" & FieldNameEmployeeID & "] = @" & FieldNameEmployeeID & " " &
                                           "AND " & FieldNameDeviceName & " = @" & FieldNameDeviceName
             Using cnRALBETO As New SqlConnection(Connection.RalbetoConnectionString)
@@ -30,6 +31,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                     ' leaves a Utc one unchanged, so callers should pass the local start of
                     ' the day.
                     cmRALBETO.Parameters.AddWithValue("@" & FieldNameTimeStampUTC, dDate.ToUniversalTime)
+                    cmRALBETO.Parameters.AddWithValue("@To" & FieldNameTimeStampUTC, dDate.ToUniversalTime.ToLocalTime.AddDays(1).ToUniversalTime)
                     cmRALBETO.Parameters.AddWithValue("@" & FieldNameEmployeeID, intEmployeeID)
                     cmRALBETO.Parameters.AddWithValue("@" & FieldNameDeviceName, strDeviceName)
                     Using daRALBETO As New SqlDataAdapter(cmRALBETO)
