@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             .ParameterName = "@ProductBrandName"
             .SqlDbType = SqlDbType.VarChar
             ' The value is wrapped in percent signs so LIKE matches the text anywhere in the
-            ' column. Each literal percent becomes [%] so it is matched as a character rather than
+            ' column. Each literal [, % or _ is bracketed so it matches as a character rather than
             ' as a wildcard. For example, "50% off" is sent as "%50[%] off%". An empty string
             ' becomes "%%", which matches every non-null value. The argument must not be Nothing,
             ' because Replace is called on it without a check.
@@ -369,9 +369,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         With LikeParamProductReplacementCode1
             .ParameterName = "@ProductReplacementCode1"
             .SqlDbType = SqlDbType.VarChar
-            ' Same contains-search rule as the other Like factories. "[%]" keeps a literal percent
-            ' from acting as a wildcard. The name @ProductReplacementCode1 is shared with the
-            ' exact-match factory.
+            ' Same contains-search rule as the other Like factories. "[[]", "[%]" and "[_]" keep a
+            ' literal [, % or _ from acting as a wildcard. The name @ProductReplacementCode1 is
+            ' shared with the exact-match factory.
             .Value = "%" + strProductReplacementCode1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         End With
     End Function
