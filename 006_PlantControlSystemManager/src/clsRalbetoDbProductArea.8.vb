@@ -725,7 +725,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
   ''' </summary>
   Friend Shared Function LikeParamProductAreaDescription(ByVal strProductAreaDescription As String) As SqlClient.SqlParameter
     ' Create the return value (add % chars to top and bottom)
-    ' Use [ and ] to escape % chars within contents
+    ' Use [ and ] to escape [, % and _ chars within contents
 
     Return New SqlClient.SqlParameter With {.ParameterName = "@ProductAreaDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strProductAreaDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
 
