@@ -788,7 +788,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <remarks>LIKE constrained Parameter.</remarks>
     Friend Shared Function LikeParamDeliveryDate(ByVal strDeliveryDate As String) As SqlParameter
 
-        ' The value is wrapped in '%' to match anywhere in the column, and any '%' in the input is
+        ' The value is wrapped in '%' to match anywhere in the column, and any '%', '_' or '[' in the input is
         ' bracketed so it matches literally; for example, "10%" becomes "%10[%]%". A value of
         ' Nothing throws NullReferenceException here, outside any handler.
         Return New SqlParameter With {.ParameterName = "@DeliveryDate", _
