@@ -473,8 +473,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   ''' <summary>
-  ''' Wraps the text in % for a contains search and turns each literal % into [%]. For example,
-  ''' "10%" becomes "%10[%]%". A Nothing argument throws when Replace is called.
+  ''' Wraps the text in % for a contains search and turns each literal [, % and _ into [[], [%]
+  ''' and [_]. For example, "10%" becomes "%10[%]%". A Nothing argument throws when Replace is called.
   ''' </summary>
   Friend Shared Function LikeParamRequestType(ByVal strRequestType As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@RequestType", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRequestType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
