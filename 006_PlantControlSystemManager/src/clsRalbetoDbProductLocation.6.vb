@@ -810,11 +810,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
         End Try
     End Sub
 
-    'Allows only column names, brackets, dots, commas and whitespace (e.g. "[Col] DESC, Col2")
+    'Allows only column names, each with an optional ASC or DESC (e.g. "[Col] DESC, Col2")
     Private Shared Function ValidatedProductLocationOrderBy(ByVal strOrderBy As String) As String
-        ' Allowed are word characters (including underscore), whitespace, commas, dots and square
-        ' brackets. "[ProductLocationDescription] DESC, ProductLocationID" passes. Anything
-        ' containing ';', quotes, parentheses or '-' is rejected. Nothing is not checked.
+        ' Allowed is a comma-separated list of column names, plain or in square brackets and
+        ' optionally dotted, each optionally followed by ASC or DESC.
+        ' "[ProductLocationDescription] DESC, ProductLocationID" passes. Anything else, including
+        ' ';', quotes, parentheses, '-' or extra words, is rejected. Nothing is not checked.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
