@@ -8,10 +8,10 @@ Imports System.Xml.Serialization
 
 Partial Friend NotInheritable Class clsRalbetoDbReturns
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    ' Only word characters, whitespace, square brackets, commas and dots pass, so "[TimeStamp]
-    ' DESC, [ReturnID]" is accepted while quotes, semicolons, dashes and parentheses throw. An
-    ' empty string matches because of the * quantifier. Nothing skips the check. Both leave the
-    ' rows unsorted.
+    ' Only a comma-separated list of column names, bare or bracketed, optionally dotted and each
+    ' optionally followed by ASC or DESC, passes, so "[TimeStamp] DESC, [ReturnID]" is accepted
+    ' while any other words, quotes, semicolons, dashes and parentheses throw. An empty string
+    ' matches because the list is optional. Nothing skips the check. Both leave the rows unsorted.
     If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Every caller builds its SQL inside its own Try, so this exception reaches the caller
       ' wrapped in a second ApplicationException, with this one as InnerException.
