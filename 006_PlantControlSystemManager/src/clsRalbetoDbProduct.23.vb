@@ -653,9 +653,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
         Try
             ' The sort text is concatenated into the SQL instead of being passed as a parameter,
-            ' so it is checked first. Only letters, digits, underscores, square brackets,
-            ' whitespace, commas and periods are allowed. "ProductDescription, [ProductPrice]
-            ' DESC" passes, while any text containing a quote, semicolon, dash or parenthesis is
+            ' so it is checked first. Only a comma-separated list of column names, each with an
+            ' optional ASC or DESC, is allowed. "ProductDescription, [ProductPrice] DESC" passes,
+            ' while other words or any text containing a quote, semicolon, dash or parenthesis are
             ' rejected. A Nothing value is checked as an empty string.
             If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
               Throw New ApplicationException("Invalid sort order: " & strOrderBy)
