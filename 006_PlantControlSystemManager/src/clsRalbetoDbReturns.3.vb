@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtReturns
         Dim dtResult As clsRalbetoDtReturns
         Try
-            ' Only letters, digits, underscore, brackets, whitespace, commas and dots pass.
+            ' Only a list of column names, each with an optional ASC or DESC, passes.
             ' "[TimeStamp] DESC, ReturnID" is accepted, while "LEN(Notes)" or anything with a
             ' quote or semicolon is refused. Column names are not checked here; an unknown one
             ' fails at the server and arrives wrapped.
