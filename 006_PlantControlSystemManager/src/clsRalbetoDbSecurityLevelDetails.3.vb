@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
       Next
 
       If strWhereClauses.Count > 0 Then strSQL &= " WHERE " & Join(strWhereClauses.ToArray, " AND ")
-      ' Only word characters, whitespace, brackets, commas and periods pass, e.g.
+      ' Only a list of column names, each with an optional ASC or DESC, passes, e.g.
       ' "[SecurityLevelForm] DESC, [SecurityLevelID]". A quote, semicolon, dash or parenthesis
       ' throws. The ArgumentException is raised inside the Try, so the caller receives it wrapped
       ' in ApplicationException.
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
       Next
 
       If strWhereClauses.Count > 0 Then strSQL &= " WHERE " & Join(strWhereClauses.ToArray, " AND ")
-      ' Same allowed characters as GetDataSetSort. The check runs after the WHERE clause is built
+      ' Same check as GetDataSetSort. The check runs after the WHERE clause is built
       ' but before anything is sent to the server.
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
   ''' <summary>Loads a new clsRalbetoDsSecurityLevelDetails that matches the criteria.</summary>
   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intSecurityLevelID As Integer, ByVal strSecurityLevelForm As String, ByVal strSecurityLevelFieldsEnabled As String) As clsRalbetoDsSecurityLevelDetails
     Try
-      ' Checked before the SQL text is built, with the same allowed characters as GetDataSetSort.
+      ' Checked before the SQL text is built, with the same check as GetDataSetSort.
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
       End If
