@@ -545,8 +545,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         If String.IsNullOrWhiteSpace(strOrderBy) Then
             Return "(SELECT NULL)"
         End If
-        ' The pattern permits only word characters, square brackets, whitespace, commas and dots,
-        ' and ASC and DESC pass as ordinary words. For example, "[SpecieDescription] DESC,
+        ' The pattern permits only a comma-separated list of column names, each optionally
+        ' followed by ASC or DESC. For example, "[SpecieDescription] DESC,
         ' SpecieCode" is accepted, but "LEN(SpecieDescription)" is rejected because of the
         ' parentheses.
         If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
