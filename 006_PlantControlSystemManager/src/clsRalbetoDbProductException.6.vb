@@ -172,7 +172,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' exception... all column names should be valid
                 If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 '' if all checks out then add it to the WHERE clause
-                aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             '' check to see if we need to specify any WHERE conditions
             If aWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", aWhere.ToArray())
@@ -228,6 +232,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' characters, otherwise simply match on the value
                 If TypeOf spParam.Value Is String Then
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -285,6 +291,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' characters, otherwise simply match on the value
                 If TypeOf spParam.Value Is String Then
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -411,7 +419,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' exception... all column names should be valid
                 If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 '' if all checks out then add it to the WHERE clause
-                aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             '' check to see if we need to specify any WHERE conditions
             If aWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", aWhere.ToArray())
@@ -470,6 +482,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' characters, otherwise simply match on the value
                 If TypeOf spParam.Value Is String Then
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
@@ -595,7 +609,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' exception... all column names should be valid
                 If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 '' if all checks out then add it to the WHERE clause
-                aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             '' check to see if we need to specify any WHERE conditions
             If aWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", aWhere.ToArray())
@@ -651,7 +669,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' exception... all column names should be valid
                 If Not spParam.ParameterName.StartsWith("@") Then Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
                 '' if all checks out then add it to the WHERE clause
-                aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                If TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
+                Else
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
+                End If
             Next
             '' check to see if we need to specify any WHERE conditions
             If aWhere.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", aWhere.ToArray())
@@ -713,6 +735,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 '' characters, otherwise simply match on the value
                 If TypeOf spParam.Value Is String Then
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] LIKE " & spParam.ParameterName)
+                ElseIf TypeOf spParam.Value Is DBNull Then
+                    aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] IS NULL")
                 Else
                     aWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
                 End If
