@@ -449,14 +449,21 @@ Public Class frmPodDeliveryPhotos
 
     Private Sub ClearPhotos()
 
+        ' The photos are disposed once they are off the gallery and no longer selected, so
+        ' moving through rows does not pile up bitmaps.
+        Dim aigiOld As ImageGalleryItem() = igGallery.Items.ToArray()
+        igGallery.SelectedItem = Nothing
         igGallery.Items.Clear()
+        For Each igiOld As ImageGalleryItem In aigiOld
+            If igiOld.Image IsNot Nothing Then igiOld.Image.Dispose()
+        Next
 
     End Sub
 
     Private Sub ShowPhotos(ByVal intDeliveryEventID As Integer)
 
         ' Clear Gallery
-        igGallery.Items.Clear()
+        ClearPhotos()
 
         ' Fill GalleryItems
         Using dt As clsRalbetoDbPhotos.clsRalbetoDtPhotos = clsRalbetoDbPhotos.GetDataTable(New SqlParameter() {CreateSqlParameter("@DeliveryEventID", SqlDbType.Int, intDeliveryEventID)})
