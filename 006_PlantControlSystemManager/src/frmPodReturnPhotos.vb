@@ -268,7 +268,14 @@ Public Class frmPodReturnPhotos
 
     End Sub
     Private Sub ClearPhotos()
+        ' The photos are disposed once they are off the gallery and no longer selected, so
+        ' moving through rows does not pile up bitmaps.
+        Dim aigiOld As ImageGalleryItem() = igGallery.Items.ToArray()
+        igGallery.SelectedItem = Nothing
         igGallery.Items.Clear()
+        For Each igiOld As ImageGalleryItem In aigiOld
+            If igiOld.Image IsNot Nothing Then igiOld.Image.Dispose()
+        Next
     End Sub
     ''' <summary>
     ''' The gallery is cleared first so photos from the previous return do not remain.
@@ -276,7 +283,7 @@ Public Class frmPodReturnPhotos
     Private Sub ShowPhotos(ByVal intReturnID As Integer)
 
         ' Clear the photos
-        igGallery.Items.Clear()
+        ClearPhotos()
 
         ' Get the photos for the this return
         Using dt As clsRalbetoDbPhotos.clsRalbetoDtPhotos = clsRalbetoDbPhotos.GetDataTable(New SqlClient.SqlParameter() {CreateSqlParameter("@ReturnID", SqlDbType.Int, intReturnID)})
