@@ -36,6 +36,24 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub DeliveryPhotosReportOpensForADeliveryWithoutSignature()
+        ExecuteRalbeto("UPDATE [DeliveryEvent] SET [DeliveryAcceptSignature] = NULL")
+        Try
+            Using frm As New frmPodDeliveryPhotos
+                Assert.Equal("Sam Shop", ReportShownBy(frm, "DeliveryImagesReport.rpt")(0).Rows(0)("DeliveryAcceptPerson"))
+            End Using
+        Finally
+            Using cn As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
+                cn.Open()
+                Using cm As New SqlCommand("UPDATE [DeliveryEvent] SET [DeliveryAcceptSignature] = @Signature", cn)
+                    cm.Parameters.AddWithValue("@Signature", ReportsTestData.ImageBytes(Color.Navy))
+                    cm.ExecuteNonQuery()
+                End Using
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DeliveryTimesReportShowsTheDeliveredLinesWithTheSignature()
         Dim lstTables As List(Of DataTable)
         Using frm As New frmPodDeliveryTimingReport
