@@ -563,9 +563,9 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 	End Function		' ParamfldServiceTasksDescription
 
 	Friend Shared Function LikeParamfldServiceTasksDescription(ByVal strfldServiceTasksDescription As String) As SqlParameter
-		' The value is wrapped in % for a contains match. A literal % in the input is
-		' bracketed so it is not a wildcard, so "50%" becomes "%50[%]%". A Nothing argument
-		' throws here.
+		' The value is wrapped in % for a contains match. A literal %, _ or [ in the input
+		' is bracketed so it is not a wildcard, so "50%" becomes "%50[%]%". A Nothing
+		' argument throws here.
 		Return New SqlParameter With {.ParameterName = "@fldServiceTasksDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function		' LIKE ParamName for fldServiceTasksDescription
 
