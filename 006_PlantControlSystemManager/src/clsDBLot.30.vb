@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbLot
 
     ''' <summary>
     ''' This builds a contains-match value for a SQL LIKE comparison by wrapping the text in % on
-    ''' both sides. A literal % in the input is bracketed so it matches only a percent sign; for
+    ''' both sides. A literal %, _ or [ in the input is bracketed so it matches only itself; for
     ''' example, "A%1" becomes "%A[%]1%".
     ''' </summary>
     Friend Shared Function LikeParamfldPen(ByVal strfldPen As String) As SqlClient.SqlParameter
