@@ -79,12 +79,11 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 
         Try
 
-            ' The sort text is joined into the SQL unbound, so it may only hold letters,
-            ' digits, underscores, square brackets, whitespace, commas and dots.
-            ' "[fldSystemIssuesDate] DESC, fldSystemIssuesID" passes, but text with a quote,
-            ' semicolon, hyphen or parenthesis is refused. An empty string fails the "+" and
-            ' Nothing makes Regex.IsMatch throw; the outer Catch wraps both as an
-            ' ApplicationException.
+            ' The sort text is joined into the SQL unbound, so it may only hold column
+            ' names, each with an optional ASC or DESC. "[fldSystemIssuesDate] DESC,
+            ' fldSystemIssuesID" passes, but text with a quote, semicolon, hyphen or
+            ' parenthesis is refused. An empty string fails the "+" and Nothing makes
+            ' Regex.IsMatch throw; the outer Catch wraps both as an ApplicationException.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
@@ -239,7 +238,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             End If
 
             ' Same rule as in the other FillSort. The text goes into the SQL unbound, so only
-            ' letters, digits, underscores, brackets, whitespace, commas and dots are allowed.
+            ' column names, each with an optional ASC or DESC, are allowed.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
@@ -1090,10 +1089,11 @@ Partial Friend NotInheritable Class clsDbSystemIssues
         LikeParamfldSystemIssuesRaisedBy = New SqlParameter()
         LikeParamfldSystemIssuesRaisedBy.ParameterName = "@fldSystemIssuesRaisedBy"
         LikeParamfldSystemIssuesRaisedBy.SqlDbType = SqlDbType.VarChar
-        ' Wraps the text in "%" for a contains match and escapes the text's own percent signs
-        ' as "[%]" so they match literally. For example, "50%" becomes "%50[%]%". The argument
-        ' must not be Nothing, or Replace throws. The parameter keeps the same name as
-        ' ParamfldSystemIssuesRaisedBy, so FillLike and FillLikeSort find the column from it.
+        ' Wraps the text in "%" for a contains match and escapes the text's own percent signs,
+        ' underscores and brackets as "[%]", "[_]" and "[[]" so they match literally. For
+        ' example, "50%" becomes "%50[%]%". The argument must not be Nothing, or Replace
+        ' throws. The parameter keeps the same name as ParamfldSystemIssuesRaisedBy, so
+        ' FillLike and FillLikeSort find the column from it.
         LikeParamfldSystemIssuesRaisedBy.Value = "%" & strfldSystemIssuesRaisedBy.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return LikeParamfldSystemIssuesRaisedBy
     End Function
