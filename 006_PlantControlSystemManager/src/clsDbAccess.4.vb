@@ -73,10 +73,10 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ParamArray ByVal aspParams() As SqlParameter) As clsDtAccess
 		Try
-			' The ORDER BY text is appended to the SQL as written, so only word characters,
-			' brackets, dots, whitespace and commas are allowed. "[fldAccessDescription] DESC,
-			' fldAccessID" passes. Any quote, semicolon, parenthesis or '-' is rejected before the
-			' SQL is built.
+			' The ORDER BY text is appended to the SQL as written, so only column names, each with
+			' an optional ASC or DESC, are allowed. "[fldAccessDescription] DESC, fldAccessID"
+			' passes. Any quote, semicolon, parenthesis or '-' is rejected before the SQL is
+			' built.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
