@@ -253,8 +253,8 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentCode"
         spParam.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in '%' so it matches anywhere in the field. A '%' typed by the user
-        ' becomes '[%]' and matches a literal percent sign, e.g. 5% becomes %5[%]%.
+        ' The value is wrapped in '%' so it matches anywhere in the field. A '%', '_' or '[' typed
+        ' by the user becomes '[%]', '[_]' or '[[]' and matches literally, e.g. 5% becomes %5[%]%.
         spParam.Value = "%" & strfldAgentCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return spParam
