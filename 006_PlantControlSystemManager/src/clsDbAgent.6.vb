@@ -105,8 +105,8 @@ Partial Friend NotInheritable Class clsDbAgent
                 strSQL = strSQL & " WHERE " & Join(aslArguments.ToArray(), " AND ")
             End If
 
-            ' The ORDER BY text is concatenated into the SQL, so only word characters, brackets,
-            ' whitespace, commas and dots are allowed. For example, "[fldAgentName] DESC,
+            ' The ORDER BY text is concatenated into the SQL, so only column names, each with an
+            ' optional ASC or DESC, are allowed. For example, "[fldAgentName] DESC,
             ' fldAgentCode" passes, while quotes, semicolons, dashes and parentheses fail. An
             ' empty string also fails, because the pattern needs at least one character.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
