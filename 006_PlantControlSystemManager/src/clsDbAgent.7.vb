@@ -1276,11 +1276,10 @@ Partial Friend NotInheritable Class clsDbAgent
     ' Returns:      True if the string may be appended to the SQL statement
     '-------------------------------------------------------------------------------
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        ' Only letters, digits, underscore, whitespace, square brackets, commas and periods pass.
-        ' So "[fldAgentName] DESC, fldAgentCode" is accepted, and any string with a semicolon,
-        ' quote, hyphen or parenthesis is refused. ASC and DESC pass because they are plain words.
-        ' A column name that is not in the table also passes here and fails at the server instead.
-        ' Null is tested as an empty string, and an empty string matches.
+        ' Only column names, each with an optional ASC or DESC, pass. So "[fldAgentName] DESC,
+        ' fldAgentCode" is accepted, and any string with a semicolon, quote, hyphen or parenthesis
+        ' is refused. A column name that is not in the table also passes here and fails at the
+        ' server instead. Null is tested as an empty string, and an empty string matches.
         Return System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
     End Function
 
