@@ -418,10 +418,10 @@ Partial Friend NotInheritable Class clsDbBatch
         Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchDescription", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = strfldBatchDescription}
     End Function
     Friend Shared Function LikeParamfldBatchDescription(ByVal strfldBatchDescription As System.String) As System.Data.SqlClient.SqlParameter
-        ' The text is wrapped as %text% and each '%' is escaped as [%], so "10%" gives "%10[%]%".
-        ' The wildcards act only in SQL that compares with LIKE. Delete and the Lookup functions
-        ' use '=', where the pattern is matched as literal text. A Nothing argument throws on
-        ' Replace.
+        ' The text is wrapped as %text% and each '%', '_' or '[' is escaped as [%], [_] or [[],
+        ' so "10%" gives "%10[%]%". The wildcards act only in SQL that compares with LIKE. Delete
+        ' and the Lookup functions use '=', where the pattern is matched as literal text. A
+        ' Nothing argument throws on Replace.
         Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchDescription", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldBatchDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
