@@ -176,10 +176,10 @@ Partial Friend NotInheritable Class clsDbBatch
             Dim strSQL As String
 
             ' The sort text is joined into the SQL as written, not passed as a parameter, so this
-            ' pattern decides what can reach the statement. Only letters, digits, underscore,
-            ' whitespace, square brackets, commas and dots are allowed. For example,
-            ' "[fldBatchDate] DESC, fldBatchNo" passes, while any quote, semicolon, dash or
-            ' parenthesis throws. A Nothing value skips the check.
+            ' pattern decides what can reach the statement. Only column names, each with an
+            ' optional ASC or DESC, are allowed. For example, "[fldBatchDate] DESC, fldBatchNo"
+            ' passes, while any quote, semicolon, dash or parenthesis throws. A Nothing value
+            ' skips the check.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] " & _
