@@ -586,10 +586,11 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     ''' Create a parameter for the [BatchDetailsStatus] column.
     ''' </summary>
     Friend Shared Function LikeParamBatchDetailsStatus(ByVal strBatchDetailsStatus As String) As SqlParameter
-        ' The text is wrapped for a contains match, and any '%' in the input is escaped as [%] so
-        ' it is taken literally: "A%B" becomes "%A[%]B%". The input must not be Nothing. The
-        ' parameter has the same name as ParamBatchDetailsStatus, but Delete and the lookups here
-        ' compare with '=', where the wildcards are matched as plain characters.
+        ' The text is wrapped for a contains match, and any '%', '_' or '[' in the input is
+        ' escaped as [%], [_] or [[] so it is taken literally: "A%B" becomes "%A[%]B%". The input
+        ' must not be Nothing. The parameter has the same name as ParamBatchDetailsStatus, but
+        ' Delete and the lookups here compare with '=', where the wildcards are matched as plain
+        ' characters.
         Return New SqlParameter With { _
             .ParameterName = "@BatchDetailsStatus", _
             .SqlDbType = SqlDbType.NVarChar, _
