@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 		Dim dtReturn As clsDtBatchFile
 		Try
 			Dim strSql As String
-			' Only word characters, square brackets, whitespace, commas and dots pass, so
+			' Only column names, each with an optional ASC or DESC, pass, so
 			' "[fldBatchFileName] DESC, fldBatchID" is accepted and anything with quotes,
 			' semicolons, dashes or parentheses is refused before it reaches the SQL text.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
