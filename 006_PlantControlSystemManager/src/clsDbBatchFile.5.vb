@@ -886,12 +886,11 @@ Partial Friend NotInheritable Class clsDbBatchFile
         ' A null or empty sort expression skips the check and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
                 Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-            ' The pattern admits only letters, digits, underscore, whitespace, square brackets,
-            ' commas and dots. "[fldBatchFileName] DESC, fldBatchFileID" passes, but any text with
-            ' a semicolon, quote, parenthesis or hyphen is refused. Any word passes, not only ASC
-            ' or DESC, so a wrong column name is caught only by the server. This ArgumentException
-            ' is raised inside the callers' Try blocks, so callers receive it wrapped in an
-            ' ApplicationException.
+            ' The pattern admits only column names, each with an optional ASC or DESC.
+            ' "[fldBatchFileName] DESC, fldBatchFileID" passes, but any text with a semicolon,
+            ' quote, parenthesis or hyphen is refused. A wrong column name is caught only by the
+            ' server. This ArgumentException is raised inside the callers' Try blocks, so callers
+            ' receive it wrapped in an ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged and spliced into the statement; it is not quoted or
