@@ -10,8 +10,8 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal lngfldBatchLocationID As Long) As clsDtBatchLocation
         Try
-            ' The sort expression is concatenated into the SQL text, so it may hold only word
-            ' characters, brackets, dots, commas and spaces. "[fldBatchLocationDescription]
+            ' The sort expression is concatenated into the SQL text, so it may hold only
+            ' column names, each with an optional ASC or DESC. "[fldBatchLocationDescription]
             ' DESC, fldBatchLocationID" passes. Anything with quotes, semicolons, dashes or
             ' parentheses is rejected.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
