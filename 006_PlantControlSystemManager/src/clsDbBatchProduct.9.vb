@@ -468,10 +468,10 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     End Function
 
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-        ' The value is wrapped in "%" for a contains match, and each "%" in the input is
-        ' bracketed so it matches literally. For example, "A%1" becomes "%A[%]1%". Only a
-        ' statement using LIKE gives this meaning; the Delete and Lookup methods here compare
-        ' with "=", so they match the pattern text literally.
+        ' The value is wrapped in "%" for a contains match, and each "%", "_" or "[" in the
+        ' input is bracketed so it matches literally. For example, "A%1" becomes "%A[%]1%".
+        ' Only a statement using LIKE gives this meaning; the Delete and Lookup methods here
+        ' compare with "=", so they match the pattern text literally.
         Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
