@@ -238,8 +238,9 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         prmParam = New SqlClient.SqlParameter()
         prmParam.ParameterName = "@fldBatchProductTemplateName"
         prmParam.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in % for a contains-match, and each literal % is escaped as [%].
-        ' For example "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
+        ' The value is wrapped in % for a contains-match, and each literal %, _ or [ is escaped
+        ' as [%], [_] or [[]. For example "10%" becomes "%10[%]%". A Nothing argument throws on
+        ' Replace.
         prmParam.Value = "%" & strfldBatchProductTemplateName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParam
