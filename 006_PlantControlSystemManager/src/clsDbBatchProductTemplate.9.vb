@@ -932,10 +932,10 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
     ''' <param name="strOrderBy">Comma-delimited list of columns to sort the data by</param>
     ''' <returns>The unchanged ORDER BY clause</returns>
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' The ORDER BY text goes into the statement as is, not as a parameter, so only word
-        ' characters, whitespace, square brackets, dots and commas are accepted.
-        ' "fldBatchProductTemplateName DESC, [BatchProductTemplateButtonOrder]" passes. Quotes,
-        ' semicolons, dashes or parentheses throw. A null clause skips the check entirely.
+        ' The ORDER BY text goes into the statement as is, not as a parameter, so only column
+        ' names, each with an optional ASC or DESC, are accepted. "fldBatchProductTemplateName
+        ' DESC, [BatchProductTemplateButtonOrder]" passes. Quotes, semicolons, dashes or
+        ' parentheses throw. A null clause skips the check entirely.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This is thrown inside the caller's Try block, so the caller wraps it again in its
             ' own ApplicationException with this one as InnerException.
