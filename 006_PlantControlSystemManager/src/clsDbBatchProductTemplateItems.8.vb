@@ -5,12 +5,12 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     ''' <summary>Checks that an ORDER BY clause holds only column names, commas, dots and sort directions.</summary>
     ''' <param name="strOrderBy">ORDER BY clause string</param>
     Private Shared Sub CheckBatchProductTemplateItemsOrderBy(ByVal strOrderBy As String)
-        ' The pattern admits letters, digits, underscores, whitespace, square brackets, commas and
-        ' dots. So "[fldProductCode] DESC, fldBatchProductTemplateID ASC" passes, while
-        ' "LEN(fldProductCode)" fails on the parentheses, as does anything holding a quote,
-        ' semicolon or hyphen. Nothing skips the test entirely, and an empty string matches
-        ' because of the * quantifier. Column names are not checked against the table here; an
-        ' unknown name passes and only fails when the server runs the query.
+        ' The pattern admits column names, each with an optional ASC or DESC. So "[fldProductCode]
+        ' DESC, fldBatchProductTemplateID ASC" passes, while "LEN(fldProductCode)" fails on the
+        ' parentheses, as does anything holding a quote, semicolon or hyphen. Nothing skips the
+        ' test entirely, and an empty string matches because of the * quantifier. Column names are
+        ' not checked against the table here; an unknown name passes and only fails when the
+        ' server runs the query.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this check inside its own Try block, so this ArgumentException
             ' reaches the caller as the InnerException of an ApplicationException, never on its
