@@ -534,7 +534,8 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     ''' </summary>
     ''' <param name="strfldProductCode">Value to be used for the parameter</param>
     ''' <returns>SqlParameter initialized for the field</returns>
-    ''' <remarks>Embeds the value in %..% for use in SQL LIKE comparisons and replaces "%" with "[%]" in the value</remarks>
+    ''' <remarks>Embeds the value in %..% for use in SQL LIKE comparisons and replaces "[", "%" and "_" with "[[]", "[%]"
+    ''' and "[_]" in the value</remarks>
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
         ' '[', '%' and '_' are bracketed, so a literal percent sign in the code is matched as itself:
         ' "AB%1" becomes "%AB[%]1%". strfldProductCode must not be Nothing, since Replace is
