@@ -71,11 +71,11 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' Returns every row, sorted by the caller's ORDER BY text. That text is checked first
         ' because it is concatenated into the SQL, not passed as a parameter.
         Try
-            ' The pattern admits only letters, digits, underscores, square brackets, whitespace,
-            ' commas and dots. A list like "[fldBoningEntryDate] DESC, fldOperatorCode" passes,
-            ' while any text with a quote, semicolon, hyphen or parenthesis is refused before any
-            ' SQL is built. An empty string fails because of the "+", and Nothing makes
-            ' Regex.IsMatch throw ArgumentNullException.
+            ' The pattern admits only column names, each with an optional ASC or DESC. A list
+            ' like "[fldBoningEntryDate] DESC, fldOperatorCode" passes, while any text with a
+            ' quote, semicolon, hyphen or parenthesis is refused before any SQL is built. An
+            ' empty string fails because of the "+", and Nothing makes Regex.IsMatch throw
+            ' ArgumentNullException.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This throw is inside the Try, so the catch-all below wraps it. Callers receive
                 ' an ApplicationException whose message starts with the method prefix and whose
