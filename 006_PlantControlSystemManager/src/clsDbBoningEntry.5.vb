@@ -6,9 +6,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
     ''' <summary>
     ''' Guards the text that is pasted after ORDER BY, since that text cannot be sent as a
-    ''' parameter. Only word characters, square brackets, whitespace, commas and dots pass, so
-    ''' quotes, semicolons, parentheses and hyphens are refused. For example "[fldBoningEntryDate]
-    ''' DESC, fldOperatorCode" passes, and "fldBoningEntryWeight;" fails on the semicolon.
+    ''' parameter. Only column names, each with an optional ASC or DESC, pass, so quotes,
+    ''' semicolons, parentheses and hyphens are refused. For example "[fldBoningEntryDate] DESC,
+    ''' fldOperatorCode" passes, and "fldBoningEntryWeight;" fails on the semicolon.
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing is treated as an empty string, and the empty string matches, so neither throws
