@@ -6,8 +6,8 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
     ''' <summary>
     ''' Whitelist for text spliced into ORDER BY, because a sort clause cannot be sent as a SQL
-    ''' parameter. Letters, digits, underscore, whitespace, square brackets, commas and dots are
-    ''' allowed. "[fldBoningEntryDate] DESC, [fldOperatorCode]" passes; anything containing a quote,
+    ''' parameter. Column names, each with an optional ASC or DESC, are allowed.
+    ''' "[fldBoningEntryDate] DESC, [fldOperatorCode]" passes; anything containing a quote,
     ''' semicolon, parenthesis or hyphen fails.
     ''' </summary>
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
