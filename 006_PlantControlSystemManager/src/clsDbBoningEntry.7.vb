@@ -9,10 +9,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
 #Region "Public Methods - Ultra DataSet"
     ''' <summary>
-    ''' Rejects a sort clause containing any character other than letters, digits, underscore,
-    ''' whitespace, square brackets, commas and periods. A null or empty clause passes without any
-    ''' check. The caller's text is appended to the SQL unchanged, so this check is the only limit
-    ''' on what follows ORDER BY.
+    ''' Rejects a sort clause containing anything other than column names, each with an optional
+    ''' ASC or DESC. A null or empty clause passes without any check. The caller's text is
+    ''' appended to the SQL unchanged, so this check is the only limit on what follows ORDER BY.
     ''' </summary>
     Private Shared Sub ValidateBoningEntryOrderBy(ByVal strOrderBy As String)
         If String.IsNullOrEmpty(strOrderBy) Then
