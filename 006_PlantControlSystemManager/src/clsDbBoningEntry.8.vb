@@ -111,9 +111,9 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSql = String.Concat(strSql, " WHERE ", Join(cltParams.ToArray, " AND "))
 
             ' ORDER BY text cannot be passed as a parameter, so it is concatenated into the SQL.
-            ' The pattern admits only word characters, whitespace, square brackets, commas and
-            ' dots, for example "[fldBoningEntryDate] DESC, fldOperatorCode". The check runs
-            ' before the connection is opened.
+            ' The pattern admits only column names, each with an optional ASC or DESC, for
+            ' example "[fldBoningEntryDate] DESC, fldOperatorCode". The check runs before the
+            ' connection is opened.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
