@@ -648,10 +648,10 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     ''' Create an instance of parameter for the [BoningEntryBodyNumber] column for use in a LIKE comparison.
     ''' </summary>
     Friend Shared Function LikeParamfldBoningEntryBodyNumber(ByVal strfldBoningEntryBodyNumber As String) As SqlParameter
-        ' Wraps the value in % for a contains match and escapes a literal % as [%], e.g.
-        ' "12%3" becomes "%12[%]3%". The argument must not be Nothing, since Replace is called
-        ' on it. It has the same name as the exact parameter, so pass only one of the two to a
-        ' call.
+        ' Wraps the value in % for a contains match and escapes a literal %, _ or [ as [%],
+        ' [_] or [[], e.g. "12%3" becomes "%12[%]3%". The argument must not be Nothing, since
+        ' Replace is called on it. It has the same name as the exact parameter, so pass only
+        ' one of the two to a call.
         Return New SqlParameter With { _
                     .ParameterName = "@fldBoningEntryBodyNumber", _
                     .SqlDbType = Data.SqlDbType.VarChar, _
