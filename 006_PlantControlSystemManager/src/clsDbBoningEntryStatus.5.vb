@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If aWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
             End If
-            ' The pattern admits only word characters, whitespace, brackets, commas and dots.
+            ' The pattern admits only column names, each with an optional ASC or DESC.
             ' "[fldBoningEntryStatusDescription] DESC, fldBoningEntryStatusID" passes, while
             ' anything holding quotes, semicolons, parentheses or dashes is rejected. The
             ' check must stay ahead of the append because the sort text goes into the SQL as
