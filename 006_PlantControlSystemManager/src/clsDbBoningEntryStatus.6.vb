@@ -95,10 +95,10 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 					strWhere = strWhere & " WHERE " & Join(atxtWhereItems.ToArray, " AND ")
 			
 			' The sort text is concatenated into the SQL, not sent as a parameter, so this pattern
-			' is its only check. It allows letters, digits, underscore, whitespace, square
-			' brackets, commas and periods. "[fldBoningEntryStatusDescription] DESC,
-			' fldBoningEntryStatusID" passes, while quotes, semicolons, hyphens or parentheses are
-			' rejected. Appending "" turns Nothing into an empty string before matching.
+			' is its only check. It allows column names, each with an optional ASC or DESC.
+			' "[fldBoningEntryStatusDescription] DESC, fldBoningEntryStatusID" passes, while
+			' quotes, semicolons, hyphens or parentheses are rejected. Appending "" turns Nothing
+			' into an empty string before matching.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			strWhere = strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
