@@ -742,8 +742,8 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
 		spParam.ParameterName = "@fldBoningEntryStatusDescription"
 		spParam.SqlDbType = SqlDbType.VarChar
-		' A literal % is escaped as [%] before the value is wrapped in wildcards, so "50%" becomes
-		' "%50[%]%" and matches any description that contains "50%".
+		' A literal %, _ or [ is escaped as [%], [_] or [[] before the value is wrapped in
+		' wildcards, so "50%" becomes "%50[%]%" and matches any description that contains "50%".
 		spParam.Value = "%" & strfldBoningEntryStatusDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return spParam
