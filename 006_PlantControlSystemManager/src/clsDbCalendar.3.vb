@@ -659,11 +659,11 @@ Partial Friend NotInheritable Class clsDbCalendar
 
     ''' <summary>
     ''' Checks a caller-supplied sort clause before it is pasted into the SQL text, since ORDER BY
-    ''' cannot be sent as a parameter. Letters, digits, underscores, square brackets, dots, commas
-    ''' and whitespace pass, so "[CalendarDate] DESC, [Name]" is accepted, while quotes, semicolons,
-    ''' dashes and parentheses are refused. Nothing or an empty string also throws, because the
-    ''' pattern needs at least one character. The clause comes back unchanged, so it must still name
-    ''' real columns or SQL Server rejects the query.
+    ''' cannot be sent as a parameter. Column names, each with an optional ASC or DESC, pass, so
+    ''' "[CalendarDate] DESC, [Name]" is accepted, while quotes, semicolons, dashes and parentheses
+    ''' are refused. Nothing or an empty string also throws, because the pattern needs at least one
+    ''' character. The clause comes back unchanged, so it must still name real columns or SQL Server
+    ''' rejects the query.
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         ' Only column names, brackets, dots, commas and spaces are allowed in the sort clause
