@@ -437,11 +437,10 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' <exception cref="ApplicationException">Thrown if any database errors occur.</exception>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtCalendar
 
-        ' The order-by check below lets through letters, digits, underscore, whitespace, square
-        ' brackets, commas and dots, e.g. "[CalendarDate] DESC, Name". Parentheses, quotes,
-        ' semicolons and dashes fail it, so expressions and function calls cannot be sorted on.
-        ' The text still goes into the SQL as written, because column names in ORDER BY cannot be
-        ' passed as parameters.
+        ' The order-by check below lets through column names, each with an optional ASC or DESC,
+        ' e.g. "[CalendarDate] DESC, Name". Parentheses, quotes, semicolons and dashes fail it,
+        ' so expressions and function calls cannot be sorted on. The text still goes into the SQL
+        ' as written, because column names in ORDER BY cannot be passed as parameters.
         Try
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
