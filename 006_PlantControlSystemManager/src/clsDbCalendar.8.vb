@@ -182,8 +182,8 @@ Partial Friend NotInheritable Class clsDbCalendar
     End Function
 
     Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
-        ' Escapes "%" as "[%]" so it matches literally; "50%" becomes "%50[%]%". A Nothing strName
-        ' throws at Replace.
+        ' Escapes "%", "_" and "[" as "[%]", "[_]" and "[[]" so they match literally; "50%"
+        ' becomes "%50[%]%". A Nothing strName throws at Replace.
         Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
