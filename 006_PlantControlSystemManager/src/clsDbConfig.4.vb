@@ -69,9 +69,9 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            ' The ORDER BY text is pasted into the SQL as written, so only letters, digits,
-            ' underscores, brackets, whitespace, commas and dots are accepted. "[fldConfigKey]
-            ' DESC, fldConfigValue" passes, but any quote, semicolon, parenthesis or dash is
+            ' The ORDER BY text is pasted into the SQL as written, so only column names, each
+            ' with an optional ASC or DESC, are accepted. "[fldConfigKey] DESC,
+            ' fldConfigValue" passes, but any quote, semicolon, parenthesis or dash is
             ' refused.
             If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
