@@ -534,8 +534,9 @@ Partial Friend NotInheritable Class clsDbConfig
     End Function
 
     Friend Shared Function LikeParamfldConfigKey(ByVal strfldConfigKey As String) As SqlParameter
-        ' Wraps the text in '%' for a substring match and escapes '%' as '[%]'. For example, "50%"
-        ' becomes "%50[%]%". The argument must not be Nothing, because Replace is called on it.
+        ' Wraps the text in '%' for a substring match and escapes '%', '_' and '[' as '[%]', '[_]'
+        ' and '[[]'. For example, "50%" becomes "%50[%]%". The argument must not be Nothing,
+        ' because Replace is called on it.
         Return New SqlParameter() With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
