@@ -8,9 +8,8 @@ Imports System.Text.RegularExpressions
 Partial Friend NotInheritable Class clsDbCookType
 
     ''' <summary>
-    ''' Allows only letters, digits, underscore, whitespace, square brackets, commas and dots. Sort
-    ''' text is appended to the SQL as written because an ORDER BY column cannot be sent as a
-    ''' parameter.
+    ''' Allows only column names, each with an optional ASC or DESC. Sort text is appended to the
+    ''' SQL as written because an ORDER BY column cannot be sent as a parameter.
     ''' </summary>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
         ' "[fldCookTypeDescription] DESC, fldCookTypeCode" passes. Text with quotes,
