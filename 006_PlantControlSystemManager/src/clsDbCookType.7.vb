@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <summary>
     ''' Creates a new instance of a SqlParameter object for Column ["fldCookTypeCode"] 
     ''' having the value of the passed value, wrapped in % wildcards.
-    ''' The Like-wildcard % in the value will be escaped.
+    ''' The Like characters %, _ and [ in the value will be escaped.
     ''' </summary>
     Friend Shared Function LikeParamfldCookTypeCode(ByVal strfldCookTypeCode As String) As SqlParameter
         ' The value is wrapped so that it matches anywhere in the column. For example, "50%"
@@ -721,11 +721,11 @@ Partial Friend NotInheritable Class clsDbCookType
     ''' <summary>
     ''' Creates a new instance of a SqlParameter object for Column ["fldCookTypeDescription"] 
     ''' having the value of the passed value, wrapped in % wildcards.
-    ''' The Like-wildcard % in the value will be escaped.
+    ''' The Like characters %, _ and [ in the value will be escaped.
     ''' </summary>
     Friend Shared Function LikeParamfldCookTypeDescription(ByVal strfldCookTypeDescription As String) As SqlParameter
-        ' This follows the same wrapping and % escaping as LikeParamfldCookTypeCode. A Nothing
-        ' argument fails on Replace.
+        ' This follows the same wrapping and %, _ and [ escaping as LikeParamfldCookTypeCode.
+        ' A Nothing argument fails on Replace.
         Return New SqlParameter() With _
                 {.ParameterName = "@fldCookTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCookTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
