@@ -208,10 +208,9 @@ Partial Friend NotInheritable Class clsDbCustomer
 
   ' This returns every customer, ordered by the caller's sort expression.
   Try
-   ' The sort text is joined into the SQL rather than sent as a parameter, so only letters,
-   ' digits, underscores, brackets, whitespace, commas and dots may pass. "[fldCustomerName] DESC,
-   ' fldCustomerCity" passes, and anything with quotes, semicolons, hyphens or parentheses is
-   ' rejected.
+   ' The sort text is joined into the SQL rather than sent as a parameter, so only column names,
+   ' each with an optional ASC or DESC, may pass. "[fldCustomerName] DESC, fldCustomerCity"
+   ' passes, and anything with quotes, semicolons, hyphens or parentheses is rejected.
    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
     ' This is raised inside the Try, so callers receive it as the InnerException of the
     ' ApplicationException from the general handler below.
