@@ -63,10 +63,10 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
         ByVal lngfldCustomerOEMID As Long _
         ) As clsDtCustomerOEM
         Try
-            ' A null strOrderBy skips this check. Anything else may hold only letters, digits,
-            ' underscores, brackets, dots, whitespace and commas. So
-            ' "[fldCustomerOEMDescription] DESC, fldCustomerOEMID" passes, while quotes,
-            ' semicolons, parentheses or dashes are refused before any SQL reaches the server.
+            ' A null strOrderBy skips this check. Anything else may hold only column names,
+            ' each with an optional ASC or DESC. So "[fldCustomerOEMDescription] DESC,
+            ' fldCustomerOEMID" passes, while quotes, semicolons, parentheses or dashes are
+            ' refused before any SQL reaches the server.
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
