@@ -341,9 +341,9 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
     End Function
 
     Friend Shared Function LikeParamfldCustomerOEMDescription(ByVal strfldCustomerOEMDescription As String) As SqlParameter
-        ' Wraps the text in % for a contains match. A literal % becomes [%] so it matches only a
-        ' percent sign. For example, "10%" becomes "%10[%]%". The name is the same as the exact
-        ' parameter, so FillLikeSort chooses LIKE from the string value alone.
+        ' Wraps the text in % for a contains match. A literal %, _ or [ becomes [%], [_] or [[]
+        ' so it matches only itself. For example, "10%" becomes "%10[%]%". The name is the same
+        ' as the exact parameter, so FillLikeSort chooses LIKE from the string value alone.
         Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
