@@ -346,9 +346,9 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     End Function
 
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-        ' The value is wrapped in % for a contains match, and % is escaped as [%] so a literal
-        ' percent is not a wildcard: "10%" becomes "%10[%]%". Nothing is not accepted and throws
-        ' on Replace.
+        ' The value is wrapped in % for a contains match, and %, _ and [ are escaped as [%], [_]
+        ' and [[] so they are not wildcards: "10%" becomes "%10[%]%". Nothing is not accepted
+        ' and throws on Replace.
         Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
