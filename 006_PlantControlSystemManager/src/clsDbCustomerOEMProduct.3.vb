@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim dtData As clsDtCustomerOEMProduct
 
 		Try
-			' Only word characters, square brackets, whitespace, commas and dots pass, so
+			' Only column names, each with an optional ASC or DESC, pass, so
 			' "[fldProductCode] DESC, fldCustomerOEMProductPrice" is accepted and quotes,
 			' semicolons, parentheses and dashes are rejected.
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
