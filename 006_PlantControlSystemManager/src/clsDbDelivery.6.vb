@@ -1297,11 +1297,11 @@ Partial Friend NotInheritable Class clsDbDelivery
     ''' column names, brackets, commas, dots and whitespace
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' An empty clause leaves the rows unsorted. Only word characters, whitespace, square
-        ' brackets, commas and dots are allowed. So "[fldDeliveryDespatchDate] DESC,
-        ' [fldDeliveryID]" passes, but "LEN(fldDeliveryNote)" fails on its parentheses. A
-        ' quote, semicolon, '@' or hyphen also fails, even inside brackets. The
-        ' ArgumentException thrown here reaches callers wrapped in an ApplicationException.
+        ' An empty clause leaves the rows unsorted. Only column names, each with an optional
+        ' ASC or DESC, are allowed. So "[fldDeliveryDespatchDate] DESC, [fldDeliveryID]"
+        ' passes, but "LEN(fldDeliveryNote)" fails on its parentheses. A quote, semicolon,
+        ' '@' or hyphen also fails, even inside brackets. The ArgumentException thrown here
+        ' reaches callers wrapped in an ApplicationException.
         If strOrderBy IsNot Nothing AndAlso
             Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
             Throw New ArgumentException(
