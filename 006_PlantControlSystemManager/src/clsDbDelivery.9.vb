@@ -239,8 +239,9 @@ Partial Friend NotInheritable Class clsDbDelivery
 
 		objParameter.ParameterName = "@fldDeliveryTruckRegNo"
 		objParameter.SqlDbType = SqlDbType.VarChar
-		' Wraps the value for a contains match and escapes a literal '%' as '[%]' for SQL
-		' Server LIKE, so "AB%1" becomes "%AB[%]1%". A Nothing argument throws from Replace.
+		' Wraps the value for a contains match and escapes a literal '%', '_' or '[' as
+		' '[%]', '[_]' or '[[]' for SQL Server LIKE, so "AB%1" becomes "%AB[%]1%". A Nothing
+		' argument throws from Replace.
 		objParameter.Value = "%" & strfldDeliveryTruckRegNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return objParameter
