@@ -498,9 +498,9 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
 	Friend Shared Function LikeParamfldSide( _
 				ByVal strfldSide As String) As SqlParameter
-		' Wraps the text for a contains match and writes % as [%] so it matches literally: "L%"
-		' becomes "%L[%]%". strfldSide must not be Nothing. The name is the same as in
-		' ParamfldSide, so a query can use @fldSide with either.
+		' Wraps the text for a contains match and writes %, _ and [ as [%], [_] and [[] so they
+		' match literally: "L%" becomes "%L[%]%". strfldSide must not be Nothing. The name is
+		' the same as in ParamfldSide, so a query can use @fldSide with either.
 		Return New SqlParameter With {.ParameterName = "@fldSide", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSide.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
