@@ -265,8 +265,8 @@ Partial Friend NotInheritable Class clsDbDiscountReason
         Dim spParam As New SqlParameter
         spParam.ParameterName = "@fldDiscountResonDescription"
         spParam.SqlDbType = SqlDbType.VarChar
-        ' Wraps the text for a substring match and escapes literal percent signs; "50%" becomes
-        ' "%50[%]%". Passing Nothing throws here.
+        ' Wraps the text for a substring match and escapes literal percent signs, underscores
+        ' and brackets; "50%" becomes "%50[%]%". Passing Nothing throws here.
         spParam.Value = "%" & strfldDiscountResonDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return spParam
     End Function
