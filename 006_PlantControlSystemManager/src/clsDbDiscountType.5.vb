@@ -36,10 +36,10 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			'add order by statement
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			' strOrderBy is spliced into the SQL as text, not sent as a parameter. The pattern
-			' just above admits only letters, digits, underscore, brackets, whitespace, commas and
-			' dots, e.g. "[fldDiscountTypeDescription] DESC, fldDiscountTypeID". An empty string
-			' fails the pattern, and Nothing makes Regex.IsMatch throw. Either way the catch below
-			' wraps the error.
+			' just above admits only column names, each with an optional ASC or DESC, e.g.
+			' "[fldDiscountTypeDescription] DESC, fldDiscountTypeID". An empty string fails the
+			' pattern, and Nothing makes Regex.IsMatch throw. Either way the catch below wraps the
+			' error.
 			strSQL &= " ORDER BY " & strOrderBy
 
 			' The caller's SqlParameter objects join this command's collection. ADO.NET refuses a
