@@ -618,10 +618,10 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
     'Only column names, brackets, commas, periods and sort keywords may be used in a sort clause
     Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
-        ' Only letters, digits, underscores, whitespace, square brackets, commas and periods pass,
-        ' so semicolons, quotes, parentheses and dashes make the call throw. For example
-        ' "[fldDiscountTypeDescription] DESC, fldDiscountTypeID" passes, and "fldDiscountTypeID;
-        ' SELECT 1" is refused because of the semicolon.
+        ' Only column names, each with an optional ASC or DESC, pass, so semicolons, quotes,
+        ' parentheses and dashes make the call throw. For example "[fldDiscountTypeDescription]
+        ' DESC, fldDiscountTypeID" passes, and "fldDiscountTypeID; SELECT 1" is refused because of
+        ' the semicolon.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
         End If
