@@ -313,10 +313,10 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 		LikeParamfldDryGoodCode( _
 		ByVal strfldDryGoodCode As String) _
 		As SqlParameter
-		' The value is wrapped in "%" so it matches anywhere in the field. A literal "%" is
-		' bracketed so it matches itself; for example, "5%" becomes "%5[%]%". The argument must
-		' not be Nothing because Replace is called on it. These values suit a LIKE comparison, not
-		' the "=" clauses built by Delete.
+		' The value is wrapped in "%" so it matches anywhere in the field. A literal "%", "_" or
+		' "[" is bracketed so it matches itself; for example, "5%" becomes "%5[%]%". The argument
+		' must not be Nothing because Replace is called on it. These values suit a LIKE
+		' comparison, not the "=" clauses built by Delete.
 		Return New SqlParameter With _
 		{.ParameterName = "@fldDryGoodCode", _
 		 .SqlDbType = SqlDbType.VarChar, _
