@@ -679,7 +679,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
             ' Only column lists may be used for sorting
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The pattern allows only word characters, whitespace, brackets, commas and dots.
+                ' The pattern allows only column names, each with an optional ASC or DESC.
                 ' "fldDryGoodTransactionDateTime DESC, [fldDryGoodCode]" passes, while quotes,
                 ' semicolons, dashes or parentheses are rejected.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
