@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         ' conditions.
         strSqlStatement = strSqlStatement & " WHERE " & Join(liParamCount.ToArray, " AND ")
       End If
-      ' Only word characters, square brackets, whitespace, commas and dots may pass. For example,
+      ' Only column names, each with an optional ASC or DESC, may pass. For example,
       ' "[fldDryGoodCode] DESC, fldDryGoodTransactionDateTime" is accepted, while quotes,
       ' semicolons, parentheses and '-' are refused. This matters because strOrderBy is
       ' concatenated into the SQL rather than sent as a parameter.
