@@ -722,8 +722,8 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
             ' Only column names, brackets, commas and sort keywords are allowed in the sort order
             If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-                ' Nothing, an empty string, or any character outside letters, digits, '_', spaces,
-                ' brackets, commas and dots is refused here.
+                ' Nothing, an empty string, or anything other than column names, each with an
+                ' optional ASC or DESC, is refused here.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
