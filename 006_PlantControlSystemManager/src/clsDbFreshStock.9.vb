@@ -516,9 +516,9 @@ Partial Friend NotInheritable Class clsDbFreshStock
         Dim paCurrent As New SqlClient.SqlParameter()
         paCurrent.ParameterName = "@fldFreshStockBarcode"
         paCurrent.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in '%' to match anywhere in the column. Its own '%' characters
-        ' are bracketed so they match literally: "A%1" becomes "%A[%]1%". Passing Nothing
-        ' fails on Replace.
+        ' The value is wrapped in '%' to match anywhere in the column. Its own '%', '_' and
+        ' '[' characters are bracketed so they match literally: "A%1" becomes "%A[%]1%".
+        ' Passing Nothing fails on Replace.
         paCurrent.Value = "%" & strfldFreshStockBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return paCurrent
     End Function
