@@ -57,8 +57,8 @@ Partial Friend NotInheritable Class clsDbFreshStockType
         Dim dtlReturn As clsDtFreshStockType
 
         Try
-            ' The sort text is pasted into the SQL without parameters, so only letters, digits,
-            ' underscores, square brackets, dots, whitespace and commas are allowed. For example,
+            ' The sort text is pasted into the SQL without parameters, so only column names, each
+            ' with an optional ASC or DESC, are allowed. For example,
             ' "[fldFreshStockTypeDescription] DESC, [fldFreshStockTypeID]" is accepted, while any
             ' text with a quote, semicolon, parenthesis or hyphen is refused. An empty string
             ' fails the pattern, and Nothing makes IsMatch throw. Either way the catch below wraps
