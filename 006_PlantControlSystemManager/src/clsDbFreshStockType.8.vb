@@ -615,10 +615,10 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 		Dim spParameter As New System.Data.SqlClient.SqlParameter()
 		spParameter.ParameterName = "@fldFreshStockTypeDescription"
 		spParameter.SqlDbType = System.Data.SqlDbType.VarChar
-		' The value is wrapped in '%' to match anywhere in the text, and a literal '%' is
-		' bracketed: "50%" becomes "%50[%]%". The name is the same as the exact-match parameter's,
-		' so only one of the two can be in a command. The Delete overloads here build '=' terms,
-		' so this value suits only SQL that compares with LIKE.
+		' The value is wrapped in '%' to match anywhere in the text, and a literal '%', '_' or '['
+		' is bracketed: "50%" becomes "%50[%]%". The name is the same as the exact-match
+		' parameter's, so only one of the two can be in a command. The Delete overloads here build
+		' '=' terms, so this value suits only SQL that compares with LIKE.
 		spParameter.Value = "%" & strfldFreshStockTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return spParameter
