@@ -701,9 +701,9 @@ Partial Friend NotInheritable Class clsDbGiftCard
     ''' </remarks>
     ''' <returns>a SqlParameter based on a String</returns>
     Friend Shared Function LikeParamCode(ByVal strCode As String) As SqlParameter
-        ' The value is wrapped in '%' for a contains search, and a literal '%' in strCode is
-        ' bracketed so it matches itself: "10%" becomes "%10[%]%". strCode must not be Nothing,
-        ' because Replace is called on it.
+        ' The value is wrapped in '%' for a contains search, and a literal '%', '_' or '[' in
+        ' strCode is bracketed so it matches itself: "10%" becomes "%10[%]%". strCode must not
+        ' be Nothing, because Replace is called on it.
         Return New SqlParameter() With { _
             .ParameterName = "@Code", _
             .SqlDbType = SqlDbType.VarChar, _
