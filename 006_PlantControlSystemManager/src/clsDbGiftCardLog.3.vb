@@ -37,10 +37,10 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' [GiftCardID] = @GiftCardID AND [Operation] LIKE @Operation".
             If aWhereFields.Count > 0 Then strSelect += " WHERE " + Join(aWhereFields.ToArray, " AND ")
 
-            ' The sort text is appended to the SQL as is, so it is limited to letters, digits,
-            ' underscores, whitespace, brackets, commas and dots. "[TimestampUTC] DESC,
-            ' [Operation]" passes, while quotes, semicolons, dashes and parentheses are rejected
-            ' before any connection is opened.
+            ' The sort text is appended to the SQL as is, so it is limited to column names, each
+            ' with an optional ASC or DESC. "[TimestampUTC] DESC, [Operation]" passes, while
+            ' quotes, semicolons, dashes and parentheses are rejected before any connection is
+            ' opened.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
             If Trim(strOrderBy) <> "" Then strSelect &= " ORDER BY " & strOrderBy
 
