@@ -469,10 +469,10 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
     ''' -----------------------------------------------------------------------------
     Friend Shared Function LikeParamfldProductCode( _
              ByVal strfldProductCode As String) As SqlParameter
-        ' The value is wrapped in % for a contains match. A literal % becomes [%] so it matches
-        ' itself; for example, "10%" becomes "%10[%]%". A Nothing argument throws from Replace.
-        ' This parameter only makes sense in a LIKE query, because the Delete methods would
-        ' compare the wrapped text with "=".
+        ' The value is wrapped in % for a contains match. A literal %, _ or [ becomes [%], [_]
+        ' or [[] so it matches itself; for example, "10%" becomes "%10[%]%". A Nothing argument
+        ' throws from Replace. This parameter only makes sense in a LIKE query, because the
+        ' Delete methods would compare the wrapped text with "=".
         Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' -----------------------------------------------------------------------------
