@@ -189,8 +189,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 	End Function
 
 	''' <summary>
-	''' Works like the Note LIKE builder: the value is wrapped in % for a contains match and % is
-	''' escaped as [%]. Nothing throws.
+	''' Works like the Note LIKE builder: the value is wrapped in % for a contains match and %, _
+	''' and [ are escaped as [%], [_] and [[]. Nothing throws.
 	''' </summary>
 	Friend Shared Function LikeParamfldGoodsReceivedSupplierName( _
 			ByVal strfldGoodsReceivedSupplierName As string _
@@ -219,8 +219,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 	End Function
 
 	''' <summary>
-	''' Works like the Note LIKE builder: the value is wrapped in % for a contains match and % is
-	''' escaped as [%]. Nothing throws.
+	''' Works like the Note LIKE builder: the value is wrapped in % for a contains match and %, _
+	''' and [ are escaped as [%], [_] and [[]. Nothing throws.
 	''' </summary>
 	Friend Shared Function LikeParamfldGoodsReceivedOrderNo( _
 			ByVal strfldGoodsReceivedOrderNo As string _
