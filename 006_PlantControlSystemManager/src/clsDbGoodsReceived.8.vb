@@ -178,10 +178,10 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         Try
             Dim strSQL As String
 
-            ' The pattern admits only word characters, square brackets, whitespace, commas and
-            ' dots, so "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Quotes,
-            ' semicolons, parentheses and comment dashes are rejected before the text is added to
-            ' the SQL. An empty order leaves the rows unsorted.
+            ' The pattern admits only column names, each with an optional ASC or DESC, so
+            ' "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Quotes, semicolons,
+            ' parentheses and comment dashes are rejected before the text is added to the SQL. An
+            ' empty order leaves the rows unsorted.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
