@@ -548,8 +548,9 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strfldProductCode">Value to assign to the parameter. Must not be NULL</param>
     ''' <returns>Returns a SqlParameter object</returns>
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlClient.SqlParameter
-        ' Wraps the value in % for a contains match and escapes % as [%] so a literal percent
-        ' matches itself, e.g. "10%" becomes "%10[%]%". A Nothing argument throws at Replace.
+        ' Wraps the value in % for a contains match and escapes %, _ and [ as [%], [_] and
+        ' [[] so each matches itself, e.g. "10%" becomes "%10[%]%". A Nothing argument throws
+        ' at Replace.
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
@@ -589,8 +590,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strfldGoodsReceivedType">Value to assign to the parameter. Must not be NULL</param>
     ''' <returns>Returns a SqlParameter object</returns>
     Friend Shared Function LikeParamfldGoodsReceivedType(ByVal strfldGoodsReceivedType As String) As SqlClient.SqlParameter
-        ' Contains match with % escaped as [%], as for the product code. A Nothing argument throws
-        ' at Replace.
+        ' Contains match with %, _ and [ escaped as [%], [_] and [[], as for the product code. A
+        ' Nothing argument throws at Replace.
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
@@ -627,8 +628,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strfldGoodsReceivedBatchNo">Value to assign to the parameter. Must not be NULL</param>
     ''' <returns>Returns a SqlParameter object</returns>
     Friend Shared Function LikeParamfldGoodsReceivedBatchNo(ByVal strfldGoodsReceivedBatchNo As String) As SqlClient.SqlParameter
-        ' Contains match with % escaped as [%]. A Nothing argument throws at Replace, so use
-        ' ParamfldGoodsReceivedBatchNo for DBNull.
+        ' Contains match with %, _ and [ escaped as [%], [_] and [[]. A Nothing argument
+        ' throws at Replace, so use ParamfldGoodsReceivedBatchNo for DBNull.
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
@@ -691,7 +692,8 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strfldGoodsReceivedItemNote">Value to assign to the parameter. Must not be NULL</param>
     ''' <returns>Returns a SqlParameter object</returns>
     Friend Shared Function LikeParamfldGoodsReceivedItemNote(ByVal strfldGoodsReceivedItemNote As String) As SqlClient.SqlParameter
-        ' Contains match with % escaped as [%]. A Nothing argument throws at Replace.
+        ' Contains match with %, _ and [ escaped as [%], [_] and [[]. A Nothing
+        ' argument throws at Replace.
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
