@@ -296,10 +296,9 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <returns>clsDtGoodsReceivedDetails object filled with data.</returns>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtGoodsReceivedDetails
         Try
-            ' The pattern allows only letters, digits, underscore, whitespace, square brackets,
-            ' dots and commas. For example, "[fldProductCode] DESC, fldGoodsReceivedID" passes,
-            ' while text holding quotes, semicolons, dashes or parentheses is rejected before it
-            ' reaches the SQL.
+            ' The pattern allows only column names, each with an optional ASC or DESC. For
+            ' example, "[fldProductCode] DESC, fldGoodsReceivedID" passes, while text holding
+            ' quotes, semicolons, dashes or parentheses is rejected before it reaches the SQL.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             Dim strSql As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails]"
             If strOrderBy IsNot Nothing AndAlso strOrderBy.Trim.Length > 0 Then strSql &= " ORDER BY " & strOrderBy
