@@ -8,10 +8,10 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' <param name="strOrderBy">The column (and optionally order) to sort by (ex: "fldColumnName DESC")</param>
     ''' <returns>The unchanged sort expression</returns>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only letters, digits, underscores, whitespace, square brackets,
-        ' commas and dots. "[fldProductCode] DESC, fldGoodsReceivedID" passes, while anything
-        ' holding a semicolon, quote, dash or parenthesis throws. Nothing and the empty string
-        ' both pass.
+        ' The pattern allows only column names, each with an optional ASC or DESC.
+        ' "[fldProductCode] DESC, fldGoodsReceivedID" passes, while anything holding a
+        ' semicolon, quote, dash or parenthesis throws. Nothing and the empty string both
+        ' pass.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
