@@ -82,10 +82,10 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            ' The pattern allows only letters, digits, underscore, square brackets,
-            ' whitespace, commas and dots. For example "[fldProductCode] DESC,
-            ' fldGoodsReceivedID" passes, while quotes, semicolons, dashes and parentheses are
-            ' rejected. A Nothing value skips this check.
+            ' The pattern allows only column names, each with an optional ASC or DESC. For
+            ' example "[fldProductCode] DESC, fldGoodsReceivedID" passes, while quotes,
+            ' semicolons, dashes and parentheses are rejected. A Nothing value skips this
+            ' check.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY is appended after the optional WHERE clause because SQL requires that
             ' order.
