@@ -595,8 +595,9 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam = New System.Data.SqlClient.SqlParameter
         sqlParam.ParameterName = "@fldGradeCode"
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
-        ' A literal '%' is escaped as [%] and the whole value is wrapped in wildcards, so "5%"
-        ' becomes "%5[%]%". Passing Nothing throws, because Replace is called on it.
+        ' A literal '%', '_' or '[' is escaped as [%], [_] or [[] and the whole value is
+        ' wrapped in wildcards, so "5%" becomes "%5[%]%". Passing Nothing throws, because
+        ' Replace is called on it.
         sqlParam.Value = "%" & strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
@@ -623,8 +624,8 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam = New System.Data.SqlClient.SqlParameter
         sqlParam.ParameterName = "@fldGradeDescription"
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
-        ' Same wrapping as LikeParamfldGradeCode: '%' in the text is matched literally, and
-        ' Nothing is not accepted.
+        ' Same wrapping as LikeParamfldGradeCode: '%', '_' and '[' in the text are matched
+        ' literally, and Nothing is not accepted.
         sqlParam.Value = "%" & strfldGradeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sqlParam
