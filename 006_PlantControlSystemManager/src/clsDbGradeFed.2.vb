@@ -11,10 +11,9 @@ Partial Friend NotInheritable Class clsDbGradeFed
     ''' <returns>The unchanged sort clause</returns>
     ''' <exception cref="ArgumentException">Sort clause holds characters that are not allowed</exception>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows letters, digits, underscores, square brackets, dots, whitespace and
-        ' commas, and needs at least one of them. "[fldGradeFedDescription] DESC, fldGradeFedCode"
-        ' passes because ASC and DESC are plain word characters. A semicolon, quote, dash or
-        ' parenthesis fails, and so does an empty string.
+        ' The pattern allows column names, each with an optional ASC or DESC, and needs at least
+        ' one of them. "[fldGradeFedDescription] DESC, fldGradeFedCode" passes. A semicolon,
+        ' quote, dash or parenthesis fails, and so does an empty string.
         If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller runs this inside its Try block. This exception therefore reaches the
             ' caller wrapped in an ApplicationException, with this one as InnerException. When
