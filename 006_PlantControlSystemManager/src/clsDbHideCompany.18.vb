@@ -710,13 +710,12 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
             ' Check ORDER BY clause holds only column names, commas and sort directions
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-                ' The pattern admits only word characters, square brackets, dots, commas and
-                ' whitespace. "[fldHideCompanyName] DESC, fldHideCompanyCode" passes, while text
-                ' with quotes, semicolons, dashes or parentheses is rejected. Nothing and the
-                ' empty string are rejected too, because the pattern needs at least one character.
-                ' A whitespace-only string passes and then fails at the server, surfacing as the
-                ' wrapped ApplicationException. This throw is itself caught and rewrapped by the
-                ' general Catch below.
+                ' The pattern admits only column names, each with an optional ASC or DESC.
+                ' "[fldHideCompanyName] DESC, fldHideCompanyCode" passes, while text with quotes,
+                ' semicolons, dashes or parentheses is rejected. Nothing, the empty string and a
+                ' whitespace-only string are rejected too, because the pattern needs at least one
+                ' column name. This throw is itself caught and rewrapped by the general Catch
+                ' below.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
