@@ -96,12 +96,12 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' table is read.
             If arrWhere.Count > 0 Then strSQL = strSQL & " WHERE " & Join(arrWhere.ToArray, " AND ")
 
-            ' Only word characters, square brackets, whitespace, commas and periods pass. For
-            ' example, "[fldHideCompanyName] DESC, fldHideCompanyCode" is accepted, while anything
-            ' with quotes, semicolons, dashes or parentheses is rejected. Nothing and an empty
-            ' string are rejected too, because the pattern needs at least one character. This
-            ' check runs after the WHERE list is built, so a bad parameter name is reported before
-            ' a bad sort.
+            ' Only column names, each with an optional ASC or DESC, pass. For example,
+            ' "[fldHideCompanyName] DESC, fldHideCompanyCode" is accepted, while anything with
+            ' quotes, semicolons, dashes or parentheses is rejected. Nothing and an empty string
+            ' are rejected too, because the pattern needs at least one character. This check runs
+            ' after the WHERE list is built, so a bad parameter name is reported before a bad
+            ' sort.
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
