@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 			If astrWhereClauseParts.Count > 0 Then
 				strSQL &= " WHERE " & Join(astrWhereClauseParts.ToArray(), " AND ")
 			End If
-			' Only word characters, whitespace, square brackets, commas and periods pass, e.g.
+			' Only column names, each with an optional ASC or DESC, pass, e.g.
 			' "[fldHideCompanyName] DESC, fldHideCompanyCode". A quote, semicolon or hyphen throws
 			' before any SQL is sent. Nothing is checked as an empty string.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
