@@ -107,12 +107,12 @@ Partial Friend NotInheritable Class clsDbKill
     ''' <summary>Returns a sorted typed <c>DataTable</c> of all records.</summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtKill
         Try
-            ' The sort text is pasted into the SQL, so only word characters, square brackets,
-            ' whitespace, commas and dots are allowed. For example, "[fldKillDate] DESC,
-            ' fldKillNumber" passes, but any quote, semicolon, dash or parenthesis fails. An empty
-            ' string fails because the pattern needs at least one character. Nothing raises
-            ' ArgumentNullException from Regex.IsMatch. Either failure is caught below and wrapped
-            ' again with the "Error retrieving data" prefix.
+            ' The sort text is pasted into the SQL, so only column names, each with an optional
+            ' ASC or DESC, are allowed. For example, "[fldKillDate] DESC, fldKillNumber" passes,
+            ' but any quote, semicolon, dash or parenthesis fails. An empty string fails because
+            ' the pattern needs at least one character. Nothing raises ArgumentNullException from
+            ' Regex.IsMatch. Either failure is caught below and wrapped again with the "Error
+            ' retrieving data" prefix.
             If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
