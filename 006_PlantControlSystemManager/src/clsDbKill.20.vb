@@ -45,9 +45,9 @@ Partial Friend NotInheritable Class clsDbKill
         ' Same as GetDataSet() apart from the caller-supplied ORDER BY text.
         Try
             ' A null order skips this check. An empty string also passes, because the pattern
-            ' allows zero characters. Only letters, digits, underscores, square brackets,
-            ' whitespace, commas and dots pass. So "[fldKillDate] DESC, fldKillNumber" is
-            ' accepted, while quotes, semicolons, dashes or parentheses are refused.
+            ' allows zero characters. Only column names, each with an optional ASC or DESC,
+            ' pass. So "[fldKillDate] DESC, fldKillNumber" is accepted, while quotes,
+            ' semicolons, dashes or parentheses are refused.
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so callers receive it wrapped in an
                 ' ApplicationException, with this ArgumentException as the InnerException.
