@@ -100,9 +100,9 @@ Partial Friend NotInheritable Class clsDbKill
             'only column names, directions and separators are allowed in the sort order
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the criteria
-            ' are in place. The check above lets through only word characters, brackets,
-            ' whitespace, commas and dots, as in "[fldKillDate] DESC, fldKillNumber". An empty or
-            ' Nothing sort order throws, and the catch below wraps that error.
+            ' are in place. The check above lets through only column names, each with an optional
+            ' ASC or DESC, as in "[fldKillDate] DESC, fldKillNumber". An empty or Nothing sort
+            ' order throws, and the catch below wraps that error.
             strSql &= " ORDER BY " & strOrderBy
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
