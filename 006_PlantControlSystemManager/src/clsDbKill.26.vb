@@ -575,11 +575,11 @@ Partial Friend NotInheritable Class clsDbKill
 
     ' Only column names, brackets, commas and sort keywords may be used to sort
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern admits only letters, digits, underscores, square brackets, dots, whitespace
-        ' and commas. For example "[fldKillDate] DESC, fldKillNumber" passes, while any text
-        ' holding a quote, semicolon, parenthesis or hyphen is rejected. Nothing is tested as an
-        ' empty string, so it passes; a blank argument comes back as (SELECT NULL), unsorted, and
-        ' any other is returned exactly as it was supplied.
+        ' The pattern admits only column names, each with an optional ASC or DESC. For example
+        ' "[fldKillDate] DESC, fldKillNumber" passes, while any text holding a quote, semicolon,
+        ' parenthesis or hyphen is rejected. Nothing is tested as an empty string, so it passes;
+        ' a blank argument comes back as (SELECT NULL), unsorted, and any other is returned
+        ' exactly as it was supplied.
         If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
