@@ -91,9 +91,9 @@ Partial Friend NotInheritable Class clsDbKill
         Param.ParameterName = "@fldMSAGrader"
         Param.SqlDbType = SqlDbType.VarChar
         ' The input is wrapped in % on both sides, so the LIKE matches the grader text anywhere in
-        ' the column. Each % typed by the user becomes [%] and matches only a literal percent
-        ' sign. Example: "50%" is sent as "%50[%]%". A Nothing argument throws here, because there
-        ' is no DBNull branch as in ParamfldMSAGrader.
+        ' the column. Each %, _ or [ typed by the user becomes [%], [_] or [[] and matches only
+        ' itself. Example: "50%" is sent as "%50[%]%". A Nothing argument throws here, because
+        ' there is no DBNull branch as in ParamfldMSAGrader.
         Param.Value = "%" & strfldMSAGrader.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return Param
     End Function
@@ -277,8 +277,8 @@ Partial Friend NotInheritable Class clsDbKill
         Dim Param As New SqlParameter
         Param.ParameterName = "@KillRFIDRight"
         Param.SqlDbType = SqlDbType.NVarChar
-        ' NVarChar keeps the tag text in Unicode. The %-escaping and the Nothing rule are the same
-        ' as for the VarChar wildcard builders.
+        ' NVarChar keeps the tag text in Unicode. The %, _ and [ escaping and the Nothing rule are
+        ' the same as for the VarChar wildcard builders.
         Param.Value = "%" & strKillRFIDRight.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return Param
     End Function
