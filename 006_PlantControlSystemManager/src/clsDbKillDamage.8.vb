@@ -221,9 +221,9 @@ Partial Friend NotInheritable Class clsDbKillDamage
 	End Function
 
 	Friend Shared Function LikeParamfldKillDamageDescription(ByVal strfldKillDamageDescription As String) As SqlClient.SqlParameter
-		' The value is wrapped in "%" for a contains-match in SQL LIKE, and a literal "%" is
-		' bracketed; "5%" becomes "%5[%]%". It shares the parameter name of the exact-match
-		' version.
+		' The value is wrapped in "%" for a contains-match in SQL LIKE, and a literal "%",
+		' "_" or "[" is bracketed; "5%" becomes "%5[%]%". It shares the parameter name of
+		' the exact-match version.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldKillDamageDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldKillDamageDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
