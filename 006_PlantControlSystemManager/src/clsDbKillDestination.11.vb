@@ -62,10 +62,10 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL &= " WHERE " & Join(aList.ToArray(), " AND ")
 			End If
 
-			' The sort text is appended to the SQL, so only letters, digits, underscore,
-			' whitespace, brackets, commas and periods are let through. "[fldKillDestinationName]
-			' DESC, fldKillDestinationCode" passes. Text with quotes, semicolons, dashes or
-			' parentheses is rejected, and so is an empty string.
+			' The sort text is appended to the SQL, so only column names, each with an optional
+			' ASC or DESC, are let through. "[fldKillDestinationName] DESC,
+			' fldKillDestinationCode" passes. Text with quotes, semicolons, dashes or parentheses
+			' is rejected, and so is an empty string.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
