@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	''' Allows only column names, brackets, commas, dots and spaces in a sort expression.
 	''' </summary>
 	Private Shared Function ValidatedOrderBy(strOrderBy As String) As String
-		' Allowed characters are word characters, brackets, whitespace, commas and dots. So
+		' Only column names, each with an optional ASC or DESC, are allowed. So
 		' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a semicolon,
 		' quote, hyphen or parenthesis fails. Nothing and "" skip or pass the check and leave the
 		' rows unsorted.
