@@ -53,10 +53,10 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			' The sort text is pasted into the SQL, so only letters, digits, underscores,
-			' whitespace, square brackets, commas and dots are let through.
-			' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a quote,
-			' semicolon, parenthesis or dash fails.
+			' The sort text is pasted into the SQL, so only column names, each with an
+			' optional ASC or DESC, are let through. "[fldKillDestinationName] DESC,
+			' fldKillDestinationCode" passes, while a quote, semicolon, parenthesis or dash
+			' fails.
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
