@@ -279,10 +279,10 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     End Function
 
     ''' <summary>
-    ''' Wraps the text in '%' for a contains match and escapes a literal '%' as '[%]', so A1%B
-    ''' becomes %A1[%]B%. Replace is called on the argument, so Nothing is not accepted. Delete
-    ''' and the lookups build only '=' comparisons, so this value pattern-matches only in a
-    ''' statement that uses LIKE.
+    ''' Wraps the text in '%' for a contains match and escapes a literal '%', '_' or '[' as
+    ''' '[%]', '[_]' or '[[]', so A1%B becomes %A1[%]B%. Replace is called on the argument, so
+    ''' Nothing is not accepted. Delete and the lookups build only '=' comparisons, so this
+    ''' value pattern-matches only in a statement that uses LIKE.
     ''' </summary>
     Friend Shared Function LikeParamfldKnockingBoxRFID(ByVal strfldKnockingBoxRFID As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldKnockingBoxRFID", _
