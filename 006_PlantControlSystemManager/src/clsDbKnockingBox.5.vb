@@ -378,10 +378,10 @@ Partial Friend NotInheritable Class clsDbKnockingBox
   ''' </summary>
   '''=============================================================
   Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-    ' Only letters, digits, underscores, whitespace, square brackets, commas and dots pass. For
-    ' example, "fldKnockingBoxDateTime DESC, [fldKnockingBoxID]" passes, while
-    ' "LEN(fldKnockingBoxNotes)" is rejected because of the parentheses. In .NET, \w also accepts
-    ' non-ASCII letters and digits.
+    ' Only column names, each with an optional ASC or DESC, pass. For example,
+    ' "fldKnockingBoxDateTime DESC, [fldKnockingBoxID]" passes, while "LEN(fldKnockingBoxNotes)"
+    ' is rejected because of the parentheses. In .NET, \w also accepts non-ASCII letters and
+    ' digits.
     If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
