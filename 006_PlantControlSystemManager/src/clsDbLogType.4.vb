@@ -90,10 +90,10 @@ Partial Friend NotInheritable Class clsDbLogType
                 Dim strWhere As String = Join(astrWhere.ToArray(), " AND ")
                 strSql &= " WHERE " & strWhere
             End If
-            ' The pattern allows only letters, digits, underscores, whitespace, square brackets,
-            ' commas and dots, as in "[fldLogTypeDescription] DESC, fldLogTypeID". Quotes,
-            ' semicolons, dashes and parentheses are rejected, so sorting on function calls or
-            ' expressions is not possible.
+            ' The pattern allows only column names, each with an optional ASC or DESC, as in
+            ' "[fldLogTypeDescription] DESC, fldLogTypeID". Quotes, semicolons, dashes and
+            ' parentheses are rejected, so sorting on function calls or expressions is not
+            ' possible.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 Dim strWhere As String = Join(astrWhere.ToArray(), " AND ")
                 strSql &= " WHERE " & strWhere
             End If
-            ' Only letters, digits, underscores, whitespace, brackets, commas and dots pass.
+            ' Only column names, each with an optional ASC or DESC, pass.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
