@@ -197,10 +197,10 @@ Partial Friend NotInheritable Class clsDbLot
         Dim strSQL As String
 
         Try
-            ' strOrderBy is spliced into the SQL text unchanged, so it may hold only word
-            ' characters, whitespace, square brackets, commas and periods. "[fldDate] DESC,
-            ' [fldLotNumber]" passes. Nothing, an empty string, or text with a quote, semicolon,
-            ' parenthesis or minus sign raises ApplicationException before any query is sent.
+            ' strOrderBy is spliced into the SQL text unchanged, so it may hold only column
+            ' names, each with an optional ASC or DESC. "[fldDate] DESC, [fldLotNumber]" passes.
+            ' Nothing, an empty string, or text with a quote, semicolon, parenthesis or minus
+            ' sign raises ApplicationException before any query is sent.
             If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
