@@ -9,11 +9,10 @@ Partial Friend NotInheritable Class clsDbLot
     ''' sort overload checks it here first. Nothing (null) returns False.
     ''' </summary>
     Private Shared Function IsValidOrderBy(ByVal strOrderBy As String) As Boolean
-        ' Allowed characters are letters, digits, underscore, square brackets, whitespace, commas
-        ' and dots. An empty string fails because the pattern needs at least one character. For
-        ' example "[fldLotNumber] DESC, fldDate" passes, while "fldDate;" fails on the ';'. Only
-        ' the characters are checked, not the names, so an unknown column passes here and fails at
-        ' the server.
+        ' Only column names, each with an optional ASC or DESC, are allowed. An empty string
+        ' fails because the pattern needs at least one character. For example "[fldLotNumber]
+        ' DESC, fldDate" passes, while "fldDate;" fails on the ';'. The names are not checked
+        ' against the table, so an unknown column passes here and fails at the server.
         Return strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
