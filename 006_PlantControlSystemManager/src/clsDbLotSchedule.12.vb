@@ -424,8 +424,9 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     ''' = against the pattern text itself.
     ''' </summary>
     Friend Shared Function LikeParamfldLotScheduleNote(ByVal strfldLotScheduleNote As String) As SqlParameter
-        ' Wraps the text in % for a contains match under SQL Server LIKE, and turns a literal %
-        ' into [%]; "50%" becomes "%50[%]%". A Nothing argument throws on Replace.
+        ' Wraps the text in % for a contains match under SQL Server LIKE, and turns a literal
+        ' %, _ or [ into [%], [_] or [[]; "50%" becomes "%50[%]%". A Nothing argument throws on
+        ' Replace.
         Return New SqlParameter() With {.ParameterName = "@fldLotScheduleNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLotScheduleNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
