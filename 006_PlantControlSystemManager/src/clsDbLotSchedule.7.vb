@@ -1125,10 +1125,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         ' comes back as (SELECT NULL) and leaves the rows unsorted.
         If strOrderBy Is Nothing Then Return "(SELECT NULL)"
 
-        ' Only word characters, whitespace, square brackets, commas and dots pass. Quotes,
-        ' semicolons, hyphens and parentheses are rejected, so the text cannot close the statement
-        ' or add a comment. For example, "[fldLotScheduleKillDate] DESC, fldProducerID" passes,
-        ' but "fldAgentID; SELECT 1" fails on the ';'. The dot allows qualified names such as
+        ' Only column names, each with an optional ASC or DESC, pass. Quotes, semicolons, hyphens
+        ' and parentheses are rejected, so the text cannot close the statement or add a comment.
+        ' For example, "[fldLotScheduleKillDate] DESC, fldProducerID" passes, but "fldAgentID;
+        ' SELECT 1" fails on the ';'. The dot allows qualified names such as
         ' [LotSchedule].[fldLotScheduleID].
         If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
