@@ -13,10 +13,10 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
     '               Throws an ArgumentException otherwise.
     ' *****************************************************************
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' OrElse keeps Nothing away from Regex.IsMatch. The pattern needs one or more word
-        ' characters (letters, digits, underscore), square brackets, whitespace, commas or dots.
-        ' "[fldMSAAdjDay] DESC, fldMSAAdjValue" passes, while an empty string, parentheses,
-        ' quotes, a minus sign or a semicolon fail.
+        ' OrElse keeps Nothing away from Regex.IsMatch. The pattern needs one or more column
+        ' names, each with an optional ASC or DESC. "[fldMSAAdjDay] DESC, fldMSAAdjValue"
+        ' passes, while an empty string, parentheses, quotes, a minus sign or a semicolon
+        ' fail.
         If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Callers build their SQL inside their own Try, so their callers see this exception as
             ' the InnerException of an ApplicationException.
