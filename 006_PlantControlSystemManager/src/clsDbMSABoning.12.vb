@@ -121,9 +121,9 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             ' ORDER BY cannot take a parameter, so the text is spliced into the SQL. It is limited
-            ' to word characters, whitespace, square brackets, commas and dots.
-            ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupID" passes, while anything with a
-            ' quote, semicolon, dash or parenthesis is rejected before any query is built.
+            ' to column names, each with an optional ASC or DESC. "[fldMSABoningGroupNo] DESC,
+            ' fldMSABoningGroupID" passes, while anything with a quote, semicolon, dash or
+            ' parenthesis is rejected before any query is built.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
@@ -252,8 +252,8 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 strSQL = strSQL & " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            ' Same limit on the sort text as in FillSort: only word characters, whitespace, square
-            ' brackets, commas and dots are accepted.
+            ' Same limit on the sort text as in FillSort: only column names, each with an optional
+            ' ASC or DESC, are accepted.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
