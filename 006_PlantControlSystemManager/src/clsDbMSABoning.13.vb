@@ -38,10 +38,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
     End Function
     ''' <summary>
     ''' Builds a contains-match value for a LIKE comparison. It uses the same parameter name as the
-    ''' exact-match form, so a query written for either form accepts it. Literal percent signs are
-    ''' bracketed so they match themselves: "50%" becomes "%50[%]%". An empty string gives "%%",
-    ''' which matches every non-null value. A Nothing argument throws NullReferenceException from
-    ''' Replace.
+    ''' exact-match form, so a query written for either form accepts it. Literal percent signs,
+    ''' underscores and brackets are bracketed so they match themselves: "50%" becomes "%50[%]%".
+    ''' An empty string gives "%%", which matches every non-null value. A Nothing argument throws
+    ''' NullReferenceException from Replace.
     ''' </summary>
     Friend Shared Function LikeParamfldMSABoningGroupDescription(ByVal strfldMSABoningGroupDescription As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldMSABoningGroupDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
