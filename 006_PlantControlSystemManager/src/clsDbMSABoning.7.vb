@@ -9,10 +9,10 @@ Partial Friend NotInheritable Class clsDbMSABoning
     ''' </summary>
     ''' <param name="strOrderBy">The Order By clause to check.</param>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
-        ' The pattern accepts only letters, digits, underscores, white space, square brackets,
-        ' dots and commas. For example "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription"
-        ' passes, but anything with quotes, semicolons, dashes or parentheses is rejected. A null
-        ' or empty clause passes, and the callers then leave the rows unsorted.
+        ' The pattern accepts only column names, each with an optional ASC or DESC. For example
+        ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription" passes, but anything with
+        ' quotes, semicolons, dashes or parentheses is rejected. A null or empty clause passes,
+        ' and the callers then leave the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller runs this inside its own Try, so this message reaches the caller
             ' wrapped in a second ApplicationException with the method prefix.
