@@ -33,11 +33,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                     ByVal strfldMSAMuscleHangType As String)
 
         Try
-            ' ORDER BY cannot be sent as a parameter, so it is pasted into the SQL text. Only word
-            ' characters, square brackets, whitespace, commas and dots pass, e.g.
-            ' "[fldMSAMuscleCode] DESC, [fldMSAMuscleHangType]". Quotes, semicolons, dashes and
-            ' parentheses are rejected. An empty string fails because the pattern needs at least
-            ' one character.
+            ' ORDER BY cannot be sent as a parameter, so it is pasted into the SQL text. Only
+            ' column names, each with an optional ASC or DESC, pass, e.g. "[fldMSAMuscleCode]
+            ' DESC, [fldMSAMuscleHangType]". Quotes, semicolons, dashes and parentheses are
+            ' rejected. An empty string fails because the pattern needs at least one character.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
