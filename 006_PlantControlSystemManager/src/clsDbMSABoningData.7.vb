@@ -320,8 +320,8 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction) As clsDtMSABoningData
-		' The pattern allows only letters, digits, underscores, brackets, whitespace, commas and
-		' dots. "[fldMSAMuscleCode] DESC, fldMSABoningGroupID" passes, while anything with a
+		' The pattern allows only column names, each with an optional ASC or DESC.
+		' "[fldMSAMuscleCode] DESC, fldMSABoningGroupID" passes, while anything with a
 		' semicolon, quote or dash is refused.
 		Try
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
