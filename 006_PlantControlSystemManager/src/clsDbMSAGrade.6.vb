@@ -697,10 +697,10 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
     'Allow only column names, brackets, dots, commas and spaces in an order by clause
     Private Shared Function CheckMSAGradeOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only letters, digits, underscore, square brackets, dots, whitespace
-        ' and commas. So "[fldMSAGradeDescription] DESC, fldMSAGradeID" passes, while any text
-        ' with a semicolon, quote, dash or parenthesis is rejected before it is put into the
-        ' statement. Null or empty input is not checked and leaves the rows unsorted.
+        ' The pattern allows only column names, each with an optional ASC or DESC. So
+        ' "[fldMSAGradeDescription] DESC, fldMSAGradeID" passes, while any text with a
+        ' semicolon, quote, dash or parenthesis is rejected before it is put into the statement.
+        ' Null or empty input is not checked and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New System.ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
