@@ -309,8 +309,9 @@ Partial Friend NotInheritable Class clsDbMSAGrade
     End Function
 
     ''' <summary>
-    ''' The value is wrapped in % so it matches anywhere in the description, and a literal % is
-    ''' bracketed so it is not read as a wildcard. For example, "50%" becomes "%50[%]%".
+    ''' The value is wrapped in % so it matches anywhere in the description, and a literal %, _
+    ''' or [ is bracketed so it is not read as a wildcard. For example, "50%" becomes
+    ''' "%50[%]%".
     ''' </summary>
     Friend Shared Function LikeParamfldMSAGradeDescription(ByVal strfldMSAGradeDescription As String) As SqlParameter
         Return New SqlParameter With { _
