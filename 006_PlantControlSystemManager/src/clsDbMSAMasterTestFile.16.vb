@@ -363,10 +363,9 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
         Try
             ' The sort text is concatenated into the SQL rather than passed as a parameter,
-            ' because ORDER BY cannot be parameterised. Only letters, digits, underscores,
-            ' whitespace, square brackets, commas and periods are accepted. A semicolon, quote,
-            ' dash or parenthesis makes the call throw before any SQL runs. An empty string passes
-            ' this check.
+            ' because ORDER BY cannot be parameterised. Only column names, each with an optional
+            ' ASC or DESC, are accepted. A semicolon, quote, dash or parenthesis makes the call
+            ' throw before any SQL runs. An empty string passes this check.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This ApplicationException is thrown inside the Try. The general Catch below
                 ' therefore wraps it again, and the message reaches callers with the method prefix
