@@ -58,9 +58,9 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
         Try
 
-            ' An ORDER BY list cannot be sent as a parameter, so strOrderBy is limited to word
-            ' characters, whitespace, square brackets, commas and dots. "[Plant], Killdate
-            ' DESC" passes, while text containing quotes, semicolons, dashes or parentheses is
+            ' An ORDER BY list cannot be sent as a parameter, so strOrderBy is limited to
+            ' column names, each with an optional ASC or DESC. "[Plant], Killdate DESC"
+            ' passes, while text containing quotes, semicolons, dashes or parentheses is
             ' refused before any SQL is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
