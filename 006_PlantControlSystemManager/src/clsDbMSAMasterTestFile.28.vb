@@ -59,9 +59,9 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 
 		Try
 
-			' Only word characters, square brackets, whitespace, commas and dots pass. For
-			' example "[Killdate] DESC, [BodyNo]" is accepted, while any text containing
-			' quotes, semicolons, dashes or parentheses is rejected before it reaches the SQL.
+			' Only column names, each with an optional ASC or DESC, pass. For example
+			' "[Killdate] DESC, [BodyNo]" is accepted, while any text containing quotes,
+			' semicolons, dashes or parentheses is rejected before it reaches the SQL.
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
