@@ -597,9 +597,10 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
   ''' Create a parameter for the [fldMSAMuscleCode] field, using the LIKE operator.
   ''' </summary>
   Friend Shared Function LikeParamfldMSAMuscleCode(ByVal strfldMSAMuscleCode As String) As SqlParameter
-    ' This wraps the code in % for a contains-match and turns each literal % into [%] so it
-    ' matches as a character. For example, "A%1" becomes "%A[%]1%". A Nothing argument throws on
-    ' Replace. Use it with FillLike or FillLikeSort, because Fill compares the % signs literally.
+    ' This wraps the code in % for a contains-match and turns each literal %, _ or [ into [%],
+    ' [_] or [[] so it matches as a character. For example, "A%1" becomes "%A[%]1%". A Nothing
+    ' argument throws on Replace. Use it with FillLike or FillLikeSort, because Fill compares the
+    ' % signs literally.
     Return New SqlParameter() With { _
         .ParameterName = "@fldMSAMuscleCode", _
         .SqlDbType = SqlDbType.VarChar, _
