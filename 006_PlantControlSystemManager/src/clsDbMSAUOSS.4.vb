@@ -978,10 +978,10 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
         ' The sort text is inserted into the SQL as written, and this check is all it gets. Only
-        ' letters, digits, underscores, brackets, dots, commas and whitespace pass, and there must
-        ' be at least one character. For example "[fldMSAOSSC] DESC, fldMSAUOSS" passes, but a
-        ' quote, semicolon, hyphen or parenthesis throws, as does an empty string or Nothing.
-        ' Column names are not checked here, so an unknown one fails at the server instead.
+        ' column names, each with an optional ASC or DESC, pass, and there must be at least one
+        ' name. For example "[fldMSAOSSC] DESC, fldMSAUOSS" passes, but a quote, semicolon,
+        ' hyphen or parenthesis throws, as does an empty string or Nothing. Column names are not
+        ' checked here, so an unknown one fails at the server instead.
         If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
