@@ -125,8 +125,8 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 					"[fldMSAOSSC] " & _
 					"FROM [MSAUOSS]"
 
-			' The sort text is spliced into the SQL, so only word characters, brackets, dots,
-			' whitespace and commas pass. "[fldMSAOSSC] DESC, fldMSAUOSS" is accepted; quotes,
+			' The sort text is spliced into the SQL, so only column names, each with an
+			' optional ASC or DESC, pass. "[fldMSAOSSC] DESC, fldMSAUOSS" is accepted; quotes,
 			' semicolons, parentheses or dashes are rejected. An empty string fails the +
 			' quantifier, and Nothing makes IsMatch throw, which the catch below wraps.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
