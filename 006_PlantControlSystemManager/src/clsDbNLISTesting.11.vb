@@ -238,10 +238,10 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
   Friend Shared Function LikeParamfldNLISTestingType(ByVal strfldNLISTestingType As String) As SqlParameter
 
-    ' Wraps the value for a contains-match and writes "%" as "[%]" so it matches literally, so
-    ' "5%" becomes "%5[%]%". The input must not be Nothing. The name is the same as the equality
-    ' parameter, so it only acts as a pattern where the SQL uses LIKE; with "=" the wildcards are
-    ' compared as plain text.
+    ' Wraps the value for a contains-match and writes "%", "_" and "[" as "[%]", "[_]" and "[[]"
+    ' so they match literally, so "5%" becomes "%5[%]%". The input must not be Nothing. The name
+    ' is the same as the equality parameter, so it only acts as a pattern where the SQL uses
+    ' LIKE; with "=" the wildcards are compared as plain text.
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingType", _
                                   .SqlDbType = SqlDbType.VarChar, _
                                   .Value = "%" & strfldNLISTestingType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
@@ -258,8 +258,8 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
   Friend Shared Function LikeParamfldNLISTestingProgram(ByVal strfldNLISTestingProgram As String) As SqlParameter
 
-    ' Same contains-match pattern and "[%]" escaping as LikeParamfldNLISTestingType, and the input
-    ' must not be Nothing.
+    ' Same contains-match pattern and "[%]", "[_]" and "[[]" escaping as
+    ' LikeParamfldNLISTestingType, and the input must not be Nothing.
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingProgram", _
                                   .SqlDbType = SqlDbType.VarChar, _
                                   .Value = "%" & strfldNLISTestingProgram.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
