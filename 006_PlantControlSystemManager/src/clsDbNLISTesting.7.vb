@@ -118,10 +118,10 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
             ' The sort clause is pasted into the SQL text, not passed as a parameter, so it may
-            ' hold only word characters, square brackets, whitespace, commas and dots. For
-            ' example, "[fldNLISTestingProgram], fldNLISTestingID DESC" passes, while quotes,
-            ' semicolons, parentheses and dashes are rejected. Nothing becomes an empty string and
-            ' fails the one-or-more match, so a sort clause is required.
+            ' hold only column names, each with an optional ASC or DESC. For example,
+            ' "[fldNLISTestingProgram], fldNLISTestingID DESC" passes, while quotes, semicolons,
+            ' parentheses and dashes are rejected. Nothing becomes an empty string and fails the
+            ' one-or-more match, so a sort clause is required.
             If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
