@@ -67,9 +67,9 @@ Partial Friend NotInheritable Class clsDbOperator
     
     ''' <summary>
     ''' Checks a sort expression before it is concatenated into ORDER BY, since a sort expression
-    ''' cannot be sent as a parameter. Only word characters, whitespace, square brackets, commas and
-    ''' periods are allowed. So "[fldOperatorName] DESC, fldOperatorCode" passes, while anything
-    ''' holding a semicolon, quote or dash throws.
+    ''' cannot be sent as a parameter. Only column names, each with an optional ASC or DESC, are
+    ''' allowed. So "[fldOperatorName] DESC, fldOperatorCode" passes, while anything holding a
+    ''' semicolon, quote or dash throws.
     ''' </summary>
     Private Shared Function ValidatedOrderBy(ByVal strOrderBy As String) As String
         ' Nothing and the empty string both pass and leave the rows unsorted.
