@@ -104,9 +104,9 @@ Partial Friend NotInheritable Class clsDbOrder
             ' Validate sort order
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This exception is thrown inside the Try, so the general catch below wraps it in
-                ' a second ApplicationException. The pattern accepts only word characters,
-                ' whitespace, square brackets, dots and commas, such as "[OrderDate] DESC,
-                ' OrderNumber". Quotes, semicolons, dashes and parentheses fail it.
+                ' a second ApplicationException. The pattern accepts only column names, each with
+                ' an optional ASC or DESC, such as "[OrderDate] DESC, OrderNumber". Quotes,
+                ' semicolons, dashes and parentheses fail it.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
