@@ -35,10 +35,11 @@ Partial Friend NotInheritable Class clsDbOrder
             .SqlDbType = Data.SqlDbType.NVarChar
 
 
-            ' Escapes literal percent signs as [%] so they match themselves, then wraps the text
-            ' in % wildcards for a contains search: "50%" becomes "%50[%]%". An empty string gives
-            ' "%%", which matches every non-NULL value. This method has no Nothing branch, so the
-            ' caller must pass a string, because calling Replace on Nothing throws.
+            ' Escapes literal percent signs, underscores and brackets as [%], [_] and [[] so they
+            ' match themselves, then wraps the text in % wildcards for a contains search: "50%"
+            ' becomes "%50[%]%". An empty string gives "%%", which matches every non-NULL value.
+            ' This method has no Nothing branch, so the caller must pass a string, because calling
+            ' Replace on Nothing throws.
             .Value = "%" & strOrderShipTo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         End With
