@@ -446,8 +446,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtOrderDetails
 
 		Try
-			' Only letters, digits, underscores, whitespace, brackets, commas and dots pass, so
-			' "fldOrderID DESC, [fldProductCode]" is accepted.
+			' Only column names, each with an optional ASC or DESC, pass, so "fldOrderID DESC,
+			' [fldProductCode]" is accepted.
 			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			Dim strSQL As String = "SELECT " & _
