@@ -1041,8 +1041,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <remarks>Use this parameter with the FillLike method</remarks>
     ' ********************************************************************************
     Friend Shared Function LikeParamfldOrderDetailsItemNote(ByVal strfldOrderDetailsItemNote As String) As SqlClient.SqlParameter
-        ' Same wrapping as LikeParamfldProductCode: "%" is added at both ends, and each "%" in
-        ' the text is bracketed so it matches literally.
+        ' Same wrapping as LikeParamfldProductCode: "%" is added at both ends, and each "%",
+        ' "_" or "[" in the text is bracketed so it matches literally.
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemNote", _
              .SqlDbType = SqlDbType.VarChar, _
@@ -1113,8 +1113,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
     ''' <remarks>Use this parameter with the FillLike method</remarks>
     ' ********************************************************************************
     Friend Shared Function LikeParamfldOrderDetailsItemType(ByVal strfldOrderDetailsItemType As String) As SqlClient.SqlParameter
-        ' Same wrapping as LikeParamfldProductCode: "%" is added at both ends, and each "%" in
-        ' the text is bracketed so it matches literally.
+        ' Same wrapping as LikeParamfldProductCode: "%" is added at both ends, and each "%",
+        ' "_" or "[" in the text is bracketed so it matches literally.
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemType", _
              .SqlDbType = SqlDbType.VarChar, _
