@@ -107,9 +107,9 @@ Partial Friend NotInheritable Class clsDbPCSList
 
             ' Only column lists are accepted as sort order
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The pattern admits letters, digits, underscores, brackets, whitespace, commas
-                ' and dots. "[fldProducerName] DESC, fldProducerCode" passes, while quotes,
-                ' semicolons, dashes and parentheses are refused.
+                ' The pattern admits column names, each with an optional ASC or DESC.
+                ' "[fldProducerName] DESC, fldProducerCode" passes, while quotes, semicolons,
+                ' dashes and parentheses are refused.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
