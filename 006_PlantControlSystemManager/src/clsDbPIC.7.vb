@@ -538,8 +538,9 @@ Partial Friend NotInheritable Class clsDbPIC
     End Function
 
     ''' <summary>
-    ''' Builds a contains pattern and escapes % for SQL Server LIKE, e.g. "10%" becomes
-    ''' "%10[%]%". A Nothing argument throws here, outside any wrapping handler.
+    ''' Builds a contains pattern and escapes %, _ and [ for SQL Server LIKE, e.g.
+    ''' "10%" becomes "%10[%]%". A Nothing argument throws here, outside any wrapping
+    ''' handler.
     ''' </summary>
     Friend Shared Function LikeParamfldPICCode(ByVal strfldPICCode As String) As SqlParameter
         Return New SqlParameter With { _
