@@ -24,10 +24,10 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         ' @POSMarkdownName; this one suits a LIKE comparison.
         sParam.ParameterName = "@POSMarkdownName"
         sParam.SqlDbType = SqlDbType.NVarChar
-        ' Wraps the name in % so it matches any part of the name, and turns each literal % into
-        ' [%] so it is not read as a wildcard. For example, "10%" becomes "%10[%]%". An empty name
-        ' gives "%%", which matches every name. Passing Nothing throws a NullReferenceException
-        ' because Replace is called on it.
+        ' Wraps the name in % so it matches any part of the name, and turns each literal %, _ or [
+        ' into [%], [_] or [[] so it is not read as a wildcard. For example, "10%" becomes
+        ' "%10[%]%". An empty name gives "%%", which matches every name. Passing Nothing throws a
+        ' NullReferenceException because Replace is called on it.
         sParam.Value = "%" & strPOSMarkdownName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sParam
     End Function
