@@ -95,8 +95,8 @@ Partial Friend NotInheritable Class clsDbPackage
 
         objParam.ParameterName = "@fldPackageCode"
         objParam.SqlDbType = SqlDbType.VarChar
-        ' Surrounds the text with % for a contains match and turns a literal % into [%] so SQL
-        ' Server LIKE treats it as a character, so 10% becomes %10[%]%.
+        ' Surrounds the text with % for a contains match and turns a literal %, _ or [ into
+        ' [%], [_] or [[] so SQL Server LIKE treats it as a character, so 10% becomes %10[%]%.
         objParam.Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return objParam
