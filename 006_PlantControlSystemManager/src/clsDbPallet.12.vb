@@ -480,10 +480,10 @@ Partial Friend NotInheritable Class clsDbPallet
     End Function
     Friend Shared Function LikeParamfldPalletProductCode(ByVal strfldPalletProductCode As String) As SqlParameter
 
-        ' The value is wrapped in "%" to give a contains match. A "%" in the input is written as
-        ' "[%]" so it matches literally. For example, "10%" becomes "%10[%]%". Nothing as input
-        ' throws when Replace is called. The pattern only works with FillLikeSort, since Delete
-        ' compares with "=".
+        ' The value is wrapped in "%" to give a contains match. A "%", "_" or "[" in the input
+        ' is written as "[%]", "[_]" or "[[]" so it matches literally. For example, "10%"
+        ' becomes "%10[%]%". Nothing as input throws when Replace is called. The pattern only
+        ' works with FillLikeSort, since Delete compares with "=".
         Return New SqlParameter With {.ParameterName = "@fldPalletProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamfldPalletBatchNo(ByVal strfldPalletBatchNo As String) As SqlParameter
