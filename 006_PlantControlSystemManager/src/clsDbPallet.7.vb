@@ -333,9 +333,9 @@ Partial Friend NotInheritable Class clsDbPallet
 	''' </summary>
 	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPallet
 		Try
-            ' The pattern admits only word characters, whitespace, brackets, commas and periods,
-            ' enough for sort text such as "[fldPalletDateTime] DESC, fldPalletID". Nothing
-            ' makes IsMatch throw. In every case, and for text the pattern refuses, the caller
+            ' The pattern admits only column names, each with an optional ASC or DESC, enough
+            ' for sort text such as "[fldPalletDateTime] DESC, fldPalletID". Nothing makes
+            ' IsMatch throw. In every case, and for text the pattern refuses, the caller
             ' receives an ApplicationException from the handler below.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
