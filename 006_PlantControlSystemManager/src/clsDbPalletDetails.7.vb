@@ -10,10 +10,10 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
     ' Accepts only column names, brackets, commas, dots and whitespace in a sort expression.
     Private Shared Function ValidatedPalletDetailsOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern accepts letters, digits, underscore, whitespace, brackets, commas and dots,
-        ' and the * lets an empty string through. "[fldPalletID] DESC, [PalletDetailDatetime]"
-        ' passes. Any quote, semicolon, hyphen or parenthesis makes it throw. Nothing skips the
-        ' check and leaves the rows unsorted.
+        ' The pattern accepts column names, each with an optional ASC or DESC, and the * lets an
+        ' empty string through. "[fldPalletID] DESC, [PalletDetailDatetime]" passes. Any quote,
+        ' semicolon, hyphen or parenthesis makes it throw. Nothing skips the check and leaves the
+        ' rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so the caller receives this exception as
             ' the InnerException of an ApplicationException.
