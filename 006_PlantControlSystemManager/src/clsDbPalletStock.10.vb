@@ -424,9 +424,9 @@ Partial Friend NotInheritable Class clsDbPalletStock
     End Function
 
     Friend Shared Function LikeParamfldPalletStockProductCode(ByVal strfldPalletStockProductCode As String) As SqlParameter
-        ' The value is wrapped in % so it matches anywhere in the column, and each % in the input
-        ' becomes [%] to match a literal percent. For example "AB%1" is sent as "%AB[%]1%". The
-        ' argument must not be Nothing, because Replace is called on it.
+        ' The value is wrapped in % so it matches anywhere in the column, and each %, _ or [ in
+        ' the input becomes [%], [_] or [[] to match literally. For example "AB%1" is sent as
+        ' "%AB[%]1%". The argument must not be Nothing, because Replace is called on it.
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockProductCode", _
                                         .SqlDbType = SqlDbType.VarChar, _
                                         .Value = "%" & strfldPalletStockProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
