@@ -233,10 +233,9 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             Dim strSQL As String
 
             ' ORDER BY cannot be passed as a parameter, so the text is checked instead. Only
-            ' word characters, square brackets, whitespace, commas and periods are accepted.
-            ' For example, "[fldPalletStockDateTime] DESC, fldTransactionID" passes. Any text
-            ' containing a quote, semicolon, dash or parenthesis is refused before the command
-            ' is built.
+            ' column names, each with an optional ASC or DESC, are accepted. For example,
+            ' "[fldPalletStockDateTime] DESC, fldTransactionID" passes. Any text containing a
+            ' quote, semicolon, dash or parenthesis is refused before the command is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -376,7 +375,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             End If
 
             ' Checked before the text is appended, so a refused clause never reaches a
-            ' command. Only word characters, brackets, whitespace, commas and periods pass.
+            ' command. Only column names, each with an optional ASC or DESC, pass.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -740,7 +739,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
         Try
             Dim strSQL As String
 
-            ' Only word characters, brackets, whitespace, commas and periods pass. Any other
+            ' Only column names, each with an optional ASC or DESC, pass. Any other
             ' character is refused before the SQL is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
