@@ -18,10 +18,10 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         Try
-            ' The ORDER BY text is concatenated into the SQL, so it may contain only word
-            ' characters, square brackets, dots, commas and whitespace. "[fldPalletStockDateTime]
-            ' DESC, fldTransactionID" passes this check. Any semicolon, quote, parenthesis or
-            ' hyphen fails it. A null or empty value is not checked by this test.
+            ' The ORDER BY text is concatenated into the SQL, so it may contain only column
+            ' names, each with an optional ASC or DESC. "[fldPalletStockDateTime] DESC,
+            ' fldTransactionID" passes this check. Any semicolon, quote, parenthesis or hyphen
+            ' fails it. A null or empty value is not checked by this test.
             If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -162,8 +162,8 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             ' the whole table, in the requested order.
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
             ' The ORDER BY check runs after the WHERE text is built but before any connection is
-            ' opened, so a rejected clause costs no database round trip. The allowed characters
-            ' are letters, digits, underscore, brackets, dot, comma and whitespace.
+            ' opened, so a rejected clause costs no database round trip. Only column names, each
+            ' with an optional ASC or DESC, are allowed.
             If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             Next
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
             ' The sort text is validated before it is appended and before the connection opens.
-            ' The same character set is allowed as in the other sorting overloads.
+            ' The same column-list rule applies as in the other sorting overloads.
             If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
                 End If
             Next
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
-            ' The ORDER BY text is validated with the same character whitelist before it is
+            ' The ORDER BY text is validated with the same column-list pattern before it is
             ' concatenated.
             If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -860,8 +860,8 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldPalletStockID As Long, ByVal lngfldTransactionID As Long, ByVal dtfldPalletStockDateTime As Date)
 
         Try
-            ' The sort text is validated before the key query is built. Only word characters,
-            ' brackets, dots, commas and whitespace pass.
+            ' The sort text is validated before the key query is built. Only column names,
+            ' each with an optional ASC or DESC, pass.
             If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
