@@ -410,10 +410,10 @@ Partial Friend NotInheritable Class clsDbPayments
 	''' </summary>
 	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String) As clsDtPayments
 		Try
-			' The pattern allows only word characters, whitespace, square brackets, commas and
-			' dots, as in "[fldPaymentDescription] DESC, fldPaymentID". Quotes, semicolons, dashes
-			' and parentheses are rejected. An empty string fails the match, and Nothing makes
-			' IsMatch throw; both end up wrapped in an ApplicationException.
+			' The pattern allows only column names, each with an optional ASC or DESC, as in
+			' "[fldPaymentDescription] DESC, fldPaymentID". Quotes, semicolons, dashes and
+			' parentheses are rejected. An empty string fails the match, and Nothing makes IsMatch
+			' throw; both end up wrapped in an ApplicationException.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
