@@ -420,8 +420,8 @@ Partial Friend NotInheritable Class clsDbPosAdvert
     End Function
 
     Friend Shared Function LikeParamAdvertFileName(ByVal strAdvertFileName As String) As SqlClient.SqlParameter
-        ' The value is wrapped for a match anywhere in the name, and a literal % is bracketed so
-        ' LIKE treats it as text, e.g. "50%" becomes "%50[%]%".
+        ' The value is wrapped for a match anywhere in the name, and a literal %, _ or [ is
+        ' bracketed so LIKE treats it as text, e.g. "50%" becomes "%50[%]%".
         Return New SqlParameter With {.ParameterName = "@AdvertFileName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strAdvertFileName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
