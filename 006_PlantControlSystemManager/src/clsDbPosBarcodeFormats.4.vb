@@ -360,9 +360,9 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
         Try
             Dim strSQL As String
 
-            ' Only letters, digits, underscore, whitespace, brackets, commas and dots are allowed.
-            ' For example "[PrefixMatch] DESC, ID" passes, while anything containing ';', quotes
-            ' or '-' is rejected before any SQL is sent.
+            ' Only column names, each with an optional ASC or DESC, are allowed. For example
+            ' "[PrefixMatch] DESC, ID" passes, while anything containing ';', quotes or '-' is
+            ' rejected before any SQL is sent.
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
