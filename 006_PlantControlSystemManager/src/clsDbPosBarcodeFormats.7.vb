@@ -244,8 +244,8 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
     End Function
 
     Friend Shared Function LikeParamPrefixMatch(ByVal strPrefixMatch As String) As SqlParameter
-        ' Wraps the text in % for a LIKE match and escapes any % in it as [%], so "10%" becomes
-        ' "%10[%]%". strPrefixMatch must not be Nothing.
+        ' Wraps the text in % for a LIKE match and escapes any %, _ or [ in it as [%], [_] or
+        ' [[], so "10%" becomes "%10[%]%". strPrefixMatch must not be Nothing.
         Return New SqlParameter With {.ParameterName = "@PrefixMatch", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPrefixMatch.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
