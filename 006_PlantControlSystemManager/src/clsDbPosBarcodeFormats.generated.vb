@@ -57,11 +57,11 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 		' Returns every row, ordered by strOrderBy.
 		Try
 			' The sort text is pasted into the SQL as is, so it must match this pattern:
-			' letters, digits, underscores, brackets, spaces, commas and dots, with at least
-			' one character. "[PrefixMatch] DESC, [ID]" passes. An empty string fails, and so
-			' does any text holding a semicolon, quote, hyphen or parenthesis. Either way the
-			' check throws before a connection is opened. A null strOrderBy makes
-			' Regex.IsMatch throw, and that error is wrapped below as well.
+			' at least one column name, each with an optional ASC or DESC. "[PrefixMatch]
+			' DESC, [ID]" passes. An empty string fails, and so does any text holding a
+			' semicolon, quote, hyphen or parenthesis. Either way the check throws before a
+			' connection is opened. A null strOrderBy makes Regex.IsMatch throw, and that
+			' error is wrapped below as well.
 			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			Dim strSql As String = "SELECT [ID], [PrefixMatch], [DataFormat] " &
 				"FROM [PosBarcodeFormats] ORDER BY " & strOrderBy
