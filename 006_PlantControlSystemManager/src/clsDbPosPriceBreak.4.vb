@@ -143,10 +143,9 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         strSelect &= " WHERE " & Join(asColumns.ToArray, " AND ")
       End If
 
-      ' strOrderBy is raw SQL text, so only letters, digits, underscores, brackets, dots, commas
-      ' and whitespace pass. "[Name], StartDate DESC" is accepted; "Name;" or "LEN(Name)" is
-      ' rejected. Empty text fails the check, and Nothing makes IsMatch throw, which the catch
-      ' also wraps.
+      ' strOrderBy is raw SQL text, so only column names, each with an optional ASC or DESC,
+      ' pass. "[Name], StartDate DESC" is accepted; "Name;" or "LEN(Name)" is rejected. Empty
+      ' text fails the check, and Nothing makes IsMatch throw, which the catch also wraps.
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
