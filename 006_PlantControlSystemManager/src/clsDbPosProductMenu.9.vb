@@ -276,10 +276,10 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ByVal strOrderBy As String)
 
         Try
-            ' The sort text is joined into the SQL as it stands, so it may hold only word
-            ' characters, square brackets, dots, commas and whitespace. "[ProductMenuPage],
-            ' [ProductMenuYPos] DESC" passes, while any quote, semicolon, dash or parenthesis
-            ' throws here before any SQL is built.
+            ' The sort text is joined into the SQL as it stands, so it may hold only column
+            ' names, each with an optional ASC or DESC. "[ProductMenuPage], [ProductMenuYPos]
+            ' DESC" passes, while any quote, semicolon, dash or parenthesis throws here
+            ' before any SQL is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
@@ -376,8 +376,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ByVal ParamArray aspParams() As SqlParameter)
 
         Try
-            ' Same sort-text rule as the other FillSort overloads: only word characters, brackets,
-            ' dots, commas and whitespace, checked before the string is built.
+            ' Same sort-text rule as the other FillSort overloads: only column names, each with an
+            ' optional ASC or DESC, checked before the string is built.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
@@ -504,8 +504,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ByVal ParamArray aspParams() As SqlParameter)
 
         Try
-            ' Sort text is checked against the same character set as in FillSort before it reaches
-            ' the SQL.
+            ' Sort text is checked against the same column-list pattern as in FillSort before it
+            ' reaches the SQL.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
@@ -618,7 +618,8 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ByVal guidProductMenuGuid As System.Guid)
 
         Try
-            ' Sort text is checked against the same character set as the other sort overloads.
+            ' Sort text is checked against the same column-list pattern as the other sort
+            ' overloads.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
