@@ -413,9 +413,9 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
   End Function
 
   ''' <summary>
-  ''' Wraps the text in % for a contains match and escapes a literal % as [%]: "10%" becomes
-  ''' "%10[%]%". Only FillLike and FillLikeSort use LIKE; the Delete overloads would compare this
-  ''' value with =.
+  ''' Wraps the text in % for a contains match and escapes a literal %, _ or [ as [%], [_] or
+  ''' [[]: "10%" becomes "%10[%]%". Only FillLike and FillLikeSort use LIKE; the Delete overloads
+  ''' would compare this value with =.
   ''' </summary>
   Friend Shared Function LikeParamReceiptName(ByVal strReceiptName As String) As SqlClient.SqlParameter
     Dim spParameter As New SqlClient.SqlParameter
