@@ -104,8 +104,8 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     Dim spParamReceiptName As New SqlParameter()
     spParamReceiptName.ParameterName = "@ReceiptName"
     spParamReceiptName.SqlDbType = SqlDbType.VarChar
-    ' Builds a "contains" match with '%' taken literally, e.g. "50%" becomes "%50[%]%".
-    ' strReceiptName must not be Nothing.
+    ' Builds a "contains" match with '%', '_' and '[' taken literally, e.g. "50%"
+    ' becomes "%50[%]%". strReceiptName must not be Nothing.
     spParamReceiptName.Value = "%" + strReceiptName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
     Return spParamReceiptName
   End Function
