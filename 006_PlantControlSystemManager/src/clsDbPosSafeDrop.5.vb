@@ -44,11 +44,11 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 "WHERE [SafeDropGuid] = @SafeDropGuid"
 
             ' Nothing, an empty string or whitespace alone all skip the ORDER BY. Any other list
-            ' must consist only of letters, digits, underscores, whitespace, commas, square
-            ' brackets and dots. "[SafeDropDate] DESC, SafeDropAmount" passes; a list containing a
-            ' quote, semicolon, dash or parenthesis is rejected. The accepted text goes to the
-            ' server unchanged, so the server must recognise every name in it as a column of
-            ' PosSafeDrop or the query fails.
+            ' must consist only of column names, each with an optional ASC or DESC.
+            ' "[SafeDropDate] DESC, SafeDropAmount" passes; a list containing a quote, semicolon,
+            ' dash or parenthesis is rejected. The accepted text goes to the server unchanged, so
+            ' the server must recognise every name in it as a column of PosSafeDrop or the query
+            ' fails.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
                 If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
