@@ -629,9 +629,9 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     ' LikeParamSafeDropUser Function
     Friend Shared Function LikeParamSafeDropUser(ByVal strSafeDropUser As String) As SqlParameter
-        ' Wraps the value in % so it matches anywhere in the column, and escapes any % in the
-        ' value as [%] so it matches literally. For example, "50%" becomes "%50[%]%". A
-        ' Nothing argument throws a NullReferenceException from Replace.
+        ' Wraps the value in % so it matches anywhere in the column, and escapes any %, _ or
+        ' [ in the value as [%], [_] or [[] so it matches literally. For example, "50%"
+        ' becomes "%50[%]%". A Nothing argument throws a NullReferenceException from Replace.
         Return New SqlParameter With {.ParameterName = "@SafeDropUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropUser.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function ' LikeParamSafeDropUser
 
@@ -642,7 +642,8 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
     ' LikeParamSafeDropTerminal Function
     Friend Shared Function LikeParamSafeDropTerminal(ByVal strSafeDropTerminal As String) As SqlParameter
-        ' Same contains-match wrapping and % escaping as LikeParamSafeDropUser.
+        ' Same contains-match wrapping and %, _ and [ escaping as
+        ' LikeParamSafeDropUser.
         Return New SqlParameter With {.ParameterName = "@SafeDropTerminal", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropTerminal.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function ' LikeParamSafeDropTerminal
 
