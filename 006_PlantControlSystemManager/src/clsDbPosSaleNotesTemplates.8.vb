@@ -667,9 +667,9 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
     End Function
 
     Friend Shared Function LikeParamSaleNotesTemplateText(ByVal strSaleNotesTemplateText As String) As SqlParameter
-        ' The text is wrapped in % signs and each literal % is bracketed so SQL LIKE matches it as
-        ' a character, e.g. "50%" becomes "%50[%]%" and matches any text containing "50%".
-        ' strSaleNotesTemplateText must not be Nothing, or Replace throws.
+        ' The text is wrapped in % signs and each literal %, _ or [ is bracketed so SQL LIKE
+        ' matches it as a character, e.g. "50%" becomes "%50[%]%" and matches any text containing
+        ' "50%". strSaleNotesTemplateText must not be Nothing, or Replace throws.
         Return New SqlParameter() With {.ParameterName = "@SaleNotesTemplateText", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSaleNotesTemplateText.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
