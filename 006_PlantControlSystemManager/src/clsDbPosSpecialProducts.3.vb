@@ -824,8 +824,8 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 #End Region
 
     ''' <summary>
-    ''' Only letters, digits, underscores, brackets, whitespace, commas and dots pass. That
-    ''' allows "[SpecialProductQuantity] DESC, SpecialProductID" but no quotes, semicolons,
+    ''' Only column names, each with an optional ASC or DESC, pass. That allows
+    ''' "[SpecialProductQuantity] DESC, SpecialProductID" but no quotes, semicolons,
     ''' parentheses or comment marks. Nothing and "" are both rejected. Text that passes is
     ''' placed in the SQL unchanged.
     ''' </summary>
