@@ -810,9 +810,9 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 #Region " Private Shared Methods "
 
     ''' <summary>
-    ''' Accepts only letters, digits, underscores, brackets, dots, commas and whitespace, and needs
-    ''' at least one such character. "[SpecialName] DESC, [SpecialTotal]" passes; "SpecialName;"
-    ''' fails on the semicolon. Nothing becomes an empty string, so it fails the one-or-more rule.
+    ''' Accepts only column names, each with an optional ASC or DESC, and needs at least one
+    ''' name. "[SpecialName] DESC, [SpecialTotal]" passes; "SpecialName;" fails on the semicolon.
+    ''' Nothing becomes an empty string, so it fails the one-or-more rule.
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Allow only column names, brackets, dots, commas and spaces in the sort clause.
