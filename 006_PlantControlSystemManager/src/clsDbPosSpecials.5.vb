@@ -58,10 +58,10 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 
 		Try
 
-			' strOrderBy is joined into the SQL text, so it is checked first. Only word
-			' characters, square brackets, whitespace, commas and dots pass. For example,
-			' "[SpecialName] DESC, SpecialTotal" passes, while quotes, parentheses, dashes and
-			' semicolons fail.
+			' strOrderBy is joined into the SQL text, so it is checked first. Only column
+			' names, each with an optional ASC or DESC, pass. For example, "[SpecialName]
+			' DESC, SpecialTotal" passes, while quotes, parentheses, dashes and semicolons
+			' fail.
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
