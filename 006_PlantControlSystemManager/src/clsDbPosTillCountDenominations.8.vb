@@ -489,8 +489,9 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 	End Function
 
 	Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
-		' The search text is wrapped in '%' for a contains match, and literal '%' signs are
-		' escaped as "[%]". For example, "50%" becomes "%50[%]%". strName must not be Nothing.
+		' The search text is wrapped in '%' for a contains match, and literal '%', '_' and '['
+		' signs are escaped as "[%]", "[_]" and "[[]". For example, "50%" becomes "%50[%]%".
+		' strName must not be Nothing.
 		Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
 	End Function
 
