@@ -9,9 +9,9 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
     ' Check a sort order before it is placed in an ORDER BY clause
     '   Allows column names, brackets, commas, periods and spaces only
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' Nothing or an empty string leaves the rows unsorted. Any other value may hold only word
-        ' characters, whitespace, square brackets, commas and periods. "[DenominationID] DESC,
-        ' Count" passes; a quote, semicolon, hyphen or parenthesis makes the match fail.
+        ' Nothing or an empty string leaves the rows unsorted. Any other value may hold only
+        ' column names, each with an optional ASC or DESC. "[DenominationID] DESC, Count" passes;
+        ' a quote, semicolon, hyphen or parenthesis makes the match fail.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             ' Every caller calls this inside its own Try, so this ArgumentException reaches the
             ' caller as the inner exception of an ApplicationException.
