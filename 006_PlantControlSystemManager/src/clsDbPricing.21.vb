@@ -67,10 +67,9 @@ Partial Friend NotInheritable Class clsDbPricing
                 strSQL &= " WHERE " & Join(asClauses.ToArray, " AND ")
             End If
 
-            ' The sort text cannot be sent as a parameter, so it is limited to letters, digits,
-            ' underscores, brackets, whitespace, commas and dots. Quotes, semicolons, dashes and
-            ' parentheses are rejected. Callers must pass at least one column, such as
-            ' "[fldPricingName] DESC".
+            ' The sort text cannot be sent as a parameter, so it is limited to column names,
+            ' each with an optional ASC or DESC. Quotes, semicolons, dashes and parentheses are
+            ' rejected. Callers must pass at least one column, such as "[fldPricingName] DESC".
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
