@@ -24,9 +24,9 @@ Partial Friend NotInheritable Class clsDbPricing
 
 		' The sort expression is joined into the SQL text, not sent as a parameter, so it is
 		' checked against a pattern first. The pattern must match the whole string and allows only
-		' letters, digits, underscores, brackets, whitespace, commas and dots. For example,
-		' "[fldPricingName] DESC, fldPricingCode" passes, but any quote, semicolon or dash is
-		' rejected before a query is built.
+		' column names, each with an optional ASC or DESC. For example, "[fldPricingName] DESC,
+		' fldPricingCode" passes, but any quote, semicolon or dash is rejected before a query is
+		' built.
 		Try
 			'** Only field names, brackets, commas and sort directions are allowed in the sort expression
 			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
