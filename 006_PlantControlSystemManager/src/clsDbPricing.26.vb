@@ -8,10 +8,10 @@ Partial Friend NotInheritable Class clsDbPricing
     ''' NullReferenceException at Replace, so callers must pass at least an empty string.
     ''' </summary>
     Friend Shared Function LikeParamfldPricingCode(ByVal strfldPricingCode As String) As SqlClient.SqlParameter
-        ' The leading and trailing "%" make this a contains match. Each literal "%" in the input
-        ' becomes "[%]" so LIKE matches it as a character and not as a wildcard. For example,
-        ' "A%1" becomes "%A[%]1%". An empty string becomes "%%", which matches every non-null
-        ' code.
+        ' The leading and trailing "%" make this a contains match. Each literal "%", "_" or "["
+        ' in the input becomes "[%]", "[_]" or "[[]" so LIKE matches it as a character and not
+        ' as a wildcard. For example, "A%1" becomes "%A[%]1%". An empty string becomes "%%",
+        ' which matches every non-null code.
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPricingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' <summary>
@@ -22,8 +22,8 @@ Partial Friend NotInheritable Class clsDbPricing
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingName", .SqlDbType = SqlDbType.VarChar, .Value = strfldPricingName}
     End Function
     Friend Shared Function LikeParamfldPricingName(ByVal strfldPricingName As String) As SqlClient.SqlParameter
-        ' Same wildcard wrapping and "%" escaping as the code search. For example, "Grade 5%"
-        ' becomes "%Grade 5[%]%".
+        ' Same wildcard wrapping and "%", "_" and "[" escaping as the code search. For
+        ' example, "Grade 5%" becomes "%Grade 5[%]%".
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPricingName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     ''' <summary>
