@@ -635,11 +635,11 @@ Partial Friend NotInheritable Class clsDbPricingOther
 
     ' Allows only column names, brackets, commas and sort directions in a sort expression.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Allowed characters are \w (letters, including Unicode letters, digits and underscore),
-        ' whitespace, commas, square brackets and dots. For example, "[fldPricingOtherDescription]
-        ' DESC, fldPricingOtherCode" passes, while "LEN(fldSpecieCode)" fails on the parentheses
-        ' and a "--" fails on the hyphens. Nothing skips the check and an empty string matches the
-        ' pattern; both leave the rows unsorted.
+        ' Only column names, each with an optional ASC or DESC, are allowed; \w also takes
+        ' Unicode letters. For example, "[fldPricingOtherDescription] DESC, fldPricingOtherCode"
+        ' passes, while "LEN(fldSpecieCode)" fails on the parentheses and a "--" fails on the
+        ' hyphens. Nothing skips the check and an empty string matches the pattern; both leave
+        ' the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
