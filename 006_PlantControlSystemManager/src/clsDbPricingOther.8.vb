@@ -215,8 +215,8 @@ Partial Friend NotInheritable Class clsDbPricingOther
     ''' Returns a strongly typed SqlClient.SqlParameter for the field "fldPricingOtherCode" with the value wrapped in % for LIKE searches.
     ''' </summary>
     Friend Shared Function LikeParamfldPricingOtherCode(ByVal strfldPricingOtherCode As String) As SqlClient.SqlParameter
-        ' A literal percent sign is bracketed so it matches only itself, e.g. "5%" becomes
-        ' "%5[%]%".
+        ' A literal percent sign, underscore or bracket is bracketed so it matches only
+        ' itself, e.g. "5%" becomes "%5[%]%".
         Return New SqlClient.SqlParameter() With {
             .ParameterName = "@fldPricingOtherCode",
             .SqlDbType = SqlDbType.VarChar,
