@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPricingOtherData
         Try
-            ' Allows only letters, digits, underscore, brackets, dots, commas and spaces.
+            ' Allows only column names, each with an optional ASC or DESC.
             ' "[fldPricingOtherCode], fldPricingOtherMinFat DESC" passes, but anything with
             ' quotes, dashes or parentheses is refused. Nothing makes IsMatch throw. Both
             ' failures end up wrapped in ApplicationException.
