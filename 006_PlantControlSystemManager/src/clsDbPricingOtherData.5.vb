@@ -529,10 +529,10 @@ Partial Friend NotInheritable  Class clsDbPricingOtherData
 		End Function
 
 		''' <summary>
-		''' The pattern allows letters, digits, underscore, whitespace, square brackets, dots and
-		''' commas. So "[fldPricingOtherCode] ASC, fldPricingOtherPenalty DESC" passes, while any
-		''' text with quotes, semicolons, dashes or parentheses is rejected. Nothing, an empty
-		''' string and plain whitespace pass this check and leave the rows unsorted.
+		''' The pattern allows column names, each with an optional ASC or DESC. So
+		''' "[fldPricingOtherCode] ASC, fldPricingOtherPenalty DESC" passes, while any text with
+		''' quotes, semicolons, dashes or parentheses is rejected. Nothing, an empty string and
+		''' plain whitespace pass this check and leave the rows unsorted.
 		''' </summary>
 		Private Shared Function CheckPricingOtherOrderBy(ByVal strOrderBy As String) As String
 			'*	Only column names, brackets, commas, dots and sort directions are allowed in a sort expression
