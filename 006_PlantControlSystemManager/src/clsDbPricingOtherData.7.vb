@@ -564,10 +564,10 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
     ' Allows only column names, brackets, commas, dots and sort keywords in an ORDER BY list.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Allows letters, digits, underscore, whitespace, brackets, commas and dots.
-        ' "[fldPricingOtherCode], fldPricingOtherPenalty DESC" passes, while a semicolon,
-        ' quote, hyphen or parenthesis fails. Column names are not checked against the table;
-        ' an unknown one fails on the server.
+        ' Allows column names, each with an optional ASC or DESC. "[fldPricingOtherCode],
+        ' fldPricingOtherPenalty DESC" passes, while a semicolon, quote, hyphen or
+        ' parenthesis fails. Column names are not checked against the table; an unknown one
+        ' fails on the server.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
