@@ -462,8 +462,8 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 	End Function
 
 	''' <summary>
-	''' Wraps the value in % for a contains-match and escapes any % as [%]. For example, "A%B"
-	''' becomes "%A[%]B%". A Nothing code throws at Replace.
+	''' Wraps the value in % for a contains-match and escapes any %, _ or [ as [%], [_] or
+	''' [[]. For example, "A%B" becomes "%A[%]B%". A Nothing code throws at Replace.
 	''' </summary>
 	Friend Shared Function LikeParamfldPricingOtherCode(ByVal strfldPricingOtherCode As String) As SqlParameter
 		Dim spParameter As New SqlParameter
