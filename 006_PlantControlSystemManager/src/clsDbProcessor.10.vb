@@ -717,9 +717,10 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorCode"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        ' Wraps the value in % on both sides for a contains-match, and escapes any literal % as
-        ' [%] so it matches a percent sign instead of acting as a wildcard. For example, "50%"
-        ' becomes "%50[%]%". A Nothing argument throws here because Replace is called on it.
+        ' Wraps the value in % on both sides for a contains-match, and escapes any literal %, _
+        ' or [ as [%], [_] or [[] so it matches itself instead of acting as a wildcard. For
+        ' example, "50%" becomes "%50[%]%". A Nothing argument throws here because Replace is
+        ' called on it.
         prmParameter.Value = "%" & strfldProcessorCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return prmParameter
