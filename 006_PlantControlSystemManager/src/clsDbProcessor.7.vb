@@ -86,11 +86,10 @@ Partial Friend NotInheritable Class clsDbProcessor
                         ) As clsDsProcessor
         ' Same query as GetDataSet, with the caller's text appended as the ORDER BY clause.
         Try
-            ' Only letters, digits, underscores, square brackets, whitespace, commas and dots
-            ' pass, e.g. "[fldProcessorName] DESC, fldProcessorCode". Text with quotes,
-            ' semicolons, hyphens or parentheses raises ArgumentException, which comes back
-            ' wrapped in ApplicationException. The check runs before the text is joined into the
-            ' SQL.
+            ' Only column names, each with an optional ASC or DESC, pass, e.g.
+            ' "[fldProcessorName] DESC, fldProcessorCode". Text with quotes, semicolons, hyphens
+            ' or parentheses raises ArgumentException, which comes back wrapped in
+            ' ApplicationException. The check runs before the text is joined into the SQL.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
@@ -677,8 +676,8 @@ Partial Friend NotInheritable Class clsDbProcessor
                             ByVal stTransaction As SqlTransaction) As clsDtProcessor
         ' Returns every row of Processor, sorted by the caller's text.
         Try
-            ' Same sort-text rule as GetDataSetSort: word characters, brackets, whitespace, commas
-            ' and dots only.
+            ' Same sort-text rule as GetDataSetSort: column names, each with an optional ASC or
+            ' DESC.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
