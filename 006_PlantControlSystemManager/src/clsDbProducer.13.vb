@@ -127,9 +127,9 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerCode(ByVal strfldProducerCode As String) As SqlParameter
-        ' Builds a contains-search value for LIKE. A literal '%' is escaped as "[%]" so it matches
-        ' only a percent sign. For example, "10%" becomes "%10[%]%". The argument must not be
-        ' Nothing, because Replace is called on it.
+        ' Builds a contains-search value for LIKE. A literal '%', '_' or '[' is escaped as "[%]",
+        ' "[_]" or "[[]" so it matches only itself. For example, "10%" becomes "%10[%]%". The
+        ' argument must not be Nothing, because Replace is called on it.
         Return New SqlParameter With {.ParameterName = "@fldProducerCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamfldProducerName(ByVal strfldProducerName As String) As SqlParameter
