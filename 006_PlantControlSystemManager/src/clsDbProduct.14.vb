@@ -243,9 +243,9 @@ Partial Friend NotInheritable Class clsDbProduct
         Try
             ' A Nothing, empty or rejected expression throws inside the Try, so the caller gets it
             ' wrapped in an ApplicationException with the ArgumentException as InnerException. The
-            ' pattern admits only word characters, square brackets, dots, commas and whitespace.
-            ' For example, "[fldProductDescription] DESC, fldProductCode" passes, while anything
-            ' with quotes, parentheses, semicolons or hyphens is rejected.
+            ' pattern admits only column names, each with an optional ASC or DESC. For example,
+            ' "[fldProductDescription] DESC, fldProductCode" passes, while anything with quotes,
+            ' parentheses, semicolons or hyphens is rejected.
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
                 Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
             ' strOrderBy goes into the SQL text as is, so only the pattern check above controls
