@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbProduct
     ''' <remarks>Automatically generated.</remarks>
     Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal strfldProductCode As String) As clsDsProduct
         Try
-            ' Only letters, digits, underscores, brackets, whitespace, commas and dots pass.
+            ' Only column names, each with an optional ASC or DESC, pass.
             ' "[fldProductDescription] DESC, fldProductCode" is accepted, while a quote,
             ' semicolon, parenthesis or dash is rejected before any SQL is built. Nothing skips
             ' this check.
