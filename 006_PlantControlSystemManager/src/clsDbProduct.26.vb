@@ -195,13 +195,13 @@ Partial Friend NotInheritable Class clsDbProduct
         Try
             'only column names, brackets, commas and sort directions are allowed
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-                ' The check accepts only letters, digits, underscores, whitespace, brackets, dots
-                ' and commas. For example, "[fldProductDescription] DESC, fldProductCode" passes,
-                ' while "LEN(fldProductDescription)" fails on its parentheses. Nothing and an
-                ' empty string also fail, because the pattern needs at least one character. A
-                ' clause that is well formed but names an unknown column passes here and fails at
-                ' the server. The exception is raised inside the Try, so callers receive it
-                ' wrapped with the "clsDbProduct.Fill" prefix, with this message inside.
+                ' The check accepts only column names, each with an optional ASC or DESC. For
+                ' example, "[fldProductDescription] DESC, fldProductCode" passes, while
+                ' "LEN(fldProductDescription)" fails on its parentheses. Nothing and an empty
+                ' string also fail, because the pattern needs at least one character. A clause
+                ' that is well formed but names an unknown column passes here and fails at the
+                ' server. The exception is raised inside the Try, so callers receive it wrapped
+                ' with the "clsDbProduct.Fill" prefix, with this message inside.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
             End If
 
