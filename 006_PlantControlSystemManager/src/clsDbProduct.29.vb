@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
     ''' <summary>
     ''' This builds a contains-search pattern. The text is wrapped in % so it matches anywhere in
-    ''' the column, and any % in the input is bracketed so it matches a literal percent sign. For
+    ''' the column, and any %, _ or [ in the input is bracketed so it matches literally. For
     ''' example, "50%" becomes "%50[%]%".
     ''' </summary>
     Friend Shared Function LikeParamfldProductHungStyle(ByVal strfldProductHungStyle As String) As SqlParameter
@@ -329,8 +329,8 @@ Partial Friend NotInheritable Class clsDbProduct
     End Function
 
     ''' <summary>
-    ''' This builds a contains pattern for the accounting code, with any literal % bracketed. The
-    ''' argument must not be Nothing.
+    ''' This builds a contains pattern for the accounting code, with any literal %, _ or [
+    ''' bracketed. The argument must not be Nothing.
     ''' </summary>
     Friend Shared Function LikeParamfldProductAccountingCode(ByVal strfldProductAccountingCode As String) As SqlParameter
         LikeParamfldProductAccountingCode = New SqlParameter
@@ -456,8 +456,8 @@ Partial Friend NotInheritable Class clsDbProduct
     End Function
 
     ''' <summary>
-    ''' This builds a contains pattern with any literal % bracketed, and it needs a non-Nothing
-    ''' argument.
+    ''' This builds a contains pattern with any literal %, _ or [ bracketed, and it needs a
+    ''' non-Nothing argument.
     ''' </summary>
     Friend Shared Function LikeParamfldProductLevelDays2(ByVal strfldProductLevelDays2 As String) As SqlParameter
         LikeParamfldProductLevelDays2 = New SqlParameter
@@ -612,8 +612,8 @@ Partial Friend NotInheritable Class clsDbProduct
     End Function
 
     ''' <summary>
-    ''' This builds a contains pattern with any literal % bracketed. The argument must not be
-    ''' Nothing.
+    ''' This builds a contains pattern with any literal %, _ or [ bracketed. The argument
+    ''' must not be Nothing.
     ''' </summary>
     Friend Shared Function LikeParamfldProductCustCode(ByVal strfldProductCustCode As String) As SqlParameter
         LikeParamfldProductCustCode = New SqlParameter
@@ -719,8 +719,8 @@ Partial Friend NotInheritable Class clsDbProduct
     End Function
 
     ''' <summary>
-    ''' This builds a contains pattern with any literal % bracketed. The argument must not be
-    ''' Nothing.
+    ''' This builds a contains pattern with any literal %, _ or [ bracketed. The argument
+    ''' must not be Nothing.
     ''' </summary>
     Friend Shared Function LikeParamfldProductNutritionIngredients(ByVal strfldProductNutritionIngredients As String) As SqlParameter
         LikeParamfldProductNutritionIngredients = New SqlParameter
