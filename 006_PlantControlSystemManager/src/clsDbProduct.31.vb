@@ -26,13 +26,14 @@ Partial Friend NotInheritable Class clsDbProduct
 
                 Using cmDb As New SqlClient.SqlCommand(mcsSQLSelect, cnDb)
 
-                    ' The surrounding % signs make this a "contains" match. Each literal % in the
-                    ' input becomes [%], so SQL Server matches it as a character, not as a
-                    ' wildcard. For example, "10%" is sent as "%10[%]%", which finds "Pack 10%
-                    ' fat" but not "Pack 105". An empty search string becomes "%%", which matches
-                    ' every non-null value. A NULL barcode never satisfies LIKE, so those rows are
-                    ' left out even then. If the argument is Nothing, Replace throws inside the
-                    ' Try, and the caller receives the wrapped ApplicationException.
+                    ' The surrounding % signs make this a "contains" match. Each literal %, _ or [
+                    ' in the input becomes [%], [_] or [[], so SQL Server matches it as a
+                    ' character, not as a wildcard. For example, "10%" is sent as "%10[%]%", which
+                    ' finds "Pack 10% fat" but not "Pack 105". An empty search string becomes
+                    ' "%%", which matches every non-null value. A NULL barcode never satisfies
+                    ' LIKE, so those rows are left out even then. If the argument is Nothing,
+                    ' Replace throws inside the Try, and the caller receives the wrapped
+                    ' ApplicationException.
                     cmDb.Parameters.AddWithValue("@fldProductEANBarcode", "%" & strBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")
                     ' The description gets the same wrapping as the barcode, so a row with a NULL
                     ' description is also excluded. Both texts must be found for a product to be
