@@ -316,9 +316,9 @@ Partial Friend NotInheritable Class clsDbProductCategory
     End Function
 
     Friend Shared Function LikeParamfldProductCategoryDescription(ByVal strfldProductCategoryDescription As String) As SqlParameter
-        ' The text is wrapped for a LIKE "contains" search, and "%" is escaped as "[%]" so it
-        ' is matched literally: "50%" gives "%50[%]%". The argument must not be Nothing, or
-        ' Replace raises.
+        ' The text is wrapped for a LIKE "contains" search, and "%", "_" and "[" are escaped
+        ' as "[%]", "[_]" and "[[]" so they are matched literally: "50%" gives "%50[%]%". The
+        ' argument must not be Nothing, or Replace raises.
         Return New SqlParameter With {.ParameterName = "@fldProductCategoryDescription", _
                                      .SqlDbType = SqlDbType.VarChar, _
                                      .Value = "%" & strfldProductCategoryDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
