@@ -286,10 +286,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	    ''' Combines the supplied value with wildcard symbols and adds it to the specified LIKE query parameter.
 	    ''' </summary>
 	    Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-	        ' A literal '%' in the input is escaped as [%] so it is not a wildcard; e.g. "10%"
-	        ' becomes "%10[%]%". strfldProductCode must not be Nothing. The name matches the
-	        ' equality parameter, so the Delete overloads would compare with '=' and match the
-	        ' wildcard text literally.
+	        ' A literal '%', '_' or '[' in the input is escaped as [%], [_] or [[] so it is
+	        ' not a wildcard; e.g. "10%" becomes "%10[%]%". strfldProductCode must not be
+	        ' Nothing. The name matches the equality parameter, so the Delete overloads would
+	        ' compare with '=' and match the wildcard text literally.
 	        Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	    End Function
 
@@ -305,8 +305,8 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	    ''' Combines the supplied value with wildcard symbols and adds it to the specified LIKE query parameter.
 	    ''' </summary>
 	    Friend Shared Function LikeParamfldPackageCode(ByVal strfldPackageCode As String) As SqlParameter
-	        ' A literal '%' is escaped as [%]; e.g. "A%" becomes "%A[%]%". strfldPackageCode must
-	        ' not be Nothing.
+	        ' A literal '%', '_' or '[' is escaped as [%], [_] or [[]; e.g. "A%" becomes
+	        ' "%A[%]%". strfldPackageCode must not be Nothing.
 	        Return New SqlParameter() With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	    End Function
 
