@@ -793,9 +793,9 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
     ' Accepts only column names, brackets, dots, commas and spaces (ASC/DESC) in a sort clause.
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only letters, digits, underscore, square brackets, dots, whitespace
-        ' and commas. "[fldProductCode] DESC, fldPackageCode" passes, but any text containing a
-        ' semicolon, quote, dash or parenthesis is rejected before it is joined into the SQL text.
+        ' The pattern allows only column names, each with an optional ASC or DESC.
+        ' "[fldProductCode] DESC, fldPackageCode" passes, but any text containing a semicolon,
+        ' quote, dash or parenthesis is rejected before it is joined into the SQL text.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
