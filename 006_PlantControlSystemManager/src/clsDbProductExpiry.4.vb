@@ -28,9 +28,9 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			' "WHERE [a] = @a AND [b] = @b".
 			If lstWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-			' The sort text is concatenated into the SQL rather than parameterised, so only word
-			' characters, brackets, dots, commas and whitespace are let through. "[fldProductCode]
-			' DESC, fldPackageCode" passes; text with quotes, semicolons, dashes or parentheses is
+			' The sort text is concatenated into the SQL rather than parameterised, so only column
+			' names, each with an optional ASC or DESC, are let through. "[fldProductCode] DESC,
+			' fldPackageCode" passes; text with quotes, semicolons, dashes or parentheses is
 			' rejected.
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
