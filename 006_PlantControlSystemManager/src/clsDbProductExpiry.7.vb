@@ -841,11 +841,11 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 
 	''' <summary>
-	''' Checks the ORDER BY text against a character whitelist, because ORDER BY cannot be passed as
+	''' Checks the ORDER BY text against a column-list pattern, because ORDER BY cannot be passed as
 	''' a SQL parameter and this text is concatenated straight into the statement. Allowed are
-	''' letters, digits, underscore, brackets, dots, whitespace and commas. So "[fldProductCode]
-	''' ASC, fldPackageCode DESC" passes, but "fldProductCode; x" fails because ';' is outside the
-	''' set. Quotes, hyphens and parentheses are rejected the same way.
+	''' column names, each with an optional ASC or DESC. So "[fldProductCode] ASC, fldPackageCode
+	''' DESC" passes, but "fldProductCode; x" fails on the ';'. Quotes, hyphens and parentheses are
+	''' rejected the same way.
 	''' </summary>
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
 		' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
