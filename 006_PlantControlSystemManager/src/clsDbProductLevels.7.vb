@@ -513,10 +513,10 @@ Partial Friend NotInheritable Class clsDbProductLevels
   ''' <param name="strfldProductCode"> Matches data in the <b>fldProductCode</b> column.</param>
   ''' <returns>An System.Data.SqlClient.SqlParameter object pertaining to this column and formatted for use with "LIKE" searches; set to the required value</returns>
   Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlClient.SqlParameter
-    ' The code is wrapped in % for a contains match, and a literal % is escaped as [%], so "5%"
-    ' becomes "%5[%]%". The parameter has the same name as ParamfldProductCode, but the Delete
-    ' and lookup methods here build "=" comparisons, so there the padded value is compared
-    ' literally. A Nothing code throws on Replace.
+    ' The code is wrapped in % for a contains match, and a literal %, _ or [ is escaped as [%],
+    ' [_] or [[], so "5%" becomes "%5[%]%". The parameter has the same name as
+    ' ParamfldProductCode, but the Delete and lookup methods here build "=" comparisons, so
+    ' there the padded value is compared literally. A Nothing code throws on Replace.
     Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
   ''' <summary>
