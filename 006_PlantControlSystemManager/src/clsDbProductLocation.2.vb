@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     '# Only column names, brackets, commas, dots and sort keywords may be used in an ORDER BY clause
     Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
 
-        ' The pattern allows word characters, whitespace, square brackets, commas and dots, so
+        ' The pattern allows column names, each with an optional ASC or DESC, so
         ' "[fldProductLocationDescription] DESC, fldProductLocationID" passes while a ';', quote,
         ' dash or parenthesis fails. Nothing skips the check and leaves the rows unsorted. An
         ' empty string matches.
