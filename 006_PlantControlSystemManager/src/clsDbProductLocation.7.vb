@@ -12,11 +12,10 @@ Partial Friend NotInheritable Class clsDbProductLocation
     ''' <param name="strOrderBy">Comma-delimited list of columns used to order rows returned</param>
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
         ' Nothing skips the pattern test, because Regex.IsMatch throws ArgumentNullException
-        ' on a null input. The pattern allows only word characters, whitespace, square
-        ' brackets, commas and dots. So "[fldProductLocationDescription] DESC,
+        ' on a null input. The pattern allows only column names, each with an optional ASC or
+        ' DESC. So "[fldProductLocationDescription] DESC,
         ' ProductLocation.fldProductLocationID" passes, while text holding a semicolon, quote,
-        ' dash, parenthesis or "@" is rejected. ASC and DESC get through only because they are
-        ' plain words.
+        ' dash, parenthesis or "@" is rejected.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' This throw happens inside the caller's Try. The caller therefore reports it
             ' wrapped in its own retrieval ApplicationException, with this exception as the
