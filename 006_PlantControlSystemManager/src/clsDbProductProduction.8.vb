@@ -127,10 +127,10 @@ Partial Friend NotInheritable Class clsDbProductProduction
 
             ' Apply the sort
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Reached when the sort text holds anything other than letters, digits,
-                ' underscores, square brackets, whitespace, commas or periods. "[fldProductCode]
-                ' ASC, fldProductProductionMachine DESC" passes, while a semicolon, parenthesis or
-                ' quote fails. An empty string passes, and Nothing skips the check.
+                ' Reached when the sort text holds anything other than column names, each with an
+                ' optional ASC or DESC. "[fldProductCode] ASC, fldProductProductionMachine DESC"
+                ' passes, while a semicolon, parenthesis or quote fails. An empty string passes,
+                ' and Nothing skips the check.
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             ' Sort text cannot be passed as a parameter, so it is concatenated into the SQL. The
