@@ -544,8 +544,9 @@ Partial Friend NotInheritable Class clsDbProductProduction
 	End Function
 
 	''' <summary>
-	''' Wraps the value in % for a contains match and escapes % as [%] so it matches itself. For
-	''' example, "A%1" becomes "%A[%]1%". strfldProductCode must not be Nothing, or Replace throws.
+	''' Wraps the value in % for a contains match and escapes %, _ and [ as [%], [_] and [[] so
+	''' they match themselves. For example, "A%1" becomes "%A[%]1%". strfldProductCode must not
+	''' be Nothing, or Replace throws.
 	''' </summary>
 	Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
 		Return New SqlParameter() With { _
