@@ -747,11 +747,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
 
     ' Accepts only column names, brackets, dots, commas and spaces (so ASC/DESC still work)
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
-        ' The whole string must match, and it needs at least one character: letters, digits,
-        ' underscores, whitespace, square brackets, dots and commas. For example,
-        ' "[fldProductRetailLevel] DESC, ProductRetailGroup" passes, but any quote, semicolon,
-        ' parenthesis or dash is rejected. An empty string fails the match, and Nothing makes
-        ' Regex.IsMatch throw ArgumentNullException, which every caller wraps.
+        ' The whole string must match and hold at least one column name, each with an optional
+        ' ASC or DESC. For example, "[fldProductRetailLevel] DESC, ProductRetailGroup" passes,
+        ' but any quote, semicolon, parenthesis or dash is rejected. An empty string fails the
+        ' match, and Nothing makes Regex.IsMatch throw ArgumentNullException, which every
+        ' caller wraps.
         If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
