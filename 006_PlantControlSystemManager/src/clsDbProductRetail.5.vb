@@ -540,8 +540,8 @@ Partial Friend NotInheritable Class clsDbProductRetail
     ByVal stTransaction As SqlClient.SqlTransaction _
     ) As clsDtProductRetail
         ' strOrderBy is appended to the SQL text as it stands, so it is checked before the
-        ' statement is built. The pattern admits only word characters, whitespace, brackets,
-        ' commas and dots, e.g. "[fldProductRetailLevel] DESC, [ProductRetailGroup]".
+        ' statement is built. The pattern admits only column names, each with an optional
+        ' ASC or DESC, e.g. "[fldProductRetailLevel] DESC, [ProductRetailGroup]".
         Try
 
             ' Declare local variables.
