@@ -133,9 +133,9 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
         Dim Param As New System.Data.SqlClient.SqlParameter()
         Param.ParameterName = "@fldProductCode"
         Param.SqlDbType = System.Data.SqlDbType.VarChar
-        ' Builds a contains-match value for a SQL LIKE. A literal '%' is written as '[%]' so
-        ' SQL Server does not treat it as a wildcard, e.g. "10%" becomes "%10[%]%".
-        ' strfldProductCode must not be Nothing.
+        ' Builds a contains-match value for a SQL LIKE. A literal '%', '_' or '[' is written
+        ' as '[%]', '[_]' or '[[]' so SQL Server does not treat it as a wildcard, e.g. "10%"
+        ' becomes "%10[%]%". strfldProductCode must not be Nothing.
         Param.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return Param
