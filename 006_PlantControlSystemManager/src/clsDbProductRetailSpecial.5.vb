@@ -54,9 +54,9 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 		' out as ApplicationException with the original as InnerException.
 		Try
 
-			' The sort text is pasted straight into the SQL, so only letters, digits, underscores,
-			' brackets, dots, whitespace and commas pass. "[fldProductRetailSpecialStartDate]
-			' DESC, fldProductCode" is accepted, but any text with a quote, semicolon, hyphen or
+			' The sort text is pasted straight into the SQL, so only column names, each with an
+			' optional ASC or DESC, pass. "[fldProductRetailSpecialStartDate] DESC,
+			' fldProductCode" is accepted, but any text with a quote, semicolon, hyphen or
 			' parenthesis is refused. This check sits inside the Try, so its refusal comes back
 			' wrapped in the outer ApplicationException.
 			If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
