@@ -1,7 +1,7 @@
 Partial Friend NotInheritable Class clsDbProductRetailSpecial
 
     ''' <summary>
-    ''' Only word characters, whitespace, square brackets, commas and dots pass. A sort such as
+    ''' Only column names, each with an optional ASC or DESC, pass. A sort such as
     ''' "[fldProductCode], fldProductRetailSpecialPrice DESC" is accepted. Quotes, semicolons,
     ''' parentheses and dashes are rejected. Nothing skips the check and leaves the rows unsorted.
     ''' </summary>
