@@ -519,8 +519,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
 		' Null or empty text gives a term that leaves the rows unsorted.
 		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
-		' Only letters, digits, underscore, brackets, dots, whitespace and commas are allowed. For
-		' example, "[fldProductSelectionCode] DESC, fldProductSelectionIndex" passes. Text with
+		' Only column names, each with an optional ASC or DESC, are allowed. For example,
+		' "[fldProductSelectionCode] DESC, fldProductSelectionIndex" passes. Text with
 		' parentheses, quotes, semicolons or hyphens throws before any query is built.
 		If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
 			Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
