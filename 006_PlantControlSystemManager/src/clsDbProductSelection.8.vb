@@ -218,8 +218,8 @@ Partial Friend NotInheritable Class clsDbProductSelection
         Dim spParam As New SqlParameter()
         spParam.ParameterName = "@fldProductSelectionCode"
         spParam.SqlDbType = SqlDbType.VarChar
-        ' Each % is bracketed so it matches a literal percent sign, and the value is wrapped in %
-        ' for a contains match. For example, "50%" becomes "%50[%]%".
+        ' Each %, _ or [ is bracketed so it matches literally, and the value is wrapped in % for
+        ' a contains match. For example, "50%" becomes "%50[%]%".
         spParam.Value = "%" & strfldProductSelectionCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return spParam
