@@ -665,8 +665,8 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 		'Defines the datatable to return
 		Dim dtToReturn As clsDtProductSuppliers
 
-		' The pattern allows letters, digits, underscores, whitespace, brackets, commas and
-		' periods. "[ProductSuppliersOrder] DESC, [fldSupplierCode]" passes, while quotes,
+		' The pattern allows column names, each with an optional ASC or DESC.
+		' "[ProductSuppliersOrder] DESC, [fldSupplierCode]" passes, while quotes,
 		' semicolons, parentheses and dashes are refused.
 		Try
 
