@@ -99,10 +99,10 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            ' The pattern allows only word characters, whitespace, square brackets, commas and
-            ' periods. For example, "[fldProductCode] DESC, ProductSuppliersOrder" passes, but
-            ' text containing a quote, semicolon, dash or parenthesis is rejected before it
-            ' reaches the SQL.
+            ' The pattern allows only column names, each with an optional ASC or DESC. For
+            ' example, "[fldProductCode] DESC, ProductSuppliersOrder" passes, but text
+            ' containing a quote, semicolon, dash or parenthesis is rejected before it reaches
+            ' the SQL.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter has
             ' been built.
@@ -219,8 +219,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            ' Only word characters, whitespace, square brackets, commas and periods are allowed in
-            ' the sort text.
+            ' Only column names, each with an optional ASC or DESC, are allowed in the sort text.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' This is appended after the WHERE, because ORDER BY must come last in the statement.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -473,8 +472,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            ' Only word characters, whitespace, square brackets, commas and periods are allowed in
-            ' the sort text.
+            ' Only column names, each with an optional ASC or DESC, are allowed in the sort text.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY follows the optional WHERE, so it is appended last.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -585,8 +583,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            ' Only word characters, whitespace, square brackets, commas and periods are allowed in
-            ' the sort text.
+            ' Only column names, each with an optional ASC or DESC, are allowed in the sort text.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' This is appended after the WHERE, because ORDER BY must come last.
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
