@@ -39,9 +39,9 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         objParamInfo.ParameterName = "@fldSupplierCode"
         objParamInfo.SqlDbType = SqlDbType.NVarChar
         ' Wraps the value in % on both sides so the search matches the code anywhere in the
-        ' column. A literal % is escaped as [%] so it is not read as a wildcard, e.g. "50%"
-        ' becomes "%50[%]%". Nothing is not turned into DBNull here, and Replace on Nothing throws
-        ' NullReferenceException.
+        ' column. A literal %, _ or [ is escaped as [%], [_] or [[] so it is not read as a
+        ' wildcard, e.g. "50%" becomes "%50[%]%". Nothing is not turned into DBNull here, and
+        ' Replace on Nothing throws NullReferenceException.
         objParamInfo.Value = "%" & strfldSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         'END parameter Field ---------------------------------- 
         Return objParamInfo
