@@ -109,12 +109,12 @@ Partial Friend NotInheritable Class clsDbProductType
         Try
             ' only allow column names, brackets, commas and sort directions in the ORDER BY clause
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Only letters, digits, underscores, brackets, dots, commas and whitespace are
-                ' accepted. For example, "[fldProductTypeOrder] DESC,
-                ' fldProductTypeDescription" passes, but "LEN(fldProductTypeDescription)" is
-                ' rejected because of its parentheses. A null expression is checked as if it
-                ' were an empty string. The check runs before any connection is opened, and
-                ' its exception is wrapped by the general catch.
+                ' Only column names, each with an optional ASC or DESC, are accepted. For
+                ' example, "[fldProductTypeOrder] DESC, fldProductTypeDescription" passes, but
+                ' "LEN(fldProductTypeDescription)" is rejected because of its parentheses. A
+                ' null expression is checked as if it were an empty string. The check runs
+                ' before any connection is opened, and its exception is wrapped by the general
+                ' catch.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
