@@ -526,10 +526,10 @@ Partial Friend NotInheritable Class clsDbProductType
   ''' Checks that a sort expression only holds column names, brackets, commas and sort directions.
   ''' </summary>
   Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-    ' The sort text is spliced into the SQL, not passed as a parameter, so only letters, digits,
-    ' underscores, whitespace, square brackets, commas and dots get through.
-    ' "[fldProductTypeOrder] DESC, fldProductTypeID" passes, while anything with a semicolon,
-    ' hyphen, quote or parenthesis throws.
+    ' The sort text is spliced into the SQL, not passed as a parameter, so only column names,
+    ' each with an optional ASC or DESC, get through. "[fldProductTypeOrder] DESC,
+    ' fldProductTypeID" passes, while anything with a semicolon, hyphen, quote or parenthesis
+    ' throws.
     If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
