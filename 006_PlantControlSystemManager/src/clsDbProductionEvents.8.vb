@@ -698,9 +698,10 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 	''' Build a LIKE SQL Parameter for field [fldProductionEventNote].
 	''' </summary>
 	Friend Shared Function LikeParamfldProductionEventNote(ByVal strfldProductionEventNote As String) As SqlClient.SqlParameter
-		' Wrapping the text in % gives a contains-match. A literal % in the input is bracketed so
-		' LIKE treats it as text: "5%" becomes "%5[%]%". This acts as a pattern only in FillLike
-		' and FillLikeSort; the other methods compare it with =. A null note throws on Replace.
+		' Wrapping the text in % gives a contains-match. A literal %, _ or [ in the input is
+		' bracketed so LIKE treats it as text: "5%" becomes "%5[%]%". This acts as a pattern only
+		' in FillLike and FillLikeSort; the other methods compare it with =. A null note throws
+		' on Replace.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductionEventNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductionEventNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
