@@ -861,12 +861,11 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' Accepts only column names, brackets, commas and sort directions as a sort expression
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' An expression passes only when it is non-empty and made solely of letters, digits,
-        ' underscores, whitespace, square brackets, commas and dots. For example "[SaleID] DESC,
-        ' [RefundReason]" passes, while Nothing, an empty string, or anything with a quote,
-        ' semicolon, hyphen or parenthesis throws. The expression is returned unchanged and pasted
-        ' into the SQL text, so every column it names must exist in SaleProductRefunds or the
-        ' server rejects the query.
+        ' An expression passes only when it is non-empty and made solely of column names, each
+        ' with an optional ASC or DESC. For example "[SaleID] DESC, [RefundReason]" passes, while
+        ' Nothing, an empty string, or anything with a quote, semicolon, hyphen or parenthesis
+        ' throws. The expression is returned unchanged and pasted into the SQL text, so every
+        ' column it names must exist in SaleProductRefunds or the server rejects the query.
         If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
