@@ -116,11 +116,10 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
                 strCommand &= " WHERE " & Join(lstClauses.ToArray, " AND ")
             End If
             ' The ORDER BY text is the only part of the query built from caller text rather than
-            ' bound as a parameter, so it is checked instead. Only word characters, square
-            ' brackets, dots, whitespace and commas are allowed. For example, "[SaleID] DESC,
-            ' SaleProductID" passes, but "LEN(RefundReason)" or any text with a quote, hyphen or
-            ' semicolon throws before the command is created. Nothing and the empty string skip
-            ' the check.
+            ' bound as a parameter, so it is checked instead. Only column names, each with an
+            ' optional ASC or DESC, are allowed. For example, "[SaleID] DESC, SaleProductID"
+            ' passes, but "LEN(RefundReason)" or any text with a quote, hyphen or semicolon
+            ' throws before the command is created. Nothing and the empty string skip the check.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY must follow the WHERE clause. The checked text goes to the server as given,
             ' so column names in it must exist in SaleProductRefunds.
@@ -212,8 +211,8 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intSaleProductRefundID As Integer) As clsDsSaleProductRefunds
         Try
-            ' Same character rule as in GetDataSetLikeSort: word characters, brackets, dots,
-            ' whitespace and commas only. Nothing and the empty string are not checked.
+            ' Same rule as in GetDataSetLikeSort: column names, each with an optional
+            ' ASC or DESC. Nothing and the empty string are not checked.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' define the command string
             Dim strCommand As String = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
@@ -798,8 +797,8 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     ''' </remarks>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDtSaleProductRefunds
         Try
-            ' The order text is checked before the query string is built. Only word characters,
-            ' brackets, dots, whitespace and commas pass; anything else throws an
+            ' The order text is checked before the query string is built. Only column names,
+            ' each with an optional ASC or DESC, pass; anything else throws an
             ' ApplicationException through the handler below.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' define the command string
