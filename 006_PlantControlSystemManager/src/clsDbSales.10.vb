@@ -114,10 +114,10 @@ Partial Friend NotInheritable Class clsDbSales
         Try
             ' The sort text is pasted into the SQL rather than passed as a parameter, because SQL
             ' Server cannot take column names as parameters, so this pattern is the only check on
-            ' it. It allows word characters, whitespace, square brackets, commas and dots. For
-            ' example "[fldSaleDateTime] DESC, fldSaleID" passes, but any text containing a
-            ' semicolon, quote, minus sign or parenthesis is rejected. Appending "" turns Nothing
-            ' into an empty string, so IsMatch is never handed Nothing and cannot throw
+            ' it. It allows column names, each with an optional ASC or DESC. For example
+            ' "[fldSaleDateTime] DESC, fldSaleID" passes, but any text containing a semicolon,
+            ' quote, minus sign or parenthesis is rejected. Appending "" turns Nothing into an
+            ' empty string, so IsMatch is never handed Nothing and cannot throw
             ' ArgumentNullException.
             Dim cmdSql As String
 
