@@ -87,10 +87,10 @@ Partial Friend NotInheritable Class clsDbSales
             If aspWhereFields.Count > 0 Then
                 strSql = strSql & " WHERE " & Join(aspWhereFields.ToArray, " AND ")
             End If
-            ' Only word characters, square brackets, whitespace, commas and dots are allowed,
-            ' because the sort text is appended to the SQL as it stands. "[fldSaleDateTime] DESC,
-            ' fldSaleID" passes, but anything with a quote, semicolon or dash fails. An empty
-            ' expression fails the match and Nothing makes IsMatch throw, and both end up as the
+            ' Only column names, each with an optional ASC or DESC, are allowed, because the sort
+            ' text is appended to the SQL as it stands. "[fldSaleDateTime] DESC, fldSaleID"
+            ' passes, but anything with a quote, semicolon or dash fails. An empty expression
+            ' fails the match and Nothing makes IsMatch throw, and both end up as the
             ' ApplicationException from the Catch below.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
