@@ -46,9 +46,9 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 				strSQL = strSQL & " WHERE " & Join(lParts.ToArray, " AND ")
 			End If
 
-			' The sort text is appended to the SQL as is. It may contain only word characters,
-			' whitespace, square brackets, commas and dots. "[fldSaleID] DESC, fldPaymentID"
-			' passes, while an empty string or anything containing ')' or ';' is rejected.
+			' The sort text is appended to the SQL as is. It may contain only column names,
+			' each with an optional ASC or DESC. "[fldSaleID] DESC, fldPaymentID" passes,
+			' while an empty string or anything containing ')' or ';' is rejected.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
