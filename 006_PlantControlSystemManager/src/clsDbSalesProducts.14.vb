@@ -23,10 +23,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     End Function
 
     Friend Shared Function LikeParamfldSaleProductCode(ByVal strfldSaleProductCode As String) As SqlParameter
-        ' Percent signs in the input are bracketed so they match a literal percent, and the whole
-        ' value is wrapped in percent signs for a contains match, so "10%" becomes "%10[%]%".
-        ' Replace is called on the input, so Nothing is not accepted here, unlike
-        ' ParamfldSaleProductCode.
+        ' Percent signs, underscores and brackets in the input are bracketed so they match
+        ' literally, and the whole value is wrapped in percent signs for a contains match, so
+        ' "10%" becomes "%10[%]%". Replace is called on the input, so Nothing is not accepted
+        ' here, unlike ParamfldSaleProductCode.
         Return New SqlParameter() With {.ParameterName = "@fldSaleProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSaleProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
