@@ -70,9 +70,9 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             'Check order by holds only column names.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' ORDER BY cannot be bound as a parameter, so its text is checked before it is
-                ' appended. Only letters, digits, underscores, brackets, dots, commas and
-                ' whitespace are allowed. "fldSaleID DESC, [Notes]" passes; quotes, semicolons,
-                ' dashes and parentheses are rejected.
+                ' appended. Only column names, each with an optional ASC or DESC, are allowed.
+                ' "fldSaleID DESC, [Notes]" passes; quotes, semicolons, dashes and parentheses
+                ' are rejected.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             'Add order by.
@@ -312,9 +312,9 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
             'Check order by holds only column names.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' ORDER BY text cannot be bound, so only word characters, brackets, dots, commas
-                ' and whitespace are let into the statement. For example, "fldSaleProductID DESC"
-                ' is accepted.
+                ' ORDER BY text cannot be bound, so only column names, each with an optional ASC
+                ' or DESC, are let into the statement. For example, "fldSaleProductID DESC" is
+                ' accepted.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             'Add Order By.
@@ -470,8 +470,8 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Try
             'Check order by holds only column names.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Only word characters, brackets, dots, commas and whitespace pass, since the text
-                ' is written directly into the statement.
+                ' Only column names, each with an optional ASC or DESC, pass, since the text is
+                ' written directly into the statement.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             'Create SQL statement.
