@@ -81,11 +81,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
             ' Only column names, commas and sort directions are allowed in the order by clause
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The pattern accepts only letters, digits, underscore, square brackets, dots,
-                ' whitespace and commas. "[fldSaleID] DESC, fldSaleProductID" passes, but text
-                ' containing a quote, semicolon, dash or parenthesis is rejected before the query
-                ' runs. The throw is inside the Try, so callers receive it wrapped in a second
-                ' ApplicationException.
+                ' The pattern accepts only column names, each with an optional ASC or DESC.
+                ' "[fldSaleID] DESC, fldSaleProductID" passes, but text containing a quote,
+                ' semicolon, dash or parenthesis is rejected before the query runs. The throw is
+                ' inside the Try, so callers receive it wrapped in a second ApplicationException.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 
@@ -267,8 +266,8 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
             ' Only column names, commas and sort directions are allowed in the order by clause
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Only names, brackets, dots, whitespace and commas pass. The error is raised
-                ' inside the Try and reaches callers wrapped once more.
+                ' Only column names, each with an optional ASC or DESC, pass. The error is
+                ' raised inside the Try and reaches callers wrapped once more.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 
