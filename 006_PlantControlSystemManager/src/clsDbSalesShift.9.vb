@@ -376,8 +376,8 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' <param name="strfldSalesShiftNote">A value for column [fldSalesShiftNote] with data type VarChar</param>
     ''' <returns>A value for use in a SqlParameter</returns>
     Friend Shared Function LikeParamfldSalesShiftNote(ByVal strfldSalesShiftNote As String) As System.Data.SqlClient.SqlParameter
-        ' The value gets the same wrapping and '%' escaping as the computer name LIKE parameter,
-        ' and a Nothing argument throws here too.
+        ' The value gets the same wrapping and '%', '_' and '[' escaping as the computer name
+        ' LIKE parameter, and a Nothing argument throws here too.
         Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldSalesShiftNote", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldSalesShiftNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
