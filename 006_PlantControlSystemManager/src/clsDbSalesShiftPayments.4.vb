@@ -325,10 +325,10 @@ Partial Friend Class clsDbSalesShiftPayments
 
     Try
 
-      ' Only word characters, brackets, dots, commas and white space are accepted.
-      ' "[fldPaymentID], fldSalesShiftID DESC" passes, but quotes, semicolons, dashes and
-      ' parentheses are rejected. An empty string also fails, and Nothing makes IsMatch throw.
-      ' Both reach the caller wrapped in ApplicationException, not as ArgumentException.
+      ' Only column names, each with an optional ASC or DESC, are accepted. "[fldPaymentID],
+      ' fldSalesShiftID DESC" passes, but quotes, semicolons, dashes and parentheses are
+      ' rejected. An empty string also fails, and Nothing makes IsMatch throw. Both reach the
+      ' caller wrapped in ApplicationException, not as ArgumentException.
       If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
