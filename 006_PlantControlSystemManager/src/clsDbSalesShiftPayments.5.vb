@@ -656,9 +656,9 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 
     ' Allow only column names, brackets, commas, dots and sort keywords in an ORDER BY clause
     Private Shared Function ValidateSortExpression(ByVal strOrderBy As String) As String
-        ' The pattern admits only word characters, square brackets, whitespace, commas and dots.
-        ' "[fldPaymentID] DESC, fldSalesShiftID" passes; any text with a quote, semicolon, dash or
-        ' parenthesis is refused.
+        ' The pattern admits only column names, each with an optional ASC or DESC. "[fldPaymentID]
+        ' DESC, fldSalesShiftID" passes; any text with a quote, semicolon, dash or parenthesis is
+        ' refused.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
             Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so this exception reaches the caller
