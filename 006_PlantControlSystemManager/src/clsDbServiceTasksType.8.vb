@@ -410,9 +410,9 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
   End Function
 
   Friend Shared Function LikeParamfldServiceTasksTypeDescription(ByVal strfldServiceTasksTypeDescription As String) As SqlParameter
-    ' Wraps the text in '%' so the column matches any description containing it. A literal '%' is
-    ' escaped as "[%]": "50%" becomes "%50[%]%". A Nothing argument throws before a parameter is
-    ' built.
+    ' Wraps the text in '%' so the column matches any description containing it. A literal '%',
+    ' '_' or '[' is escaped as "[%]", "[_]" or "[[]": "50%" becomes "%50[%]%". A Nothing argument
+    ' throws before a parameter is built.
     Return New SqlParameter With {.ParameterName = "@fldServiceTasksTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
