@@ -1049,11 +1049,11 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDrSize
 
     ''' <summary>
     ''' The ORDER BY text cannot be passed as a SqlParameter, so it is spliced into the SQL and must
-    ''' pass this pattern first. The pattern accepts one or more word characters, brackets, dots,
-    ''' commas and spaces. "[fldSizeValue] DESC, fldSizeID" passes. Anything with a semicolon,
-    ''' quote, parenthesis or dash throws. Nothing becomes an empty string here, and empty text
-    ''' fails too because the pattern needs at least one character. Column names are not checked
-    ''' against the table, so an unknown column fails only at SQL Server.
+    ''' pass this pattern first. The pattern accepts one or more column names, each with an optional
+    ''' ASC or DESC. "[fldSizeValue] DESC, fldSizeID" passes. Anything with a semicolon, quote,
+    ''' parenthesis or dash throws. Nothing becomes an empty string here, and empty text fails too
+    ''' because the pattern needs at least one character. Column names are not checked against the
+    ''' table, so an unknown column fails only at SQL Server.
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         'Allow only column names, brackets, dots, commas, spaces and sort directions
