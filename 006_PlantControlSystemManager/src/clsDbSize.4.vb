@@ -186,11 +186,10 @@ Partial Friend NotInheritable Class clsDbSize
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, scConnection As SqlConnection) As clsDbSize.clsDtSize
         ' Nothing only if an exception is thrown, and then this value is never returned.
         Dim dtThis As clsDbSize.clsDtSize = Nothing 'Data table to be returned
-        ' The pattern admits letters, digits, underscore, whitespace, brackets, commas and dots,
-        ' e.g. "[fldSizeValue] DESC, fldSizeDescription". Quotes, semicolons, dashes and
-        ' parentheses are refused. The clause is spliced into the SQL text because column names
-        ' cannot be passed as parameters. Nothing skips the check, since AndAlso stops at the
-        ' first test.
+        ' The pattern admits column names, each with an optional ASC or DESC, e.g.
+        ' "[fldSizeValue] DESC, fldSizeDescription". Quotes, semicolons, dashes and parentheses
+        ' are refused. The clause is spliced into the SQL text because column names cannot be
+        ' passed as parameters. Nothing skips the check, since AndAlso stops at the first test.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
@@ -637,8 +636,8 @@ Partial Friend NotInheritable Class clsDbSize
         ' Assigned inside the Try, and the catches always throw, so it is set whenever Return
         ' runs.
         Dim dsThis As clsDsSize 'Data set to be returned
-        ' Nothing skips the pattern check. Any text outside the allowed characters is refused
-        ' before a command is built.
+        ' Nothing skips the pattern check. Any text other than column names, each with an
+        ' optional ASC or DESC, is refused before a command is built.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
