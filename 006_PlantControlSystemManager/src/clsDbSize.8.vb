@@ -190,10 +190,10 @@ Partial Friend NotInheritable Class clsDbSize
     End Function
 
     ''' <summary>
-    ''' Makes a contains-match pattern and escapes "%" so it is matched literally. For example,
-    ''' "10%" becomes "%10[%]%". A Nothing argument fails on Replace. The pattern only works where
-    ''' the SQL uses LIKE; Delete compares with "=", so there the pattern would be matched as
-    ''' literal text.
+    ''' Makes a contains-match pattern and escapes "%", "_" and "[" so they are matched literally.
+    ''' For example, "10%" becomes "%10[%]%". A Nothing argument fails on Replace. The pattern
+    ''' only works where the SQL uses LIKE; Delete compares with "=", so there the pattern would
+    ''' be matched as literal text.
     ''' </summary>
     Friend Shared Function LikeParamfldSizeDescription(ByVal strfldSizeDescription As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldSizeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSizeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
