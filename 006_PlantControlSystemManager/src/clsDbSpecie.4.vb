@@ -472,10 +472,10 @@ Partial Friend NotInheritable Class clsDbSpecie
 
         Try
 
-            ' strOrderBy is pasted into the SQL text, so it may only contain word characters,
-            ' square brackets, whitespace, commas and dots. "fldSpecieDescription DESC,
-            ' [fldSpecieCode]" passes. Quotes, semicolons, dashes and parentheses fail. The
-            ' exception thrown here is caught below and wrapped a second time.
+            ' strOrderBy is pasted into the SQL text, so it may only contain column names,
+            ' each with an optional ASC or DESC. "fldSpecieDescription DESC, [fldSpecieCode]"
+            ' passes. Quotes, semicolons, dashes and parentheses fail. The exception thrown
+            ' here is caught below and wrapped a second time.
             If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             '  select sql statement..
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 
             '  Complete SQL statement.
             If strWHERE.Count > 0 Then strSql &= " WHERE " & Join(strWHERE.ToArray, " AND ")
-            ' Only word characters, brackets, whitespace, commas and dots may appear.
+            ' Only column names, each with an optional ASC or DESC, may appear.
             If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
