@@ -43,10 +43,10 @@ Partial Friend NotInheritable Class clsDbSpecie
 		'  Parameters: 0
 		'===============================================================================
 		Try
-			' Only word characters, whitespace, square brackets, dots and commas pass, because the
-			' sort text is spliced into the SQL rather than sent as a parameter.
-			' "[fldSpecieDescription] DESC, fldSpecieCode" passes. Text containing a quote,
-			' semicolon, parenthesis or dash is rejected before any SQL is built.
+			' Only column names, each with an optional ASC or DESC, pass, because the sort text is
+			' spliced into the SQL rather than sent as a parameter. "[fldSpecieDescription] DESC,
+			' fldSpecieCode" passes. Text containing a quote, semicolon, parenthesis or dash is
+			' rejected before any SQL is built.
 			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
