@@ -80,9 +80,9 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Performs the same key lookup as Fill, with the checked sort expression appended
         ' after the WHERE clause.
         Try
-            ' The pattern admits only letters, digits, underscores, whitespace, square
-            ' brackets, commas and dots. "[fldGradeCode] DESC, fldSpecieCode" passes, while
-            ' quotes, parentheses, semicolons and dashes are refused.
+            ' The pattern admits only column names, each with an optional ASC or DESC.
+            ' "[fldGradeCode] DESC, fldSpecieCode" passes, while quotes, parentheses,
+            ' semicolons and dashes are refused.
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
