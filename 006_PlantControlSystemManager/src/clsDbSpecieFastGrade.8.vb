@@ -424,8 +424,8 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     '**********************************************************************
     Friend Shared Function LikeParamfldGradeCode(ByVal strfldGradeCode As String) As SqlParameter
 
-        ' Literal % is escaped and the value is wrapped for a contains match, so "ab%" becomes
-        ' "%ab[%]%".
+        ' Literal %, _ and [ are escaped and the value is wrapped for a contains match, so
+        ' "ab%" becomes "%ab[%]%".
         Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
     End Function
 
