@@ -763,9 +763,9 @@ Partial Friend NotInheritable Class clsDbStockTake
     ' Allows only column names, brackets, dots, commas, spaces and sort keywords in a sort expression.
     Private Shared Function IsValidStockTakeOrderBy(ByVal strOrderBy As String) As Boolean
         ' Returns False for Nothing before the regex runs, and an empty string fails because "+"
-        ' needs at least one character. Any run of letters, digits, underscores, brackets,
-        ' whitespace, commas and dots passes, so "[fldStockTakeDate] DESC, [fldStockTakeID]" is
-        ' accepted, while a semicolon, quote, hyphen or parenthesis makes it fail.
+        ' needs at least one character. Any list of column names, each with an optional ASC or
+        ' DESC, passes, so "[fldStockTakeDate] DESC, [fldStockTakeID]" is accepted, while a
+        ' semicolon, quote, hyphen or parenthesis makes it fail.
         Return strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
