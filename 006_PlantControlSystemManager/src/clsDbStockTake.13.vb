@@ -304,9 +304,9 @@ Partial Friend NotInheritable Class clsDbStockTake
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = strfldStockTakeProductDescription}
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductDescription(strfldStockTakeProductDescription As String) As SqlParameter
-		' The text is wrapped in % for a contains-match, and each literal % becomes [%]. For
-		' example, "50%" becomes "%50[%]%". Passing Nothing throws NullReferenceException from
-		' Replace.
+		' The text is wrapped in % for a contains-match, and each literal %, _ or [ becomes
+		' [%], [_] or [[]. For example, "50%" becomes "%50[%]%". Passing Nothing throws
+		' NullReferenceException from Replace.
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeProductPackage(strfldStockTakeProductPackage As String) As SqlParameter
