@@ -77,10 +77,10 @@ Partial Friend NotInheritable Class clsDbStockTake
 				strSql &= " WHERE " & Join(sbWhere.ToArray, " AND ")
 			End If
 
-			' Only letters, digits, underscore, whitespace, brackets, commas and dots pass, which
-			' keeps out quotes, semicolons, dashes and parentheses. For example,
-			' "[fldStockTakeDate] DESC, [fldStockTakeID]" passes and "fldStockTakeDate; --" fails.
-			' The check applies only when a sort expression is given.
+			' Only column names, each with an optional ASC or DESC, pass, which keeps out quotes,
+			' semicolons, dashes and parentheses. For example, "[fldStockTakeDate] DESC,
+			' [fldStockTakeID]" passes and "fldStockTakeDate; --" fails. The check applies only
+			' when a sort expression is given.
 			If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
