@@ -505,9 +505,9 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' strings from the beginning
     ''' </summary>
     Friend Shared Function LikeParamfldSubOperationProductCode(ByVal strfldSubOperationProductCode As String) As SqlParameter
-        ' The value gets % on both sides, so it matches anywhere in the column, and a literal % is
-        ' escaped as [%]. For example, "5%" becomes "%5[%]%". A Nothing argument throws here
-        ' instead of mapping to DBNull.
+        ' The value gets % on both sides, so it matches anywhere in the column, and a literal %, _
+        ' or [ is escaped as [%], [_] or [[]. For example, "5%" becomes "%5[%]%". A Nothing
+        ' argument throws here instead of mapping to DBNull.
         Return New SqlParameter With {.ParameterName = "@fldSubOperationProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSubOperationProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
@@ -533,8 +533,9 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ''' strings from the beginning
     ''' </summary>
     Friend Shared Function LikeParamSubOperationMachineName(ByVal strSubOperationMachineName As String) As SqlParameter
-        ' The value gets % on both sides, so it matches anywhere in the column, and a literal % is
-        ' escaped as [%]. A Nothing argument throws here instead of mapping to DBNull.
+        ' The value gets % on both sides, so it matches anywhere in the column, and a literal %, _
+        ' or [ is escaped as [%], [_] or [[]. A Nothing argument throws here instead of mapping to
+        ' DBNull.
         Return New SqlParameter With {.ParameterName = "@SubOperationMachineName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSubOperationMachineName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
