@@ -175,9 +175,10 @@ Partial Friend NotInheritable Class clsDbSupplier
   End Function
 
   Friend Shared Function LikeParamfldSupplierCode(strfldSupplierCode As String) As SqlParameter
-    ' Wraps the value in % for a contains-match and writes % as [%] so a literal percent is
-    ' matched; "5%" becomes "%5[%]%". A Nothing argument throws on Replace. Delete and the lookups
-    ' compare with "=", so there this value is matched literally, wildcards included.
+    ' Wraps the value in % for a contains-match and writes %, _ and [ as [%], [_] and [[] so each
+    ' is matched literally; "5%" becomes "%5[%]%". A Nothing argument throws on Replace. Delete
+    ' and the lookups compare with "=", so there this value is matched literally, wildcards
+    ' included.
     Return New SqlParameter() With {.ParameterName = "@fldSupplierCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
   Friend Shared Function ParamfldSupplierName(strfldSupplierName As String) As SqlParameter
