@@ -992,10 +992,10 @@ Partial Friend NotInheritable Class clsDbSupplier
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
 
         ' Nothing and the empty string both fail, because the pattern needs at least one
-        ' character. Only letters, digits, underscores, square brackets, whitespace, commas and
-        ' dots pass, so "[fldSupplierName] DESC, fldSupplierCode" is accepted while anything
-        ' holding a quote, semicolon, dash or parenthesis is rejected. The text is still pasted
-        ' into the SQL as given, so column names and keywords are not checked against the table.
+        ' character. Only column names, each with an optional ASC or DESC, pass, so
+        ' "[fldSupplierName] DESC, fldSupplierCode" is accepted while anything holding a quote,
+        ' semicolon, dash or parenthesis is rejected. The text is still pasted into the SQL as
+        ' given, so column names and keywords are not checked against the table.
         If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
