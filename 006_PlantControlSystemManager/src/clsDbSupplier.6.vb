@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     As clsDsSupplier
 
         ' The sort check runs before the SQL text is built, so a rejected clause never reaches the
-        ' server. The pattern allows word characters, brackets, whitespace, commas and dots. So
+        ' server. The pattern allows column names, each with an optional ASC or DESC. So
         ' "[fldSupplierName] DESC, fldSupplierCode" passes, while anything with a quote,
         ' semicolon, hyphen or parenthesis is refused.
         Try
@@ -1363,8 +1363,8 @@ Partial Friend NotInheritable Class clsDbSupplier
     ) _
     As clsDtSupplier
 
-        ' The sort clause is checked against the allowed characters (word characters, brackets,
-        ' whitespace, commas, dots) before it is appended. A clause such as "fldSupplierState,
+        ' The sort clause is checked against the pattern (column names, each with an optional
+        ' ASC or DESC) before it is appended. A clause such as "fldSupplierState,
         ' fldSupplierName DESC" passes.
         Try
 
