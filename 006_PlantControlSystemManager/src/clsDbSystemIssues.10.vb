@@ -6,9 +6,9 @@ Partial Class clsDbSystemIssues
 #Region "Param Functions"
 
     ''' <summary>
-    ''' Builds a "contains" match for LIKE. A literal % in the input is wrapped as [%] so it matches
-    ''' itself rather than acting as a wildcard, e.g. "50% done" becomes "%50[%] done%". Nothing as
-    ''' input throws, because Replace is called on it.
+    ''' Builds a "contains" match for LIKE. A literal %, _ or [ in the input is wrapped as [%], [_]
+    ''' or [[] so it matches itself rather than acting as a wildcard, e.g. "50% done" becomes
+    ''' "%50[%] done%". Nothing as input throws, because Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamfldSystemIssuesDescription(strfldSystemIssuesDescription As String) As System.Data.SqlClient.SqlParameter
         Return New System.Data.SqlClient.SqlParameter() With {
