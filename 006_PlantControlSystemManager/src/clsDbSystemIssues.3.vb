@@ -146,12 +146,12 @@ Partial Friend NotInheritable Class clsDbSystemIssues
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
 
-        ' Null or empty text skips the check and leaves the rows unsorted. Otherwise only letters,
-        ' digits, underscores, whitespace, square brackets, commas and dots are allowed. For
-        ' example, "[fldSystemIssuesPriority] DESC, [fldSystemIssuesID]" passes, while
-        ' anything holding a quote, semicolon, dash, parenthesis or "@" is rejected. The
-        ' result is pasted into the SQL text without parameters, so widening this pattern
-        ' widens what callers can put into the statement.
+        ' Null or empty text skips the check and leaves the rows unsorted. Otherwise only column
+        ' names, each with an optional ASC or DESC, are allowed. For example,
+        ' "[fldSystemIssuesPriority] DESC, [fldSystemIssuesID]" passes, while anything holding a
+        ' quote, semicolon, dash, parenthesis or "@" is rejected. The result is pasted into the
+        ' SQL text without parameters, so widening this pattern widens what callers can put into
+        ' the statement.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
             Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
 
