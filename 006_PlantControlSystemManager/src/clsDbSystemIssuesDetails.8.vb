@@ -607,10 +607,10 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
         aspParam.ParameterName = "@fldSystemIssuesDetailsComments"
 
         aspParam.SqlDbType = System.Data.SqlDbType.VarChar
-        ' The value is wrapped in % on both sides for a contains-match, and any % in the input
-        ' is bracketed so it is matched literally. For example 50% becomes %50[%]%, which
-        ' finds comments containing "50%". The input must not be Nothing, because Replace is
-        ' called on it.
+        ' The value is wrapped in % on both sides for a contains-match, and any %, _ or [ in
+        ' the input is bracketed so it is matched literally. For example 50% becomes %50[%]%,
+        ' which finds comments containing "50%". The input must not be Nothing, because
+        ' Replace is called on it.
         aspParam.Value = "%" + strfldSystemIssuesDetailsComments.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
 
         Return aspParam
