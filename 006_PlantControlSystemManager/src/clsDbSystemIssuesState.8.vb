@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       Next
       ' With no parameters no WHERE clause is added and all rows are returned.
       If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
-      ' Only word characters, brackets, whitespace, commas and dots may appear. For example,
+      ' Only column names, each with an optional ASC or DESC, may appear. For example,
       ' "[fldSystemIssuesStateDescription] DESC, fldSystemIssuesStateID" passes, while a quote,
       ' semicolon or dash is rejected. The text goes into the SQL as written, so it must name
       ' columns the SELECT returns.
