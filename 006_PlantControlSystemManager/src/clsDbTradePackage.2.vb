@@ -295,10 +295,10 @@ Partial Friend NotInheritable Class clsDbTradePackage
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtTradePackage
         Try
-            ' The clause is pasted into the SQL, so it may contain only letters, digits,
-            ' underscores, brackets, whitespace, commas and dots. "[fldTradePackageDescription]
-            ' DESC, fldTradePackageCode" passes. Any quote, semicolon, parenthesis or dash causes
-            ' a throw before the connection opens.
+            ' The clause is pasted into the SQL, so it may contain only column names, each with
+            ' an optional ASC or DESC. "[fldTradePackageDescription] DESC, fldTradePackageCode"
+            ' passes. Any quote, semicolon, parenthesis or dash causes a throw before the
+            ' connection opens.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' Column names in the clause must match the bracketed names in this SELECT or the
             ' table behind it.
