@@ -769,10 +769,10 @@ Partial Friend NotInheritable Class clsDbTradePackage
 
         ''' <summary>
         ''' ORDER BY cannot take a parameter, so the caller's sort text is spliced into the SQL and
-        ''' is checked first. Only letters, digits, underscore, square brackets, dot, whitespace and
-        ''' comma pass. "[fldTradePackageDescription] DESC, fldTradePackageCode" is accepted;
-        ''' quotes, semicolons, hyphens and parentheses make it throw. Nothing or an empty string
-        ''' leaves the rows unsorted.
+        ''' is checked first. Only column names, each with an optional ASC or DESC, pass.
+        ''' "[fldTradePackageDescription] DESC, fldTradePackageCode" is accepted; quotes,
+        ''' semicolons, hyphens and parentheses make it throw. Nothing or an empty string leaves the
+        ''' rows unsorted.
         ''' </summary>
         Private Shared Function SafeTradePackageOrderBy(ByVal strOrderBy As String) As String
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
