@@ -304,10 +304,10 @@ Partial Friend NotInheritable Class clsDbTradePackage
         Dim dtTradePackage As clsDtTradePackage
 
         Try
-            ' strOrderBy is placed straight into the SQL text, so only letters, digits,
-            ' underscore, brackets, whitespace, commas and dots are accepted.
-            ' "[fldTradePackageDescription] DESC, fldTradePackageCode" passes, while any text with
-            ' a quote, semicolon, hyphen or parenthesis is rejected.
+            ' strOrderBy is placed straight into the SQL text, so only column names, each with an
+            ' optional ASC or DESC, are accepted. "[fldTradePackageDescription] DESC,
+            ' fldTradePackageCode" passes, while any text with a quote, semicolon, hyphen or
+            ' parenthesis is rejected.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw is inside the Try, so the caller receives it as the InnerException of
                 ' an ApplicationException. A Nothing strOrderBy makes Regex.IsMatch throw
