@@ -267,8 +267,9 @@ Partial Friend NotInheritable Class clsDbTradePackage
     End Function
 
     ''' <summary>
-    ''' Wraps the value for a contains match and escapes '%' as [%] so it matches literally: "50%"
-    ''' becomes "%50[%]%". The argument must not be Nothing, because Replace is called on it.
+    ''' Wraps the value for a contains match and escapes '%', '_' and '[' as [%], [_] and [[] so
+    ''' they match literally: "50%" becomes "%50[%]%". The argument must not be Nothing, because
+    ''' Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamfldTradePackageCode(ByVal strfldTradePackageCode As String) As SqlClient.SqlParameter
 
