@@ -118,8 +118,9 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldProductCode}
     End Function
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-        ' Wraps the value for a contains match and escapes literal percent signs, so "12%"
-        ' becomes "%12[%]%". The argument must not be Nothing, since Replace is called on it.
+        ' Wraps the value for a contains match and escapes literal percent signs, underscores
+        ' and brackets, so "12%" becomes "%12[%]%". The argument must not be Nothing, since
+        ' Replace is called on it.
         Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
