@@ -226,8 +226,8 @@ Partial Friend NotInheritable Class clsDbTransactionPC
     Return New SqlParameter() With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = strfldTransactionPC}
   End Function
   Friend Shared Function LikeParamfldTransactionPC(ByVal strfldTransactionPC As String) As SqlParameter
-    ' Wraps the value for a contains match and escapes '%' so it matches literally: "A%1" becomes
-    ' "%A[%]1%".
+    ' Wraps the value for a contains match and escapes '%', '_' and '[' so they match literally:
+    ' "A%1" becomes "%A[%]1%".
     Return New SqlParameter() With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
   Friend Shared Function ParamfldTransactionPCName(ByVal strfldTransactionPCName As String) As SqlParameter
