@@ -810,8 +810,8 @@ Partial Friend NotInheritable Class clsDbTransactionState
     ''' Checks that an ORDER BY list holds only column names, brackets, commas, dots and sort keywords
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
-        ' Allows only letters, digits, underscore, square brackets, whitespace, commas and dots;
-        ' any other character, such as ';', a quote, '-' or a parenthesis, throws. For example,
+        ' Allows only column names, each with an optional ASC or DESC; any other character, such
+        ' as ';', a quote, '-' or a parenthesis, throws. For example,
         ' "[fldTransactionStateDescription] DESC, fldTransactionStateID" passes, and
         ' "fldTransactionStateID; SELECT 1" fails on the ';'. Column names are not checked here,
         ' so an unknown column fails at the server instead.
