@@ -296,8 +296,8 @@ Partial Friend NotInheritable Class clsDbTransactionState
   ''' <param name="strfldTransactionStateDescription">Field "fldTransactionStateDescription" - Item(s) will be searched for LIKE match: Parameter value.</param>
   ''' <returns>Returns an initialized SqlParameter.</returns>
   Friend Shared Function LikeParamfldTransactionStateDescription(ByVal strfldTransactionStateDescription As String) As System.Data.SqlClient.SqlParameter
-    ' A literal percent sign is bracketed so it is not treated as a wildcard. For example, "50%"
-    ' becomes "%50[%]%". A Nothing argument throws at Replace.
+    ' A literal percent sign, underscore or bracket is bracketed so it is not treated as a
+    ' wildcard. For example, "50%" becomes "%50[%]%". A Nothing argument throws at Replace.
     Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldTransactionStateDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionStateDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
