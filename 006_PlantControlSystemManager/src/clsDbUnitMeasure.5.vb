@@ -17,12 +17,11 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
                                             ByVal scConnection As SqlConnection,
                                             ByVal stTransaction As SqlTransaction) As clsDtUnitMeasure
         Try
-            ' The pattern admits only word characters, square brackets, dots, commas and spaces.
-            ' So "[fldUnitMeasureActive] DESC, fldUnitMeasure" passes, and text containing quotes,
+            ' The pattern admits only column names, each with an optional ASC or DESC. So
+            ' "[fldUnitMeasureActive] DESC, fldUnitMeasure" passes, and text containing quotes,
             ' semicolons, parentheses or dashes is rejected before it reaches the SQL. An empty
-            ' string passes and leaves the rows unsorted. A Nothing
-            ' argument makes Regex.IsMatch throw, and the general catch below wraps that
-            ' exception.
+            ' string passes and leaves the rows unsorted. A Nothing argument makes Regex.IsMatch
+            ' throw, and the general catch below wraps that exception.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so callers receive it as the InnerException of
                 ' the ApplicationException built in the general catch, not as the outer exception.
