@@ -920,8 +920,8 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
     ''' <param name="strfldUnitMeasure">Requried. Field values to be used as filter.</param>
     '''===================================================================================
     Friend Shared Function LikeParamfldUnitMeasure(ByVal strfldUnitMeasure As String) As SqlParameter
-        ' The value is wrapped in "%" on both sides for a contains-match. Each "%" in the input is
-        ' bracketed so it matches a literal percent sign: "10%" becomes "%10[%]%". Replace is
+        ' The value is wrapped in "%" on both sides for a contains-match. Each "%", "_" or "[" in
+        ' the input is bracketed so it matches literally: "10%" becomes "%10[%]%". Replace is
         ' called on the argument, so Nothing raises NullReferenceException.
         Return New SqlParameter() With {.ParameterName = "@fldUnitMeasure", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldUnitMeasure.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
