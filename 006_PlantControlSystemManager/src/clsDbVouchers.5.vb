@@ -14,9 +14,9 @@ Partial Friend NotInheritable Class clsDbVouchers
         Try
 
             ' ORDER BY text cannot be sent as a parameter, so it is joined into the SQL and
-            ' limited to word characters, brackets, dots, commas and whitespace. For example,
-            ' "[Number] DESC, [DateIssued]" passes, while anything containing ';', quotes or '-'
-            ' is rejected before a connection is opened.
+            ' limited to column names, each with an optional ASC or DESC. For example, "[Number]
+            ' DESC, [DateIssued]" passes, while anything containing ';', quotes or '-' is
+            ' rejected before a connection is opened.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             Dim strSELECT As String
