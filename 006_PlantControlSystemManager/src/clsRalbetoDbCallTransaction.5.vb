@@ -97,10 +97,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
         Try
 
-            ' Only word characters, whitespace, square brackets, commas and dots pass. So
-            ' "[CallDate] DESC, [CallOrder]" is accepted, while quotes, semicolons, dashes and
-            ' parentheses are rejected. Nothing checks that the words name real columns, so an
-            ' unknown name fails at SQL Server.
+            ' Only column names, each with an optional ASC or DESC, pass. So "[CallDate] DESC,
+            ' [CallOrder]" is accepted, while quotes, semicolons, dashes and parentheses are
+            ' rejected. Nothing checks that the words name real columns, so an unknown name
+            ' fails at SQL Server.
             If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw sits inside the Try, so callers receive it wrapped again by the
                 ' general Catch, with the method prefix placed before this message.
