@@ -264,9 +264,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
   End Function
 
   ''' <summary>
-  ''' For LIKE-style matching, the note is wrapped in % wildcards and literal percent signs are
-  ''' bracketed, e.g. "50% off" becomes "%50[%] off%". strCallNote must not be Nothing, because
-  ''' Replace is called on it.
+  ''' For LIKE-style matching, the note is wrapped in % wildcards and literal percent signs,
+  ''' underscores and brackets are bracketed, e.g. "50% off" becomes "%50[%] off%". strCallNote
+  ''' must not be Nothing, because Replace is called on it.
   ''' </summary>
   Friend Shared Function LikeParamCallNote(ByVal strCallNote As String) As SqlParameter
     Return New SqlParameter() With { _
