@@ -343,8 +343,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 
         aspParam.ParameterName = "@Identifier"
         aspParam.SqlDbType = SqlDbType.NVarChar
-        ' This wraps the value for a contains search and escapes a literal % as [%] for SQL Server
-        ' LIKE, so "10%" becomes "%10[%]%". strIdentifier must not be Nothing.
+        ' This wraps the value for a contains search and escapes a literal %, _ or [ as [%], [_]
+        ' or [[] for SQL Server LIKE, so "10%" becomes "%10[%]%". strIdentifier must not be
+        ' Nothing.
         aspParam.Value = "%" & strIdentifier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return aspParam
@@ -367,8 +368,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 
         aspParam.ParameterName = "@Disposition"
         aspParam.SqlDbType = SqlDbType.VarChar
-        ' This has the same contains wrapping and % escaping as LikeParamIdentifier, so "5%"
-        ' becomes "%5[%]%". strDisposition must not be Nothing.
+        ' This has the same contains wrapping and %, _ and [ escaping as
+        ' LikeParamIdentifier, so "5%" becomes "%5[%]%". strDisposition must not be Nothing.
         aspParam.Value = "%" & strDisposition.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return aspParam
