@@ -33,12 +33,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim listWhere As New List(Of String)
 
         Try
-            ' strOrderBy is pasted into the SQL text, not sent as a parameter, so only letters,
-            ' digits, underscore, whitespace, square brackets, dots and commas are let through.
-            ' "CompanyName DESC, [CompanyID]" passes, while anything with a quote, semicolon, dash
-            ' or parenthesis is rejected. An empty string fails because the pattern needs at least
-            ' one character, and Nothing makes Regex.IsMatch throw ArgumentNullException, which is
-            ' also wrapped below.
+            ' strOrderBy is pasted into the SQL text, not sent as a parameter, so only column
+            ' names, each with an optional ASC or DESC, are let through. "CompanyName DESC,
+            ' [CompanyID]" passes, while anything with a quote, semicolon, dash or parenthesis is
+            ' rejected. An empty string fails because the pattern needs at least one character,
+            ' and Nothing makes Regex.IsMatch throw ArgumentNullException, which is also wrapped
+            ' below.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This is thrown inside the Try, so the general Catch wraps it again. The caller
                 ' sees "clsRalbetoDbCompany.GetDataTable: Error retrieving data from table "Company":
