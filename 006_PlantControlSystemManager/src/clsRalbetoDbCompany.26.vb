@@ -331,9 +331,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyName(ByVal strCompanyName As String) As SqlParameter
 
-        ' Wraps the text in % signs for a contains match and escapes % as [%], so a literal
-        ' percent sign is matched. For example, "50%" becomes "%50[%]%". A Nothing argument throws
-        ' at Replace. It uses the same parameter name as ParamCompanyName.
+        ' Wraps the text in % signs for a contains match and escapes %, _ and [ as [%], [_] and
+        ' [[], so each is matched literally. For example, "50%" becomes "%50[%]%". A Nothing
+        ' argument throws at Replace. It uses the same parameter name as ParamCompanyName.
         Return New SqlParameter With {.ParameterName = "@CompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
