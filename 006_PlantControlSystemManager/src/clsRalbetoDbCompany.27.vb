@@ -40,9 +40,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyStandingOrderNo"
             .SqlDbType = SqlDbType.VarChar
-            ' The value is wrapped in % on both sides, and each literal % is bracketed so it
-            ' matches itself rather than any run of characters. For example, "10%" becomes
-            ' "%10[%]%", and an empty string becomes "%%", which matches every non-NULL value.
+            ' The value is wrapped in % on both sides, and each literal %, _ or [ is bracketed
+            ' so it matches itself rather than any run of characters. For example, "10%"
+            ' becomes "%10[%]%", and an empty string becomes "%%", which matches every
+            ' non-NULL value.
             .Value = "%" & strCompanyStandingOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         End With
 
