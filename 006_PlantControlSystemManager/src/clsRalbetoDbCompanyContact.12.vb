@@ -63,10 +63,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 			' Only allow column names, brackets, dots, commas and sort directions in the sort order
 			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-				' The pattern admits only letters, digits, underscores, brackets, dots, commas and
-				' whitespace. "[CompanyContactLastName] DESC, CompanyContactFirstName" passes, but
-				' anything holding a quote, semicolon, dash or parenthesis is rejected before it
-				' reaches the SQL text.
+				' The pattern admits only column names, each with an optional ASC or DESC.
+				' "[CompanyContactLastName] DESC, CompanyContactFirstName" passes, but anything
+				' holding a quote, semicolon, dash or parenthesis is rejected before it reaches
+				' the SQL text.
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
