@@ -15,9 +15,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
            ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDsCompanyType
         Try
-            ' Only letters, digits, underscore, whitespace, square brackets, commas and periods
-            ' pass. "[CompanyTypeDesc] DESC, [CompanyTypeID]" is accepted; any text with a quote,
-            ' semicolon, dash or parenthesis is rejected here.
+            ' Only column names, each with an optional ASC or DESC, pass. "[CompanyTypeDesc]
+            ' DESC, [CompanyTypeID]" is accepted; any text with a quote, semicolon, dash or
+            ' parenthesis is rejected here.
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
