@@ -209,8 +209,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 		Return New SqlParameter With {.ParameterName = "@CompanyTypeDesc", .SqlDbType = SqlDbType.VarChar, .Value = strCompanyTypeDesc}
 	End Function
 	Friend Shared Function LikeParamCompanyTypeDesc(ByVal strCompanyTypeDesc As String) As SqlParameter
-		' A literal % is bracketed so it matches itself: "50%" becomes "%50[%]%", which matches
-		' any description containing "50%".
+		' A literal %, _ or [ is bracketed so it matches itself: "50%" becomes "%50[%]%", which
+		' matches any description containing "50%".
 		Return New SqlParameter With {.ParameterName = "@CompanyTypeDesc", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyTypeDesc.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 	Friend Shared Function ParamCompanyTypeInactive(ByVal blnCompanyTypeInactive As Boolean) As SqlParameter
