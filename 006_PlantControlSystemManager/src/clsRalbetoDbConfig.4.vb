@@ -118,9 +118,9 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
             'Only column names, brackets, commas and sort keywords are allowed in the sort clause
             If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' The pattern allows only letters, digits, underscore, whitespace, brackets,
-                ' commas and dots. So "[fldConfigKey] DESC, fldConfigValue" passes, while
-                ' anything containing a quote, semicolon, parenthesis or dash is refused.
+                ' The pattern allows only column names, each with an optional ASC or DESC.
+                ' So "[fldConfigKey] DESC, fldConfigValue" passes, while anything containing
+                ' a quote, semicolon, parenthesis or dash is refused.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
