@@ -916,10 +916,9 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     ' Only column names, brackets, commas, dots and sort keywords are allowed in an ORDER BY clause.
     Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
         ' Nothing and an empty string both pass, since the pattern also matches zero characters,
-        ' and leave the rows unsorted. Any character other than word characters, whitespace,
-        ' square brackets, commas and dots fails the match, so a semicolon, quote, hyphen or
-        ' parenthesis throws before any SQL is sent. For example "[fldConfigKey] DESC,
-        ' fldConfigValue" passes.
+        ' and leave the rows unsorted. Anything other than column names, each with an optional
+        ' ASC or DESC, fails the match, so a semicolon, quote, hyphen or parenthesis throws
+        ' before any SQL is sent. For example "[fldConfigKey] DESC, fldConfigValue" passes.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
