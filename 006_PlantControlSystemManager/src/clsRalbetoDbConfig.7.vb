@@ -583,8 +583,9 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
     End Function
 
     Friend Shared Function LikeParamfldConfigKey(ByVal strfldConfigKey As String) As SqlParameter
-        ' Each literal "%" is bracketed so it matches a percent sign rather than acting as a
-        ' wildcard. The value is then wrapped for a contains-match, so "10%" becomes "%10[%]%".
+        ' Each literal "%", "_" or "[" is bracketed so it matches itself rather than acting as
+        ' a wildcard. The value is then wrapped for a contains-match, so "10%" becomes
+        ' "%10[%]%".
         Return New SqlParameter With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
