@@ -1182,11 +1182,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         ' instead. Callers then raise their usual "Invalid sort expression" error rather than
         ' an ArgumentNullException.
         If strOrderBy Is Nothing Then Return False
-        ' The pattern accepts one or more word characters, square brackets, dots, whitespace
-        ' and commas, and nothing else. For example, "[CreditID] DESC, [ProductID]" passes,
-        ' while "CreditID;", "CreditID-1" and anything holding quotes, parentheses or "@"
-        ' fail. An empty string fails because "+" needs at least one character. \w follows
-        ' .NET rules, so it also takes Unicode letters, digits and the underscore.
+        ' The pattern accepts one or more column names, each with an optional ASC or DESC,
+        ' and nothing else. For example, "[CreditID] DESC, [ProductID]" passes, while
+        ' "CreditID;", "CreditID-1" and anything holding quotes, parentheses or "@" fail. An
+        ' empty string fails because "+" needs at least one character. \w follows .NET
+        ' rules, so it also takes Unicode letters, digits and the underscore.
         Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
     End Function
 
