@@ -973,9 +973,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
             Return "(SELECT NULL)"
         End If
 
-        ' The pattern allows letters, digits, underscore, whitespace, brackets, dots and commas,
-        ' and nothing else. "[ProductID] DESC, CreditLineID" passes. Anything with a semicolon,
-        ' quote, hyphen or parenthesis, such as "ProductID; DELETE", fails.
+        ' The pattern allows column names, each with an optional ASC or DESC, and nothing else.
+        ' "[ProductID] DESC, CreditLineID" passes. Anything with a semicolon, quote, hyphen or
+        ' parenthesis, such as "ProductID; DELETE", fails.
         If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
