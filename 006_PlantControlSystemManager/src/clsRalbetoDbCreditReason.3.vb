@@ -17,11 +17,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
       ) As clsRalbetoDtCreditReason
 
     Try
-      ' Only letters, digits, underscore, whitespace, square brackets, commas and dots pass.
-      ' strOrderBy is pasted into the SQL text because column names cannot be sent as parameters.
-      ' For example "[CreditReasonDescription] DESC, CreditReasonID" passes, but anything with a
-      ' quote, semicolon, parenthesis or dash is rejected. Nothing makes IsMatch throw. Both
-      ' cases end up wrapped by the catch below.
+      ' Only column names, each with an optional ASC or DESC, pass. strOrderBy is pasted into the
+      ' SQL text because column names cannot be sent as parameters. For example
+      ' "[CreditReasonDescription] DESC, CreditReasonID" passes, but anything with a quote,
+      ' semicolon, parenthesis or dash is rejected. Nothing makes IsMatch throw. Both cases end
+      ' up wrapped by the catch below.
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
       Dim strSQL As String =
