@@ -1020,11 +1020,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 #End Region
 
     ''' <summary>
-    ''' The check limits only which characters may appear: letters, digits, underscore, square
-    ''' brackets, dots, commas and whitespace. It does not confirm that the names are real columns,
-    ''' so an unknown column still fails on the server. Semicolons, quotes, hyphens and parentheses
-    ''' are refused. Example: "[CreditReasonDescription] DESC, CreditReasonID" passes;
-    ''' "CreditReasonID;" throws.
+    ''' The check limits the text to column names, each with an optional ASC or DESC. It does not
+    ''' confirm that the names are real columns, so an unknown column still fails on the server.
+    ''' Semicolons, quotes, hyphens and parentheses are refused. Example:
+    ''' "[CreditReasonDescription] DESC, CreditReasonID" passes; "CreditReasonID;" throws.
     ''' </summary>
     Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
 
