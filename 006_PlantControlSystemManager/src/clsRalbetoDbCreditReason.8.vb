@@ -318,8 +318,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
         Dim spParam As New SqlClient.SqlParameter
         spParam.ParameterName = "@CreditReasonDescription"
         spParam.SqlDbType = SqlDbType.VarChar
-        ' Wraps the text in % for a contains match and escapes any '%' in the text so it
-        ' matches a literal percent. For example, "50%" becomes "%50[%]%". Nothing here throws
+        ' Wraps the text in % for a contains match and escapes any '%', '_' or '[' in the text
+        ' so it matches literally. For example, "50%" becomes "%50[%]%". Nothing here throws
         ' from Replace. The Delete methods build "=" conditions, so this value acts as a
         ' pattern only in SQL that uses LIKE.
         spParam.Value = "%" & strCreditReasonDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
