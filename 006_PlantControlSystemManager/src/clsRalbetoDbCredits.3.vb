@@ -388,10 +388,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     Friend Shared Function GetDataTableSort(strOrderBy As String) As clsRalbetoDtCredits
         Dim dtCredits As clsRalbetoDtCredits
         Try
-            ' Allowed characters are letters, digits, underscore, whitespace, commas, square
-            ' brackets and dots. For example, "[RequestedDate] DESC, CreditID" passes, while
-            ' parentheses, quotes, semicolons and hyphens are rejected. Nothing is checked as
-            ' an empty string.
+            ' Only column names, each with an optional ASC or DESC, are allowed. For
+            ' example, "[RequestedDate] DESC, CreditID" passes, while parentheses, quotes,
+            ' semicolons and hyphens are rejected. Nothing is checked as an empty string.
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
