@@ -29,10 +29,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Allow only column names and sort keywords in the order by clause.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so the general handler below wraps it and callers
-                ' see it as the InnerException. The pattern allows only word characters, brackets,
-                ' whitespace, commas and dots. For example, "[RequestedDate] DESC, CreditID"
-                ' passes, while "CreditID-1" or anything with quotes, parentheses or semicolons
-                ' fails.
+                ' see it as the InnerException. The pattern allows only column names, each with an
+                ' optional ASC or DESC. For example, "[RequestedDate] DESC, CreditID" passes,
+                ' while "CreditID-1" or anything with quotes, parentheses or semicolons fails.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
             End If
 
