@@ -703,8 +703,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
 
         sprmParam.ParameterName = "@CustomerReference"
         sprmParam.SqlDbType = SqlDbType.VarChar
-        ' The text is wrapped in % wildcards, and each literal % is bracketed so it matches
-        ' only a percent sign: "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
+        ' The text is wrapped in % wildcards, and each literal %, _ or [ is bracketed so it
+        ' matches only itself: "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
         sprmParam.Value = "%" & strCustomerReference.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return sprmParam
