@@ -84,8 +84,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 aspWhere.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
             Next
             If aspWhere.Count > 0 Then strSql &= " WHERE " & Join(aspWhere.ToArray, " AND ")
-            ' The pattern allows only word characters, square brackets, whitespace, commas and
-            ' dots. Text such as "[CyhperType] DESC" or "Cypher.CyhperType ASC" passes, while
+            ' The pattern allows only column names, each with an optional ASC or DESC. Text
+            ' such as "[CyhperType] DESC" or "Cypher.CyhperType ASC" passes, while
             ' parentheses, quotes, semicolons and dashes are refused. A Nothing value makes
             ' IsMatch throw, and that error is wrapped below.
             If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
