@@ -355,7 +355,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     End Function
 
     Friend Shared Function LikeParamCyhperType(ByVal strCyhperType As String) As SqlParameter
-        ' Each % in the input is bracketed so it matches a literal percent. The value is wrapped
+        ' Each %, _ or [ in the input is bracketed so it matches literally. The value is wrapped
         ' for a contains-match, so "A%B" becomes "%A[%]B%".
         Return New SqlParameter With {.ParameterName = "@CyhperType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCyhperType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
