@@ -837,10 +837,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
         Dim dtTable As clsRalbetoDtCypher
 
         Try
-            ' The sort text is joined into the SQL as it stands, so only word characters,
-            ' square brackets, whitespace, commas and dots are let through. "[CyhperType]
-            ' DESC" passes; text with a quote, semicolon or dash is rejected. Null or empty
-            ' text skips the check.
+            ' The sort text is joined into the SQL as it stands, so only column names, each
+            ' with an optional ASC or DESC, are let through. "[CyhperType] DESC" passes;
+            ' text with a quote, semicolon or dash is rejected. Null or empty text skips
+            ' the check.
             If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
                Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
