@@ -342,9 +342,9 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     End Function
 
     ''' <summary>
-    ''' Builds a contains-match pattern for LIKE. Percent signs in the input are bracketed so they
-    ''' match a literal percent. For example, "10%" becomes "%10[%]%". The argument must not be
-    ''' Nothing, because Replace is called on it.
+    ''' Builds a contains-match pattern for LIKE. Percent signs, underscores and brackets in the
+    ''' input are bracketed so they match literally. For example, "10%" becomes "%10[%]%". The
+    ''' argument must not be Nothing, because Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamDeliveryAcceptPerson(ByVal strDeliveryAcceptPerson As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@DeliveryAcceptPerson", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strDeliveryAcceptPerson.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
