@@ -60,9 +60,9 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 strbSQL.Append(" WHERE " & Join(lstrWHERE.ToArray, " AND "))
             End If
             ' ORDER BY cannot be sent as a parameter, so it is pasted into the SQL text. This
-            ' pattern limits it to word characters, whitespace, brackets, commas and dots.
-            ' "[OrderID] DESC, [DeliveryID]" passes. Quotes, semicolons, dashes and parentheses
-            ' fail, and so does an empty string. The check runs before any connection is opened.
+            ' pattern limits it to column names, each with an optional ASC or DESC. "[OrderID]
+            ' DESC, [DeliveryID]" passes. Quotes, semicolons, dashes and parentheses fail, and
+            ' so does an empty string. The check runs before any connection is opened.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
