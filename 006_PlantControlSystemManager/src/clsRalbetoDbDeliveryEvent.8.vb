@@ -436,7 +436,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Dim dtOutput As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Try
-            ' Allows only word characters, whitespace, square brackets, commas and dots, e.g.
+            ' Allows only column names, each with an optional ASC or DESC, e.g.
             ' "[PaymentAmount] DESC, [DeliveryID]". Quotes, semicolons, parentheses and dashes
             ' are rejected before the text reaches the query.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
