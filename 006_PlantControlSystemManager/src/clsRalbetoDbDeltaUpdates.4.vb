@@ -633,11 +633,11 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
 #End Region
 
     ''' <summary>
-    ''' Checks text that is concatenated straight into the ORDER BY clause. Only letters, digits,
-    ''' underscore, square brackets, dots, commas and whitespace pass, so "[Operation] DESC,
-    ''' [DeltaID]" is accepted while anything with a semicolon, quote, hyphen or parenthesis throws.
-    ''' Nothing skips the check, and an empty string also passes because the pattern allows zero
-    ''' characters; both leave the rows unsorted.
+    ''' Checks text that is concatenated straight into the ORDER BY clause. Only column names, each
+    ''' with an optional ASC or DESC, pass, so "[Operation] DESC, [DeltaID]" is accepted while
+    ''' anything with a semicolon, quote, hyphen or parenthesis throws. Nothing skips the check, and
+    ''' an empty string also passes because the pattern allows zero characters; both leave the rows
+    ''' unsorted.
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
