@@ -188,9 +188,9 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 	End Function
 
 	''' <summary>
-	''' Wraps the value for a contains match. A literal % is bracketed so LIKE treats it as text:
-	''' "50%" becomes "%50[%]%". A Nothing argument throws here. Delete and the lookups compare with
-	''' '=', so this pattern only matches as a pattern in a LIKE query.
+	''' Wraps the value for a contains match. A literal %, _ or [ is bracketed so LIKE treats it as
+	''' text: "50%" becomes "%50[%]%". A Nothing argument throws here. Delete and the lookups
+	''' compare with '=', so this pattern only matches as a pattern in a LIKE query.
 	''' </summary>
 	Friend Shared Function LikeParamEmployeeFirstName(ByVal strEmployeeFirstName As String) As SqlParameter
 		Dim param As New SqlParameter
