@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
     Dim strSql As String
 
     Try
-      ' Only word characters, square brackets, whitespace, commas and dots pass. For example,
+      ' Only column names, each with an optional ASC or DESC, pass. For example,
       ' "[FreightCompanyDescription] DESC, FreightCompanyID" is accepted, while a semicolon,
       ' quote, hyphen or parenthesis is rejected.
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
       If arlParamList.Count > 0 Then
         strSql &= " WHERE " & Join(arlParamList.ToArray, " AND ")
       End If
-      ' Same allowed characters as GetDataTableSort; Nothing and empty strings pass here too.
+      ' Same column-list rule as GetDataTableSort; Nothing and empty strings pass here too.
       If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
