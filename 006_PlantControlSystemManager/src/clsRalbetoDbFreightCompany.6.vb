@@ -66,10 +66,10 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         ' ** Retrieve all records from the table.
 
         Try
-            ' The pattern allows only word characters, square brackets, whitespace, commas and
-            ' dots, e.g. "[FreightCompanyDescription] DESC, FreightCompanyID". Quotes,
-            ' semicolons, dashes and parentheses are rejected because the text is appended to
-            ' the SQL as it stands.
+            ' The pattern allows only column names, each with an optional ASC or DESC, e.g.
+            ' "[FreightCompanyDescription] DESC, FreightCompanyID". Quotes, semicolons, dashes
+            ' and parentheses are rejected because the text is appended to the SQL as it
+            ' stands.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so the catch below wraps it. Callers see
                 ' "Invalid sort expression." at the end of the outer message and as the
