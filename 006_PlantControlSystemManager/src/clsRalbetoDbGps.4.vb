@@ -280,10 +280,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
     Dim strSql As String
 
     Try
-      ' Only letters, digits, underscore, brackets, whitespace, commas and dots pass. That allows
-      ' "[TimeStampUTC] DESC, [GpsID]" but rejects quotes, parentheses and semicolons before the
-      ' text is joined into the SQL. An empty or Nothing sort string also fails here and reaches
-      ' the caller wrapped in an ApplicationException.
+      ' Only column names, each with an optional ASC or DESC, pass. That allows "[TimeStampUTC]
+      ' DESC, [GpsID]" but rejects quotes, parentheses and semicolons before the text is joined
+      ' into the SQL. An empty or Nothing sort string also fails here and reaches the caller
+      ' wrapped in an ApplicationException.
       If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
