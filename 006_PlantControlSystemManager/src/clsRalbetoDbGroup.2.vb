@@ -11,9 +11,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
   ''' <param name="strOrderBy">One or more column names delimited by commas.</param>
   ''' <returns>The unchanged sort expression.</returns>
   Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
-    ' Nothing leaves the rows unsorted. Letters, digits, underscores, whitespace, commas, dots and
-    ' square brackets are allowed, so "GroupName DESC, [GroupID]" passes, while quotes,
-    ' semicolons, dashes and parentheses are rejected.
+    ' Nothing leaves the rows unsorted. Column names, each with an optional ASC or DESC, are
+    ' allowed, so "GroupName DESC, [GroupID]" passes, while quotes, semicolons, dashes and
+    ' parentheses are rejected.
     If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
       ' Callers build their SQL inside a Try before opening a connection. This is raised before
       ' any connection is opened and reaches the caller wrapped in that method's
