@@ -510,10 +510,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     ''' <returns>The unchanged sort expression.</returns>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
         ' A null or empty expression leaves the rows unsorted. Otherwise the whole text may hold
-        ' only word characters, square brackets, whitespace, commas and dots. For example,
-        ' "[GroupName] DESC, GroupID" passes, while any text with a semicolon, quote, dash or
-        ' parenthesis is rejected. The pattern accepts any word, not just column names or ASC and
-        ' DESC, so an unknown column is only caught by SQL Server when the query runs.
+        ' only column names, each with an optional ASC or DESC. For example, "[GroupName] DESC,
+        ' GroupID" passes, while any text with a semicolon, quote, dash or parenthesis is
+        ' rejected. The names are not checked against the table, so an unknown column is only
+        ' caught by SQL Server when the query runs.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
