@@ -95,9 +95,9 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     End Function
 
     Friend Shared Function LikeParamGroupName(ByVal strGroupName As String) As SqlParameter
-        ' For a SQL LIKE contains-search, a literal '%' is bracketed for SQL Server, e.g. "50%"
-        ' becomes "%50[%]%". LookupDataTableFromTable would compare this text with '=', wildcards
-        ' included. A Nothing strGroupName throws on Replace.
+        ' For a SQL LIKE contains-search, a literal '%', '_' or '[' is bracketed for SQL Server,
+        ' e.g. "50%" becomes "%50[%]%". LookupDataTableFromTable would compare this text with
+        ' '=', wildcards included. A Nothing strGroupName throws on Replace.
         Return New SqlParameter() With {.ParameterName = "@GroupName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strGroupName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
