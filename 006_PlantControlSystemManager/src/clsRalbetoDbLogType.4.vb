@@ -823,15 +823,15 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
     '''     brackets, dots, commas and spaces (for ASC/DESC).
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        ' The sort text is spliced into the SQL rather than sent as a parameter, so only word
-        ' characters, brackets, dots, whitespace and commas pass. "[fldLogTypeDescription] DESC,
+        ' The sort text is spliced into the SQL rather than sent as a parameter, so only column
+        ' names, each with an optional ASC or DESC, pass. "[fldLogTypeDescription] DESC,
         ' fldLogTypeID" passes; any quote, semicolon, parenthesis or dash fails. Nothing skips the
         ' check and leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        ' The text is returned unchanged and is made only of the allowed characters; Nothing or
-        ' blank text becomes (SELECT NULL).
+        ' The text is returned unchanged and holds only column names, each with an optional ASC
+        ' or DESC; Nothing or blank text becomes (SELECT NULL).
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
 
