@@ -472,9 +472,9 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 		With prParam
 			.ParameterName = "@fldLogTypeDescription"
 			.SqlDbType = SqlDbType.VarChar
-			' Wrapped in % on both sides for a contains-match with LIKE, and any % in the input is
-			' bracketed so it matches literally. Example: "50%" becomes "%50[%]%". Passing Nothing
-			' throws before a parameter is returned.
+			' Wrapped in % on both sides for a contains-match with LIKE, and any %, _ or [ in the
+			' input is bracketed so it matches literally. Example: "50%" becomes "%50[%]%".
+			' Passing Nothing throws before a parameter is returned.
 			.Value = "%" & strfldLogTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 		End With
 		Return prParam
