@@ -242,9 +242,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         Dim spParameter As New SqlParameter()
         spParameter.ParameterName = "@OrderTemplateNote"
         spParameter.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in % for a contains match, and a literal % is escaped as [%] for
-        ' LIKE, so "10%" becomes "%10[%]%". The argument must not be Nothing, because Replace is
-        ' called on it.
+        ' The value is wrapped in % for a contains match, and a literal %, _ or [ is escaped as
+        ' [%], [_] or [[] for LIKE, so "10%" becomes "%10[%]%". The argument must not be
+        ' Nothing, because Replace is called on it.
         spParameter.Value = "%" + strOrderTemplateNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
         Return spParameter
     End Function
