@@ -91,10 +91,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 
 			If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
-			' Only letters, digits, underscore, brackets, whitespace, commas and dots pass.
-			' "[OrderedDate] DESC, OrderNo" is accepted, while "OrderNo-1" or anything with quotes
-			' or semicolons is rejected. Nothing checks that the names are real columns; the
-			' server reports those.
+			' Only column names, each with an optional ASC or DESC, pass. "[OrderedDate] DESC,
+			' OrderNo" is accepted, while "OrderNo-1" or anything with quotes or semicolons is
+			' rejected. Nothing checks that the names are real columns; the server reports those.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
@@ -206,8 +205,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 
 			If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
-			' Same sort rule as the other sorted overloads. Only word characters, brackets,
-			' whitespace, commas and dots are allowed.
+			' Same sort rule as the other sorted overloads. Only column names, each with an
+			' optional ASC or DESC, are allowed.
 			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
