@@ -71,11 +71,11 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Dim strSQL As String
 
         Try
-            ' The sort text is joined into the SQL as it is, so it is checked first. Only letters,
-            ' digits, underscores, whitespace, square brackets, dots and commas pass.
-            ' "[OrderedDate] DESC, OrderNo" is accepted, while any text containing a quote,
-            ' semicolon, hyphen or parenthesis is rejected. Nothing makes Regex.IsMatch throw
-            ' ArgumentNullException. Both cases end up wrapped by the Catch below.
+            ' The sort text is joined into the SQL as it is, so it is checked first. Only column
+            ' names, each with an optional ASC or DESC, pass. "[OrderedDate] DESC, OrderNo" is
+            ' accepted, while any text containing a quote, semicolon, hyphen or parenthesis is
+            ' rejected. Nothing makes Regex.IsMatch throw ArgumentNullException. Both cases end up
+            ' wrapped by the Catch below.
             If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             ' ORDER BY is concatenated rather than passed as a parameter because SQL Server
             ' parameters carry values, not column names or sort directions.
@@ -212,8 +212,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
             ' parameter name is therefore reported before a bad sort string is checked.
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             ' This is the same sort-text rule as in the unfiltered sort overloads: the same
-            ' characters are allowed, an empty value leaves the rows unsorted, and Nothing fails in
-            ' the same way.
+            ' column names and sort directions are allowed, an empty value leaves the rows
+            ' unsorted, and Nothing fails in the same way.
             If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 
