@@ -100,9 +100,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
     Dim lstWhere As New List(Of String)
 
     ' strOrderBy is concatenated into the SQL as raw text, because column names cannot be passed
-    ' as parameters. The pattern below admits only letters, digits, '_', brackets, dots, commas
-    ' and whitespace. "[OrderNo] DESC, OrderedDate" passes, while ';', quotes, '-' or parentheses
-    ' cause a throw before any SQL is sent.
+    ' as parameters. The pattern below admits only column names, each with an optional ASC or
+    ' DESC. "[OrderNo] DESC, OrderedDate" passes, while ';', quotes, '-' or parentheses cause a
+    ' throw before any SQL is sent.
     Try
       ' Define the base SQL string
       strSQL = "SELECT [OrderID], [EmployeeID], [OrderedDate], [OrderInstructions], [OrderPackaged], [OrderPickup], [OrderCheckoutDate], [OrderInactive], [OrderNo], [OrderHalfPackaged], [CompanyID], [OrderNote], [OrderDelivery], [OrderAccountID], [OrderReady], [OrderExported], [OrderHookCount], [OrderCartonCount], [OrderSlip], [OrderLockDateTime], [OrderLocked], [OrderUploaded], [OrderUpdatePackedDate], [OrderItemsOrdered], [OrderItemsPicked], [OrderTotal], [CreditInvoiceNum], [CreditNote], [CreditReasonID], [SalesRepID], [FreightCompanyID], [OrderDiscount], [OrdersLocationID], [OrderPrinted], [OrderExportedDate], [OrderSource], [OrderTotalInc], [OrderCreditID], [OrderFreshCarton], [OrderFrozenCarton], [OrderPalletCount], [OrderIsFromStore] FROM [Orders]"
