@@ -8,10 +8,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intOrdersLocationID As Integer) As clsRalbetoDtOrdersLocation
 		Try
 			' The sort text goes straight into the SQL because a parameter cannot name a sort
-			' column. It is first checked to hold only letters, digits, underscores, spaces,
-			' commas, square brackets and dots. For example "[OrdersLocationDescription] DESC,
-			' OrdersLocationID" passes. Any quote, semicolon, dash or parenthesis throws before a
-			' connection is opened.
+			' column. It is first checked to hold only column names, each with an optional ASC or
+			' DESC. For example "[OrdersLocationDescription] DESC, OrdersLocationID" passes. Any
+			' quote, semicolon, dash or parenthesis throws before a connection is opened.
 			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
 			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] WHERE [OrdersLocationID] = @OrdersLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
 			' Using closes the connection even when Fill throws; the explicit Close below runs
