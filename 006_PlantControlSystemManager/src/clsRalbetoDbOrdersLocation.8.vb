@@ -575,9 +575,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
     Friend Shared Function LikeParamOrdersLocationDescription(ByVal strOrdersLocationDescription As String) As SqlParameter
 
-        ' The text is wrapped in % for a contains match, and each literal % becomes [%] so it
-        ' matches only itself: "50%" gives "%50[%]%". strOrdersLocationDescription must not be
-        ' Nothing.
+        ' The text is wrapped in % for a contains match, and each literal %, _ or [ becomes
+        ' [%], [_] or [[] so it matches only itself: "50%" gives "%50[%]%".
+        ' strOrdersLocationDescription must not be Nothing.
         Return New SqlParameter With {.ParameterName = "@OrdersLocationDescription", _
            .SqlDbType = SqlDbType.VarChar,
            .Value = "%" & strOrdersLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
