@@ -696,8 +696,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
     ''' <param name="strOrderBy">Column(s) to order results by</param>
     ''' <returns>The unchanged order by clause</returns>
     Private Shared Function CheckPackSizeOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows only word characters, whitespace, square brackets, commas and
-        ' periods. "PackSizeDescription DESC, [PackSizeID]" passes, while any clause containing a
+        ' The pattern allows only column names, each with an optional ASC or DESC.
+        ' "PackSizeDescription DESC, [PackSizeID]" passes, while any clause containing a
         ' semicolon, quote, dash or parenthesis is refused. Nothing and the empty string also
         ' fail, because the pattern needs at least one character.
         If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
