@@ -627,10 +627,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         ' Nothing leaves the rows unsorted rather than being tested, because Regex.IsMatch throws on a
         ' null input.
         If strOrderBy Is Nothing Then Return "(SELECT NULL)"
-        ' Only letters, digits, underscores, whitespace, square brackets, dots and commas pass, so
-        ' "PaymentName DESC, [PaymentTypeID]" is accepted and returned as is, while text holding a
-        ' semicolon, quote, dash or parenthesis throws before any query is built. An empty string
-        ' also matches.
+        ' Only column names, each with an optional ASC or DESC, pass, so "PaymentName DESC,
+        ' [PaymentTypeID]" is accepted and returned as is, while text holding a semicolon, quote,
+        ' dash or parenthesis throws before any query is built. An empty string also matches.
         If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
     End Function
