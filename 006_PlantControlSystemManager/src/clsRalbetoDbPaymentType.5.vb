@@ -345,12 +345,12 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         Dim dtPaymentType As clsRalbetoDbPaymentType.clsRalbetoDtPaymentType
         Try
             Dim strSql As String
-            ' strOrderBy is pasted into the SQL text, so it may hold only word characters, square
-            ' brackets, dots, commas and spaces. "[PaymentName] DESC, [PaymentTypeID]" passes, but
-            ' anything with quotes, semicolons, parentheses or dashes is rejected. An empty string
-            ' fails the "+", and Nothing makes IsMatch throw; both come back wrapped by the catch
-            ' below. The pattern does not check that the columns exist, so an unknown name fails
-            ' at the server.
+            ' strOrderBy is pasted into the SQL text, so it may hold only column names, each with
+            ' an optional ASC or DESC. "[PaymentName] DESC, [PaymentTypeID]" passes, but anything
+            ' with quotes, semicolons, parentheses or dashes is rejected. An empty string fails
+            ' the "+", and Nothing makes IsMatch throw; both come back wrapped by the catch below.
+            ' The pattern does not check that the columns exist, so an unknown name fails at the
+            ' server.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
@@ -730,8 +730,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         Dim dsPaymentType As clsRalbetoDsPaymentType
         Try
             Dim strSql As String
-            ' This is the same order-string rule as GetDataTableSort: word characters, brackets,
-            ' dots, commas and spaces only.
+            ' This is the same order-string rule as GetDataTableSort: column names, each with an
+            ' optional ASC or DESC.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
