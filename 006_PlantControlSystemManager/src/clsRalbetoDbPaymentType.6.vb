@@ -929,11 +929,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
     ''' Checks that an ORDER BY clause holds only column names, brackets, commas, dots and sort keywords.
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' Only word characters, whitespace, square brackets, dots and commas pass. So
-        ' "[PaymentName] DESC, PaymentTypeID" is accepted, while any quote, semicolon, dash or
-        ' parenthesis raises an ArgumentException. The clause is spliced into the SQL text as it
-        ' stands, and this pattern is the only check it gets, so widen it with care. Nothing is
-        ' not checked and leaves the rows unsorted.
+        ' Only column names, each with an optional ASC or DESC, pass. So "[PaymentName] DESC,
+        ' PaymentTypeID" is accepted, while any quote, semicolon, dash or parenthesis raises an
+        ' ArgumentException. The clause is spliced into the SQL text as it stands, and this
+        ' pattern is the only check it gets, so widen it with care. Nothing is not checked and
+        ' leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
