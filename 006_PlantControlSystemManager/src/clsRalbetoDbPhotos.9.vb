@@ -754,9 +754,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         Dim sqlParam As New SqlParameter
         sqlParam.ParameterName = "@InvoiceNo"
         sqlParam.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in % on both sides to match anywhere, and a literal % is escaped as
-        ' [%]. For example, "A%1" becomes "%A[%]1%". An empty string gives "%%", which matches
-        ' every non-NULL value. strInvoiceNo must not be Nothing, since Replace is called on it.
+        ' The value is wrapped in % on both sides to match anywhere, and a literal %, _ or [ is
+        ' escaped as [%], [_] or [[]. For example, "A%1" becomes "%A[%]1%". An empty string gives
+        ' "%%", which matches every non-NULL value. strInvoiceNo must not be Nothing, since
+        ' Replace is called on it.
         sqlParam.Value = "%" & strInvoiceNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlParam
     End Function
