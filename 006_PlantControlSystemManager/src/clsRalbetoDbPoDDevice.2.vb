@@ -387,10 +387,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 		Try
 			Dim strSQL As String
 
-			' Only letters, digits, underscore, square brackets, dots, whitespace and commas may
-			' appear, because the text is joined into the SQL rather than passed as a parameter.
-			' "[DeviceName] DESC, DeviceID" passes, while quotes, semicolons, parentheses and "--"
-			' are rejected.
+			' Only column names, each with an optional ASC or DESC, may appear, because the text
+			' is joined into the SQL rather than passed as a parameter. "[DeviceName] DESC,
+			' DeviceID" passes, while quotes, semicolons, parentheses and "--" are rejected.
 			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			' This sort runs over the whole table, because no WHERE clause is added here.
