@@ -17,10 +17,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
             Dim strSQL As String
 
-            ' The sort text is spliced into the SQL, so it may hold only word characters, square
-            ' brackets, whitespace, commas and dots. "[DeviceName] DESC, [DeviceID]" passes, while
-            ' text with a semicolon, quote, hyphen or parenthesis is rejected, and so is an empty
-            ' string.
+            ' The sort text is spliced into the SQL, so it may hold only column names, each with
+            ' an optional ASC or DESC. "[DeviceName] DESC, [DeviceID]" passes, while text with a
+            ' semicolon, quote, hyphen or parenthesis is rejected, and so is an empty string.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 ' This throw is inside the Try, so the caller receives it wrapped in a second
                 ' ApplicationException by the general handler below.
