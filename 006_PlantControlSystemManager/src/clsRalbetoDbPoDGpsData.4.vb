@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 
  ' Only column names, brackets, dots, commas and spaces (for ASC/DESC) may form an ORDER BY clause.
  Private Shared Sub ValidateOrderByClause(ByVal strOrderBy As String)
-  ' The pattern admits word characters, brackets, whitespace, commas and dots, and also the empty
+  ' The pattern admits column names, each with an optional ASC or DESC, and also the empty
   ' string. A semicolon, quote, hyphen or parenthesis fails it. A Nothing value skips the check.
   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
    Throw New ArgumentException("Invalid ORDER BY clause: " + strOrderBy)
