@@ -411,9 +411,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
     End Function
 
     ''' <summary>
-    ''' Wraps the text in % for a contains-match under LIKE. A literal % in the input is bracketed
-    ''' so it is not treated as a wildcard, so "50%" becomes "%50[%]%". A Nothing argument throws,
-    ''' because Replace is called on it.
+    ''' Wraps the text in % for a contains-match under LIKE. A literal %, _ or [ in the input is
+    ''' bracketed so it is not treated as a wildcard, so "50%" becomes "%50[%]%". A Nothing
+    ''' argument throws, because Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamProductPLUCode( _
         ByVal strProductPLUCode As String _
