@@ -111,9 +111,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-                ' Only word characters, brackets, whitespace, commas and periods pass. Empty text,
-                ' quotes, semicolons, parentheses and operators are rejected. A Nothing strOrderBy
-                ' makes Regex.IsMatch throw ArgumentNullException, which is wrapped the same way.
+                ' Only column names, each with an optional ASC or DESC, pass. Empty text, quotes,
+                ' semicolons, parentheses and operators are rejected. A Nothing strOrderBy makes
+                ' Regex.IsMatch throw ArgumentNullException, which is wrapped the same way.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Must follow the WHERE clause, since SQL requires ORDER BY last. Example:
