@@ -635,9 +635,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 #End Region
 
     ''' <summary>
-    ''' The sort text may contain only word characters, whitespace, commas, periods and square
-    ''' brackets. "[ExceptionPrice] DESC, [ProductID]" passes, while any quote, semicolon,
-    ''' parenthesis or dash causes a rejection.
+    ''' The sort text may contain only column names, each with an optional ASC or DESC.
+    ''' "[ExceptionPrice] DESC, [ProductID]" passes, while any quote, semicolon, parenthesis
+    ''' or dash causes a rejection.
     ''' </summary>
     Private Shared Sub ValidateProductExceptionOrderBy(ByVal strOrderBy As String)
         ' Nothing skips the check entirely, and an empty string matches because the pattern uses
