@@ -22,8 +22,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
         Try
 
             ' The Nothing test comes first because Regex.IsMatch throws on Nothing. The pattern
-            ' allows only word characters, brackets, whitespace, commas and dots. "[CompanyID]
-            ' DESC, ProductID" passes, while quotes, semicolons, hyphens and parentheses fail.
+            ' allows only column names, each with an optional ASC or DESC. "[CompanyID] DESC,
+            ' ProductID" passes, while quotes, semicolons, hyphens and parentheses fail.
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This throw sits inside the Try, so the general Catch below wraps it again.
                 ' Callers receive an ApplicationException whose InnerException is this one.
