@@ -249,9 +249,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
     End Function
     Friend Shared Function LikeParamProductGroupDescription(ByVal strProductGroupDescription As String) As SqlClient.SqlParameter
 
-        ' Wraps the text in '%' for a contains match and turns a literal '%' into "[%]", so "50%"
-        ' becomes "%50[%]%". This only has meaning in a LIKE comparison, not with the "=" built by
-        ' Delete.
+        ' Wraps the text in '%' for a contains match and turns a literal '%', '_' or '[' into
+        ' "[%]", "[_]" or "[[]", so "50%" becomes "%50[%]%". This only has meaning in a LIKE
+        ' comparison, not with the "=" built by Delete.
         Return New SqlClient.SqlParameter() With _
             { _
             .ParameterName = "@ProductGroupDescription", _
