@@ -479,10 +479,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
         Try
 
             ' The ORDER BY text goes into the SQL text as given, so it must consist only of
-            ' letters, digits, underscores, brackets, whitespace, commas and periods.
-            ' "[ProductPackaging] DESC, ProductPackagingID" passes. An empty string, quotes,
-            ' parentheses, semicolons and hyphens fail. A Nothing value makes IsMatch throw,
-            ' and that is wrapped below.
+            ' column names, each with an optional ASC or DESC. "[ProductPackaging] DESC,
+            ' ProductPackagingID" passes. An empty string, quotes, parentheses, semicolons
+            ' and hyphens fail. A Nothing value makes IsMatch throw, and that is wrapped
+            ' below.
             If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
@@ -1001,7 +1001,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
         ' Same result shape as GetDataSet, with the rows in the order given by strOrderBy.
         Try
 
-            ' Same allowed characters as the other sort variants. A failure here becomes the
+            ' Same column-list check as the other sort variants. A failure here becomes the
             ' wrapped ApplicationException below, not an ArgumentException.
             If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
