@@ -129,8 +129,8 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 		Return New SqlParameter() With {.ParameterName = "@ProductPackaging", .SqlDbType = SqlDbType.VarChar, .Value = strProductPackaging}
 	End Function
 	Friend Shared Function LikeParamProductPackaging(strProductPackaging As String) As SqlParameter
-		' Wraps the text for a contains match and escapes a literal percent sign, e.g. "50%"
-		' becomes "%50[%]%". Nothing as input throws here.
+		' Wraps the text for a contains match and escapes a literal percent sign, underscore
+		' or bracket, e.g. "50%" becomes "%50[%]%". Nothing as input throws here.
 		Return New SqlParameter() With {.ParameterName = "@ProductPackaging", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductPackaging.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 	''' <summary>
