@@ -947,10 +947,9 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ''' Ensures an ORDER BY clause holds only column names, brackets, commas, dots and sort keywords.
     ''' </summary>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        ' The pattern allows word characters, square brackets, whitespace, commas and dots.
-        ' "[ProductType] DESC, ProductTypeID" passes, while quotes, semicolons, hyphens and
-        ' parentheses are rejected. Nothing and an empty string pass the check and leave the rows
-        ' unsorted.
+        ' The pattern allows column names, each with an optional ASC or DESC. "[ProductType]
+        ' DESC, ProductTypeID" passes, while quotes, semicolons, hyphens and parentheses are
+        ' rejected. Nothing and an empty string pass the check and leave the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its Try block, so this exception reaches the caller's
             ' caller wrapped in a second ApplicationException.
