@@ -14,9 +14,9 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ''' brackets, commas, dots and sort keywords.
     ''' </summary>
     Private Shared Sub ValidateOrderBy(ByVal strOrderBy As String)
-        ' A Nothing value skips the pattern test. Otherwise the pattern allows only word
-        ' characters, whitespace, square brackets, commas and dots. For example, "[TimeStamp]
-        ' DESC, ReturnID" passes, while "ReturnID;" or "ReturnID)" throws.
+        ' A Nothing value skips the pattern test. Otherwise the pattern allows only column
+        ' names, each with an optional ASC or DESC. For example, "[TimeStamp] DESC, ReturnID"
+        ' passes, while "ReturnID;" or "ReturnID)" throws.
         If strOrderBy IsNot Nothing AndAlso _
                 Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
             ' Every caller runs this inside its own Try, so the caller sees this exception as the
