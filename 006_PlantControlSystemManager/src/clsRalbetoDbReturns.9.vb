@@ -516,8 +516,9 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 	End Function
 
 	Friend Shared Function LikeParamInvoiceNo(ByVal strInvoiceNo As String) As SqlParameter
-		' Percent signs in the search text are bracketed so they match literally: "10%" gives
-		' "%10[%]%". The text must not be Nothing, or Replace throws.
+		' Percent signs, underscores and brackets in the search text are bracketed so they
+		' match literally: "10%" gives "%10[%]%". The text must not be Nothing, or Replace
+		' throws.
 		Return New SqlParameter With {.ParameterName = "@InvoiceNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strInvoiceNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 	End Function
 
