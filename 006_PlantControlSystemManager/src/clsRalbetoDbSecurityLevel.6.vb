@@ -718,9 +718,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 
     ''' <summary>
     ''' Checks a sort expression before it is pasted into SQL text, since ORDER BY cannot take a
-    ''' parameter. Only letters, digits, underscore, whitespace, commas, dots and square
-    ''' brackets pass. "[SecurityLevelDescription] DESC, SecurityLevelID" passes, while anything
-    ''' with a semicolon, quote, hyphen or parenthesis throws ArgumentException.
+    ''' parameter. Only column names, each with an optional ASC or DESC, pass.
+    ''' "[SecurityLevelDescription] DESC, SecurityLevelID" passes, while anything with a
+    ''' semicolon, quote, hyphen or parenthesis throws ArgumentException.
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing skips the check and an empty string matches the pattern, so both pass here.
