@@ -404,8 +404,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Dim prmParameter As New SqlParameter
 		prmParameter.ParameterName = "@SecurityLevelDescription"
 		prmParameter.SqlDbType = SqlDbType.VarChar
-		' The '%' character is bracketed so it matches literally, and the value is wrapped for a
-		' contains search, so "50%" becomes "%50[%]%".
+		' The '%', '_' and '[' characters are bracketed so they match literally, and the value
+		' is wrapped for a contains search, so "50%" becomes "%50[%]%".
 		prmParameter.Value = "%" & strSecurityLevelDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 		Return prmParameter
 	End Function
