@@ -611,9 +611,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
 
     Friend Shared Function LikeParamSecurityLevelForm(ByVal strSecurityLevelForm As String) As SqlParameter
 
-        ' The value is wrapped in % so it matches anywhere in the column, and any % in the input
-        ' is bracketed so it matches literally: "50%" becomes "%50[%]%". A Nothing argument fails
-        ' here, before any query is built.
+        ' The value is wrapped in % so it matches anywhere in the column, and any %, _ or [ in
+        ' the input is bracketed so it matches literally: "50%" becomes "%50[%]%". A Nothing
+        ' argument fails here, before any query is built.
         Return New SqlParameter() With {.ParameterName = "@SecurityLevelForm", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSecurityLevelForm.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
     End Function
