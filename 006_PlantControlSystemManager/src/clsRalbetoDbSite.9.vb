@@ -280,9 +280,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
-    ' This wraps the text for a "contains" search and escapes '%' so it matches literally, e.g.
-    ' "50%" becomes "%50[%]%". strName must not be Nothing. Delete and the lookups build "="
-    ' comparisons, so a Like parameter passed to them matches the pattern text itself.
+    ' This wraps the text for a "contains" search and escapes '%', '_' and '[' so they match
+    ' literally, e.g. "50%" becomes "%50[%]%". strName must not be Nothing. Delete and the
+    ' lookups build "=" comparisons, so a Like parameter passed to them matches the pattern
+    ' text itself.
     Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
   End Function
 
