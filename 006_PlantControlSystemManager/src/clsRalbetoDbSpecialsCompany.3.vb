@@ -108,13 +108,12 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Reached when strOrderBy holds any character other than letters, digits,
-                ' underscore, whitespace, square brackets, commas and periods. For example,
-                ' "[CompanyID] DESC, SpecialID" passes, while a semicolon, quote, dash or
-                ' parenthesis fails. Nothing is treated as empty text, so it passes the pattern.
-                ' The throw is caught by the general Catch below, so the caller sees
-                ' "clsRalbetoDbSpecialsCompany.GetDataSet: Error retrieving data from table
-                ' "SpecialsCompany": Invalid ORDER BY clause: ...".
+                ' Reached when strOrderBy holds anything other than column names, each with an
+                ' optional ASC or DESC. For example, "[CompanyID] DESC, SpecialID" passes, while
+                ' a semicolon, quote, dash or parenthesis fails. Nothing is treated as empty
+                ' text, so it passes the pattern. The throw is caught by the general Catch
+                ' below, so the caller sees "clsRalbetoDbSpecialsCompany.GetDataSet: Error
+                ' retrieving data from table "SpecialsCompany": Invalid ORDER BY clause: ...".
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -1126,8 +1125,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
 
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
             If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-                ' Reached for any character outside letters, digits, underscore, whitespace,
-                ' brackets, commas and periods. It is wrapped below with the GetDataTable prefix.
+                ' Reached for anything other than column names, each with an optional ASC or
+                ' DESC. It is wrapped below with the GetDataTable prefix.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
