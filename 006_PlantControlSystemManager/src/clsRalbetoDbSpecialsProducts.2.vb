@@ -628,9 +628,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
     ''' </summary>
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
         ' If() turns Nothing into an empty string, and the + needs at least one character, so a
-        ' null or empty clause throws too. Only word characters, square brackets, whitespace,
-        ' commas and dots may appear: "[ProductID] DESC, SpecialPrice" passes, while any clause
-        ' holding a semicolon, quote, dash or parenthesis is refused.
+        ' null or empty clause throws too. Only column names, each with an optional ASC or
+        ' DESC, may appear: "[ProductID] DESC, SpecialPrice" passes, while any clause holding a
+        ' semicolon, quote, dash or parenthesis is refused.
         If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
