@@ -1002,10 +1002,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 		If (String.IsNullOrEmpty(strOrderBy)) Then
 			Return "(SELECT NULL)"
 		End If
-		' The pattern allows only letters, digits, underscore, whitespace, square brackets,
-		' periods and commas. "[SpecieDescription] DESC, SpecieCode" passes. Anything with a
-		' semicolon, quote, dash or parenthesis throws. Column names are not checked here, so an
-		' unknown name fails at SQL Server.
+		' The pattern allows only column names, each with an optional ASC or DESC.
+		' "[SpecieDescription] DESC, SpecieCode" passes. Anything with a semicolon, quote, dash
+		' or parenthesis throws. Column names are not checked here, so an unknown name fails at
+		' SQL Server.
 		If (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
 			' Callers build the ORDER BY inside their own Try blocks. This exception therefore
 			' reaches their caller wrapped in their ApplicationException.
