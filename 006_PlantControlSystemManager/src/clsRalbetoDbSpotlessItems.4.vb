@@ -211,9 +211,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
         Dim tblReturn As clsRalbetoDtSpotlessItems
 
         Try
-            ' Only letters, digits, underscores, square brackets, whitespace, commas and dots
-            ' pass, so "[Created] DESC, [Quantity]" is accepted while a value with quotes,
-            ' parentheses, hyphens or semicolons is rejected before any connection opens.
+            ' Only column names, each with an optional ASC or DESC, pass, so "[Created] DESC,
+            ' [Quantity]" is accepted while a value with quotes, parentheses, hyphens or
+            ' semicolons is rejected before any connection opens.
             If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             Dim strSQL As String
             strSQL = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
