@@ -399,11 +399,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
         Try
 
-            ' The sort text is pasted into the SQL, so only letters, digits, underscores,
-            ' square brackets, whitespace, commas and periods are allowed. "[Created] DESC,
-            ' OrderID" passes; quotes, semicolons, dashes and parentheses are rejected. An
-            ' empty string fails the pattern, and Nothing makes IsMatch throw. Both end up
-            ' wrapped in the ApplicationException below.
+            ' The sort text is pasted into the SQL, so only column names, each with an
+            ' optional ASC or DESC, are allowed. "[Created] DESC, OrderID" passes; quotes,
+            ' semicolons, dashes and parentheses are rejected. An empty string fails the
+            ' pattern, and Nothing makes IsMatch throw. Both end up wrapped in the
+            ' ApplicationException below.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSql As String = _
