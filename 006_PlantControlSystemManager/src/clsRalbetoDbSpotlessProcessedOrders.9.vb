@@ -101,11 +101,11 @@ Partial Friend Class clsRalbetoDbSpotlessProcessedOrders
         Dim dtSpotlessProcessedOrders As clsRalbetoDtSpotlessProcessedOrders
 
         Try
-            ' The pattern admits only letters, digits, underscore, square brackets, dots,
-            ' whitespace and commas. So "[Created] DESC, [OrderID]" passes, while text holding a
-            ' semicolon, quote, hyphen or parenthesis is refused before it is placed after ORDER
-            ' BY. The ArgumentException thrown here is caught below and reaches the caller wrapped
-            ' in an ApplicationException.
+            ' The pattern admits only column names, each with an optional ASC or DESC. So
+            ' "[Created] DESC, [OrderID]" passes, while text holding a semicolon, quote, hyphen or
+            ' parenthesis is refused before it is placed after ORDER BY. The ArgumentException
+            ' thrown here is caught below and reaches the caller wrapped in an
+            ' ApplicationException.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 Throw New System.ArgumentException("Invalid sort order: " & strOrderBy)
             End If
