@@ -7,11 +7,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 #Region " Get Data Methods "
   Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDtSpotlessRequest
 	Try
-		' strOrderBy is pasted into the SQL text, so it is checked first. Only letters, digits,
-		' underscores, whitespace, square brackets, commas and periods pass. For example,
-		' "[RequestDate] DESC, [ShipToName]" is accepted, while anything containing a quote,
-		' semicolon, hyphen or parenthesis throws. The throw is inside Try, so callers see it
-		' wrapped by the catch below.
+		' strOrderBy is pasted into the SQL text, so it is checked first. Only column names,
+		' each with an optional ASC or DESC, pass. For example, "[RequestDate] DESC,
+		' [ShipToName]" is accepted, while anything containing a quote, semicolon, hyphen or
+		' parenthesis throws. The throw is inside Try, so callers see it wrapped by the catch
+		' below.
 		If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 		Dim strSql As String
