@@ -183,8 +183,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
     Try
       Dim strSQL As String
 
-      ' Only word characters, whitespace, square brackets, commas and periods pass, e.g.
-      ' "[RequestDate] DESC, [ShipToName]". Quotes, semicolons, dashes and parentheses fail.
+      ' Only column names, each with an optional ASC or DESC, pass, e.g. "[RequestDate]
+      ' DESC, [ShipToName]". Quotes, semicolons, dashes and parentheses fail.
       If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
