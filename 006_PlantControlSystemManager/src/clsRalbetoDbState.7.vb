@@ -674,9 +674,9 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         spParam = New SqlParameter
         spParam.ParameterName = "@StateName"
         spParam.SqlDbType = SqlDbType.VarChar
-        ' The value is wrapped in % so it matches anywhere in the name, and a literal % is
-        ' bracketed so it is not read as a wildcard, e.g. "50%" becomes "%50[%]%". A Nothing
-        ' argument throws on Replace.
+        ' The value is wrapped in % so it matches anywhere in the name, and a literal %, _
+        ' or [ is bracketed so it is not read as a wildcard, e.g. "50%" becomes "%50[%]%". A
+        ' Nothing argument throws on Replace.
         spParam.Value = "%" & strStateName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return spParam
     End Function
