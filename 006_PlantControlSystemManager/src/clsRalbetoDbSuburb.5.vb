@@ -48,9 +48,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
         Try
 
             ' strOrderBy is pasted into the SQL text rather than passed as a parameter, so it may
-            ' only contain letters, digits, underscores, whitespace, square brackets, commas and
-            ' dots. "[SuburbName] DESC, SuburbPostcode" passes, but "SuburbName;" fails on the
-            ' semicolon.
+            ' only contain column names, each with an optional ASC or DESC. "[SuburbName] DESC,
+            ' SuburbPostcode" passes, but "SuburbName;" fails on the semicolon.
             If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
                 ' This is thrown inside the Try, so the caller receives an ApplicationException
                 ' with this ArgumentException as its InnerException.
