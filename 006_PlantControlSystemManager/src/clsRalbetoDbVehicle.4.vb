@@ -46,10 +46,10 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intVehicleID As Integer) As clsRalbetoDsVehicle
         Try
             ' ORDER BY cannot take a parameter, so the sort text is joined straight into the SQL.
-            ' The check limits it to letters, digits, underscores, brackets, whitespace, commas
-            ' and dots. "[CarPlate] DESC, VehicleID" passes, while a quote, semicolon, parenthesis
-            ' or empty string fails. The ArgumentException is raised inside the Try, so callers
-            ' receive it wrapped in an ApplicationException.
+            ' The check limits it to column names, each with an optional ASC or DESC. "[CarPlate]
+            ' DESC, VehicleID" passes, while a quote, semicolon, parenthesis or empty string
+            ' fails. The ArgumentException is raised inside the Try, so callers receive it wrapped
+            ' in an ApplicationException.
             If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
