@@ -112,8 +112,9 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         Dim sqlPara As New SqlParameter()
         sqlPara.ParameterName = "@CarPlate"
         sqlPara.SqlDbType = SqlDbType.VarChar
-        ' Wraps the text in '%' for a contains match and turns a literal '%' into '[%]', e.g.
-        ' "AB%1" becomes "%AB[%]1%". A Nothing argument throws on Replace.
+        ' Wraps the text in '%' for a contains match and turns a literal '%', '_' or '[' into
+        ' '[%]', '[_]' or '[[]', e.g. "AB%1" becomes "%AB[%]1%". A Nothing argument throws on
+        ' Replace.
         sqlPara.Value = "%" & strCarPlate.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
         Return sqlPara
     End Function
