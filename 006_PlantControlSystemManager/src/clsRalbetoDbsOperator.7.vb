@@ -173,11 +173,11 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             'Reject an ORDER BY clause holding anything other than column names and sort keywords
             If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
-                ' The pattern admits only letters, digits, underscore, square brackets,
-                ' whitespace, commas and periods. "[OperatorCreated] DESC, [EmployeeID]" passes. A
-                ' clause holding quotes, semicolons, parentheses or hyphens is rejected, as are
-                ' Nothing and a clause with no characters. Column names are not matched against
-                ' sOperator here, so an unknown one fails at the server instead.
+                ' The pattern admits only column names, each with an optional ASC or DESC.
+                ' "[OperatorCreated] DESC, [EmployeeID]" passes. A clause holding quotes,
+                ' semicolons, parentheses or hyphens is rejected, as are Nothing and a clause with
+                ' no characters. Column names are not matched against sOperator here, so an
+                ' unknown one fails at the server instead.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
