@@ -622,10 +622,9 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 	' Allows only column names, brackets, dots, commas, spaces and sort keywords in an ORDER BY clause.
 	Private Shared Sub ValidateOrderByClause(ByVal strOrderBy As String)
-		' Nothing and the empty string both pass this check. The pattern admits only word
-		' characters, brackets, dots, whitespace and commas, so "[EmployeeID] DESC,
-		' OperatorCreated" passes, while any text with a quote, semicolon, dash or parenthesis is
-		' refused.
+		' Nothing and the empty string both pass this check. The pattern admits only column
+		' names, each with an optional ASC or DESC, so "[EmployeeID] DESC, OperatorCreated"
+		' passes, while any text with a quote, semicolon, dash or parenthesis is refused.
 		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
