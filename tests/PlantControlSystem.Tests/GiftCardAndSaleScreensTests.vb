@@ -233,6 +233,24 @@ Public Class GiftCardAndSaleScreensTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ViewSaleShowsALineOnceWhenTwoProductsShareItsBarcode()
+        Dim lngSaleID As Long
+        Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
+            cn.Open()
+            Execute(cn, "INSERT INTO [Sales] ([fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSaleGrandTotalEx], [fldSaleComplete]) VALUES ('2026-12-14 10:05:00', 1, 1, 20, 0, 'INV-3', 0, 'TILL1', 16.36, 1)")
+            lngSaleID = CLng(Scalar(cn, "SELECT MAX([fldSaleID]) FROM [Sales]"))
+            Execute(cn, "INSERT INTO [Product] ([fldProductCode], [fldProductEANBarcode], [fldProductTax]) VALUES ('P31', 2000031, 1); " &
+                        "INSERT INTO [Product] ([fldProductCode], [fldProductEANBarcode], [fldProductTax]) VALUES ('P32', 2000031, 1); " &
+                        "INSERT INTO [SalesProducts] ([fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductWeightBased]) VALUES (" & lngSaleID & ", 1, '2000031', 0, 18, 1, 'Sausages', 1.64, 0)")
+        End Using
+        Using frm As New frmPosViewSale
+            frm.SaleID = lngSaleID
+            CallPrivate(frm, "PopulateSale")
+            Assert.Equal({"Sausages"}, frm.lvSaleLines.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray())
+        End Using
+    End Sub
+
     Private Shared Sub CallPrivate(ByVal obj As Object, ByVal strName As String, ByVal ParamArray aobjArgs() As Object)
         CallAnswering(Nothing, obj, strName, aobjArgs)
     End Sub
