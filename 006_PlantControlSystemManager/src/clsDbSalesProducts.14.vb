@@ -307,10 +307,10 @@ Partial Friend NotInheritable Class clsDbSalesProducts
     Friend Shared Function GetSaleItems(ByVal lngSaleID As Long) As DataTable
         Dim dt As DataTable
         ' The LEFT JOIN keeps sale lines whose code matches no active product; their product
-        ' columns such as fldProductTax come back as DBNull. If several active products share one
-        ' barcode, the sale line appears once for each. Ordering by fldSaleProductID returns lines
-        ' in insertion order of their IDs.
-        Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldProductEANBarcode], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductWeightBased], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldProductTax], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightcalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes] FROM [SalesProducts] LEFT JOIN [Product] ON [Product].[fldProductEANBarcode] = [SalesProducts].[fldSaleProductCode] AND [Product].[fldProductActive] = 1 WHERE [fldSaleID] = @fldSaleID ORDER BY fldSaleProductID ASC"
+        ' columns such as fldProductTax come back as DBNull. Active products are grouped by
+        ' barcode first, so a sale line appears once even if several share its barcode. Ordering
+        ' by fldSaleProductID returns lines in insertion order of their IDs.
+        Dim strSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldProductEANBarcode], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductWeightBased], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldProductTax], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightcalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes] FROM [SalesProducts] LEFT JOIN (SELECT [fldProductEANBarcode], MAX(CAST([fldProductTax] AS INT)) AS [fldProductTax] FROM [Product] WHERE [fldProductActive] = 1 GROUP BY [fldProductEANBarcode]) [Product] ON [Product].[fldProductEANBarcode] = [SalesProducts].[fldSaleProductCode] WHERE [fldSaleID] = @fldSaleID ORDER BY fldSaleProductID ASC"
         Using conn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             conn.Open()
             Using cmd As New SqlCommand(strSQL, conn)
