@@ -399,6 +399,23 @@ Public Class SimpleScreensTests
         Assert.Equal(LoyaltyServiceFixture.Email & " 9999", Config.LoyaltyAppUser & " " & Config.LoyaltyAppPin)
     End Sub
 
+    <Fact>
+    Public Sub LoyaltyAppTestPressedAgainWhileCheckingChecksTheNewText()
+        Using frm = Shown(New frmPosLoyaltyApp)
+            frm.txtEmail.Text = LoyaltyServiceFixture.Email
+            frm.txtPassword.Text = LoyaltyServiceFixture.Password
+            frm.txtPin.Text = "9999"
+            frm.butTest.PerformClick()
+            frm.txtPin.Text = LoyaltyServiceFixture.Pin
+            frm.butTest.PerformClick()
+            Dim dtEnd = Date.Now.AddSeconds(20)
+            Do While frm.lblStatus.ForeColor <> Color.Red AndAlso frm.lblStatus.Text <> "Credentials OK" AndAlso Date.Now < dtEnd
+                Application.DoEvents()
+            Loop
+            Assert.Equal("Credentials OK", frm.lblStatus.Text)
+        End Using
+    End Sub
+
 #End Region
 
 End Class
