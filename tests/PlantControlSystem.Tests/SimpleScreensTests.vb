@@ -387,11 +387,7 @@ Public Class SimpleScreensTests
                 frm.txtPin.Text = strPin
                 frm.lblStatus.Text = ""
                 frm.butTest.PerformClick()
-                Dim dtEnd = Date.Now.AddSeconds(20)
-                Do While (frm.lblStatus.Text = "" OrElse frm.lblStatus.ForeColor <> Color.Red AndAlso frm.lblStatus.Text <> "Credentials OK") AndAlso Date.Now < dtEnd
-                    Application.DoEvents()
-                Loop
-                Assert.Equal(If(strPin = "9999", "Invalid PIN code.", "Credentials OK"), frm.lblStatus.Text)
+                Assert.Equal(If(strPin = "9999", "Invalid PIN code.", "Credentials OK"), CredentialsStatus(frm))
             Next
         End Using
         Config.LoyaltyAppPin = ""
@@ -408,13 +404,18 @@ Public Class SimpleScreensTests
             frm.butTest.PerformClick()
             frm.txtPin.Text = LoyaltyServiceFixture.Pin
             frm.butTest.PerformClick()
-            Dim dtEnd = Date.Now.AddSeconds(20)
-            Do While frm.lblStatus.ForeColor <> Color.Red AndAlso frm.lblStatus.Text <> "Credentials OK" AndAlso Date.Now < dtEnd
-                Application.DoEvents()
-            Loop
-            Assert.Equal("Credentials OK", frm.lblStatus.Text)
+            Assert.Equal("Credentials OK", CredentialsStatus(frm))
         End Using
     End Sub
+
+    ''' <summary>Waits up to 20 s for the credentials check to answer and returns the status it shows.</summary>
+    Private Shared Function CredentialsStatus(ByVal frm As frmPosLoyaltyApp) As String
+        Dim dtEnd = Date.Now.AddSeconds(20)
+        Do While (frm.lblStatus.Text = "" OrElse frm.lblStatus.ForeColor <> Color.Red AndAlso frm.lblStatus.Text <> "Credentials OK") AndAlso Date.Now < dtEnd
+            Application.DoEvents()
+        Loop
+        Return frm.lblStatus.Text
+    End Function
 
 #End Region
 
