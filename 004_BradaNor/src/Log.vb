@@ -1,6 +1,6 @@
 Public Class Log
 
-    Public Shared Sub h(ByVal strModule As String, ByVal strText As String)
+    Public Shared Sub Write(ByVal strModule As String, ByVal strText As String)
     End Sub
 
     ''' <summary>

@@ -187,7 +187,7 @@ Public Class clsEftposProviderPCEFTPOS
     End Sub
 
     Private Sub m_objPCEFTPOS_PrintReceipt(ByVal sender As Object, ByVal e As BradaNor.PrintReceiptEventArgs) Handles m_objPCEFTPOS.PrintReceipt
-        Log.h("clsEftposProviderPCEFTPOS", "PrintReceipt(" & e.Type.ToString & ")")
+        Log.Write("clsEftposProviderPCEFTPOS", "PrintReceipt(" & e.Type.ToString & ")")
         RaiseEvent PrintReceipt(Me, e)
     End Sub
 
@@ -212,7 +212,7 @@ Public Class clsEftposProviderPCEFTPOS
                 Me.m_frmSettle.StateInTransaction = True
                 Me.m_frmSettle.StateCancelEnabled = True
         End Select
-        Log.h("clsEftposProviderPCEFTPOS", "TransactionBegin(" & e.Type.ToString & ")")
+        Log.Write("clsEftposProviderPCEFTPOS", "TransactionBegin(" & e.Type.ToString & ")")
         RaiseEvent TransactionBegin(Me, e)
     End Sub
 
@@ -242,7 +242,7 @@ Public Class clsEftposProviderPCEFTPOS
                     End If
                     m_frmTransaction.StateInTransaction = False
                     m_frmTransaction.StateCancelEnabled = False
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     ' The event is raised before the one-second sleep and before DialogResult is
                     ' set. Handlers therefore run while the dialog still shows "Approved", and the
                     ' modal ShowDialog in PerformSale or PerformRefund returns only afterwards.
@@ -258,7 +258,7 @@ Public Class clsEftposProviderPCEFTPOS
                     m_frmTransaction.StateInTransaction = False
                     m_frmTransaction.StateCancelEnabled = True
                     m_frmTransaction.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Declined))
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                 End If
             Case BradaNor.TransactionType.Settlement
@@ -267,7 +267,7 @@ Public Class clsEftposProviderPCEFTPOS
                     m_frmSettle.StatusType = BradaNor.StatusType.Success
                     m_frmSettle.StateInTransaction = False
                     m_frmSettle.StateCancelEnabled = False
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                     System.Threading.Thread.Sleep(1000)
                     m_frmSettle.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Approved))
@@ -277,7 +277,7 @@ Public Class clsEftposProviderPCEFTPOS
                     m_frmSettle.StateInTransaction = False
                     m_frmSettle.StateCancelEnabled = True
                     m_frmSettle.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Declined))
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                 End If
             Case BradaNor.TransactionType.TestTerminal
@@ -289,13 +289,13 @@ Public Class clsEftposProviderPCEFTPOS
                     m_frmSettle.StatusType = BradaNor.StatusType.Success
                     m_frmSettle.StateInTransaction = False
                     m_frmSettle.StateCancelEnabled = False
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                 Else
                     m_frmSettle.StatusType = BradaNor.StatusType.Fail
                     m_frmSettle.StateInTransaction = False
                     m_frmSettle.StateCancelEnabled = True
                     m_frmSettle.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Declined))
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                 End If
             ' Both outcomes of a power-fail check close the dialog. Approval gives OK and a
@@ -310,7 +310,7 @@ Public Class clsEftposProviderPCEFTPOS
                         m_frmPowerFail.StatusText = "Approved"
                         m_frmPowerFail.StatusType = BradaNor.StatusType.Success
                     End If
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                     System.Threading.Thread.Sleep(1000)
                     m_frmPowerFail.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Approved))
@@ -318,7 +318,7 @@ Public Class clsEftposProviderPCEFTPOS
                 Else
                     m_frmPowerFail.StatusText = "Declined"
                     m_frmPowerFail.StatusType = BradaNor.StatusType.Fail
-                    Log.h("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
+                    Log.Write("clsEftposProviderPCEFTPOS", "TransactionComplete(" & e.Type.ToString & ", " & e.Success.ToString & ")")
                     RaiseEvent TransactionComplete(Me, e)
                     System.Threading.Thread.Sleep(1000)
                     m_frmPowerFail.CompleteOperation(New BradaNor.TransactionResult(BradaNor.TransactionStatus.Declined))
@@ -335,7 +335,7 @@ Public Class clsEftposProviderPCEFTPOS
                 m_frmTransaction.StateInTransaction = False
                 m_frmTransaction.StateCancelEnabled = True
                 m_frmTransaction.CompleteOperation(New TransactionResult(TransactionStatus.TransactionError, e.ErrorText))
-                Log.h("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
+                Log.Write("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
                 RaiseEvent TransactionError(Me, e)
             Case TransactionType.Settlement
                 m_frmSettle.StatusText = e.ErrorText
@@ -343,7 +343,7 @@ Public Class clsEftposProviderPCEFTPOS
                 m_frmSettle.StateInTransaction = False
                 m_frmSettle.StateCancelEnabled = True
                 m_frmSettle.CompleteOperation(New TransactionResult(TransactionStatus.TransactionError, e.ErrorText))
-                Log.h("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
+                Log.Write("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
                 RaiseEvent TransactionError(Me, e)
             Case TransactionType.TestTerminal
                 ' The terminal may give no error text, so a fixed message keeps the settle dialog
@@ -357,7 +357,7 @@ Public Class clsEftposProviderPCEFTPOS
                 m_frmSettle.StateInTransaction = False
                 m_frmSettle.StateCancelEnabled = True
                 m_frmSettle.CompleteOperation(New TransactionResult(TransactionStatus.TransactionError, e.ErrorText))
-                Log.h("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
+                Log.Write("clsEftposProviderPCEFTPOS", "TransactionError(" & e.Type.ToString & ", " & Log.Null(e.ErrorText) & ")")
                 RaiseEvent TransactionError(Me, e)
             ' A power-fail error neither completes the dialog nor raises TransactionError. The
             ' error text stays visible and Cancel is enabled, so the operator ends it through
@@ -511,7 +511,7 @@ Public Class clsEftposProviderPCEFTPOS
 
     Public Function PerformRefund(owner As System.Windows.Forms.IWin32Window, decRefundAmount As Decimal, decCashIn As Decimal) As TransactionResult _
     Implements IEftposProvider.PerformRefund
-        Log.h("clsEftposProviderPCEFTPOS", "PerformRefund")
+        Log.Write("clsEftposProviderPCEFTPOS", "PerformRefund")
         m_intTransactionType = BradaNor.TransactionType.Refund
         m_frmTransaction = New frmEftposTransaction(m_strPrompt, m_blnAllowAmount, decRefundAmount, decRefundAmount, m_blnAllowCashOut, m_decMaxCashOut, decCashIn)
         m_frmTransaction.ShowDialog(owner)
@@ -520,16 +520,16 @@ Public Class clsEftposProviderPCEFTPOS
         m_frmTransaction.Dispose()
         m_frmTransaction = Nothing
         If objResult IsNot Nothing Then
-            Log.h("clsEftposProviderPCEFTPOS", "PerformRefund(" & objResult.Result.ToString & ") done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformRefund(" & objResult.Result.ToString & ") done")
         Else
-            Log.h("clsEftposProviderPCEFTPOS", "PerformRefund(<parent_null>) done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformRefund(<parent_null>) done")
         End If
         Return objResult
     End Function
 
     Public Function PerformSale(owner As System.Windows.Forms.IWin32Window, decSaleAmount As Decimal, decCashOut As Decimal) As TransactionResult _
     Implements IEftposProvider.PerformSale
-        Log.h("clsEftposProviderPCEFTPOS", "PerformSale")
+        Log.Write("clsEftposProviderPCEFTPOS", "PerformSale")
         m_intTransactionType = BradaNor.TransactionType.Sale
         m_frmTransaction = New frmEftposTransaction(m_strPrompt, m_blnAllowAmount, decSaleAmount, decSaleAmount, m_blnAllowCashOut, m_decMaxCashOut, decCashOut)
         m_frmTransaction.ShowDialog(owner)
@@ -538,30 +538,30 @@ Public Class clsEftposProviderPCEFTPOS
         m_frmTransaction.Dispose()
         m_frmTransaction = Nothing
         If objResult IsNot Nothing Then
-            Log.h("clsEftposProviderPCEFTPOS", "PerformSale(" & objResult.Result.ToString & ") done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformSale(" & objResult.Result.ToString & ") done")
         Else
-            Log.h("clsEftposProviderPCEFTPOS", "PerformSale(<parent_null>) done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformSale(<parent_null>) done")
         End If
         Return objResult
     End Function
 
     Public Function PerformSettlement(owner As System.Windows.Forms.IWin32Window) As TransactionResult _
     Implements IEftposProvider.PerformSettlement
-        Log.h("clsEftposProviderPCEFTPOS", "PerformSettlement")
+        Log.Write("clsEftposProviderPCEFTPOS", "PerformSettlement")
         m_intTransactionType = BradaNor.TransactionType.Settlement
         m_strTransactionReference = ""
         m_strTransactionAuthNo = ""
         ' This overwrites the shared prompt. Later sale and refund dialogs show "Please wait..."
         ' unless Prompt is assigned again.
         m_strPrompt = "Please wait..."
-        Log.h("clsEftposProviderPCEFTPOS(PerformSettlement)", "New frmEftposSettle")
+        Log.Write("clsEftposProviderPCEFTPOS(PerformSettlement)", "New frmEftposSettle")
         m_frmSettle = New frmEftposSettle(m_strPrompt)
         ' The terminal test is started before ShowDialog because ShowDialog blocks until the
         ' dialog closes. The dialog opens already in the in-transaction state.
         m_frmSettle.StateInTransaction = True
-        Log.h("clsEftposProviderPCEFTPOS(PerformSettlement)", "TestTerminal")
+        Log.Write("clsEftposProviderPCEFTPOS(PerformSettlement)", "TestTerminal")
         m_objPCEFTPOS.TestTerminal()
-        Log.h("clsEftposProviderPCEFTPOS(PerformSettlement)", "ShowDialog")
+        Log.Write("clsEftposProviderPCEFTPOS(PerformSettlement)", "ShowDialog")
         m_frmSettle.ShowDialog(owner)
         Dim objResult As BradaNor.TransactionResult = m_frmSettle.Result
         m_frmSettle.Close()
@@ -570,16 +570,16 @@ Public Class clsEftposProviderPCEFTPOS
         ' Result can be Nothing here, for example when the dialog closes before any operation
         ' completes, so it is checked before logging.
         If objResult IsNot Nothing Then
-            Log.h("clsEftposProviderPCEFTPOS", "PerformSettlement(" & objResult.Result.ToString & ") done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformSettlement(" & objResult.Result.ToString & ") done")
         Else
-            Log.h("clsEftposProviderPCEFTPOS", "PerformSettlement(<parent_null>) done")
+            Log.Write("clsEftposProviderPCEFTPOS", "PerformSettlement(<parent_null>) done")
         End If
         Return objResult
     End Function
 
     Public Function PerformPowerFail(owner As System.Windows.Forms.IWin32Window, strLastTransactionRef As String) As TransactionResult _
     Implements IEftposProvider.PerformPowerFail
-        Log.h("clsEftposProviderPCEFTPOS", "PerformPowerFail")
+        Log.Write("clsEftposProviderPCEFTPOS", "PerformPowerFail")
         m_intTransactionType = BradaNor.TransactionType.PowerFail
         ' This reference is what CheckPowerFail receives. TransactionReference also returns it
         ' until the next begin or completion replaces it.
@@ -590,12 +590,12 @@ Public Class clsEftposProviderPCEFTPOS
         m_frmPowerFail.Close()
         m_frmPowerFail.Dispose()
         m_frmPowerFail = Nothing
-        Log.h("clsEftposProviderPCEFTPOS", "PerformPowerFail(" & objResult.Result.ToString & ") done")
+        Log.Write("clsEftposProviderPCEFTPOS", "PerformPowerFail(" & objResult.Result.ToString & ") done")
         Return objResult
     End Function
 
     Public Sub ShowControlPanel(owner As System.Windows.Forms.IWin32Window) Implements IEftposProvider.ShowControlPanel
-        Log.h("clsEftposProviderPCEFTPOS", "ShowControlPanel")
+        Log.Write("clsEftposProviderPCEFTPOS", "ShowControlPanel")
         m_objPCEFTPOS.ShowControlPanel()
     End Sub
 

@@ -28,7 +28,7 @@ Friend Class frmPCEFTPOS
     ''' Begins a sale.
     ''' </summary>
     Public Sub BeginSale(decSaleAmount As Decimal, decCashOut As Decimal)
-        Log.h("frmPCEFTPOS", "BeginSale")
+        Log.Write("frmPCEFTPOS", "BeginSale")
 
         ' Clearing the last receipt stops a receipt from an earlier transaction from being
         ' reprinted as this one's merchant copy in TransactionEvent.
@@ -40,7 +40,7 @@ Friend Class frmPCEFTPOS
         m_decAmount = decSaleAmount
         m_decCashOut = decCashOut
 
-        Log.h("frmPCEFTPOS", "TransactionBegin")
+        Log.Write("frmPCEFTPOS", "TransactionBegin")
         RaiseEvent TransactionBegin(Me, New TransactionBeginEventArgs(TransactionType.Sale, decSaleAmount, decCashOut))
         m_blnMerchantReceiptPrinted = False
         axLanterixEft.TxnType = "P"
@@ -56,7 +56,7 @@ Friend Class frmPCEFTPOS
         axLanterixEft.EnableErrorDialog = False
         axLanterixEft.EnableTopmost = False
 
-        Log.h("axLanterixEft", "DoTransaction")
+        Log.Write("axLanterixEft", "DoTransaction")
         axLanterixEft.DoTransaction()
     End Sub
 
@@ -64,7 +64,7 @@ Friend Class frmPCEFTPOS
     ''' Begins a refund.
     ''' </summary>
     Public Sub BeginRefund(decRefundAmount As Decimal, decCashIn As Decimal)
-        Log.h("frmPCEFTPOS", "BeginRefund")
+        Log.Write("frmPCEFTPOS", "BeginRefund")
 
         m_strLastReceipt = Nothing
         m_blnInTransaction = True
@@ -74,7 +74,7 @@ Friend Class frmPCEFTPOS
         m_decAmount = decRefundAmount
         m_decCashOut = decCashIn
 
-        Log.h("frmPCEFTPOS", "TransactionBegin")
+        Log.Write("frmPCEFTPOS", "TransactionBegin")
         ' The begin event reports cash as 0, but m_decCashOut keeps the cash-in, and
         ' TransactionComplete reports it.
         RaiseEvent TransactionBegin(Me, New TransactionBeginEventArgs(TransactionType.Refund, decRefundAmount, 0))
@@ -92,7 +92,7 @@ Friend Class frmPCEFTPOS
         axLanterixEft.EnableErrorDialog = False
         axLanterixEft.EnableTopmost = False
 
-        Log.h("axLanterixEft", "DoTransaction")
+        Log.Write("axLanterixEft", "DoTransaction")
         axLanterixEft.DoTransaction()
     End Sub
 
@@ -100,11 +100,11 @@ Friend Class frmPCEFTPOS
     ''' Do a manual settlement.
     ''' </summary>
     Public Sub DoSettlement(strType As String)
-        Log.h("frmPCEFTPOS", "DoSettlement(" & Log.Null(strType) & ")")
+        Log.Write("frmPCEFTPOS", "DoSettlement(" & Log.Null(strType) & ")")
 
         m_strLastReceipt = Nothing
 
-        Log.h("frmPCEFTPOS", "TransactionBegin")
+        Log.Write("frmPCEFTPOS", "TransactionBegin")
         RaiseEvent TransactionBegin(Me, New TransactionBeginEventArgs(TransactionType.Settlement, 0, 0))
         m_blnMerchantReceiptPrinted = False
         ' The settlement type code is passed to the terminal unchanged.
@@ -117,7 +117,7 @@ Friend Class frmPCEFTPOS
         axLanterixEft.EnableErrorDialog = False
         axLanterixEft.EnableTopmost = False
 
-        Log.h("axLanterixEft", "DoSettlement")
+        Log.Write("axLanterixEft", "DoSettlement")
         axLanterixEft.DoSettlement()
         ' The control is hidden after the settlement starts so its dialog stays off screen.
         axLanterixEft.Hide()
@@ -128,11 +128,11 @@ Friend Class frmPCEFTPOS
     ''' Decides whether to pursue the last unfinished transction.
     ''' </summary>
     Public Sub CheckPowerFail(strLastTransactionRef As String)
-        Log.h("frmPCEFTPOS", "CheckPowerFail")
+        Log.Write("frmPCEFTPOS", "CheckPowerFail")
 
         m_strLastReceipt = Nothing
 
-        Log.h("frmPCEFTPOS", "TransactionBegin")
+        Log.Write("frmPCEFTPOS", "TransactionBegin")
         RaiseEvent TransactionBegin(Me, New TransactionBeginEventArgs(TransactionType.PowerFail, 0, 0))
         m_blnMerchantReceiptPrinted = False
 
@@ -142,7 +142,7 @@ Friend Class frmPCEFTPOS
 
         axLanterixEft.EnableErrorDialog = False
 
-        Log.h("axLanterixEft", "DoGetLastTransaction")
+        Log.Write("axLanterixEft", "DoGetLastTransaction")
         axLanterixEft.DoGetLastTransaction()
     End Sub
 
@@ -150,14 +150,14 @@ Friend Class frmPCEFTPOS
     ''' Begins the terminal test.
     ''' </summary>
     Public Sub TestTerminal()
-        Log.h("frmPCEFTPOS", "TestTerminal")
+        Log.Write("frmPCEFTPOS", "TestTerminal")
 
         m_strLastReceipt = Nothing
 
-        Log.h("frmPCEFTPOS", "TransactionBegin")
+        Log.Write("frmPCEFTPOS", "TransactionBegin")
         RaiseEvent TransactionBegin(Me, New TransactionBeginEventArgs(TransactionType.TestTerminal, 0, 0))
 
-        Log.h("axLanterixEft", "DoSelfTest")
+        Log.Write("axLanterixEft", "DoSelfTest")
         axLanterixEft.DoSelfTest()
     End Sub
 
@@ -165,9 +165,9 @@ Friend Class frmPCEFTPOS
     ''' Shows the PC-EFTPOS control panel.
     ''' </summary>
     Public Sub ShowControlPanel()
-        Log.h("frmPCEFTPOS", "ShowControlPanel")
+        Log.Write("frmPCEFTPOS", "ShowControlPanel")
 
-        Log.h("axLanterixEft", "DoControlPanel")
+        Log.Write("axLanterixEft", "DoControlPanel")
         axLanterixEft.DoControlPanel()
     End Sub
 
@@ -175,13 +175,13 @@ Friend Class frmPCEFTPOS
     ''' Cancels the present transaction.
     ''' </summary>
     Public Sub CancelTransaction()
-        Log.h("frmPCEFTPOS", "CancelTransaction")
+        Log.Write("frmPCEFTPOS", "CancelTransaction")
 
         ' Only BeginSale and BeginRefund set the in-transaction flag, so settlements, tests and
         ' power-fail recovery cannot be cancelled here.
         If m_blnInTransaction Then
             axLanterixEft.DataField = "0"
-            Log.h("axLanterixEft", "LanterixReservedMethod1")
+            Log.Write("axLanterixEft", "LanterixReservedMethod1")
             axLanterixEft.LanterixReservedMethod1()
         End If
     End Sub
@@ -190,58 +190,58 @@ Friend Class frmPCEFTPOS
     ''' Answers a transaction question (yes/no).
     ''' </summary>
     Public Sub AnswerQuestion(strResponse As String)
-        Log.h("axLanterixEft", "AnswerQuestion(" & strResponse & ")")
+        Log.Write("axLanterixEft", "AnswerQuestion(" & strResponse & ")")
         ' The comparison is case-sensitive. Any response other than exactly "YES" is sent as a no
         ' ("2").
         If strResponse = "YES" Then
             axLanterixEft.DataField = "1"
-            Log.h("axLanterixEft", "LanterixReservedMethod1(1)")
+            Log.Write("axLanterixEft", "LanterixReservedMethod1(1)")
             axLanterixEft.LanterixReservedMethod1()
         Else
             axLanterixEft.DataField = "2"
-            Log.h("axLanterixEft", "LanterixReservedMethod1(2)")
+            Log.Write("axLanterixEft", "LanterixReservedMethod1(2)")
             axLanterixEft.LanterixReservedMethod1()
         End If
     End Sub
 
     Private Sub axLanterixEft_DisplaySettlementEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.DisplaySettlementEvent
-        Log.h("axLanterixEft", "DisplaySettlementEvent")
+        Log.Write("axLanterixEft", "DisplaySettlementEvent")
 
         If axLanterixEft.Success Then
-            Log.h("frmPCEFTPOS", "TransactionComplete")
+            Log.Write("frmPCEFTPOS", "TransactionComplete")
             RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Settlement, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, axLanterixEft.Success, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
         Else
-            Log.h("frmPCEFTPOS", "TransactionError")
+            Log.Write("frmPCEFTPOS", "TransactionError")
             RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.Settlement, 0, 0, axLanterixEft.ResponseText))
         End If
     End Sub
 
     Private Sub axLanterixEft_GetLastReceiptEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.GetLastReceiptEvent
-        Log.h("axLanterixEft", "GetLastReceiptEvent")
+        Log.Write("axLanterixEft", "GetLastReceiptEvent")
 
         If axLanterixEft.Success Then
-            Log.h("frmPCEFTPOS", "PrintReceipt(CustomerCopy)")
+            Log.Write("frmPCEFTPOS", "PrintReceipt(CustomerCopy)")
             RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.CustomerCopy, axLanterixEft.Receipt))
 
             If axLanterixEft.TxnType = "P" Then
-                Log.h("frmPCEFTPOS", "TransactionComplete(Sale)")
+                Log.Write("frmPCEFTPOS", "TransactionComplete(Sale)")
                 ' The result uses LastTxnSuccess, which is the outcome of the recovered
                 ' transaction, not of the receipt query.
                 RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Sale, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, axLanterixEft.LastTxnSuccess, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
             Else
-                Log.h("frmPCEFTPOS", "TransactionComplete(Refund)")
+                Log.Write("frmPCEFTPOS", "TransactionComplete(Refund)")
                 RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Refund, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, axLanterixEft.LastTxnSuccess, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
             End If
         Else
             ' Failing to fetch the receipt is reported as a power-fail error, not a sale or refund
             ' error.
-            Log.h("frmPCEFTPOS", "TransactionError(PowerFail)")
+            Log.Write("frmPCEFTPOS", "TransactionError(PowerFail)")
             RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.PowerFail, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, axLanterixEft.ResponseText))
         End If
     End Sub
 
     Private Sub axLanterixEft_GetLastTransactionEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.GetLastTransactionEvent
-        Log.h("axLanterixEft", "GetLastTransactionEvent")
+        Log.Write("axLanterixEft", "GetLastTransactionEvent")
 
         If axLanterixEft.Success Then
             ' A reference that differs from the one the checkout last recorded means the terminal
@@ -256,68 +256,68 @@ Friend Class frmPCEFTPOS
                 ' BeginInvoke starts DoGetLastReceipt after this event handler has returned rather
                 ' than from inside the control's own event.
                 Me.BeginInvoke(Sub()
-                                   Log.h("axLanterixEft", "DoGetLastReceipt")
+                                   Log.Write("axLanterixEft", "DoGetLastReceipt")
                                    axLanterixEft.DoGetLastReceipt()
                                End Sub)
             Else
-                Log.h("frmPCEFTPOS", "TransactionError(PowerFail)")
+                Log.Write("frmPCEFTPOS", "TransactionError(PowerFail)")
                 RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.PowerFail, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, "Last transaction already processed."))
             End If
         Else
-            Log.h("frmPCEFTPOS", "TransactionError(PowerFail)")
+            Log.Write("frmPCEFTPOS", "TransactionError(PowerFail)")
             RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.PowerFail, 0, 0, axLanterixEft.ResponseText))
         End If
     End Sub
 
     Private Sub axLanterixEft_SelfTestEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.SelfTestEvent
-        Log.h("axLanterixEft", "SelfTestEvent")
+        Log.Write("axLanterixEft", "SelfTestEvent")
 
         If axLanterixEft.Success Then
-            Log.h("frmPCEFTPOS", "SettlementReady")
+            Log.Write("frmPCEFTPOS", "SettlementReady")
             ' A successful self test raises SettlementReady, not TransactionComplete.
             RaiseEvent SettlementReady()
         Else
-            Log.h("frmPCEFTPOS", "TransactionError(TestTerminal)")
+            Log.Write("frmPCEFTPOS", "TransactionError(TestTerminal)")
             RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.TestTerminal, 0, 0, axLanterixEft.ResponseText))
         End If
     End Sub
 
     Private Sub axLanterixEft_SettlementEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.SettlementEvent
-        Log.h("axLanterixEft", "SettlementEvent")
+        Log.Write("axLanterixEft", "SettlementEvent")
 
         If axLanterixEft.Success Then
-            Log.h("frmPCEFTPOS", "TransactionComplete(Settlement)")
+            Log.Write("frmPCEFTPOS", "TransactionComplete(Settlement)")
             RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Settlement, axLanterixEft.AmtPurchase, axLanterixEft.AmtCash, axLanterixEft.Success, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
         Else
-            Log.h("frmPCEFTPOS", "TransactionError(Settlement)")
+            Log.Write("frmPCEFTPOS", "TransactionError(Settlement)")
             RaiseEvent TransactionError(Me, New TransactionErrorEventArgs(TransactionType.Settlement, 0, 0, axLanterixEft.ResponseText))
         End If
     End Sub
 
     Private Sub axLanterixEft_TransactionEvent(sender As Object, e As System.EventArgs) Handles axLanterixEft.TransactionEvent
-        Log.h("axLanterixEft", "TransactionEvent")
+        Log.Write("axLanterixEft", "TransactionEvent")
         m_blnInTransaction = False
 
         ' If the terminal never sent a merchant copy, the last receipt text is reused as the
         ' merchant copy. This only happens on success and only when a receipt arrived during this
         ' transaction.
         If axLanterixEft.Success AndAlso Not m_blnMerchantReceiptPrinted AndAlso m_strLastReceipt IsNot Nothing Then
-            Log.h("frmPCEFTPOS", "PrintReceipt(MerchantCopy)")
+            Log.Write("frmPCEFTPOS", "PrintReceipt(MerchantCopy)")
             RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.MerchantCopy, m_strLastReceipt))
         End If
 
         ' Any TxnType other than "P" is reported as a refund.
         If axLanterixEft.TxnType = "P" Then
-            Log.h("frmPCEFTPOS", "MessageUpdated")
+            Log.Write("frmPCEFTPOS", "MessageUpdated")
             RaiseEvent MessageUpdated(Me, New MessageUpdatedEventArgs(axLanterixEft.ResponseText))
-            Log.h("frmPCEFTPOS", "TransactionComplete(Sale)")
+            Log.Write("frmPCEFTPOS", "TransactionComplete(Sale)")
             ' The amounts reported are the ones passed in, not the control's. For a refund, the
             ' amount and cash-in stay separate here even though the terminal was sent their sum.
             RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Sale, m_decAmount, m_decCashOut, axLanterixEft.Success, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
         Else
-            Log.h("frmPCEFTPOS", "MessageUpdated")
+            Log.Write("frmPCEFTPOS", "MessageUpdated")
             RaiseEvent MessageUpdated(Me, New MessageUpdatedEventArgs(axLanterixEft.ResponseText))
-            Log.h("frmPCEFTPOS", "TransactionComplete(Refund)")
+            Log.Write("frmPCEFTPOS", "TransactionComplete(Refund)")
             RaiseEvent TransactionComplete(Me, New TransactionCompleteEventArgs(TransactionType.Refund, m_decAmount, m_decCashOut, axLanterixEft.Success, axLanterixEft.TxnRef, axLanterixEft.AuthCode))
         End If
 
@@ -325,7 +325,7 @@ Friend Class frmPCEFTPOS
     End Sub
 
     Private Sub axLanterixEft_PrintReceiptEvent(sender As Object, e As AxBrareRa._DLanterixEftEvents_PrintReceiptEventEvent) Handles axLanterixEft.PrintReceiptEvent
-        Log.h("axLanterixEft", "PrintReceiptEvent(receiptType=" & Log.Null(e.receiptType) & ", m_strNextReceiptType=" & Log.Null(m_strNextReceiptType) & ")")
+        Log.Write("axLanterixEft", "PrintReceiptEvent(receiptType=" & Log.Null(e.receiptType) & ", m_strNextReceiptType=" & Log.Null(m_strNextReceiptType) & ")")
         ' A receipt of type "R" carries the text. Its kind comes from the type stored by an
         ' earlier event, so that event must arrive first. If the stored type is not one of C, M,
         ' S, L or A, the text is kept in m_strLastReceipt but no PrintReceipt is raised.
@@ -334,31 +334,31 @@ Friend Class frmPCEFTPOS
 
             Select Case m_strNextReceiptType
                 Case "C"
-                    Log.h("frmEFTPOS", "PrintReceipt(CustomerCopy)")
+                    Log.Write("frmEFTPOS", "PrintReceipt(CustomerCopy)")
                     RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.CustomerCopy, axLanterixEft.Receipt))
 
                 Case "M"
                     ' Marking the merchant copy here stops TransactionEvent from printing it a
                     ' second time.
                     m_blnMerchantReceiptPrinted = True
-                    Log.h("frmEFTPOS", "PrintReceipt(MerchantCopy)")
+                    Log.Write("frmEFTPOS", "PrintReceipt(MerchantCopy)")
                     RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.MerchantCopy, axLanterixEft.Receipt))
 
                 Case "S"
-                    Log.h("frmEFTPOS", "PrintReceipt(Settlement)")
+                    Log.Write("frmEFTPOS", "PrintReceipt(Settlement)")
                     RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.Settlement, axLanterixEft.Receipt))
 
                 Case "L"
-                    Log.h("frmEFTPOS", "PrintReceipt(Logon)")
+                    Log.Write("frmEFTPOS", "PrintReceipt(Logon)")
                     RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.Logon, axLanterixEft.Receipt))
 
                 Case "A"
-                    Log.h("frmEFTPOS", "PrintReceipt(Audit)")
+                    Log.Write("frmEFTPOS", "PrintReceipt(Audit)")
                     RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.Audit, axLanterixEft.Receipt))
             End Select
 
         ElseIf e.receiptType = "A" Then
-            Log.h("frmEFTPOS", "PrintReceipt(CustomerCopy)")
+            Log.Write("frmEFTPOS", "PrintReceipt(CustomerCopy)")
             RaiseEvent PrintReceipt(Me, New PrintReceiptEventArgs(ReceiptType.CustomerCopy, axLanterixEft.Receipt))
         Else
             ' Any type other than "R" or "A" is remembered and applies to the next "R" receipt.
@@ -370,7 +370,7 @@ Friend Class frmPCEFTPOS
         ' DataField is read as two 20-character display lines, so it must hold at least 40
         ' characters or Substring throws. For example, "APPROVED" padded to 20 followed by 20
         ' blanks becomes the single line "APPROVED".
-        Log.h("axLanterixEft", "DisplayEvent(LanterixReservedString1=" & Log.Null(axLanterixEft.LanterixReservedString1) & ", DataField=" & Log.Null(axLanterixEft.DataField).Replace(vbCr, "<CR>").Replace(vbLf, "<LF>") & ")")
+        Log.Write("axLanterixEft", "DisplayEvent(LanterixReservedString1=" & Log.Null(axLanterixEft.LanterixReservedString1) & ", DataField=" & Log.Null(axLanterixEft.DataField).Replace(vbCr, "<CR>").Replace(vbLf, "<LF>") & ")")
         Select Case axLanterixEft.LanterixReservedString1
             Case Else
                 Dim strStatusText As String = axLanterixEft.DataField
@@ -395,10 +395,10 @@ Friend Class frmPCEFTPOS
                     axLanterixEft.DataField = "1"
                     axLanterixEft.LanterixReservedMethod1()
                 ElseIf axLanterixEft.LanterixReservedString1.EndsWith("1") Then
-                    Log.h("frmEFTPOS", "QuestionAsked")
+                    Log.Write("frmEFTPOS", "QuestionAsked")
                     RaiseEvent QuestionAsked(Me, New QuestionAskedEventArgs(m_strLastStatusText, New String() {"YES", "NO"}))
                 Else
-                    Log.h("frmEFTPOS", "MessageUpdated")
+                    Log.Write("frmEFTPOS", "MessageUpdated")
                     RaiseEvent MessageUpdated(Me, New MessageUpdatedEventArgs(m_strLastStatusText))
                 End If
         End Select
