@@ -238,15 +238,15 @@ Public Class frmPosProductMenu
                 If Not Me.NeedDelete Then
                     clsDbPosProductMenu.Insert(Me.Identifier, Me.Parent, Me.Page, Me.X, Me.Y, Me.Width, Me.Height, _
                                                Me.Text, modHelpers.GetByteArrayFromBitmap(Me.Image), Me.ProductBarcode, Me.Font.Name, _
-                                               CDec(Me.Font.Size), Me.Font.Style, CType(Me.Alignment, Integer), CType(Me.TextColor.ToArgb And &HFFFFFF, Integer), _
-                                               CType(Me.TextOutlineColor.ToArgb And &HFFFFFF, Integer), Me.TextOutlineSize)
+                                               CDec(Me.Font.Size), Me.Font.Style, CType(Me.Alignment, Integer), Me.TextColor.ToArgb And &HFFFFFF, _
+                                               Me.TextOutlineColor.ToArgb And &HFFFFFF, Me.TextOutlineSize)
                 End If
             Else
                 If Not Me.NeedDelete Then
                     clsDbPosProductMenu.Update(Me.Identifier, Me.Parent, Me.Page, Me.X, Me.Y, Me.Width, Me.Height, _
                                                Me.Text, modHelpers.GetByteArrayFromBitmap(Me.Image), Me.ProductBarcode, Me.Font.Name, _
-                                               CDec(Me.Font.Size), Me.Font.Style, CType(Me.Alignment, Integer), CType(Me.TextColor.ToArgb And &HFFFFFF, Integer), _
-                                               CType(Me.TextOutlineColor.ToArgb And &HFFFFFF, Integer), Me.TextOutlineSize)
+                                               CDec(Me.Font.Size), Me.Font.Style, CType(Me.Alignment, Integer), Me.TextColor.ToArgb And &HFFFFFF, _
+                                               Me.TextOutlineColor.ToArgb And &HFFFFFF, Me.TextOutlineSize)
                 Else
                     clsDbPosProductMenu.Delete(Me.Identifier)
                 End If
