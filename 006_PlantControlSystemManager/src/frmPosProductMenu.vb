@@ -403,13 +403,13 @@ Public Class frmPosProductMenu
         Dim meExistingEntry As MenuEntry = GetMenuEntryByPosition(intPosX, intPosY)
 
         ' The three stacks always move together and keep the same depth. The top of m_stParents is
-        ' the parent shown, m_stParentPages holds the page to return to, and m_strParentNames
+        ' the parent shown, m_stParentPages holds the page to return to, and m_stParentNames
         ' feeds the path label.
         If Not meExistingEntry Is Nothing Then
             'This button already exists...navigate into its sub-menu.
             m_stParents.Push(meExistingEntry.Identifier)
             m_stParentPages.Push(m_intCurrentPage)
-            m_strParentNames.Push(meExistingEntry.Text)
+            m_stParentNames.Push(meExistingEntry.Text)
             ' A sub-menu always opens on page 0 with no cell selected.
             m_intCurrentPage = 0
             m_intCurrentXPos = -1
@@ -488,7 +488,7 @@ Public Class frmPosProductMenu
                 ' Reload drops all navigation and every unsaved change, because LoadMenuEntries
                 ' rebuilds the list from the database.
                 m_stParentPages.Clear()
-                m_strParentNames.Clear()
+                m_stParentNames.Clear()
                 m_stParents.Clear()
                 m_intCurrentPage = 0
                 m_intCurrentXPos = -1
@@ -502,7 +502,7 @@ Public Class frmPosProductMenu
             Case "Nav. Up"
                 If m_stParents.Count > 0 Then
                     m_intCurrentPage = m_stParentPages.Pop
-                    m_strParentNames.Pop()
+                    m_stParentNames.Pop()
                     m_stParents.Pop()
                     m_intCurrentXPos = -1
                     m_intCurrentYPos = -1
@@ -747,7 +747,7 @@ Public Class frmPosProductMenu
         End If
         ' Stack enumeration lists the most recently pushed name first, so it is reversed to put
         ' the top-level sub-menu name leftmost.
-        Me.lblPath.Text = "Path: \ " & String.Join(" \ ", m_strParentNames.Reverse().ToArray())
+        Me.lblPath.Text = "Path: \ " & String.Join(" \ ", m_stParentNames.Reverse().ToArray())
     End Sub
 
     Private Sub PopulateMenu(ByVal gParent As Guid?, ByVal intPage As Integer)
@@ -878,7 +878,7 @@ Public Class frmPosProductMenu
     ''' </summary>
     Private m_stParents As New Stack(Of Guid)
     Private m_stParentPages As New Stack(Of Integer)
-    Private m_strParentNames As New Stack(Of String)
+    Private m_stParentNames As New Stack(Of String)
 
     Private WithEvents m_bwProductLoader As New System.ComponentModel.BackgroundWorker
 
