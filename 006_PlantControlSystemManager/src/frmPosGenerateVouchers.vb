@@ -20,10 +20,10 @@ Public Class frmPosGenerateVouchers
     End Sub
 
     Private Function GenerateVouchers() As clsDbVouchers.clsDtVouchers
-        Dim intVoucherNum As Int32
-        Dim lngVoucherIDs As New List(Of Int32)
+        Dim intVoucherID As Int32
+        Dim intVoucherIDs As New List(Of Int32)
         Dim i As Int32
-        Dim lngNextPublicVoucherNum As Int32
+        Dim intPublicVoucherNum As Int32
         Dim dtCreated, dtExpires As DateTime
         Dim dt As New clsDbVouchers.clsDtVouchers
 
@@ -36,20 +36,20 @@ Public Class frmPosGenerateVouchers
                 For i = 0 To nudNumVouchers.Value - 1
                     ' Each voucher is inserted with public number 0, since that number is built
                     ' from the row ID, which only exists after the insert.
-                    lngVoucherIDs.Add(clsDbVouchers.Insert(lngNextPublicVoucherNum, dtCreated, Nothing, dtExpires, g_objCurrentUser.OperatorCode, Nothing, Nothing, False, False, False, Nothing, Nothing, False, nudValue.Value, txtNotes.Text))
+                    intVoucherIDs.Add(clsDbVouchers.Insert(intPublicVoucherNum, dtCreated, Nothing, dtExpires, g_objCurrentUser.OperatorCode, Nothing, Nothing, False, False, False, Nothing, Nothing, False, nudValue.Value, txtNotes.Text))
                 Next
 
-                For Each intVoucherNum In lngVoucherIDs
+                For Each intVoucherID In intVoucherIDs
 
                     ' The public number scrambles the four bytes of the row ID, so it stays unique
                     ' only if that scrambling never maps two IDs to one value.
-                    lngNextPublicVoucherNum = BitConverter.ToInt32(clsSecurity.ObfuscateByteArray(BitConverter.GetBytes(intVoucherNum)), 0)
+                    intPublicVoucherNum = BitConverter.ToInt32(clsSecurity.ObfuscateByteArray(BitConverter.GetBytes(intVoucherID)), 0)
 
-                    clsDbVouchers.Update(intVoucherNum, {CreateSqlParameter("@Number", SqlDbType.Int, lngNextPublicVoucherNum)})
+                    clsDbVouchers.Update(intVoucherID, {CreateSqlParameter("@Number", SqlDbType.Int, intPublicVoucherNum)})
                 Next
 
-                For Each intVoucherNum In lngVoucherIDs
-                    dt.ImportRow(clsDbVouchers.GetDataRow(intVoucherNum))
+                For Each intVoucherID In intVoucherIDs
+                    dt.ImportRow(clsDbVouchers.GetDataRow(intVoucherID))
                 Next
 
                 ' Commit comes last, so an exception in any earlier step leaves the transaction
