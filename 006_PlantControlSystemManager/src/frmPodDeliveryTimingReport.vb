@@ -348,7 +348,7 @@ Public Class frmPodDeliveryTimingReport
     ''' </summary>
     Private Sub GenerateReport()
         ' The indexer throws if any of the Licensed* keys read below is missing from config.
-        Dim content As Dictionary(Of String, String) = clsRalbetoDbConfig.GetConfigDictionary()
+        Dim dicConfig As Dictionary(Of String, String) = clsRalbetoDbConfig.GetConfigDictionary()
 
         Using dtData As DataTable = New DataTable("Report")
 
@@ -378,15 +378,15 @@ Public Class frmPodDeliveryTimingReport
             ' The same company details are repeated on every row so the report can read them from
             ' the data table.
             For Each drReport As DataRow In dtData.Rows
-                drReport("LicensedAddressCountry") = content("LicensedAddressCountry")
-                drReport("LicensedAddressPostcode") = content("LicensedAddressPostcode")
-                drReport("LicensedAddressState") = content("LicensedAddressState")
-                drReport("LicensedAddressStreet") = content("LicensedAddressStreet")
-                drReport("LicensedAddressSuburb") = content("LicensedAddressSuburb")
-                drReport("LicensedCompany") = content("LicensedCompany")
-                drReport("LicensedCompanyABN") = content("LicensedCompanyABN")
-                drReport("LicensedEmail") = content("LicensedEmail")
-                drReport("LicensedTel") = content("LicensedTel")
+                drReport("LicensedAddressCountry") = dicConfig("LicensedAddressCountry")
+                drReport("LicensedAddressPostcode") = dicConfig("LicensedAddressPostcode")
+                drReport("LicensedAddressState") = dicConfig("LicensedAddressState")
+                drReport("LicensedAddressStreet") = dicConfig("LicensedAddressStreet")
+                drReport("LicensedAddressSuburb") = dicConfig("LicensedAddressSuburb")
+                drReport("LicensedCompany") = dicConfig("LicensedCompany")
+                drReport("LicensedCompanyABN") = dicConfig("LicensedCompanyABN")
+                drReport("LicensedEmail") = dicConfig("LicensedEmail")
+                drReport("LicensedTel") = dicConfig("LicensedTel")
             Next
 
             For Each row As DataRow In dtData.Rows
