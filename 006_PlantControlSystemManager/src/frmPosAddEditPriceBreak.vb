@@ -341,30 +341,30 @@ Public Class frmPosAddEditPriceBreak
     ''' Wednesday and Saturday give "147". No days gives an empty string.
     ''' </summary>
     Private Function GetDays() As String
-        Dim strSB As New StringBuilder
-        If (chkSunday.Checked) Then strSB.Append("1")
-        If (chkMonday.Checked) Then strSB.Append("2")
-        If (chkTuesday.Checked) Then strSB.Append("3")
-        If (chkWednesday.Checked) Then strSB.Append("4")
-        If (chkThursday.Checked) Then strSB.Append("5")
-        If (chkFriday.Checked) Then strSB.Append("6")
-        If (chkSaturday.Checked) Then strSB.Append("7")
-        Return strSB.ToString
+        Dim sbDays As New StringBuilder
+        If (chkSunday.Checked) Then sbDays.Append("1")
+        If (chkMonday.Checked) Then sbDays.Append("2")
+        If (chkTuesday.Checked) Then sbDays.Append("3")
+        If (chkWednesday.Checked) Then sbDays.Append("4")
+        If (chkThursday.Checked) Then sbDays.Append("5")
+        If (chkFriday.Checked) Then sbDays.Append("6")
+        If (chkSaturday.Checked) Then sbDays.Append("7")
+        Return sbDays.ToString
     End Function
     ''' <summary>
     ''' Always seven characters, one per day from Sunday, with "-" for an unchecked day. For
     ''' example, Sunday, Wednesday and Saturday give "S--W--S".
     ''' </summary>
     Private Function GetDaysText() As String
-        Dim strSB As New StringBuilder
-        strSB.Append(If(chkSunday.Checked, "S", "-"))
-        strSB.Append(If(chkMonday.Checked, "M", "-"))
-        strSB.Append(If(chkTuesday.Checked, "T", "-"))
-        strSB.Append(If(chkWednesday.Checked, "W", "-"))
-        strSB.Append(If(chkThursday.Checked, "T", "-"))
-        strSB.Append(If(chkFriday.Checked, "F", "-"))
-        strSB.Append(If(chkSaturday.Checked, "S", "-"))
-        Return strSB.ToString
+        Dim sbDays As New StringBuilder
+        sbDays.Append(If(chkSunday.Checked, "S", "-"))
+        sbDays.Append(If(chkMonday.Checked, "M", "-"))
+        sbDays.Append(If(chkTuesday.Checked, "T", "-"))
+        sbDays.Append(If(chkWednesday.Checked, "W", "-"))
+        sbDays.Append(If(chkThursday.Checked, "T", "-"))
+        sbDays.Append(If(chkFriday.Checked, "F", "-"))
+        sbDays.Append(If(chkSaturday.Checked, "S", "-"))
+        Return sbDays.ToString
     End Function
     Private Sub SetDays(ByVal strDays As String)
         chkSunday.Checked = strDays.Contains("1")

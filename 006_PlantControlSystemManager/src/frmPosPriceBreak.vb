@@ -147,12 +147,12 @@ Public Class frmPosPriceBreak
     ''' Sunday with "-" for a day left out, as the dialog does: "147" gives "S--W--S".
     ''' </summary>
     Friend Shared Function GetDaysText(ByVal strDays As String) As String
-        Dim strSB As New StringBuilder
+        Dim sbDays As New StringBuilder
         Dim strLetters As String = "SMTWTFS"
         For intDay As Integer = 1 To 7
-            strSB.Append(If(strDays.Contains(CStr(intDay)), strLetters(intDay - 1), "-"c))
+            sbDays.Append(If(strDays.Contains(CStr(intDay)), strLetters(intDay - 1), "-"c))
         Next
-        Return strSB.ToString
+        Return sbDays.ToString
     End Function
 
     ''' <summary>The IDs are int columns, keyed here as Integer as the rows hold them.</summary>
