@@ -232,7 +232,7 @@ Public Class frmPodDeliveryReport
         Dim intVehicleID As Integer = CInt(DirectCast(utmManager.Tools("Vehicle"), ComboBoxTool).Value)
         Dim intCustomerID As Integer = CInt(DirectCast(utmManager.Tools("Customer"), ComboBoxTool).Value)
 
-        Dim arlCriteria As New List(Of String)
+        Dim lstCriteria As New List(Of String)
 
         ' The table is reused and cleared rather than recreated. Clear keeps its columns, so the
         ' rebind below finds the same schema and the grid layout stays.
@@ -245,17 +245,17 @@ Public Class frmPodDeliveryReport
         ' DATEDIFF(D, 0, x) counts whole days since day zero, and DATEADD turns that back into a
         ' date, so any time of day on the From Date is dropped and the range starts at its
         ' midnight.
-        arlCriteria.Add("d.DeliveryDate >= DATEADD(D, 0, DATEDIFF(D, 0, @FromDate))")
+        lstCriteria.Add("d.DeliveryDate >= DATEADD(D, 0, DATEDIFF(D, 0, @FromDate))")
         ' The upper bound is midnight after the To Date, with a strict "<", so the whole To Date
         ' is included. A To Date of day N at 3:15 PM still takes in everything up to 11:59:59 PM
         ' on day N.
-        arlCriteria.Add("d.DeliveryDate < DATEADD(D, 1, DATEDIFF(D, 0, @ToDate))")
-        arlCriteria.Add("o.OrderDelivery = 1")
+        lstCriteria.Add("d.DeliveryDate < DATEADD(D, 1, DATEDIFF(D, 0, @ToDate))")
+        lstCriteria.Add("o.OrderDelivery = 1")
         ' An ID of 0 is the "(all)" entry added by the Populate methods, so no criterion is added
         ' for it. Changing that sentinel means changing both places.
-        If intEmployeeID > 0 Then arlCriteria.Add("d.EmployeeID = @EmployeeID")
-        If intVehicleID > 0 Then arlCriteria.Add("d.VehicleID = @VehicleID")
-        If intCustomerID > 0 Then arlCriteria.Add("o.CompanyID = @CompanyID")
+        If intEmployeeID > 0 Then lstCriteria.Add("d.EmployeeID = @EmployeeID")
+        If intVehicleID > 0 Then lstCriteria.Add("d.VehicleID = @VehicleID")
+        If intCustomerID > 0 Then lstCriteria.Add("o.CompanyID = @CompanyID")
 
         ' The LEFT JOINs keep orders that have no DeliveryEvent. Those rows have a null
         ' DeliveryEventID, which the rest of the form treats as "not delivered". Column names must
@@ -291,7 +291,7 @@ Public Class frmPodDeliveryReport
             " LEFT JOIN DeliveryEvent de ON de.OrderID = dd.OrderID AND de.DeliveryID = dd.DeliveryID" & _
             " LEFT JOIN Employee e ON e.EmployeeID = de.DeliverEmployeeID" & _
             " LEFT JOIN EmployeePosition ep ON ep.EmployeePositionID = e.EmployeePositionID" & _
-            " WHERE " & String.Join(" AND ", arlCriteria.ToArray()) & _
+            " WHERE " & String.Join(" AND ", lstCriteria.ToArray()) & _
             " ORDER BY d.DeliveryDate ASC, v.VehicleID, dd.DeliveryPriority ASC"
 
         Using cn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)

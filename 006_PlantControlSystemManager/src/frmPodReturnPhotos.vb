@@ -183,7 +183,7 @@ Public Class frmPodReturnPhotos
         ' Declare variables
         Dim intEmployeeID As Integer
         Dim intVehicleID As Integer
-        Dim arrFilter As List(Of String)
+        Dim lstFilter As List(Of String)
         Dim strSQL As String
 
         ' Get the current employee.
@@ -193,7 +193,7 @@ Public Class frmPodReturnPhotos
         intVehicleID = CInt(CType(utmManager.Tools("Vehicle"), ComboBoxTool).Value)
 
         ' Setup the data filter.
-        arrFilter = New List(Of String)
+        lstFilter = New List(Of String)
 
         ' Setup the return table.
         If m_dtData Is Nothing Then
@@ -205,21 +205,21 @@ Public Class frmPodReturnPhotos
         End If
 
         ' Setup the date filter.
-        arrFilter.Add("r.[Timestamp] >= DATEADD(D, 0, DATEDIFF(D, 0, @FromDate))")
+        lstFilter.Add("r.[Timestamp] >= DATEADD(D, 0, DATEDIFF(D, 0, @FromDate))")
         ' The range runs from midnight of the from date up to, but not including, midnight after
         ' the to date. A to date of 5 March admits everything before 6 March 00:00. A from date
         ' after the to date gives no rows.
-        arrFilter.Add("r.[Timestamp] < DATEADD(D, 1, DATEDIFF(D, 0, @ToDate))")
+        lstFilter.Add("r.[Timestamp] < DATEADD(D, 1, DATEDIFF(D, 0, @ToDate))")
 
         ' Is a specific employee selected?
-        If intEmployeeID > 0 Then arrFilter.Add("r.[EmployeeID] = @EmployeeID")
+        If intEmployeeID > 0 Then lstFilter.Add("r.[EmployeeID] = @EmployeeID")
 
         ' Is a specific vehicle selected?
-        If intVehicleID > 0 Then arrFilter.Add("r.[VehicleID] = @VehicleID")
+        If intVehicleID > 0 Then lstFilter.Add("r.[VehicleID] = @VehicleID")
 
         ' Only returns with at least one photo are listed. For a return with no photos the
         ' subquery yields no row, so it compares as NULL and the return drops out.
-        arrFilter.Add("(SELECT COUNT(p.[PhotoID]) FROM [Photos] p WHERE p.[ReturnID] = r.[ReturnID] GROUP BY p.[ReturnID]) > 0")
+        lstFilter.Add("(SELECT COUNT(p.[PhotoID]) FROM [Photos] p WHERE p.[ReturnID] = r.[ReturnID] GROUP BY p.[ReturnID]) > 0")
 
         ' Build SQL query
         strSQL = ("SELECT r.[ReturnID], r.[CompanyName], r.[InvoiceNo], r.[Timestamp], r.[CartonCount], " +
@@ -233,7 +233,7 @@ Public Class frmPodReturnPhotos
                   "INNER JOIN [Vehicle] v ON v.[VehicleID] = r.[VehicleID] " +
                   "INNER JOIN [Employee] e ON e.[EmployeeID] = r.[EmployeeID] " +
                   "INNER JOIN [EmployeePosition] ep ON ep.[EmployeePositionID] = e.[EmployeePositionID] " +
-                  "WHERE " + String.Join(" AND ", arrFilter.ToArray) +
+                  "WHERE " + String.Join(" AND ", lstFilter.ToArray) +
                   " ORDER BY r.[Timestamp] ASC")
 
         ' Query the database to get the returns and fill the grid.
