@@ -26,17 +26,17 @@ Public Class frmPosReceipts
     ' ------------------------------------------------------------------------------
     Private Sub ugData_InitializeLayout(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugData.InitializeLayout
         ' Create a general purpose ValueList
-        Dim mValueList As New Infragistics.Win.ValueList
+        Dim vlOptions As New Infragistics.Win.ValueList
 
-        mValueList.ValueListItems.Add(True, "Yes")
-        mValueList.ValueListItems.Add(False, "No")
-        mValueList.ValueListItems.Add(DBNull.Value, "(null)")
+        vlOptions.ValueListItems.Add(True, "Yes")
+        vlOptions.ValueListItems.Add(False, "No")
+        vlOptions.ValueListItems.Add(DBNull.Value, "(null)")
 
         ' Apply this ValueList to all appropriate columns in the grid
-        Dim mColumn As Infragistics.Win.UltraWinGrid.UltraGridColumn
+        Dim ugcColumn As Infragistics.Win.UltraWinGrid.UltraGridColumn
 
-        For Each mColumn In e.Layout.Bands(0).Columns
-            If mColumn.DataType Is GetType(Boolean) Then mColumn.ValueList = mValueList
+        For Each ugcColumn In e.Layout.Bands(0).Columns
+            If ugcColumn.DataType Is GetType(Boolean) Then ugcColumn.ValueList = vlOptions
         Next
 
         ' InitializeLayout runs again on every rebind, so the saved column order is reapplied
