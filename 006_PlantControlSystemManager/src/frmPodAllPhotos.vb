@@ -43,15 +43,15 @@ Public Class frmPodAllPhotos
     ''' </summary>
     Private Sub ugData_InitializeLayout(sender As System.Object, e As Infragistics.Win.UltraWinGrid.InitializeLayoutEventArgs) Handles ugData.InitializeLayout
         'Create a value list for Yes/No/Null
-        Dim vlBoo As New ValueList
-        vlBoo.ValueListItems.Add(True, "Yes")
-        vlBoo.ValueListItems.Add(False, "No")
-        vlBoo.ValueListItems.Add(DBNull.Value, "(null)")
+        Dim vlBoolean As New ValueList
+        vlBoolean.ValueListItems.Add(True, "Yes")
+        vlBoolean.ValueListItems.Add(False, "No")
+        vlBoolean.ValueListItems.Add(DBNull.Value, "(null)")
 
         Dim enmColumns As ColumnEnumerator = e.Layout.Bands(0).Columns.GetEnumerator
         Do While enmColumns.MoveNext
             Dim col As UltraGridColumn = enmColumns.Current
-            If col.DataType Is GetType(Boolean) Then col.ValueList = vlBoo
+            If col.DataType Is GetType(Boolean) Then col.ValueList = vlBoolean
         Loop
 
         'Load column order
