@@ -245,7 +245,7 @@ Public Class frmPosSaleSearch
         ' Declare search building variables
         Dim strQuery As String
         Dim strJoins As String
-        Dim strJoinsGP As String
+        Dim strJoinsProducts As String
         Dim listConditions As New List(Of String)
         Dim listParams As New List(Of SqlParameter)
         Dim listPayments As New List(Of String)
@@ -341,12 +341,12 @@ Public Class frmPosSaleSearch
                 Next
                 ' Sales are matched on fldSaleProductCode against the EAN barcodes found above,
                 ' not against the codes typed in.
-                strJoinsGP = "INNER JOIN (SELECT [fldSaleID] FROM [SalesProducts] WHERE [fldSaleProductCode] IN (" & String.Join(", ", listEanParams) & ")) sp ON sp.[fldSaleID] = s.[fldSaleID]" & vbNewLine
+                strJoinsProducts = "INNER JOIN (SELECT [fldSaleID] FROM [SalesProducts] WHERE [fldSaleProductCode] IN (" & String.Join(", ", listEanParams) & ")) sp ON sp.[fldSaleID] = s.[fldSaleID]" & vbNewLine
             Else
-                strJoinsGP = String.Empty
+                strJoinsProducts = String.Empty
             End If
         Else
-            strJoinsGP = String.Empty
+            strJoinsProducts = String.Empty
         End If
 
         ' Build pivot CTE from distinct payment types
@@ -379,7 +379,7 @@ Public Class frmPosSaleSearch
                    "LEFT JOIN [Customer] c ON c.[fldCustomerID] = s.[fldCustomerID]" & vbNewLine &
                    "LEFT JOIN [DiscountReason] dr ON dr.[fldDiscountResonID] = s.[fldDiscountResonID]" & vbNewLine &
                    "LEFT JOIN [DiscountType] dt ON dt.[fldDiscountTypeID] = s.[fldDiscountTypeID]" & vbNewLine &
-                   strJoins & strJoinsGP &
+                   strJoins & strJoinsProducts &
                    "LEFT JOIN (SELECT * FROM (SELECT [TransactionSaleID], [TransactionPaymentID], SUM([TransactionAmount]) AS 'Amount' FROM [PosPaymentsTransaction] GROUP BY [TransactionSaleID], [TransactionPaymentID]) ppt " &
                    "PIVOT (SUM([Amount]) FOR [TransactionPaymentID] IN (" & String.Join(", ", listPayments) & ")) AS pt) ppt ON ppt.[TransactionSaleID] = s.[fldSaleID]"
         ' Apply conditions
