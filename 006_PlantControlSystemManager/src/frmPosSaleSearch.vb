@@ -439,11 +439,11 @@ Public Class frmPosSaleSearch
         Dim drSelected As DataRow = CType(dgvResults.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
 
         ' Display the selected sale view form
-        Using frmPosViewSale As New frmPosViewSale
+        Using frmViewSale As New frmPosViewSale
             ' Opens the sale view modally for the row clicked (also after sorting); the form is
             ' disposed when the dialog closes.
-            frmPosViewSale.SaleID = CType(drSelected.Item("Sale ID"), Long)
-            frmPosViewSale.ShowDialog(Me)
+            frmViewSale.SaleID = CType(drSelected.Item("Sale ID"), Long)
+            frmViewSale.ShowDialog(Me)
         End Using
 
     End Sub
