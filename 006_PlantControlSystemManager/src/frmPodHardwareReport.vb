@@ -141,7 +141,7 @@ Public Class frmPodHardwareReport
     Private Sub PopulateGrid()
         Dim iCustomerId = CInt(DirectCast(utmManager.Tools("Customer"), ComboBoxTool).Value)
         Dim blnShowAll = DirectCast(utmManager.Tools("ShowAll"), StateButtonTool).Checked
-        Dim astrWhere As New List(Of String)
+        Dim lstWhere As New List(Of String)
 
         ' Create the DataTable only if it is currently not created.
         If m_dtData Is Nothing Then
@@ -154,11 +154,11 @@ Public Class frmPodHardwareReport
         Dim strSQL = "SELECT [CompanyID], [CompanyName], [CompanyAddress], [CompanyInactive], COALESCE([HooksOnLoan], 0) AS HooksOnLoan FROM [Company]"
 
         ' Add where statements depending on criteria.
-        If blnShowAll = False Then astrWhere.Add("COALESCE([HooksOnLoan], 0) > 0")
-        If iCustomerId > 0 Then astrWhere.Add("[CompanyID] = @CompanyID")
+        If blnShowAll = False Then lstWhere.Add("COALESCE([HooksOnLoan], 0) > 0")
+        If iCustomerId > 0 Then lstWhere.Add("[CompanyID] = @CompanyID")
 
         ' Finalize SQL statement
-        If astrWhere.Count > 0 Then strSQL += " WHERE " + String.Join(" AND ", astrWhere.ToArray())
+        If lstWhere.Count > 0 Then strSQL += " WHERE " + String.Join(" AND ", lstWhere.ToArray())
 
         ' Create the connection and command.
         Using cnn As New SqlConnection(Connection.RalbetoConnectionString) : cnn.Open()

@@ -416,7 +416,7 @@ Public Class frmPosImportGiftCards
         Dim dtDefault As DateTime = DateTime.Now
 
         ' For checking duplicate values
-        Dim saCodes As List(Of String) = New List(Of String)
+        Dim lstCodes As List(Of String) = New List(Of String)
 
         For i As Integer = 0 To param.Table.Rows.Count - 1
             ' Report progress
@@ -527,11 +527,11 @@ Public Class frmPosImportGiftCards
         For Each crd In blCards
             ' This check runs only after every row has parsed, so a format error in a later row is
             ' reported before a duplicate in an earlier one.
-            If saCodes.Contains(crd.Code) Then
+            If lstCodes.Contains(crd.Code) Then
                 Throw New ApplicationException("Duplicate gift card code """ & crd.Code & """.")
             End If
 
-            saCodes.Add(crd.Code)
+            lstCodes.Add(crd.Code)
         Next
 
         ' The list replaces m_blCardData only on success. A failed parse leaves the previous list
@@ -580,7 +580,7 @@ Public Class frmPosImportGiftCards
         Dim param As ImportCardsParams = e.Argument
 
         Dim intRowsAdded As Integer
-        Dim saCodes As List(Of String) = New List(Of String)
+        Dim lstCodes As List(Of String) = New List(Of String)
 
         Using cnDest = New SqlConnection(param.ConnectionString)
             ' Open destination connection
@@ -595,7 +595,7 @@ Public Class frmPosImportGiftCards
                         Using drCodes As SqlDataReader = cmdSel.ExecuteReader()
                             Try
                                 While drCodes.Read()
-                                    saCodes.Add(CStr(drCodes.Item(0)))
+                                    lstCodes.Add(CStr(drCodes.Item(0)))
                                 End While
                             Finally
                                 drCodes.Close()
@@ -607,7 +607,7 @@ Public Class frmPosImportGiftCards
                     For Each crd In param.Cards
                         ' Codes are compared exactly as stored, case included, against the list
                         ' read under the lock.
-                        If saCodes.Contains(crd.Code) Then
+                        If lstCodes.Contains(crd.Code) Then
                             Throw New ApplicationException("Gift card code """ & crd.Code & """ already exists.")
                         End If
                     Next
