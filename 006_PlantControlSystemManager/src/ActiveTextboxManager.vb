@@ -225,7 +225,7 @@ Imports System.ComponentModel
     ''' </summary>
     Private Sub Textbox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         'Se è stato premuto invio e la sorgente è la textbox attiva, scatena l'evento corrispondente.
-        If (DirectCast(sender, TextBox) Is m_txtActiveTextbox) AndAlso (e.KeyChar = Chr(13)) Then
+        If (DirectCast(sender, TextBox) Is m_txtActiveTextbox) AndAlso (e.KeyChar = ChrW(Keys.Enter)) Then
             If Not Me.m_kiKeyInput Is Nothing Then
                 Me.m_kiKeyInput.OnInputEnter()
             Else
