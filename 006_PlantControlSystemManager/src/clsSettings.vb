@@ -53,12 +53,12 @@ Imports Microsoft.Win32
         If SettingsLocation.Directory.Exists = False Then SettingsLocation.Directory.Create()
         ' FileMode.Create truncates the existing file before writing, so a failure partway through
         ' can leave it incomplete.
-        Using fsGridSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Create)
+        Using fsSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Create)
             'Write out this settings file
             Dim XmlSerializerObj As New XmlSerializer(GetType(clsSettings))
-            XmlSerializerObj.Serialize(fsGridSettings, Me)
-            fsGridSettings.Flush()
-            fsGridSettings.Close()
+            XmlSerializerObj.Serialize(fsSettings, Me)
+            fsSettings.Flush()
+            fsSettings.Close()
         End Using
         ' The backup is copied only after the write completes, so it holds the last full save and
         ' LoadSettings can fall back to it.
@@ -75,11 +75,11 @@ Imports Microsoft.Win32
         Dim SettingsLocation As FileInfo = New IO.FileInfo(strPath)
         If SettingsLocation.Directory.Exists = False Then SettingsLocation.Directory.Create()
         If SettingsLocation.Exists = True Then
-            Using fsGridSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Using fsSettings As FileStream = New FileStream(SettingsLocation.FullName, FileMode.Open, FileAccess.Read, FileShare.Read)
                 'Read in this settings file
                 Dim ser As New XmlSerializer(GetType(clsSettings))
-                LoadSettings = CType(ser.Deserialize(fsGridSettings), clsSettings)
-                fsGridSettings.Close()
+                LoadSettings = CType(ser.Deserialize(fsSettings), clsSettings)
+                fsSettings.Close()
             End Using
         Else
             ' Thrown rather than returning Nothing so the public overload moves on to the backup.
