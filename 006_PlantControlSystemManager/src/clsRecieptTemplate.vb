@@ -365,7 +365,7 @@ Public Class clsRecieptTemplate
         xeShiftInfo = xdDocument.CreateElement("shiftinfo")
 
         ' An unknown shift yields an empty shiftinfo element. The same holds for an unknown safe
-        ' drop at 376.
+        ' drop in BuildSafeDropElement.
         If Not drShiftInfo Is Nothing Then
             xeShiftInfo.AppendChild(CreateTextElement(xdDocument, "shiftid", CLng(drShiftInfo("fldSalesShiftID"))))
             ' Timestamps use ISO 8601 with the local offset (zzz, such as +10:00), so the
@@ -582,7 +582,7 @@ Public Class clsRecieptTemplate
             End If
             decTax += CDec(drSalesProduct("fldSaleProductTax"))
             ' decMarkdown is the sum of original price times quantity. With priceOrg 5.00,
-            ' quantity 2 and price 9.00, it is 10.00 and the markdown printed at 530 is 9.00 -
+            ' quantity 2 and price 9.00, it is 10.00 and the markdown printed below is 9.00 -
             ' 10.00 = -1.00.
             decMarkdown += CDec(drSalesProduct("fldSaleProductPriceOrg")) * CInt(drSalesProduct("fldSaleProductQuantity"))
         Next
