@@ -41,7 +41,7 @@ Friend Class clsRalbetoDsPoDDevice
             ' read.
             schemaReader.XmlResolver = Nothing
             ds.ReadXmlSchema(schemaReader)
-            ' This lookup, the one at 364 and the one in InitVars all rely on the table being
+            ' This lookup, the one in ReadXmlSerializable and the one in InitVars all rely on the table being
             ' named PoDDevice.
             If (Not (ds.Tables("PoDDevice")) Is Nothing) Then
                 Me.Tables.Add(New clsRalbetoDbPoDDevice.clsRalbetoDtPoDDevice(ds.Tables("PoDDevice")))
