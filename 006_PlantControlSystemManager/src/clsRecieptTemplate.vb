@@ -37,8 +37,8 @@ Public Class clsRecieptTemplate
 
         ' The stylesheet text is read directly as characters, so no code page conversion takes
         ' place before parsing.
-        Using msTransform As New StringReader(strTransform)
-            Using xtrTransform As New XmlTextReader(msTransform)
+        Using srTransform As New StringReader(strTransform)
+            Using xtrTransform As New XmlTextReader(srTransform)
                 xtrTransform.XmlResolver = Nothing
                 m_xctTranslator = New XslCompiledTransform
                 ' With no resolver passed, xsl:import and xsl:include cannot be resolved, so the
@@ -63,8 +63,8 @@ Public Class clsRecieptTemplate
 
         strTransform = drReceipt("ReceiptXslt")
 
-        Using msTransform As New StringReader(strTransform)
-            Using xtrTransform As New XmlTextReader(msTransform)
+        Using srTransform As New StringReader(strTransform)
+            Using xtrTransform As New XmlTextReader(srTransform)
                 xtrTransform.XmlResolver = Nothing
                 m_xctTranslator = New XslCompiledTransform
                 m_xctTranslator.Load(xtrTransform, XsltSettings.TrustedXslt, Nothing)
@@ -277,8 +277,8 @@ Public Class clsRecieptTemplate
             ' Only the payment type named CASH, in any letter case, is written. With no such row
             ' the element is empty, and with several the four values repeat.
             If dicPayments(CLng(drPaymments("fldPaymentID"))).ToUpper = "CASH" Then
-                Dim lngCashOut As Decimal
-                lngCashOut = clsDbSalesPayments.GetChangeTotalForShift(lngShiftID, CLng(drPaymments("fldPaymentID")))
+                Dim decCashOut As Decimal
+                decCashOut = clsDbSalesPayments.GetChangeTotalForShift(lngShiftID, CLng(drPaymments("fldPaymentID")))
                 xeCashDeposit.AppendChild(CreateTextElement(xdDocument, "floatin", CDec(drPaymments("fldSalesShiftPaymentAmount"))))
                 xeCashDeposit.AppendChild(CreateTextElement(xdDocument, "floatout", CDec(drPaymments("fldSalesShiftCountedAmount"))))
                 xeCashDeposit.AppendChild(CreateTextElement(xdDocument, "amounttaken", CDec(drPaymments("fldSalesShiftPaymentCollected"))))
