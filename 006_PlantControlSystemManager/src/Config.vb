@@ -342,7 +342,7 @@ Public Class Config
 
     ' Get a list of all the config properties for us
     Private Shared Function GetConfigProperties() As List(Of ConfigEntry)
-        Dim lsCEA As New List(Of ConfigEntry)
+        Dim lstConfigEntries As New List(Of ConfigEntry)
 
         ' Only Public Shared properties declared on Config are searched. Instance or private
         ' properties are never persisted, even if tagged.
@@ -350,12 +350,12 @@ Public Class Config
             If Attribute.IsDefined(piProperty, GetType(ConfigEntryAttribute)) Then
                 Dim aAttributes() As Object = piProperty.GetCustomAttributes(GetType(ConfigEntryAttribute), False)
                 If (aAttributes.Length > 0) AndAlso (TypeOf aAttributes(0) Is ConfigEntryAttribute) Then
-                    lsCEA.Add(New ConfigEntry(piProperty, DirectCast(aAttributes(0), ConfigEntryAttribute)))
+                    lstConfigEntries.Add(New ConfigEntry(piProperty, DirectCast(aAttributes(0), ConfigEntryAttribute)))
                 End If
             End If
         Next
 
-        Return lsCEA
+        Return lstConfigEntries
     End Function
 
     ' Read current config values from the server
