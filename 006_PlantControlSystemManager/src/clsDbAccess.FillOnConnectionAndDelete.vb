@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
             ' This must come after the WHERE clause. strOrderBy is inserted exactly as given, so
             ' it must be a valid sort list such as "[fldAccessDescription] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
             ' The sort is added after the WHERE clause, and the same rules for strOrderBy apply as
             ' in FillSort.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbAccess
             ' Construct the SQL used to retrieve the data
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive] " _
                & "FROM [Access] " _
-               & "WHERE [fldAccessID] = @fldAccessID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               & "WHERE [fldAccessID] = @fldAccessID ORDER BY " & OrderByTerm(strOrderBy)
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbAccess
 
             ' Construct the SQL used to retrieve the data
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive] " _
-               & "FROM [Access] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               & "FROM [Access] ORDER BY " & OrderByTerm(strOrderBy)
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 strSql &= " WHERE " & Join(lstOperations.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbAccess
                 strSql &= " WHERE " & Join(lstOperations.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'define command
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)

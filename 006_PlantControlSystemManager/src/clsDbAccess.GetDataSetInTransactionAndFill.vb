@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbAccess
 		' \w in .NET also matches Unicode letters, digits and underscore. "[fldAccessDescription]
 		' DESC, fldAccessID" passes. Any semicolon, quote, dash or parenthesis fails and raises an
 		' ApplicationException.
-		If Not Regex.IsMatch([strOrderBy], "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & [strOrderBy])
+		If Not Regex.IsMatch([strOrderBy], SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & [strOrderBy])
 		Return [strOrderBy]
 	End Function
 

@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			' an optional ASC or DESC, are allowed. "[fldAccessDescription] DESC, fldAccessID"
 			' passes. Any quote, semicolon, parenthesis or '-' is rejected before the SQL is
 			' built.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			End If
 			' ORDER BY is appended after the WHERE clause, and this order is required by SQL
 			' syntax.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ParamArray ByVal aspParams() As SqlParameter) As clsDtAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsDbAccess
 				strSQL &= " WHERE " & _
 				 Join(aryWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ByVal lngfldAccessID As Int64) As clsDtAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			 "[fldAccessActive] " & _
 			 "FROM [Access] " & _
 			 "WHERE [fldAccessID] = @fldAccessID " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -346,14 +346,14 @@ Partial Friend NotInheritable Class clsDbAccess
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
 			 "[fldAccessDescription], " & _
 			 "[fldAccessActive] " & _
 			 "FROM [Access] " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ParamArray ByVal aspParams() As SqlParameter) As clsDsAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbAccess
 				strSQL &= " WHERE " & _
 				 Join(aryWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ParamArray ByVal aspParams() As SqlParameter) As clsDsAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbAccess
 				strSQL &= " WHERE " & _
 				 Join(aryWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsDbAccess
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 	 ByVal lngfldAccessID As Int64) As clsDsAccess
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			Dim strSQL As String
 			strSQL = "SELECT " & _
 			 "[fldAccessID], " & _
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbAccess
 			 "[fldAccessActive] " & _
 			 "FROM [Access] " & _
 			 "WHERE [fldAccessID] = @fldAccessID " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objCommand As New SqlCommand(strSQL, scConnection)
 				objCommand.CommandTimeout = 30

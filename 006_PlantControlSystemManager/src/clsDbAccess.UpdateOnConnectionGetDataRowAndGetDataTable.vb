@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbAccess
         Try
             ' build the select sql statement
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive]" _
-                 & " FROM [Access] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 & " FROM [Access] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -623,7 +623,7 @@ Partial Friend NotInheritable Class clsDbAccess
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -754,7 +754,7 @@ Partial Friend NotInheritable Class clsDbAccess
             If al.Count > 0 Then
                 strSql += " WHERE " + Join(al.ToArray, " AND ")
             End If
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -838,7 +838,7 @@ Partial Friend NotInheritable Class clsDbAccess
         Try
             ' build the select sql statement
             strSql = "SELECT [fldAccessID], [fldAccessDescription], [fldAccessActive]" _
-                 & " FROM [Access] WHERE [fldAccessID] = @fldAccessID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 & " FROM [Access] WHERE [fldAccessID] = @fldAccessID ORDER BY " + OrderByTerm(strOrderBy)
 
             ' use connection and command objects to get data
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

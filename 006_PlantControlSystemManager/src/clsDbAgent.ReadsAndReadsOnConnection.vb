@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbAgent
         If Not IsSafeOrderBy(strOrderBy) Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #Region "GetDataTable Overloads"

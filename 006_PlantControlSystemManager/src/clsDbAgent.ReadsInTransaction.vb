@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' ORDER BY text cannot be sent as a parameter, so it is concatenated only after
             ' IsSafeOrderBy accepts it. It is appended after the WHERE clause because SQL requires
             ' that order.
-            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' The order string is concatenated into the SQL, so it is appended only after
             ' IsSafeOrderBy accepts it. The throw above runs inside the Try and so reaches the
             ' caller wrapped a second time, with its own message kept as InnerException.
-            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, _
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbAgent
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
                            "FROM [Agent] " & _
-                           "WHERE [fldAgentID] = @fldAgentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                           "WHERE [fldAgentID] = @fldAgentID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbAgent
                            "[fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], " & _
                            "[fldAgentAttacheCode] " & _
                            "FROM [Agent] " & _
-                           "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                           "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
             ' The order string is appended after the WHERE clause and only once IsSafeOrderBy
             ' accepts it.
-            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -995,7 +995,7 @@ Partial Friend NotInheritable Class clsDbAgent
             End If
             ' The order string is concatenated after the WHERE clause, and only after
             ' IsSafeOrderBy accepts it.
-            strSelectSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create ADO.NET objects.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSelectSQL, scConnection, stTransaction)
@@ -1280,7 +1280,7 @@ Partial Friend NotInheritable Class clsDbAgent
         ' fldAgentCode" is accepted, and any string with a semicolon, quote, hyphen or parenthesis
         ' is refused. A column name that is not in the table also passes here and fails at the
         ' server instead. Null is tested as an empty string, and an empty string matches.
-        Return System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern)
     End Function
 
 #End Region

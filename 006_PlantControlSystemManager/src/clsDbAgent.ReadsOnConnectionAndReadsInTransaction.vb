@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbAgent
             ' optional ASC or DESC, are allowed. For example, "[fldAgentName] DESC,
             ' fldAgentCode" passes, while quotes, semicolons, dashes and parentheses fail. An
             ' empty string also fails, because the pattern needs at least one character.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
             ' are built.
             strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbAgent
         Try
             ' The clause is checked before the SQL string is built. A failure is wrapped by the
             ' catch below like any other error.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] WHERE [fldAgentID] = @fldAgentID ORDER BY " & strOrderBy
 
             'Create a SQLCommand and SQLAdapter to connect to the DB.
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbAgent
         Try
             ' Same ORDER BY check as the other sorting methods; the SQL is only built once it
             ' passes.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             Dim strSQL As String = "SELECT [fldAgentID], [fldAgentCode], [fldAgentName], [fldAgentAddress], [fldAgentCity], [fldAgentState], [fldAgentPostcode], [fldAgentTel], [fldAgentFax], [fldAgentEmail], [fldAgentWeb], [fldAgentABN], [fldAgentContact1], [fldAgentContact2], [fldAgentActive], [fldAgentAttacheCode] FROM [Agent] ORDER BY " & strOrderBy
 
             'Create a SQLCommand and SQLAdapter to connect to the DB.

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbBatch
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & OrderByTerm(strOrderBy), scConnection)
                 scCommand.CommandTimeout = 30
                 ' Create the DataAdapter service process request and fill the DataSet.
                 Using da As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbBatch
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsDbBatch
             If alstrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbBatch
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & OrderByTerm(strOrderBy), scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldBatchID", lngfldBatchID)
                 ' Create the DataAdapter service process request and fill the DataSet.
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbBatch
         Const cstrSELECT As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY "
         Try
             ' Create a new command from the connection object.
-            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+            Using scCommand As SqlCommand = New SqlCommand(cstrSELECT & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 ' Create the DataAdapter service process request and fill the DataSet.
                 Using da As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsDbBatch
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
             ' Appended only after the WHERE clause, because ORDER BY must come last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbBatch
             If alstrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new command from the connection object.
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)

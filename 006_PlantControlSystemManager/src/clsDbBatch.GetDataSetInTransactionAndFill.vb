@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If (aList.Count > 0) Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddRange(aspParams)
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbBatch
 		Try
 			Dim strSQL As String
 			' Format sql statement
-			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " + OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			' Add where clause to sql statement
 			If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
 			' Add sort order to sql statement
-			strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbBatch
 		Try
 			Dim strSQL As String
 			' Format sql statement
-			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " + OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSQL, scConnection)

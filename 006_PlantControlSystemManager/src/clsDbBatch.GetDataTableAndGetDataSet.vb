@@ -11,7 +11,7 @@ Partial Friend Class clsDbBatch
     ''' </summary>
     Friend Shared Function GetDataTableSort(strOrderBy As String) As clsDtBatch
         Try
-            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The connection is opened here rather than by Fill, so Fill leaves it open. If Fill
             ' throws, the Close call below is skipped, but Using still closes the connection.
@@ -104,7 +104,7 @@ Partial Friend Class clsDbBatch
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY has to come after WHERE, so it is appended only once the conditions are
             ' joined.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()
@@ -188,7 +188,7 @@ Partial Friend Class clsDbBatch
                 End If
             Next
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()
@@ -248,7 +248,7 @@ Partial Friend Class clsDbBatch
     ''' </summary>
     Friend Shared Function GetDataTableSort(strOrderBy As String, lngfldBatchID As Long) As clsDtBatch
         Try
-            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()
@@ -306,7 +306,7 @@ Partial Friend Class clsDbBatch
     ''' </summary>
     Friend Shared Function GetDataSetSort(strOrderBy As String) As clsDsBatch
         Try
-            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()
@@ -379,7 +379,7 @@ Partial Friend Class clsDbBatch
                 lstWhere.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
             Next
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()
@@ -458,7 +458,7 @@ Partial Friend Class clsDbBatch
                 End If
             Next
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SqlConnection.Open()

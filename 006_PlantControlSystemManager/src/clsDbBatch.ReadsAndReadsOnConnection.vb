@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbBatch
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldBatchID As Long) As clsDsBatch
 		Try
-			Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] WHERE [fldBatchID] = @fldBatchID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As New SqlCommand(strSql, scConnection)
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbBatch
 
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtBatch
 		Try
-			Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldBatchID], [fldBatchNo], [fldBatchDate], [fldBatchDescription], [fldBatchComment], [fldBatchService], [fldSpecieCode], [fldBatchCount], [fldBatchWeight], [fldBatchProcessed], [fldBatchFreight], [fldBatchLocationID], [fldBatchColour], [fldBatchActive], [fldBatchOperator], [fldBatchOverheads] FROM [Batch] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As New SqlCommand(strSql, scConnection)
 				cmdToExecute.CommandTimeout = 30
 				Using daToFillDataTable As New SqlDataAdapter(cmdToExecute)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbBatch
 			If astrParamNames.Count > 0 Then strSql &= " WHERE " & Join(astrParamNames.ToArray, " AND ")
 
 			' SQL requires ORDER BY after WHERE, so it is appended only after the filter is built.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As New SqlCommand(strSql, scConnection)
 				cmdToExecute.CommandTimeout = 30
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbBatch
 
 			' ORDER BY is appended after the WHERE clause, for the same reason as in
 			' GetDataTableSort.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As New SqlCommand(strSql, scConnection)
 				cmdToExecute.CommandTimeout = 30

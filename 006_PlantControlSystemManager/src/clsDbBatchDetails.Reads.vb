@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
             ' ORDER BY comes after WHERE, so the WHERE terms must be joined first.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             ' Build SQL Select statement including Parameters
             Dim strSQL As String
 
-            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             ' Build SQL Select statement including Parameters
             Dim strSQL As String
 
-            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             Next
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             Next
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             ' Build SQL Select statement including Parameters
             Dim strSQL As String
 
-            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails] WHERE [fldBatchDetailsID] = @fldBatchDetailsID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlConn.Open()

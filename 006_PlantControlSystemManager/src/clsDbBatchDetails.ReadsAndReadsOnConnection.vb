@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			 "[BatchDetailsStatus], " & _
 			 "[BatchDetailsHotWgt] " & _
 			 "FROM [BatchDetails]" & _
-			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)
@@ -822,7 +822,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built. With one filter the command ends in "... WHERE [fldBatchID] = @fldBatchID
 			' ORDER BY [fldKillNumber]".
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)
@@ -1011,7 +1011,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 				strSqlCmd &= " WHERE " & Join(astrSqlWhere.ToArray, " AND ")
 			End If
 
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Set up the command object used to create the DataAdapter
 			Using scmData As New SqlCommand(strSqlCmd, scConnection)

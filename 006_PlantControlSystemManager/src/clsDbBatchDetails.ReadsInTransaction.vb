@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				' An empty string fails the pattern, because + needs at least one character.
 				' Quotes, semicolons, dashes and parentheses also fail. For example,
 				' "[fldKillNumber] DESC, fldSizeID" passes, and "fldSizeID)" is rejected. A
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				' The check runs after the WHERE text is built, but before anything is executed.
 				' An invalid sort order therefore never reaches the server.
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -578,7 +578,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
@@ -785,7 +785,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 		Try
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
@@ -944,7 +944,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
 			End If
 
 			'Only column names, brackets and ASC/DESC are allowed in the sort order.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 

@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtBatchDetails
         Dim dtDataTable As clsDtBatchDetails
         Try
-            Dim strSqlSelect As String = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlSelect As String = "SELECT [fldBatchDetailsID], [fldBatchDetailsDate], [fldKillNumber], [fldSizeID], [fldBatchDetailsWeight], [fldBatchID], [fldBatchDetailsPrice], [fldBatchDetailsKillFee], [fldBatchDetailsBoningFee], [fldBatchDetailsHideRabate], [fldBatchDetailsOffalCharge], [BatchDetailsStatus], [BatchDetailsHotWgt] FROM [BatchDetails]" & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
 
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
             End If
             ' ORDER BY must follow WHERE in the statement, so it is appended only after the
             ' filter.
-            strSqlSelect = strSqlSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect = strSqlSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

@@ -75,7 +75,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 				lst.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
 			Next aspParam
 			If lst.Count > 0 Then strCommand &= " WHERE " & Join(lst.ToArray, " AND ")
-			strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
 				cmdCommand.Parameters.AddRange(aspParams)
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			Next aspParam
 			If lst.Count > 0 Then strCommand &= " WHERE " & Join(lst.ToArray, " AND ")
 			' Same ORDER BY rule as in FillSort.
-			strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdCommand As New SqlClient.SqlCommand(strCommand, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
 				cmdCommand.Parameters.AddRange(aspParams)

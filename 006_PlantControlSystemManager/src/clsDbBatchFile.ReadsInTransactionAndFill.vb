@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & " [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription] " _
 			 & "FROM [BatchFile]" _
 			 & " WHERE [fldBatchFileID] = @fldBatchFileID" _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & "SELECT" _
 			 & " [fldBatchFileID], [fldBatchID], [fldBatchFileName], [fldBatchFileActive], [fldBatchFileDescription] " _
 			 & "FROM [BatchFile]" _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			End If
 
 			' Append the Order By
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command object
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -885,7 +885,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
     Private Shared Function CheckOrderByClause(strOrderBy As String) As String
         ' A null or empty sort expression skips the check and leaves the rows unsorted.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-                Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' The pattern admits only column names, each with an optional ASC or DESC.
             ' "[fldBatchFileName] DESC, fldBatchFileID" passes, but any text with a semicolon,
             ' quote, parenthesis or hyphen is refused. A wrong column name is caught only by the
@@ -895,7 +895,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
         End If
         ' The text is returned unchanged and spliced into the statement; it is not quoted or
         ' bracketed.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

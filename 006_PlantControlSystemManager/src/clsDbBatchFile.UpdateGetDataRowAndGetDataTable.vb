@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			' Only column names, each with an optional ASC or DESC, pass, so
 			' "[fldBatchFileName] DESC, fldBatchID" is accepted and anything with quotes,
 			' semicolons, dashes or parentheses is refused before it reaches the SQL text.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSql = "SELECT" _
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 			 & ", [fldBatchFileActive]" _
 			 & ", [fldBatchFileDescription]" _
 			 & " FROM [BatchFile]" _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
         Try
             ' strOrderBy is appended verbatim as SQL text, not as a parameter, so it must be a
             ' valid ORDER BY list such as "[fldBatchLocationDescription] DESC".
-            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] WHERE [fldBatchLocationID] = @fldBatchLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] WHERE [fldBatchLocationID] = @fldBatchLocationID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
         Try
             ' strOrderBy is inserted verbatim, under the same rule as the ID overload.
-            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(scCommand)
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
             ' ORDER BY must come after the WHERE clause, so this append has to stay after the
             ' filter is built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
                 strSQL &= " WHERE " & Join(arrWhere.ToArray(), " AND ")
             End If
             ' ORDER BY must follow the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
         ' strOrderBy is inserted verbatim. With a single-ID filter it only matters if the table
         ' holds duplicate IDs.
         Try
-            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] WHERE [fldBatchLocationID] = @fldBatchLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] WHERE [fldBatchLocationID] = @fldBatchLocationID ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldBatchLocationID", lngfldBatchLocationID)
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     Friend Shared Overloads Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 
         Try
-            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(scCommand)
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
                 strSQL &= " WHERE " & Join(arrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
                 strSQL &= " WHERE " & Join(arrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			Dim strSql As String  ' SQL text to execute.
 
 			' Prepare SQL statement to be executed.
-			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Allocate the command object and associate the command to the open connection.
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -772,7 +772,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			Dim strSql As String  ' SQL text to execute.
 
 			' Prepare SQL statement to be executed.
-			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] FROM [BatchLocation] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.
@@ -933,7 +933,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.
@@ -1104,7 +1104,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 			If lstrSqlWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrSqlWhere.ToArray(), " AND ")
 
 			' Append ORDER BY.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The Using block disposes the connection even when an exception skips the Close
 			' below.

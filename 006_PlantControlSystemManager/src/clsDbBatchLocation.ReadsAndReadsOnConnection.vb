@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
             ' column names, each with an optional ASC or DESC. "[fldBatchLocationDescription]
             ' DESC, fldBatchLocationID" passes. Anything with quotes, semicolons, dashes or
             ' parentheses is rejected.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This throw is inside the Try, so the general catch below wraps it in another
                 ' ApplicationException, with this one as InnerException.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
             Dim strCommand As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] " & _
                                        "FROM [BatchLocation] " & _
                                        "WHERE [fldBatchLocationID] = @fldBatchLocationID " & _
-                                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The Using block disposes the connection on every path, including the early
             ' Return and any exception.
@@ -120,13 +120,13 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsBatchLocation
         Try
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             Dim strCommand As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] " & _
                                        "FROM [BatchLocation] " & _
-                                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -253,12 +253,12 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
             ' The sort text is checked before any connection is opened, so a rejected
             ' expression never reaches the server.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' The WHERE clause is built first because SQL Server requires ORDER BY after it.
-            strCommand = strCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = strCommand & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -388,11 +388,11 @@ Partial Friend NotInheritable Class clsDbBatchLocation
 
             ' The sort text is checked after the filter is built but before the connection
             ' opens.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strCommand = strCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = strCommand & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -475,14 +475,14 @@ Partial Friend NotInheritable Class clsDbBatchLocation
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal lngfldBatchLocationID As Long) As clsDsBatchLocation
         Try
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             Dim strCommand As String = "SELECT [fldBatchLocationID], [fldBatchLocationDescription], [fldBatchLocationActive] " & _
                                        "FROM [BatchLocation] " & _
                                        "WHERE [fldBatchLocationID] = @fldBatchLocationID " & _
-                                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 

@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                 "[fldBatchProductWeight], " & _
                 "[fldBatchProductBatchNo], " & _
                 "[fldBatchProductUsedBy] " & _
-                "FROM [BatchProduct] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [BatchProduct] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
             ' strOrderBy is added as raw SQL text after any WHERE clause, because column names
             ' cannot be passed as parameters. It must be a valid ORDER BY list for BatchProduct,
             ' such as "[fldBatchID] DESC".
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                 strQuery &= " WHERE " & Join(colsParams.ToArray, " AND ")
             End If
             ' The ORDER BY is added after the WHERE clause, because SQL requires that order.
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                 "[fldBatchProductBatchNo], " & _
                 "[fldBatchProductUsedBy] " & _
                 "FROM [BatchProduct] " & _
-                "WHERE [fldBatchProductID] = @fldBatchProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [fldBatchProductID] = @fldBatchProductID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -887,7 +887,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
                 "[fldBatchProductWeight], " & _
                 "[fldBatchProductBatchNo], " & _
                 "[fldBatchProductUsedBy] " & _
-                "FROM [BatchProduct] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [BatchProduct] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conSql As New SqlConnection(Connection.PcsConnectionString)
 

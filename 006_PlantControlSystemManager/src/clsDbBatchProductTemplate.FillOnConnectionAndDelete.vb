@@ -936,13 +936,13 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         ' names, each with an optional ASC or DESC, are accepted. "fldBatchProductTemplateName
         ' DESC, [BatchProductTemplateButtonOrder]" passes. Quotes, semicolons, dashes or
         ' parentheses throw. A null clause skips the check entirely.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This is thrown inside the caller's Try block, so the caller wraps it again in its
             ' own ApplicationException with this one as InnerException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' Null or empty comes back as a term that leaves the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             ' or DESC, for example "[fldBatchProductTemplateName] DESC".
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
             ' ORDER BY has to come after the WHERE clause, so it is appended only once the
             ' conditions are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             End If
 
             ' strOrderBy is taken as it stands.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
                      "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             ' strOrderBy is placed after FROM verbatim, with no WHERE clause in between.
             strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] " & _
                      "FROM [BatchProductTemplate] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             End If
 
             ' The ORDER BY must follow the WHERE clause, so it is appended after the conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -995,7 +995,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             End If
 
             ' Sorting is applied after filtering.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         Try
             Dim strSql As String = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]" & _
                  " FROM [BatchProductTemplate]" & _
-                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             If lstWhere.Count > 0 Then strSql = strSql & " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY is appended after the WHERE clause because SQL requires it to come last.
             ' strOrderBy is inserted as raw SQL text.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
             If lstWhere.Count > 0 Then strSql = strSql & " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause, so it is appended last.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         Try
             Dim strSql As String = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]" & _
                  " FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID" & _
-                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         Try
             Dim strSql As String = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo]" & _
                  " FROM [BatchProductTemplate]" & _
-                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The connection rules are the same as in the Fill overload above: no transaction can
             ' be set, and the caller keeps ownership of scConnection.

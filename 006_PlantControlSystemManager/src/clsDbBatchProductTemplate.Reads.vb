@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 
 			' strOrderBy is appended as raw SQL after any WHERE clause. It must be a valid ORDER
 			' BY list such as "[fldBatchProductTemplateName] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDtBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDsBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 				strSQL &= " WHERE " & Join(aryClauses.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 				strSQL &= " WHERE " & Join(aryClauses.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
 			As clsDsBatchProductTemplate
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateName], [fldBatchProductTemplateActive], [fldBatchProductTemplateProductCode], [BatchProductTemplateButtonOrder], [BatchProductTemplateTotal], [BatchProductTemplatePerKilo] FROM [BatchProductTemplate] WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				objConnection.Open()

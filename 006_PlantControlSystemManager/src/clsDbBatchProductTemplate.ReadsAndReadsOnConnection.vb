@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                "[BatchProductTemplateTotal], " & _
                "[BatchProductTemplatePerKilo] " & _
             "FROM [BatchProductTemplate] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
          ' ORDER BY must follow the WHERE clause in SQL, so it is appended only after all
          ' conditions are in. The leading space keeps it apart from the last condition or the
          ' table name.
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -677,7 +677,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
          If (lstParams.Count > 0) Then
             strSQL &= " WHERE " & Join(lstParams.ToArray(), " AND ")
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)
@@ -770,7 +770,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                "[BatchProductTemplatePerKilo] " & _
             "FROM [BatchProductTemplate] " & _
             "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create command.
          Using scmSelect As New SqlCommand(strSQL, scConnection)

@@ -775,7 +775,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         End If
         ' The string is only validated, never quoted or rewritten. Whatever passes is spliced into
         ' the SQL text exactly as given.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
                     "[BatchProductTemplateButtonOrder], " & _
                     "[BatchProductTemplateTotal], " & _
                     "[BatchProductTemplatePerKilo] " & _
-                    "FROM [BatchProductTemplate] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [BatchProductTemplate] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the SELECT command object
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^\s*\[?\w+\]?(\s+(ASC|DESC))?(\s*,\s*\[?\w+\]?(\s+(ASC|DESC))?)*\s*$", System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the SELECT command object
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

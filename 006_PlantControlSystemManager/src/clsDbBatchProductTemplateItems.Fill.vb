@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
         ' test entirely, and an empty string matches because of the * quantifier. Column names are
         ' not checked against the table here; an unknown name passes and only fails when the
         ' server runs the query.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this check inside its own Try block, so this ArgumentException
             ' reaches the caller as the InnerException of an ApplicationException, never on its
             ' own.
@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 "FROM [BatchProductTemplateItems] " & _
                 "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
                              "AND [fldBatchProductTemplateDetailsID] = @fldBatchProductTemplateDetailsID " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
             ' The connection is created from Connection.PcsConnectionString and owned here; the
             ' Using block disposes it even when the query throws.
             Using scConnection As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 "[fldBatchProductTemplateWeight], " & _
                 "[BatchProductTemplateItemTotal] " & _
                 "FROM [BatchProductTemplateItems] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             ' The adapter opens scConnection if it is closed and closes it afterwards; an open
             ' connection stays open.
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSelectQuery, scConnection)
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the optional
             ' filter. It needs the leading space for the same reason WHERE does.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             End If
             ' ORDER BY goes last, after the optional WHERE clause. An empty parameter list means
             ' the whole table is read and sorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 "FROM [BatchProductTemplateItems] " & _
                 "WHERE [fldBatchProductTemplateID] = @fldBatchProductTemplateID " & _
                              "AND [fldBatchProductTemplateDetailsID] = @fldBatchProductTemplateDetailsID " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSelectQuery, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 ' Both keys are bound as bigint parameters. Only the sort clause is spliced into
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 "[fldBatchProductTemplateWeight], " & _
                 "[BatchProductTemplateItemTotal] " & _
                 "FROM [BatchProductTemplateItems] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             ' The command must carry stTransaction when scConnection has a pending local
             ' transaction, or it throws InvalidOperationException.
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSelectQuery, scConnection, stTransaction)
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             End If
             ' Appended after the optional WHERE clause, because T-SQL requires ORDER BY to follow
             ' it.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
             End If
             ' ORDER BY is added after the WHERE clause, which may be absent. If so, the whole
             ' table is read in this order.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Runs inside stTransaction. The parameters are bound by name, so their order in
             ' aspParams does not matter.

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
 
             ' strOrderBy is appended verbatim after the WHERE clause, so it must be a valid column
             ' list such as "[fldProductCode] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The command runs on the caller's connection. SqlDataAdapter.Fill opens it if it is
             ' closed and closes it again afterwards; an open connection is left open. If the
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30 ' 30 seconds 
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
 
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems] ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelectCommand As New SqlCommand(strSQL, scnConnection)
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()

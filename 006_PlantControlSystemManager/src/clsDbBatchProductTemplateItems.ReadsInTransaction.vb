@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     Try
       Dim strSQL As String
       ' Start with the basic statement
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
       End If
       ' ORDER BY has to follow the WHERE clause in T-SQL, so this step must stay after the
       ' conditions are added.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
       If astrWhere.Count > 0 Then
         strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
       End If
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
                     " [fldBatchProductTemplateID] = @fldBatchProductTemplateID AND" & _
                     " [fldBatchProductTemplateDetailsID] = @fldBatchProductTemplateDetailsID"
       Dim strSQL As String
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & SQL_WHERE & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & SQL_WHERE & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
     Try
       Dim strSQL As String
       ' Start with the basic statement.
-      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldBatchProductTemplateID], [fldBatchProductTemplateDetailsID], [fldProductCode], [fldBatchProductTemplateQuantity], [fldBatchProductTemplateWeight], [BatchProductTemplateItemTotal] FROM [BatchProductTemplateItems]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 30

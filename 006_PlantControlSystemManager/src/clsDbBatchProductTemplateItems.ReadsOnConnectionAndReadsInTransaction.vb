@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
         End If
         ' The text is returned unchanged, with no quoting or case change, and is concatenated
         ' straight after "ORDER BY ".
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

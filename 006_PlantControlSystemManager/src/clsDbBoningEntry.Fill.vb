@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ' The pattern admits only column names, each with an optional ASC or DESC, for
             ' example "[fldBoningEntryDate] DESC, fldOperatorCode". The check runs before the
             ' connection is opened.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Try
             Dim strSql As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Try
             Dim strSql As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
             ' Checked only after the WHERE text is built but before the command runs, so a bad
             ' sort value throws without touching the database.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If cltParams.Count > 0 Then _
                 strSql = String.Concat(strSql, " WHERE ", Join(cltParams.ToArray, " AND "))
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Try
             Dim strSql As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
@@ -578,7 +578,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Try
             Dim strSql As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             strSql = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], " & _
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If cltParams.Count > 0 Then _
                 strSql = String.Concat(strSql, " WHERE ", Join(cltParams.ToArray, " AND "))
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             If Len(Trim(strOrderBy)) > 0 Then strSql = String.Concat(strSql, " ORDER BY ", strOrderBy)

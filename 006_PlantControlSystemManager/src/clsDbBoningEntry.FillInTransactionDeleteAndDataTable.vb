@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ' Add the ordering clause.
-            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand instance and set the timeout to be larger.
             Using cmdSelect As New SqlCommand(strCommand, scConnection, stTransaction)

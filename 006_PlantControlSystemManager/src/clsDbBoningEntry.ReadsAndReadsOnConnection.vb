@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ' quote, semicolon, hyphen or parenthesis is refused before any SQL is built. An
             ' empty string fails because of the "+", and Nothing makes Regex.IsMatch throw
             ' ArgumentNullException.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' This throw is inside the Try, so the catch-all below wraps it. Callers receive
                 ' an ApplicationException whose message starts with the method prefix and whose
                 ' InnerException holds this one.
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
             ' The sort text is checked after the WHERE clause is assembled but before the
             ' connection opens, so a rejected order never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE, which is why it is appended last.
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             If aListFields.Count > 0 Then
                 strSQL &= " WHERE " & Join(aListFields.ToArray, " AND ")
             End If
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' Appended after the WHERE clause, as SQL requires.
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' Same identifier filter with an ORDER BY. The sort text is checked before the SQL string
         ' is built.
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], " & _

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' "[fldBoningEntryDate] DESC, [fldOperatorCode]" matches this pattern.
         ' "fldBoningEntryWeight;" does not, because of the semicolon. Parentheses, quotes and
         ' dashes are rejected the same way.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
                         "FROM [BoningEntry] " & _
                         "WHERE [fldBoningEntryID] = @fldBoningEntryID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ValidateBoningEntryOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                        "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [BoningEntry] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ' Validation can come after the WHERE clause is built because nothing runs until the
             ' command executes. A rejected clause still stops the whole call.
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlcmdSelect.CommandTimeout = 30
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             ValidateBoningEntryOrderBy(strOrderBy)
             Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], " & _
                         "[fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] " & _
-                        "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [BoningEntry] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlcnConnection.Open()
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             ValidateBoningEntryOrderBy(strOrderBy)
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 sqlcnConnection.Open()

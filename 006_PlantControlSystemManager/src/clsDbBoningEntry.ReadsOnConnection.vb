@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing is treated as an empty string, and the empty string matches, so neither throws
         ' here.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
             ' Callers run this inside their Try, so this exception reaches them wrapped in a
             ' second ApplicationException that carries the method prefix.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntryBodyNumber], " _
             & "[fldBoningEntryStatusID], " _
             & "[fldBoningEntrySize] " _
-            & "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & "FROM [BoningEntry] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' in place.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntrySize] " _
             & "FROM [BoningEntry] " _
             & "WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " _
-            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             & "[fldBoningEntryBodyNumber], " _
             & "[fldBoningEntryStatusID], " _
             & "[fldBoningEntrySize] " _
-            & "FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & "FROM [BoningEntry] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -882,7 +882,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
                 strSQL = strSQL & " WHERE " & Join(lstrWhere.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         ' The + needs at least one character, so an empty string is rejected. Regex.IsMatch throws
         ' ArgumentNullException on Nothing, and the callers' handlers wrap that like any other
         ' error.
-        Return Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+        Return Regex.IsMatch(strOrderBy, SortListPattern)
     End Function
 
     ''' <summary>

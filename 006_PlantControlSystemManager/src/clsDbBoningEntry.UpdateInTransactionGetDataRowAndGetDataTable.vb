@@ -527,10 +527,10 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Try
 
             'allow only column names, brackets, commas and sort keywords in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
 
             'create string with sql statement to select data
-            Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] ORDER BY " & OrderByTerm(strOrderBy)
 
             'start using sql connection
             Using sqlCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -681,10 +681,10 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             'allow only column names, brackets, commas and sort keywords in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
 
             'add order by statement to sql statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'start using sql connection
             Using sqlCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -845,10 +845,10 @@ Partial Friend NotInheritable Class clsDbBoningEntry
             End If
 
             'allow only column names, brackets, commas and sort keywords in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
 
             'add order by statement to sql statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'start using sql connection
             Using sqlCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -963,10 +963,10 @@ Partial Friend NotInheritable Class clsDbBoningEntry
 
         Try
             'allow only column names, brackets, commas and sort keywords in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid order by clause: " & strOrderBy)
 
             'create string with sql statement to select data
-            Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldBoningEntryID], [fldBoningEntryDate], [fldOperatorCode], [fldBoningEntryWeight], [fldBoningEntryBodyNumber], [fldBoningEntryStatusID], [fldBoningEntrySize] FROM [BoningEntry] WHERE [fldBoningEntryID] = @fldBoningEntryID ORDER BY " & OrderByTerm(strOrderBy)
 
             'start using sql connection
             Using sqlCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)

@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
       ' strOrderBy is inserted as SQL text, not as a parameter. It must be a valid ordering such
       ' as "[fldBoningEntryStatusDescription] DESC", and an empty string leaves the rows
       ' unsorted.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnView As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnView.Open()
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
       ' Add the WHERE command.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnView As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnView.Open()
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         "[fldBoningEntryStatusActive] " & _
         "FROM [BoningEntryStatus] " & _
         "WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnView As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnView.Open()
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
       strSql = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], " & _
         "[fldBoningEntryStatusActive] " & _
         "FROM [BoningEntryStatus]" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmView As New SqlClient.SqlCommand(strSql, scConnection)
               cmView.CommandTimeout = 30
 
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
       ' Add the WHERE command.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmView As New SqlClient.SqlCommand(strSql, scConnection)
               cmView.CommandTimeout = 30
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 
       ' Add the WHERE command.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmView As New SqlClient.SqlCommand(strSql, scConnection)
               cmView.CommandTimeout = 30
@@ -565,7 +565,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         "[fldBoningEntryStatusActive] " & _
         "FROM [BoningEntryStatus] " & _
         "WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmView As New SqlClient.SqlCommand(strSql, scConnection)
               cmView.CommandTimeout = 30
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
       strSql = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], " & _
         "[fldBoningEntryStatusActive] " & _
         "FROM [BoningEntryStatus]" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmView As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
               cmView.CommandTimeout = 30
 

@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 			' strOrderBy is added to the SQL text unchanged and is not a parameter. It must be a
 			' valid ORDER BY list such as "[fldBoningEntryStatusDescription] DESC". An empty
 			' string leaves the rows unsorted.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' After AddRange the parameter objects belong to this command's collection. Passing
 			' the same objects to another command throws, so callers must create new parameters
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 				strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlCommand(strSQL, scConnection, stTransaction)
 

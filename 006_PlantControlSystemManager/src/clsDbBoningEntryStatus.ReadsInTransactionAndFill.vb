@@ -99,9 +99,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 			' "[fldBoningEntryStatusDescription] DESC, fldBoningEntryStatusID" passes, while
 			' quotes, semicolons, hyphens or parentheses are rejected. Appending "" turns Nothing
 			' into an empty string before matching.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strWhere = strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strWhere = strWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmCommand As New SqlClient.SqlCommand(strWhere, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -147,9 +147,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal lngfldBoningEntryStatusID As Long) As clsDtBoningEntryStatus
 		Try
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
 				cmCommand.Parameters.AddWithValue("@fldBoningEntryStatusID", lngfldBoningEntryStatusID)
@@ -192,9 +192,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsBoningEntryStatus
 		Try
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
 				Using daAdapter As New SqlClient.SqlDataAdapter(cmCommand)
@@ -268,9 +268,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 			If	astrWhereItems.Count > 0	Then _
 					strSQL = strSQL & " WHERE " & Join(astrWhereItems.ToArray, " AND ")
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -352,9 +352,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 			If	astrWhereItems.Count > 0	Then _
 					strSQL = strSQL & " WHERE " & Join(astrWhereItems.ToArray, " AND ")
 			
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -527,9 +527,9 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 	''' </summary>
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 		Try
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmCommand As New SqlClient.SqlCommand(strSQL, cnConnection)

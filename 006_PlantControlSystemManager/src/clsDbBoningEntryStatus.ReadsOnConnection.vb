@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         Try
             ' Build the query.
             Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus]" + _
-                           " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                           " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' ORDER BY must follow the WHERE clause in T-SQL. strOrderBy is SQL text, not a
             ' parameter value. It must be a column list of this table, such as
             ' "[fldBoningEntryStatusDescription] ASC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If alWhere.Count > 0 Then strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 
             ' The sort is added only after the LIKE and equality conditions, as T-SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Build a Select statement with a PK-based Where clause.
             Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus]" + _
                                    " WHERE [fldBoningEntryStatusID] = @fldBoningEntryStatusID" + _
-                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         Try
             ' Build the query.
             Dim strSQL As String = "SELECT [fldBoningEntryStatusID], [fldBoningEntryStatusDescription], [fldBoningEntryStatusActive] FROM [BoningEntryStatus]" + _
-                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             If alWhere.Count > 0 Then strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 
             ' ORDER BY must come after the optional WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Extract the data.
             Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' anything holding quotes, semicolons, parentheses or dashes is rejected. The
             ' check must stay ahead of the append because the sort text goes into the SQL as
             ' it stands, not as a parameter.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
         Try
             ' Here the sort expression is checked before any SQL is built, using the same
             ' character rule as the other sort methods.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' The already-checked sort text is appended after the fixed ID filter.
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' Same sort-expression rule as GetDataSetLikeSort. Column names are not checked
             ' against the table, so an unknown column fails at the server and surfaces
             ' wrapped.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy
@@ -623,7 +623,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
             ' The sort check runs after the WHERE clause is built, so a bad parameter name is
             ' reported before a bad sort expression. Both are thrown inside the Try and come
             ' out wrapped.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             If Trim(strOrderBy) <> "" Then strSQL &= " ORDER BY " & strOrderBy

@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbCalendar
    Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
       Try
          ' the sql select statement will be created all in one line
-         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection)
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsDbCalendar
 
          ' strOrderBy is appended verbatim after the WHERE clause, because ORDER BY cannot take a
          ' parameter. It must be a valid ORDER BY list, such as "[CalendarDate] DESC".
-         strSql &= strSqlWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql &= strSqlWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection)
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbCalendar
 
          ' ORDER BY is appended after the WHERE clause, or directly after the table name when
          ' there are no parameters.
-         strSql &= strSqlWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql &= strSqlWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection)
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbCalendar
                               ByVal intCalendarID As Integer)
       Try
          ' strOrderBy is appended verbatim after the id filter and must be a valid ORDER BY list.
-         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection)
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbCalendar
                               ByVal stTransaction As SqlTransaction)
       Try
          ' the sql select statement will be created all in one line
-         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbCalendar
             strSqlWhere = ""
          End If
 
-         strSql &= strSqlWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql &= strSqlWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbCalendar
             strSqlWhere = ""
          End If
 
-         strSql &= strSqlWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql &= strSqlWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' open the command object with the sql statement and connection to the database
          Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)

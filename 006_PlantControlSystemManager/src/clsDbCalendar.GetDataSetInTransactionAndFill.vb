@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbCalendar
             ' strOrderBy is appended as raw SQL text, so it must be a valid ORDER BY list of
             ' column names, such as "[CalendarDate] DESC". An empty string leaves the rows
             ' unsorted.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCommand.CommandTimeout = 30
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbCalendar
             If alstParams.Count > 0 Then strSQL = strSQL & " WHERE " & Join(alstParams.ToArray, " AND ")
             ' The sort text is appended after the WHERE clause, so it must not contain a WHERE or
             ' another ORDER BY.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCommand.CommandTimeout = 30
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsDbCalendar
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbCalendar
                 End If
             Next
             If alstParams.Count > 0 Then strSQL = strSQL & " WHERE " & Join(alstParams.ToArray, " AND ")
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbCalendar
                 End If
             Next
             If alstParams.Count > 0 Then strSQL = strSQL & " WHERE " & Join(alstParams.ToArray, " AND ")
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbCalendar
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] WHERE [CalendarID] = @CalendarID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         ' Only column names, brackets, dots, commas and spaces are allowed in the sort clause
-        If (strOrderBy Is Nothing) OrElse (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+        If (strOrderBy Is Nothing) OrElse (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
             ' Every caller runs this inside its Try, so the message reaches the caller wrapped in
             ' a second ApplicationException with the method prefix, and no connection has been
             ' opened yet.

@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbCalendar
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsDtCalendar
 		Dim dtReturn As clsDtCalendar
 		Try
-			Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [CalendarID], [CalendarDate], [Name], [IsPublicHoliday] FROM [Calendar] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbCalendar
 				colWhereFields.Add("[" & paramCurrent.ParameterName.Trim(New Char() {"@"c}) & "] = " & paramCurrent.ParameterName)
 			Next
 			If colWhereFields.Count > 0 Then strSql &= " WHERE " & Join(colWhereFields.ToArray(), " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbCalendar
 				End If
 			Next
 			If colWhereFields.Count > 0 Then strSql &= " WHERE " & Join(colWhereFields.ToArray(), " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbConfig
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, _
         ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
-            Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
             Using comSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 comSelect.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(comSelect)
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using comSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 comSelect.CommandTimeout = 30
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using comSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 comSelect.CommandTimeout = 30

@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbConfig
         Try
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
-            " FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' Appended verbatim, so it must name Config columns in valid ORDER BY syntax.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
             " FROM [Config]" & _
-            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbConfig
         Try
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
-            " FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' Must follow the conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
             ' Appended after WHERE so the clause order stays valid SQL.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription]" & _
             " FROM [Config]" & _
-            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30

@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSelect As String
 
             ' Create the select command string
-            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If lstWhere.Count > 0 Then strSelect &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause, so it is appended after the filter is built.
             ' It is added even when there are no parameters.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Next
             If lstWhere.Count > 0 Then strSelect &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Appended after WHERE, because SQL Server requires ORDER BY to come last.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSelect As String
 
             ' Create the select command string
-            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Dim strSelect As String
 
             ' Create the select command string
-            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)
@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsDbConfig
             Next
             If lstWhere.Count > 0 Then strSelect &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY goes after the optional WHERE clause, and the sort text is used as written.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using cn As New SqlConnection(Connection.PcsConnectionString)

@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsDbConfig
 
             ' strOrderBy is appended exactly as written. It must be a valid ORDER BY list over the
             ' selected columns, for example "[fldConfigKey] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create database connection.
             Using scDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbConfig
             ' selected columns.
             strSQL = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config]" & _
                 " WHERE [fldConfigKey] = @fldConfigKey" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create database connection.
             Using scDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -762,7 +762,7 @@ Partial Friend NotInheritable Class clsDbConfig
 
             ' strOrderBy is appended exactly as written, for example "[fldConfigKey]".
             strSQL = "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] FROM [Config]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -894,7 +894,7 @@ Partial Friend NotInheritable Class clsDbConfig
             End If
 
             ' strOrderBy is appended exactly as written.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -1034,7 +1034,7 @@ Partial Friend NotInheritable Class clsDbConfig
             End If
 
             ' Appended after the WHERE clause as written.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)

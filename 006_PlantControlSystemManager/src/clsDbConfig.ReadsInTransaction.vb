@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbConfig
                     "[fldConfigKey], " & _
                     "[fldConfigValue], " & _
                     "[ConfigDescription] " & _
-                "FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' stTransaction may be Nothing. When scConnection has a local transaction open,
             ' SqlClient refuses a command that is not enlisted in it, so that transaction must be
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbConfig
             End If
             ' ORDER BY has to follow the WHERE, so it is added only once the filter text is
             ' complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -263,7 +263,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 "FROM [Config] " & _
                 "WHERE " & _
                     "[fldConfigKey] = @fldConfigKey" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbConfig
                     "[fldConfigValue], " & _
                     "[ConfigDescription] " & _
                 "FROM [Config] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If slWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(slWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

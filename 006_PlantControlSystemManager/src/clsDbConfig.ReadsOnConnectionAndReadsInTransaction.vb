@@ -73,12 +73,12 @@ Partial Friend NotInheritable Class clsDbConfig
             ' with an optional ASC or DESC, are accepted. "[fldConfigKey] DESC,
             ' fldConfigValue" passes, but any quote, semicolon, parenthesis or dash is
             ' refused.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
                 "FROM [Config] " & _
-                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -155,12 +155,12 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' There is no filter here, so the ORDER BY sorts the whole table.
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
-                "FROM [Config] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Config] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsDbConfig
             ' the database. The ArgumentException is raised inside the Try, so callers receive it
             ' wrapped in an ApplicationException. A Nothing value ends up wrapped the same way,
             ' because Regex.IsMatch rejects a null input.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim lstWHEREClauses As New List(Of String)
             Dim strSQL As String = _
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbConfig
                 strSQL &= " WHERE " & Join(lstWHEREClauses.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause in SQL, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim lstWHEREClauses As New List(Of String)
             Dim strSQL As String = _
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsDbConfig
             If lstWHEREClauses.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWHEREClauses.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -429,12 +429,12 @@ Partial Friend NotInheritable Class clsDbConfig
 
         Try
 
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
                 "SELECT [fldConfigKey], [fldConfigValue], [ConfigDescription] " & _
                 "FROM [Config] " & _
-                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [fldConfigKey] = @fldConfigKey ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
 

@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbCookType
 			End If
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filters are
 			' joined.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbCookType
 				strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
 			' Appended after the WHERE clause as SQL requires.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
 		Try
 			' Create the SQL string
-			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -769,7 +769,7 @@ Partial Friend NotInheritable Class clsDbCookType
 			End If
 			' Added after the WHERE clause. Parameter names still map to columns by dropping the
 			' '@'.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the data connection
 			Using cnData As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)

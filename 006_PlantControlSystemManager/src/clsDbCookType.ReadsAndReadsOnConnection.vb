@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and Open a Connection
             Using cnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbCookType
               & " [fldCookTypeActive]" _
               & " FROM [CookType]" _
               & " WHERE [fldCookTypeCode] = @fldCookTypeCode" _
-              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and Open a Connection
             Using cnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -613,7 +613,7 @@ Partial Friend NotInheritable Class clsDbCookType
                      & " [fldCookTypeDescription]," _
                      & " [fldCookTypeActive]" _
                      & " FROM [CookType]" _
-                     & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)
@@ -714,7 +714,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)
@@ -826,7 +826,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
 
             ' Append ORDER BY clause to SELECT statement
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and configure a Command
             Using cmSelect As New SqlCommand(strSelect, scConnection)

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbCookType
     Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
         ' "[fldCookTypeDescription] DESC, fldCookTypeCode" passes. Text with quotes,
         ' parentheses, semicolons or "-" throws.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub
@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbCookType
             ' Runs before any SQL is built, so rejected text never reaches the server. Because the
             ' check is inside the Try, its exception is wrapped a second time below.
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsDbCookType
             End If
             ' Must come after the WHERE clause. With no parameters it follows the table name
             ' directly.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
         Try
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] WHERE [fldCookTypeCode] = @fldCookTypeCode ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
                 sqlcmd.Parameters.AddWithValue("@fldCookTypeCode", strfldCookTypeCode)
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsDbCookType
 
         Try
             CheckOrderByClause(strOrderBy)
-            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] FROM [CookType] ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
                 Using sqlda As New SqlDataAdapter(sqlcmd)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lstWhereClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlcmd As New SqlCommand(strSql, scConnection, stTransaction)
                 sqlcmd.CommandTimeout = 30

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbCookType
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType] " &
                                 "WHERE [fldCookTypeCode] = @fldCookTypeCode" &
-                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsDbCookType
             'Sql statement.
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType]" &
-                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lcolWhere.Count > 0 Then sql &= " WHERE " & Join(lcolWhere.ToArray, " AND ")
 
             'Add sort order.
-            sql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbCookType
             If lcolWhere.Count > 0 Then sql &= " WHERE " & Join(lcolWhere.ToArray, " AND ")
 
             'Add sort order.
-            sql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbCookType
             Dim sql As String = "SELECT [fldCookTypeCode], [fldCookTypeDescription], [fldCookTypeActive] " &
                                 "FROM [CookType] " &
                                 "WHERE [fldCookTypeCode] = @fldCookTypeCode" &
-                                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command within using block to ensure correct disposal.
             Using scCommand As New SqlClient.SqlCommand(sql, scConnection)

@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 "[fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], " &
                 "[fldCustomerActive], [fldCustomerPoints] " &
                 "FROM [Customer] " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection)
                 sqlCommand.CommandTimeout = 30
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 
             ' ORDER BY must follow WHERE in T-SQL, so it is appended only after the filter has
             ' been built.
-            strQuerySQL = strQuerySQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuerySQL = strQuerySQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection)
                 sqlCommand.CommandTimeout = 30
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 strQuerySQL = strQuerySQL & " WHERE " & Join(strParamSQL.ToArray(), " AND ")
             End If
 
-            strQuerySQL = strQuerySQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuerySQL = strQuerySQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection)
                 sqlCommand.CommandTimeout = 30
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 "[fldCustomerActive], [fldCustomerPoints] " &
                 "FROM [Customer] " &
                 "WHERE [fldCustomerID] = @fldCustomerID " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection)
                 sqlCommand.CommandTimeout = 30
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 "[fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], " &
                 "[fldCustomerActive], [fldCustomerPoints] " &
                 "FROM [Customer] " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection, stTransaction)
                 sqlCommand.CommandTimeout = 30
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 strQuerySQL = strQuerySQL & " WHERE " & Join(strParamSQL.ToArray(), " AND ")
             End If
 
-            strQuerySQL = strQuerySQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuerySQL = strQuerySQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection, stTransaction)
                 sqlCommand.CommandTimeout = 30
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbCustomer
                 strQuerySQL = strQuerySQL & " WHERE " & Join(strParamSQL.ToArray(), " AND ")
             End If
 
-            strQuerySQL = strQuerySQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuerySQL = strQuerySQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strQuerySQL, scConnection, stTransaction)
                 sqlCommand.CommandTimeout = 30

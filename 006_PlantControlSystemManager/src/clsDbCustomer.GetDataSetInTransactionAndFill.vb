@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+			strSelect &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
 			' create the SqlDataAdapter object and select command
 			Using daData As New SqlClient.SqlDataAdapter(New SqlClient.SqlCommand(strSelect, scConnection, stTransaction))
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 		Dim strSelect As String
 
 		Try
-			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] ORDER BY " & OrderByTerm(strOrderBy)
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				' open the database connection
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+			strSelect &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 			' if there are parameters, add them on to the query string
 			If aParams.Count > 0 Then strSelect &= (" WHERE " & Join(aParams.ToArray(), " AND "))
 			' add the ORDER BY clause
-			strSelect &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+			strSelect &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -704,7 +704,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 		Dim strSelect As String
 
 		Try
-			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] WHERE [fldCustomerID] = @fldCustomerID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints] FROM [Customer] WHERE [fldCustomerID] = @fldCustomerID ORDER BY " & OrderByTerm(strOrderBy)
 			' create the database connection
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				' open the database connection

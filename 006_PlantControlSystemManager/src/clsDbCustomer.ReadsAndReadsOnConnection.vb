@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          & ", [fldCustomerActive]" _
          & ", [fldCustomerPoints]" _
          & " FROM [Customer]" _
-         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         & " ORDER BY " & OrderByTerm(strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             Using dbDA As New SqlDataAdapter(dbCmd)
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             dbCmd.Parameters.AddRange(aspParams)
@@ -819,7 +819,7 @@ Partial Friend NotInheritable Class clsDbCustomer
          If Not Regex.IsMatch(If(strOrderBy, ""), "^\s*(?:(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\w+|\[[\w\s]+\])(?:\.(?:\w+|\[[\w\s]+\]))*(?:\s+(?:ASC|DESC))?)*)?\s*$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using dbCmd As New SqlCommand(strSQL, scConnection)
             dbCmd.CommandTimeout = 30
             dbCmd.Parameters.AddRange(aspParams)

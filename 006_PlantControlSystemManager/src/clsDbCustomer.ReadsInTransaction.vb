@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbCustomer
    ' The sort text is joined into the SQL rather than sent as a parameter, so only column names,
    ' each with an optional ASC or DESC, may pass. "[fldCustomerName] DESC, fldCustomerCity"
    ' passes, and anything with quotes, semicolons, hyphens or parentheses is rejected.
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     ' This is raised inside the Try, so callers receive it as the InnerException of the
     ' ApplicationException from the general handler below.
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 "[fldCustomerActive], " & _
 "[fldCustomerPoints]" & _
 " FROM [Customer]" & _
- " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ " ORDER BY " & OrderByTerm(strOrderBy)
 
    ' The sort text has already been checked, so only the pattern's characters reach the query.
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
@@ -368,12 +368,12 @@ Partial Friend NotInheritable Class clsDbCustomer
 
    ' The check runs after the WHERE text is built but before any command is created, so a rejected
    ' sort expression never reaches the server.
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
    End If
 
    ' ORDER BY must follow WHERE in SQL, so the sort is appended last.
-   strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
     scmNew.CommandTimeout = 30
@@ -510,12 +510,12 @@ Partial Friend NotInheritable Class clsDbCustomer
     strQuery = strQuery & " WHERE " & Join(sbFields.ToArray, " AND ")
    End If
 
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
    End If
 
    ' The sort is appended after the WHERE text so the SQL stays in the order the server requires.
-   strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
     scmNew.CommandTimeout = 30
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 
   ' This looks up by fldCustomerID and also applies the caller's sort to the rows found.
   Try
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
    End If
 
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 "[fldCustomerPoints]" & _
 " FROM [Customer]" & _
  " WHERE [fldCustomerID] = @fldCustomerID" & _
- " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ " ORDER BY " & OrderByTerm(strOrderBy)
 
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
     scmNew.CommandTimeout = 30
@@ -698,7 +698,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 
   ' This returns a data set holding every customer, ordered by the caller's sort expression.
   Try
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
    End If
 
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 "[fldCustomerActive], " & _
 "[fldCustomerPoints]" & _
 " FROM [Customer]" & _
- " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ " ORDER BY " & OrderByTerm(strOrderBy)
 
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
     scmNew.CommandTimeout = 30
@@ -851,11 +851,11 @@ Partial Friend NotInheritable Class clsDbCustomer
 
    ' The check runs before any command is created, so a rejected expression sends nothing to the
    ' server.
-   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+   If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
     Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
    End If
 
-   strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
    Using scmNew As New SqlCommand(strQuery, scConnection, stTransaction)
     scmNew.CommandTimeout = 30

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbCustomer
             strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints]" & " " & _
                       "FROM [Customer]" & " " & _
                       "WHERE [fldCustomerID] = @fldCustomerID" & " " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command
             Using cmdData As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbCustomer
             ' Replace "*" with the fields list
             strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints]" & " " & _
                       "FROM [Customer]" & " " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command
             Using cmdData As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbCustomer
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria.
             strSelect &= " " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command
             Using cmdData As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbCustomer
             End If
 
             strSelect &= " " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command
             Using cmdData As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbCustomer
             strSelect = "SELECT [fldCustomerID], [fldCustomerCode], [fldCustomerName], [fldCustomerAddress], [fldCustomerCity], [fldCustomerState], [fldCustomerPostcode], [fldCustomerTel], [fldCustomerFax], [fldCustomerEmail], [fldCustomerWeb], [fldCustomerABN], [fldCustomerContact1], [fldCustomerContact2], [fldCustomerActive], [fldCustomerPoints]" & " " & _
                       "FROM [Customer]" & " " & _
                       "WHERE [fldCustomerID] = @fldCustomerID" & " " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command
             Using cmdData As New SqlClient.SqlCommand(strSelect, scConnection)

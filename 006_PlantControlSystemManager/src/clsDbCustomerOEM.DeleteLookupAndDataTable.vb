@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             If lstWhere.Count > 0 Then
                 strSql = strSql & " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             If Not String.IsNullOrEmpty(strOrderBy) Then

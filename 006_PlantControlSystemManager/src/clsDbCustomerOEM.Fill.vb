@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMActive] " &
                    "FROM [CustomerOEM] WHERE " & _
                    "[fldCustomerOEMID] = @fldCustomerOEMID" & _
-                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMID], " &
                    "[fldCustomerOEMDescription], " &
                    "[fldCustomerOEMActive] " &
-                   "FROM [CustomerOEM] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   "FROM [CustomerOEM] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -694,7 +694,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMActive] " &
                    "FROM [CustomerOEM] WHERE " & _
                    "[fldCustomerOEMID] = @fldCustomerOEMID" & _
-                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -787,7 +787,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
                    "[fldCustomerOEMID], " &
                    "[fldCustomerOEMDescription], " &
                    "[fldCustomerOEMActive] " &
-                   "FROM [CustomerOEM] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   "FROM [CustomerOEM] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Fill the dataset with records from database
             Using scCommand As New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
@@ -915,7 +915,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
             End If
 
             'Add the ORDER BY clause
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             'Fill the dataset with records from database

@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
             End If
             ' strOrderBy is inserted into the SQL text as given and must be a complete sort list
             ' such as "[fldProductCode] ASC".
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' 30 seconds, which is the SqlCommand default, stated here explicitly.
                 scCommand.CommandTimeout = 30

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] " & _
           "WHERE " & "[fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
       ' The Using block closes and disposes this connection even when the query throws.
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3], " & _
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct]" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
 
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       End If
       ' ORDER BY has to come after the optional WHERE clause, so it is appended only once the
       ' filter is complete.
-      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       If lstrParams.Count > 0 Then
         stSQL &= " WHERE " & Join(lstrParams.ToArray, " AND ")
       End If
-      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         cmdSelect.CommandTimeout = 30
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] " & _
           "WHERE " & "[fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection)
         With cmdSelect
           .CommandTimeout = 30
@@ -565,7 +565,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
           "[fldCustomerOEMProductLabel3Name], " & _
           "[fldCustomerOEMProductAltDescription] " & _
           "FROM [CustomerOEMProduct]" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdSelect As New SqlCommand(stSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
 
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
       If lstrParams.Count > 0 Then
         stSQL &= " WHERE " & Join(lstrParams.ToArray, " AND ")
       End If
-      stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdSelect As New SqlCommand(stSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30

@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			End If
 			' strOrderBy is put into the SQL text exactly as given, after the WHERE clause. It
 			' must be a valid ORDER BY list such as "[fldProductCode] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 				"[fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], " & _
 				"[fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
 				"FROM [CustomerOEMProduct]" & _
-				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)
@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			End If
 			' The ORDER BY is added after the WHERE clause. strOrderBy is used as given, so it
 			' must be a valid ORDER BY list.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 				strSQL &= " WHERE " & Join(strWhereItems.ToArray, " AND ")
 			End If
 			' strOrderBy is used as given.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
 				Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, cnConnection)

@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                     "[fldCustomerOEMProductAltDescription] " & _
                 "FROM [CustomerOEMProduct] " & _
                 "ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
             ' ORDER BY has to follow the WHERE clause, as SQL grammar requires. Putting it ahead
             ' of the filter would break every filtered call.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSQL = strSQL & " WHERE " & Join(astrWhere.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 "FROM [CustomerOEMProduct] " & _
                 "WHERE [fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode " & _
                 "ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                     "[fldCustomerOEMProductAltDescription] " & _
                 "FROM [CustomerOEMProduct] " & _
                 "ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
@@ -731,7 +731,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
                 strSQL = strSQL & " WHERE " & Join(astrWhere.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCmd As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30

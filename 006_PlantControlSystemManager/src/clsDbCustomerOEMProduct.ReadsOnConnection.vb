@@ -1026,7 +1026,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
         ' The list is returned exactly as given, spaces included, and is concatenated straight
         ' into the SQL text.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
             ' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy is
             ' inserted as SQL text rather than as a parameter, so it has to be a valid list such
             ' as "[fldProductCode] DESC". An empty string leaves the rows unsorted.
-            strSQL &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
             If alWhereClauses.Count > 0 Then strSQL &= (" WHERE " & Join(alWhereClauses.ToArray(), " AND "))
             ' strOrderBy goes into the statement as text after the WHERE clause and must be a
             ' valid column list.
-            strSQL &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
             Dim strSQL As String
             ' strOrderBy is appended as text after the fixed WHERE clause and must be a valid
             ' column list.
-            strSQL = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] WHERE [fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] FROM [CustomerOEMProduct] WHERE [fldCustomerOEMID] = @fldCustomerOEMID AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
             Using cmDb As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmDb.CommandTimeout = 30
                 cmDb.Parameters.AddWithValue("@fldCustomerOEMID", lngfldCustomerOEMID)

@@ -347,11 +347,11 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			' Only column names, each with an optional ASC or DESC, pass, so
 			' "[fldProductCode] DESC, fldCustomerOEMProductPrice" is accepted and quotes,
 			' semicolons, parentheses and dashes are rejected.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
 			 "FROM [CustomerOEMProduct] " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim dtData As clsDtCustomerOEMProduct
 
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim saryWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 
 			' ORDER BY must come after WHERE, so it is appended only once the filter has been
 			' built.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 		Dim dtData As clsDtCustomerOEMProduct
 
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
 			Dim saryWhere As New List(Of String)
 			Dim strSQL As String = "SELECT [fldCustomerOEMID], [fldProductCode], [fldCustomerOEMProductPrice], [fldCustomerOEMProductITemsPack], [fldCustomerOEMProductLabel1], [fldCustomerOEMProductLabel1Name], [fldCustomerOEMProductLabel2], [fldCustomerOEMProductLabel2Name], [fldCustomerOEMProductLabel3], [fldCustomerOEMProductLabel3Name], [fldCustomerOEMProductAltDescription] " & _
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
 			If saryWhere.Count > 0 Then strSQL &= " WHERE " & Join(saryWhere.ToArray, " AND ")
 
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()

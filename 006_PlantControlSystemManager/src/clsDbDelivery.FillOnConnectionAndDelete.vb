@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' The order text goes into the SQL as written, after the WHERE clause, e.g.
             ' "[fldDeliveryDespatchDate] DESC". It must be valid ORDER BY syntax for the Delivery
             ' columns.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
             strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " WHERE " & "[fldDeliveryID]" & " = " & "@fldDeliveryID"
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
             ' There is no WHERE clause, so every Delivery row is loaded in the order given by
             ' strOrderBy.
-            strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], [fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] FROM [Delivery]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             If acParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(acParams.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30

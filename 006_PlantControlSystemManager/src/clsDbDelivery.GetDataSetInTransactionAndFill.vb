@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Sort
-            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Define SQL Command object from constructed SQL statement
             Using scmCommand As New SqlCommand(strSQLCommand, scConnection, _
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                            "FROM [Delivery] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [Delivery] ORDER BY " & OrderByTerm(strOrderBy)
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                     Join(strConditions.ToArray(), " AND ")
             End If
             ' Sort the data
-            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Define SQL Connection and Command objects from constructed SQL statement
@@ -726,7 +726,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             End If
 
             ' Sort the data
-            strSQLCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -817,7 +817,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                                 "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                                "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "FROM [Delivery] WHERE [fldDeliveryID] = @fldDeliveryID" & " ORDER BY " & OrderByTerm(strOrderBy)
             ' Define SQL Connection and Command objects from constructed SQL statement
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 ' Open the Cn connection
@@ -900,7 +900,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             ' Define SQL statement
             strSQLCommand = "SELECT [fldDeliveryID], [fldDeliveryTruckRegNo], " & _
                             "[fldOperatorCode], [fldCustomerID], [fldDeliveryNote], [fldDeliveryDespatchDate] " & _
-                            "FROM [Delivery]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [Delivery]" & " ORDER BY " & OrderByTerm(strOrderBy)
             ' Define SQL Command object from constructed SQL statement
             Using scmCommand As New SqlCommand(strSQLCommand, scConnection)
                 ' Define timeout for command

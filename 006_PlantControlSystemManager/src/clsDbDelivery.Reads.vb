@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbDelivery
         End If
         ' The text comes back unchanged. The check does not confirm the names are real columns, so
         ' an unknown column only fails at the server.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

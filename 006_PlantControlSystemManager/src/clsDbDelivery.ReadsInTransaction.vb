@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryNote], " & _
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so this is appended last. The clause is
             ' inserted verbatim, so it may only be added after CheckOrderBy has accepted it.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' The sort clause comes after the whole WHERE clause. The column names in it need
             ' not be among the filtered columns, but they must exist in Delivery.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -936,7 +936,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
                 "WHERE [fldDeliveryID] = @fldDeliveryID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1071,7 +1071,7 @@ Partial Friend NotInheritable Class clsDbDelivery
                 "[fldDeliveryNote], " & _
                 "[fldDeliveryDespatchDate] " & _
                 "FROM [Delivery] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1255,7 +1255,7 @@ Partial Friend NotInheritable Class clsDbDelivery
             CheckOrderBy(strOrderBy)
             ' The clause is appended only after CheckOrderBy has run on the line above. Keep
             ' that order if these lines are moved.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open SQL command
             Using scmData As New SqlCommand(strSQL, scConnection,
@@ -1303,7 +1303,7 @@ Partial Friend NotInheritable Class clsDbDelivery
         ' '@' or hyphen also fails, even inside brackets. The ArgumentException thrown here
         ' reaches callers wrapped in an ApplicationException.
         If strOrderBy IsNot Nothing AndAlso
-            Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
             Throw New ArgumentException(
                 "Invalid sort order clause: " & strOrderBy)
     End Sub

@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             End If
             ' strOrderBy goes into the statement verbatim, after the WHERE clause as SQL requires.
             ' It must be a complete ORDER BY list such as "[fldKillNumber] DESC, [ID]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         ' clause. An empty strOrderBy leaves the rows unsorted.
         Try
             ' ** Create the SQL string.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
         Try
             ' ** Create the SQL string.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & OrderByTerm(strOrderBy)
             ' Enlisted in stTransaction for the same reason as the unsorted overload.
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             End If
             ' strOrderBy is appended verbatim after the WHERE clause. An empty value leaves the
             ' rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' ** Set the command timeout.
                 cmdToExecute.CommandTimeout = 30

@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ' The sort expression is concatenated rather than parameterised, because ORDER BY
             ' columns cannot be passed as parameters. ValidateOrderBy has to run before this
             ' string is built.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             ValidateOrderBy(strOrderBy)
             ' Appended after the WHERE clause because SQL Server requires ORDER BY to follow it.
             ' The expression was checked just above.
-            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSQL.AppendFormat(" ORDER BY {0}", OrderByTerm(strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
             'Add Order By clause
             ValidateOrderBy(strOrderBy)
-            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSQL.AppendFormat(" ORDER BY {0}", OrderByTerm(strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             Dim strSQL As String
             ' The key filter is parameterised; only the checked sort expression is concatenated
             ' after it.
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
             '1.  Attempt to fill the dataset through a direct query
             ValidateOrderBy(strOrderBy)
             Dim strSQL As String
-            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], [fldDeliveryPrice] FROM [DeliveryItems] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
             'Add Order By clause
             ValidateOrderBy(strOrderBy)
-            sbSQL.AppendFormat(" ORDER BY {0}", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSQL.AppendFormat(" ORDER BY {0}", OrderByTerm(strOrderBy))
 
             '3.   Execute the dynamic SQL
             Using scCommand As New SqlCommand(sbSQL.ToString, scConnection)
@@ -779,7 +779,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         ' by ASC or DESC, is allowed. "[fldSide] DESC, ID" passes, while any quote, semicolon,
         ' hyphen, parenthesis or further word makes it throw. Column names are not checked here,
         ' so an unknown column fails only at the server.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its Try, so the exception reaches the caller wrapped
             ' again with a "clsDbDeliveryItems.Fill" prefix, and this exception becomes the
             ' InnerException.

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
                                 "FROM [DeliveryItems] " & _
                                 "WHERE [fldDeliveryID] = @fldDeliveryID " & _
                                 "AND [ID] = @ID " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
          Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString),
                scCommand As New SqlCommand(strSQL, scConnection),
@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
                                 "[fldProductDeliveryQty], [fldDeliveryWeight], [fldSide], " & _
                                 "[fldDeliveryPrice] " & _
                                 "FROM [DeliveryItems] " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 
          ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions are
          ' added. An empty strOrderBy leaves the rows unsorted.
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
          End If
 
          ' Appended after the WHERE clause, as SQL requires.
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using scCommand As New SqlCommand(strSQL, scConnection), _
                sdaAdapter As New SqlDataAdapter(scCommand)

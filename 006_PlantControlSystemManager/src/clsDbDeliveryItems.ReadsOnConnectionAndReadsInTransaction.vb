@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems] " & _
         "WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         ' The limit is 30 seconds. A timeout surfaces as a SqlException, which is wrapped below.
         scCommand.CommandTimeout = 30
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "SELECT [fldDeliveryID], [ID], [fldKillNumber], [fldTransactionID], [fldProductDeliveryQty], " & _
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems]" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
       End If
       ' strOrderBy is appended as-is after the WHERE clause. It must be a column list such as
       ' "[fldKillNumber] DESC"; an empty one leaves the rows unsorted.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         strSQL &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
       End If
       ' The sort is applied after the combined WHERE clause.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
         "[fldDeliveryWeight], [fldSide], [fldDeliveryPrice] " & _
         "FROM [DeliveryItems] " & _
         "WHERE [fldDeliveryID] = @fldDeliveryID AND [ID] = @ID" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddWithValue("@fldDeliveryID", lngfldDeliveryID)

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' This overload opens and closes its own connection from
 			' Connection.PcsConnectionString, so it can't take part in a caller's transaction.
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
 			' The ORDER BY text is appended as given, so it must be a valid column list.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		"[fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection)
 				cmT.CommandTimeout = 30
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 		Try
 			' Define SQL Statement.
 		Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], " & _
-		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		"[fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
 			Next
 			If astrParams.Count > 0 Then _
 				strSQL &= " WHERE " & Join(astrParams.ToArray, " AND ")
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmT As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmT.CommandTimeout = 30

@@ -784,7 +784,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             Not Regex.IsMatch(strOrderBy, "^(\s*|" & strItem & "(," & strItem & ")*)$", RegexOptions.IgnoreCase) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

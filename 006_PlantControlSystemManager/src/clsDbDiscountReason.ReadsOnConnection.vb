@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtDiscountReason
         Dim ptDiscountReason As clsDtDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause whether or not any filter was built.
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldDiscountResonID As Long) As clsDtDiscountReason
         Dim ptDiscountReason As clsDtDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsDiscountReason
         Dim dsDiscountReason As clsDsDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If lstWhere.Count > 0 Then
                 strSQL += " WHERE " + Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal lngfldDiscountResonID As Long) As clsDsDiscountReason
         Dim dsDiscountReason As clsDsDiscountReason
         Try
-            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] WHERE [fldDiscountResonID] = @fldDiscountResonID ORDER BY " + OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@fldDiscountResonID", lngfldDiscountResonID)

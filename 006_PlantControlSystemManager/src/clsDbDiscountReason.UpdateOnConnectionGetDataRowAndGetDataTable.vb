@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
         Dim dtReturn As clsDtDiscountReason
         Try
             Dim strSql As String
-            strSql = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldDiscountResonID], [fldDiscountResonDescription], [fldDiscountResonActive] FROM [DiscountReason] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter has
             ' been built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
             If colFieldsList.Count > 0 Then
                 strSql &= " WHERE " & Join(colFieldsList.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)

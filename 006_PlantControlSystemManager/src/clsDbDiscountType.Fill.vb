@@ -46,7 +46,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
         Try
             ' strOrderBy is appended verbatim as SQL text, so it must be a complete ORDER BY
             ' expression such as "[fldDiscountTypePercentage] DESC".
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             End If
             ' ORDER BY is appended only after the WHERE clause because SQL Server requires
             ' that order.
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal lngfldDiscountTypeID As Int64)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & OrderByTerm(strOrderBy)
             Using cnPcsConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnPcsConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlCommand, cnPcsConnection)
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             If lstWhere.Count > 0 Then
                 strSqlCommand &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldDiscountTypeID As Int64)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddWithValue("@fldDiscountTypeID", lngfldDiscountTypeID)
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
-            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCommand As String = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)

@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If alsWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(alsWhere.ToArray, " AND ")
 			End If
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'********************************************************************************
 
 
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If alsWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(alsWhere.ToArray, " AND ")
 			End If
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'********************************************************************************
 
 

@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             Dim strCommandText As String
 
             ' Specify the Sql command with its "Order By".
-            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Instantiate a command object.
             Using scCommand As New SqlCommand(cmdText:=strCommandText, connection:=scConnection)
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
             ' ORDER BY must follow the WHERE clause, so it is added only after the criteria.
             ' strOrderBy is inserted as raw SQL text.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Instantiate a command object.
             Using scCommand As New SqlCommand(cmdText:=strCommandText, connection:=scConnection)
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 
             ' Added after the WHERE clause because SQL requires that order. strOrderBy is not a
             ' parameter.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Instantiate a command object.
             Using scCommand As New SqlCommand(cmdText:=strCommandText, connection:=scConnection)
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             Dim strCommandText As String
 
             ' Specify the Sql command to select the record given its key.
-            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] WHERE [fldDiscountTypeID] = @fldDiscountTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Instantiate a command object.
             Using scCommand As New SqlCommand(cmdText:=strCommandText, connection:=scConnection)
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
             Dim strCommandText As String
 
             ' Specify the Sql command with its "Order By".
-            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [fldDiscountTypeID], [fldDiscountTypeDescription], [fldDiscountTypeActive], [fldDiscountTypePercentage] FROM [DiscountType] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Instantiate a command object.
             Using scCommand As New SqlCommand(cmdText:=strCommandText, connection:=scConnection)

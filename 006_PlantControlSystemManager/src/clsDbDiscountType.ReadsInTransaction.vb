@@ -622,10 +622,10 @@ Partial Friend NotInheritable Class clsDbDiscountType
         ' parentheses and dashes make the call throw. For example "[fldDiscountTypeDescription]
         ' DESC, fldDiscountTypeID" passes, and "fldDiscountTypeID; SELECT 1" is refused because of
         ' the semicolon.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			' strOrderBy is spliced into the SQL as text, not sent as a parameter. The pattern
 			' just above admits only column names, each with an optional ASC or DESC, e.g.
 			' "[fldDiscountTypeDescription] DESC, fldDiscountTypeID". An empty string fails the
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & strOrderBy
 
 			'Now create and execute the command
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			 "WHERE [fldDiscountTypeID] = @fldDiscountTypeID"
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & strOrderBy
 
 			'Now create and execute the command
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 			 "FROM [DiscountType]"
 
 			'add order by statement
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL &= " ORDER BY " & strOrderBy
 
 			'Create the command

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			' only column names with optional ASC/DESC. The ORDER BY keyword is added here, so
 			' callers leave it out, as the example in the summary does.
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
-			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				' 30 seconds per command, the same as the SqlCommand default.
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 			End If
 			' Sorting is appended after the WHERE clause, because ORDER BY must come last in the
 			' statement.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 			' strOrderBy is added as SQL text after the WHERE clause.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 		Try
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
 			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE " & _
-			"[fldDryGoodCode] = @fldDryGoodCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			"[fldDryGoodCode] = @fldDryGoodCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection)
 				sqCommand.CommandTimeout = 30
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
 		Try
 			Dim strSelect As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], " & _
-			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			"[fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The command is enlisted in stTransaction for the same reason as in Fill. strOrderBy
 			' is still appended as text.
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 			' The ORDER BY goes last.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 				sqCommand.CommandTimeout = 30
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
 				strSelect &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 			' strOrderBy is added as SQL text.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The transaction is passed in so the command can run on a connection with a pending
 			' local transaction.

@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
       Next
 
       If asWheres.Count > 0 Then strSQL &= " WHERE " & Join(asWheres.ToArray(), " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     Try
       Dim strSQL As String
 
-      strSQL = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
       Next
 
       If asWheres.Count > 0 Then strSQL &= " WHERE " & Join(asWheres.ToArray(), " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
       Next
 
       If asWheres.Count > 0 Then strSQL &= " WHERE " & Join(asWheres.ToArray(), " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
     Try
       Dim strSQL As String
 
-      strSQL = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()

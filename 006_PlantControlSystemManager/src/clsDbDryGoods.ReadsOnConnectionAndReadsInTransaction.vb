@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list. The filter is a
             ' single code, so the order only matters when several rows share that code.
-            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             ' strOrderBy is appended verbatim and must be a valid comma-separated ORDER BY list,
             ' since there is no WHERE clause before it.
-            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
             ' ORDER BY must follow WHERE. strOrderBy is placed into the statement text verbatim,
             ' so it must be a valid comma-separated list such as "fldDryGoodCode, fldDryGoodPrice
             ' DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' strOrderBy goes into the text verbatim after the WHERE clause and must be a valid
             ' ORDER BY list.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbDryGoods
         Try
             ' strOrderBy is appended verbatim after the code filter and must be a valid ORDER BY
             ' list.
-            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldDryGoodCode], [fldDryGoodDescription], [fldDryGoodPrice], [fldDryGoodLevel], [fldDryGoodMinLevel], [fldDryGoodReorderLevel], [fldDryGoodActive], [fldUnitMeasure], [fldSupplierCode], [fldDryGoodReadLEvel] FROM [DryGoods] WHERE [fldDryGoodCode] = @fldDryGoodCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDryGoods As New SqlClient.SqlCommand(strSQL, scConnection)
 

@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command object with select statement and parameters
       Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         "[fldDryGoodTransactionWeight], " & _
         "[fldDryGoodTransactionInOut], " & _
         "[fldDryGoodsTransactionOrderNo] " & _
-        "FROM [DryGoodsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "FROM [DryGoodsTransaction] ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -676,7 +676,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -839,7 +839,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       End If
 
       ' Add ORDER BY clause to select statement
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -956,7 +956,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         "[fldDryGoodTransactionWeight], " & _
         "[fldDryGoodTransactionInOut], " & _
         "[fldDryGoodsTransactionOrderNo] " & _
-        "FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & OrderByTerm(strOrderBy)
       ' Create connection object
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
         ' Open connection

@@ -124,10 +124,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       ' "[fldDryGoodCode] DESC, fldDryGoodTransactionDateTime" is accepted, while quotes,
       ' semicolons, parentheses and '-' are refused. This matters because strOrderBy is
       ' concatenated into the SQL rather than sent as a parameter.
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = strSqlStatement & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = strSqlStatement & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()
@@ -213,10 +213,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
       ' Here the order check runs before the statement is built. The WHERE clause is fixed and
       ' uses only the id parameter.
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()
@@ -297,10 +297,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
     Try
       Dim strSqlStatement As String ' ----- SQL statement.
 
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()
@@ -423,10 +423,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         ' With no parameters only ORDER BY is appended, so all rows come back sorted.
         strSqlStatement = strSqlStatement & " WHERE " & Join(liParamCount.ToArray, " AND ")
       End If
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = strSqlStatement & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = strSqlStatement & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()
@@ -551,10 +551,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
       If liParamCount.Count > 0 Then
         strSqlStatement = strSqlStatement & " WHERE " & Join(liParamCount.ToArray, " AND ")
       End If
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = strSqlStatement & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = strSqlStatement & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()
@@ -637,10 +637,10 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
     Try
       Dim strSqlStatement As String ' ----- SQL statement.
 
-      If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlStatement = "SELECT [fldDryGoodTransactionID], [fldDryGoodCode], [fldOperatorCode], [fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], [fldDryGoodsTransactionOrderNo] FROM [DryGoodsTransaction] WHERE [fldDryGoodTransactionID] = @fldDryGoodTransactionID ORDER BY " & OrderByTerm(strOrderBy)
 
       Using oDbConnection = New SqlConnection(Connection.PcsConnectionString)
         oDbConnection.Open()

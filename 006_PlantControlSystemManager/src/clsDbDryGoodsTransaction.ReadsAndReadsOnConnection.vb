@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 
         Try
             ' Only column names, brackets, commas and sort keywords are allowed in the sort order
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' strOrderBy goes into the SQL text as is, because column names cannot be passed
                 ' as bound parameters; this pattern is what limits it. Nothing or an empty string
                 ' fails it. "[fldDryGoodTransactionDateTime] DESC, fldDryGoodCode" passes.
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
             End If
 
             ' Only column names, brackets, commas and sort keywords are allowed in the sort order
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' The sort check runs after the WHERE is built but before any command exists, so a
                 ' rejected sort order never reaches the server. The catch below wraps the throw.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -721,7 +721,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
             End If
 
             ' Only column names, brackets, commas and sort keywords are allowed in the sort order
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' Nothing, an empty string, or anything other than column names, each with an
                 ' optional ASC or DESC, is refused here.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)

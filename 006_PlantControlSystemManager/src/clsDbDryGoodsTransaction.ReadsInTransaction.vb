@@ -7,8 +7,8 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
 ''' Checks that an ORDER BY clause holds only column names, brackets, commas, dots and sort keywords.
 ''' </summary>
 Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
-If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause.")
-Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause.")
+Return OrderByTerm(strOrderBy)
 End Function
 
 ''' <summary>

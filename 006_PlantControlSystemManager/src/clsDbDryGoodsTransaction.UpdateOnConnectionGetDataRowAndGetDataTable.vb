@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         Try
 
             ' Only column lists may be used for sorting
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The pattern allows only column names, each with an optional ASC or DESC.
                 ' "fldDryGoodTransactionDateTime DESC, [fldDryGoodCode]" passes, while quotes,
                 ' semicolons, dashes or parentheses are rejected.
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
                     "[fldDryGoodTransactionDateTime], [fldDryGoodTransactionQty], [fldDryGoodTransactionWeight], [fldDryGoodTransactionInOut], " & _
                     "[fldDryGoodsTransactionOrderNo] " & _
                     "FROM [DryGoodsTransaction] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             Using scnTemp As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -850,14 +850,14 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
             End If
 
             ' Only column lists may be used for sorting
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The check runs after the WHERE text is built but before any connection is
                 ' opened, so a rejected sort costs no round trip.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Add ORDER BY
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             Using scnTemp As New SqlConnection(modGlobals.Connection.PcsConnectionString)

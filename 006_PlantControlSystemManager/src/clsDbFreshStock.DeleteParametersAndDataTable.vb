@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 sSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                                           "[fldFreshStockTypeID], " & _
                                           "[fldProductCode] " & _
                                   "FROM [FreshStock] " & _
-                                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                  "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
             ' ORDER BY must follow the WHERE clause, so the sort text is added last. strOrderBy is
             ' a column list without the words ORDER BY, such as "fldProductCode,
             ' fldFreshStockDateTime" or "fldFreshStockID desc".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
             End If
             ' The sort must come after WHERE.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a command object and set the command timeout
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -855,7 +855,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                                           "[fldFreshStockTypeID], " & _
                                           "[fldProductCode] " & _
                                   "FROM [FreshStock] " & _
-                                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                  "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a connection
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -1008,7 +1008,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                 strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
             End If
             ' Appended after WHERE as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a connection
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

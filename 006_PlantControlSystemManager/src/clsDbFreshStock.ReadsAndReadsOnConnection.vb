@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
             End If
             ' strOrderBy is appended verbatim after any WHERE clause, so it must be a complete
             ' list such as "[fldFreshStockDateTime] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                      "[fldProductCode] " & _
                      "FROM [FreshStock] " & _
                      "WHERE [fldFreshStockID] = @fldFreshStockID" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
             ' Connect to the database and retrieve the records.
             Using _scConnection As New SqlConnection(Connection.PcsConnectionString)
                 _scConnection.Open()
@@ -1079,7 +1079,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                      "[fldFreshStockTypeID], " & _
                      "[fldProductCode] " & _
                      "FROM [FreshStock]" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
             ' Retrieve the records using the provided connection.
             Using _scCommand As New SqlCommand(strSQL, scConnection)
                 _scCommand.CommandTimeout = 30

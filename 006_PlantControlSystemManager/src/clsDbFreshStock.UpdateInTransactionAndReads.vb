@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
   Private Shared Sub CheckOrderByClause(ByVal strOrderBy As String)
     ' Rejects ORDER BY text other than column names and sort directions.
     If strOrderBy Is Nothing Then Return
-    If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
   End Sub
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & ", [fldFreshStockTypeID]" _
                   & ", [fldProductCode]" _
                   & " FROM [FreshStock]" _
-                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
       If lstrCols.Count > 0 Then strSql &= " WHERE " & Join(lstrCols.ToArray(), " AND ")
       ' ORDER BY is appended after WHERE, as SQL requires. strOrderBy was already checked at the
       ' top of the method.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         End If
       Next
       If lstrCols.Count > 0 Then strSql &= " WHERE " & Join(lstrCols.ToArray(), " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & " FROM [FreshStock]" _
                   & " WHERE" _
                       & " [fldFreshStockID] = @fldFreshStockID" _
-                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -841,7 +841,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
                   & ", [fldFreshStockTypeID]" _
                   & ", [fldProductCode]" _
                   & " FROM [FreshStock]" _
-                  & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 
             ' strOrderBy is appended as raw SQL text, not as a parameter. It must be a valid
             ' column list such as "[fldFreshStockTypeDescription] DESC".
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open a connection to the database and create a data adapter
             ' which is used to fill the table.
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
              "WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open a connection to the database and create a data adapter
             ' which is used to fill the table.
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             ' Define the SQL statement used to fill the "FreshStockType" data table
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
              "WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdNew.CommandTimeout = 30
                 cmdNew.Parameters.AddWithValue("@fldFreshStockTypeID", lngfldFreshStockTypeID)
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
             ' Define the SQL statement used to fill the "FreshStockType" data table
             strSQL = "SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
              "FROM [FreshStockType] " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
                 strSQL = strSQL & " WHERE " & Join(lstrWhereParams.ToArray(), " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a command to select the data
             Using cmdNew As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

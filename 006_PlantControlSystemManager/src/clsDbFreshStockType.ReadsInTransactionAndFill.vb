@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
 				"FROM [FreshStockType] " & _
 				"WHERE [fldFreshStockTypeID] = @fldFreshStockTypeID " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction. If no record is found, the table will be empty.
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			strSQL = _
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " & _
 				"FROM [FreshStockType] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction. If no record is found, the table will be empty.
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy goes into
 			' the statement text as it stands, not as a parameter, so it must be a valid sort list
 			' such as "[fldFreshStockTypeDescription] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction.
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			End If
 			' With no parameters, ORDER BY follows the FROM clause directly; otherwise it follows
 			' the last AND condition.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a command that can retrieve the required records, executed on the supplied connection
 			' and transaction.
@@ -891,7 +891,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			strSQL =
 				"SELECT [fldFreshStockTypeID], [fldFreshStockTypeDescription], [fldFreshStockTypeActive] " &
 				"FROM [FreshStockType] " &
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a data adapter that contains a command that can retrieve the required records.
 			' Using block ensures data adapter and connection are correctly disposed.
@@ -1047,7 +1047,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 			End If
 			' ORDER BY goes after the optional WHERE clause; with no parameters the statement goes
 			' straight from the FROM clause to ORDER BY, which is still valid.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create a data adapter that contains a command that can retrieve the required records.
 			' Using block ensures data adapter and connection are correctly disposed.

@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list of
             ' GiftCard columns, such as "[Code] DESC".
-            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
             ' ORDER BY goes after the WHERE clause, so it is appended once all filters are joined.
             ' strOrderBy is used exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' As in FillSort, strOrderBy is appended as given after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

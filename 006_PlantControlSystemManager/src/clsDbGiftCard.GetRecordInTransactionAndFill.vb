@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         ' ApplicationException.
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
-                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Each call opens and disposes its own connection, so rows read here are not part of
             ' any caller's transaction.
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 
             ' strOrderBy is appended verbatim, with the same rules as in FillSort. It must name
             ' columns of GiftCard; an empty value or Nothing leaves the rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' Appended verbatim after WHERE.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
                 "[CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         ' ownership of the connection, and this method neither opens nor disposes it.
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
-                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[CurrentValue], [Active] FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using scAdapter As New SqlDataAdapter(scCommand)
@@ -661,7 +661,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' Appended verbatim after WHERE. Pass a column list such as "[Activated] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -776,7 +776,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
 
             ' Appended verbatim after WHERE.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -852,7 +852,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Try
             Dim strSql As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], " & _
                 "[CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@GiftCardID", intGiftCardID)

@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[InitialValue], " & _
 			  "[CurrentValue], " & _
 			  "[Active] " & _
-			  "FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -297,7 +297,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY is appended after the WHERE clause because SQL Server requires that order.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY must come after the WHERE clause, so this is appended last.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[Active] " & _
 			  "FROM [GiftCard] " & _
 			  "WHERE [GiftCardID] = @GiftCardID " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 			  "[InitialValue], " & _
 			  "[CurrentValue], " & _
 			  "[Active] " & _
-			  "FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -817,7 +817,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' The sort list follows the WHERE clause.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -965,7 +965,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
 				strQuery &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
 			End If
 			' ORDER BY must come after the WHERE clause, and strOrderBy is inserted as is.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Connect to database
 			Using sqlConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

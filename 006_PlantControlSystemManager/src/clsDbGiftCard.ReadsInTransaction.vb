@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Try
             ' strOrderBy is placed verbatim after ORDER BY, so it must be a complete sort
             ' expression such as "[Created] DESC".
-            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
             ' When stTransaction is set, it must belong to scConnection. When scConnection
             ' already has an open transaction, SqlClient requires that transaction here as
             ' well, or execution throws.
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
             ' ORDER BY has to follow the WHERE clause in T-SQL, so it is appended only after
             ' all conditions are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute query
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
             ' strOrderBy follows the WHERE clause verbatim and may name any of the selected
             ' columns, with ASC or DESC.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute query
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         ' The sort only changes row order among the rows that match this one key value.
         Try
             'Build strongly typed query
-            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] WHERE [GiftCardID] = @GiftCardID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute query
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDsGiftCard
 
         Try
-            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [GiftCardID], [Code], [Created], [Activated], [InitialValue], [CurrentValue], [Active] FROM [GiftCard] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As SqlDataAdapter = New SqlDataAdapter(scCommand)
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
             End If
             ' Appended after the WHERE clause, or directly after FROM when no parameters were
             ' given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute query
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
                 strSQL &= " WHERE " & Join(asConditions.ToArray, " AND ")
             End If
             ' The sort follows the WHERE clause verbatim; it must be valid T-SQL on its own.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute query
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)

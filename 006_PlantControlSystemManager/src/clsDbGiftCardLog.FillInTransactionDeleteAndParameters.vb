@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' ORDER BY cannot take a parameter, so strOrderBy goes into the SQL as text. It must
             ' be a valid column list such as "[TimestampUTC] DESC", and it has to follow the WHERE
             ' clause.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             '// Execute query.
             Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             ' Here ORDER BY follows the LIKE/"=" WHERE clause, and strOrderBy goes in as SQL text
             ' just as in FillSort.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             '// Execute query.
             Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand

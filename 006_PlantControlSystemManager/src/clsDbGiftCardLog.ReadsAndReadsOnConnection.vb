@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' with an optional ASC or DESC. "[TimestampUTC] DESC, [Operation]" passes, while
             ' quotes, semicolons, dashes and parentheses are rejected before any connection is
             ' opened.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
             If Trim(strOrderBy) <> "" Then strSelect &= " ORDER BY " & strOrderBy
 
             ' One connection per call; the Using block closes it even when Fill throws.
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelect = strSelect + " WHERE [GiftCardLogID] = " + "@GiftCardLogID"
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
             If Trim(strOrderBy) <> "" Then strSelect = strSelect & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelect = "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] FROM [GiftCardLog]"
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
             If Trim(strOrderBy) <> "" Then strSelect = strSelect & " ORDER BY " & strOrderBy
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -265,8 +265,8 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             If aWhereFields.Count > 0 Then strSelect += " WHERE " + Join(aWhereFields.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -352,8 +352,8 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             If aWhereFields.Count > 0 Then strSelect += " WHERE " + Join(aWhereFields.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -419,8 +419,8 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             strSelect = strSelect + " WHERE [GiftCardLogID] = " + "@GiftCardLogID"
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression.")
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression.")
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

@@ -55,7 +55,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
         ' The input is returned unchanged, not rebuilt from the checked parts, so brackets, letter
         ' case and spacing reach the SQL exactly as given. For example "[TimestampUTC] desc,
         ' GiftCardLogID" passes and is used as is.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #Region "DataSetLike functions returning clsDsGiftCardLog"

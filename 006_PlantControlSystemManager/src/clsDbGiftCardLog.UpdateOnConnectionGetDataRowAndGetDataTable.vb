@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
             Dim strQuery As String = _
                 "SELECT [GiftCardLogID], [GiftCardID], [TimestampUTC], [Operation], [AmountAdded], [AmountDeducted], [NewBalance] " & _
-                "FROM [GiftCardLog] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [GiftCardLog] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
             ' The sort expression is checked only after the filters are assembled, but before
             ' anything is sent to the server.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
 
     Private Shared Function IsSafeOrderBy(strOrderBy As String) As Boolean
         If strOrderBy Is Nothing Then Return True
-        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 #End Region

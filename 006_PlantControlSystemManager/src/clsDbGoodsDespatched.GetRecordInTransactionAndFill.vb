@@ -158,7 +158,7 @@ End Function ' GetRecord.
 			strSQL = _
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Open the connection.
@@ -291,7 +291,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -432,7 +432,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -529,7 +529,7 @@ End Function ' GetRecord.
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
 			  "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID" & _
-			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -615,7 +615,7 @@ End Function ' GetRecord.
 			strSQL = _
 			  "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
 			  "FROM [GoodsDespatched] " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)
@@ -730,7 +730,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)
@@ -862,7 +862,7 @@ End Function ' GetRecord.
 
 			' Add order by clause 
 			strSQL = strSQL & _
-			  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The connection to use.
 			Using cmdCommand As New SqlCommand(strSQL, scConnection)

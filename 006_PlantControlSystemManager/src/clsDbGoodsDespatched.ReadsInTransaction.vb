@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' strOrderBy is pasted into the SQL text, so it is checked before use.
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' If the connection has a pending local transaction, stTransaction must be that
             ' transaction, otherwise SqlCommand refuses to execute. Nothing may be passed when
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             ' Checked only after all parameter names pass, so a bad parameter name is reported
             ' before a bad sort expression.
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                       "[fldGoodsDespatchedProcessed] " & _
                     "FROM [GoodsDespatched] " & _
                      "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
                 cmdRetrieve.Parameters.AddWithValue("@fldGoodsDespatchedID", lngfldGoodsDespatchedID)
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
                       "[fldOperatorCode], " & _
                       "[fldGoodsDespatchedProcessed] " & _
                     "FROM [GoodsDespatched]" & _
-                  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
                 Using daRetrieve As New SqlDataAdapter(cmdRetrieve)
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             CheckOrderByClause(strOrderBy)
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdRetrieve As New SqlCommand(strQuery, scConnection, stTransaction)
                 cmdRetrieve.CommandTimeout = 30

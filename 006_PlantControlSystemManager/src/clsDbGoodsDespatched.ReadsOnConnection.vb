@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' Build base SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                      "FROM [GoodsDespatched] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "FROM [GoodsDespatched] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             ' ORDER BY has to come after the WHERE clause to be valid SQL, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             End If
 
             ' Appended after the WHERE clause, as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -809,7 +809,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' Build SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                "FROM [GoodsDespatched] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [GoodsDespatched] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -926,7 +926,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' Build base SQL statement
             strSQL = "SELECT [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed] " & _
-                      "FROM [GoodsDespatched] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "FROM [GoodsDespatched] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the command
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -1112,7 +1112,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' ORDER BY must stay after the WHERE clause. Its text is inserted as given; an empty
             ' one leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialise the SqlCommand object to connection and query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)

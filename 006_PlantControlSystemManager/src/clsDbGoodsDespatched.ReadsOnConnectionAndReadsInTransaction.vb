@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list, for
             ' example "[fldGoodsDespatchedDate] DESC, [fldGoodsDespatchedOrderNo]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Creat command with CommandText=strSQL and connection=scConnection
 
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
              & " [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]" _
              & " FROM [GoodsDespatched]" _
              & " WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Creat command with CommandText=strSQL and connection=scConnection
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             strSQL = "SELECT " _
                & " [fldGoodsDespatchedID], [fldGoodsDespatchedDate], [fldGoodsDespatchedOrderNo], [fldGoodsDespatchedCustomerName], [fldGoodsDespatchedNote], [fldOperatorCode], [fldGoodsDespatchedProcessed]" _
                  & " FROM [GoodsDespatched]" _
-                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Creat command with CommandText=strSQL and transaction = stTransaction
 

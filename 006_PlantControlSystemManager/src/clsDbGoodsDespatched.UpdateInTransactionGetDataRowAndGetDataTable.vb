@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
             "[fldOperatorCode], " & _
             "[fldGoodsDespatchedProcessed] " & _
             "FROM [GoodsDespatched] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
          If alstrParams.Count > 0 Then
             strSQL &= " WHERE " & Join(alstrParams.ToArray, " AND ")
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
          If alstrParams.Count > 0 Then
             strSQL &= " WHERE " & Join(alstrParams.ToArray, " AND ")
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
             scConnection.Open()
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection)

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Using disposes the connection even when Fill throws. The explicit Close below runs
 			' only on the normal path.
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [GoodsDespatchedDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the filters.
 			' strOrderBy is inserted as given and must be a valid ORDER BY list, e.g.
 			' "[fldProductCode], [fldGoodsDespatchedQty] DESC".
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [GoodsDespatchedDetails] WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection)
 
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			 & "[fldGoodsDespatchedQty], " _
 			 & "[fldGoodsDespatchedWeight], " _
 			 & "[fldGoodsDespatchedItemProcessed] " _
-			 & "FROM [GoodsDespatchedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [GoodsDespatchedDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 
@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSqlSelect &= " WHERE " & Join(strSqlWhere.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scSelect As New SqlCommand(strSqlSelect, scConnection, stTransaction)
 

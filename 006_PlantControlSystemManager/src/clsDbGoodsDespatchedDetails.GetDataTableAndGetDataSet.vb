@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			' strOrderBy is appended as SQL text, not passed as a parameter. It must be a complete
 			' ORDER BY list such as "[fldProductCode], [fldGoodsDespatchedQty] DESC".
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			End If
 
 			'sort order
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails] " & _
 			 "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			Dim strSql As String
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails]" & _
-  					 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+  					 " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 				strSql += " WHERE " & Join(strParams.ToArray, " AND ")
 			End If
 
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 			End If
 
 			'sort order
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
 
 			strSql = "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] FROM [GoodsDespatchedDetails] " & _
 			 "WHERE [fldGoodsDespatchedID] = @fldGoodsDespatchedID AND [fldProductCode] = @fldProductCode" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 

@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             Dim strSQL As String = _
                 "SELECT [fldGoodsDespatchedID], [fldProductCode], [fldGoodsDespatchedType], [fldGoodsDespatchedQty], [fldGoodsDespatchedWeight], [fldGoodsDespatchedItemProcessed] " & _
                     "FROM [GoodsDespatchedDetails] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 Using daSQL As New SqlDataAdapter(cmdSQL)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             ' appended after the WHERE clause because SQL requires that order.
             If Not IsSafeOrderBy(strOrderBy) Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 cmdSQL.Parameters.AddRange(aspParams)
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             If Not IsSafeOrderBy(strOrderBy) Then _
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSQL As New SqlCommand(strSQL, scConnection)
                 cmdSQL.CommandTimeout = 30
                 cmdSQL.Parameters.AddRange(aspParams)
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
         Next
         ' The expression must also be a comma-separated list of column names, each optionally
         ' followed by ASC or DESC, so no further word can follow a name.
-        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 #End Region

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
              "[fldGoodsReceivedProcessed] " & _
              "FROM [GoodsReceived] " & _
              "WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
              "[fldGoodsReceivedOrderNo], " & _
              "[fldGoodsReceivedProcessed] " & _
              "FROM [GoodsReceived] " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             If astrSearchCriteria.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrSearchCriteria.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and fill data adapter
             Using cmdToExecute As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -182,13 +182,13 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             ' "[fldGoodsReceivedDate] DESC, fldGoodsReceivedID" passes. Quotes, semicolons,
             ' parentheses and comment dashes are rejected before the text is added to the SQL. An
             ' empty order leaves the rows unsorted.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
-                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter
             ' list has been joined.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -470,14 +470,14 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         Try
             Dim strSQL As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
                      "[fldGoodsReceivedProcessed] FROM [GoodsReceived] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.PcsConnectionString)
                 cnMain.Open()
@@ -535,13 +535,13 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         Try
             Dim strSQL As String
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
             strSQL = "SELECT [fldGoodsReceivedID], [fldGoodsReceivedDate], [fldOperatorCode], " & _
                      "[fldGoodsReceivedNote], [fldGoodsReceivedSupplierName], [fldGoodsReceivedOrderNo], " & _
-                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "[fldGoodsReceivedProcessed] FROM [GoodsReceived] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSQL As New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             Dim lstWhere As New List(Of String)
 
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSQL As New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30

@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedOrderNo]," _
                          & " [fldGoodsReceivedProcessed]" _
                          & " FROM [GoodsReceived]" _
-                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
 
             ' ORDER BY has to come after any WHERE clause, so this is appended only once the
             ' conditions are in place.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             End If
 
             ' The same rules for strOrderBy apply here as in the first GetDataTableSort.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedProcessed]" _
                          & " FROM [GoodsReceived]" _
                          & " WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID" _
-                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 
@@ -698,7 +698,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
                          & " [fldGoodsReceivedSupplierName]," _
                          & " [fldGoodsReceivedOrderNo]," _
                          & " [fldGoodsReceivedProcessed] FROM [GoodsReceived]" _
-                         & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
 

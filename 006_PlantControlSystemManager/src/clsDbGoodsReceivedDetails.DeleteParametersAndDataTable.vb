@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             If arrClauses.Count > 0 Then strSQL &= " WHERE " & Join(arrClauses.ToArray, " AND ")
 
             'Sort order
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the command object
             Using comSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
         Try
             ' strOrderBy is appended verbatim after ORDER BY, so it must be a complete sort
             ' expression over this table's columns, e.g. "[fldGoodsReceivedUsedBy] DESC".
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
             ' This overload opens and disposes its own connection, so it cannot take part in a
             ' caller's transaction. The overloads taking an SqlConnection and SqlTransaction are
             ' the ones for that.
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             '---------------------------------------------------------------------
             ' Add the SQL Select clauses.
             '---------------------------------------------------------------------
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             End If
             ' ORDER BY must come after the WHERE text. Appending it before the loop would place
             ' WHERE after ORDER BY and break the statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
                 strSQL &= " WHERE " & Join(asWhereClauses.ToArray, " AND ")
             End If
             ' Appended after the WHERE text for the same ordering reason as in FillSort.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     ''' </remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldGoodsReceivedID As Int64, ByVal strfldProductCode As String)
         Try
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldGoodsReceivedID", lngfldGoodsReceivedID)
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             '---------------------------------------------------------------------
             ' Add the SQL Select clauses.
             '---------------------------------------------------------------------
-            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             End If
             ' Placed after the WHERE clause for the same reason as in the non-transaction
             ' FillSort.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '---------------------------------------------------------------------
             ' Execute the Fill command.

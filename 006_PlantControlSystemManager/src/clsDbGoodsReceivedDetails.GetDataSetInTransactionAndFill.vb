@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
          End If
          ' strOrderBy is appended as raw SQL after any WHERE clause, for example
          ' "[fldGoodsReceivedBatchNo] DESC".
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
             cmdToExecute.CommandTimeout = 30
             cmdToExecute.Parameters.AddRange(aspParams)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             "[fldGoodsReceivedTemp], " & _
             "[fldGoodsReceivedItemNote] " & _
             "FROM [GoodsReceivedDetails] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
          If astrQueryConds.Count > 0 Then
             strSQL &= " WHERE " & Join(astrQueryConds.ToArray, " AND ")
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
          If astrQueryConds.Count > 0 Then
             strSQL &= " WHERE " & Join(astrQueryConds.ToArray, " AND ")
          End If
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
          Using scConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
             scConnection.Open()
             Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)

@@ -12,11 +12,11 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
         ' "[fldProductCode] DESC, fldGoodsReceivedID" passes, while anything holding a
         ' semicolon, quote, dash or parenthesis throws. Nothing and the empty string both
         ' pass.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged so it can be concatenated straight after ORDER BY.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

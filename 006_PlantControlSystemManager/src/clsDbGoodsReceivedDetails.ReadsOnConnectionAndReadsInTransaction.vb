@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' example "[fldProductCode] DESC, fldGoodsReceivedID" passes, while quotes,
             ' semicolons, dashes and parentheses are rejected. A Nothing value skips this
             ' check.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY is appended after the optional WHERE clause because SQL requires that
             ' order.
             If Trim(strOrderBy) <> "" Then strSqlCommand &= " ORDER BY " & strOrderBy
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
             ' This validation uses the same pattern as GetDataSetSort and happens only after
             ' the WHERE clause has been built; a rejection is still wrapped by the catch
             ' below.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             If Trim(strOrderBy) <> "" Then strSqlCommand &= " ORDER BY " & strOrderBy
             'Retrieve the records from the database
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
         Try
             ' In the key-based overload the sort text is validated before the command string
             ' is built.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             strSqlCommand = "SELECT [fldGoodsReceivedID], [fldProductCode], [fldGoodsReceivedWeight], [fldGoodsReceivedQty], [fldGoodsReceivedType], [fldGoodsReceivedItemProcessed], [fldGoodsReceivedBatchNo], [fldGoodsReceivedUsedBy], [fldGoodsReceivedTemp], [fldGoodsReceivedItemNote] FROM [GoodsReceivedDetails] WHERE [fldGoodsReceivedID] = @fldGoodsReceivedID AND [fldProductCode] = @fldProductCode" & If(Trim(strOrderBy) <> "", " ORDER BY " & strOrderBy, "")
             'Retrieve the records from the database
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)

@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbGrade
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
             ' strOrderBy is appended exactly as given, without brackets or checks.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 ' The timeout is 30 seconds. A query that runs longer ends with a SqlException,
                 ' which is wrapped below.
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             ' strOrderBy is appended after the WHERE clause exactly as given. An empty one leaves
             ' the rows unsorted, and any column names in it are not bracketed.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
 
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbGrade
         Dim strSQL As String
 
         Try
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " WHERE [fldGradeCode] = @fldGradeCode" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " WHERE [fldGradeCode] = @fldGradeCode" & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 30
 
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbGrade
         Try
             ' With no WHERE clause every row of [Grade] is read inside stTransaction, then sorted
             ' by strOrderBy as given.
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade]" & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 
@@ -538,7 +538,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
             If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
 

@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsDbGrade
 		' The accepted text is returned as given, with its spaces and case, and is pasted straight
 		' into the ORDER BY clause, so any change to the pattern above changes what may reach the
 		' query text.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 
 	End Function
 

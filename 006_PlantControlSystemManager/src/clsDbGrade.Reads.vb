@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbGrade
             ' strOrderBy is appended verbatim after ORDER BY and must be a complete sort list, for
             ' example "[fldGradeDescription], [fldGradeCode]". An empty value leaves the rows
             ' unsorted.
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbGrade
             ' This must come after the WHERE clause, because SQL requires ORDER BY last.
             ' strOrderBy is appended verbatim, so it must be a complete sort list such as
             ' "[fldGradeCode] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbGrade
             End If
 
             ' ORDER BY must follow the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] WHERE [fldGradeCode] = @fldGradeCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbGrade
 
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldGradeCode], [fldGradeDescription], [fldGradeActive], [fldSexCode], [fldDentition], [fldMinWeight], [fldMaxWeight], [fldSpecieCode], [fldGradeTare], [fldGRADEBarcode] FROM [Grade] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsDbGrade
                 strSQL &= " WHERE " & Join(aspWhereParams.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnCurrent As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnCurrent.Open()

@@ -776,9 +776,9 @@ Partial Friend NotInheritable Class clsDbGrade	'Gets data from & save to Grade t
     Private Shared Function ValidOrderBy(ByVal strOrderBy As String) As String
         ' For example "fldMinWeight DESC, [fldGradeCode]" passes, while text holding a semicolon,
         ' quote, parenthesis or hyphen throws ArgumentException.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 End Class

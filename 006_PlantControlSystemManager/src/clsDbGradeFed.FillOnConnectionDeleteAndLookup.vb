@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       End If
       ' strOrderBy is appended as SQL text without change, so it must be a valid sort list such as
       ' "[fldGradeFedDescription] DESC".
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
       ' Create command object
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       strSelect = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
                   "FROM [GradeFed] " & _
                   "WHERE [fldGradeFedCode] = @fldGradeFedCode " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       ' connection's pending transaction, if it has one.
       strSelect = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
                   "FROM [GradeFed] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       End If
       ' ORDER BY always follows the optional WHERE, so the statement stays valid with or without
       ' conditions.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
       If astrConditions.Count > 0 Then
         strSelect &= " WHERE " & Join(astrConditions.ToArray, " AND ")
       End If
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command object
       Using scmSelect As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)

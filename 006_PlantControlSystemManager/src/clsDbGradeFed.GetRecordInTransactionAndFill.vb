@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 		' such as "[fldGradeFedDescription] DESC".
 		Try
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filter
 			' is built.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 				strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] " & _
 							 "FROM [GradeFed] " & _
 							 "WHERE [fldGradeFedCode] = @fldGradeFedCode " & _
-							 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+							 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scnConnection.Open()
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 		' strOrderBy follows the same rules as in the other FillSort overloads.
 		Try
 			Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scmdDatabaseCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmdDatabaseCommand.CommandTimeout = 30
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 				strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scmdDatabaseCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scmdDatabaseCommand.CommandTimeout = 30

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
         ' The pattern allows column names, each with an optional ASC or DESC, and needs at least
         ' one of them. "[fldGradeFedDescription] DESC, fldGradeFedCode" passes. A semicolon,
         ' quote, dash or parenthesis fails, and so does an empty string.
-        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
             ' Every caller runs this inside its Try block. This exception therefore reaches the
             ' caller wrapped in an ApplicationException, with this one as InnerException. When
             ' strOrderBy is Nothing, the message ends right after the colon.

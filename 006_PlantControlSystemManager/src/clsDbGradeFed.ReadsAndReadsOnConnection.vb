@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' The sort text is appended exactly as given, after the WHERE clause. It must be a
             ' valid ORDER BY list for the selected columns.
-            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Each call opens and disposes its own connection built from
             ' Connection.PcsConnectionString.
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' Only the code filter is parameterized; the sort text is appended as given, after the
             ' WHERE clause.
-            strSelectCmd = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' The whole table is returned in the given order; the sort text is appended as given,
             ' with no WHERE clause.
-            strSql = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
             ' ORDER BY must follow the WHERE clause, so the sort text is appended only after the
             ' constraints.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30

@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     Friend Overloads Shared Function GetDataTableSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDtGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
-            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 Using daSelect As New SqlClient.SqlDataAdapter(cmdSelect)
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
             End If
             ' ORDER BY must follow WHERE in the statement, so it is appended only after the
             ' conditions are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'run the query
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
             End If
             ' The sort text is appended after the WHERE clause, as is, with no check on its
             ' content.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'run the query
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
         Dim dtGradeFed As clsDtGradeFed
         Try
             ' The sort only changes the result when the code matches more than one row.
-            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] WHERE [fldGradeFedCode] = @fldGradeFedCode ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldGradeFedCode", strfldGradeFedCode)
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
     Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlClient.SqlConnection, stTransaction As SqlClient.SqlTransaction) As clsDsGradeFed
         Dim dsGradeFed As clsDsGradeFed
         Try
-            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldGradeFedCode], [fldGradeFedDescription], [fldGradeFedActive] FROM [GradeFed] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 Using daSelect As New SqlClient.SqlDataAdapter(cmdSelect)
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
                 strSQL &= " WHERE " & String.Join(" AND ", strWhere.ToArray())
             End If
             ' The sort text is added only after the WHERE clause has been built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'run the query
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
             End If
             ' The sort text must be a valid ORDER BY list; an empty value leaves the rows unsorted,
             ' and a malformed value fails at the server and comes back wrapped.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'run the query
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -89,10 +89,10 @@ Partial Friend NotInheritable Class clsDbHideCompany
 			' Only column names, each with an optional ASC or DESC, pass, e.g.
 			' "[fldHideCompanyName] DESC, fldHideCompanyCode". A quote, semicolon or hyphen throws
 			' before any SQL is sent. Nothing is checked as an empty string.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -183,10 +183,10 @@ Partial Friend NotInheritable Class clsDbHideCompany
 			If astrWhereClauseParts.Count > 0 Then
 				strSQL &= " WHERE " & Join(astrWhereClauseParts.ToArray(), " AND ")
 			End If
-			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)

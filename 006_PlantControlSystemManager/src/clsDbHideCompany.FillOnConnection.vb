@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight8Max], [fldHideCompanyWeight8Price], [fldHideCompanyWeight9Min], [fldHideCompanyWeight9Max], " & _
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
-                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                          "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -348,7 +348,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
                                           "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                          "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSqlCommand, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                                           "[fldHideCompanyWeight8Max], [fldHideCompanyWeight8Price], [fldHideCompanyWeight9Min], [fldHideCompanyWeight9Max], " & _
                                           "[fldHideCompanyWeight9Price], [fldHideCompanyWeight10Min], [fldHideCompanyWeight10Price] " & _
                                           "FROM [HideCompany] " & _
-                                          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                          "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Passing stTransaction here is what lets the command run on a connection that has a
             ' pending transaction.

@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                         "[fldHideCompanyWeight10Min], " & _
                         "[fldHideCompanyWeight10Price] " & _
                     "FROM [HideCompany] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Each call opens its own connection from Connection.PcsConnectionString and disposes
             ' it before returning, so no connection is held between calls.
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the criteria
             ' have been joined.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' ORDER BY must come after the WHERE clause, so it is appended last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -749,7 +749,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                         "[fldHideCompanyWeight10Price] " & _
                     "FROM [HideCompany] " & _
                     "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
 

@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 "[fldHideCompanyWeight10Min], " & _
                 "[fldHideCompanyWeight10Price] " & _
                 "FROM [HideCompany] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' reported before a bad sort string. Both checks run before any connection is opened.
             CheckOrderBy(strOrderBy)
 
-            GetDataTableSortSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            GetDataTableSortSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -725,7 +725,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' only after the filter loop.
             CheckOrderBy(strOrderBy)
 
-            GetDataTableLikeSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            GetDataTableLikeSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -934,7 +934,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
                 "[fldHideCompanyWeight10Price] " & _
                 "FROM [HideCompany] " & _
                 "WHERE [fldHideCompanyID] = @fldHideCompanyID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using clsConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -1102,11 +1102,11 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
         ' The string must also be a comma-separated list of column names, each optionally followed
         ' by ASC or DESC, so no further word can follow a name.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort criteria: " & strOrderBy)
         End If
 
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -709,7 +709,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             Dim strSql As String             ' SQL Statement to execute
 
             ' Check ORDER BY clause holds only column names, commas and sort directions
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' The pattern admits only column names, each with an optional ASC or DESC.
                 ' "[fldHideCompanyName] DESC, fldHideCompanyCode" passes, while text with quotes,
                 ' semicolons, dashes or parentheses is rejected. Nothing, the empty string and a
@@ -990,7 +990,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             End If
 
             ' Check ORDER BY clause holds only column names, commas and sort directions
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' This is caught by the general Catch below and reaches callers as InnerException
                 ' of the wrapped exception.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)

@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
             ' are rejected too, because the pattern needs at least one character. This check runs
             ' after the WHERE list is built, so a bad parameter name is reported before a bad
             ' sort.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
 
             ' The sort expression is checked before the SQL is built, with the same pattern as
             ' GetDataSetLikeSort, so an invalid one fails before the connection is used.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = "SELECT [fldHideCompanyID], " & _

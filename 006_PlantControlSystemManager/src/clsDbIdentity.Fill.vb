@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 			' strOrderBy is inserted as SQL text, not as a parameter, so it must be a valid ORDER
 			' BY list such as "[fldIdentityTable] DESC". It is appended after WHERE because SQL
 			' requires that order.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString), _
 				cmDb As New SqlClient.SqlCommand(strSQL, cnDb), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 				strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 			End If
 			' As in FillSort, the order list is SQL text and must come after the WHERE clause.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString), _
 				cmDb As New SqlClient.SqlCommand(strSQL, cnDb), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 		' Performs the same key lookup, sorted by strOrderBy, which is appended as SQL text.
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString), _
 				cmDb As New SqlClient.SqlCommand(strSQL, cnDb), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
@@ -313,7 +313,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 		' Loads all rows in the given order over the caller's connection.
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 			If (alWhere.Count > 0) Then
 				strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 				cmDb.CommandTimeout = 30
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 			If (alWhere.Count > 0) Then
 				strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 				cmDb.CommandTimeout = 30
@@ -538,7 +538,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 		' Performs the exact key lookup over the caller's connection, sorted by strOrderBy.
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 		' Loads all rows in the given order inside the caller's transaction.
 		Try
 			Dim strSQL As String
-			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldIdentityTable], [fldIdentityNumber] FROM [Identity] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 			If (alWhere.Count > 0) Then
 				strSQL &= " WHERE " & Join(alWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmDb As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction), _
 				daDb As New SqlClient.SqlDataAdapter(cmDb)
 				cmDb.CommandTimeout = 30

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbIdentity
           "SELECT [fldIdentityTable], [fldIdentityNumber] " & _
           "FROM [Identity] " & _
           "WHERE [fldIdentityTable] = @fldIdentityTable " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsDbIdentity
       strSql = "" & _
           "SELECT [fldIdentityTable], [fldIdentityNumber] " & _
           "FROM [Identity] " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 30
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbIdentity
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the filters.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 30
@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class clsDbIdentity
       End If
 
       ' ORDER BY must follow the WHERE clause; strOrderBy goes into the SQL text as it stands.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 30
@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsDbIdentity
       strSql = "" & _
           "SELECT [fldIdentityTable], [fldIdentityNumber] " & _
           "FROM [Identity] " & _
-          "WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "WHERE [fldIdentityTable] = @fldIdentityTable ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 30

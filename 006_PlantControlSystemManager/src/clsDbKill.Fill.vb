@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
                      & "WHERE [fldKillNumber] = @fldKillNumber " _
-                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     & "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open a SQL connection.
             Using cnSQLConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillStampAA], " _
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
-                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     & "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' ORDER BY must follow the WHERE clause, so this is appended last. strOrderBy is added
             ' as written and must be a complete sort list such as "[fldKillDate] DESC,
             ' [fldKillNumber]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -774,7 +774,7 @@ Partial Friend NotInheritable Class clsDbKill
                 ' Insert a WHERE clause.
                 strSQL &= " WHERE " & Join(strWhereItems.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)
@@ -971,7 +971,7 @@ Partial Friend NotInheritable Class clsDbKill
                        & "[fldKillGroupCode] " _
                      & "FROM [Kill] " _
                      & "WHERE [fldKillNumber] = @fldKillNumber " _
-                     & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     & "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SQL command object and specify the SQL command and the connection object.
             Using cmSQLCommand As New SqlCommand(strSQL, scConnection)

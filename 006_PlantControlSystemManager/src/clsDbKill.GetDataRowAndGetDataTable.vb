@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' the pattern needs at least one character. Nothing raises ArgumentNullException from
             ' Regex.IsMatch. Either failure is caught below and wrapped again with the "Error
             ' retrieving data" prefix.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             Dim strSql As String
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbKill
             End If
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSql &= " ORDER BY " & strOrderBy
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbKill
             End If
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSql &= " ORDER BY " & strOrderBy
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbKill
         Try
             ' The same whitelist guards the ORDER BY text. It runs before any connection is
             ' opened, so a rejected sort never touches the database.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             Dim strSql As String

@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsDbKill
                     "[fldKillStampAA], " & _
                     "[fldKillGroupCode] " & _
                     "FROM [Kill] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The ORDER BY text is part of strSql, so a syntax error in it appears only here, when
             ' the command runs.
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbKill
 
             ' Appended only after the WHERE clause, because SQL needs ORDER BY to follow WHERE.
             ' With no parameters, the query becomes "FROM [Kill] ORDER BY ...".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCmd As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 ' 30 seconds command timeout
@@ -867,7 +867,7 @@ Partial Friend NotInheritable Class clsDbKill
 
             ' Added last, after the WHERE clause. For example: " WHERE [fldEarTag] LIKE @fldEarTag
             ' ORDER BY [fldKillDate]".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCmd As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 ' 30 seconds command timeout

@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbKill
             ' strOrderBy is appended verbatim and must be the clause body without the ORDER BY
             ' keyword, e.g. "[fldKillDate] DESC, [fldKillNumber]". It has to come after the WHERE
             ' clause because SQL requires ORDER BY last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 ' The timeout is in seconds. A query running longer raises a SqlException, which
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbKill
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' strOrderBy goes in verbatim after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsDbKill
                       "FROM [Kill] " & _
                       "WHERE " & _
                         "[fldKillNumber] = @fldKillNumber " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -781,7 +781,7 @@ Partial Friend NotInheritable Class clsDbKill
                         "[fldKillStampAA], " & _
                         "[fldKillGroupCode] " & _
                       "FROM [Kill] " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -1012,7 +1012,7 @@ Partial Friend NotInheritable Class clsDbKill
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' The sort clause must follow the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30

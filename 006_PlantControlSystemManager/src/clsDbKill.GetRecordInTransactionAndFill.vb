@@ -580,8 +580,8 @@ Partial Friend NotInheritable Class clsDbKill
         ' parenthesis or hyphen is rejected. Nothing is tested as an empty string, so it passes;
         ' a blank argument comes back as (SELECT NULL), unsorted, and any other is returned
         ' exactly as it was supplied.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

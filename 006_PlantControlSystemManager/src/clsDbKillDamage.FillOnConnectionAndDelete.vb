@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
-                                    " FROM [KillDamage] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                                    " FROM [KillDamage] ORDER BY " + OrderByTerm(strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
                                     " FROM [KillDamage]" + _
-                                    " WHERE [fldKillDamageID] = @fldKillDamageID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                                    " WHERE [fldKillDamageID] = @fldKillDamageID ORDER BY " + OrderByTerm(strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection)
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 
             ' Define the SQL query.
             Dim strSql As String = ("SELECT [fldKillDamageID], [fldKillDamageDescription], [fldKillDamageActive]" + _
-                                    " FROM [KillDamage] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                                    " FROM [KillDamage] ORDER BY " + OrderByTerm(strOrderBy))
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -866,7 +866,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
             End If
 
             ' Add the sort order into the SQL command.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Define a command to retrieve the data.
             Using sqCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -635,10 +635,10 @@ Partial Friend NotInheritable Class clsDbKillDamage
     ' by ASC or DESC. "[fldKillDamageDescription] DESC, fldKillDamageID" passes, while any quote,
     ' semicolon, parenthesis, hyphen or further word fails. Nothing is rejected too, and an empty
     ' clause leaves the rows unsorted.
-    If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
 #End Region ' Methods: GetDataTable()

@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			' ASC or DESC, are let through. "[fldKillDestinationName] DESC,
 			' fldKillDestinationCode" passes. Text with quotes, semicolons, dashes or parentheses
 			' is rejected, and so is an empty string.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 

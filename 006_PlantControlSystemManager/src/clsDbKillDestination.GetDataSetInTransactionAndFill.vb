@@ -57,12 +57,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 			' optional ASC or DESC, are let through. "[fldKillDestinationName] DESC,
 			' fldKillDestinationCode" passes, while a quote, semicolon, parenthesis or dash
 			' fails.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' AddRange attaches the caller's own SqlParameter objects to this command. ADO.NET
 			' lets a parameter sit in only one collection, so handing the same parameter objects
@@ -210,12 +210,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
@@ -511,11 +511,11 @@ Partial Friend NotInheritable Class clsDbKillDestination
 		Try
 			' The sort text is checked before the SQL is built, with the same rules as in
 			' GetDataSetSort.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
-			strSQL	= "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL	= "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -633,12 +633,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -767,12 +767,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 				strSQL = strSQL & " WHERE " & Join(aListOfDesiredFields.ToArray, " AND ")
 			End If
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add the order by clause to sort the records OK.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()

@@ -510,12 +510,12 @@ Partial Friend NotInheritable Class clsDbKillDestination
 		' "[fldKillDestinationName] DESC, fldKillDestinationCode" passes, while a semicolon,
 		' quote, hyphen or parenthesis fails. Nothing and "" skip or pass the check and leave the
 		' rows unsorted.
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 		End If
 		' Column names are not checked against the table, so an unknown column fails only when the
 		' query runs.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 
 End Class

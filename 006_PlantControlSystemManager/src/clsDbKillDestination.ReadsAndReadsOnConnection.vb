@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ' *** This prevents errors when the table or field names are words
             ' *** that are reserved SQL words, isn't that awesome.
 
-            strSQL = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strOrderBy is inserted as raw SQL text after ORDER BY, for example
             ' "[fldKillDestinationName] DESC, [fldKillDestinationCode]".
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
             ' are joined. With no parameters the statement is just the SELECT plus the ORDER BY.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort. An empty
             ' strOrderBy leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)

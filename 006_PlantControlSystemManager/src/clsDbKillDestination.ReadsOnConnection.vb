@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ' as a parameter.
             Using scmdCommand As _
              New SqlCommand( _
-             strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+             strSQL & OrderByTerm(strOrderBy), scConnection)
                 ' The timeout is in seconds. Thirty matches SqlCommand's default, so this makes
                 ' the default explicit rather than changing it.
                 scmdCommand.CommandTimeout = 30
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ValidateOrderBy(strOrderBy)
             Const strSQL As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY "
             Using scmdCommand As _
-             New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+             New SqlClient.SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection)
                 scmdCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmdCommand)
                     Dim dsData As New clsDsKillDestination()
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             End If
             ' ORDER BY must come after the optional WHERE clause. Appending it any earlier would
             ' produce invalid SQL.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As _
              New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             If lstParams.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstParams.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As _
              New SqlClient.SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
             ValidateOrderBy(strOrderBy)
             Const strSQL As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] WHERE [fldKillDestinationID] = @fldKillDestinationID ORDER BY "
             Using scmdCommand As _
-             New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+             New SqlClient.SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection)
                 scmdCommand.CommandTimeout = 30
                 scmdCommand.Parameters.AddWithValue( _
                  "@fldKillDestinationID", lngfldKillDestinationID)

@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 		' strOrderBy is inserted into the SQL text as it stands, not as a parameter. It must be
 		' valid ORDER BY syntax, such as "[fldKillDestinationName], [fldKillDestinationCode]
 		' DESC".
-		Dim strSqlCmd As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Dim strSqlCmd As String = "SELECT [fldKillDestinationID], [fldKillDestinationCode], [fldKillDestinationName], [fldKillDestinationAddress], [fldKillDestinationCity], [fldKillDestinationState], [fldKillDestinationPostcode], [fldKillDestinationTel], [fldKillDestinationActive], [fldKillDestinationFax], [fldKillDestinationEmail], [fldKillDestinationWeb], [fldKillDestinationABN], [fldKillDestinationContact1], [fldKillDestinationContact2] FROM [KillDestination] ORDER BY " & OrderByTerm(strOrderBy)
 
 		Try
 
@@ -538,7 +538,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 
 			If astrWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 			' ORDER BY has to follow the WHERE clause, so this is appended last.
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 

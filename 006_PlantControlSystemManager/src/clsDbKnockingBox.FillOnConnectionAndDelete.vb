@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		    ' strOrderBy goes into the SQL as written, without brackets or a parameter. It must be
 		    ' a valid ORDER BY list such as "[fldKnockingBoxDateTime] DESC", and an empty string
 		    ' leaves the rows unsorted.
-		    strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		    strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection)
 			    scCommand.CommandTimeout = 30
 			    scCommand.Parameters.AddRange(aspParams)
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 	    Try
 		    Dim strCommand As String
 		    ' The same strOrderBy rule as in FillLikeSort applies here.
-		    strCommand = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		    strCommand = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & OrderByTerm(strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection)
 			    scCommand.CommandTimeout = 30
 			    scCommand.Parameters.AddWithValue("@fldKnockingBoxID", lngfldKnockingBoxID)
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
 	    Try
 		    Dim strCommand As String
-		    strCommand = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		    strCommand = "SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] FROM [KnockingBox] ORDER BY " & OrderByTerm(strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
 			    scCommand.CommandTimeout = 30
 			    Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		    If lstWheres.Count > 0 Then
 			    strCommand &= " WHERE " & Join(lstWheres.ToArray, " AND ")
 		    End If
-		    strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		    strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
 			    scCommand.CommandTimeout = 30
 			    scCommand.Parameters.AddRange(aspParams)
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 		    If lstWheres.Count > 0 Then
 			    strCommand &= " WHERE " & Join(lstWheres.ToArray, " AND ")
 		    End If
-		    strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		    strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 		    Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
 			    scCommand.CommandTimeout = 30
 			    scCommand.Parameters.AddRange(aspParams)

@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[fldKnockingBoxLiveWgt], " &
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
-														 "FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+														 "FROM [KnockingBox] ORDER BY " & OrderByTerm(strOrderBy)
 			' The connection is opened and disposed here, so no caller transaction applies.
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
@@ -806,7 +806,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
 														 "FROM [KnockingBox] " &
-														 "WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+														 "WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' Set up the DB Connection based on the Connection String in modGlobals.
 				scConnection.Open()
@@ -933,7 +933,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 																  "[fldKnockingBoxLiveWgt], " &
 																  "[RFIDRightHook], " &
 																  "[RFIDLeftHook] " &
-														 "FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+														 "FROM [KnockingBox] ORDER BY " & OrderByTerm(strOrderBy)
 			' No transaction is attached, so this fails if scConnection has a pending local
 			' transaction.
 			Using scCommand As New SqlCommand(sqlstr, scConnection)
@@ -1091,7 +1091,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			'
 			' Add our ORDER BY statement, which was passed in from the caller.
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' No transaction is attached. The caller's SqlParameter objects stay tied to this
 			' command's collection after the call.

@@ -382,12 +382,12 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     ' "fldKnockingBoxDateTime DESC, [fldKnockingBoxID]" passes, while "LEN(fldKnockingBoxNotes)"
     ' is rejected because of the parentheses. In .NET, \w also accepts non-ASCII letters and
     ' digits.
-    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
     End If
     ' The text is returned unchanged. Column names are not checked against the table here, so an
     ' unknown column passes this test and fails on SQL Server as a wrapped error.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
 #End Region ' All Records GetDataTable With Sort

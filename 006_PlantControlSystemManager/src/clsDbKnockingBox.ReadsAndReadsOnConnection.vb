@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                     "[fldKnockingBoxProcessed], [fldNLISException], " & _
                     "[fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
                     "FROM [KnockingBox] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' The connection is opened and disposed within this call, so the returned data set stays
       ' usable after the method returns.
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
       ' The sort is appended only after the WHERE clause is complete, because SQL requires ORDER
       ' BY to come last. The same precondition on strOrderBy applies as in the unfiltered sort.
-      strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
         strSql &= " WHERE " & Join(lstConditions.ToArray(), " AND ")
       End If
 
-      strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
               "[fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
               "FROM [KnockingBox] " & _
               "WHERE [fldKnockingBoxID] = @fldKnockingBoxID " & _
-              "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()

@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
             ' strOrderBy is inserted as raw SQL text, not as a parameter, so it must be a valid
             ' ORDER BY list such as "[fldKnockingBoxDateTime] DESC".
-            strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' stTransaction may be Nothing. If the connection has a pending local transaction,
             ' though, SqlClient requires the command to carry it; otherwise Fill fails with
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			If asWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
-			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " + OrderByTerm(strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			strSQL = _
 					"SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
 					"FROM [KnockingBox] " & _
-					"WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"WHERE [fldKnockingBoxID] = @fldKnockingBoxID ORDER BY " + OrderByTerm(strOrderBy)
 
 			' Create the command.
 			Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			strSQL = _
 					"SELECT [fldKnockingBoxID], [fldKnockingBoxRFID], [fldKnockingBoxSex], [fldKnockingBoxDentition], [fldKnockingBoxEarTag], [fldKnockingBoxNotes], [fldKnockingBoxProcessed], [fldNLISException], [fldNLISTestingAction], [fldNLISTestingInstructions], [fldKnockingBoxDateTime], [fldKnockingBoxLiveWgt], [RFIDRightHook], [RFIDLeftHook] " & _
 					"FROM [KnockingBox]" & _
-					" ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" ORDER BY " + OrderByTerm(strOrderBy)
 
 			' Create the command.
 			Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			If asWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(asWhere.ToArray(), " AND ")
 			End If
-			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " + OrderByTerm(strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 			End If
 			' The ORDER BY comes after the WHERE clause, as SQL requires. Moving it before the
 			' conditions would make the statement invalid.
-			strSQL = strSQL & " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " + OrderByTerm(strOrderBy)
 
 			Using scmCommand As New SqlCommand(strSQL _
 					, scConnection, stTransaction)

@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
         ' strOrderBy is appended exactly as given; an empty one leaves the rows unsorted.
         Dim strSQL As String = _
-            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all the
             ' conditions are built. An empty strOrderBy leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 strSQL &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' This is appended after the WHERE clause, for the same reason as in GetDataTableSort.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
         Dim strSQL As String = _
             "SELECT " & asParameters & " FROM [KnockingBox] " & _
             "WHERE [fldKnockingBoxID] = @fldKnockingBoxID " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
 
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
 
         ' strOrderBy is used verbatim after ORDER BY; an empty one leaves the rows unsorted.
         Dim strSQL As String = _
-            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "SELECT " & asParameters & " FROM [KnockingBox] ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
                 strSQL &= " WHERE " & Join(asParams.ToArray, " AND ")
             End If
             ' This is appended after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmData = New SqlClient.SqlCommand(strSQL, scConnection)
                 cmData.CommandTimeout = 30

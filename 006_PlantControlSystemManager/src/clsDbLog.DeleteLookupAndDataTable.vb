@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbLog
             End If
             ' strOrderBy is appended to the SQL exactly as written, so it must be a valid ORDER BY
             ' list such as "[fldLogDateTime] DESC".
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' The timeout is in seconds.
                 scCommand.CommandTimeout = 30

@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbLog
             End If
             ' strOrderBy is inserted verbatim after ORDER BY and must be valid SQL for this
             ' select, for example "[fldLogDateTime] DESC".
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            " WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            " WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddWithValue("@fldLogID", lngfldLogID)
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             Dim strSqlSelect As String
             strSqlSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log]" & _
-                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbLog
             If strParamClauses.Count > 0 Then
                 strSqlSelect &= " WHERE " & Join(strParamClauses.ToArray(), " AND ")
             End If
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)

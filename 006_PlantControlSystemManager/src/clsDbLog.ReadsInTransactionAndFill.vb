@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbLog
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
             ' strOrderBy is inserted verbatim, so it must be a valid ORDER BY list such as
             ' "[fldLogDateTime] DESC".
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' If a transaction is pending on scConnection, stTransaction must be that transaction
             ' or the command will not run. Pass Nothing when there is none.
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbLog
         Dim strSelect As String
 
         Try
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbLog
         Dim strSelect As String
 
         Try
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand = New SqlCommand(strSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbLog
         Try
             ' strOrderBy is inserted verbatim. An empty value leaves the rows unsorted; an invalid
             ' value makes the query fail, and the error is wrapped below.
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand = New SqlCommand(strSelect, scConnection)
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbLog
             Next
 
             If lstrWhereTokens.Count > 0 Then strSelect &= " WHERE " & Join(lstrWhereTokens.ToArray(), " AND ")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

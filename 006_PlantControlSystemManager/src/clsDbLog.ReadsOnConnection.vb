@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbLog
                 End If
             Next
             If lstrWhere.Count > 0 Then strSelect += " WHERE " + Join(lstrWhere.ToArray(), " AND ")
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSelect, scConnection)
                 scmSelect.CommandTimeout = 30
                 scmSelect.Parameters.AddRange(aspParams)
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsDbLog
 
             ' Create the Command and Adapter objects
             Dim strSelect As String
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSelect, scConnection)
                 scmSelect.CommandTimeout = 30
                 scmSelect.Parameters.AddWithValue("@fldLogID", lngfldLogID)
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsDbLog
             Dim strSelect As String
             ' strOrderBy is appended to the SQL text as given, so it must be a valid ORDER BY list
             ' of Log columns; an empty value leaves the rows unsorted.
-            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldLogID], [fldLogDateTime], [fldOperatorCode], [fldLogDescription], [fldLogTypeID] FROM [Log] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scmSelect)
@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbLog
             If lstrWhere.Count > 0 Then strSelect += " WHERE " + Join(lstrWhere.ToArray(), " AND ")
             ' ORDER BY has to come after the WHERE, so this step stays after the filter is built.
             ' strOrderBy is used as given.
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 30
                 scmSelect.Parameters.AddRange(aspParams)

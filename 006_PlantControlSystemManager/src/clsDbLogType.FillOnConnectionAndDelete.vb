@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 "[fldLogTypeDescription], " & _
                 "[fldLogTypeActive] " & _
                 "FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the connection...
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbLogType
                 "[fldLogTypeDescription], " & _
                 "[fldLogTypeActive] " & _
                 "FROM [LogType]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1017,7 +1017,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' -- Add the ORDER BY statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' -- Using the transaction...
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new SqlCommand object...
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSql As String
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
 
             ' Sort based on the specified column and sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbLogType
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
              " WHERE [fldLogTypeID] = @fldLogTypeID" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.PcsConnectionString)
                 sqlConnection.Open()
@@ -888,7 +888,7 @@ Partial Friend NotInheritable Class clsDbLogType
             Dim strSql As String
             strSql = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive]" & _
              " FROM [LogType]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlCommand As New SqlCommand(strSql, scConnection)
                 sqlCommand.CommandTimeout = 30

@@ -643,10 +643,10 @@ Partial Friend NotInheritable Class clsDbLogType
 		Next
 		' The expression must also be a comma-separated list of column names, each optionally
 		' followed by ASC or DESC, so no further word can follow a name.
-		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 		End If
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 
 	End Function
 

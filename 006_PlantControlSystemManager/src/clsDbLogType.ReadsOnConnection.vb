@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbLogType
             ' "[fldLogTypeDescription] DESC, fldLogTypeID". Quotes, semicolons, dashes and
             ' parentheses are rejected, so sorting on function calls or expressions is not
             ' possible.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE, so it is appended only after the filter is complete.
@@ -192,10 +192,10 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
             ' The same character rule as in GetDataTableSort applies, so only plain column lists
             ' with ASC or DESC get through.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -249,10 +249,10 @@ Partial Friend NotInheritable Class clsDbLogType
         Try
             ' The sort text is checked before it is joined into the SQL, because unlike the ID it
             ' cannot be sent as a parameter.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbLogType
         Try
             ' This is checked before the query text exists, so a rejected sort never reaches the
             ' server.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType]"
@@ -389,10 +389,10 @@ Partial Friend NotInheritable Class clsDbLogType
                 strSql &= " WHERE " & strWhere
             End If
             ' Only column names, each with an optional ASC or DESC, pass.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -480,10 +480,10 @@ Partial Friend NotInheritable Class clsDbLogType
                 Dim strWhere As String = Join(astrWhere.ToArray(), " AND ")
                 strSql &= " WHERE " & strWhere
             End If
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -534,10 +534,10 @@ Partial Friend NotInheritable Class clsDbLogType
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal lngfldLogTypeID As Long) As clsDsLogType
         ' The sort text is validated before it is joined after the ID filter.
         Try
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30

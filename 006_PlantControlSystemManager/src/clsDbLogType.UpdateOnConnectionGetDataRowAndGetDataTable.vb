@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbLogType
             ' The sort text goes into the SQL as written, because ORDER BY columns cannot be
             ' passed as parameters. That is why it has to pass CheckOrderBy first.
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbLogType
             End If
             ' The sort text is appended only after CheckOrderBy has accepted it.
             CheckOrderBy(strOrderBy)
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbLogType
             ' This check must stay ahead of the concatenation below, because the sort text is not
             ' parameterised.
             CheckOrderBy(strOrderBy)
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbLogType
             ' "clsDbLogType.GetDataTable: Error retrieving data from table "LogType": Invalid sort
             ' order: ...".
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

@@ -1074,7 +1074,7 @@ Partial Friend NotInheritable Class clsDbLot
         End If
         ' The text is returned unchanged, so letter case and spacing reach the SQL exactly as
         ' given. Nothing or blank text becomes "(SELECT NULL)".
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 #End Region
 

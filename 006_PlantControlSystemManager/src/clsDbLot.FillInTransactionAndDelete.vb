@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbLot
                         "[fldLotLineNo], " & _
                         "[fldEnableHideCredit] " & _
                         "FROM [Lot] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' stTransaction may be Nothing only while scConnection has no pending local
             ' transaction, because SqlClient will not run a command outside an open transaction on
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' must always be a valid sort expression.
             If aconCriteria.Count > 0 Then strQuery = strQuery & " WHERE " & Join(aconCriteria.ToArray, " AND ")
             ' Add the ORDER BY
-            strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
             'Execute the query
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' WHERE.
             If aconCriteria.Count > 0 Then strQuery = strQuery & " WHERE " & Join(aconCriteria.ToArray, " AND ")
             ' Add the ORDER BY
-            strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
             'Execute the query
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' names, each with an optional ASC or DESC. "[fldDate] DESC, [fldLotNumber]" passes.
             ' Nothing, an empty string, or text with a quote, semicolon, parenthesis or minus
             ' sign raises ApplicationException before any query is sent.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
             strSQL = "SELECT [fldLotID], [fldDate], [fldLotNumber], " _
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbLot
             ' Same character rule as GetDataTableSort. It is checked after the WHERE text is built
             ' but before anything is sent to the server, so a bad parameter name is reported first
             ' even when the sort text is also invalid.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
             ' ORDER BY must come after the WHERE clause, so it is appended only once the criteria
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbLot
                 ' Add WHERE conditions with "AND" boolean operator
                 strSQL += (" WHERE " + Join(astrCriteria.ToArray(), " AND "))
             End If
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
             End If
             strSQL = strSQL & " ORDER BY " & strOrderBy

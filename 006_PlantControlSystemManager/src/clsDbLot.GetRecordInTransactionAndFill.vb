@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbLot
 			 & "[fldLotOrganicRegistrtionNo], [fldLotServiceKill], [fldLotOrderNo], [fldLotAdjustmentNote], [fldLotAdjustmentPrice], [fldLotAdjustmentGST], [fldPricingCode], " _
 			 & "[fldLotFileMSA], [fldLotFileNVD], [fldLotFileOrganic], [fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned], [fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed], [fldMSAVendorDecCount], [fldMSAVendorDecSerial], " _
 			 & "[fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit] " _
-			 & "FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [Lot] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scDBConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scDBConnection.Open()
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbLot
 			End If
 
 			' Add Order By clause
-			strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCon As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scCon.Open()
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbLot
 			End If
 
 			' Add Order By clause
-			strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCon As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scCon.Open()

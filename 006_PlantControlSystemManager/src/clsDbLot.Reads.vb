@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbLot
                     " [fldLotFileNVD], [fldLotFileOrganic], [fldLotLevyBIO], [fldLotExport], [fldLotTimeOwned]," & _
                     " [fldLotVendorBread], [fldLotBrand], [fldLotNLISUploaded], [fldMSAFeedType], [fldMSANoDaysOnFeed]," & _
                     " [fldMSAVendorDecCount], [fldMSAVendorDecSerial], [fldMSANVDSNPrefix], [fldLotLineNo], [fldEnableHideCredit]" & _
-                    " FROM [Lot] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " FROM [Lot] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strOrderBy is appended exactly as given, for example "[fldDate] DESC,
             ' [fldLotNumber]". It must be a complete ORDER BY list.

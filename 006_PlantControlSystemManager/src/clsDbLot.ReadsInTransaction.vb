@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbLot
         ' fails because the pattern needs at least one character. For example "[fldLotNumber]
         ' DESC, fldDate" passes, while "fldDate;" fails on the ';'. The names are not checked
         ' against the table, so an unknown column passes here and fails at the server.
-        Return strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+        Return strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, SortListPattern)
     End Function
 
     ''' <summary>

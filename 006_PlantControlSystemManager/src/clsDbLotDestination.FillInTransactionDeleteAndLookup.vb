@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
 			
             strSQL = "SELECT [fldLotID], [DestfldKillDestinationID] " & _
                      "FROM [LotDestination]" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
 			
             Using cmSql As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmSql.CommandTimeout = 30
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
 			End If
 			
             ' ORDER BY has to come after the WHERE clause, so it is appended last.
-            lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
             Using cmSql As New SqlClient.SqlCommand(lstrSQL, scConnection, stTransaction)
                 cmSql.CommandTimeout = 30
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
 				lstrSQL &= " WHERE " & Join(lstrCriteria.ToArray, " AND ")
 			End If
 			
-            lstrSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
             Using cmSql As New SqlCommand(lstrSQL, scConnection, stTransaction)
                 cmSql.CommandTimeout = 30

@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 "[fldLotID], " & _
                 "[DestfldKillDestinationID] " & _
                 "FROM [LotDestination] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
             ' The sort has to come after the WHERE clause, so it is appended last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
             ' Appended after the LIKE and '=' filters. strOrderBy must be a complete sort list.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 "FROM [LotDestination] " & _
                 "WHERE [fldLotID] = @fldLotID " & _
                 "AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                 "[fldLotID], " & _
                 "[DestfldKillDestinationID] " & _
                 "FROM [LotDestination]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             If listClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
@@ -923,7 +923,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
             If listClauses.Count > 0 Then
                 strSql &= " WHERE " & Join(listClauses.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                                           ByVal stTransaction As SqlTransaction) As clsDtLotDestination
 
     ' *** Define SQL SELECT command.
-    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & OrderByTerm(strOrderBy)
 
     Try
 
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
       Next
       If alsWhere.Count > 0 Then sbSelect.Append(" WHERE " & String.Join(" AND ", alsWhere.ToArray()))
       ' ORDER BY must follow the WHERE clause, so it is appended last.
-      sbSelect.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+      sbSelect.Append(" ORDER BY " & OrderByTerm(strOrderBy))
 
       ' *** Fill in data table.
       Using cmdToExecute As New SqlCommand(sbSelect.ToString, scConnection, stTransaction)
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
         End If
       Next
       If alsWhere.Count > 0 Then sbSelect.Append(" WHERE " & String.Join(" AND ", alsWhere.ToArray()))
-      sbSelect.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+      sbSelect.Append(" ORDER BY " & OrderByTerm(strOrderBy))
 
       ' *** Fill in data table.
       Using cmdToExecute As New SqlCommand(sbSelect.ToString, scConnection, stTransaction)
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                                           ByVal lngDestfldKillDestinationID As Long) As clsDtLotDestination
 
     ' *** Define SQL SELECT command.
-    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] WHERE [fldLotID] = @fldLotID AND [DestfldKillDestinationID] = @DestfldKillDestinationID ORDER BY " & OrderByTerm(strOrderBy)
 
     Try
 
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
                                         ByVal stTransaction As SqlTransaction) As clsDsLotDestination
 
     ' *** Define SQL SELECT command.
-    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & OrderByTerm(strOrderBy)
 
     Try
 
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
         alsWhere.Add("[" & pmParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & pmParam.ParameterName)
       Next
       If alsWhere.Count > 0 Then sbSelect.Append(" WHERE " & String.Join(" AND ", alsWhere.ToArray()))
-      sbSelect.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+      sbSelect.Append(" ORDER BY " & OrderByTerm(strOrderBy))
 
       ' *** Fill in data set.
       Using cmdToExecute As New SqlCommand(sbSelect.ToString, scConnection, stTransaction)
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
         End If
       Next
       If alsWhere.Count > 0 Then sbSelect.Append(" WHERE " & String.Join(" AND ", alsWhere.ToArray()))
-      sbSelect.Append(" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+      sbSelect.Append(" ORDER BY " & OrderByTerm(strOrderBy))
 
       ' *** Fill in data set.
       Using cmdToExecute As New SqlCommand(sbSelect.ToString, scConnection, stTransaction)

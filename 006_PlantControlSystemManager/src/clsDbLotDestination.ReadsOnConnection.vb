@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
     ' as "[fldLotID] DESC".
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
     ' strOrderBy goes into the SQL text as written and must be a valid ORDER BY list.
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination] ORDER BY " & OrderByTerm(strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
       End If
 
       'Sort the data.
-      strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
       End If
 
       'Sort the data.
-      strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsDbLotDestination
     ' strOrderBy goes into the SQL text as written. Both key values are sent as parameters.
     Try
       'Define the select command.
-      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldLotID], [DestfldKillDestinationID] FROM [LotDestination]" & " WHERE [fldLotID] = @fldLotID" & " AND [DestfldKillDestinationID] = @DestfldKillDestinationID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Instantiate the command object.
       Using scCommand As New SqlCommand(strSQL, scConnection)

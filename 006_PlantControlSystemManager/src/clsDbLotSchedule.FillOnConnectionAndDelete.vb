@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             End If
             ' strOrderBy goes into the statement as SQL text, not as a parameter. It must be a
             ' valid ORDER BY list, such as "[fldLotScheduleKillDate] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 ' The caller's SqlParameter objects join this command's collection. A parameter
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         ByVal scConnection As SqlConnection, _
         ByVal lngfldLotScheduleID As Long)
         Try
-            Dim strSQL As String = "SELECT [fldLotScheduleID], [fldLotScheduleDeliveryDate], [fldLotScheduleKillDate], [fldLotScheduleBoneDate], [fldLotScheduleClosed], [fldProducerID], [fldAgentID], [fldProcessorID], [fldLotScheduleNote], [fldLotScheduleCount], [fldLotScheduleMalePrice], [fldLotScheduleFemalePrice], [fldLotScheduleBone], [fldLotScheduleOver], [fldSpecieCode], [fldGradeFedCode] FROM [LotSchedule] WHERE [fldLotScheduleID] = @fldLotScheduleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldLotScheduleID], [fldLotScheduleDeliveryDate], [fldLotScheduleKillDate], [fldLotScheduleBoneDate], [fldLotScheduleClosed], [fldProducerID], [fldAgentID], [fldProcessorID], [fldLotScheduleNote], [fldLotScheduleCount], [fldLotScheduleMalePrice], [fldLotScheduleFemalePrice], [fldLotScheduleBone], [fldLotScheduleOver], [fldSpecieCode], [fldGradeFedCode] FROM [LotSchedule] WHERE [fldLotScheduleID] = @fldLotScheduleID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddWithValue("@fldLotScheduleID", lngfldLotScheduleID)
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         ByVal scConnection As SqlConnection, _
         ByVal stTransaction As SqlTransaction)
         Try
-            Dim strSQL As String = "SELECT [fldLotScheduleID], [fldLotScheduleDeliveryDate], [fldLotScheduleKillDate], [fldLotScheduleBoneDate], [fldLotScheduleClosed], [fldProducerID], [fldAgentID], [fldProcessorID], [fldLotScheduleNote], [fldLotScheduleCount], [fldLotScheduleMalePrice], [fldLotScheduleFemalePrice], [fldLotScheduleBone], [fldLotScheduleOver], [fldSpecieCode], [fldGradeFedCode] FROM [LotSchedule] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldLotScheduleID], [fldLotScheduleDeliveryDate], [fldLotScheduleKillDate], [fldLotScheduleBoneDate], [fldLotScheduleClosed], [fldProducerID], [fldAgentID], [fldProcessorID], [fldLotScheduleNote], [fldLotScheduleCount], [fldLotScheduleMalePrice], [fldLotScheduleFemalePrice], [fldLotScheduleBone], [fldLotScheduleOver], [fldSpecieCode], [fldGradeFedCode] FROM [LotSchedule] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 strSQL &= " WHERE " & Join(selectionList.ToArray, " AND ")
             End If
             ' The sort is appended after WHERE, so it applies to the filtered rows.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             If selectionList.Count > 0 Then
                 strSQL &= " WHERE " & Join(selectionList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)

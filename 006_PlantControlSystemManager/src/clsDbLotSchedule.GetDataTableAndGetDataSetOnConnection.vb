@@ -1130,13 +1130,13 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         ' For example, "[fldLotScheduleKillDate] DESC, fldProducerID" passes, but "fldAgentID;
         ' SELECT 1" fails on the ';'. The dot allows qualified names such as
         ' [LotSchedule].[fldLotScheduleID].
-        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
 
         ' The expression is returned exactly as given and is not trimmed or rewritten. Whether the
         ' named columns exist is left to the server.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

@@ -60,14 +60,14 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             ' DESC, is let through and pasted into the query as written, such as
             ' "[fldLotScheduleKillDate] DESC, [fldProducerID]".
             If strOrderBy IsNot Nothing AndAlso _
-                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This throw is inside the Try, so the caller receives it wrapped by the Catch
                 ' below, prefixed with "clsDbLotSchedule.GetDataSet: Error retrieving data from
                 ' table".
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The syntax error reaches the caller as the wrapped ApplicationException.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -244,10 +244,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             ' The same ORDER BY check as GetDataSetSort. A rejected value is wrapped by the Catch
             ' below.
             If strOrderBy IsNot Nothing AndAlso _
-                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         Try
 
             If strOrderBy IsNot Nothing AndAlso _
-                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                    Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                             "[fldGradeFedCode] " & _
                             "FROM [LotSchedule] " & _
                             "WHERE [fldLotScheduleID] = @fldLotScheduleID " & _
-                            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

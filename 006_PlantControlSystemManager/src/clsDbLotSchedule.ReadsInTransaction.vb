@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             ' ORDER BY has to follow the WHERE clause, so it is added only once the filter is
             ' complete. strOrderBy is inserted unchanged because column names cannot be passed as
             ' parameters.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
 
             ' ORDER BY is placed after the WHERE clause.
             Using sqlComm As New SqlCommand(strSELECT_FROM & strWHERE & _
-                                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+                                            " ORDER BY " & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
 
                 sqlComm.Parameters.AddWithValue("@fldLotScheduleID", lngfldLotScheduleID)
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                      "FROM [LotSchedule]"
 
             Using sqlComm As New SqlCommand(strSELECT_FROM & _
-                                            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+                                            " ORDER BY " & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
 
                 Using sqlAdapt As New SqlDataAdapter(sqlComm)
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
                 strSQL &= " WHERE " & Join(aspSupplied.ToArray, " AND ")
             End If
             ' ORDER BY goes last, after the optional WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
             End If
             ' ORDER BY follows the WHERE clause, and an empty strOrderBy leaves the rows
             ' unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlComm As New SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30

@@ -116,11 +116,11 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Try
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
       ' For example, "fldLotScheduleKillDate DESC" gives "... = @fldLotScheduleID ORDER BY
       ' fldLotScheduleKillDate DESC".
-      Dim strSql As String = strSqlNoOrderBy & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSql As String = strSqlNoOrderBy & OrderByTerm(strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlCommand(strSql, scConnection)
@@ -800,9 +800,9 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Try
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
-      Dim strSql As String = strSqlNoOrderBy & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSql As String = strSqlNoOrderBy & OrderByTerm(strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -964,10 +964,10 @@ Partial Friend NotInheritable Class clsDbLotSchedule
       If lscWhere.Count > 0 Then strSql &= " WHERE " & Join(lscWhere.ToArray, " AND ")
 
       ' - Only column names and sort directions are allowed in the ORDER BY clause.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 
       ' - ... and add the ORDER BY clause.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' - Create the select command.
       Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

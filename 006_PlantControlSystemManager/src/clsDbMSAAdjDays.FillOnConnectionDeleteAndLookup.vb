@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 				"SELECT [fldMSAAdjDay], [fldMSAAdjValue] " & _
 				"FROM [MSAAdjDays] " & _
 				"WHERE [fldMSAAdjDay] = @fldMSAAdjDay " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' This command is given no transaction, so it cannot run on a connection that has a
 			' pending local transaction.
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             Dim strSQL As String = _
                "SELECT [fldMSAAdjDay], [fldMSAAdjValue] " & _
                "FROM [MSAAdjDays]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             ' strOrderBy must be a valid ORDER BY column list; it is appended as written, after
             ' the WHERE clause if there is one.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
             If aList.Count > 0 Then strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             ' strOrderBy must be a valid ORDER BY column list; it is appended as written, after
             ' the WHERE clause if there is one.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

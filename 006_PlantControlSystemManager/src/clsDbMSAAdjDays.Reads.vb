@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
             ' strOrderBy goes into the SQL text unchanged, so it must be a valid ORDER BY list
             ' for this table, such as "[fldMSAAdjDay] DESC".
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
             ' The sort is appended after the WHERE clause because ORDER BY must come last in
             ' the statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
         Try
 
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 
         Try
 
-            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()
@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
                 strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnn.Open()

@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intfldMSAAdjDay As Integer) As clsDsMSAAdjDays
 		Dim dsDataSet As clsDsMSAAdjDays
 		Try
-			Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] WHERE [fldMSAAdjDay] = @fldMSAAdjDay ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
 				Using sccCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 					ByVal scConnection As SqlClient.SqlConnection) As clsDtMSAAdjDays
 		Dim dtDataTable As clsDtMSAAdjDays
 		Try
-			Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldMSAAdjDay], [fldMSAAdjValue] FROM [MSAAdjDays] ORDER BY " & OrderByTerm(strOrderBy)
 			Using sccCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				sccCommand.CommandTimeout = 30
 				Using sdaDataAdapter As New SqlClient.SqlDataAdapter(sccCommand)
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 			End If
 			' ORDER BY is appended after the WHERE clause, as T-SQL requires. This holds whether
 			' or not a WHERE clause was added.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sccCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				sccCommand.CommandTimeout = 30
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sccCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				sccCommand.CommandTimeout = 30

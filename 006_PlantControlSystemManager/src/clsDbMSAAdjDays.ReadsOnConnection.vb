@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbMSAAdjDays
         ' names, each with an optional ASC or DESC. "[fldMSAAdjDay] DESC, fldMSAAdjValue"
         ' passes, while an empty string, parentheses, quotes, a minus sign or a semicolon
         ' fail.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             ' Callers build their SQL inside their own Try, so their callers see this exception as
             ' the InnerException of an ApplicationException.
             Throw New ArgumentException("Invalid sort clause.", "strOrderBy")

@@ -701,14 +701,14 @@ Partial Friend NotInheritable Class clsDbMSABoning
         ' example, "fldMSABoningGroupMCMin ASC, fldMSABoningGroupPHMin DESC" passes. Quotes,
         ' semicolons, hyphens and parentheses are all rejected, so text such as
         ' "fldMSABoningGroupNo; x" or "LEN(fldMSABoningGroupBrand)" throws.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This throw happens inside each caller's Try, so the caller rethrows it wrapped in an
             ' ApplicationException with the table prefix.
             Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
         End If
         ' The text is returned exactly as given. Column names are not checked against the table,
         ' so an unknown column fails only when SQL Server runs the query.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' to column names, each with an optional ASC or DESC. "[fldMSABoningGroupNo] DESC,
             ' fldMSABoningGroupID" passes, while anything with a quote, semicolon, dash or
             ' parenthesis is rejected before any query is built.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' Same limit on the sort text as in FillSort: only column names, each with an optional
             ' ASC or DESC, are accepted.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strSQL = strSQL & " ORDER BY " & strOrderBy
 
             'POPULATE DATASET

@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' strOrderBy is appended exactly as given, so it must be a complete ORDER BY list such
             ' as "[fldMSABoningGroupNo] DESC".
-            txtSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            txtSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Data command
             Using cmdData As New SqlClient.SqlCommand(txtSQL, scConnection, stTransaction)
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Try
 
             ' Setup the SQL statement
-            txtSQL = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            txtSQL = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Retrieve the records
             Using scData As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 txtSQL &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
             End If
 
-            txtSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            txtSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Retrieve the records
             Using scData As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 ' strOrderBy is joined to the text unchanged. For example,
                 ' "[fldMSABoningGroupDescription]" gives "... FROM [MSABoning] ORDER BY
                 ' [fldMSABoningGroupDescription]".
-                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & OrderByTerm(strOrderBy), SQLConn)
                     ' The timeout is in seconds. A query that runs longer raises a
                     ' SqlException, which the catch wraps like any other failure.
                     SQLCmd.CommandTimeout = 30
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' ORDER BY must follow the WHERE clause in SQL, so it is appended last. strOrderBy
             ' goes into the text as given, e.g. "[fldMSABoningGroupNo] DESC", and must be a
             ' complete sort list.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             If (strWhereColumns.Count > 0) Then strSQL &= " WHERE " & Join(strWhereColumns.ToArray, " AND ")
 
             ' The sort is appended after the WHERE clause, as SQL requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
 
-                Using SQLCmd As New SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & OrderByTerm(strOrderBy), SQLConn)
                     SQLCmd.CommandTimeout = 30
                     SQLCmd.Parameters.AddWithValue("@fldMSABoningGroupID", intfldMSABoningGroupID)
 
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()
 
-                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), SQLConn)
+                Using SQLCmd As New SqlCommand(strSQL & strOrderSQL & OrderByTerm(strOrderBy), SQLConn)
                     SQLCmd.CommandTimeout = 30
                     Using SQLAdapter As New SqlDataAdapter(SQLCmd)
                         Dim Results As New clsDsMSABoning
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' Appended after the WHERE clause. strOrderBy must be a complete sort list, e.g.
             ' "[fldMSABoningGroupNo]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using SQLConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 SQLConn.Open()

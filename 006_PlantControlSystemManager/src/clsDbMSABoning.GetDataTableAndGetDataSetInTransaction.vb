@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 "[fldMSABoningGroupNo], " & _
                 "[fldMSABoningGroupBrand] " & _
                 "FROM [MSABoning] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Both the connection and the transaction are given to the command. When the
             ' connection has a pending transaction, SqlClient refuses to run a command whose
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
 
             ' SQL Server requires ORDER BY after WHERE, so the sort is appended only once the
             ' filter is complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, _
                 Connection:=scConnection, _
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' The sort is appended after the filter, since ORDER BY has to come last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, _
                 Connection:=scConnection, _
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 "[fldMSABoningGroupBrand] " & _
                 "FROM [MSABoning] " & _
                 "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, _
                 Connection:=scConnection, _
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 "[fldMSABoningGroupNo], " & _
                 "[fldMSABoningGroupBrand] " & _
                 "FROM [MSABoning] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, _
                 Connection:=scConnection, _
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' The sort follows the WHERE clause, as SQL Server requires.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, _
                 Connection:=scConnection, _

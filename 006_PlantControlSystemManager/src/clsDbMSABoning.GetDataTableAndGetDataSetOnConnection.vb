@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription" passes, but anything with
         ' quotes, semicolons, dashes or parentheses is rejected. A null or empty clause passes,
         ' and the callers then leave the rows unsorted.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             ' Every caller runs this inside its own Try, so this message reaches the caller
             ' wrapped in a second ApplicationException with the method prefix.
             Throw New System.ApplicationException("Invalid Order By clause: " & strOrderBy)
@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Dim strCmd As String
         ' The clause is joined into the text before it is checked. Nothing is executed until
         ' CheckOrderBy below has passed, because the command is only created after the check.
-        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & OrderByTerm(strOrderBy)
         Try
             ' This check sits inside the Try, so a rejected clause comes back as a wrapped
             ' ApplicationException rather than a query.
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' exists. A rejected clause therefore stops the call before anything reaches the
             ' server.
             CheckOrderBy(strOrderBy)
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdTemp As New SqlCommand(strCmd, scConnection)
 
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' The order clause is checked after the filter text is built and before the command is
             ' created, so a rejected clause sends nothing to the server.
             CheckOrderBy(strOrderBy)
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdTemp As New SqlCommand(strCmd, scConnection)
 
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         ' This is the same id lookup as above with a checked ORDER BY added. The order only
         ' matters if more than one row can share the id.
         Dim strCmd As String
-        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & OrderByTerm(strOrderBy)
         Try
             ' Checked before the command is created, so an invalid clause never reaches the
             ' server.
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDsMSABoning
 
         Dim strCmd As String
-        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        strCmd = "SELECT [fldMSABoningGroupID], [fldMSABoningGroupMCMin], [fldMSABoningGroupMCMax], [fldMSABoningGroupPHMin], [fldMSABoningGroupPHMax], [fldMSABoningGroupRFTMin], [fldMSABoningGroupRFTMax], [fldMSABoningGroupOSSMin], [fldMSABoningGroupOSSMax], [fldMSABoningGroupMinWeight], [fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], [fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] FROM [MSABoning] ORDER BY " & OrderByTerm(strOrderBy)
         Try
             ' The clause is checked before the command is created. A rejected clause is wrapped by
             ' the catch below, like any other failure.
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
             ' This runs before the command is created, so a rejected clause stops the call before
             ' anything is sent to the server.
             CheckOrderBy(strOrderBy)
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdTemp As New SqlCommand(strCmd, scConnection)
 

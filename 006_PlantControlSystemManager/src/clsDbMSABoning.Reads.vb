@@ -141,14 +141,14 @@ Partial Friend NotInheritable Class clsDbMSABoning
             End If
 
             '-- Only column names, brackets, commas and spaces are allowed in the sort expression
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' The check above allows word characters, brackets, whitespace, commas and dots.
             ' "[fldMSABoningGroupNo] DESC, fldMSABoningGroupDescription" passes, while anything
             ' with quotes, semicolons or dashes is rejected.
-            sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnect As New SqlConnection(Connection.PcsConnectionString)
                 oConnect.Open()
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
         Try
 
             '-- Only column names, brackets, commas and spaces are allowed in the sort expression
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
              & "[fldMSABoningGroupMaxWeight], [fldMSABoningGroupEMAMin], [fldMSABoningGroupEMAMAx], [fldMSABoningGroupEQSRef], [fldMSABoningGroupDescription], [fldMSABoningGroupLoinTempMin], " _
              & "[fldMSABoningGroupLoinTempMax], [fldMSABoningGroupActive], [fldMSABoningGroupNo], [fldMSABoningGroupBrand] " _
              & "FROM [MSABoning] " _
-             & "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & "WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnect As New SqlConnection(Connection.PcsConnectionString)
 

@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' strOrderBy goes into the SQL text as given, not as a parameter. It must be a valid
             ' ORDER BY list such as "[fldMSAMuscleCode], [fldMSAMuscleHangType] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 End If
             Next
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             Dim strSql As String
             ' The ORDER BY text is appended after the WHERE clause, so it must not start its own
             ' WHERE.
-            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
         Try
             Dim strSql As String
-            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' The ORDER BY is added after the optional WHERE, so it is valid with or without
             ' filters.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
                 End If
             Next
             If (aliConditions.Count > 0) Then strSql &= " WHERE " & Join(aliConditions.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)

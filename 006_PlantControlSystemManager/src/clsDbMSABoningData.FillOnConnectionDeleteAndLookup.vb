@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
             ' column names, each with an optional ASC or DESC, pass, e.g. "[fldMSAMuscleCode]
             ' DESC, [fldMSAMuscleHangType]". Quotes, semicolons, dashes and parentheses are
             ' rejected. An empty string fails because the pattern needs at least one character.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' This column list is repeated in every SELECT in this class. A column added to or
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         Try
             ' The clause is checked before any SQL is built, so a rejected value never reaches the
             ' server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSQL As String = _
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
             ' Here the ORDER BY check runs after the WHERE clause is built. A bad parameter name
             ' is therefore reported before a bad ORDER BY clause, and neither reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' The clause is appended last because ORDER BY must follow WHERE in the statement.
             strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 
             ' The same check as in the other sorting overloads. It runs after the filter loop, so
             ' parameter-name errors are reported first.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
                     Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL = strSQL & " ORDER BY " & strOrderBy
 

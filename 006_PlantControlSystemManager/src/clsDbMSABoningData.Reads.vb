@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				' *** End user code ***
 
 				' define query
-				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] WHERE [fldMSABoningGroupID] = @fldMSABoningGroupID AND [fldMSAMuscleCode] = @fldMSAMuscleCode AND [fldMSAMuscleHangType] = @fldMSAMuscleHangType ORDER BY " & OrderByTerm(strOrderBy)
 
 				' create a new connection
 				Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -868,7 +868,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				' *** End user code ***
 
 				' define query
-				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				Dim strSelectCmd As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & OrderByTerm(strOrderBy)
 
 				' create a new command
 				Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -1053,7 +1053,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				' strOrderBy is pasted into the SQL text as it stands, not sent as a parameter, so
 				' it must already be a valid ORDER BY list such as "[fldMSAMuscleCode],
 				' [fldMSAMuscleHangType] DESC". It has to come after the WHERE clause.
-				strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 				' create a new command
 				Using scCommand As New SqlClient.SqlCommand(strSelectCmd, scConnection)

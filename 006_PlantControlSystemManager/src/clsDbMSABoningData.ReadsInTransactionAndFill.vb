@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "^(?:\s*|" & strItem & "(?:," & strItem & ")*)$", RegexOptions.IgnoreCase) Then
             Throw New System.ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

@@ -325,10 +325,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 		' semicolon, quote or dash is refused.
 		Try
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' INITIALISE
-			Dim strSQL As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldMSABoningGroupID], [fldMSAMuscleCode], [fldMSAMuscleHangType], [fldMSABoningDataMuscleGRL], [fldMSABoningDataMuscleRST], [fldMSABoningDataMuscleSFR], [fldMSABoningDataMuscleTSL], [fldMSABoningDataMuscleSC], [fldMSABoningDataMuscleCN], [fldMSABoningDataMuscleSSB], [fldMSABoningDataMuscleYAK] FROM [MSABoningData] ORDER BY " & OrderByTerm(strOrderBy)
 			' CREATE COMMAND
 			Using cmdGetData As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdGetData.CommandTimeout = 30
@@ -427,10 +427,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				strSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' ADD ORDER BY TO SQL
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			' CREATE COMMAND
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -549,10 +549,10 @@ Partial Friend NotInheritable Class clsDbMSABoningData
 				strSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 			' CHECK ORDER BY HOLDS ONLY COLUMN NAMES
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
 					Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			' ADD ORDER BY TO SQL
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			' CREATE COMMAND
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal strOrderBy As String, _
 														 ByVal lngfldMSAGradeID As Long)
 		' Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
     ' Opens and closes its own connection from Connection.PcsConnectionString, so the read runs
     ' outside any caller's transaction. strOrderBy is appended verbatim after ORDER BY and must be
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal strOrderBy As String, _
 														 ByVal scConnection As SqlConnection)
     'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & OrderByTerm(strOrderBy)
 
     ' Same as the connection overload above, with strOrderBy appended verbatim after ORDER BY.
     Try
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so the sort is appended only after all
 			' filters. It is appended even when there are no filters.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection)
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal scConnection As SqlConnection, _
 														 ByVal lngfldMSAGradeID As Long)
 		'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] WHERE [fldMSAGradeID] = @fldMSAGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
     ' Same as the id overload above, with strOrderBy appended verbatim after ORDER BY.
     Try
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 														 ByVal scConnection As SqlConnection, _
 														 ByVal stTransaction As SqlTransaction)
     'Build the SQL Select
-    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Dim strSQL As String = "SELECT [fldMSAGradeID], [fldMSAGradeDescription], [fldMSAGradeActive] FROM [MSAGrade] ORDER BY " & OrderByTerm(strOrderBy)
 
     ' Same as the transaction overload above, sorted by strOrderBy.
     Try
@@ -659,7 +659,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
@@ -778,7 +778,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			Next
 
 			If lstFilter.Count > 0 Then strSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Get Command Object for this connection
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)

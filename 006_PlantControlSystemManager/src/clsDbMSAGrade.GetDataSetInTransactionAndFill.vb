@@ -701,10 +701,10 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         ' "[fldMSAGradeDescription] DESC, fldMSAGradeID" passes, while any text with a
         ' semicolon, quote, dash or parenthesis is rejected before it is put into the statement.
         ' Null or empty input is not checked and leaves the rows unsorted.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New System.ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

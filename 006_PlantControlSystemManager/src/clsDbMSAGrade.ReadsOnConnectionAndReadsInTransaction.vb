@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
                                           "[fldMSAGradeDescription], " & _
                                           "[fldMSAGradeActive] " & _
                                    "FROM [MSAGrade] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -543,7 +543,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria are
             ' joined. The text of strOrderBy is used as given.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 
             ' Appended after WHERE for the same reason. Columns in strOrderBy are independent of
             ' the LIKE criteria.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _
@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
                                           "[fldMSAGradeActive] " & _
                                    "FROM [MSAGrade] " & _
                                    "WHERE [fldMSAGradeID] = @fldMSAGradeID" & _
-                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand( _
                 cmdText:=strSql, _

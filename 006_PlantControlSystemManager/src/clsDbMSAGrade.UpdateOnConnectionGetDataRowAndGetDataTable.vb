@@ -386,12 +386,12 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 		Try
 			' Nothing is rejected before IsMatch is called, because IsMatch throws on a null
 			' input.
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern)) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSQL = "SELECT [fldMSAGradeID]" & _
 				", [fldMSAGradeDescription]" & _
 				", [fldMSAGradeActive]" & _
 			 " FROM [MSAGrade]" & _
-			 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -487,8 +487,8 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			End If
 			' The sort check runs after the filter is built, so a bad parameter name is reported
 			' before a bad sort expression.
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern)) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -591,8 +591,8 @@ Partial Friend NotInheritable Class clsDbMSAGrade
 			If (aslFields.Count > 0) Then
 				strSQL &= " WHERE " & Join(aslFields.ToArray(), " AND ")
 			End If
-			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If (strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern)) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 "[RMP005GRL], [CHK074GRL], [CHK078GRL], [RMP087RST], [CHK074RST], [TDR062TSL], [RMP032TSL], [RMP087TSL], " & _
 "[CHK081TSL], [CHK082TSL], [TFL052TSL], [TFL064TSL], [RMP131SC], [RMP087SC], [CHK068SC], [CHK074SC], [CHK081SC], " & _
 "[TFL052SC], [NLIS], [Yield], [GradeMethod], [HumpHot], [OSSHot], [RFTHot], [OUT005GRL], [RMP005RST] " & _
-"FROM [MSAMasterTestFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+"FROM [MSAMasterTestFile] ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Each call opens its own connection. Using closes and disposes it even when Open or Fill
       ' throws.
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
       If alsFields.Count > 0 Then strSql &= " WHERE " & Join(alsFields.ToArray, " AND ")
       ' ORDER BY must follow WHERE, so it is added last. Example tail: " WHERE [Plant] = @Plant
       ' ORDER BY [BodyNo]". With no parameters it is just " ORDER BY [BodyNo]".
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnCon.Open()
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
       If alsFields.Count > 0 Then strSql &= " WHERE " & Join(alsFields.ToArray, " AND ")
       ' ORDER BY must follow WHERE, so it is added last. Example tail: " WHERE [Grader] LIKE
       ' @Grader ORDER BY [GradeDate] DESC".
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnCon As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnCon.Open()

@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 			If asWhere.Count > 0 Then strSQLCmd &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
 			' strOrderBy is inserted as it stands.
-			strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQLCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlClient.SqlCommand(strSQLCmd, scConnection)
 				' If the query runs longer than 30 seconds, it fails with a SqlException. That
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 								& "[TDR062TSL], [RMP032TSL], [RMP087TSL], [CHK081TSL], [CHK082TSL], [TFL052TSL], " _
 								& "[TFL064TSL], [RMP131SC], [RMP087SC], [CHK068SC], [CHK074SC], [CHK081SC], [TFL052SC], [NLIS], " _
 								& "[Yield], [GradeMethod], [HumpHot], [OSSHot], [RFTHot], [OUT005GRL], [RMP005RST] " _
-								& "FROM [MSAMasterTestFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+								& "FROM [MSAMasterTestFile] ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			'-----------------------------------------------------------------------------------------
@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 			If asWhere.Count > 0 Then strSQLCmd &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
 			' The ORDER BY is added after the WHERE clause, because SQL requires that order.
-			strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQLCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlClient.SqlCommand(strSQLCmd, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30

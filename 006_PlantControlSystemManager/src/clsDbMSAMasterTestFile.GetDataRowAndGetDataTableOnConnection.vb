@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             ' directly after it.
             strSelect = strSelect & "FROM [MSAMasterTestFile] "
             ' Nothing or an empty string passes the check above and leaves the table unsorted.
-            strSelect = strSelect & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSelect, scConnection)
                 ' The timeout is 30 seconds, and it includes the sort done by SQL Server.
@@ -1221,7 +1221,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             ' ORDER BY must come after the WHERE clause, so it is appended last. The leading space
             ' is needed because both the FROM text and the WHERE text end without one. Nothing or
             ' an empty strOrderBy leaves the rows unsorted.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSelect, scConnection)
                 ' The timeout is 30 seconds for the filtered and sorted read.

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If alstrCriteria.Count > 0 Then strSQL &= " WHERE " & Join(alstrCriteria.ToArray, " AND ")
 
             ' Add Sort ORDER.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If alstrCriteria.Count > 0 Then strSQL &= " WHERE " & Join(alstrCriteria.ToArray, " AND ")
 
             ' Add Sort ORDER.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using sqlCommand As New SqlCommand(strSQL, scConnection)

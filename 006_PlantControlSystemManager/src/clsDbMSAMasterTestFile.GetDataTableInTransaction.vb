@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
                         "[TFL052TSL], [TFL064TSL], [RMP131SC], [RMP087SC], [CHK068SC], " & _
                         "[CHK074SC], [CHK081SC], [TFL052SC], [NLIS], [Yield], [GradeMethod], " & _
                         "[HumpHot], [OSSHot], [RFTHot], [OUT005GRL], [RMP005RST] " & _
-                        "FROM [MSAMasterTestFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "FROM [MSAMasterTestFile] ORDER BY " & OrderByTerm(strOrderBy)
             ' stTransaction may be Nothing when no transaction is open. When the connection has a
             ' pending local transaction, SqlClient requires the command to carry that transaction,
             ' or the command fails.
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             If strParamNames.Count > 0 Then strSQL &= " WHERE " & Join(strParamNames.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter
             ' text is complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlComm As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
                 sqlComm.Parameters.AddRange(aspParams)
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
                 End If
             Next
             If strParamNames.Count > 0 Then strSQL &= " WHERE " & Join(strParamNames.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlComm As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 sqlComm.CommandTimeout = 30
                 sqlComm.Parameters.AddRange(aspParams)

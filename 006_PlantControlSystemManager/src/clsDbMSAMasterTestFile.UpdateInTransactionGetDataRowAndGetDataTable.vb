@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
             ' because ORDER BY cannot be parameterised. Only column names, each with an optional
             ' ASC or DESC, are accepted. A semicolon, quote, dash or parenthesis makes the call
             ' throw before any SQL runs. An empty string passes this check.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This ApplicationException is thrown inside the Try. The general Catch below
                 ' therefore wraps it again, and the message reaches callers with the method prefix
                 ' added.
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
                                             "[RMP131SC], [RMP087SC], [CHK068SC], [CHK074SC], [CHK081SC], [TFL052SC], [NLIS], " & _
                                             "[Yield], [GradeMethod], [HumpHot], [OSSHot], [RFTHot], [OUT005GRL], [RMP005RST] " & _
                                        "FROM [MSAMasterTestFile] " & _
-                                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

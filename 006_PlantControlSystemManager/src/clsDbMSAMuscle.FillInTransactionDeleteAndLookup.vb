@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
       If astrWhereClauses.Count > 0 Then strCommand &= " WHERE " & Join(astrWhereClauses.ToArray, " AND ")
       ' Pass columns from the SELECT list, for example "[fldMSAMuscleIndex], [fldMSAMuscleCode]
       ' DESC".
-      strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
       Next
       If astrWhereClauses.Count > 0 Then strCommand &= " WHERE " & Join(astrWhereClauses.ToArray, " AND ")
       ' strOrderBy follows the same rule as in FillSort.
-      strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
         scCommand.Parameters.AddRange(aspParams)

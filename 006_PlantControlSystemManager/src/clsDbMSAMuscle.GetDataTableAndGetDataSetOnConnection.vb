@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' constraints.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 ' Thirty seconds matches the SqlCommand default. A query that runs longer
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                         "[fldMSAMuscleBaseGRL], [fldMSAMuscleBaseRST], [fldMSAMuscleBaseSFR], " & _
                         "[fldMSAMuscleBaseTSL], [fldMSAMuscleBaseSCT], [fldMSAMuscleBaseCRN], " & _
                         "[fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] FROM [MSAMuscle] " & _
-                        "WHERE [fldMSAMuscleCode] = @fldMSAMuscleCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "WHERE [fldMSAMuscleCode] = @fldMSAMuscleCode ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 scmdCommand.CommandTimeout = 30
                 ' As in GetDataTable, a code of Nothing leaves the parameter without a value
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                         "[fldMSAMuscleBaseGRL], [fldMSAMuscleBaseRST], [fldMSAMuscleBaseSFR], " & _
                         "[fldMSAMuscleBaseTSL], [fldMSAMuscleBaseSCT], [fldMSAMuscleBaseCRN], " & _
                         "[fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] FROM [MSAMuscle] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 scmdCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
             If astrConstraints.Count > 0 Then
                 strCommandText &= " WHERE " & Join(astrConstraints.ToArray(), " AND ")
             End If
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' constraints.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 scmdCommand.CommandTimeout = 30
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
                         "[fldMSAMuscleBaseGRL], [fldMSAMuscleBaseRST], [fldMSAMuscleBaseSFR], " & _
                         "[fldMSAMuscleBaseTSL], [fldMSAMuscleBaseSCT], [fldMSAMuscleBaseCRN], " & _
                         "[fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] FROM [MSAMuscle] " & _
-                        "WHERE [fldMSAMuscleCode] = @fldMSAMuscleCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "WHERE [fldMSAMuscleCode] = @fldMSAMuscleCode ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strCommandText, scConnection)
                 scmdCommand.CommandTimeout = 30
                 scmdCommand.Parameters.AddWithValue("@fldMSAMuscleCode", _

@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
 			' strOrderBy is appended as given.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Fill data set
 			'
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 					"[fldMSAMuscleTSA], [fldMSAMuscleTLA], [fldMSAMuscleTXA], [fldMSAMuscleEPBI], [fldMSAMuscleUOSS], [fldMSAMuscleUMB], [fldMSAMuscleSEX], [fldMSAMuscleMFV], [fldMSAMuscleHGPC], [fldMSAMuscleBaseGRL], " & _
 					"[fldMSAMuscleBaseRST], [fldMSAMuscleBaseSFR], [fldMSAMuscleBaseTSL], [fldMSAMuscleBaseSCT], [fldMSAMuscleBaseCRN], [fldMSAMuscleIndex], [fldMSAMuscleBaseSSB], [fldMSAMuscleBaseYAK] " & _
 				"FROM [MSAMuscle] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Fill data set
 			'
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 			If alstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Fill data set
 			'
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
 			If alstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Fill data set
 			'

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
         ' strOrderBy is appended exactly as given, so it must be a complete ORDER BY list such as
         ' "[fldMSAOSSC] DESC".
         Try
-            Dim strSQLString As String = "SELECT [fldMSAUOSS], [fldMSAOSSC] FROM [MSAUOSS] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQLString As String = "SELECT [fldMSAUOSS], [fldMSAOSSC] FROM [MSAUOSS] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLString, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
                 strWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
             Next spParam
             If strWhere.Count > 0 Then strSQLString &= " WHERE " & Join(strWhere.ToArray(), " AND ")
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLString, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
                 End If
             Next spParam
             If strWhere.Count > 0 Then strSQLString &= " WHERE " & Join(strWhere.ToArray(), " AND ")
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLString, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)

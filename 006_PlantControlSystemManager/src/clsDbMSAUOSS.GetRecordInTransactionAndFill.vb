@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 			' optional ASC or DESC, pass. "[fldMSAOSSC] DESC, fldMSAUOSS" is accepted; quotes,
 			' semicolons, parentheses or dashes are rejected. An empty string fails the +
 			' quantifier, and Nothing makes IsMatch throw, which the catch below wraps.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 			' ORDER BY must follow the WHERE clause, so this step stays after the filter loop. The
 			' sort text is checked before any connection opens, so a rejected expression never
 			' reaches the database.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 				strSQL = strSQL & " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 					"FROM [MSAUOSS] " & _
 					"WHERE [fldMSAUOSS] = @fldMSAUOSS"
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 					"[fldMSAOSSC] " & _
 					"FROM [MSAUOSS]"
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 				strSQL = strSQL & " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 				strSQL = strSQL & " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL &= " ORDER BY " & strOrderBy
@@ -703,7 +703,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
 					"FROM [MSAUOSS] " & _
 					"WHERE [fldMSAUOSS] = @fldMSAUOSS"
 
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = strSQL & " ORDER BY " & strOrderBy

@@ -982,7 +982,7 @@ Partial Friend NotInheritable Class clsDbMSAUOSS
         ' name. For example "[fldMSAOSSC] DESC, fldMSAUOSS" passes, but a quote, semicolon,
         ' hyphen or parenthesis throws, as does an empty string or Nothing. Column names are not
         ' checked here, so an unknown one fails at the server instead.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
 

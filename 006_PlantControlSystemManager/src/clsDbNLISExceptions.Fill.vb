@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             End If
             ' strOrderBy is appended verbatim, so it must be a complete ORDER BY list such as
             ' "[fldNLISExceptionDate] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create and open connection
             Using cnSCM As New SqlConnection(Connection.PcsConnectionString)
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' The ID filter is applied first and strOrderBy follows it verbatim.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create and open connection
             Using cnSCM As New SqlConnection(Connection.PcsConnectionString)
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' and its open state after the call matches its state before.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' caller had it.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] WHERE [fldNLISExceptionID] = @fldNLISExceptionID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection)
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         ' the rows unsorted.
         Try
             'Create strSQL
-            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldNLISExceptionID], [fldNLISExceptionType], [fldNLISExceptionNLISID], [fldNLISExceptionRFID], [fldNLISExceptionStatusCode], [fldNLISExceptionProgramCode], [fldNLISExceptionDate] FROM [NLISExceptions] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             If aWhereConditions.Count > 0 Then
                 strSQL &= " WHERE " & Join(aWhereConditions.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create command object
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)

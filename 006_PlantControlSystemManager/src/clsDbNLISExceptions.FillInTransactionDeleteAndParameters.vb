@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                 strSQL &= " WHERE " & Join(saWhere.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 

@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionProgramCode], " & _
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             ' ORDER BY must come after the WHERE clause, so this append has to stay after the
             ' filter is built. strOrderBy goes into the SQL text unchanged and must be valid ORDER
             ' BY text.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
             End If
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter is
             ' built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
                     "WHERE [fldNLISExceptionID] = @fldNLISExceptionID " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                         "[fldNLISExceptionProgramCode], " & _
                         "[fldNLISExceptionDate] " & _
                     "FROM [NLISExceptions] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnnDB As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnnDB.Open()

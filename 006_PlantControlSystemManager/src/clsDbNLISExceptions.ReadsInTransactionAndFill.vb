@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "FROM [NLISExceptions] " & _
                              "WHERE " & _
                              "[fldNLISExceptionID] = @fldNLISExceptionID " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "[fldNLISExceptionProgramCode], " & _
                              "[fldNLISExceptionDate] " & _
                              "FROM [NLISExceptions] " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse Select command
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse Select command.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1114,7 +1114,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
                              "[fldNLISExceptionProgramCode], " & _
                              "[fldNLISExceptionDate] " & _
                              "FROM [NLISExceptions] " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse connection, command and dataadapter objects within using blocks
       ' so they will be disposed automatically.
@@ -1324,7 +1324,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
       End If
 
       ' Add order by clause to SQL string.
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Initialse connection, command and dataadapter objects within using blocks
       ' so they will be disposed automatically.

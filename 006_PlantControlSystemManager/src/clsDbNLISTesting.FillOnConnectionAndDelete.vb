@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' strOrderBy goes into the SQL text exactly as given, so it must be valid ORDER BY
             ' text such as "[fldNLISTestingType] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' leaves the rows unsorted.
-            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the command object.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
             ' strOrderBy is appended as given. It must be valid ORDER BY text, and an empty value
             ' leaves the rows unsorted.
-            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] FROM [NLISTesting] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the command object.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             End If
             ' strOrderBy is appended as given and must be valid ORDER BY text. An empty value
             ' leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30

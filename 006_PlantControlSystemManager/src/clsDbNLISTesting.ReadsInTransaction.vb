@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' strOrderBy is appended to the SQL text as it stands, so it must be a valid ORDER BY
             ' list such as "[fldNLISTestingType], [fldNLISTestingID] DESC".
-            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strqry &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' stTransaction may be Nothing, but when the connection has an open local transaction
             ' it must be passed here or the command cannot run.
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strqry &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                      "[fldNLISTestingAction], " & _
                      "[fldNLISTestingInstructions] " & _
                      "FROM [NLISTesting] " & _
-                     "WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "WHERE [fldNLISTestingID] = @fldNLISTestingID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
                      "[fldNLISTestingResidue], " & _
                      "[fldNLISTestingAction], " & _
                      "[fldNLISTestingInstructions] " & _
-                     "FROM [NLISTesting] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "FROM [NLISTesting] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strqry &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Next
 
             If lstrWhere.Count > 0 Then strqry &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            strqry &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strqry &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdQry As New SqlCommand(strqry, scConnection, stTransaction)
                 scmdQry.CommandTimeout = 30

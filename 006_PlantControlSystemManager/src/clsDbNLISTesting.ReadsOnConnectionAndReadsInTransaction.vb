@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             ' "[fldNLISTestingProgram], fldNLISTestingID DESC" passes, while quotes, semicolons,
             ' parentheses and dashes are rejected. Nothing becomes an empty string and fails the
             ' one-or-more match, so a sort clause is required.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The ORDER BY is added after the WHERE, as SQL requires. The parameter checks above
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         Try
             ' The sort clause is checked before the SQL is built, using the same character rule as
             ' GetDataSetLikeSort. A null or empty clause is rejected.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             Dim strSQL As String = "SELECT " & _
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         Try
             ' The sort clause is checked before the SQL is built, since it is pasted into the
             ' text. A null or empty clause is rejected.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             Dim strSQL As String = "SELECT " & _

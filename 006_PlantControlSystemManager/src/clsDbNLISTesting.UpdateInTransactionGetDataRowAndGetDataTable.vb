@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
         Try
             Dim strSQL As String = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] " & _
                     "FROM [NLISTesting] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter
             ' is built. strOrderBy is used as raw SQL text, with the same rules as in the
             ' unfiltered sort.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
             ' The ORDER BY is added after the mixed LIKE filter. strOrderBy must be a valid
             ' column list, and an empty string leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
             Dim strSQL As String = "SELECT [fldNLISTestingID], [fldNLISTestingType], [fldNLISTestingProgram], [fldNLISTestingstatusCode], [fldNLISTestingStateCode], [fldNLISTestingProcessorType], [fldNLISTestingRegim], [fldNLISTestingBasis], [fldNLISTestingReportable], [fldNLISTestingCritical], [fldNLISTestingResidue], [fldNLISTestingAction], [fldNLISTestingInstructions] " & _
                     "FROM [NLISTesting] " & _
                     "WHERE [fldNLISTestingID] = @fldNLISTestingID" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection)

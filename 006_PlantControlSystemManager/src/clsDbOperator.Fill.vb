@@ -1333,7 +1333,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Next
 		End If
 
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 
 	End Function
 

@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbOperator
          End If
 
          'Put the order by statement on the sql statement
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          'Create a new adapter and command to database.
          Using dacCommand As New SqlCommand(strSQL, scConnection, stTransaction)

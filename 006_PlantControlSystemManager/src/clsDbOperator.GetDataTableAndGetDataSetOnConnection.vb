@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
-			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			& " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
 			& " WHERE [fldOperatorCode] = @fldOperatorCode" _
-			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			& " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -851,7 +851,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
-			& " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			& " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1077,7 +1077,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1335,7 +1335,7 @@ Partial Friend NotInheritable Class clsDbOperator
 
 			' Add sort order.
 			strSqlCommand = strSqlCommand _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.
@@ -1496,7 +1496,7 @@ Partial Friend NotInheritable Class clsDbOperator
 			Dim strSqlCommand As String _
 			 = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator]" _
 			 & " WHERE [fldOperatorCode] = @fldOperatorCode" _
-			 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Create new SqlCommand object.

@@ -111,7 +111,7 @@ Partial Friend NotInheritable Class clsDbOperator
             If aWhere.Count > 0 Then strSql = strSql & " WHERE " & Join(aWhere.ToArray(), " AND ")
             ' strOrderBy is appended as SQL text after any WHERE, so it must be a valid ORDER BY
             ' list such as "[fldOperatorName] DESC".
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the connection and Data Adapter
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbOperator
             If aWhere.Count > 0 Then strSql = strSql & " WHERE " & Join(aWhere.ToArray(), " AND ")
             ' Same rule as in GetDataSetSort: strOrderBy must be a valid column list, and an empty
             ' value leaves the rows unsorted.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the connection and Data Adapter
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbOperator
             Dim odsDataSet As clsDsOperator
 
             ' Complete SQL statement
-            Dim strSql As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] WHERE [fldOperatorCode] = @fldOperatorCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] WHERE [fldOperatorCode] = @fldOperatorCode ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the connection and Data Adapter
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -15,7 +15,7 @@ Friend Partial NotInheritable Class clsDbOperator
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal shtfldOperatorCode As Int16) As clsDtOperator
 
 		Try
-			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] WHERE [fldOperatorCode] = @fldOperatorCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] WHERE [fldOperatorCode] = @fldOperatorCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objSqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -102,7 +102,7 @@ Friend Partial NotInheritable Class clsDbOperator
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsDsOperator
 
 		Try
-			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objSqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -221,7 +221,7 @@ Friend Partial NotInheritable Class clsDbOperator
 			End If
 
 			' ORDER BY has to follow WHERE, so it is added only after all conditions are joined.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objSqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -344,7 +344,7 @@ Friend Partial NotInheritable Class clsDbOperator
 			End If
 
 			' ORDER BY is added last so that it follows the WHERE clause built above.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using objSqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -621,7 +621,7 @@ Friend Partial NotInheritable Class clsDbOperator
 	Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
 		Try
-			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [fldOperatorCode], [fldOperatorName], [fldOperatorPassword], [fldOperatorMaster], [fldOperatorActive], [fldOperatorDomainUser], [fldOperatorMSAGraderCode], [fldOperatorDomainIdentifier], [fldOperatorTimeoutMinutes], [OperatorPreviledge] FROM [Operator] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 
@@ -740,7 +740,7 @@ Friend Partial NotInheritable Class clsDbOperator
 			End If
 
 			' This must stay after the WHERE clause is built, or the statement is invalid.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 

@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             ' strOrderBy goes into the statement as text, not as a parameter, and must be a valid
             ' column list such as "[fldOperatorCode], [fldAccessID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID"
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] FROM [OperatorAccess] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             If arConditions.Count > 0 Then strSQL &= " WHERE " & Join(arConditions.ToArray, " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 

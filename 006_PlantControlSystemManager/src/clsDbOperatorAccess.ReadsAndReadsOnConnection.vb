@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strWhere As New List(Of String)
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Reached when strOrderBy is anything but a comma-separated list of column names,
                 ' each optionally followed by ASC or DESC. "[fldAccessID] DESC, fldOperatorCode"
                 ' passes, but a semicolon, quote, dash, parenthesis or further word fails.
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             End If
 
             ' Build Order By Clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' Open database connection
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSql As String
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             strSql = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " & _
                      "FROM [OperatorAccess] " & _
                      "WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' Open database connection
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSql As String
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The same rule applies as in GetDataSetLikeSort. Nothing or empty passes here
                 ' and leaves the rows unsorted.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             ' Build SQL Select Statement
             strSql = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " & _
                       "FROM [OperatorAccess] " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                      "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -888,7 +888,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strWhere As New List(Of String)
 
             ' Only column names, brackets, commas and sort directions are allowed in the order by clause
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The ORDER BY text is checked before the WHERE clause is built, so a rejected
                 ' sort fails before any parameter name is examined.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -912,7 +912,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             End If
 
             ' Build Order By Clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30

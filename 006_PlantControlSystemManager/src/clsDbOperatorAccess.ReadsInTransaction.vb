@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             ' strOrderBy is appended verbatim, so it must be valid ORDER BY text for these
             ' columns, such as "[fldAccessID] DESC".
             strSqlString = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                "FROM [OperatorAccess] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OperatorAccess] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
 
             ' ORDER BY has to follow the WHERE clause in SQL, so it is appended only after the
             ' predicates are joined.
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             If lstPredicate.Count > 0 Then _
                 strSqlString += " WHERE " + Join(lstPredicate.ToArray, " AND ")
 
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             ' rules as the other sort variants.
             strSqlString = "SELECT " + _
                             "[fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                            "FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [OperatorAccess] WHERE [fldOperatorCode] = @fldOperatorCode AND [fldAccessID] = @fldAccessID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             Dim strSqlString As String
 
             strSqlString = "SELECT [fldOperatorCode], [fldAccessID], [fldOperatorAccessGranted] " + _
-                "FROM [OperatorAccess] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OperatorAccess] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30
@@ -749,7 +749,7 @@ Partial Friend NotInheritable Class clsDbOperatorAccess
             If lstPredicate.Count > 0 Then _
                 strSqlString += " WHERE " + Join(lstPredicate.ToArray, " AND ")
 
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSql = New SqlCommand(strSqlString, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 30

@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This exception is thrown inside the Try, so the general catch below wraps it in
                 ' a second ApplicationException. The pattern accepts only column names, each with
                 ' an optional ASC or DESC, such as "[OrderDate] DESC, OrderNumber". Quotes,
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbOrder
              ", [OrderShipTo3]" & _
              ", [OrderIsCollect]" & _
              ", [OrderTemperature]" & _
-             " FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new database connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' A sort text with any character outside the allowed set stops the call before any
                 ' SQL is sent.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbOrder
              ", [OrderShipTo3]" & _
              ", [OrderIsCollect]" & _
              ", [OrderTemperature]" & _
-             " FROM [Order] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " FROM [Order] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The check runs before any parameter is examined, so a bad sort text is reported
                 ' even when the parameters are also wrong.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbOrder
             End If
 
             ' Add sort order
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -729,7 +729,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Validation happens before the filter is built, so nothing is sent to the server
                 ' on a bad sort text.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -799,7 +799,7 @@ Partial Friend NotInheritable Class clsDbOrder
             End If
 
             ' Add sort order
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -906,7 +906,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The sort text is checked before the statement is built, so a rejected value is
                 ' never sent.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -938,7 +938,7 @@ Partial Friend NotInheritable Class clsDbOrder
              ", [OrderShipTo3]" & _
              ", [OrderIsCollect]" & _
              ", [OrderTemperature]" & _
-             " FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " FROM [Order] WHERE [OrderID] = @OrderID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -1042,7 +1042,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The check runs before the command is created, so the transaction is untouched
                 ' when the sort text is rejected.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -1074,7 +1074,7 @@ Partial Friend NotInheritable Class clsDbOrder
              ", [OrderShipTo3]" & _
              ", [OrderIsCollect]" & _
              ", [OrderTemperature]" & _
-             " FROM [Order] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " FROM [Order] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1265,7 +1265,7 @@ Partial Friend NotInheritable Class clsDbOrder
         Try
 
             ' Validate sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Rejected before any parameter is examined or any SQL is sent.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
@@ -1322,7 +1322,7 @@ Partial Friend NotInheritable Class clsDbOrder
             End If
 
             ' Add sort order
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create data adapter and table mapping
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)

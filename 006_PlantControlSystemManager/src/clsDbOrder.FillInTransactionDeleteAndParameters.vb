@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbOrder
             End If 'lstWhereClauseElements.Count > 0
 
             ' Add the sort order.
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Command and Parameter objects.
             Using cmdToExecute As SqlClient.SqlCommand = _

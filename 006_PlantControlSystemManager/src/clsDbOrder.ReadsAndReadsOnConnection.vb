@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			  "[OrderIsCollect], " & _
 			  "[OrderTemperature] " & _
 			  "FROM [Order] " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create the command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -847,7 +847,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
 			' ORDER BY is appended after the WHERE clause because SQL requires it to come last in
 			' the statement.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create a command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -1061,7 +1061,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			End If
 
 			' ORDER BY must follow the WHERE clause.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create a command object
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -1226,7 +1226,7 @@ Partial Friend NotInheritable Class clsDbOrder
 			  "[OrderTemperature] " & _
 			  "FROM [Order] " & _
 			  "WHERE [OrderID] = @OrderID " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create the command object
 			Using cmdToExecute As New SqlClient.SqlCommand(strSql, scConnection)

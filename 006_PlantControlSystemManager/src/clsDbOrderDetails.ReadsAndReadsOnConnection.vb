@@ -684,7 +684,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
                 & "[fldOrderDetailsItemWeightBase], " _
                 & "[fldOrderDetailsItemPicked], " _
                 & "[fldOrderDetailsItemTax] " _
-                & "FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & "FROM [OrderDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -858,7 +858,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             ' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
             ' is added. strOrderBy goes in as literal SQL text, and an empty string leaves the
             ' rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -1043,7 +1043,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 
             ' The ORDER BY must come last, after the WHERE clause. The sort expression is appended
             ' as literal SQL text, so it must name columns of OrderDetails.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Configure the Sql objects
             Using scCommand As New SqlCommand(strSql, scConnection)

@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 		Try
 			' Only column names, each with an optional ASC or DESC, pass, so "fldOrderID DESC,
 			' [fldProductCode]" is accepted.
-			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			Dim strSQL As String = "SELECT " & _
 			  "[fldOrderID], " & _
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 			  "[fldOrderDetailsItemWeightBase], " & _
 			  "[fldOrderDetailsItemPicked], " & _
 			  "[fldOrderDetailsItemTax] " & _
-			  "FROM [OrderDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "FROM [OrderDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -570,8 +570,8 @@ Partial Friend NotInheritable Class clsDbOrderDetails
 			If strWhere.Count > 0 Then strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			' This is the same check as the unfiltered sort. It runs before the clause is appended
 			' so a rejected value never reaches SQL text.
-			If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()

@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             End If
 
             ' add the order by clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create the command
             Using cmdToExecute As SqlCommand = _
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
             End If
 
             ' add the order by clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create the command
             Using cmdToExecute As SqlCommand = _

@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 			End If
 
 			'** Add the ORDER BY clause
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'** Expand the SQL statement and fill the DataSet
 			Using cmCommand As New SqlClient.SqlCommand(strSQL, _

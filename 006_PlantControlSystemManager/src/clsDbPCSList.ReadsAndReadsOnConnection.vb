@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Thrown inside the Try, so callers receive an ApplicationException with this
                 ' ArgumentException as its inner exception. The check runs before the connection
                 ' opens, so a rejected sort costs no round trip.
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             End If
             ' Empty text leaves the rows unsorted; else e.g. "[fldProducerName] ASC, fldProducerCode
             ' DESC". Quotes, semicolons, dashes and parentheses are refused by the check above.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Adapter
             Using cnSelect As New SqlConnection(Connection.PcsConnectionString)
@@ -616,7 +616,7 @@ Partial Friend NotInheritable Class clsDbPCSList
         ' callers wrapped in an ApplicationException.
         Try
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
             'Build the Sql Statement
@@ -637,7 +637,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                     "[fldProducerActive], " & _
                     "[fldProducerABN], " & _
                     "[fldProducerAttacheCode] " & _
-                    "FROM [PCSList] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [PCSList] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _
@@ -776,10 +776,10 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _
@@ -928,10 +928,10 @@ Partial Friend NotInheritable Class clsDbPCSList
                 strSql &= " WHERE " & Join(listFields.ToArray(), " AND ")
             End If
             'Only column names, brackets, commas and sort directions are allowed in the sort order
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order: " & strOrderBy)
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Adapter
             Using cmdSelect As SqlCommand = _

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             End If
             ' strOrderBy is inserted into the SQL text as written, so it must be a valid ORDER BY
             ' list such as "[fldProducerName], [fldProducerCode]".
-            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = strCommandText & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 ' The value is in seconds. A query that runs longer raises a SqlException, which
                 ' reaches the caller wrapped below.
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             End If
             ' ORDER BY is appended after the WHERE clause because SQL Server requires it to come
             ' last.
-            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = strCommandText & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 
             ' strOrderBy follows the same rule as in GetDataTableSort, because it becomes raw SQL
             ' text after ORDER BY.
-            strCommandText = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using adpAdapter As New SqlDataAdapter(scmCommand)
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             If strWhere.Count > 0 Then
                 strCommandText = strCommandText & " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
-            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = strCommandText & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             If strWhere.Count > 0 Then
                 strCommandText = strCommandText & " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
-            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = strCommandText & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             Dim strCommandText As String
 
             ' strOrderBy becomes raw SQL text after ORDER BY, so it must be a valid column list.
-            strCommandText = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strCommandText, scnConnection)

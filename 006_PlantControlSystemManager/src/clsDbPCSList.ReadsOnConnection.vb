@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbPCSList
         Try
 
             ' Compose SQL Select statement
-            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbPCSList
             Next
             If aastrParamList.Count > 0 Then strSql &= " WHERE " & Join(aastrParamList.ToArray, " AND ")
             ' The ORDER BY goes after the WHERE clause, so it is appended last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsDbPCSList
                 End If
             Next
             If aastrParamList.Count > 0 Then strSql &= " WHERE " & Join(aastrParamList.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection)
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbPCSList
         Try
 
             ' Compose SQL Select statement and parameters
-            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProcucerPostcode], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode] FROM [PCSList] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Create command object
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsDbPIC
             If strListWhere.Count > 0 Then
                 strSQL += " WHERE " & Join(strListWhere.ToArray(), " AND ")
             End If
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The parameters are attached to this command's collection. A SqlParameter can
             ' belong to only one collection, so the same objects cannot be passed to a later

@@ -36,7 +36,7 @@ Partial Friend NotInheritable Class clsDbPIC
 
 			' strOrderBy goes into the SQL text unchanged, so it has to be a valid ORDER BY list
 			' such as "[fldPICName] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbPIC
 			End If
 
 			' ORDER BY has to follow the WHERE clause, so it is appended last.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the connection object
 			Using cnSQL As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -529,7 +529,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] WHERE [fldPICCode] = @fldPICCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPIC
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldPICCode], [fldPICName] FROM [PIC] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -668,7 +668,7 @@ Partial Friend NotInheritable Class clsDbPIC
 				strSQL &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create command object
 			Using cmSQL As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

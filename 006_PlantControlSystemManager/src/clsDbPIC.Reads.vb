@@ -15,13 +15,13 @@ Partial Friend NotInheritable Class clsDbPIC
         ' further word or any text with a quote or a dash is refused. The empty string also passes
         ' and, like Nothing, leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso _
-                Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This is raised inside the callers' Try blocks, so callers receive it as the
             ' InnerException of the "Error retrieving data" exception.
             Throw New ApplicationException( _
                 "Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #Region "GetDataTable (Overloads)"

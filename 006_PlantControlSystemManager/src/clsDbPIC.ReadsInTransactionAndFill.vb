@@ -877,14 +877,14 @@ Partial Friend NotInheritable Class clsDbPIC
             Next
             ' The clause must also be a comma-separated list of column names, each optionally
             ' followed by ASC or DESC, so no further word can follow a name.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
         End If
 
         ' The clause is returned exactly as given, not trimmed or rebuilt, so whatever passed the
         ' check is pasted into the query text.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

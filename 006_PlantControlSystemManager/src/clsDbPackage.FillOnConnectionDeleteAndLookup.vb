@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsDbPackage
             If liWhere.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddRange(aspParams)
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbPackage
         Try
             Dim strSelect As String
             strSelect = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] WHERE [fldPackageCode] = @fldPackageCode" _
-            & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & " ORDER BY " & OrderByTerm(strOrderBy)
             Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddWithValue("@fldPackageCode", strfldPackageCode)
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
         Try
             Dim strSelect As String
-            strSelect = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
             Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 dbCommand.CommandTimeout = 30
                 Using dbAdapter As New SqlClient.SqlDataAdapter(dbCommand)
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbPackage
             If liWhere.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddRange(aspParams)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbPackage
             If liWhere.Count > 0 Then
                 strSelect = strSelect & " WHERE " & Join(liWhere.ToArray, " AND ")
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using dbCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
                 dbCommand.CommandTimeout = 30
                 dbCommand.Parameters.AddRange(aspParams)

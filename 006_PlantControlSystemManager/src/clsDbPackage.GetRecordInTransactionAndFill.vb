@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
 			' strOrderBy is appended as raw SQL, so it must be a valid ORDER BY list such as
 			' "[fldPackageDescription] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' scConnection may be open or closed. Fill opens a closed connection and closes it
 			' again afterwards, and it leaves an open one open. stTransaction must be the
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbPackage
 		Try
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-				"FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -574,7 +574,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
 				"FROM [Package] " & _
-				"WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
 
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbPackage
 		Try
 			Dim strSQL As String = "SELECT [fldPackageCode], [fldPackageDescription], " & _
 					"[fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-				"FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
 
@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsDbPackage
 			If aWhereParts.Count > 0 Then _
 				strSQL &= " WHERE " & Join(aWhereParts.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
 

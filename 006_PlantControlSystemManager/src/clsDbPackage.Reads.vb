@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
 
       ' Add the ORDER BY clause to the SELECT statement.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString())
         scConnection.Open()
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
 
       ' Add the ORDER BY clause to the SELECT statement.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString())
         scConnection.Open()
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPackage
       ' string argument binds to this overload rather than to the ParamArray one.
       strSelect = "" & _
           "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-          "FROM [Package] WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "FROM [Package] WHERE [fldPackageCode] = @fldPackageCode ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString())
         scConnection.Open()
@@ -1038,7 +1038,7 @@ Partial Friend NotInheritable Class clsDbPackage
 
       strSelect = "" & _
           "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
-          "FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSelect, scConnection)
         scCommand.CommandTimeout = 30

@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] WHERE [fldPackageCode] = @fldPackageCode" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] WHERE [fldPackageCode] = @fldPackageCode" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -821,7 +821,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strCommand As String
 
             ' build the command
-            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] FROM [Package] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -965,7 +965,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             ' add sort order
-            strCommand += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' define and fill the datatable
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)

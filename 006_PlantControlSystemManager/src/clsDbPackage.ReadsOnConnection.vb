@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbPackage
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package] " & _
                     "WHERE [fldPackageCode] = @fldPackageCode" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a DataTable object
             '   Create the command object to do the query
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPackage
             Dim strQuery As String = _
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -664,7 +664,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -841,7 +841,7 @@ Partial Friend NotInheritable Class clsDbPackage
             End If
 
             'Add the sort expression to the query statement
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query
@@ -956,7 +956,7 @@ Partial Friend NotInheritable Class clsDbPackage
                     "SELECT [fldPackageCode], [fldPackageDescription], [fldPackageButtonSet], [fldPackageActive], [fldPackageTare] " & _
                     "FROM [Package] " & _
                     "WHERE [fldPackageCode] = @fldPackageCode" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query to fill a dataset object
             '   Create the command object to do the query

@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             ' strOrderBy is inserted as SQL text, for example "[fldPalletDateTime] DESC,
             ' [fldPalletID]".
-            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' stTransaction may be Nothing when no transaction is open. If scConnection has a
             ' pending transaction, it must be passed here, because SqlClient refuses to run a
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbPallet
             Next
             If asWhere.Count > 0 Then sSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
-            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(sSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsDbPallet
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
 
         Try
-            Dim sSelect As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim sSelect As String = "SELECT [fldPalletID], [fldPalletQuantity], [fldPalletWeight], [fldPalletState], [fldPalletDateTime], [fldOperatorCode], [fldPalletProductCode], [fldPalletBatchNo], [fldPalletUsedBy], [fldPalletBayCode], [fldPalletLocationID], [fldPalletNote], [fldPalletCompleted], [fldPalletProductDescription], [PalletTotalQty], [PalletTotalWgt], [BrandID], [PalletIsStocktake] FROM [Pallet] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbPallet
 
             ' The filter is added before ORDER BY because SQL requires WHERE to come first.
             ' Appending the sort before the conditions would produce invalid SQL.
-            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbPallet
             Next
             If asWhere.Count > 0 Then sSelect &= " WHERE " & Join(asWhere.ToArray, " AND ")
 
-            sSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

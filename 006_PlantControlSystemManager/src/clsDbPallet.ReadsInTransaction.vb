@@ -18,13 +18,13 @@ Partial Friend NotInheritable Class clsDbPallet
 		' column names, each optionally followed by ASC or DESC, gets through. "fldPalletDateTime
 		' DESC, [fldPalletID]" passes, and "LEN(fldPalletNote)" fails on the parentheses. Nothing
 		' skips the check, and it and an empty text give a term that leaves the rows unsorted.
-		If (strOrderBy IsNot Nothing) AndAlso (Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False) Then
+		If (strOrderBy IsNot Nothing) AndAlso (Regex.IsMatch(strOrderBy, SortListOrBlankPattern) = False) Then
 			' Callers build their SQL inside their own Try block, so this exception reaches their
 			' caller wrapped in a second ApplicationException, with this one as the inner
 			' exception.
 			Throw New ApplicationException("Invalid ORDER BY condition: " & strOrderBy)
 		End If
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 #End Region
 

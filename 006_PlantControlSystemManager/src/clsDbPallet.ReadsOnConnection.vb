@@ -624,14 +624,14 @@ Partial Friend NotInheritable Class clsDbPallet
         ' passes, so "[fldPalletDateTime] DESC, fldPalletID" is accepted while any quote,
         ' semicolon, dash, parenthesis or further word throws. That error reaches the caller
         ' wrapped in ApplicationException.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort clause: " & strOrderBy)
         End If
 
         ' The clause is returned exactly as given, not quoted or rebuilt. A name that passes the
         ' pattern but is not a Pallet column still reaches the server and fails there. Nothing or
         ' an empty clause gives a term that leaves the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

@@ -14,12 +14,12 @@ Partial Friend NotInheritable Class clsDbPalletDetails
         ' empty string through. "[fldPalletID] DESC, [PalletDetailDatetime]" passes. Any quote,
         ' semicolon, hyphen or parenthesis makes it throw. Nothing skips the check and leaves the
         ' rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its own Try, so the caller receives this exception as
             ' the InnerException of an ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The order text goes into the SQL as raw text after WHERE, so it must be a valid
             ' column list such as "[fldPalletID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdGet As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdGet.CommandTimeout = 30
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The order text is raw SQL. It must name valid columns, and it must come after the
             ' WHERE clause built above.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdGet As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdGet.CommandTimeout = 30
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             ' With no filter, the order text is appended straight after the table name. It must be
             ' a valid column list, or the statement fails on the server; an empty one leaves the
             ' rows unsorted.
-            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -710,7 +710,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The order text must follow the WHERE clause, so this step stays after the clauses
             ' are joined.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -851,7 +851,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
             End If
 
             ' The order text is appended as raw SQL after the clauses.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 

@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' strOrderBy goes into the SQL text as given, not as a parameter. It must be a valid
             ' ORDER BY list, such as "[PalletDetailDatetime] DESC".
-            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' ORDER BY is added after the WHERE clause, because SQL requires that order. Moving it
             ' earlier would break the statement.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
                 strSQL = strSQL & " WHERE " & Join(aslWheres.ToArray, " AND ")
             End If
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
             ' The key filter is fixed and the sort text is added after it. The keys come from the
             ' Long arguments.
-            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] WHERE [fldPalletID] = @fldPalletID AND [fldTransactionID] = @fldTransactionID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -690,7 +690,7 @@ Partial Friend NotInheritable Class clsDbPalletDetails
 
         Try
 
-            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldPalletID], [fldTransactionID], [fldPalletCartonSold], [PalletDetailDatetime] FROM [PalletDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()

@@ -20,13 +20,13 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsDsPalletLocation
 
         Try
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             'execute the query
             Dim strSql As String = "SELECT [fldPalletLocationID], " & _
                     "[fldPalletLocationDescription], " & _
                     "[fldPalletLocationActive] " & _
                     "FROM [PalletLocation] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
             ' The command runs on the caller's connection and, when one is given, inside the
             ' caller's transaction, which must belong to that connection. If the connection is
             ' closed and no transaction is given, the adapter opens it for the fill and closes it
@@ -164,10 +164,10 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 
             ' The sort check runs after the WHERE clause is built, so a parameter name without '@'
             ' is reported before a bad sort expression.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             ' The ORDER BY goes after the WHERE clause; putting it before would make the statement
             ' invalid.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute the query
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -279,8 +279,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             End If
             ' A rejected sort expression raises ArgumentException, which reaches the caller
             ' wrapped in ApplicationException.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute the query
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -362,13 +362,13 @@ Partial Friend NotInheritable Class clsDbPalletLocation
         Try
             ' This is the same sort check as in GetDataSetSort. It runs before the connection is
             ' opened, so a rejected expression never touches the database.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
             'execute the query
             Dim strSql As String = "SELECT [fldPalletLocationID], " & _
                     "[fldPalletLocationDescription], " & _
                     "[fldPalletLocationActive] " & _
                     "FROM [PalletLocation] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, _
@@ -474,8 +474,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If (aList.Count > 0) Then
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute the query
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -599,8 +599,8 @@ Partial Friend NotInheritable Class clsDbPalletLocation
             If (aList.Count > 0) Then
                 strSql &= " WHERE " & System.String.Join(" AND ", aList.ToArray)
             End If
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute the query
             Using scConnection As New System.Data.SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 		Const THIS_METHOD_NAME As String = "clsDbPalletLocation.GetDataTable"
 		' strOrderBy is appended verbatim, so it must be a valid column list such as
 		' "[fldPalletLocationDescription] DESC".
-		Dim strSQL As String = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Dim strSQL As String = "SELECT [fldPalletLocationID], [fldPalletLocationDescription], [fldPalletLocationActive] FROM [PalletLocation] ORDER BY " & OrderByTerm(strOrderBy)
 
 		Dim dtData As clsDtPalletLocation
 
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 			End If
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the filters
 			' have been added.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnData As New SqlConnection(Connection.PcsConnectionString)
 				cnData.Open()
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
 			End If
 			' Combines LIKE filtering with ordering. The order text follows the WHERE clause and
 			' is used as given.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnData As New SqlConnection(Connection.PcsConnectionString)
 				cnData.Open()

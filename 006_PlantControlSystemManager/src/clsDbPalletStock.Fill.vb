@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			' strOrderBy is appended as given; an empty one leaves the rows unsorted.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Open a connection with the Database
 			Using scDatabaseConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldPalletStockDateTime] = @fldPalletStockDateTime" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Open a connection with the Database
 			Using scDatabaseConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock]" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 				strSQL &= " WHERE " & Join(aWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -568,7 +568,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldPalletStockDateTime] = @fldPalletStockDateTime" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			"[fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], " & _
 			"[fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] " & _
 			"FROM [PalletStock]" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			' Appended after the WHERE clause because SQL requires ORDER BY to come last.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a command which will return the specified records
 			Using sqlcDataCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= strWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Get data in a dataset
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= strWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Get data in a dataset
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 
 		Try
 			'Build SQL Statement
-			strSql = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Get data in a dataset
 			Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 			End If
 
 			'Build SQL Statement
-			strSql &= strWhere & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= strWhere & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Get data in a dataset
 			Using cn As New SqlClient.SqlConnection(Connection.PcsConnectionString)

@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
 
         Try
 
-            Dim strSQL As String = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPalletStockID], [fldPalletStockDateTime], [fldPalletStockProductCode], [fldPalletStockProductDescription], [fldPalletStockQuantity], [fldPalletStockWeight], [fldPalletStockUsedBy], [fldPalletStockBatchNo], [fldPalletStockState], [fldPalletStockCompleted], [fldPalletLocationID], [fldPalletStockBayCode], [fldOperatorCode], [fldPalletStockNote] FROM [PalletStock] ORDER BY " & OrderByTerm(strOrderBy)
             Dim dtProduct As clsDtPalletStock
 
             Using scmdSQLSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
             ' ORDER BY must come after the WHERE clause, so it is appended only once the
             ' conditions are in place. strOrderBy is inserted verbatim, as in the unfiltered
             ' overload.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSQLSelect As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
             End If
 
             ' Appended after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSQLSelect As New SqlClient.SqlCommand(strSQL, scConnection)
 

@@ -616,7 +616,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
         "[fldOperatorCode], " & _
         "[fldPalletStockNote] " & _
         "FROM [PalletStock] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnTx As New SqlConnection(Connection.PcsConnectionString)
         cnTx.Open()

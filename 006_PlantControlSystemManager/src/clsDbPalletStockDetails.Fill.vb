@@ -22,12 +22,12 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             ' names, each with an optional ASC or DESC. "[fldPalletStockDateTime] DESC,
             ' fldTransactionID" passes this check. Any semicolon, quote, parenthesis or hyphen
             ' fails it. A null or empty value is not checked by this test.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The validated sort text goes straight after ORDER BY with no WHERE, so the whole
             ' table is returned in that order.
-            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " & OrderByTerm(strOrderBy)
             Using scPcsConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scPcsConnection.Open()
                 Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scPcsConnection)
@@ -164,10 +164,10 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             ' The ORDER BY check runs after the WHERE text is built but before any connection is
             ' opened, so a rejected clause costs no database round trip. Only column names, each
             ' with an optional ASC or DESC, are allowed.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scPcsConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scPcsConnection.Open()
                 Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scPcsConnection)
@@ -296,10 +296,10 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
             ' The sort text is validated before it is appended and before the connection opens.
             ' The same column-list rule applies as in the other sorting overloads.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scPcsConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scPcsConnection.Open()
                 Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scPcsConnection)
@@ -400,12 +400,12 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
         Try
             ' The sort text is validated before any SQL or connection exists, so a rejected clause
             ' never reaches the server.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The key filter is built with fixed placeholders, and only the validated sort text is
             ' concatenated.
-            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " & OrderByTerm(strOrderBy)
             Using scPcsConnection = New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scPcsConnection.Open()
                 Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scPcsConnection)
@@ -500,11 +500,11 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
         Try
             ' The sort text is validated before the command is created on the caller's connection.
             ' On rejection the connection is left untouched.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' This returns the whole table, sorted, on the caller's connection.
-            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " & OrderByTerm(strOrderBy)
             ' The caller's connection is used as is. Fill opens it only if it is closed and
             ' restores it afterwards, and disposing the command does not close it.
             Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scConnection)
@@ -625,10 +625,10 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
             ' The ORDER BY text is checked after the WHERE conditions and before the command runs
             ' on the caller's connection.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The caller owns scConnection, so there is no Using block for it here. Only the
             ' command and adapter are released.
@@ -759,10 +759,10 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             If (strWhere.Count > 0) Then strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
             ' The ORDER BY text is validated with the same column-list pattern before it is
             ' concatenated.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The caller owns scConnection. A closed connection is opened for the fill and closed
             ' again, and an open one stays open.
@@ -862,12 +862,12 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
         Try
             ' The sort text is validated before the key query is built. Only column names,
             ' each with an optional ASC or DESC, pass.
-            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+            If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
                 Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Only the validated ORDER BY text is concatenated. The three key values travel as
             ' parameters.
-            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " & OrderByTerm(strOrderBy)
             ' The command runs on the caller's connection. It is not opened or closed explicitly,
             ' so the adapter's open-and-restore behaviour applies.
             Using cmdPcsCommand = New SqlClient.SqlCommand(strSQL, scConnection)

@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             End If
             ' strOrderBy is appended exactly as given, so it must be a valid ORDER BY list such as
             ' "[fldPalletStockDateTime] DESC".
-            strCommand &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection)
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             Dim strCommand As String
 
             ' Build the SQL command string and add filter parameters
-            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] WHERE [fldPalletStockID] = @fldPalletStockID AND [fldTransactionID] = @fldTransactionID AND [fldPalletStockDateTime] = @fldPalletStockDateTime ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection)
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             Dim strCommand As String
 
             ' Build the SQL command string and add filter parameters
-            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [fldPalletStockID], [fldTransactionID], [fldPalletStockDetailsCartonSold], [fldPalletStockDateTime] FROM [PalletStockDetails] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)
@@ -814,7 +814,7 @@ Partial Friend NotInheritable Class clsDbPalletStockDetails
             End If
             ' ORDER BY has to follow the WHERE clause in SQL, so it is appended only after the
             ' filters.
-            strCommand &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open SqlCommand and SqlDataAdapter to fill the DataSet
             Using scCommand As New SqlCommand(strCommand, scConnection, stTransaction)

@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbPayments
             Next
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
             ' strOrderBy is appended to the SQL text as is, not as a parameter.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dtPayments As clsDtPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dsPayments As clsDsPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbPayments
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbPayments
                 End If
             Next
             If aspParamList.Count > 0 Then strSQL &= " WHERE " & Join(aspParamList.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbPayments
         Dim dsPayments As clsDsPayments
 
         Try
-            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			Dim strSelect As String
 
 			' Build select string
-			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			If liWhereClauses.Count > 0 Then strSelect &= " WHERE " & Join(liWhereClauses.ToArray(), " AND ")
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the filters
 			' have been added.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			If liWhereClauses.Count > 0 Then strSelect &= " WHERE " & Join(liWhereClauses.ToArray(), " AND ")
 			' The sort list is appended after the WHERE clause for the same reason, and it is
 			' inserted into the SQL text without change.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			Dim strSelect As String
 
 			' Build select string
-			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			Dim strSelect As String
 
 			' Build select string
-			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			Next
 			' If we have any parameters, add them to the fully qualified SELECT string
 			If liWhereClauses.Count > 0 Then strSelect &= " WHERE " & Join(liWhereClauses.ToArray(), " AND ")
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Wrap the select string in a Using block so the Command object will be disposed after use
 			Using scCommand As SqlCommand = New SqlCommand(strSelect, scConnection)

@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection)
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbPayments
             'Prepares the SelectCommand
             Dim strSQL As String =
                 "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] WHERE [fldPaymentID] = @fldPaymentID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSQL, scConnection)
                 cmSql.CommandTimeout = 30
@@ -682,7 +682,7 @@ Partial Friend NotInheritable Class clsDbPayments
             'Prepares the SelectCommand
             Dim strSQL As String =
                 "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSql.CommandTimeout = 30
@@ -810,7 +810,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -957,7 +957,7 @@ Partial Friend NotInheritable Class clsDbPayments
             End If
 
             'Builds the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Prepares the SqlCommand
             Using cmSql As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			' "[fldPaymentDescription] DESC, fldPaymentID". Quotes, semicolons, dashes and
 			' parentheses are rejected. An empty string fails the match, and Nothing makes IsMatch
 			' throw; both end up wrapped in an ApplicationException.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			Dim strSql As String = "SELECT [fldPaymentID], [fldPaymentDescription], [fldPaymentActive], [fldPaymentProcess] FROM [Payments] ORDER BY " & strOrderBy
@@ -494,7 +494,7 @@ Partial Friend NotInheritable Class clsDbPayments
 			End If
 			' The order text is validated before any connection is opened, so invalid input fails
 			' without database work.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			strSql &= " ORDER BY " & strOrderBy

@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 				"[AdvertDisplayCount], " & _
 				"[AdvertFileName], " & _
 				"[AdvertEnabled]" & _
-				" FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" FROM [PosAdvert] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' When the connection has a pending transaction, the command must be given it or
 			' execution throws. Pass Nothing when there is none. Fill opens and closes a closed
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 			If alstWhere.Count > 0 Then strSql &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 
 			' ORDER BY must follow WHERE, so it is appended only after the conditions are joined.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 			If alstWhere.Count > 0 Then strSql &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 30
@@ -504,7 +504,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 				"[AdvertDisplayCount], " & _
 				"[AdvertFileName], " & _
 				"[AdvertEnabled]" & _
-				" FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" FROM [PosAdvert] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 			If alstWhere.Count > 0 Then strSql &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 			If alstWhere.Count > 0 Then strSql &= " WHERE " & Join(alstWhere.ToArray, " AND ")
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnConnection.Open()

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 
 			' strOrderBy is appended as it stands after ORDER BY, so it must be a complete sort
 			' list such as "[AdvertFileName] DESC".
-			strSQL = "SELECT " & "[AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled]" & " FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT " & "[AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled]" & " FROM [PosAdvert] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 			End If
 
 			' Appended after the WHERE clause so that ORDER BY stays last, as SQL requires.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 				strSQL &= " WHERE " & String.Join(" AND ", strParts.ToArray)
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
 			strSQL = "SELECT [AdvertGuid], [AdvertLength], [AdvertFrequency], [AdvertDisplayCount], [AdvertFileName], [AdvertEnabled] FROM [PosAdvert]" & _
 					" WHERE " & _
 						"[AdvertGuid] = @AdvertGuid" & _
-					" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString), _
 					scCommand As New SqlCommand(strSQL, scConnection), _

@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
                                         ", [AdvertDisplayCount]" & _
                                         ", [AdvertFileName]" & _
                                         ", [AdvertEnabled]" & _
-                                     " FROM [PosAdvert] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                     " FROM [PosAdvert] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -747,7 +747,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             End If
 
             ' Add Order By
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -927,7 +927,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
             End If
 
             ' Add Order By
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -1055,7 +1055,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
                                         ", [AdvertFileName]" & _
                                         ", [AdvertEnabled]" & _
                                      " FROM [PosAdvert]" & _
-                                     " WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                     " WHERE [AdvertGuid] = @AdvertGuid ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection object
             Using cnTemp As New SqlClient.SqlConnection(Connection.PcsConnectionString)

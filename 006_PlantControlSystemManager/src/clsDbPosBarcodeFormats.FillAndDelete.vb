@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-              " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize connection.
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Initialize command.
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' reported before a bad sort expression, and both are raised before anything reaches
             ' the server. strOrderBy is spliced into the SQL text as written, because column names
             ' cannot be passed as SQL parameters.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Initialize command.
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Initialize command.
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-              " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Initialize command.
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                     "[PrefixMatch], " & _
                     "[DataFormat] " & _
                "FROM [PosBarcodeFormats]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize command.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             ' Initialize command.
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             ' Validate sort expression.
             CheckPosBarcodeFormatsOrderBy(strOrderBy)
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize command.
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -997,7 +997,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
         Next
         ' The expression must also be a comma-separated list of column names, each optionally
         ' followed by ASC or DESC, so no further word can follow a name.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
     End Sub

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
       ' strOrderBy is inserted verbatim after ORDER BY and must be a valid column list such as
       ' "[DataFormat], [ID]". A malformed value fails at the server and arrives wrapped in the
       ' ApplicationException below.
-      Dim strSQL As String = "SELECT [ID], [PrefixMatch], [DataFormat] FROM [PosBarcodeFormats] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [ID], [PrefixMatch], [DataFormat] FROM [PosBarcodeFormats] ORDER BY " & OrderByTerm(strOrderBy)
       ' If the connection has a pending local transaction, stTransaction must be that transaction,
       ' because SqlClient refuses to run a command on such a connection without it. If the
       ' connection is closed, the adapter's Fill opens it and closes it again afterwards.
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
       ' ORDER BY has to follow the WHERE clause, so it is appended last. strOrderBy goes into the
       ' SQL text exactly as given, so it must already be valid ORDER BY syntax such as "[ID]
       ' DESC"; column names cannot be passed as parameters.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
       Next
 
       If asCondition.Count > 0 Then strSQL &= " WHERE " & Join(asCondition.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
     Try
 
       '--Build the SQL SELECT statement.
-      Dim strSQL As String = "SELECT [ID], [PrefixMatch], [DataFormat] FROM [PosBarcodeFormats] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [ID], [PrefixMatch], [DataFormat] FROM [PosBarcodeFormats] ORDER BY " & OrderByTerm(strOrderBy)
 
       '--Use default constructor since transaction not required.
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
       Next
 
       If asCondition.Count > 0 Then strSQL &= " WHERE " & Join(asCondition.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       '--Use default constructor since transaction not required.
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
       Next
 
       If asCondition.Count > 0 Then strSQL &= " WHERE " & Join(asCondition.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       '--Use default constructor since transaction not required.
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)

@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             strSql = _
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 
             ' ORDER BY must follow WHERE, so it is appended only after the filter text is
             ' complete.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause, because SQL requires ORDER BY to come last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
             strSql = _
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' Must come after the WHERE clause. The sort text is inserted verbatim.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the instance of the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
                 "SELECT [ID], [PrefixMatch], [DataFormat] " & _
                 "FROM [PosBarcodeFormats] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'define the SqlCommand object
             Using scmSelect As New SqlClient.SqlCommand(strSql, scConnection)

@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 					"[PrefixMatch], " & _
 					"[DataFormat] " & _
 				"FROM [PosBarcodeFormats] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			If (lstSqlFields.Count > 0) Then strSqlCommand &= " WHERE " & Join(lstSqlFields.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built.
-			strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			If (lstSqlFields.Count > 0) Then strSqlCommand &= " WHERE " & Join(lstSqlFields.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so this append has to stay after the filter
 			' is built.
-			strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -728,7 +728,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 					"[DataFormat] " & _
 				"FROM [PosBarcodeFormats] " & _
 				"WHERE [ID] = @ID " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()

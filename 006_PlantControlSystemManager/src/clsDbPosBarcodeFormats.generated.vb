@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			' semicolon, quote, hyphen or parenthesis. Either way the check throws before a
 			' connection is opened. A null strOrderBy makes Regex.IsMatch throw, and that
 			' error is wrapped below as well.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			Dim strSql As String = "SELECT [ID], [PrefixMatch], [DataFormat] " &
 				"FROM [PosBarcodeFormats] ORDER BY " & strOrderBy
 
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 			If aryWhere.Count > 0 Then strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
 			' Checked after the WHERE clause is built but still before any connection opens,
 			' with the same pattern rule as the sort-only overload.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSql &= " ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 				End If
 			Next
 			If aryWhere.Count > 0 Then strSql &= " WHERE " & Join(aryWhere.ToArray, " AND ")
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			strSql &= " ORDER BY " & strOrderBy
 
 			Using adoConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 	Friend Shared Function GetDataSetSort(strOrderBy As String, intID As Integer) As clsDsPosBarcodeFormats
 		' The ORDER BY applies only within the rows matching intID.
 		Try
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+			If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			Dim strSql As String = "SELECT [ID], [PrefixMatch], [DataFormat] " &
 				"FROM [PosBarcodeFormats] WHERE [ID] = @ID ORDER BY " & strOrderBy
 

@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             'Add the sort order to query:
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             'Add the sort order to query:
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         Try
 
             'Build query:
-            Dim strQuery As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strQuery As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             Dim strQuery As String
             ' The ORDER BY follows the table name directly because this overload has no WHERE
             ' clause.
-            strQuery = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strQuery, scConnection)
                 scCommand.CommandTimeout = 30
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             'Add sort order to query:
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strQuery, scConnection)
                 scCommand.CommandTimeout = 30
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             'Add sort order to query:
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strQuery, scConnection)
                 scCommand.CommandTimeout = 30
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         Try
 
             'Build query:
-            Dim strQuery As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strQuery As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strQuery, scConnection)
                 scCommand.CommandTimeout = 30
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
             'Build query:
             Dim strQuery As String
-            strQuery = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strQuery, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

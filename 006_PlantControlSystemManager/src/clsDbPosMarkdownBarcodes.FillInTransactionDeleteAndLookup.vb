@@ -33,7 +33,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
       End If
 
       'Add ORDER BY FieldNames & Aliases (if any)
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Fill DataSet
       Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
       End If
 
       'Add ORDER BY FieldNames & Aliases (if any)
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Fill DataSet
       Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)

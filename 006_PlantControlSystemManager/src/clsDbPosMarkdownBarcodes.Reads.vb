@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
             ' strOrderBy is added as SQL text, not as a parameter, so it must be a complete sort
             ' list such as "[Barcode], [Amount] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Amount], " & _
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             If saColumns.Count > 0 Then
                 strSql &= " WHERE " & Join(saColumns.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             If saColumns.Count > 0 Then
                 strSql &= " WHERE " & Join(saColumns.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
                     "[Enabled] " & _
                 "FROM [PosMarkdownBarcodes] " & _
                 "WHERE [ID] = @ID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                 modGlobals.Connection.PcsConnectionString)

@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         Try
             ' strOrderBy is inserted as raw SQL after the ID condition and must be a valid
             ' ORDER BY list.
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' Add order by clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up command object
             Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -930,7 +930,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list such as
             ' "[ID]".
-            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
 
             ' strOrderBy goes into the SQL text as given, so it must be valid ORDER BY text such
             ' as "[Barcode] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Add our WHERE clause.
             ' Select the rows specified, and return them in a dataset:
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' Declare our SQL query string:
             Dim strSql As String = _
                 "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes]" & _
-                " WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Add our WHERE clause.
             ' Select the rows specified, and return them in a dataset:
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             ' Declare our SQL query string:
             Dim strSql As String = _
                 "SELECT [ID], [Barcode], [Amount], [Enabled] FROM [PosMarkdownBarcodes]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Select the rows specified, and return them in a dataset:
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
             End If
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Select the rows specified, and return them in a dataset:
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     Try
       ' The order text is inserted verbatim and must be a valid ORDER BY list, e.g.
       ' "[POSMarkdownName] DESC".
-      Dim strSQL As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection)
         cmdToExecute.CommandTimeout = 30
         cmdToExecute.Parameters.AddWithValue("@POSMarkdownID", intPOSMarkdownID)
@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, _
     ByVal stTransaction As SqlClient.SqlTransaction)
     Try
-      Dim strSQL As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] FROM [PosMarkdowns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] FROM [PosMarkdowns] ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdToExecute.CommandTimeout = 30
         Using sdaDataAdapter As New SqlClient.SqlDataAdapter(cmdToExecute)
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         lstComponents.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
       Next
       If lstComponents.Count > 0 Then strSQL &= " WHERE " & Join(lstComponents.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdToExecute.CommandTimeout = 30
         cmdToExecute.Parameters.AddRange(aspParams)
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         End If
       Next
       If lstComponents.Count > 0 Then strSQL &= " WHERE " & Join(lstComponents.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmdToExecute.CommandTimeout = 30
         cmdToExecute.Parameters.AddRange(aspParams)

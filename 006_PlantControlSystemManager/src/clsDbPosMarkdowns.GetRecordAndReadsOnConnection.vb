@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
             Dim strSQL As String
 
             strSQL = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled]" & " " & _
-                    "FROM [PosMarkdowns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [PosMarkdowns] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 '## Set Timeout
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 
             ' ORDER BY is appended only after the WHERE clause, because SQL requires that order.
             ' With no parameters, the result is all rows sorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 '## Set Timeout
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
                 strSQL &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 '## Set Timeout
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
             Dim strSQL As String
 
             strSQL = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled]" & " " & _
-                    "FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 '## Set Timeout

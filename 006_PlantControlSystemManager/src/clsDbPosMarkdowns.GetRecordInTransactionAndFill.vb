@@ -699,12 +699,12 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
     ' ASC or DESC, so "[POSMarkdownName] DESC, POSMarkdownID" passes while semicolons, quotes,
     ' dashes, parentheses and further words throw. An empty string matches the pattern, and
     ' Nothing skips the check entirely; both leave the rows unsorted.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
     End If
     ' The text is returned exactly as given, with nothing quoted or rewritten, so it must already
     ' name real PosMarkdowns columns or the server rejects the query.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
 End Class

@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 			End If
 			' ORDER BY must follow the WHERE clause, so it is appended only after all filters are
 			' in place.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Execute the query
 			'
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 			If asParamClauses.Count > 0 Then
 				strSQL &= " WHERE " & Join(asParamClauses.ToArray(), " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Execute the query
 			'
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 			 = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] " _
 			 & "FROM [PosMarkdowns] " _
 			 & "WHERE [POSMarkdownID] = @POSMarkdownID " _
-			 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			'
 			' Execute the query
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 		Dim strSQL As String _
 		 = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] " _
 		 & "FROM [PosMarkdowns] " _
-		 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		 & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			'
 			' Execute the query
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 			If asParamClauses.Count > 0 Then
 				strSQL &= " WHERE " & Join(asParamClauses.ToArray(), " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Execute the query
 			'
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 			If asParamClauses.Count > 0 Then
 				strSQL &= " WHERE " & Join(asParamClauses.ToArray(), " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			'
 			' Execute the query
 			'
@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 		 = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] " _
 		 & "FROM [PosMarkdowns] " _
 		 & "WHERE [POSMarkdownID] = @POSMarkdownID " _
-		 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		 & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			'
 			' Execute the query

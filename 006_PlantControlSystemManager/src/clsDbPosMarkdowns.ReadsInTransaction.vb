@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
             End If
         Next
         ' Each comma-separated item must be one column name, optionally followed by ASC or DESC.
-        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
         ' The checked text is returned unchanged, with no quoting or reformatting, and is

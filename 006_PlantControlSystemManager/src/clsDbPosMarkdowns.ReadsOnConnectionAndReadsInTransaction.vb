@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 
             'Create the command used to retrieve a dataset from the database
             Dim strSQL = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] " & _
-              "FROM [PosMarkdowns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "FROM [PosMarkdowns] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
 
                 'Setup the command
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
             If strParamsSQL.Count > 0 Then strSQL += " WHERE " & Join(strParamsSQL.ToArray, " AND ")
 
             'Add the sort order
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the command
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
             If strParamsSQL.Count > 0 Then strSQL += " WHERE " & Join(strParamsSQL.ToArray, " AND ")
 
             'Add the sort order
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the command
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
 
             'Create the command used to retrieve a dataset from the database
             Dim strSQL = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], [POSMarkdownEnabled] " & _
-              "FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "FROM [PosMarkdowns] WHERE [POSMarkdownID] = @POSMarkdownID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the command
             Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
       Dim strSql As String = "SELECT [POSMarkdownID], [POSMarkdownName], [POSMarkdownType], [POSMarkdownAmount], " &
         "[POSMarkdownEnabled] " &
         "FROM [PosMarkdowns] " &
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()

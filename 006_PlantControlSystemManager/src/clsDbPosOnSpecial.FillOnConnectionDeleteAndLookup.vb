@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
             ' strOrderBy is appended as SQL text as given. It must be a valid ORDER BY list such
             ' as "[DateStart] DESC, [ID]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 ' Thirty seconds, the same as the SqlCommand default, stated here explicitly.
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] FROM [PosOnSpecial] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] FROM [PosOnSpecial] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 strSQL &= " WHERE " & Join(liWheres.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 strSQL &= " WHERE " & Join(liWheres.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

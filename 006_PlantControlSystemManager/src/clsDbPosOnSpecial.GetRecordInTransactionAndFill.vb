@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 			' ApplicationException, with the original kept as InnerException.
 			CheckOrderBy(strOrderBy)
 			strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax]" & _
-						", [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						", [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
 			' are joined.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 				strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 		Try
 			CheckOrderBy(strOrderBy)
 			strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax]" & _
-						", [Enabled], [IsDeleted] FROM [PosOnSpecial] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						", [Enabled], [IsDeleted] FROM [PosOnSpecial] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open()
@@ -602,7 +602,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 		Try
 			CheckOrderBy(strOrderBy)
 			strSQL = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax]" & _
-						", [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+						", [Enabled], [IsDeleted] FROM [PosOnSpecial] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 
@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 				strSQL &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				    

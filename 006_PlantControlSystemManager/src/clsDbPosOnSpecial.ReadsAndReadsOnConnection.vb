@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 "FROM [PosOnSpecial] " & _
                 "WHERE " & _
                     "[ID] = @ID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -624,7 +624,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             Dim cmdCommand As New SqlCommand( _
                 "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted] " & _
                 "FROM [PosOnSpecial] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), _
+                "ORDER BY " & OrderByTerm(strOrderBy), _
                 scConnection)
             cmdCommand.CommandTimeout = 30
             Using cmdCommand
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             End If          ' If lstSelect.Count > 0 Then
             ' ORDER BY must come after the optional WHERE clause. It is appended even when no
             ' filters were given; an empty strOrderBy leaves the rows unsorted.
-            strFrom &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strFrom &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strFrom, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
                 strFrom &= " WHERE " & _
                     Join(lstSelect.ToArray(), " AND ")
             End If          ' If lstSelect.Count > 0 Then
-            strFrom &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strFrom &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strFrom, scConnection)
                 cmdCommand.CommandTimeout = 30

@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
         Try
             Dim strSelectStatement As String = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted]" & _
                                                " FROM [PosOnSpecial]" & _
-                                               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                               " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 Using adData As New SqlDataAdapter(cmSelect)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             If aliConditions.Count > 0 Then strSelectStatement &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
             ' are built. strOrderBy is inserted as given.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 ' Each parameter object may belong to only one command, so callers pass new
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             If aliConditions.Count > 0 Then strSelectStatement &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' Appended after the WHERE clause as SQL requires. strOrderBy must be a valid ORDER BY
             ' list.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 cmSelect.Parameters.AddRange(aspParams)
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             Dim strSelectStatement As String = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted]" & _
                                                " FROM [PosOnSpecial]" & _
                                                " WHERE [ID] = @ID" & _
-                                               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                               " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 cmSelect.Parameters.AddWithValue("@ID", intID)
@@ -423,7 +423,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
         Try
             Dim strSelectStatement As String = "SELECT [ID], [ProductCode], [DateStart], [DateEnd], [PriceIncTax], [Enabled], [IsDeleted]" & _
                                                " FROM [PosOnSpecial]" & _
-                                               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                               " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 Using adData As New SqlDataAdapter(cmSelect)
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             Next
             If aliConditions.Count > 0 Then strSelectStatement &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' The ORDER BY must come after the WHERE clause.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 cmSelect.Parameters.AddRange(aspParams)
@@ -601,7 +601,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
             Next
             If aliConditions.Count > 0 Then strSelectStatement &= " WHERE " & Join(aliConditions.ToArray, " AND ")
             ' Appended last, after any WHERE clause. strOrderBy must be a valid ORDER BY list.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
                 cmSelect.Parameters.AddRange(aspParams)

@@ -64,8 +64,8 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
                 Else listFilters.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
             Next
             If listFilters.Count > 0 Then strSql &= " WHERE " & Join(listFilters.ToArray, " AND ")
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 30
                 cmdToExecute.Parameters.AddRange(aspParams)

@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 		' \w covers letters, digits and underscore. So "[TransactionTimestamp] DESC,
 		' TransactionSaleID" passes, while text holding a quote, semicolon, dash or parenthesis
 		' fails. The + rejects an empty string, and \s also lets tabs and line breaks through.
-		Return strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+		Return strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, SortListPattern)
 	End Function
 
 End Class

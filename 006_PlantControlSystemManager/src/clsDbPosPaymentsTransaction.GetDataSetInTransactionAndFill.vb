@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
 			' strOrderBy is appended exactly as given and must be a valid ORDER BY list, such as
 			' "[TransactionTimestamp] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 				End If
 			Next
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 		' Loads every row in the caller's order, on a connection of its own.
 		Try
 			Dim strSQL As String
-            strSQL = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scnConnection As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scnConnection.Open()
 				Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scnConnection)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
 				lstCriteria.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
 			Next
 			If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scnConnection As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scnConnection.Open()
 				Using scmdCommand As New System.Data.SqlClient.SqlCommand(strSQL, scnConnection)

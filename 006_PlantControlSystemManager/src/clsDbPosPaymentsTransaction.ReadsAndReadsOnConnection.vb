@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             strSql = "" & _
              "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded]" & _
              " FROM [PosPaymentsTransaction]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the command
             Using scCmd As New SqlClient.SqlCommand(strSql, scConnection)
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ' Append WHERE Clause
             If ascWhere.Count > 0 Then strSql &= " WHERE " & Join(ascWhere.ToArray, " AND ")
             ' Add the order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the command
             Using scCmd As New SqlClient.SqlCommand(strSql, scConnection)
@@ -764,7 +764,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ' Append WHERE Clause
             If ascWhere.Count > 0 Then strSql &= " WHERE " & Join(ascWhere.ToArray, " AND ")
             ' Append the order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the command
             Using scCmd As New SqlClient.SqlCommand(strSql, scConnection)

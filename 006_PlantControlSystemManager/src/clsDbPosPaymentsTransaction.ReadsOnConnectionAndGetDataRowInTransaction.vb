@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             ' such as "[TransactionTimestamp] DESC".
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
                                       " WHERE [TransactionGuid] = @TransactionGuid" & _
-                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                      " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         ' Reads the whole table sorted. strOrderBy follows the same rule as in GetDataTableSort.
         Try
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
-                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                      " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             End If
 
             ' Add sort order
-            strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
             End If
 
             ' Add sort order
-            strSQLCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Try
             Dim strSQLCmd As String = "SELECT [TransactionGuid], [TransactionSaleID], [TransactionPaymentID], [TransactionAmount], [TransactionAmount2], [TransactonReceipt], [TransactionRef], [TransactionAuthNo], [TransactionTimestamp], [TransactionReversed], [TransactionReversal], [TransactionReversalOf], [TransactionAmountRounded] FROM [PosPaymentsTransaction]" & _
                                       " WHERE [TransactionGuid] = @TransactionGuid" & _
-                                      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                      " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSQLCmd, scConnection)
 

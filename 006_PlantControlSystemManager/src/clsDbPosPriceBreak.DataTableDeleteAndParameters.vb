@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
         strSql &= " WHERE " & Join(astrFilters.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Set up DB objects
       Using cmdCommand As New SqlCommand(strSql, scConnection, stTransaction)

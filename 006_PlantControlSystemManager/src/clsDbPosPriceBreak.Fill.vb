@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			' strOrderBy is placed after ORDER BY exactly as given. It must be a column list in
 			' SQL syntax, e.g. "[Name], [StartDate] DESC", or the server rejects the query and the
 			' ApplicationException below is raised. An empty value leaves the rows unsorted.
-			sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				' This method opens and owns this connection. The Using block closes it even when
 				' Fill throws, so no connection is left open.
@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		Try
 			' The ORDER BY follows the key filter, and strOrderBy has the same rules as in
 			' FillLikeSort.
-			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(sSQL, scConnection)
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		' connection and the default select command, and sorted alphabetically 
 		' as specified in the Order By clause.
 		Try
-			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection)
 				scCommand.CommandTimeout = 30
 				Using daAdapter As New SqlDataAdapter(scCommand)
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				arrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
 			Next
 			If arrWhere.Count > 0 Then sSQL &= " WHERE " & Join(arrWhere.ToArray, " AND ")
-			sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddRange(aspParams)
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				End If
 			Next
 			If arrWhere.Count > 0 Then sSQL &= " WHERE " & Join(arrWhere.ToArray, " AND ")
-			sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddRange(aspParams)
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		' the supplied connection and default select command, and sorted alphabetically
 		' as specified by Order By clause.
 		Try
-			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] WHERE [PriceBreakID] = @PriceBreakID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddWithValue("@PriceBreakID", guidPriceBreakID)
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		' transaction object and the default select command, and sorted alphabetically 
 		' as specified in the Order By clause.
 		Try
-			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim sSQL As String = "SELECT [PriceBreakID], [Name], [CategoryID], [TypeID], [LocationID], [Grade], [Package], [ShelfSize], [StartDate], [EndDate], [AvailableDays], [Active] FROM [PosPriceBreak] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
 				Using daAdapter As New SqlDataAdapter(scCommand)
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				arrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & aspParam.ParameterName)
 			Next
 			If arrWhere.Count > 0 Then sSQL &= " WHERE " & Join(arrWhere.ToArray, " AND ")
-			sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(sSQL, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
 				scCommand.Parameters.AddRange(aspParams)

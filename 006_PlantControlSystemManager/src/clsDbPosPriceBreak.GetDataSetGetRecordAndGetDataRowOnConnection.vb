@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
       ' strOrderBy is raw SQL text, so only column names, each with an optional ASC or DESC,
       ' pass. "[Name], StartDate DESC" is accepted; "Name;" or "LEN(Name)" is rejected. Empty
       ' text fails the check, and Nothing makes IsMatch throw, which the catch also wraps.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
       End If
 
       ' Same sort-text check as in GetDataSetSort.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 
       ' strSelect already holds strOrderBy, but this check runs before any command is built, so
       ' rejected text never reaches the server.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       End If
 

@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
 		' is allowed. "[StartDate] DESC, [Name]" passes, while any quote, semicolon, parenthesis,
 		' hyphen or further word throws. Nothing skips the check entirely.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 		End If
 
@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			  "[AvailableDays], " & _
 			  "[Active] " & _
 			  "FROM [PosPriceBreak] " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
 			' are in place.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				strSQL = strSQL & " WHERE " & Join(lstrConditions.ToArray, " AND ")
 			End If
 
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 		  "[Active] " & _
 		  "FROM [PosPriceBreak] " & _
 		  "WHERE [PriceBreakID] = @PriceBreakID " & _
-		  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -550,7 +550,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			  "[AvailableDays], " & _
 			  "[Active] " & _
 			  "FROM [PosPriceBreak] " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				strSQL = strSQL & " WHERE " & Join(lstrConditions.ToArray, " AND ")
 			End If
 
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -819,7 +819,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 				strSQL = strSQL & " WHERE " & Join(lstrConditions.ToArray, " AND ")
 			End If
 
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -924,7 +924,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
 			  "[Active] " & _
 			  "FROM [PosPriceBreak] " & _
 			  "WHERE [PriceBreakID] = @PriceBreakID " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 

@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			' ORDER BY has to follow the WHERE clause, so it is appended last. strOrderBy is
 			' inserted as text, so it must be a valid ORDER BY list such as "[BreakQuantity]
 			' DESC".
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
 
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 				
 			' The same ORDER BY rules apply: it must come after WHERE, and strOrderBy is inserted
 			' as text.
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
 
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
 			' The sort only orders the rows that match this id. strOrderBy follows the same rules
 			' as in the filtered overloads.
-			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & OrderByTerm(strOrderBy)
 
 			using scConnection as New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				scConnection.Open
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity]"
 			' Without a filter, ORDER BY follows the FROM clause directly. strOrderBy must be a
 			' valid ORDER BY list.
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			if colstrWhere.Count > 0 then strSqlSelectCommand &= " WHERE " & Join(colstrWhere.ToArray, " AND ")
 				
 			' ORDER BY must follow the WHERE clause built above.
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			if colstrWhere.Count > 0 then strSqlSelectCommand &= " WHERE " & Join(colstrWhere.ToArray, " AND ")
 				
 			' ORDER BY must follow the WHERE clause built above. strOrderBy is inserted as text.
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
 				scmdCommand.Parameters.AddRange(aspParams)
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			Dim strSqlSelectCommand as String
 
 			' The sort only orders the rows that match this id.
-			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & OrderByTerm(strOrderBy)
 
 			using scmdCommand as New SqlCommand(strSqlSelectCommand, scConnection)
 				scmdCommand.CommandTimeout = 30
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 
 			strSqlSelectCommand = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity]"
 			' ORDER BY follows the FROM clause directly. strOrderBy must be a valid ORDER BY list.
-			strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' The command must be enlisted in the caller's pending transaction, or SqlClient
 			' rejects it.

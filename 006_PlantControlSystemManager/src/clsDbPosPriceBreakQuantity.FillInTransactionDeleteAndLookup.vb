@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			If aslstWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
 			If aslstWhere.Count > 0 Then
 				strSql &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scmdCommand As New SqlCommand(strSql, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30

@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             ' strOrderBy is appended as written. It must be a valid ORDER BY list in bracketed
             ' column names, for example "[BreakQuantity] DESC". An empty string leaves the rows
             ' unsorted.
-            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, cnConnection)
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions are built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, cnConnection)
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             If aastrParams.Count > 0 Then
                 strSql &= " WHERE " & Join(aastrParams.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, cnConnection)
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal guidPriceBreakQuantityID As Guid) As clsDsPosPriceBreakQuantity
         Try
-            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSql, cnConnection)

@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
         Try
             'Create command
             Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] " & _
-                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' ORDER BY has to follow WHERE, so it is appended only after the filter text is
             ' complete.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' The sort is appended after the WHERE clause and is placed into the SQL text
             ' exactly as given.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] " & _
                    "FROM [PosPriceBreakQuantity] " & _
                    "WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID " & _
-                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
         ' list.
         Try
             'Create command
-            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active] FROM [PosPriceBreakQuantity] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             If (lst.Count > 0) Then
                 strSql &= " WHERE " & Join(lst.ToArray, " AND ")
             End If
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
             End If
             ' The sort must follow the WHERE clause, so it is appended only after the filter
             ' is complete.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Allocate command object
             Using scCmd As New SqlCommand(strSql, scConnection)

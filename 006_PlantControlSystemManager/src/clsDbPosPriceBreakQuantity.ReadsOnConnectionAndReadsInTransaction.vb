@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
         "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active]" & _
         " FROM [PosPriceBreakQuantity]" & _
         " WHERE [PriceBreakQuantityID] = @PriceBreakQuantityID" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New Data.SqlClient.SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 30
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
       Dim strSql As String = _
         "SELECT [PriceBreakQuantityID], [PriceBreakID], [BreakQuantity], [PriceEachIncGst], [Active]" & _
         " FROM [PosPriceBreakQuantity]" & _
-        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is added only after the filters are built.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 30

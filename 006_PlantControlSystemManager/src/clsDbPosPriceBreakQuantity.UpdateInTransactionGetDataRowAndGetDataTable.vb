@@ -8,10 +8,10 @@ Partial Friend NotInheritable Class clsDbPosPriceBreakQuantity
   ''' result is returned as given.
   ''' </summary>
   Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
   'UPDATE Methods______________________________________________________________________________________

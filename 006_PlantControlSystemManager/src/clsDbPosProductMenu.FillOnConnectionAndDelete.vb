@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                                       "[ProductMenuFontColor], " & _
                                       "[ProductMenuFontOutlineColor], " & _
                                       "[ProductMenuOutlineSize] " & _
-                                      "FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                      "FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 30
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                                       "[ProductMenuFontColor], " & _
                                       "[ProductMenuFontOutlineColor], " & _
                                       "[ProductMenuOutlineSize] " & _
-                                      "FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                      "FROM [PosProductMenu] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             If strWhere.Count > 0 Then strSelect &= " WHERE " & Join(strWhere.ToArray(), " AND ")
 
             ' Append order-by clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Fill dataset
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)

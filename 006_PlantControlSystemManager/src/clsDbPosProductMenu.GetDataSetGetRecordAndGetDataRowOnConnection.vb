@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' Add the parameters.
             If astrParams.Count > 0 Then strSql &= " WHERE " & Join(astrParams.ToArray, " AND ")
             ' Add the sorting.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Connect to the database.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' Add the parameters.
             If astrParams.Count > 0 Then strSql &= " WHERE " & Join(astrParams.ToArray, " AND ")
             ' Add the sorting.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Connect to the database.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
                   " [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" & _
                   " FROM [PosProductMenu]" & _
                   " WHERE [ProductMenuGuid] = @ProductMenuGuid" & _
-                  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  " ORDER BY " & OrderByTerm(strOrderBy)
             ' Connect to the database.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()

@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' column names cannot be bound as parameters. ValidateOrderBy is the only check on it.
             ' "ProductMenuPage, ProductMenuYPos DESC" gives "... ORDER BY ProductMenuPage,
             ' ProductMenuYPos DESC".
-            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery + " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' This is validated after the WHERE clause so that ORDER BY ends the statement; a bad
             ' clause still throws before the command is created.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery + " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             Dim strQuery As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" +
                     " FROM [PosProductMenu]" +
                     " WHERE [ProductMenuGuid] = @ProductMenuGuid" +
-                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ValidateOrderBy(strOrderBy)
             Dim strQuery As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize]" +
                     " FROM [PosProductMenu]" +
-                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -753,7 +753,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' This comes after WHERE so that ORDER BY closes the statement.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery + " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 
@@ -924,7 +924,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' This runs after the criteria loop, so a bad '@' name is reported before a bad sort
             ' clause.
             ValidateOrderBy(strOrderBy)
-            strQuery = strQuery + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = strQuery + " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Open the database and retrieve the data. 
             ' NOTE: When using the SqlDataAdapter, you don't need to explicitly open the connection. 

@@ -280,13 +280,13 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             ' names, each with an optional ASC or DESC. "[ProductMenuPage], [ProductMenuYPos]
             ' DESC" passes, while any quote, semicolon, dash or parenthesis throws here
             ' before any SQL is built.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = _
                     "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] " & _
                     "FROM [PosProductMenu] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
             ' Same sort-text rule as the other FillSort overloads: only column names, each with an
             ' optional ASC or DESC, checked before the string is built.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim astrWhere As New List(Of String)()
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' ORDER BY has to come after the WHERE clause in SQL, so it is appended only once the
             ' conditions are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
             ' Sort text is checked against the same column-list pattern as in FillSort before it
             ' reaches the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim astrWhere As New List(Of String)()
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             End If
 
             ' Appended after the WHERE clause, which is where SQL requires ORDER BY to go.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -620,14 +620,14 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
             ' Sort text is checked against the same column-list pattern as the other sort
             ' overloads.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = _
                     "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] " & _
                     "FROM [PosProductMenu] " & _
                     "WHERE [ProductMenuGuid] = @ProductMenuGuid " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -707,13 +707,13 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
         Try
             ' Same sort-text character check as the other sort overloads.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                     Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = _
                     "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] " & _
                     "FROM [PosProductMenu] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSQL As New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30

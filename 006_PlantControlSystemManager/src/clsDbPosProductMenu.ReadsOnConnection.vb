@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' strOrderBy is appended verbatim after "ORDER BY". It must be a valid sort list such
             ' as "[ProductMenuPage], [ProductMenuYPos] DESC".
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' ORDER BY is appended after the optional WHERE, because SQL requires that order.
             ' strOrderBy is used verbatim, so it must be a valid sort list.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
             ' ORDER BY must come after the WHERE clause built above. strOrderBy is inserted
             ' verbatim.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         Try
 
             ' The key filter is fixed in the text, and strOrderBy is appended verbatim after it.
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] WHERE [ProductMenuGuid] = @ProductMenuGuid ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
 
         Try
 
-            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ProductMenuGuid], [ProductMenuParentGuid], [ProductMenuPage], [ProductMenuXPos], [ProductMenuYPos], [ProductMenuWidth], [ProductMenuHeight], [ProductMenuText], [ProductMenuImage], [ProductMenuProductCode], [ProductMenuFont], [ProductMenuFontSize], [ProductMenuFontStyle], [ProductMenuFontAlignment], [ProductMenuFontColor], [ProductMenuFontOutlineColor], [ProductMenuOutlineSize] FROM [PosProductMenu] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30
@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
             End If
 
             ' ORDER BY must follow the optional WHERE. strOrderBy is inserted verbatim.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSQL As New SqlCommand(strSql, scConnection)
                 cmdSQL.CommandTimeout = 30

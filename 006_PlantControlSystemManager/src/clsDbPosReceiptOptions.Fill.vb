@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             End If
             ' strOrderBy goes in as SQL text, not as a parameter. It must be a valid ORDER BY list
             ' over the selected columns, such as "[ReceiptOptionSortOrder]".
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cnt As New SqlConnection(Connection.PcsConnectionString)
                 Cnt.Open()
                 Using Cmd As New SqlCommand(strSelect, Cnt)
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions] " & _
                         "WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cnt As New SqlConnection(Connection.PcsConnectionString)
                 Cnt.Open()
                 Using Cmd As New SqlCommand(strSelect, Cnt)
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ' strOrderBy is SQL text, not a parameter.
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions]" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
 
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy must be a valid ORDER BY list. An empty string leaves the rows unsorted.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddRange(aspParams)
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy is SQL text. An empty string leaves the rows unsorted.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 ' As in FillLike, the same SqlParameter instances cannot be added to another
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions] " & _
                         "WHERE [ReceiptName] = @ReceiptName AND [ReceiptOptionName] = @ReceiptOptionName" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddWithValue("@ReceiptName", strReceiptName)
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             ' strOrderBy is SQL text, not a parameter.
             strSelect = "SELECT [ReceiptName], [ReceiptOptionName], [ReceiptOptionSortOrder], [ReceiptOptionValue] " & _
                         "FROM [PosReceiptOptions]" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection, stTransaction)
                 Cmd.CommandTimeout = 30
 
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 strSelect = strSelect & " WHERE " & Join(aswhereClauses.ToArray, " AND ")
             End If
             ' strOrderBy must be a valid ORDER BY list. An empty string leaves the rows unsorted.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using Cmd As New SqlCommand(strSelect, scConnection, stTransaction)
                 Cmd.CommandTimeout = 30
                 Cmd.Parameters.AddRange(aspParams)

@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
       End If
       ' strOrderBy is inserted as SQL text, so it must be a valid list such as
       ' "[ReceiptOptionSortOrder], [ReceiptOptionName]".
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30

@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                     "[ReceiptOptionSortOrder], " &
                     "[ReceiptOptionValue] " &
                 "FROM [PosReceiptOptions] " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
             ' ORDER BY has to follow WHERE in the statement, so it is appended only after the
             ' filter is in place. strOrderBy goes into the text as given.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
             ' The sort text follows the LIKE filter, so the rows that pass the patterns come
             ' back in strOrderBy order.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 "FROM [PosReceiptOptions] " &
                 "WHERE [ReceiptName] = @ReceiptName " &
                 "AND [ReceiptOptionName] = @ReceiptOptionName " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                     "[ReceiptOptionSortOrder], " &
                     "[ReceiptOptionValue] " &
                  "FROM [PosReceiptOptions] " &
-                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
 
             ' The ORDER BY is added after the optional WHERE, so the statement stays valid
             ' whether or not filters were given.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
             End If
 
             ' The sort list is appended last, after the LIKE and "=" conditions.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30
@@ -891,7 +891,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
                 "FROM [PosReceiptOptions] " &
                 "WHERE [ReceiptName] = @ReceiptName " &
                 "AND [ReceiptOptionName] = @ReceiptOptionName " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As New SqlClient.SqlCommand(strCmd, scConnection)
                 scmdSelect.CommandTimeout = 30

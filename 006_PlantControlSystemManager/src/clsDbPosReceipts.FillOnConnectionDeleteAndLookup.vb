@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 			CheckOrderByClause(strOrderBy)
 			' The receipt name goes in as a parameter. Only the sort expression is pasted into the
 			' text, and only after CheckOrderByClause has passed it.
-			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] WHERE [ReceiptName] = @ReceiptName ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection)
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 			' Create Selection Criteria String
 			CheckOrderByClause(strOrderBy)
 			' An empty sort expression leaves the rows unsorted.
-			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -259,7 +259,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 
 			' Add order by
 			CheckOrderByClause(strOrderBy)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create Command
 			Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
 		If strOrderBy Is Nothing Then Return
 		' Accepts only a comma-separated list of column names, each optionally followed by ASC or
 		' DESC. Unknown column names reach the server and fail there.
-		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 		End If
 	End Sub ' CheckOrderByClause

@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     Dim strSQL As String
     Try
       strSQL = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
-               "FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "FROM [PosReceipts] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
       End If
       ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions. The
       ' strOrderBy rule above applies here too.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
       End If
       ' Appended after WHERE, as in the other sorted variants. strOrderBy goes into the statement
       ' unchanged.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
       strSQL = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                "FROM [PosReceipts] " & _
                "WHERE [ReceiptName] = @ReceiptName " & _
-               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)
@@ -688,7 +688,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     Dim strSQL As String
     Try
       strSQL = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
-               "FROM [PosReceipts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "FROM [PosReceipts] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)
@@ -815,7 +815,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
       If aslParameters.Count > 0 Then
         strSQL &= " WHERE " & Join(aslParameters.ToArray, " AND ")
       End If
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlconConnection As New SqlConnection( _
                                   Connection.PcsConnectionString)

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             End If
             ' strOrderBy is placed into the SQL text as given, not passed as a parameter, so
             ' it must be a valid column list for PosReceipts.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' This overload opens its own connection, and the Using block disposes it on every
             ' path, including failures.
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
         Try
             Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts]" _
                                  & " WHERE [ReceiptName] = @ReceiptName" _
-                                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmDb As New SqlCommand(strSql, cnDb)
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtPosReceipts
         Try
             Dim strSql As String = "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] FROM [PosReceipts]" _
-                                 & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmDb As New SqlCommand(strSql, scConnection)
                 cmDb.CommandTimeout = 30
                 Using daDb As New SqlDataAdapter(cmDb)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             ' Must come after the WHERE clause, because SQL Server requires ORDER BY to be
             ' last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmDb As New SqlCommand(strSql, scConnection)
                 cmDb.CommandTimeout = 30

@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             strSQL = _
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters are
             ' built.
             strSQL &= _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
                 "WHERE [ReceiptName] = @ReceiptName " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
             strSQL = _
                 "SELECT [ReceiptName], [ReceiptSortOrder], [ReceiptXslt] " & _
                 "FROM [PosReceipts] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
                 strSQL &= " WHERE " & Join(aParams.ToArray, " AND ")
 
             strSQL &= _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

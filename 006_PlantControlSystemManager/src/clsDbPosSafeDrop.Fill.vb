@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             ' The sort goes after the WHERE clause because ORDER BY must come last in the
             ' statement.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -257,7 +257,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             strSelect = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount]" & _
                 " FROM [PosSafeDrop]" & _
                 " WHERE [SafeDropGuid] = @SafeDropGuid" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnSql As New SqlConnection(Connection.PcsConnectionString)
 
@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             strSelect = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount]" & _
                 " FROM [PosSafeDrop]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection)
 
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 strSelect = strSelect & " WHERE " & Join(astrFilters.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection)
 
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
                 strSelect = strSelect & " WHERE " & Join(astrFilters.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection)
 
@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             strSelect = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount]" & _
                 " FROM [PosSafeDrop]" & _
                 " WHERE [SafeDropGuid] = @SafeDropGuid" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection)
 
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             strSelect = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount]" & _
                 " FROM [PosSafeDrop]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -927,7 +927,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' strOrderBy is not checked here. An empty value leaves the rows unsorted; an invalid
             ' value only fails when the server parses the statement, and that error comes back
             ' wrapped in an ApplicationException.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSql As New SqlCommand(strSelect, scConnection, stTransaction)
 

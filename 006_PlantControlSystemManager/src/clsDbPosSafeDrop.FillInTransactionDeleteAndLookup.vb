@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             End If
 
             ' strOrderBy is placed into the SQL text exactly as given, after any WHERE clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSelect, scConnection, stTransaction)
 

@@ -17,10 +17,10 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' DESC. "[SafeDropDate] DESC, [SafeDropAmount]" passes, while anything with quotes,
         ' semicolons, parentheses, dashes or further words throws. The value is then pasted into
         ' the SQL text, because ORDER BY cannot take a parameter.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        ValidatePosSafeDropOrderBy = If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        ValidatePosSafeDropOrderBy = OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

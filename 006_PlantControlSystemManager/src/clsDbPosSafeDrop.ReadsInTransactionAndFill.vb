@@ -717,11 +717,11 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' followed by ASC or DESC. So "[SafeDropDate] DESC, SafeDropUser" passes, but a quote,
         ' semicolon, parenthesis, hyphen or stray word is refused before any SQL is built. An
         ' unknown column name passes here and then fails at SQL Server.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' Nothing or an empty expression gives a term that leaves the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

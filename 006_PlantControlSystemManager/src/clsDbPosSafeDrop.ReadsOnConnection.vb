@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             'The Sql command text
             Dim strSqlCommandText As String = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount] " & _
-                                              "FROM [PosSafeDrop] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                              "FROM [PosSafeDrop] ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             CheckOrderBy(strOrderBy)
             ' ORDER BY has to follow the WHERE clause, so it is appended last. The check just
             ' above throws before any command is created, so a bad sort never reaches the server.
-            strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             CheckOrderBy(strOrderBy)
             ' The sort goes after the WHERE clause, as SQL requires. A bad sort has already thrown
             ' on the line above.
-            strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             Dim strSqlCommandText As String = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount] " & _
                                               "FROM [PosSafeDrop] " & _
                                               "WHERE [SafeDropGuid] = @SafeDropGuid " & _
-                                              "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                              "ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
 
             'The Sql command text
             Dim strSqlCommandText As String = "SELECT [SafeDropGuid], [SafeDropDate], [SafeDropShiftID], [SafeDropUser], [SafeDropTerminal], [SafeDropAmount] " & _
-                                              "FROM [PosSafeDrop] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                              "FROM [PosSafeDrop] ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             'Add the sort to the command text
             CheckOrderBy(strOrderBy)
             ' This is reached only if the sort passed the check on the line above.
-            strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)
@@ -827,7 +827,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             'Add the sort to the command text
             CheckOrderBy(strOrderBy)
             ' The sort follows the pattern filter, as SQL requires.
-            strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'create the new SqlCommand object
             Using cmdCommand As New SqlCommand(strSqlCommandText, scConnection)

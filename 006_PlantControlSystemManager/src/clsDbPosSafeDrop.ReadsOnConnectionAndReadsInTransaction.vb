@@ -51,7 +51,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' fails.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+                If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                     ' This exception is raised inside the Try block. The general Catch below
                     ' therefore wraps it, and the caller receives it as the inner exception of a
                     ' second ApplicationException, not on its own.
@@ -781,7 +781,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' thrown.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+                If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' Here the sort list is the whole tail of the statement. The server sorts the
@@ -959,7 +959,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' WHERE clause. A rejected list aborts the call before any query is sent.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+                If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' The ORDER BY must come after the WHERE text. Building the sort first would
@@ -1152,7 +1152,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
             ' character check, and a failure reaches the caller wrapped by the Catch below.
             If Not String.IsNullOrWhiteSpace(strOrderBy) Then
                 'Only column names, brackets, commas and sort keywords are allowed in the sort list
-                If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+                If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                     Throw New ApplicationException("Invalid sort list: " & strOrderBy)
                 End If
                 ' This must stay after the WHERE clause, because SQL requires ORDER BY to come

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
 			' strOrderBy is appended verbatim, so it must be a complete ORDER BY list such as
 			' "[SaleNotesTemplateText] DESC".
-			sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				sbSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnDb.Open()
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection)
 				cmdDb.CommandTimeout = 30
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			Dim strSql As String
 
-			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 
@@ -623,7 +623,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 				strSql &= " WHERE " & Join(alParams.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdDb As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdDb.CommandTimeout = 30

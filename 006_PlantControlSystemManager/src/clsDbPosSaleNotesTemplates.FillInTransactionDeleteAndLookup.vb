@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 End If
             Next
             If (lstrParams.Count > 0) Then strSQL &= " WHERE " & String.Join(" AND ", lstrParams.ToArray())
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open a new Command in the Transaction
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		Try
 			' strOrderBy is appended verbatim and must be a complete ORDER BY list such as
 			' "[SaleNotesTemplateText] DESC".
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		''' -----------------------------------------------------------------------------
 		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsDsPosSaleNotesTemplates
 		Try
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
 			' ORDER BY is appended only after the optional WHERE clause, because SQL requires that
 			' order.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 			End If
 
 			' Added after the WHERE clause so the filters still apply before sorting.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 		''' -----------------------------------------------------------------------------
 		Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intSaleNotesTemplateID As Integer) As clsDsPosSaleNotesTemplates
 		Try
-			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 				Using sqcConnection As New SqlConnection(Connection.PcsConnectionString)
 				sqcConnection.Open()
 				Using sqcCommand As New SqlCommand(strSQL, sqcConnection)

@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             ' strOrderBy is placed into the SQL text unchanged and must be a valid ORDER BY list,
             ' for example "[SaleNotesTemplateText] DESC". An empty string leaves the rows
             ' unsorted.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' If a transaction is pending on scConnection, it must be passed here or SqlCommand
             ' refuses to run. Pass Nothing when no transaction is open. The parameter objects are
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             strSelect = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText]" _
                 & " FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             strSelect = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText]" _
                 & " FROM [PosSaleNotesTemplates]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSelect &= " WHERE " & Join(aryWhereClauses.ToArray, " AND ")
             End If
 
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSelect &= " WHERE " & Join(aryWhereClauses.ToArray, " AND ")
             End If
 
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             strSelect = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText]" _
                 & " FROM [PosSaleNotesTemplates]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 

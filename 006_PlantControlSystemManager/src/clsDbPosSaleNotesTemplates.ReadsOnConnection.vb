@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             ' strOrderBy is inserted as raw SQL text, not as a parameter. It must be a
             ' complete sort list such as "[SaleNotesTemplateText] DESC". An empty string
             ' leaves the rows unsorted.
-            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             Dim strSQL As String
 
             strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID" &
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
         Try
 
-            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSQL &= " WHERE " & Join(lstFilter.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30

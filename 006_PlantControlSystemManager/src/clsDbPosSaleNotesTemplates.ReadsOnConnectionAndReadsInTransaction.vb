@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             ' strOrderBy is appended as plain SQL text after any WHERE clause and is not passed as
             ' a parameter. It must be a valid ORDER BY list such as "[SaleNotesTemplateText]
             ' DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Create command
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' Set command timeout
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             Dim strSQL As String = _
                 "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates]" & _
                 " WHERE [SaleNotesTemplateID] = @SaleNotesTemplateID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             ' Create command
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' Set command timeout
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             ' Build SQL statement
             Dim strSQL As String = _
                 "SELECT [SaleNotesTemplateID], [SaleNotesTemplateText] FROM [PosSaleNotesTemplates]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             ' Create command
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' Set command timeout
@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             End If
             ' The ORDER BY must stay after the WHERE clause is added, because SQL requires WHERE
             ' before ORDER BY.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Create command
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 ' Set command timeout

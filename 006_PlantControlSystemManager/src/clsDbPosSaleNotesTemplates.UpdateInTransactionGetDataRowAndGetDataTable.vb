@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
             Dim strSql As String = "SELECT [SaleNotesTemplateID]," &
                                    " [SaleNotesTemplateText]" &
                                    " FROM [PosSaleNotesTemplates]" &
-                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' built; strOrderBy follows the same rules as in the single-argument GetDataTableSort.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
                 strSql &= " WHERE " & Join(aryParamStrings.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlConnection object based on the connection string
             Using scmConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -865,7 +865,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
 
             ' Create SORT clause
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -962,7 +962,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -1056,7 +1056,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Dim strSql As String
 
             ' Initialize SQL string
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SqlCommand object based on SQL string
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
       End If
       ' strOrderBy is added as written, so it must be a valid ORDER BY list such as
       ' "[SpecialProductQuantity] DESC".
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30
@@ -127,7 +127,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
       If aryWhere.Count > 0 Then
         strSQL += " WHERE " & Join(aryWhere.ToArray, " AND ")
       End If
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         cmSelect.CommandTimeout = 30

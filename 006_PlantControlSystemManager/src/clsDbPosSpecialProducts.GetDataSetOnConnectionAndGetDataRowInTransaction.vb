@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             End If
             ' strOrderBy is inserted as SQL text, not as a parameter, so it must be a column list
             ' such as "[SpecialProductQuantity] DESC". It has to come after the WHERE clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddRange(aspParams)
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Try
             ' strOrderBy follows the same rules as in GetDataSetLikeSort and comes after the key
             ' filter.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddWithValue("@SpecialProductID", guidSpecialProductID)
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 
         Try
             ' strOrderBy is inserted as SQL text.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 Using daAdapter As New SqlClient.SqlDataAdapter(scCommand)
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                 strSql &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30 '30 second timeout
                 scCommand.Parameters.AddRange(aspParams)

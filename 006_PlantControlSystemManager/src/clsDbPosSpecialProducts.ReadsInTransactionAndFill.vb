@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
             ' strOrderBy is inserted as SQL text after any WHERE clause. It must be a valid ORDER
             ' BY list, e.g. "[SpecialProductQuantity] DESC, [SpecialProductProductCode]".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 ' Parameter objects added here cannot be added to another command's collection, so
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             ' strOrderBy follows the WHERE clause directly and has the same syntax rules as in the
             ' other sorted methods.
             strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] " & _
-                "WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [SpecialProductID] = @SpecialProductID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddWithValue("@SpecialProductID", guidSpecialProductID)
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 
         Try
             ' With no WHERE clause, strOrderBy is appended directly after FROM.
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 Using sdaDataAdapter As New SqlDataAdapter(scmCommand)
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                 astrWhere.Add("[" & aspParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & aspParam.ParameterName)
             Next
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Next
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
             ' The ORDER BY text follows any WHERE clause and must be valid SQL column syntax.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
                 scmCommand.Parameters.AddRange(aspParams)
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
         Dim strSql As String
 
         Try
-            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SpecialProductID], [SpecialProductSpecialID], [SpecialProductProductCode], [SpecialProductQuantity] FROM [PosSpecialProducts] ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmCommand As New SqlCommand(strSql, scnConnection)

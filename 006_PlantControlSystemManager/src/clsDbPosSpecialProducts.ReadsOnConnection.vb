@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductProductCode], " & _
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The sort text is already in strSql at this point, so a bad column name only fails
             ' when Fill runs.
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' ORDER BY must come after WHERE in SQL, so it is added only after all conditions are
             ' in place.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             Next spParam
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' Added even when there are no conditions, so the query then sorts the whole table.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
                   "WHERE [SpecialProductID] = @SpecialProductID" & _
-                  " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
                   "[SpecialProductProductCode], " & _
                   "[SpecialProductQuantity] " & _
                   "FROM [PosSpecialProducts] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -770,7 +770,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
             If lstConditions.Count > 0 Then strSql &= " WHERE " & Join(lstConditions.ToArray, " AND ")
             ' Comes after the WHERE clause, as SQL requires, and is added even when there are no
             ' parameters.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30

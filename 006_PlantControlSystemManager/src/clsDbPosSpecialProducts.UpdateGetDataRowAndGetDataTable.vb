@@ -503,11 +503,11 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
 			' "[SpecialProductQuantity] DESC, SpecialProductProductCode" is accepted, while a
 			' quote, semicolon, dash, parenthesis or any further word throws before the text is
 			' joined into the ORDER BY.
-			If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
 			End If
 		End If
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 
 #End Region

@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        strSql = String.Concat(strSql, " ORDER BY ", OrderByTerm(strOrderBy))
 
                         ' The connection is opened here and disposed by the Using block on every
                         ' path, including when Fill throws. The connection string is read from
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         Dim strSql As String
                         ' ORDER BY must follow WHERE in SQL Server syntax, so strOrderBy is
                         ' appended last.
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & OrderByTerm(strOrderBy)
 
                         ' A new connection is opened for each call and disposed on every path by
                         ' the Using block.
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         Dim strSql As String
                         ' strOrderBy may list several columns separated by commas, for example
                         ' "SpecialEnabled DESC, SpecialName".
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & OrderByTerm(strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        strSql = String.Concat(strSql, " ORDER BY ", OrderByTerm(strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        strSql = String.Concat(strSql, " ORDER BY ", OrderByTerm(strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 Try
                         'Build the Sql statement with the parameter embedded
                         Dim strSql As String
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & OrderByTerm(strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection)
                                 cmSelect.CommandTimeout = 30
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                 ' Reads every row inside the caller's transaction, sorted by strOrderBy.
                 Try
                         Dim strSql As String
-                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        strSql = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & OrderByTerm(strOrderBy)
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        strSql = String.Concat(strSql, " ORDER BY ", OrderByTerm(strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30
@@ -818,7 +818,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
                         End If
 
                         'Add the order by clause to the statement
-                        strSql = String.Concat(strSql, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                        strSql = String.Concat(strSql, " ORDER BY ", OrderByTerm(strOrderBy))
 
                         Using cmSelect As New SqlCommand(strSql, scConnection, stTransaction)
                                 cmSelect.CommandTimeout = 30

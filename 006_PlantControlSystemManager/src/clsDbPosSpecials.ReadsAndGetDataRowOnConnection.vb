@@ -48,7 +48,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 			End If
 			' strOrderBy is appended exactly as given, so it must be a complete ORDER BY list such
 			' as "[SpecialName], [SpecialTotal]".
-			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " " & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
-			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " " & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 			If lstWhere.Count > 0 Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
-			strSQL &= " " & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " " & "ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 		Try
 			Dim strSQL As String 
 
-			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [SpecialID], [SpecialName], [SpecialTotal], [SpecialEnabled] FROM [PosSpecials] WHERE [SpecialID] = @SpecialID ORDER BY " & OrderByTerm(strOrderBy)
 			Using cnSearch As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 				cnSearch.Open()
 

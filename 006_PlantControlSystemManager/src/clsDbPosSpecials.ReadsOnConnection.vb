@@ -816,7 +816,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Allow only column names, brackets, dots, commas and spaces in the sort clause.
-        If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListPattern) Then
             ' This is thrown inside the caller's Try, so the caller's general Catch wraps it
             ' again. The outer message then reads "...Error retrieving data from table
             ' "PosSpecials": Invalid sort order: ...".

@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
 
         Try
             ' Only column names, brackets, commas and sort keywords are allowed
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -628,7 +628,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             Dim strSelectCmd As String = "SELECT [SpecialID], [SpecialName], " _
                 & "[SpecialTotal], [SpecialEnabled] " _
                 & "FROM [PosSpecials]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnt As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnt.Open()
@@ -760,12 +760,12 @@ Partial Friend NotInheritable Class clsDbPosSpecials
             End If
 
             ' Only column names, brackets, commas and sort keywords are allowed
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' Build an ORDER BY clause
-            strSelectCmd = strSelectCmd & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd = strSelectCmd & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnt As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnt.Open()

@@ -44,8 +44,8 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			' The sort expression may hold only a comma-separated list of column names, each
 			' optionally followed by ASC or DESC. So "[SortIndex] DESC, Name" passes, while quotes,
 			' semicolons, hyphens, parentheses or further words throw before any SQL runs.
-			If (strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")) Then Throw New ApplicationException("Invalid sort expression: " + strOrderBy)
-			strSql = strSql + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If (strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern)) Then Throw New ApplicationException("Invalid sort expression: " + strOrderBy)
+			strSql = strSql + " ORDER BY " + OrderByTerm(strOrderBy)
 			Using cmdSelect As New SqlCommand(strSql, scConnection, stTransaction)
 				cmdSelect.CommandTimeout = 30
 				cmdSelect.Parameters.AddRange(aspParams)

@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the connection object and command object
 			Using cnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the connection object
 			Using cnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -601,7 +601,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
 		Try
 			'Populate the data table in the dataset
-			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdSelect.CommandTimeout = 30
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 			End If
 
 			'Add ORDER BY clause in
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdSelect.CommandTimeout = 30

@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
         Try
             ' strOrderBy is appended as written, so it must be a valid ORDER BY list over the
             ' selected columns, e.g. "[SortIndex], [Name] DESC".
-            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand( _
             strSql, scConnection, stTransaction)
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
         Try
             ' As with the filtered variants, strOrderBy goes into the SQL text unchanged and has
             ' to name selected columns or their positions.
-            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand( _
                 strSql, scConnection, stTransaction)
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter
             ' text is complete.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand( _
                 strSql, scConnection, stTransaction)
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
                 strSql &= " WHERE " & Join(lstParams.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand( _
                 strSql, scConnection, stTransaction)
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
      ByVal strOrderBy As String)
 
         Try
-            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Connection and command live only for this call. The caller gets back its own data
             ' set with the added rows and no open connection.
@@ -835,7 +835,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 
             ' The sort follows the filter, e.g. " WHERE [Value] = @Value ORDER BY [SortIndex]".
             ' With no parameters the text becomes the full table followed by ORDER BY.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()

@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
         Try
             ' strOrderBy is appended exactly as written, so it must be valid SQL. For example,
             ' "[SortIndex], [Name]" gives "... ORDER BY [SortIndex], [Name]".
-            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
                 Using sdaTable As New SqlDataAdapter(sCmd)
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY has to follow WHERE, so it is appended only after the criteria. The text is
             ' used exactly as written.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             Next spParam
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY is appended after the WHERE clause, exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
         Try
             ' The sort clause comes after the WHERE on the ID. It only changes the result if
             ' several rows share that ID.
-            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] WHERE [DenominationID] = @DenominationID ORDER BY " & OrderByTerm(strOrderBy)
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
                 sCmd.Parameters.AddWithValue("@DenominationID", intDenominationID)
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
         Dim dsResults As clsDsPosTillCountDenominations
         Try
             ' strOrderBy is appended exactly as written and must be a valid SQL sort list.
-            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [DenominationID], [Name], [Value], [SortIndex] FROM [PosTillCountDenominations] ORDER BY " & OrderByTerm(strOrderBy)
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
                 Using sdaTable As New SqlDataAdapter(sCmd)
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             Next spParam
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY is appended after the WHERE clause, exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30
@@ -599,7 +599,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
             Next spParam
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY is appended after the WHERE clause, exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sCmd As New SqlCommand(strSQL, scConnection)
                 sCmd.CommandTimeout = 30

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
         Try
             Dim strSelectStatement As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                             "FROM [PosTillCounts] " & _
-                            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' This overload owns its connection. It opens a new one from
             ' Connection.PcsConnectionString, and the Using block disposes it even when Fill
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
             ' strOrderBy is appended unchanged after the WHERE clause. It must be a column list
             ' such as "[DenominationID] DESC"; otherwise the statement fails and the SqlException
             ' arrives wrapped. An empty one leaves the rows unsorted.
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSelectStatement &= " WHERE " & Join(lstWhereParams.ToArray, " AND ")
             End If
 
-            strSelectStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection)
                 scCommand.CommandTimeout = 30
@@ -640,7 +640,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             strSelectStatement = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] " & _
                                 "FROM [PosTillCounts] " & _
-                                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelectStatement, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
             ' ORDER BY comes after the WHERE clause, so it works whether or not any parameters
             ' were given.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
                 strSql &= " WHERE " & Join(lscolCriteria.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 30

@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 				lstrSql &= " WHERE " & Join(lcolParams.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause. strOrderBy is used as written, so it must be
 			' a valid ORDER BY list such as "[DenominationID] DESC", or the query fails.
-			lstrSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			lstrSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using lcmdCommand As New SqlCommand(lstrSql, scConnection)
 				' The timeout is in seconds. A longer query raises a SqlException, which the
 				' handler below wraps.
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 			If lcolParams.Count > 0 Then _
 				lstrSql &= " WHERE " & Join(lcolParams.ToArray, " AND ")
 			' The ORDER BY is added only after every filter has been joined into the WHERE clause.
-			lstrSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			lstrSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using lcmdCommand As New SqlCommand(lstrSql, scConnection)
 				lcmdCommand.CommandTimeout = 30
 				lcmdCommand.Parameters.AddRange(aspParams)
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 			' Here strOrderBy is appended after the fixed ID filter and follows the same rule as
 			' the parameter-array overload.
-			Dim lstrSql As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim lstrSql As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & OrderByTerm(strOrderBy)
 			Using lcmdCommand As New SqlCommand(lstrSql, scConnection)
 				lcmdCommand.CommandTimeout = 30
 				lcmdCommand.Parameters.AddWithValue("@TillCountID", intTillCountID)
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDbPosTillCounts.clsDtPosTillCounts
 		Try
 			' strOrderBy is appended as written and must be a valid ORDER BY list.
-			Dim lstrSql As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim lstrSql As String = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & OrderByTerm(strOrderBy)
 			Using lcmdCommand As New SqlCommand(lstrSql, scConnection, stTransaction)
 				lcmdCommand.CommandTimeout = 30
 				Using ldaAdapter As New System.Data.SqlClient.SqlDataAdapter(lcmdCommand)

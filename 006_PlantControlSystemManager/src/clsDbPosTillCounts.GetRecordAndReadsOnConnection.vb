@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 			End If
 
 			' Add the ORDER BY
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
             End If
 
             ' Add the ORDER BY
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Build the command
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] WHERE [TillCountID] = @TillCountID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Build the command
 			Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 		Try
 
 			' Get the base select query
-			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [TillCountID], [fldSalesShiftID], [DenominationID], [Count], [Value], [TotalValue] FROM [PosTillCounts] ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			' Build the command

@@ -12,14 +12,14 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
         ' Nothing or an empty string leaves the rows unsorted. Any other value may hold only
         ' column names, each with an optional ASC or DESC. "[DenominationID] DESC, Count" passes;
         ' a quote, semicolon, hyphen or parenthesis makes the match fail.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             ' Every caller calls this inside its own Try, so this ArgumentException reaches the
             ' caller as the inner exception of an ApplicationException.
             Throw New ArgumentException("Invalid sort order: " & strOrderBy)
         End If
         ' The string is returned as given, neither quoted nor rewritten, so any column names in it
         ' must already be spelled as in the table.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ' Get datatable; sort

@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class clsDbPosTillCounts
 
     Try
       ' Only column names, brackets, commas and sort directions are allowed
-      If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         ' Thrown inside the Try, so it reaches the caller wrapped in a second
         ' ApplicationException.
         Throw New System.ApplicationException("Invalid sort expression: " & strOrderBy)

@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsDbPricing
 				strSQL = strSQL & " WHERE " & Join( lst.ToArray, " AND " )
 			End If
 			' strOrderBy is inserted as text, not as a parameter.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30
@@ -153,7 +153,7 @@ Partial Friend NotInheritable Class clsDbPricing
 			End If
 			' strOrderBy is appended after the WHERE clause as raw text and must be a valid column
 			' list.
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdCommand.CommandTimeout = 30

@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 strSQL += " WHERE " & Join(lstWhereColumns.ToArray(), " AND ")
             End If
             ' Add the order clause
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
             ' Using the select statement and a connection to the database, create and fill the data set with a table called Pricing.
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 ' The timeout is in seconds. When it expires, the SqlException is wrapped by the
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 strSQL += " WHERE " & Join(lstWhereColumns.ToArray(), " AND ")
             End If
             ' Add the order clause
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
             ' Using the select statement and a connection to the database, create and fill the data set with a table called Pricing.
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbPricing
                      ", [fldPricingMinWeight5], [fldPricingMinWeightUnit5], [fldPricingWeightPenalty5], [fldPricingMaxWeight5], [fldPricingMaxWeightUnit5]" & _
                      ", [fldPricingMinWeight6], [fldPricingMinWeightUnit6], [fldPricingWeightPenalty6], [fldPricingMaxWeight6], [fldPricingMaxWeightUnit6]" & _
                      ", [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing]" & _
-                     " WHERE [fldPricingCode] = @fldPricingCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " WHERE [fldPricingCode] = @fldPricingCode ORDER BY " & OrderByTerm(strOrderBy)
             ' Using the select statement and a connection to the database, create and fill the data set with a table called Pricing.
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsDbPricing
                      ", [fldPricingMaxWeight4], [fldPricingWeightPenalty], [fldPricingWeightPenalty2], [fldPricingWeightPenalty3], [fldPricingWeightPenalty4]" & _
                      ", [fldPricingMinWeight5], [fldPricingMinWeightUnit5], [fldPricingWeightPenalty5], [fldPricingMaxWeight5], [fldPricingMaxWeightUnit5]" & _
                      ", [fldPricingMinWeight6], [fldPricingMinWeightUnit6], [fldPricingWeightPenalty6], [fldPricingMaxWeight6], [fldPricingMaxWeightUnit6]" & _
-                     ", [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     ", [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7], [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7] FROM [Pricing] ORDER BY " & OrderByTerm(strOrderBy)
             ' Using the select statement and a connection to the database, create and fill the data set with a table called Pricing.
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30

@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbPricing
              "[fldPricingMaxWeight7], " & _
              "[fldPricingMaxWeightUnit7] " & _
              "FROM [Pricing]" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy) ' If columns are added/removed/re-ordered, change here
+             " ORDER BY " & OrderByTerm(strOrderBy) ' If columns are added/removed/re-ordered, change here
             Using cnSql As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnSql.Open()
                 Using cmSql As New SqlClient.SqlCommand(strSql, cnSql)
@@ -651,7 +651,7 @@ Partial Friend NotInheritable Class clsDbPricing
             End If
             ' SQL requires ORDER BY after WHERE, so it is appended only once the filters are in
             ' place; appending it earlier would produce invalid SQL.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnSql As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnSql.Open()
                 Using cmSql As New SqlClient.SqlCommand(strSql, cnSql)

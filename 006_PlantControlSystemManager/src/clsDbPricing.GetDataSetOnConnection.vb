@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class clsDbPricing
             If alWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(alWhereClause.ToArray, " AND ")
             ' strOrderBy goes into the SQL text unchanged, so it must be a valid column list such
             ' as "[fldPricingName] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 " [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7]" & _
                 " FROM [Pricing]" & _
                 " WHERE [fldPricingCode] = @fldPricingCode" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbPricing
                 " [fldPricingMinWeight7], [fldPricingMinWeightUnit7], [fldPricingWeightPenalty7]," & _
                 " [fldPricingMaxWeight7], [fldPricingMaxWeightUnit7]" & _
                 " FROM [Pricing]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             ' Run the query 
             Using cmdSelect As New Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbPricing
             If alWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(alWhereClause.ToArray, " AND ")
             ' ORDER BY must follow WHERE, so the sort text is appended only after the filter has
             ' been built. strOrderBy is raw SQL text here as well.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Run the query
             Using cmdSelect As New SqlCommand(strSQL, scConnection)

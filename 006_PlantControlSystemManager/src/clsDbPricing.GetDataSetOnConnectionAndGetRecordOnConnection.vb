@@ -14,13 +14,13 @@ Partial Friend NotInheritable Class clsDbPricing
     Private Shared Function ValidateOrderByClause(ByVal strOrderBy As String) As String
         ' Accept only a comma-separated list of column names, each optionally followed by ASC or DESC
         If strOrderBy IsNot Nothing Then
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The rejected clause is echoed in the message, and the calling method wraps this
                 ' exception again in its own ApplicationException.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
             End If
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
     ''' <summary>
     ''' Reads Pricing rows filtered by the given parameters and sorted by strOrderBy. String values

@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbPricing
 
             ' strOrderBy is appended verbatim as SQL text, so it must be a valid ORDER BY list of
             ' Pricing columns, such as "[fldPricingName], [fldPricingCode] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbPricing
                         "[fldPricingMaxWeightUnit7] " &
                     "FROM [Pricing] " &
                     "WHERE [fldPricingCode] = @fldPricingCode" &
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbPricing
                         "[fldPricingMaxWeight7], " &
                         "[fldPricingMaxWeightUnit7] " &
                     "FROM [Pricing]" &
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbPricing
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' ORDER BY is appended after the WHERE clause because SQL requires it to come last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 

@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbPricing
 			  "[fldPricingMaxWeight7], " & _
 			  "[fldPricingMaxWeightUnit7] " & _
 			  "FROM [Pricing] ORDER BY " & _
-			  If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQLSelect, scConnection)
 				cmdSelect.CommandTimeout = 30
@@ -668,7 +668,7 @@ Partial Friend NotInheritable Class clsDbPricing
 				Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 			End If
 
-			strSQLSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQLSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQLSelect, scConnection)
 				cmdSelect.CommandTimeout = 30

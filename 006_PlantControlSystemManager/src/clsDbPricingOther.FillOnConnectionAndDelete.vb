@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			strSQL = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], " _
 			 & "[fldPricingOtherActive], [fldSpecieCode] " _
 			 & "FROM [PricingOther]" _
-			 & " WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & " WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 			' *** Select command
 			strSQL = "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], " _
 			 & "[fldPricingOtherActive], [fldSpecieCode] " _
-			 & "FROM [PricingOther] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 & "FROM [PricingOther] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -668,7 +668,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 				strSQL &= " WHERE " & Join(Params.ToArray, " AND ")
 			End If
 			'*** Order by clause
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'*** Configure Command object
 			Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)

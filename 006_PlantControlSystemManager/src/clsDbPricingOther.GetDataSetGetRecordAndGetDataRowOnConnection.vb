@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
                 strSQL += " WHERE " + Join(lstrWhereConditions.ToArray, " AND ")
             End If
             'Append the order by statement
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
                 strSQL += " WHERE " + Join(lstrWhereConditions.ToArray, " AND ")
             End If
             'Append the order by statement
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
             Dim strSQL As String
             'Build the select statement
             strSQL = _
-                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther] WHERE [fldPricingOtherCode] = @fldPricingOtherCode ORDER BY " + OrderByTerm(strOrderBy)
             'Open a database connection
             Using scnDatabase As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnDatabase.Open()
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
 
             'Build the select statement
             strSQL = _
-                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther]" + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] FROM [PricingOther]" + " ORDER BY " + OrderByTerm(strOrderBy)
             'Build the command object
             Using scmSelect As New SqlCommand(strSQL, scConnection)
                 scmSelect.CommandTimeout = 30

@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
       Dim strSelect As String = "" & _
           "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] " & _
           "FROM [PricingOther] " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is built.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
       End If
 
       ' Appended last, after any WHERE clause, for the same reason as in GetDataTableSort.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -804,7 +804,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
           "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] " & _
           "FROM [PricingOther] " & _
           "WHERE [fldPricingOtherCode] = @fldPricingOtherCode " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -917,7 +917,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
       Dim strSelect As String = "" & _
           "SELECT [fldPricingOtherCode], [fldPricingOtherDescription], [fldPricingOtherActive], [fldSpecieCode] " & _
           "FROM [PricingOther] " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 
@@ -1059,7 +1059,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
       End If
 
       ' Appended after the WHERE clause, which SQL Server requires.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using SqlCommand As New SqlClient.SqlCommand(strSelect, scConnection, stTransaction)
 

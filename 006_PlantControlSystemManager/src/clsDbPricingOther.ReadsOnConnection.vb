@@ -640,10 +640,10 @@ Partial Friend NotInheritable Class clsDbPricingOther
         ' passes, while "LEN(fldSpecieCode)" fails on the parentheses and a "--" fails on the
         ' hyphens. Nothing skips the check and an empty string matches the pattern; both leave
         ' the rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 #End Region
 

@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 				strSql &= " WHERE " & Join(alParamNames.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                     "[fldPricingOtherMinFat] = @fldPricingOtherMinFat AND " & _
                     "[fldPricingOtherMaxFat] = @fldPricingOtherMaxFat AND " & _
                     "[fldPricingOtherMinWeight] = @fldPricingOtherMinWeight AND " & _
-                    "[fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "[fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             Dim strSql As String
             ' Hard-code the SQL command text for good performance.
             strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherMinFat], [fldPricingOtherMaxFat], [fldPricingOtherMinWeight], [fldPricingOtherMaxWeight], [fldPricingOtherPenalty] FROM [PricingOtherData] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                 strSql &= " WHERE " & Join(alParamNames.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                 strSql &= " WHERE " & Join(alParamNames.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                     "[fldPricingOtherMinFat] = @fldPricingOtherMinFat AND " & _
                     "[fldPricingOtherMaxFat] = @fldPricingOtherMaxFat AND " & _
                     "[fldPricingOtherMinWeight] = @fldPricingOtherMinWeight AND " & _
-                    "[fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "[fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             Dim strSql As String
             ' Hard-code the SQL command text for good performance.
             strSql = "SELECT [fldPricingOtherCode], [fldPricingOtherMinFat], [fldPricingOtherMaxFat], [fldPricingOtherMinWeight], [fldPricingOtherMaxWeight], [fldPricingOtherPenalty] FROM [PricingOtherData] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -835,7 +835,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
                 strSql &= " WHERE " & Join(alParamNames.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

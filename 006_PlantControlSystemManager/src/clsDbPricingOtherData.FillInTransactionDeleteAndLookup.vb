@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 			If aslCriteria.Count > 0 Then
 				strSQL &= " WHERE " & Join(aslCriteria.ToArray, " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scmdCmd As New SqlCommand(strSQL, scConnection, stTransaction)
 				scmdCmd.CommandTimeout = 30

@@ -568,13 +568,13 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
         ' fldPricingOtherPenalty DESC" passes, while a semicolon, quote, hyphen or
         ' parenthesis fails. Column names are not checked against the table; an unknown one
         ' fails on the server.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
 
         ' The text is returned unchanged, with no trimming or quoting, and is spliced straight
         ' into the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

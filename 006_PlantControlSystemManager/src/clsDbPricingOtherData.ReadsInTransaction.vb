@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             ' comma-separated list of column names, each optionally followed by ASC or DESC, is
             ' allowed. "[fldPricingOtherPenalty] DESC, fldPricingOtherCode" passes, while anything
             ' with a quote, semicolon, dash, parenthesis or further word is refused.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "[fldPricingOtherMinWeight], " _
             & "[fldPricingOtherMaxWeight], " _
             & "[fldPricingOtherPenalty] " _
-            & "FROM [PricingOtherData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & "FROM [PricingOtherData] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -523,13 +523,13 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             ' The sort text is checked here, after the WHERE text is built but before it is
             ' appended. Because this throw happens inside the Try, the caller receives an
             ' ApplicationException whose inner exception is this ArgumentException.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' The sort clause goes after WHERE, as SQL requires. Parameters are still bound by
             ' name afterwards, so this text does not affect them.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -689,13 +689,13 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             ' Same sort check as the other sorted readers: only a list of column names, each
             ' optionally followed by ASC or DESC, is accepted.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
             ' ORDER BY must come after the WHERE clause built above. The parameters are still
             ' bound separately by name.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -812,7 +812,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             ' The sort text is checked before the SQL is built. The five equality parameters are
             ' still bound by name, so only strOrderBy enters the statement as raw text.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -829,7 +829,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "AND [fldPricingOtherMaxFat] = @fldPricingOtherMaxFat " _
             & "AND [fldPricingOtherMinWeight] = @fldPricingOtherMinWeight " _
             & "AND [fldPricingOtherMaxWeight] = @fldPricingOtherMaxWeight" _
-            & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Actually run the thing.
             Using cmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -945,7 +945,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 
             ' The sort text is checked before it is concatenated into the statement. Nothing or an
             ' empty string passes the check and leaves the rows unsorted.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -956,7 +956,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
             & "[fldPricingOtherMinWeight], " _
             & "[fldPricingOtherMaxWeight], " _
             & "[fldPricingOtherPenalty] " _
-            & "FROM [PricingOtherData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & "FROM [PricingOtherData] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Actually run the thing.
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

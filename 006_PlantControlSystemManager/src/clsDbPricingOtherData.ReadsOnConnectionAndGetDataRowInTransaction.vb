@@ -536,12 +536,12 @@ Partial Friend NotInheritable  Class clsDbPricingOtherData
 		''' </summary>
 		Private Shared Function CheckPricingOtherOrderBy(ByVal strOrderBy As String) As String
 			'*	Only column names, brackets, commas, dots and sort directions are allowed in a sort expression
-			If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' This is raised inside the caller's Try, before any SQL is sent. The caller then
 				' wraps it in a second ApplicationException.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Return OrderByTerm(strOrderBy)
 		End Function
 
 #End Region

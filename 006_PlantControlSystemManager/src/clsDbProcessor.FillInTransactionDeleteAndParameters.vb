@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' strOrderBy is inserted verbatim as the ORDER BY list, for example
             ' "[fldProcessorName] ASC". It must be a valid column list; an empty string leaves the
             ' rows unsorted.
-            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSelect.Append(OrderByTerm(strOrderBy))
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString
                 cmdToExecute.CommandType = CommandType.Text
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' ORDER BY must follow the WHERE clause, so it is appended only after all filters have
             ' been added.
             sbSelect.Append(" ORDER BY ")
-            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSelect.Append(OrderByTerm(strOrderBy))
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' ORDER BY must follow the WHERE clause, so it is appended only after all filters have
             ' been added.
             sbSelect.Append(" ORDER BY ")
-            sbSelect.Append(If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            sbSelect.Append(OrderByTerm(strOrderBy))
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.CommandText = sbSelect.ToString

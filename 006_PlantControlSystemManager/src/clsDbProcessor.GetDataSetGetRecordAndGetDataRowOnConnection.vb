@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 				" [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail]," & _
 				" [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive]" & _
 				" FROM [Processor]" & _
-				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and initialise a connection object from the connection string
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 				strWhereClauseItems.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
 			Next
 			If strWhereClauseItems.Count > 0 Then strSql &= " WHERE " & Join(strWhereClauseItems.ToArray, " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and initialise a connection object from the connection string
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 				End If
 			Next
 			If strWhereClauseItems.Count > 0 Then strSql &= " WHERE " & Join(strWhereClauseItems.ToArray, " AND ")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and initialise a connection object from the connection string
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 				" [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive]" & _
 				" FROM [Processor]" & _
 				" WHERE [fldProcessorID] = @fldProcessorID" & _
-				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and initialise a connection object from the connection string
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)

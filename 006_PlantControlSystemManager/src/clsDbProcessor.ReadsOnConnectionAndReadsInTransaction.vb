@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsDbProcessor
             ' "[fldProcessorName] DESC, fldProcessorCode". Text with quotes, semicolons, hyphens
             ' or parentheses raises ArgumentException, which comes back wrapped in
             ' ApplicationException. The check runs before the text is joined into the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             Dim strSQL As String
@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbProcessor
                          "FROM " & _
                          "[Processor] " & _
                          "WHERE [fldProcessorID] = @fldProcessorID" & _
-                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldProcessorID", lngfldProcessorID)
@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsDbProcessor
         Try
             ' Same sort-text rule as GetDataSetSort: column names, each with an optional ASC or
             ' DESC.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             Dim strSQL As String
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbProcessor
                         "[fldProcessorActive] " & _
                         "FROM " & _
                         "[Processor]" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 
@@ -829,11 +829,11 @@ Partial Friend NotInheritable Class clsDbProcessor
             End If
             ' The sort text is checked after the WHERE clause is built but before the command is
             ' created, so a rejected order never reaches the server.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort order.")
             End If
             ' ORDER BY has to follow WHERE in the statement, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbProcessor
     Try
       ' strOrderBy is appended as raw SQL text, so it must be a valid ORDER BY list such as
       ' "[fldProcessorName] ASC".
-      Dim strSQL As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor] ORDER BY " & OrderByTerm(strOrderBy)
       Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scnConnection.Open()
         Using scmdCommand As New SqlClient.SqlCommand(strSQL, scnConnection)
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbProcessor
       End If
       ' ORDER BY has to come after WHERE, so it is appended only once the filters are in place.
       ' strOrderBy goes in as raw SQL text.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scnConnection.Open()
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsDbProcessor
         strSQL &= " WHERE " & Join(asFilters.ToArray(), " AND ")
       End If
       ' ORDER BY follows the WHERE clause, and strOrderBy must be valid SQL text.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scnConnection.Open()
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbProcessor
     Try
       ' The key filter matches at most one row for a unique key, so the ordering matters only when
       ' several rows share the ID.
-      Dim strSQL As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor] WHERE [fldProcessorID] = @fldProcessorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldProcessorID], [fldProcessorCode], [fldProcessorName], [fldProcessorAddress], [fldProcessorCity], [fldProcessorState], [fldProcessorPostcode], [fldProcessorTel], [fldProcessorFax], [fldProcessorEmail], [fldProcessorWeb], [fldProcessorABN], [fldProcessorContact1], [fldProcessorContact2], [fldProcessorActive] FROM [Processor] WHERE [fldProcessorID] = @fldProcessorID ORDER BY " & OrderByTerm(strOrderBy)
       Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         scnConnection.Open()
         Using scmdCommand As New SqlClient.SqlCommand(strSQL, scnConnection)

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbProducer
 			End If
 			' strOrderBy goes into the SQL text as written, so it must be a valid ORDER BY list
 			' such as "[fldProducerName] ASC".
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             'Start prep for database action
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbProducer
 			' Example: strOrderBy "[fldProducerName]" with "@fldProducerName" = "A%" and
 			' "@fldProducerActive" = True gives "... WHERE [fldProducerName] LIKE @fldProducerName
 			' AND [fldProducerActive] = @fldProducerActive ORDER BY [fldProducerName]".
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             'Start prep for database action
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsDbProducer
 		Try
 			Dim strSql As String
 			'Prep SQL.
-			strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer] WHERE [fldProducerID] = @fldProducerID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer] WHERE [fldProducerID] = @fldProducerID ORDER BY " & OrderByTerm(strOrderBy)
 			'Start prep for database action
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()

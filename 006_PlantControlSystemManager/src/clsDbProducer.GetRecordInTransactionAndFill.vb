@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsDbProducer
             strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer]"
             ' strOrderBy goes into the SQL as raw text, not as a parameter, so it must be a valid
             ' ORDER BY list such as "[fldProducerName] DESC".
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbProducer
             End If
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter is
             ' built.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbProducer
                 strSql = strSql & " WHERE " & Join(aswhere.ToArray, " AND ")
             End If
             ' The sort text follows the same rule as in FillSort without parameters.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -355,7 +355,7 @@ Partial Friend NotInheritable Class clsDbProducer
             Dim strSql As String
 
             strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer] WHERE [fldProducerID] = @fldProducerID"
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbProducer
             Dim strSql As String
 
             strSql = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer]"
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbProducer
             If (aswhere.Count > 0) Then
                 strSql = strSql & " WHERE " & Join(aswhere.ToArray, " AND ")
             End If
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSql, scConnection)
                 cmCommand.CommandTimeout = 30

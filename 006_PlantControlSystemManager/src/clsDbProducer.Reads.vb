@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Try
             ' Build sql SELECT statement
             Dim strSQL As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open connection.
             Using objConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbProducer
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' built.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open connection.
             Using objConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbProducer
             End If
 
             ' Appended after WHERE because SQL requires that clause order.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open connection.
             Using objConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Try
             ' Build sql SELECT statement.
             Dim strSQL As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer]" _
-                & " WHERE [fldProducerID] = @fldProducerID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " WHERE [fldProducerID] = @fldProducerID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open connection.
             Using objConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Try
             ' Build sql SELECT statement.
             Dim strSQL As String = "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] FROM [Producer]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open connection.
             Using objConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)

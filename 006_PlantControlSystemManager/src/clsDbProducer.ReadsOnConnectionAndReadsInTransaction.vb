@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbProducer
   ''' </summary>
   Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
     If strOrderBy IsNot Nothing AndAlso
-      Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       ' Every caller runs this check inside its Try block. The generic Catch there wraps this
       ' ArgumentException in an ApplicationException, so callers never see it with its own type.
       Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbProducer
   Dim strSQL As String = _
   "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] " &
   "FROM [Producer] " &
-  "WHERE [fldProducerID] = @fldProducerID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+  "WHERE [fldProducerID] = @fldProducerID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
   cmCommand.CommandTimeout = 30
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbProducer
   CheckOrderBy(strOrderBy)
   Dim strSQL As String =
   "SELECT [fldProducerID], [fldProducerCode], [fldProducerName], [fldProducerAddress], [fldProducerCity], [fldProducerState], [fldProducerTel], [fldProducerFax], [fldPRoducerEmail], [fldProducerWeb], [fldProducerContact1], [fldProducerContact2], [fldProducerActive], [fldProducerABN], [fldProducerAttacheCode], [fldProducerMSALicenseNumber], [fldProducerPostcode], [fldProducerPICCode], [fldProducerTaxExempt], [fldProducerFile], [fldProducerLevyBioExempt] " & _
-  "FROM [Producer]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+  "FROM [Producer]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
   cmCommand.CommandTimeout = 30
@@ -590,7 +590,7 @@ ParamArray aspParams As SqlParameter()) As clsDtProducer
 
   ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions are
   ' built.
-  strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+  strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
   Using cmCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
       cmCommand.CommandTimeout = 30
 

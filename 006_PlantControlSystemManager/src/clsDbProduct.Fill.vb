@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+               If(strOrderBy, ""), SortListOrBlankPattern) Then
             ' Only word characters, whitespace, square brackets, dots and commas pass. For
             ' example, "[fldProductDescription] ASC, fldProductCode" passes, while anything
             ' containing a quote, semicolon, parenthesis or hyphen fails. Nothing is treated as an
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbProduct
                   "[ProductPosSortOrder], " & _
                   "[ProductMinPrice] " & _
                "FROM [Product] " & _
-               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "ORDER BY " & OrderByTerm(strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+               If(strOrderBy, ""), SortListOrBlankPattern) Then
             ' The check is the same as in FillSort. Only letters, digits, underscores, whitespace,
             ' brackets, dots and commas are allowed; an empty expression leaves the rows unsorted.
             ' The exception is wrapped by the Catch below.
@@ -751,7 +751,7 @@ Partial Friend NotInheritable Class clsDbProduct
          End If
 
          ' Add ORDER BY clause
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.
@@ -1051,7 +1051,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
          ' Validate sort expression
          If Not System.Text.RegularExpressions.Regex.IsMatch( _
-               If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+               If(strOrderBy, ""), SortListOrBlankPattern) Then
             ' The same character check as the other sort methods applies, and an empty expression
             ' still passes it and leaves the rows unsorted.
             Throw New ApplicationException( _
@@ -1197,7 +1197,7 @@ Partial Friend NotInheritable Class clsDbProduct
          End If
 
          ' Add ORDER BY clause
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' ------------------------------------------------------------------------
          ' Open connection.

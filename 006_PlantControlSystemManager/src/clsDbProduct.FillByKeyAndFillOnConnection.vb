@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsDbProduct
         'create and execute the command using a new connection
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 ' The check accepts only column names, each with an optional ASC or DESC. For
                 ' example, "[fldProductDescription] DESC, fldProductCode" passes, while
                 ' "LEN(fldProductDescription)" fails on its parentheses. Nothing and an empty
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbProduct
         ' closed.
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 ' Only the character set is checked, not the column names. This exception is
                 ' caught by the Catch below and wrapped like any database error.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsDbProduct
         ' The caller owns scConnection; the adapter opens and closes it only if it arrives closed.
         Try
             'only column names, brackets, commas and sort directions are allowed
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
                 ' A rejected sort clause stops the call before any SQL is built or sent.
                 Throw New ApplicationException("Invalid sort clause: " & strOrderBy)
             End If

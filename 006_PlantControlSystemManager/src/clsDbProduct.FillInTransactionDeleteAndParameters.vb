@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbProduct
 			If astrCriterias.Count > 0 Then
 				strSQLSelect &= " WHERE " & Join(astrCriterias.ToArray, " AND ")
 			End If
-			strSQLSelect = strSQLSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQLSelect = strSQLSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQLSelect, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				' Parameters must be fresh instances, as in FillLike.

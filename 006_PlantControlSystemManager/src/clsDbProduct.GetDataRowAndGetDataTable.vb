@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbProduct
             ' pattern admits only column names, each with an optional ASC or DESC. For example,
             ' "[fldProductDescription] DESC, fldProductCode" passes, while anything with quotes,
             ' parentheses, semicolons or hyphens is rejected.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
                 Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
             ' strOrderBy goes into the SQL text as is, so only the pattern check above controls
             ' what reaches the ORDER BY clause.

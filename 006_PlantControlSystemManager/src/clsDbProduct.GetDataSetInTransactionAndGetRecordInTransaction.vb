@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbProduct
 			End If
 			' strOrderBy is appended exactly as given, so it must be valid ORDER BY text such as
 			' "[fldProductCode]".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scmdCommand As New SqlClient.SqlCommand _
 			 (strSQL, scConnection, stTransaction)
 				scmdCommand.CommandTimeout = 30

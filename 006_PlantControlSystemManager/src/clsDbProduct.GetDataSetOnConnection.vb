@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbProduct
         End If
 
         ' The string is returned unchanged once every item has passed.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

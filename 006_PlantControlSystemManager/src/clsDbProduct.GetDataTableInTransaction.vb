@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbProduct
                 "[ProductPosSortOrder], " & _
                 "[ProductMinPrice] " & _
             "FROM [Product] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
             '## Create the SqlCommand object.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -838,7 +838,7 @@ Partial Friend NotInheritable Class clsDbProduct
             ' ORDER BY must follow WHERE in SQL, so it is appended only after the optional WHERE
             ' clause has been added. strOrderBy goes in unchanged, so it must be a valid column
             ' list.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '## Create the SqlCommand object.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)

@@ -584,14 +584,14 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         ' The pattern allows only a comma-separated list of column names, each optionally followed
         ' by ASC or DESC, so "[fldProductAltSupplier] DESC, fldProductCode" passes, while anything
         ' with a quote, semicolon, parenthesis, hyphen or further word is rejected.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This runs while the SQL text is still being built, so a rejected expression never
             ' reaches the server; the caller's catch wraps this message in its own
             ' ApplicationException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         ' Nothing or an empty expression gives a term that leaves the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

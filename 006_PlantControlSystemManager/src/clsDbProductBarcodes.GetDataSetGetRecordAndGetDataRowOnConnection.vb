@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
             ' strOrderBy is appended unchanged after the WHERE clause, so it must be a valid ORDER
             ' BY list such as "[fldProductAltSupplier] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                 strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
             ' It is placed after the WHERE clause, as SQL requires.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                     "[fldProductAltSupplierCode] " & _
                 "FROM [ProductBarcodes] " & _
                 "WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cn.Open()
                 Using cm As New SqlCommand(strSql, cn)
@@ -691,7 +691,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
                 "FROM [ProductBarcodes]"
 
             ' There is no WHERE clause here, so ORDER BY follows FROM directly.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cm As New SqlCommand(strSql, scConnection)
 

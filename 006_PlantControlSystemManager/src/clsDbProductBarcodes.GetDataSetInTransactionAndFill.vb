@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
       Dim strSQL As String = _
             "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] " & _
             "FROM [ProductBarcodes] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
       ' The command must carry stTransaction when the connection has a pending local
       ' transaction. Nothing is accepted only when the connection has none.
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
       ' complete. As elsewhere, strOrderBy is inserted as SQL text.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Appended after the WHERE clause, which SQL requires.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 30
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
       Dim strSQL As String
       strSQL = _
             "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] " & _
-            "FROM [ProductBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [ProductBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
 
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Must come after the WHERE clause. strOrderBy is inserted as SQL text.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()
@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         strSQL &= " WHERE " & Join(lstParametersIn.ToArray(), " AND ")
       End If
       ' Appended last because ORDER BY must follow WHERE.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.PcsConnectionString)
         scConnection.Open()

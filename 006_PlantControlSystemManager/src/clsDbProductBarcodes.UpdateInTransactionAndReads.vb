@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         Dim strSql As String
 
         Try
-            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelect As New SqlClient.SqlCommand(strSql, scnConnection)
@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             End If
             ' ORDER BY must follow the WHERE clause, so the sort text is appended only after the
             ' filter has been built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelect As New SqlClient.SqlCommand(strSql, scnConnection)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
             If alsParams.Count > 0 Then
                 strSql &= " WHERE " & Join(alsParams.ToArray(), " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelect As New SqlClient.SqlCommand(strSql, scnConnection)
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         Dim strSql As String
 
         Try
-            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] WHERE [fldProductCode] = @fldProductCode AND [fldProductAltBarcodes] = @fldProductAltBarcodes ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelect As New SqlClient.SqlCommand(strSql, scnConnection)
@@ -650,7 +650,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
         Dim strSql As String
 
         Try
-            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldProductCode], [fldProductAltBarcodes], [fldProductAltSupplier], [fldProductAltSupplierCode] FROM [ProductBarcodes] ORDER BY " & OrderByTerm(strOrderBy)
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scnConnection.Open()
                 Using scmdSelect As New SqlClient.SqlCommand(strSql, scnConnection)

@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 									"[ProductCategorySortOrder], " & _
 									"[ProductCategoryDescription], " & _
 									"[ProductID], " & _
-									"[ProductCategoryActive] FROM [ProductCategory] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+									"[ProductCategoryActive] FROM [ProductCategory] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection)
 				' The timeout is in seconds.
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
 			' strOrderBy must come last and must be a valid ORDER BY list, because it is inserted
 			' as text.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 				strSQL &= " WHERE " & Join(asWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 									"[ProductCategorySortOrder], " & _
 									"[ProductCategoryDescription], " & _
 									"[ProductID], " & _
-									"[ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+									"[ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection)
 				cmdToExecute.CommandTimeout = 30
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 									"[ProductCategorySortOrder], " & _
 									"[ProductCategoryDescription], " & _
 									"[ProductID], " & _
-									"[ProductCategoryActive] FROM [ProductCategory] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+									"[ProductCategoryActive] FROM [ProductCategory] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 				strSQL &= " WHERE " & Join(asWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 				strSQL &= " WHERE " & Join(asWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
 				cmdToExecute.Parameters.AddRange(aspParams)

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
          ' that fails. The ArgumentException it throws reaches the caller wrapped in the
          ' ApplicationException below, as its InnerException.
          CheckOrderBy(strOrderBy)
-         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
          End If
 
          ' ORDER BY goes after the WHERE clause, so it is appended last.
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
          End If
 
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
          CheckOrderBy(strOrderBy)
          ' The ID filter is a parameter, but the ORDER BY is text, which is why CheckOrderBy runs
          ' first here too.
-         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] WHERE [fldProductCategoryID] = @fldProductCategoryID ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
       Try
          ' CheckOrderBy runs before the SQL is built or a connection opened.
          CheckOrderBy(strOrderBy)
-         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         Dim strSQL As String = "SELECT [fldProductCategoryID], [fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] FROM [ProductCategory] ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
          End If
 
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
          End If
 
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
             cnn.Open()

@@ -739,13 +739,13 @@ Partial Friend NotInheritable Class clsDbProductCategory
     ' ASC or DESC, which covers sort lists such as "[ProductCategorySortOrder] DESC,
     ' [fldProductCategoryDescription]". A semicolon, quote, parenthesis, hyphen or further word
     ' fails the match and throws before any SQL is built.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
     End If
 
     ' That surfaces as the caller's wrapped ApplicationException. Nothing or an empty sort order
     ' gives a term that leaves the rows unsorted.
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
 
   End Function
 

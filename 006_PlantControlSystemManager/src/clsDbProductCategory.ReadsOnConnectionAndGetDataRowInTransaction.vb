@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         ' ASC or DESC. So "[ProductCategorySortOrder] DESC, [fldProductCategoryID]" passes, and
         ' any clause with a quote, semicolon, hyphen, parenthesis, @ or further word fails. Nothing
         ' or an empty string returns True without the pattern being run.
-        Return String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+        Return String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, SortListPattern)
     End Function
 
     ''' <summary>
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
                 "WHERE [fldProductCategoryID] = @fldProductCategoryID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
             strSQL = "SELECT [fldProductCategoryID], " & _
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
             ' ORDER BY has to follow WHERE in SQL. The clause was checked at the top of the
             ' method, before the statement was built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSQL = New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
 
             ' This is appended after the optional WHERE, so it applies whether or not any
             ' parameters were passed.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmSQL = New SqlCommand(strSQL, scConnection)
                 cmSQL.CommandTimeout = 30
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
                 "[fldProductCategoryDescription], [fldProductCategoryActive], [ProductCategoryForeColor], [ProductCategoryBackColor], [ProductCategorySortOrder], [ProductCategoryDescription], [ProductID], [ProductCategoryActive] " & _
                 "FROM [ProductCategory] " & _
                 "WHERE [fldProductCategoryID] = @fldProductCategoryID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' set up for retrieval
             Using cmSQL = New SqlCommand(strSQL, scConnection)

@@ -849,14 +849,14 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	''' </summary>
 	Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
 		' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			' This exception is raised inside each caller's Try, so callers receive it wrapped in
 			' their ApplicationException, not as an ArgumentException.
 			Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 		' Nothing and "" both pass, and because every caller has already written " ORDER BY "
 		' before this text, they come back as a term that leaves the rows unsorted.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 
 #End Region

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 				strSQL &= " WHERE " & Join(lstParamList.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 				strSQL &= " WHERE " & Join(lstParamList.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
 				cmdSelect.CommandTimeout = 30

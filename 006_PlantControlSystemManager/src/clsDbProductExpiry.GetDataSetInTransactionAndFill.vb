@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			' The sort clause cannot be sent as a parameter and goes into the SQL text unchanged,
 			' so it is checked just before being appended. Example: "fldProductCode,
 			' [fldPackageCode] DESC" passes.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Bind SqlCommand object to connection and fill strongly typed dataset
 			Using cmdSql As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			' Add sort order
 			ValidateOrderByClause(strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Bind SqlCommand object to connection and fill strongly typed dataset
 			Using cmdSql As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			ValidateOrderByClause(strOrderBy)
 			' Example: "fldPackageCode DESC" gives "... FROM [ProductExpiry] ORDER BY
 			' fldPackageCode DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create SqlConnection object and open it
 			Using cnSql As New SqlConnection(Connection.PcsConnectionString)
@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			' Add sort order
 			ValidateOrderByClause(strOrderBy)
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create SqlConnection object and open it
 			Using cnSql As New SqlConnection(Connection.PcsConnectionString)
@@ -845,7 +845,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			ValidateOrderByClause(strOrderBy)
 			' The sort is appended after the WHERE clause and only once the clause has passed the
 			' check above.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create SqlConnection object and open it
 			Using cnSql As New SqlConnection(Connection.PcsConnectionString)

@@ -796,10 +796,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
         ' The pattern allows only column names, each with an optional ASC or DESC.
         ' "[fldProductCode] DESC, fldPackageCode" passes, but any text containing a semicolon,
         ' quote, dash or parenthesis is rejected before it is joined into the SQL text.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -32,10 +32,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 			' names, each with an optional ASC or DESC, are let through. "[fldProductCode] DESC,
 			' fldPackageCode" passes; text with quotes, semicolons, dashes or parentheses is
 			' rejected.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				' CommandTimeout is in seconds; a query running longer fails and surfaces as the
@@ -129,10 +129,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			If lstWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30
@@ -188,10 +188,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			' Checked before the query text is built, since strOrderBy is appended straight into
 			' it.
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30
@@ -245,10 +245,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strQuery As String
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30
@@ -322,10 +322,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			If lstWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30
@@ -407,10 +407,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 
 			If lstWhere.Count > 0 Then strQuery &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30
@@ -462,10 +462,10 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 		Try
 			Dim strQuery As String
 
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
-			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strQuery = "SELECT [fldProductCode], [fldProductFresh], [fldPackageCode], [fldProductBestBeforeOffset] FROM [ProductExpiry] WHERE [fldProductCode] = @fldProductCode AND [fldProductFresh] = @fldProductFresh AND [fldPackageCode] = @fldPackageCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strQuery, scConnection)
 				scCommand.CommandTimeout = 30

@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
               & " FROM [ProductLevels]" _
               & " WHERE [fldProductLevelsDate] = @fldProductLevelsDate" _
               & " AND [fldProductCode] = @fldProductCode" _
-              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdSelect As New SqlCommand(strSQL, scConnection)
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
-              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 Using daDataAdapter As New SqlDataAdapter(cmdSelect)
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             End If
             ' The ORDER BY text is appended after the WHERE clause, because SQL requires it to
             ' come last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If astrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
               & " FROM [ProductLevels]" _
               & " WHERE [fldProductLevelsDate] = @fldProductLevelsDate" _
               & " AND [fldProductCode] = @fldProductCode" _
-              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldProductLevelsDate", dtfldProductLevelsDate)
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
         Try
             Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], [fldProductValue]" _
               & " FROM [ProductLevels]" _
-              & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 Using daDataAdapter As New SqlDataAdapter(cmdSelect)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If astrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If astrWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)

@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], " & _
                              "[fldProductValue] " & _
                              "FROM [ProductLevels] " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
       ' stTransaction must be the transaction running on scConnection, or Nothing when none is. A
       ' mismatch makes the command throw, which reaches the caller as the ApplicationException
       ' below.
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       End If
       ' The ORDER BY has to follow the WHERE clause. strOrderBy is used verbatim, as in the
       ' unfiltered overload.
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 30
         cmdCommand.Parameters.AddRange(aspParams)
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       If lstrFilters.Count > 0 Then
         strSQL += " WHERE " & Join(lstrFilters.ToArray, " AND ")
       End If
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 30
         cmdCommand.Parameters.AddRange(aspParams)
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       Dim strSQL As String = "SELECT [fldProductLevelsDate], [fldProductCode], [fldProductLevelsQty], [fldProductLevelsWeight], " & _
                              "[fldProductValue] " & _
                              "FROM [ProductLevels] " & _
-                             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                             "ORDER BY " & OrderByTerm(strOrderBy)
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdCommand As New SqlCommand(strSQL, cnConnection)
@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       If lstrFilters.Count > 0 Then
         strSQL += " WHERE " & Join(lstrFilters.ToArray, " AND ")
       End If
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdCommand As New SqlCommand(strSQL, cnConnection)
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       If lstrFilters.Count > 0 Then
         strSQL += " WHERE " & Join(lstrFilters.ToArray, " AND ")
       End If
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmdCommand As New SqlCommand(strSQL, cnConnection)

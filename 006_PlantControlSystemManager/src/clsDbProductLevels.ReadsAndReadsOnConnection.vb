@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 "[fldProductLevelsQty], " & _
                 "[fldProductLevelsWeight], " & _
                 "[fldProductValue] " & _
-            "FROM [ProductLevels] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [ProductLevels] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       End If
 
       ' Add Order By clause
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
       End If
 
       ' Add Order By clause
-      strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 "[fldProductLevelsQty], " & _
                 "[fldProductLevelsWeight], " & _
                 "[fldProductValue] " & _
-            "FROM [ProductLevels] WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [ProductLevels] WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConnection.Open()

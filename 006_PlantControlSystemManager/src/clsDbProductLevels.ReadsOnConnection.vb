@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductLevelsWeight], " & _
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & OrderByTerm(strOrderBy)
             ' Returning inside the Using blocks still disposes the command and the adapter. The
             ' filled table keeps its own rows, so it stays usable afterwards.
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
@@ -134,7 +134,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             End If
             ' ORDER BY must follow the WHERE clause. Appending it before the filter loop would
             ' give invalid SQL as soon as any condition is added.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 ' The parameter names were checked against '@' above, so each placeholder in the
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
                                     "WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdPrimaryKey As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdPrimaryKey.CommandTimeout = 30
                 cmdPrimaryKey.Parameters.AddWithValue("@fldProductLevelsDate", dtfldProductLevelsDate)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductLevelsWeight], " & _
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 Using myAdapter As System.Data.SqlClient.SqlDataAdapter = New System.Data.SqlClient.SqlDataAdapter(cmdAny)
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If lstParams.Count > 0 Then    ' Append filter criteria
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
             If lstParams.Count > 0 Then    ' Append filter criteria
                 strSQL &= " WHERE " & String.Join(" AND ", lstParams.ToArray)
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdAny As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdAny.CommandTimeout = 30
                 cmdAny.Parameters.AddRange(aspParams)
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
                                     "[fldProductValue] " & _
                                     "FROM [ProductLevels] " & _
                                     "WHERE [fldProductLevelsDate] = @fldProductLevelsDate AND [fldProductCode] = @fldProductCode " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdPrimaryKey As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 cmdPrimaryKey.CommandTimeout = 30
                 cmdPrimaryKey.Parameters.AddWithValue("@fldProductLevelsDate", dtfldProductLevelsDate)

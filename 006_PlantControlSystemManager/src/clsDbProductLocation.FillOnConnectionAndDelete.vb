@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
         ' DESC. So "[fldProductLocationDescription] DESC,
         ' ProductLocation.fldProductLocationID" passes, while text holding a semicolon, quote,
         ' dash, parenthesis or "@" is rejected.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This throw happens inside the caller's Try. The caller therefore reports it
             ' wrapped in its own retrieval ApplicationException, with this exception as the
             ' inner one, and no query is sent.
@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
         End If
         ' The text comes back unchanged, with no brackets added. Column names must already be
         ' written as the query should read them.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             End If
             ' strOrderBy is inserted exactly as given, after the WHERE clause. It must therefore
             ' be a valid ORDER BY list such as "[fldProductLocationDescription] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction) ' prepare command object 
                 cmdToExecute.CommandTimeout = 30
@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             End If
             ' ORDER BY follows the WHERE clause and is inserted as given. An empty strOrderBy
             ' leaves the rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction) ' prepare command object 
                 cmdToExecute.CommandTimeout = 30
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' leaves the rows unsorted.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription]," & _
                                    " [fldProductLocationActive] FROM [ProductLocation]" & _
-                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             End If
             ' strOrderBy is inserted as given after the WHERE clause. An empty value leaves the
             ' rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -837,7 +837,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription]," & _
                                    " [fldProductLocationActive] FROM [ProductLocation]" & _
                                    " WHERE [fldProductLocationID] = @fldProductLocationID" & _
-                                   " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create a new database connection:
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

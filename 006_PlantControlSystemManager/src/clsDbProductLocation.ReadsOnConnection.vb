@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' unsorted.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' strOrderBy goes into the SQL as raw text after the WHERE clause and is never
             ' passed as a parameter. It must be a valid ORDER BY list such as
             ' "[fldProductLocationDescription] ASC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             ' ORDER BY follows the optional WHERE clause, so an empty parameter list still
             ' yields "FROM [ProductLocation] ORDER BY ...".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
                 "WHERE [fldProductLocationID] = @fldProductLocationID " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             ' directions only.
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             If 0 < strWhere.Count Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
 
             If 0 < strWhere.Count Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
             Dim strSql As String = "SELECT [fldProductLocationID], [fldProductLocationDescription], [fldProductLocationActive] " &
                 "FROM [ProductLocation] " &
                 "WHERE [fldProductLocationID] = @fldProductLocationID " &
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmdSql.CommandTimeout = 30

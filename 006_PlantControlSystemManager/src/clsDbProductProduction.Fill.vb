@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
 
             ' Apply the sort
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Reached when the sort text holds anything other than column names, each with an
                 ' optional ASC or DESC. "[fldProductCode] ASC, fldProductProductionMachine DESC"
                 ' passes, while a semicolon, parenthesis or quote fails. An empty string passes,
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             ' Sort text cannot be passed as a parameter, so it is concatenated into the SQL. The
             ' ArgumentException above sits inside the Try and reaches callers wrapped in
             ' ApplicationException.
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Perform the query
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -272,10 +272,10 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
 
             ' Apply the sort
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Perform the query
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
         Try
             ' Validation comes before the SQL text is built, so rejected sort text never reaches
             ' the query string.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             Dim strSQLString As String = "SELECT [fldProductCode], " _
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
              & "[fldProductProductionConfigCode] " _
              & "FROM [ProductProduction] " _
              & "WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQLString, scConnection)
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
         Try
             ' Sort text containing characters outside the allowed set is rejected before the query
             ' text is built.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             Dim strSQLString As String = "SELECT [fldProductCode], " _
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
              & "[fldProductProductionPicked], " _
              & "[fldProductProductionConfigCode] " _
              & "FROM [ProductProduction]" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQLString, scConnection)
                 scCommand.CommandTimeout = 30
@@ -568,11 +568,11 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
 
             ' Apply the sort
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             ' The WHERE clause is already in place here, so the ORDER BY must be appended last.
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQLString, scConnection)
                 scCommand.CommandTimeout = 30
@@ -694,11 +694,11 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
 
             ' Apply the sort
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             ' An empty sort string passes the check above and leaves the rows unsorted.
-            strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQLString, scConnection)
                 scCommand.CommandTimeout = 30
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
         ' Fixed key filter with validated sort, run over the caller's connection.
         Try
             ' Checked before concatenation so that rejected text never forms part of the command.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             End If
             Dim strSQLString As String = "SELECT [fldProductCode], " _
@@ -782,7 +782,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
              & "[fldProductProductionConfigCode] " _
              & "FROM [ProductProduction] " _
              & "WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine" _
-             & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQLString, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldProductCode", strfldProductCode)

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 		Try
 			Dim strCmdText As String
 			strCmdText = "SELECT [fldProductCode], [fldProductProductionMachine], [fldProductProductionPackedQTY], [fldProductProductionPackedWeight], [fldProductProductionPackets], " &
- "[fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+ "[fldProductProductionTargetQTY], [fldProductProductionTargetWGT], [fldProductProductionPicked], [fldProductProductionConfigCode] FROM [ProductProduction] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				Using daAdapter As New SqlDataAdapter(cmSelect)
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 			End If
 			' ORDER BY must come after the WHERE clause, so it is appended only once the filter
 			' has been built.
-			strCmdText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strCmdText &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				cmSelect.Parameters.AddRange(aspParams)
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 			If (colWhere.Count > 0) Then
 				strCmdText &= " WHERE " & Join(colWhere.ToArray, " AND ")
 			End If
-			strCmdText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strCmdText &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmSelect As New SqlCommand(strCmdText, scConnection, stTransaction)
 				cmSelect.CommandTimeout = 30
 				cmSelect.Parameters.AddRange(aspParams)

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 ", [fldProductProductionPicked]" & _
                 ", [fldProductProductionConfigCode]" & _
                 " FROM [ProductProduction]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Each call opens its own connection from Connection.PcsConnectionString and releases
             ' it at End Using, even when the query fails.
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                                             Connection.PcsConnectionString)
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             End If
             ' strOrderBy is appended exactly as given after the WHERE clause, so it must be valid
             ' ORDER BY text.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scConnection As New SqlClient.SqlConnection( _
@@ -419,7 +419,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 " FROM [ProductProduction]" & _
                 " WHERE [fldProductCode] = @fldProductCode" & _
                 " AND [fldProductProductionMachine] = @fldProductProductionMachine" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection( _
                                         Connection.PcsConnectionString)

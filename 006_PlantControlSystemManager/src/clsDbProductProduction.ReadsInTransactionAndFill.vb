@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             ' must hold.
             If lstOfParams.Count > 0 Then strSQL &= " WHERE " & Join(lstOfParams.ToArray(), " AND ")
             ' strOrderBy was checked at the top of the Try and goes into the SQL text as it is.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' If the connection has an open transaction, pass it here; SqlClient refuses to run a
             ' command on that connection without it. When there is no transaction, pass Nothing.
             ' The connection may be open or closed: the adapter opens a closed one for the fill
@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 "[fldProductProductionTargetQTY], " & _
                 "[fldProductProductionTargetWGT], " & _
                 "[fldProductProductionPicked], " & _
-                "[fldProductProductionConfigCode]" + " FROM [ProductProduction] WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProductProductionConfigCode]" + " FROM [ProductProduction] WHERE [fldProductCode] = @fldProductCode AND [fldProductProductionMachine] = @fldProductProductionMachine ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 "[fldProductProductionTargetQTY], " & _
                 "[fldProductProductionTargetWGT], " & _
                 "[fldProductProductionPicked], " & _
-                "[fldProductProductionConfigCode]" + " FROM [ProductProduction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProductProductionConfigCode]" + " FROM [ProductProduction] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 Using daAdapter As New SqlDataAdapter(cmCommand)
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 lstOfParams.Add("[" & sp.ParameterName.Trim(New Char() {"@"c}) & "] = " & sp.ParameterName)
             Next
             If lstOfParams.Count > 0 Then strSQL &= " WHERE " & Join(lstOfParams.ToArray(), " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
             Next
             If lstOfParams.Count > 0 Then strSQL &= " WHERE " & Join(lstOfParams.ToArray(), " AND ")
             ' Appended after the WHERE clause, so the sort applies to the filtered rows.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
                 cmCommand.Parameters.AddRange(aspParams)
@@ -781,7 +781,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
                 "[fldProductProductionTargetQTY], " & _
                 "[fldProductProductionTargetWGT], " & _
                 "[fldProductProductionPicked], " & _
-                "[fldProductProductionConfigCode]" & " FROM [ProductProduction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldProductProductionConfigCode]" & " FROM [ProductProduction] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnConnection.Open()
                 Using cmCommand As New SqlCommand(strSQL, cnConnection)

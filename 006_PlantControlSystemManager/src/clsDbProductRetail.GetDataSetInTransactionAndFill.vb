@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 
 			' SQL requires ORDER BY after WHERE, so this append must stay after the filter is
 			' built.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the command
 			Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 				strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the command
 			Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 			Dim strSQL As String
 
 			'Define the SQL statement used to retrieve records
-			strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a new read only connection to the pcs database
 			Using cnnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 				strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a new read only connection to the pcs database
 			Using cnnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -787,7 +787,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
 				strSQL &= " WHERE " & Join(strWhere.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create a new read only connection to the pcs database
 			Using cnnSelect As New SqlConnection(modGlobals.Connection.PcsConnectionString)

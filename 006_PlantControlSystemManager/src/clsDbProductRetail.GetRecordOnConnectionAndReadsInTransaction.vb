@@ -548,12 +548,12 @@ Partial Friend NotInheritable Class clsDbProductRetail
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL.
             ' ORDER BY
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -699,11 +699,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
             If asFilters.Count > 0 Then strSQL &= " WHERE " & Join(asFilters.ToArray, " AND ")
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' ORDER BY
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -863,11 +863,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
             If asFilters.Count > 0 Then strSQL &= " WHERE " & Join(asFilters.ToArray, " AND ")
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' ORDER BY
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -974,11 +974,11 @@ Partial Friend NotInheritable Class clsDbProductRetail
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL with appropriate filters.
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -1080,12 +1080,12 @@ Partial Friend NotInheritable Class clsDbProductRetail
             Dim strSQL As String
 
             ' Allow only column names, brackets, commas and sort keywords in the sort order.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Build SQL.
             ' ORDER BY
-            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel], [ProductRetailMargin], [ProductRetailGroup] FROM [ProductRetail] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

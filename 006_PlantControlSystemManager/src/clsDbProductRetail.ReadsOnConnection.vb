@@ -752,7 +752,7 @@ Partial Friend NotInheritable Class clsDbProductRetail
         ' but any quote, semicolon, parenthesis or dash is rejected. An empty string fails the
         ' match, and Nothing makes Regex.IsMatch throw ArgumentNullException, which every
         ' caller wraps.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New System.ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged. The check does not confirm that the named columns

@@ -6,12 +6,12 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     ''' parentheses and dashes are rejected. Nothing skips the check and leaves the rows unsorted.
     ''' </summary>
     Private Shared Function SafeOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Callers invoke this inside their Try blocks, so the rejection reaches them wrapped
             ' in an ApplicationException and no query is sent.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

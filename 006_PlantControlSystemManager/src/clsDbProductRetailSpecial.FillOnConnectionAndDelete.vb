@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                     "[ProductRetailSpecialModified] " & _
                     "FROM [ProductRetailSpecial] " & _
                     "WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
                     "[ProductRetailSpecialCost], " & _
                     "[ProductRetailSpecialModified] " & _
                     "FROM [ProductRetailSpecial] ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
 
             ' ORDER BY must follow any WHERE, so it is appended last. strOrderBy is added as given
             ' and must be a complete sort list such as "[fldProductRetailSpecialStartDate] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             End If
 
             ' The sort phrase goes after the WHERE; an empty strOrderBy leaves the rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

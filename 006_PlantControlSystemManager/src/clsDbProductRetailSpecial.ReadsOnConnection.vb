@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             ' strOrderBy is appended as SQL text, not as a parameter, and must come after the
             ' WHERE clause. It must hold valid column names, such as
             ' "[fldProductRetailSpecialStartDate] DESC". An empty string leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             ) As clsDtProductRetailSpecial
         Try
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " _
-                & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & OrderByTerm(strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -208,7 +208,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDsProductRetailSpecial
         Try
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] ORDER BY " _
-                & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & OrderByTerm(strOrderBy)
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
                 Using sdaDb As New SqlClient.SqlDataAdapter(scmDb)
@@ -291,7 +291,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             End If
             ' The ORDER BY text is added only after any WHERE clause, because SQL requires that
             ' order.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
         ) As clsDsProductRetailSpecial
         Try
             Dim strSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " _
-                & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & OrderByTerm(strOrderBy)
 
             Using scmDb As New SqlClient.SqlCommand(strSQL, scConnection)
                 scmDb.CommandTimeout = 30

@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
             ' valid ORDER BY list, such as "[fldProductRetailSpecialStartDate] DESC".
             strSQL = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost]" &
                      ", [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified]" &
-                     " FROM [ProductRetailSpecial] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " FROM [ProductRetailSpecial] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()

@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 		' Only column names, each with an optional ASC or DESC, are allowed. For example,
 		' "[fldProductSelectionCode] DESC, fldProductSelectionIndex" passes. Text with
 		' parentheses, quotes, semicolons or hyphens throws before any query is built.
-		If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then _
+		If Not Regex.IsMatch(strOrderBy, SortListPattern) Then _
 			Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		Return strOrderBy
 	End Function	' SafeOrderBy

@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filters.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                          "[fldProductSelectionCode], " & _
                          "[fldProductSelectionDescription] " & _
                      "FROM [ProductSelection] " & _
-                     "WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex AND [fldProductSelectionCode] = @fldProductSelectionCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex AND [fldProductSelectionCode] = @fldProductSelectionCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -738,7 +738,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                          "[fldProductSelectionIndex], " & _
                          "[fldProductSelectionCode], " & _
                          "[fldProductSelectionDescription] " & _
-                     "FROM [ProductSelection] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "FROM [ProductSelection] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30
@@ -856,7 +856,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
                 strSql &= " WHERE " & Join(alWhere.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 30

@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
             ' ORDER BY is appended only after the WHERE clause, as SQL requires. strOrderBy is
             ' used verbatim, e.g. "[fldProductSelectionCode] DESC".
-            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQLSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddRange(aspParams)
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "[fldProductSelectionCode], " & _
             "[fldProductSelectionDescription] " & _
             "FROM [ProductSelection]" & _
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY goes after the WHERE clause and takes strOrderBy verbatim.
-            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect += " ORDER BY " & OrderByTerm(strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
 
             ' ORDER BY is appended after the WHERE clause, never before it.
-            strSQLSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLSelect += " ORDER BY " & OrderByTerm(strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "WHERE " & _
             "[fldProductSelectionIndex] = @fldProductSelectionIndex AND " & _
             "[fldProductSelectionCode] = @fldProductSelectionCode" & _
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
             'Create a new database connection.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -716,7 +716,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             "[fldProductSelectionCode], " & _
             "[fldProductSelectionDescription] " & _
             "FROM [ProductSelection]" & _
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQLSelect, scConnection)
                 scCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlDataAdapter(scCommand)

@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
         Try
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
-                    " FROM [ProductSelection] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " FROM [ProductSelection] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             If oaryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(oaryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
                     " FROM [ProductSelection]" & _
                     " WHERE [fldProductSelectionIndex] = @fldProductSelectionIndex AND [fldProductSelectionCode] = @fldProductSelectionCode" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -574,7 +574,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
 
         Try
             Dim strSql As String = "SELECT [fldProductSelectionIndex], [fldProductSelectionCode], [fldProductSelectionDescription]" & _
-                    " FROM [ProductSelection] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " FROM [ProductSelection] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
             If oaryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(oaryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conPcs As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 conPcs.Open()

@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
 			' ORDER BY must follow the WHERE clause, so it is appended only once the filter is
 			' complete.
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Setup the command
       Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
       Next
       If astrWhere.Count > 0 Then strSelect &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Setup the command
       Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 			Dim strSelect As String
 			strSelect = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers]" _
 			  & " WHERE [ProductSuppliersID] = @ProductSuppliersID"
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Setup the command
       Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -834,7 +834,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
       Dim strSelect As String
       strSelect = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers]"
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Setup the command
       Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)

@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             ' strOrderBy is inserted verbatim after ORDER BY, so it must be a valid column
             ' list such as "[ProductSuppliersOrder], [fldSupplierCode] DESC".
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
-                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the
             ' filters have been joined.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 
             ' The sort list goes after the WHERE clause and is used verbatim, so it must be a
             ' valid ORDER BY list for this table.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         Try
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
                 "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] " & _
-                "FROM [ProductSuppliers] WHERE [ProductSuppliersID] = @ProductSuppliersID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductSuppliers] WHERE [ProductSuppliersID] = @ProductSuppliersID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         ' ORDER BY.
         Try
             Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], " & _
-                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             End If
 
             ' This is appended after the WHERE clause, which SQL requires for ORDER BY.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30
@@ -714,7 +714,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
             End If
 
             ' The sort list comes after the joined filters and is used verbatim.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
                 cmdToExecute.CommandTimeout = 30

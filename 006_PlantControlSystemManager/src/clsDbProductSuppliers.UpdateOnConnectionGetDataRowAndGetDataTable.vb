@@ -671,11 +671,11 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 		Try
 
 			'Only allows column names, brackets, commas and sort directions in the ORDER BY clause
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			'Prepares the SELECT statement
-			Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [ProductSuppliersID], [fldProductCode], [fldSupplierCode], [ProductSuppliersOrder], [ProductSuppliersCode], [ProductSuppliersIsActive] FROM [ProductSuppliers] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Creates the connection
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -829,11 +829,11 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 				strSQL &= " WHERE " & Join(lstWheres.ToArray, " AND ")
 
 			'Only allows column names, brackets, commas and sort directions in the ORDER BY clause
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			'Adds the order by
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Creates the connection
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)

@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbProductType
     Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal ParamArray aspParams() As SqlParameter) As clsDsProductType
         Try
             ' only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' Only column names, each with an optional ASC or DESC, are accepted. For
                 ' example, "[fldProductTypeOrder] DESC, fldProductTypeDescription" passes, but
                 ' "LEN(fldProductTypeDescription)" is rejected because of its parentheses. A
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' finally, add the ORDER BY clause
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' get the data
             Using scnDatabase = New SqlConnection(Connection.PcsConnectionString)
@@ -225,7 +225,7 @@ Partial Friend NotInheritable Class clsDbProductType
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intfldProductTypeID As Integer) As clsDsProductType
         Try
             ' only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' The same character rule as in GetDataSetLikeSort applies, checked before the
                 ' query text is built.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' return the rows themselves
             Dim strSql As String = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                 "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
-                "FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " + OrderByTerm(strOrderBy)
 
             ' get the data
             Using scnDatabase = New SqlConnection(Connection.PcsConnectionString)
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbProductType
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsDtProductType
         Try
             ' only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' The same character rule as in GetDataSetLikeSort applies.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
@@ -681,7 +681,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' return the rows themselves
             Dim strSql As String = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                 "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
-                "FROM [ProductType] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ProductType] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' get the data
             Using cmdSql As SqlCommand = scConnection.CreateCommand
@@ -763,7 +763,7 @@ Partial Friend NotInheritable Class clsDbProductType
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDtProductType
         Try
             ' only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' The same character rule as in GetDataSetLikeSort applies, checked before any
                 ' SQL is built.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' finally, add the ORDER BY clause
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' get the data
             Using cmdSql As SqlCommand = scConnection.CreateCommand

@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = sSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using cmdDbCommand As New SqlCommand(sSql, _
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                    "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = sSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -714,7 +714,7 @@ Partial Friend NotInheritable Class clsDbProductType
                 sSql = sSql & " WHERE " & Join(sWhereParams.ToArray(), " AND ")
 
             'Add the ORDER BY clause to the command
-            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = sSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -811,7 +811,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                    "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & _
-                   If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   OrderByTerm(strOrderBy)
 
             'Create the Database Connection
             Using cnDbConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -898,7 +898,7 @@ Partial Friend NotInheritable Class clsDbProductType
             'Create the SQL Statement
             sSql = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], " & _
                     "[fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & _
-                    If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    OrderByTerm(strOrderBy)
 
             'Create the Command
             Using cmdDbCommand As New SqlCommand(sSql, _

@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] WHERE [fldProductTypeID] = @fldProductTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -679,7 +679,7 @@ Partial Friend NotInheritable Class clsDbProductType
             Dim strSQL As String
 
             ' Start the SQL command text string
-            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] FROM [ProductType] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsDbProductType
             End If
 
             ' Add ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Call the SQL server function
             Using cnDb As New SqlConnection(Connection.PcsConnectionString)

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbProductType
         ' hyphens or further words is rejected. An empty string also passes. Column names are not
         ' checked against the table here, so an unknown column still fails later, when the query
         ' runs.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its Try block, so the caller receives this
             ' ArgumentException wrapped in an ApplicationException.
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbProductType
             strSqlCmd = "SELECT " & _
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbProductType
             CheckOrderBy(strOrderBy)
             ' ORDER BY must follow WHERE in the SQL text, so it is appended only after the
             ' conditions.
-            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' This runs after the parameter-name checks and before the command is created, so a
             ' rejected clause never reaches the server.
             CheckOrderBy(strOrderBy)
-            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -835,7 +835,7 @@ Partial Friend NotInheritable Class clsDbProductType
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
                 "WHERE [fldProductTypeID] = @fldProductTypeID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -946,7 +946,7 @@ Partial Friend NotInheritable Class clsDbProductType
             strSqlCmd = "SELECT " & _
                     "[fldProductTypeID], [fldProductTypeDescription], [fldProductTypeActive], [fldProductTypeOrder], [fldProductTypeIsSubOp], [ProductExoGroupID] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -1106,7 +1106,7 @@ Partial Friend NotInheritable Class clsDbProductType
             ' This runs after the parameter-name checks and before the command is created, so
             ' either error is raised before any SQL is sent.
             CheckOrderBy(strOrderBy)
-            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 

@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			  "[fldProductionEventNote], " + _
 			  "[fldProductionEventAcknowledged] " + _
 			  "FROM [ProductionEvents] " + _
-			  "WHERE [fldProductionEventID] = @fldProductionEventID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "WHERE [fldProductionEventID] = @fldProductionEventID ORDER BY " & OrderByTerm(strOrderBy)
 			' This command is given no transaction. If scConnection has a pending local
 			' transaction, SqlClient refuses to run the command, so use an overload that takes the
 			' transaction in that case.
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			  "[fldProductionEventNote], " + _
 			  "[fldProductionEventAcknowledged] " + _
 			  "FROM [ProductionEvents] " + _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 			Using SqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				SqlCommand.CommandTimeout = 30
 
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			End If
 			' strOrderBy is appended as raw SQL after the WHERE clause, so it must be a column
 			' list valid for this SELECT.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using SqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				SqlCommand.CommandTimeout = 30
 				SqlCommand.Parameters.AddRange(aspParams)
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 			If asClauses.Count > 0 Then
 				strSQL &= " WHERE " & Join(asClauses.ToArray(), " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using SqlCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				SqlCommand.CommandTimeout = 30
 				SqlCommand.Parameters.AddRange(aspParams)

@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' strOrderBy is appended as SQL text after the WHERE clause, so it must be a complete column
       ' list such as "[SaleID] DESC".
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         End If
       Next
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
     Try
       Dim strSql As String
       ' The WHERE clause is fixed, so strOrderBy always follows it directly.
-      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & OrderByTerm(strOrderBy)
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
         Using cmCommand As New SqlClient.SqlCommand(strSql, cnConnection)
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
     Try
       Dim strSql As String
-      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & OrderByTerm(strOrderBy)
       Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
         cmCommand.CommandTimeout = 30
         Using daAdapter As New SqlClient.SqlDataAdapter(cmCommand)
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         strWhere.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
       Next
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
         cmCommand.CommandTimeout = 30
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         End If
       Next
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
         cmCommand.CommandTimeout = 30
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intSaleProductRefundID As Integer)
     Try
       Dim strSql As String
-      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & OrderByTerm(strOrderBy)
       Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection)
         cmCommand.CommandTimeout = 30
         cmCommand.Parameters.AddWithValue("@SaleProductRefundID", intSaleProductRefundID)
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction)
     Try
       Dim strSql As String
-      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & OrderByTerm(strOrderBy)
       Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         cmCommand.CommandTimeout = 30
         Using daAdapter As New SqlClient.SqlDataAdapter(cmCommand)

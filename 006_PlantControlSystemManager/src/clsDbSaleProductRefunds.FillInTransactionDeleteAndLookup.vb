@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 
 
             ' strOrderBy goes into the SQL unchanged, e.g. "[SaleID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using cmSelect As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
             ' Inserted verbatim; an empty strOrderBy leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmSelect As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 '  Fetch the data.
 

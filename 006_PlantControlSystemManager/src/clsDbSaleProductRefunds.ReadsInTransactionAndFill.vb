@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
 
             ' strOrderBy is appended verbatim after the WHERE clause, since SQL requires WHERE
             ' before ORDER BY. It must be valid ORDER BY text such as "[SaleID] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             'Begin building the select statement
             'Make sure to include the field linked to the Primary Key
             'That is, make sure to include "[SaleProductRefundID]" in the Select Statement
-            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] WHERE [SaleProductRefundID] = @SaleProductRefundID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             'Begin building the select statement
             'Make sure to include the field linked to the Primary Key
             'That is, make sure to include "[SaleProductRefundID]" in the Select Statement
-            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
             ' This must come after the WHERE clause. strOrderBy is inserted unchanged.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -544,7 +544,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             End If
 
             ' strOrderBy is appended last, after any WHERE clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -848,7 +848,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
             'Begin building the select statement
             'Make sure to include the field linked to the Primary Key
             'That is, make sure to include "[SaleProductRefundID]" in the Select Statement
-            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [SaleProductRefundID], [SaleID], [SaleProductID], [RefundReason] FROM [SaleProductRefunds] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Finally, create the SqlCommand and the SqlDataAdapter to complete the procedure
             Using scnConnection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -866,7 +866,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         ' Nothing, an empty string, or anything with a quote, semicolon, hyphen or parenthesis
         ' throws. The expression is returned unchanged and pasted into the SQL text, so every
         ' column it names must exist in SaleProductRefunds or the server rejects the query.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         Return strOrderBy

@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbSales
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the connection using the sales connection string.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the connection using the sales connection string.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSalePostcode], [fldSaleComplete], [fldSaleInTender], " & _
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbSales
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsDbSales
             If lstConditions.Count > 0 Then strSelect &= " WHERE " & Join(lstConditions.ToArray, " AND ")
 
             'Manage the ORDER BY clause
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -912,7 +912,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSalePostcode], [fldSaleComplete], [fldSaleInTender], " & _
                         "[fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the Command
             Using scCommand As New SqlCommand(strSelect, scConnection, stTransaction)

@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbSales
             End If
 
             ' ORDER BY has to follow the WHERE clause, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SQL command object
             Using scmdTemp As SqlCommand = _
@@ -290,7 +290,7 @@ Partial Friend NotInheritable Class clsDbSales
                 strSQL &= " WHERE " & Join(lstrParamCriteria.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create SQL command object
             Using scmdTemp As SqlCommand = _

@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbSales
             ' passes, but anything with a quote, semicolon or dash fails. An empty expression
             ' fails the match and Nothing makes IsMatch throw, and both end up as the
             ' ApplicationException from the Catch below.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             ' The sort text has been checked above, so no unchecked text reaches the command.
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsDbSales
                 strSql = strSql & " WHERE " & Join(aspWhereFields.ToArray, " AND ")
             End If
             ' Same sort check as GetDataSetSort.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSql = strSql & " ORDER BY " & strOrderBy
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbSales
         Try
             Dim strSql As String
 
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSql = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " & strOrderBy
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbSales
             End If
             ' Unlike FillSort without parameters, this check runs after the WHERE clause is built,
             ' but still before the connection is opened.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSql = strSql & " ORDER BY " & strOrderBy

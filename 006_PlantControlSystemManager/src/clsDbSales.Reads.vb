@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbSales
             If asCriteria.Count > 0 Then
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsDbSales
 
             Const strColNames As String = "[fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc]"
 
-            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbSales
 
             Const strColNames As String = "[fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc]"
 
-            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsDbSales
             If asCriteria.Count > 0 Then
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbSales
             If asCriteria.Count > 0 Then
                 strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbSales
 
             Const strColNames As String = "[fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc]"
 
-            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT " & strColNames & " FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDatabase As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDatabase.Open()

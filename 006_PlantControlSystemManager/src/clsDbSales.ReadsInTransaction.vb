@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbSales
 
          ' strOrderBy is appended verbatim after ORDER BY and must name columns of Sales, e.g.
          ' "[fldSaleInvoiceNumber]". An empty value leaves the rows unsorted.
-         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " + OrderByTerm(strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scmCommand.CommandTimeout = 30
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsDbSales
          ' ORDER BY must follow the WHERE clause. strOrderBy is appended as given and must be a
          ' complete sort list such as "[fldSaleDateTime] DESC". An empty string leaves the rows
          ' unsorted.
-         strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scmCommand.CommandTimeout = 30
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbSales
          End If
          ' strOrderBy is appended after the WHERE clause exactly as passed; an empty value
          ' leaves the rows unsorted.
-         strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scmCommand.CommandTimeout = 30
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbSales
          Dim strSQL As String
 
          ' The key filter comes before ORDER BY, and strOrderBy is appended as given after it.
-         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] WHERE [fldSaleID] = @fldSaleID ORDER BY " + OrderByTerm(strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scmCommand.CommandTimeout = 30
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsDbSales
 
          ' strOrderBy is appended verbatim; the sorted rows are loaded into the data set's "Sales"
          ' table.
-         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " + OrderByTerm(strOrderBy)
 
          Using scmCommand = New SqlCommand(strSQL, scConnection, stTransaction)
             scmCommand.CommandTimeout = 30

@@ -122,7 +122,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -277,7 +277,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], " & _
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales]" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -522,11 +522,11 @@ Partial Friend NotInheritable Class clsDbSales
                 cmdSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add ORDER BY clause to SQL statement
-            cmdSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            cmdSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -765,11 +765,11 @@ Partial Friend NotInheritable Class clsDbSales
                 cmdSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add ORDER BY clause to SQL statement
-            cmdSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            cmdSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)
@@ -915,7 +915,7 @@ Partial Friend NotInheritable Class clsDbSales
             Dim cmdSql As String
 
             ' Only allow field names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Store SQL statement in a string
@@ -928,7 +928,7 @@ Partial Friend NotInheritable Class clsDbSales
                         "[SaleInTenderTimestampUtc] " & _
                         "FROM [Sales] " & _
                         "WHERE [fldSaleID] = @fldSaleID" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using cmdSelect As New SqlCommand(cmdSql, scConnection)

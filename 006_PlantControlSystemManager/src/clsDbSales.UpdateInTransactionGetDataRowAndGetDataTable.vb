@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbSales
         Try
             ' strOrderBy is inserted into the statement as written, not as a parameter. It must be
             ' a valid ORDER BY list such as "[fldSaleDateTime] DESC".
-            Dim selectstr As String = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim selectstr As String = "SELECT [fldSaleID], [fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldDiscountResonID], [fldDiscountTypeID], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSalesShiftID], [fldSaleGrandTotalEx], [fldSaleHoldComment], [fldSaledHold], [fldSalePostcode], [fldSaleComplete], [fldSaleInTender], [fldSaleTaxTotal], [fldSaleExported], [SaleNotes], [SaleInTenderTimestampUtc] FROM [Sales] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnDb As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdSql As New System.Data.SqlClient.SqlCommand(selectstr, cnDb)
@@ -394,7 +394,7 @@ Partial Friend NotInheritable Class clsDbSales
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the filters
             ' are in place. strOrderBy follows the same rules as in the other GetDataTableSort.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnDb As New System.Data.SqlClient.SqlConnection(Connection.PcsConnectionString)
                 cnDb.Open()
                 Using cmdSql As New System.Data.SqlClient.SqlCommand(strSQL, cnDb)

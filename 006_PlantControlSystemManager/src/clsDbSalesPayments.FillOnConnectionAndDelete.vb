@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             ' Add the ORDER BY clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Prepare the SqlCommand
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             strSql = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] " & _
                 "FROM [SalesPayments] " & _
                 "WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Prepare the SqlCommand
             Using scmCommand As New SqlCommand(strSql, scConnection)
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             Dim strSql As String
 
             ' Create the SELECT statement
-            strSql = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Prepare the SqlCommand
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             ' Add the ORDER BY clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Prepare the SqlCommand
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             ' Add the ORDER BY clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Prepare the SqlCommand
             Using scmCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -55,7 +55,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         Try
 
             '-- Generate SQL query.
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             '-- Generate SQL query.
             strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] " & _
                      "WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using sqlConn As New SqlConnection(Connection.PcsConnectionString)
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         Try
 
             '-- Generate SQL query.
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -906,7 +906,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
 
             '-- Add the ORDER BY clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '-- Retrieve data from the database.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection)

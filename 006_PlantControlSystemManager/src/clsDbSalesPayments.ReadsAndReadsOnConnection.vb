@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 			' The sort text is appended to the SQL as is. It may contain only column names,
 			' each with an optional ASC or DESC. "[fldSaleID] DESC, fldPaymentID" passes,
 			' while an empty string or anything containing ')' or ';' is rejected.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
 		Try
 			' The sort is checked before the connection is opened.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & strOrderBy
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 		Dim strSQL As String
 
 		Try
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & strOrderBy
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
 
 			' This check comes after the filter is built but before the command is created, so a
 			' bad sort fails without touching the connection.
-			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+			If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			strSQL = strSQL & " ORDER BY " & strOrderBy

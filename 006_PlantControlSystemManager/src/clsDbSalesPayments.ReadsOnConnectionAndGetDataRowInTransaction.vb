@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             End If
             ' strOrderBy goes in as written, after the WHERE clause, because T-SQL needs ORDER BY
             ' last. It must be a column list such as "[fldSaleID], [fldPaymentID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 ' Thirty seconds is the SqlCommand default; every command here sets it explicitly.
                 cmdSelect.CommandTimeout = 30
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' clause.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' This loads the whole table, sorted by strOrderBy.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 Using daTable As New SqlDataAdapter(cmdSelect)
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -368,7 +368,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddRange(aspParams)
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbSalesPayments
         ' This runs the key lookup with a sort appended after the WHERE clause.
         Try
             Dim strSQL As String
-            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSaleID], [fldPaymentID], [fldPaymentAmount] FROM [SalesPayments] WHERE [fldSaleID] = @fldSaleID AND [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)

@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' strOrderBy was inserted into the SQL text as is, not as a parameter. It must be a valid
       ' ORDER BY list such as "[fldSaleProductID] DESC".
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[ProductPLU] " & _
               "FROM [SalesProducts] " & _
               "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID" & _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConn As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
         scConn.Open()
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], " & _
               "[ProductPLU] " & _
               "FROM [SalesProducts]" & _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
         Using sdaAdapter As New SqlClient.SqlDataAdapter(scCmd)
@@ -389,7 +389,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
       If lstFilter.Count > 0 Then stSql &= " WHERE " & Join(lstFilter.ToArray, " AND ")
 
       'Add the ORDER BY clause
-      stSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      stSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' A pending transaction on scConnection makes this command fail, because none is set on it.
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
               "[ProductPLU] " & _
               "FROM [SalesProducts] " & _
               "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID" & _
-              " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCmd As New SqlClient.SqlCommand(stSql, scConnection)
         scCmd.CommandTimeout = 30
         scCmd.Parameters.AddWithValue("@fldSaleID", lngfldSaleID)

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 		' list such as "[fldSaleProductID] DESC".
 		Try
 			' Define the SQL command which will return the requested row(s). Use [SELECT *] for all columns.
-			Dim struSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim struSQL As String = "SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 			If aslWhere.Count > 0 Then struSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 
 			' Append the ORDER BY statement.
-			struSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			struSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)
@@ -243,7 +243,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 			If aslWhere.Count > 0 Then struSQL &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 
 			' Append the ORDER BY statement.
-			struSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			struSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open and fill the additionDataTable
 			Using cmd As SqlCommand = New SqlCommand(struSQL, scConnection, stTransaction)

@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 strSql &= " WHERE " & Join(aslParameters.ToArray, " AND ")
             End If
             'Check order by holds only column names.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' ORDER BY cannot be bound as a parameter, so its text is checked before it is
                 ' appended. Only column names, each with an optional ASC or DESC, are allowed.
                 ' "fldSaleID DESC, [Notes]" passes; quotes, semicolons, dashes and parentheses
@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             'Add order by.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             'Create connection.
             Using scConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 'Open connection.
@@ -311,14 +311,14 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 strSql &= " WHERE " & Join(aslParameters.ToArray, " AND ")
             End If
             'Check order by holds only column names.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' ORDER BY text cannot be bound, so only column names, each with an optional ASC
                 ' or DESC, are let into the statement. For example, "fldSaleProductID DESC" is
                 ' accepted.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             'Add Order By.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection.
             Using scConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         ' The sort text is checked before any SQL is built or any connection opened.
         Try
             'Check order by holds only column names.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' Only column names, each with an optional ASC or DESC, pass, since the text is
                 ' written directly into the statement.
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 & "FROM [SalesProducts] " _
                 & "WHERE [fldSaleID] = @fldSaleID " _
                 & "AND [fldSaleProductID] = @fldSaleProductID " _
-                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & "ORDER BY " & OrderByTerm(strOrderBy)
             'Create connection.
             Using scConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 'Open connection.

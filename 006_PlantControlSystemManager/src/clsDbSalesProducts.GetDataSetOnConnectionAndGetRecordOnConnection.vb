@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' The pattern accepts only column names, each with an optional ASC or DESC.
                 ' "[fldSaleID] DESC, fldSaleProductID" passes, but text containing a quote,
                 ' semicolon, dash or parenthesis is rejected before the query runs. The throw is
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -265,14 +265,14 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' Only column names, each with an optional ASC or DESC, pass. The error is
                 ' raised inside the Try and reaches callers wrapped once more.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
             End If
 
             ' Add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         Try
 
             ' Only column names, commas and sort directions are allowed in the order by clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' This throw is caught by the generic handler below and returned as an
                 ' ApplicationException whose InnerException holds this one.
                 Throw New ApplicationException("Invalid ORDER BY clause.")
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 & "" _
                 & "FROM [SalesProducts] " _
                 & "WHERE [fldSaleID] = @fldSaleID AND [fldSaleProductID] = @fldSaleProductID " _
-                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             Using sqlCommand As New SqlCommand(strSQL, scConnection)

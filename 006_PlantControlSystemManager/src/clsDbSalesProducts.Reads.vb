@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             ' build SQL statement
             strSQL = ("SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] " & _
                       "FROM [SalesProducts] " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                      "ORDER BY " & OrderByTerm(strOrderBy))
 
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' add "ORDER BY" clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' ORDER BY must come after WHERE, so the WHERE text is completed before strOrderBy
             ' is appended. Any condition added after this point would produce invalid SQL.
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
 
             ' add "ORDER BY" clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strOrderBy is SQL text here too and must be a valid ORDER BY list; an empty
             ' value leaves the rows unsorted.
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                     "FROM [SalesProducts] " & _
                     "WHERE [fldSaleID] = @fldSaleID " & _
                         "AND [fldSaleProductID] = @fldSaleProductID " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                    "ORDER BY " & OrderByTerm(strOrderBy))
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
             ' build SQL statement
             strSQL = ("SELECT [fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductPriceOrg], [fldSaleProductPricePerUnit], [fldSaleProductManualWeight], [fldSaleProductManualPrice], [fldSaleProductWeightBased], [fldSaleProductCostPrice], [GiftCardID], [ScannedBarcode], [IsWeightCalculated], [ParentSaleProductID], [PosKitItemID], [PosKitID], [Notes], [IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] FROM [SalesProducts] " & _
-                      "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                      "ORDER BY " & OrderByTerm(strOrderBy))
 
             Using sqlConn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 

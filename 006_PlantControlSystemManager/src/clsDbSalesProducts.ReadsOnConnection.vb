@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         ' admits letters, digits and underscores, and \s admits spaces, tabs and line breaks. So
         ' "fldSaleID DESC, [Notes] ASC" passes, while "LEN(Notes)" or "fldSaleID -- x" fails on the
         ' parentheses or hyphens.
-        Return strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
     ''' <summary>
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 "[PosKitItemID], [PosKitID], [Notes], " & _
                 "[IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] " & _
                 "FROM [SalesProducts] ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions;
             ' strOrderBy has already passed the check at the top of the method.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
             End If
             ' Appended after the conditions so the clause follows WHERE; strOrderBy was checked at
             ' the top of the method.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 "WHERE [fldSaleID] = @fldSaleID " & _
                 "AND [fldSaleProductID] = @fldSaleProductID" & _
                 " ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 30
@@ -673,7 +673,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
                 "[PosKitItemID], [PosKitID], [Notes], " & _
                 "[IsSpecial], [PriceBreakPricePerUnitIncTax], [PriceBreakTaxPerItem], [Taxable], [ProductPLU] " & _
                 "FROM [SalesProducts] ORDER BY " & _
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 30

@@ -12,13 +12,13 @@ Partial Friend NotInheritable Class clsDbSalesShift
     ''' </summary>
     Private Shared Function CheckedOrderBy(ByVal strOrderBy As String) As String
         ' Nothing and the empty string skip the pattern test and leave the rows unsorted.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller invokes this inside its own Try block, so this ArgumentException
             ' reaches the caller wrapped in an ApplicationException, with the original as
             ' InnerException.
             Throw New ArgumentException("Invalid sort expression.")
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 			strSql = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], " & _
 			 "[fldSalesShiftNote] " & _
 			 "FROM [SalesShift] " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' open the database connection
 			Using cnPCS As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 			End If
 
 			' add the ORDER BY clause to sort the result
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' open the database connection
 			Using cnPCS As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 			End If
 
 			' add the ORDER BY clause to sort the result
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' open the database connection
 			Using cnPCS As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 			 "[fldSalesShiftNote] " & _
 			 "FROM [SalesShift] " & _
 			 "WHERE [fldSalesShiftID] = @fldSalesShiftID " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' open the database connection
 			Using cnPCS As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -868,7 +868,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 			strSql = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], " & _
 			 "[fldSalesShiftNote] " & _
 			 "FROM [SalesShift] " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' open the database connection
 			Using cnPCS As New SqlClient.SqlConnection(Connection.PcsConnectionString)

@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
             ' valid ORDER BY list, such as "[fldSalesShiftOpenDate] DESC, [fldSalesShiftID]". An
             ' empty string leaves the rows unsorted. An invalid string fails at execution and comes
             ' back as an ApplicationException.
-            strSQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 Using adpSelect As New SqlClient.SqlDataAdapter(cmdSelect)
@@ -445,7 +445,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 
             ' ORDER BY has to come after the WHERE clause, so this append must stay after the
             ' filter is built. strOrderBy is raw SQL text here as well.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
 
             ' This append must stay after the WHERE clause is built. strOrderBy is inserted as raw
             ' SQL text.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
             strSQL &= " WHERE [fldSalesShiftID] = @fldSalesShiftID"
             ' strOrderBy is still appended and must be valid SQL even though the filter is a
             ' single id. An empty string leaves the rows unsorted.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 cmdSelect.Parameters.AddWithValue("@fldSalesShiftID", lngfldSalesShiftID)
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
             sQL = "SELECT [fldSalesShiftID], [fldSalesShiftOpenDate], [fldSalesShiftCloseDate], [fldSalesShiftClosed], [fldSalesShiftComputerName], [fldSalesShiftNote] FROM [SalesShift]"
             ' strOrderBy is inserted as raw SQL text, for example "[fldSalesShiftCloseDate] DESC".
             ' An empty value leaves the rows unsorted; an invalid value fails at execution.
-            sQL = sQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sQL = sQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSelect As New SqlClient.SqlCommand(sQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 30
                 Using adpSelect As New SqlClient.SqlDataAdapter(cmdSelect)

@@ -31,7 +31,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' strOrderBy is appended as raw SQL text after any WHERE clause, so it must be a valid
             ' sort list for this table, for example "[fldPaymentID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' The timeout is in seconds. 30 matches SqlCommand's default, and a timeout
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                     "[fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
                     "FROM [SalesShiftPayments] " & _
                     "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             strSQL = "SELECT " & _
                     "[fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
                     "FROM [SalesShiftPayments] " & _
-                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
                 End If
             Next
             If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 30

@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             ' strOrderBy goes into the statement as plain SQL text, so it must name columns of
             ' this table in valid ORDER BY form.
             strSql = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
-                     "FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "FROM [SalesShiftPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             ' The sort text is appended as plain SQL, not as a parameter, so it must be a valid
             ' ORDER BY list such as "[fldPaymentID] DESC". It has to follow the WHERE clause built
             ' above, because SQL requires that order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -601,7 +601,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             End If
             ' The sort text is appended as plain SQL after the WHERE clause and must be a valid
             ' ORDER BY list.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -717,7 +717,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             strSql = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
                      "FROM [SalesShiftPayments] " & _
                      "WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create connection
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -817,7 +817,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             ' Create command
             Dim strSql As String
             strSql = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] " & _
-                     "FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "FROM [SalesShiftPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command
             Using sqlCmd As New SqlCommand(strSql, scConnection)

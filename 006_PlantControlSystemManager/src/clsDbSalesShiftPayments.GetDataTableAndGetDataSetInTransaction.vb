@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 		Try
 
 			Dim strSqlCommandText As String
-			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 			End If
 
 			' strOrderBy goes in as raw SQL text, with the same rules as in GetDataTableSort.
-			strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 				strSqlCommandText &= " WHERE " & Join(listParts.ToArray, " AND ")
 			End If
 
-			strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 		Try
 
 			Dim strSqlCommandText As String
-			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] WHERE [fldSalesShiftID] = @fldSalesShiftID AND [fldPaymentID] = @fldPaymentID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 		Try
 
 			Dim strSqlCommandText As String
-			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 				strSqlCommandText &= " WHERE " & Join(listParts.ToArray, " AND ")
 			End If
 
-			strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30
@@ -628,7 +628,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
 				strSqlCommandText &= " WHERE " & Join(listParts.ToArray, " AND ")
 			End If
 
-			strSqlCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCommandText, scConnection, stTransaction)
 				scCommand.CommandTimeout = 30

@@ -329,7 +329,7 @@ Partial Friend Class clsDbSalesShiftPayments
       ' fldSalesShiftID DESC" passes, but quotes, semicolons, dashes and parentheses are
       ' rejected. An empty string also fails, and Nothing makes IsMatch throw. Both reach the
       ' caller wrapped in ApplicationException, not as ArgumentException.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
@@ -439,7 +439,7 @@ Partial Friend Class clsDbSalesShiftPayments
         strSQL += " WHERE " & Join(asParamList.ToArray(), " AND ")
       End If
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
@@ -555,7 +555,7 @@ Partial Friend Class clsDbSalesShiftPayments
         strSQL += " WHERE " & Join(asParamList.ToArray(), " AND ")
       End If
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 
@@ -624,7 +624,7 @@ Partial Friend Class clsDbSalesShiftPayments
 
     Try
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New System.ArgumentException("Invalid sort expression.")
       End If
 

@@ -660,13 +660,13 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
         ' DESC, fldSalesShiftID" passes; any text with a quote, semicolon, dash or parenthesis is
         ' refused.
         If Not String.IsNullOrEmpty(strOrderBy) AndAlso _
-            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its own Try, so this exception reaches the caller
             ' wrapped in the "Error retrieving data" ApplicationException, with this one as
             ' InnerException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
         Dim dtData As clsDtSalesShiftPayments = Nothing
         Try
             'Create SQL statement
-            Dim strSQL As String = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldSalesShiftID], [fldPaymentID], [fldSalesShiftPaymentAmount], [fldSalesShiftPaymentDiffrence], [fldSalesShiftCountedAmount], [fldSalesShiftPaymentCollected] FROM [SalesShiftPayments] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection
             Using scData As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class clsDbSalesShiftPayments
             End If
             ' ORDER BY must come after the optional WHERE clause. strOrderBy is not checked, and an
             ' empty string leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection
             Using scData As New SqlClient.SqlConnection(Connection.PcsConnectionString)

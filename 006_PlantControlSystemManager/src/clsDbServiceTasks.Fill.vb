@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
             ' strOrderBy is appended as-is after ORDER BY, so it must be a valid sort list for
             ' this table, for example "[fldServiceTasksPriority] DESC, [fldServiceTasksID]".
-            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using Connection As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         Try
 
-            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection)
 
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
             ' are joined.
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection)
 
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
             If lstWhereArgs.Count > 0 Then strSqlString += " WHERE " + Join(lstWhereArgs.ToArray, " AND ")
 
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection)
 
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         Try
 
-            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection)
 
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
         Try
 
-            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlString As String = "SELECT [fldServiceTasksID], [fldServiceTasksDescription], [fldServiceTasksSchedule], [fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], [fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] FROM [ServiceTasks] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection, stTransaction)
 
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
             If lstWhereArgs.Count > 0 Then strSqlString += " WHERE " + Join(lstWhereArgs.ToArray, " AND ")
 
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection, stTransaction)
 
@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 
             If lstWhereArgs.Count > 0 Then strSqlString += " WHERE " + Join(lstWhereArgs.ToArray, " AND ")
 
-            strSqlString += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdSelectStatement As New SqlClient.SqlCommand(strSqlString, scConnection, stTransaction)
 

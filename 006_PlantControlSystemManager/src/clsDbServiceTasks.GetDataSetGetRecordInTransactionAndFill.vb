@@ -865,13 +865,13 @@ Partial Friend NotInheritable Class clsDbServiceTasks
         ' Example: "[fldServiceTasksPriority] DESC, fldServiceTasksID" passes because it is a
         ' list of column names, each optionally followed by ASC or DESC. Text containing ';', a
         ' quote, '-', '(', '@' or other words is rejected.
-        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 
         ' Returned unmodified, neither trimmed nor quoted. Column names are not checked here and
         ' are left for the server to accept or reject.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

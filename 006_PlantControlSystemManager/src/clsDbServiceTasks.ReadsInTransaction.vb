@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksPriority]" & _
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
-                    " FROM [ServiceTasks] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " FROM [ServiceTasks] ORDER BY " & OrderByTerm(strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY must come after the WHERE clause, so it is appended last. strOrderBy is
             ' inserted as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -761,7 +761,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
             Next
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Must follow the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -897,7 +897,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
                     " FROM [ServiceTasks]" & _
-                    " WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " WHERE [fldServiceTasksID] = @fldServiceTasksID ORDER BY " & OrderByTerm(strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -1030,7 +1030,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                         ", [fldServiceTasksPriority]" & _
                         ", [fldServiceTasksNote]" & _
                         ", [fldServiceTasksParameters]" & _
-                    " FROM [ServiceTasks] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " FROM [ServiceTasks] ORDER BY " & OrderByTerm(strOrderBy)
 
             '*** Execute SQL
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)

@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -480,7 +480,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                 strSQL &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
             End If
             'Add the ORDER BY clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
                                    "[fldServiceTasksExecuted], [fldServiceTasksActive], [fldServiceTasksDays], [fldServiceTasksTypeID], " & _
                                    "[fldServiceTasksPriority], [fldServiceTasksNote], [fldServiceTasksParameters] " & _
                                    "FROM [ServiceTasks] WHERE [fldServiceTasksID] = @fldServiceTasksID " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Make the call
             Using cmdTmp As New SqlCommand(strSQL, scConnection)

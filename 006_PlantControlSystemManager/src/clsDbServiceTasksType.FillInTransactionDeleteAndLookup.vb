@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       If (asWhere.Count > 0) Then strSQL &= " WHERE " & Join(asWhere.ToArray, " AND ")
       ' strOrderBy is appended to the statement as given, so it must be valid ORDER BY text for
       ' this table.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'select the data
       Using cmSqlCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       ' Each string condition uses LIKE and every other type uses equality. All conditions are
       ' joined with AND.
       If (asWhere.Count > 0) Then strSQL &= " WHERE " & Join(asWhere.ToArray, " AND ")
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'select the data
       Using cmSqlCommand As New SqlCommand(strSQL, scConnection, stTransaction)

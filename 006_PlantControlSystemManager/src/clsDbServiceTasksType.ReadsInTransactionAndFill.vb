@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             ' strOrderBy is appended verbatim after the WHERE clause, because SQL requires ORDER
             ' BY last. It must be a valid ORDER BY list such as "[fldServiceTasksTypeDescription]
             ' DESC".
-            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         Dim strSQLStatement As String
         Try
             ' strOrderBy follows the fixed WHERE clause verbatim.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID ORDER BY " & OrderByTerm(strOrderBy)
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
 
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
         Dim strSQLStatement As String
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
                 strSQLStatement &= " WHERE " & Join(asWhere.ToArray, " AND ")
             End If
             ' ORDER BY must come after WHERE, so it is appended last.
-            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
             If asWhere.Count > 0 Then
                 strSQLStatement &= " WHERE " & Join(asWhere.ToArray, " AND ")
             End If
-            strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scWeldetraMasterDB As New SqlClient.SqlCommand(strSQLStatement, scConnection, stTransaction)
                 scWeldetraMasterDB.CommandTimeout = 30
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
 
         Try
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list.
-            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQLStatement = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scDb As New SqlClient.SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scDb.Open()

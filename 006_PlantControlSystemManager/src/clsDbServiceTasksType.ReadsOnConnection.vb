@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -638,7 +638,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType] WHERE [fldServiceTasksTypeID] = @fldServiceTasksTypeID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     Try
 
       'Specify SQL SELECT statement
-      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [fldServiceTasksTypeID], [fldServiceTasksTypeDescription], [fldServiceTasksTypeActive] FROM [ServiceTasksType]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
 
       'Create SqlCommand to select row from db
@@ -853,7 +853,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
       End If
 
       'Add Order By clause to SQL SELECT statement
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create SqlCommand to select row from db
       Using cmdToExecute As SqlClient.SqlCommand = scConnection.CreateCommand

@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					                  "FROM [Sex] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database connection.
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsDbSex
             ' ORDER BY has to follow the WHERE for the statement to be valid. strOrderBy goes into
             ' the text as is, so it must be a column list of [Sex] such as "[fldSexDescription]
             ' DESC".
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the database connection.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsDbSex
                 strSelect = strSelect & " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create the database connection.
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database connection.
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					                  "FROM [Sex] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsDbSex
 				strSelect = strSelect & " WHERE " & Join(lstWhere.ToArray, " AND ")
 			End If
 
-			strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -755,7 +755,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			' This must follow the WHERE. strOrderBy is inserted unchanged; Nothing or "" leaves
 			' the rows unsorted.
-			strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -823,7 +823,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					                  "FROM [Sex] WHERE [fldSexCode] = @fldSexCode ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection)
@@ -891,7 +891,7 @@ Partial Friend NotInheritable Class clsDbSex
 
 			'Build the select query.
 			Dim strSelect As String = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
-					                  "FROM [Sex] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					                  "FROM [Sex] ORDER BY " & OrderByTerm(strOrderBy)
 
 			'Create the database command for the select operation.
 			Using cmdCommand As New SqlCommand(strSelect, scConnection, stTransaction)

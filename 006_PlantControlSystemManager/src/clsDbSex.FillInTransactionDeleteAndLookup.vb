@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbSex
             ' ORDER BY is appended after the WHERE clause, as SQL requires. strOrderBy goes into
             ' the statement verbatim, so it must be valid column text such as "[fldSexDescription]
             ' DESC".
-            lstrSQL = lstrSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrSQL = lstrSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlCmd As New SqlCommand(lstrSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbSex
 
             ' ORDER BY is appended after the WHERE clause, as SQL requires. strOrderBy goes into
             ' the statement verbatim.
-            lstrSQL = lstrSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lstrSQL = lstrSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using sqlCmd As New SqlCommand(lstrSQL, scConnection, stTransaction)
                 sqlCmd.CommandTimeout = 30
                 sqlCmd.Parameters.AddRange(aspParams)

@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsDbSex
 
             sSQL = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
                        "FROM [Sex] " & _
-                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDb As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnDb.Open()
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsDbSex
             ' The sort is validated because it is concatenated into the SQL text, unlike the
             ' filter values, which travel as parameters.
             CheckOrderBy(strOrderBy)
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             '---------
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbSex
                 sSQL &= " WHERE " & Join(slCriteria.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             '---------
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsDbSex
             sSQL = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
                    "FROM [Sex] " & _
                    "WHERE [fldSexCode] = @fldSexCode " & _
-                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDb As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnDb.Open()
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbSex
 
             sSQL = "SELECT [fldSexCode], [fldSexDescription], [fldSexActive] " & _
                        "FROM [Sex] " & _
-                       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                       "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDb As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 cnDb.Open()
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbSex
                 sSQL &= " WHERE " & Join(slCriteria.ToArray, " AND ")
             End If
             CheckOrderBy(strOrderBy)
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             '---------
@@ -821,7 +821,7 @@ Partial Friend NotInheritable Class clsDbSex
             CheckOrderBy(strOrderBy)
             ' The sort must come after the WHERE clause. It has already passed CheckOrderBy, so
             ' only column names and directions reach the SQL.
-            sSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get data
             '---------

@@ -1057,7 +1057,7 @@ ByVal ParamArray aspParams() As SqlParameter) As clsDrSize
     ''' </summary>
     Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
         'Allow only column names, brackets, dots, commas, spaces and sort directions
-        If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
             ' Every caller calls this inside its Try, so this exception reaches callers wrapped in
             ' that caller's "Error retrieving data" ApplicationException, with this one as
             ' InnerException.

@@ -192,12 +192,12 @@ Partial Friend NotInheritable Class clsDbSize
         ' passed as parameters. Nothing skips the check, since AndAlso stops at the first test.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
                                  & "FROM [Size] " _
-                                 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 & "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -297,7 +297,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' fails without touching the database.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -318,7 +318,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' through parameters.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -457,7 +457,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The ORDER BY is checked here too, even though the ID filter already narrows the result.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsDbSize
                                  & "WHERE [fldSizeID] = @fldSizeID"
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -640,12 +640,12 @@ Partial Friend NotInheritable Class clsDbSize
         ' optional ASC or DESC, is refused before a command is built.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
                                  & "FROM [Size] " _
-                                 & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 & "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -738,7 +738,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The clause is validated before anything else, because it is concatenated into the SQL.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -865,7 +865,7 @@ Partial Friend NotInheritable Class clsDbSize
         ' The sort clause is checked before the filter is built. Nothing skips the check.
         Try
             'Allow only column names, brackets and sort keywords in the ORDER BY clause
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause.")
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause.")
 
             'Define SQL statement
             Dim strSql As String = "SELECT [fldSizeID], [fldSizeDescription], [fldSizeActive], [fldSizeValue] " _
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsDbSize
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             'Add "ORDER BY" clause to SQL statement
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Instantiate command object
             Using SqlCommand As New SqlClient.SqlCommand(strSql, scConnection)

@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbSize
             "[fldSizeActive], " & _
             "[fldSizeValue] " & _
             "FROM [Size] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnect As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnect.Open()
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsDbSize
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' conditions are built.
-            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnect As SqlClient.SqlConnection = New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnect.Open()

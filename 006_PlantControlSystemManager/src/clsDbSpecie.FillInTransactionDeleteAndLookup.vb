@@ -47,13 +47,13 @@ Partial Friend NotInheritable Class clsDbSpecie
 			' spliced into the SQL rather than sent as a parameter. "[fldSpecieDescription] DESC,
 			' fldSpecieCode" passes. Text containing a quote, semicolon, parenthesis or dash is
 			' rejected before any SQL is built.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			
 			Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode]" & _
 			" FROM [Specie]" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
@@ -147,11 +147,11 @@ Partial Friend NotInheritable Class clsDbSpecie
 			
 			' This uses the same character rules as the unfiltered FillSort. It runs after the
 			' WHERE clause is built, so ORDER BY always follows WHERE in the final text.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30
@@ -249,11 +249,11 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSQL = strSQL & " WHERE " & Join(strWhereParts.ToArray, " AND ")
 			End If
 			
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 			
-			strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 30

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         Try
             '
             Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] " _
-                                    & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    & "ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             End If
             '
             'Add ORDER BY clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             End If
             '
             'Add ORDER BY clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             '
             Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] " _
                                     & "WHERE [fldSpecieCode] = @fldSpecieCode " _
-                                    & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    & "ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         Try
             '
             Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] " _
-                                    & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    & "ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -718,7 +718,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             End If
             '
             'Add ORDER BY clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -881,7 +881,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             End If
             '
             'Add ORDER BY clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '
@@ -985,7 +985,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             '
             Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] " _
                                     & "WHERE [fldSpecieCode] = @fldSpecieCode " _
-                                    & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    & "ORDER BY " & OrderByTerm(strOrderBy)
             '
             Using cnnConnection As New SqlConnection(Connection.PcsConnectionString)
                 '

@@ -476,10 +476,10 @@ Partial Friend NotInheritable Class clsDbSpecie
             ' each with an optional ASC or DESC. "fldSpecieDescription DESC, [fldSpecieCode]"
             ' passes. Quotes, semicolons, dashes and parentheses fail. The exception thrown
             ' here is caught below and wrapped a second time.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             '  select sql statement..
-            Dim strSql As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -587,10 +587,10 @@ Partial Friend NotInheritable Class clsDbSpecie
             ' The sort check runs after the WHERE is built but before any command exists, so a
             ' rejected sort never reaches the server. The rules are the same as in the other
             ' GetDataTableSort overload.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             ' ORDER BY must come after WHERE, so this is appended only once the conditions are
             ' complete.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -708,8 +708,8 @@ Partial Friend NotInheritable Class clsDbSpecie
             '  Complete SQL statement.
             If strWHERE.Count > 0 Then strSql &= " WHERE " & Join(strWHERE.ToArray, " AND ")
             ' Only column names, each with an optional ASC or DESC, may appear.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -785,10 +785,10 @@ Partial Friend NotInheritable Class clsDbSpecie
 
             ' The same sort rules apply as in the other GetDataTableSort overloads. The check runs
             ' before the SQL text is built.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             '  select sql statement..
-            Dim strSql As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] FROM [Specie] WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection)
 

@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         Try
             strSql = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] " & _
                 "FROM [Specie] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConn As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConn.Open()
                 Using cmd As SqlCommand = New SqlCommand(strSql, scConn)
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filter is
             ' built. The same strOrderBy rules as the unfiltered FillSort apply.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConn As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConn.Open()
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 
             ' ORDER BY is appended after the WHERE clause, with the same strOrderBy rules as
             ' FillSort.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConn As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConn.Open()
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             strSql = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] " & _
                 "FROM [Specie]" & _
                 " WHERE [fldSpecieCode] = @fldSpecieCode" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConn As SqlConnection = New SqlConnection(Connection.PcsConnectionString)
                 scConn.Open()
                 Using cmd As SqlCommand = New SqlCommand(strSql, scConn)
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbSpecie
         Try
             strSql = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] " & _
                 "FROM [Specie] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using cmd As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmd.CommandTimeout = 30
                 Using adp As SqlDataAdapter = New SqlDataAdapter(cmd)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbSpecie
                 strSql &= " WHERE " & Join(aslstWhereClause.ToArray, " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmd As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmd.CommandTimeout = 30
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             End If
 
             ' ORDER BY must come last, so it is added only after the WHERE clause.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmd As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmd.CommandTimeout = 30
@@ -649,7 +649,7 @@ Partial Friend NotInheritable Class clsDbSpecie
             strSql = "SELECT [fldSpecieCode], [fldSpecieDescription], [fldSpeciesButtonsSet], [fldSpecieActive], [fldAdditionCode] " & _
                 "FROM [Specie]" & _
                 " WHERE [fldSpecieCode] = @fldSpecieCode" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmd As SqlCommand = New SqlCommand(strSql, scConnection)
                 cmd.CommandTimeout = 30
                 cmd.Parameters.AddWithValue("@fldSpecieCode", shtfldSpecieCode)

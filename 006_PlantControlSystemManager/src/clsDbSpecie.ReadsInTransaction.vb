@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 			End If
 
 			' ORDER BY has to follow the WHERE clause.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 			" [fldSpeciesButtonsSet], [fldSpecieActive]," & _
 			" [fldAdditionCode]" & _
 			" FROM [Specie]" & _
-			" WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" WHERE [fldSpecieCode] = @fldSpecieCode ORDER BY " & OrderByTerm(strOrderBy)
 
 		Try
 
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 			" [fldSpeciesButtonsSet], [fldSpecieActive]," & _
 			" [fldAdditionCode]" & _
 			" FROM [Specie]" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 		Try
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 				strSql &= " WHERE " & Join(aslWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				cmdTemp.CommandTimeout = 30

@@ -83,11 +83,11 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             ' The pattern admits only column names, each with an optional ASC or DESC.
             ' "[fldGradeCode] DESC, fldSpecieCode" passes, while quotes, parentheses,
             ' semicolons and dashes are refused.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
                     "FROM [SpecieFastGrade] " & _
-                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
 
@@ -169,11 +169,11 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Reads every row on the caller's connection, sorted by strOrderBy after the same
         ' character check.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             ' With no WHERE clause, ORDER BY follows the table name directly.
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
-                    "FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [SpecieFastGrade] ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
@@ -266,7 +266,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like the parameter Fill, with the sort expression checked first and ORDER BY
         ' appended after the optional WHERE clause.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters
             ' are joined.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like FillLike, with the sort expression checked first and ORDER BY appended
         ' last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             End If
             ' The sort expression is placed after the optional WHERE clause and so sorts only
             ' the filtered rows.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
                 cmCommand.CommandTimeout = 30
@@ -484,11 +484,11 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Performs the key lookup on the caller's connection, sorted by the checked
         ' expression.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
                     "FROM [SpecieFastGrade] " & _
-                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection)
@@ -562,10 +562,10 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     Friend Shared Sub FillSort(dsDataSet As DataSet, ByVal strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction)
         ' Reads every row inside the caller's transaction, sorted by the checked expression.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] " & _
-                    "FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [SpecieFastGrade] ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -650,7 +650,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     Friend Shared Sub FillSort(dsDataSet As DataSet, ByVal strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter)
         ' Filters with equality tests inside the caller's transaction and sorts last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -667,7 +667,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' Works like the transactional FillLike, with the sort expression checked first and
         ' ORDER BY appended last.
         Try
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
             Dim lstWhere As New List(Of String)
             Dim strSQL As String
@@ -781,7 +781,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             If lstWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmCommand.CommandTimeout = 30

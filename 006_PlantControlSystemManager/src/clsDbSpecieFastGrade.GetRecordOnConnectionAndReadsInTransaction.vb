@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         Try
             ' strOrderBy is placed after ORDER BY exactly as given, so it must be a valid SQL
             ' ordering list, for example "[fldGradeCode] DESC".
-            Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
             ' ORDER BY is added only after the WHERE clause is complete, because SQL requires it
             ' to follow WHERE.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
 
             Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
             ' The same ordering rule applies: the filters come first, then the caller's ORDER BY
             ' text.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30
@@ -628,7 +628,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             Dim strSQL As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade]" & _
                 " WHERE [fldSpecieCode] = @fldSpecieCode" & _
                 " AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID" & _
-            " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmSelect.CommandTimeout = 30

@@ -23,7 +23,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             If lstrWhere.Count > 0 Then scmdSelect &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
             ' strOrderBy is appended as given and must be a valid ORDER BY list, such as
             ' "[fldGradeCode] DESC".
-            scmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            scmdSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 ' The Using block closes and disposes the connection on every exit, including a
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
                 End If
             Next
             If lstrWhere.Count > 0 Then scmdSelect &= " WHERE " & Join(lstrWhere.ToArray(), " AND ")
-            scmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            scmdSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal shtfldSpecieCode As Int16, ByVal shtfldSpeciesFastGradeID As Int16) As clsDsSpecieFastGrade
         Try
-            Dim scmdSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim scmdSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
     ''' </summary>
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection) As clsDtSpecieFastGrade
         Try
-            Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSelect As String = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlClient.SqlCommand(strSelect, scConnection)
                 scmdCommand.CommandTimeout = 30
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmdCommand)

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
         ' optionally followed by ASC or DESC. So "[fldGradeCode] DESC, fldSpecieCode" is
         ' accepted, while other words, quotes, semicolons, dashes and parentheses are rejected. A
         ' Nothing value is let through without being checked.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This is thrown inside the callers' Try blocks, so callers receive it wrapped in that
             ' method's own ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The sort list cannot be sent as a parameter, so it is added to the SQL text and must
             ' pass CheckOrderByClause first. ORDER BY follows the WHERE clause, as SQL requires.
-            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The sort list goes into the SQL text unparameterised, so it has been checked by the
             ' line above.
-            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' At most the rows matching both keys are sorted here. The ORDER BY text has passed
             ' the check above.
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
             CheckOrderByClause(strOrderBy)
             ' The sort list is added to the text only after CheckOrderByClause has accepted it.
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -591,7 +591,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' The ORDER BY text cannot be parameterised, so it must pass the check on the line
             ' above.
-            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -720,7 +720,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             CheckOrderByClause(strOrderBy)
             ' This is the same rule as the other sorted methods: the column list is added as text
             ' only after the check.
-            strSELECTCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)
@@ -820,7 +820,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
             ' The check runs before the text is built, so nothing reaches the server if the list
             ' is rejected.
             CheckOrderByClause(strOrderBy)
-            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSELECTCmd = "SELECT [fldSpecieCode], [fldSpeciesFastGradeID], [fldGradeCode] FROM [SpecieFastGrade] WHERE [fldSpecieCode] = @fldSpecieCode AND [fldSpeciesFastGradeID] = @fldSpeciesFastGradeID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the Comand object.
             Using scCmd As New SqlCommand(strSELECTCmd, scConnection)

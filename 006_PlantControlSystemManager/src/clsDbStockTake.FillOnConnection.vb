@@ -766,7 +766,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         ' needs at least one character. Any list of column names, each with an optional ASC or
         ' DESC, passes, so "[fldStockTakeDate] DESC, [fldStockTakeID]" is accepted, while a
         ' semicolon, quote, hyphen or parenthesis makes it fail.
-        Return strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+        Return strOrderBy IsNot Nothing AndAlso System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern)
     End Function
 
 #End Region

@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbStockTake
       Dim strSQL As String
 
       ' strOrderBy follows the WHERE clause directly.
-      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & OrderByTerm(strOrderBy)
 
       'Perform the query and return the typed data table
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -408,7 +408,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
       ' strOrderBy is appended verbatim, for example "[fldStockTakeLocationID],
       ' [fldStockTakeDate]".
-      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [fldStockTakeID], [fldStockTakeProductDescription], [fldStockTakeProductPackage], [fldStockTakeProductWeight], [fldStockTakeProductQty], [fldStockTakeProductCode], [fldStockTakeProductBarCode], [fldStockTakeGrade], [fldStockTakeBBD], [fldStockTakeEAN], [fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], [fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], [fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] FROM [StockTake] ORDER BY " & OrderByTerm(strOrderBy)
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
         sqlCmdSelect.CommandTimeout = 30 'SECONDS
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsDbStockTake
         strSQL &= " WHERE " & Join(aryLstParamsFilter.ToArray, " AND ")
       End If
       'Add the ORDER BY
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Perform the query and return the typed DataSet
       Using sqlCmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)

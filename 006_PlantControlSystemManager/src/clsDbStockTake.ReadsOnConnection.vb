@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
         End If
 
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

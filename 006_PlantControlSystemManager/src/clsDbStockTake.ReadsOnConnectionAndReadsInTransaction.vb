@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbStockTake
             End If
             ' strOrderBy is added to the SQL text exactly as given and is not a parameter. It must
             ' be a valid ORDER BY list such as "[fldStockTakeDate] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsDbStockTake
                             "[fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], " & _
                             "[fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] " & _
                             "FROM [StockTake] " & _
-                            "WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "WHERE [fldStockTakeID] = @fldStockTakeID ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
                 scCommand.Parameters.AddWithValue("@fldStockTakeID", lngfldStockTakeID)
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsDbStockTake
                             "[fldStockTakeProductPrice], [fldStockTakeProductType], [fldStockTakeProductQtyCurrent], " & _
                             "[fldStockTakeProductWeightCurrent], [fldStockTakeProductSpecie], [fldStockTakeDate], " & _
                             "[fldStockTakeSerial], [fldStockTakeLocationID], [StockTakeScannedCode] " & _
-                            "FROM [StockTake] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [StockTake] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
 

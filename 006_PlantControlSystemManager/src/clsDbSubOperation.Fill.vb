@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' ORDER BY clause: 2 DESC".
 			CheckSubOperationOrderBy(strOrderBy)
 			' create sql to fill dataset
-			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] WHERE [fldSubOperationID] = @fldSubOperationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] WHERE [fldSubOperationID] = @fldSubOperationID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create connection and open it
 			Using scConn As New SqlClient.SqlConnection(Connection.PcsConnectionString)
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' fails.
 			CheckSubOperationOrderBy(strOrderBy)
 			' create sql to fill dataset
-			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			CheckSubOperationOrderBy(strOrderBy)
 			' The check runs after the parameter loop, so a parameter name without '@' is reported
 			' before a bad ORDER BY string.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			CheckSubOperationOrderBy(strOrderBy)
 			' The LIKE and = conditions come first and the checked ordering last, as in "... WHERE
 			' [fldOperatorCode] LIKE @fldOperatorCode ORDER BY fldSubOperationDate DESC".
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -491,7 +491,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' ordering needs this check.
 			CheckSubOperationOrderBy(strOrderBy)
 			' create sql to fill dataset
-			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] WHERE [fldSubOperationID] = @fldSubOperationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] WHERE [fldSubOperationID] = @fldSubOperationID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -574,7 +574,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' string throws without sending anything under it.
 			CheckSubOperationOrderBy(strOrderBy)
 			' create sql to fill dataset
-			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldSubOperationID], [fldSubOperationDate], [fldSubOperationWeight], [fldOperatorCode], [fldProductTypeID], [fldSubOperationTransactionID], [fldSubOperationKillNumber], [fldSubOperationProductEAN], [fldSubOperationProcessed], [fldSubOperationCount], [fldSubOperationExported], [fldSubOperationProductCode], [SubOperationMachineName] FROM [SubOperation] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' add order
 			CheckSubOperationOrderBy(strOrderBy)
 			' Only text that passed the check above is appended here.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -831,7 +831,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 			' add order
 			CheckSubOperationOrderBy(strOrderBy)
 			' The ordering always comes last, after any WHERE conditions.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' create sql command
 			Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

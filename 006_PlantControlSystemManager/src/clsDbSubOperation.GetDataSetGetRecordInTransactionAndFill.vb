@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 				' strOrderBy is appended as SQL text, not as a parameter, so it must be a valid
 				' ORDER BY list such as "[fldSubOperationDate] DESC". That error comes back as
 				' an ApplicationException.
-				strSql &= String.Concat(" ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+				strSql &= String.Concat(" ORDER BY ", OrderByTerm(strOrderBy))
 			End If
 
 			' stTransaction must be the transaction pending on scConnection, or Nothing when there
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 					strSql &= " WHERE " & Join(listParamNames.ToArray(), " AND ")
 				End If
 
-				strSql &= String.Concat(" ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+				strSql &= String.Concat(" ORDER BY ", OrderByTerm(strOrderBy))
 			End If
 
 			Using cmSql As New SqlCommand(strSql, scConnection, stTransaction)
@@ -574,7 +574,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 				"[fldSubOperationProductCode], " & _
 				"[SubOperationMachineName] " & _
 			  "FROM [SubOperation] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
 				scConnection.Open()
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
 				' The sort clause goes after the WHERE clause, which SQL requires. An empty
 				' strOrderBy leaves the rows unsorted, as in GetDataSetSort.
-				strSql &= String.Concat(" ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+				strSql &= String.Concat(" ORDER BY ", OrderByTerm(strOrderBy))
 			End If
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)
@@ -857,7 +857,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 					strSql &= " WHERE " & Join(listParamNames.ToArray(), " AND ")
 				End If
 
-				strSql &= String.Concat(" ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+				strSql &= String.Concat(" ORDER BY ", OrderByTerm(strOrderBy))
 			End If
 
 			Using scConnection As New SqlConnection(Connection.PcsConnectionString)

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                                       "[fldSubOperationProductCode], " & _
                                       "[SubOperationMachineName] " & _
                                "FROM [SubOperation] " & _
-                               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                               "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDb.Open()
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       If colConditions.Count > 0 Then strSQL &= " WHERE " & Join(colConditions.ToArray, " AND ")
       ' ORDER BY has to follow the WHERE clause, so it is added only after the conditions are
       ' joined.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()
         Using cmdDB As New SqlClient.SqlCommand(strSQL, cnDB)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       Next
       If colConditions.Count > 0 Then strSQL &= " WHERE " & Join(colConditions.ToArray, " AND ")
       ' The sort is added after the WHERE clause, as SQL requires.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()
         Using cmdDB As New SqlClient.SqlCommand(strSQL, cnDB)
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                                       "[SubOperationMachineName] " & _
                                "FROM [SubOperation] " & _
                                "WHERE [fldSubOperationID] = @fldSubOperationID" & _
-                               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDb.Open()
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
                                       "[fldSubOperationProductCode], " & _
                                       "[SubOperationMachineName] " & _
                                "FROM [SubOperation] " & _
-                               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                               "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDb As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDb.Open()
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       Next
       If colConditions.Count > 0 Then strSQL &= " WHERE " & Join(colConditions.ToArray, " AND ")
       ' The ORDER BY text is appended only after WHERE, because SQL rejects the reverse order.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       If colConditions.Count > 0 Then strSQL &= " WHERE " & Join(colConditions.ToArray, " AND ")
       ' strOrderBy must be complete SQL such as "[fldSubOperationID] DESC". It is added after the
       ' conditions.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDB As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnDB.Open()

@@ -7,7 +7,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
     ' optionally followed by ASC or DESC, so "[fldSubOperationDate] DESC, fldSubOperationID" passes
     ' while quotes, semicolons, parentheses, dashes and other words are rejected. Nothing skips the
     ' test altogether.
-    If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
       ' gets it wrapped by the general handler, with the sort error as InnerException.
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperation] " & _
         "WHERE " & _
           "[fldSubOperationID] = @fldSubOperationID " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperationMachineName] " & _
         "FROM " & _
           "[SubOperation] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
 
       CheckOrderBy(strOrderBy)
 
-      strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 
@@ -876,7 +876,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
           "[SubOperation] " & _
         "WHERE " & _
           "[fldSubOperationID] = @fldSubOperationID " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlcomSelect As New SqlClient.SqlCommand(strSql, scConnection)
 

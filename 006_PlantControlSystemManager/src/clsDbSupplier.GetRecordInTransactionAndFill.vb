@@ -1183,12 +1183,12 @@ Partial Friend NotInheritable Class clsDbSupplier
         ' Nothing and an empty string both pass the check and leave the rows unsorted. Column
         ' names are not checked here, so an unknown column also fails only at the server.
         If strOrderBy IsNot Nothing AndAlso _
-            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
         ' The clause is returned exactly as passed. Brackets, case and spacing are not
         ' normalised, so the server sees the caller's text verbatim.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function 'SafeOrderBy
 

@@ -996,7 +996,7 @@ Partial Friend NotInheritable Class clsDbSupplier
         ' "[fldSupplierName] DESC, fldSupplierCode" is accepted while anything holding a quote,
         ' semicolon, dash or parenthesis is rejected. The text is still pasted into the SQL as
         ' given, so column names and keywords are not checked against the table.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 

@@ -16,14 +16,14 @@ Partial Friend NotInheritable Class clsDbSupplier
         ' accepted. Unknown column names are passed through unchanged and fail only when the query
         ' runs. Nothing or blank text leaves the rows unsorted.
         If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, _
-                "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                SortListOrBlankPattern) Then
             ' Every caller runs this check inside its Try block, so the caller receives this
             ' wrapped in an ApplicationException.
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
         ' The expression is used as raw SQL text, so columns must be written as they appear in the
         ' query, e.g. "[fldSupplierName] DESC, [fldSupplierCode]".
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

@@ -79,11 +79,11 @@ Partial Friend NotInheritable Class clsDbSupplier
             End If
 
             ' Only allow column names and sort keywords in the sort clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add the order by SQL sort
-            strSQL &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Setup the command object and assign the SQL.
             Using scmCommand As New SqlCommand(strSQL, scConnection)
@@ -323,11 +323,11 @@ Partial Friend NotInheritable Class clsDbSupplier
             End If
 
             ' Only allow column names and sort keywords in the sort clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Add the order by SQL sort
-            strSQL &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Setup the command object and assign the SQL.
             Using scmCommand As New SqlCommand(strSQL, scConnection)
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             Dim strSQL As String
 
             ' Only allow column names and sort keywords in the sort clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Save the slection statement with this clause in the variable strSQL.
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsDbSupplier
                 "[fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], " & _
                 "[fldSupplierState], [fldSupplierTerms] " & _
                 "FROM [Supplier] " & _
-                "WHERE [fldSupplierCode] = @fldSupplierCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "WHERE [fldSupplierCode] = @fldSupplierCode ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the command object and assign the SQL.
             Using scmCommand As New SqlCommand(strSQL, scConnection)
@@ -1372,7 +1372,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             Dim strSQL As String
 
             ' Only allow column names and sort keywords in the sort clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             ' Save the slection statement with this clause in the variable strSQL.
@@ -1382,7 +1382,7 @@ Partial Friend NotInheritable Class clsDbSupplier
                 "[fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], " & _
                 "[fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], " & _
                 "[fldSupplierState], [fldSupplierTerms] " & _
-                "FROM [Supplier] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Supplier] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Setup the command object and assign the SQL.
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)

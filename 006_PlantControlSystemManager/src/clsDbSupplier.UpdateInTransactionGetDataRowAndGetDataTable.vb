@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsDbSupplier
     ''' pass and leave the rows unsorted.
     ''' </summary>
     Private Shared Function IsSafeOrderBy(ByVal strOrderBy As String) As Boolean
-        Return Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern)
     End Function
 
     ''' <summary>
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [fldSupplierCode], [fldSupplierName], [fldSupplierAddress], [fldSupplierCity], [fldSupplierPostCode], [fldSupplierTel], [fldSupplierFax], [fldSupplierEmail], [fldSupplierWeb], [fldSupplierABN], [fldSupplierContact1], [fldSupplierContact2], [fldSupplierActive], [fldSupplierState], [fldSupplierTerms] FROM [Supplier] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbSupplier
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)

@@ -84,7 +84,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             ' fldSystemIssuesID" passes, but text with a quote, semicolon, hyphen or
             ' parenthesis is refused. An empty string fails the "+" and Nothing makes
             ' Regex.IsMatch throw; the outer Catch wraps both as an ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 
             ' Same rule as in the other FillSort. The text goes into the SQL unbound, so only
             ' column names, each with an optional ASC or DESC, are allowed.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
             End If
 
             ' Same sort-text rule as FillSort. An empty string or Nothing is rejected here.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 

@@ -70,7 +70,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 			End If
 			' strOrderBy is placed into the SQL exactly as given. It must be a non-empty, valid
 			' list such as "[fldSystemIssuesPriority] DESC, [fldSystemIssuesDate]".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' execute query
 			Dim dsData As clsDsSystemIssues
@@ -178,7 +178,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 						"[fldSystemIssuesCompleteDate] " & _
 					"FROM [SystemIssues] " & _
 					"WHERE [fldSystemIssuesID] = @fldSystemIssuesID " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' execute query
 			Dim dsValue As clsDsSystemIssues
@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 						"[fldSystemIssuesPriority], " & _
 						"[fldSystemIssuesCompleteDate] " & _
 					"FROM [SystemIssues] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' execute query
 			Dim dtData As clsDtSystemIssues
@@ -836,7 +836,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
 			End If
 			' ORDER BY must come after the WHERE clause, which is why it is appended only once the
 			' filters are in place.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' execute query
 			Dim dtData As clsDtSystemIssues

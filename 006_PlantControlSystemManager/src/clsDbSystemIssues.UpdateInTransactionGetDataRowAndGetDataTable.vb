@@ -152,12 +152,12 @@ Partial Friend NotInheritable Class clsDbSystemIssues
         ' quote, semicolon, dash, parenthesis or "@" is rejected. The result is pasted into the
         ' SQL text without parameters, so widening this pattern widens what callers can put into
         ' the statement.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then _
             Throw New ApplicationException("Invalid ORDER BY expression: " & strOrderBy)
 
         ' Returned unchanged, so callers get back exactly the text they passed once it passes
         ' the check.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

@@ -1035,7 +1035,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 		' The list goes back exactly as given, brackets and letter case included; only its shape
 		' and column names have been checked.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 
 	End Function	' CheckOrderBy method
 

@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 			Dim strSql As String = _
 			"SELECT [fldSystemIssuesID], [fldSystemIssuesDetailsDate], [fldSystemIssuesDetailsComments] FROM [SystemIssuesDetails] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSelect As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnSelect.Open()
@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
 			' are built.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSelect As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnSelect.Open()
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 			If strWhereList.Count > 0 Then strSql &= " WHERE " & Join(strWhereList.ToArray, " AND ")
 
 			' As in GetDataTableSort, the conditions go first and the sort is appended last.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSelect As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnSelect.Open()
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 				"SELECT [fldSystemIssuesID], [fldSystemIssuesDetailsDate], [fldSystemIssuesDetailsComments] " &
 				"FROM [SystemIssuesDetails] " &
 				"WHERE [fldSystemIssuesID] = @fldSystemIssuesID AND [fldSystemIssuesDetailsDate] = @fldSystemIssuesDetailsDate " &
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSelect As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnSelect.Open()
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
 
 			Dim strSql As String = _
 			"SELECT [fldSystemIssuesID], [fldSystemIssuesDetailsDate], [fldSystemIssuesDetailsComments] FROM [SystemIssuesDetails] " &
-			"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			"ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnSelect As New SqlClient.SqlConnection(Connection.PcsConnectionString)
 				cnSelect.Open()

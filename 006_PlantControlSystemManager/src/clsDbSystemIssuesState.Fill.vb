@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
             ' ORDER BY is placed after any WHERE clause, as SQL requires.
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
             ' The sort is appended after the LIKE and = criteria.
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         Try
             Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
                                     " WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID" + _
-                                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.PcsConnectionString)
                 scnConnection.Open()
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             Dim strSQL As String
 
             strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
-                        " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
 
             If aclsCriteria.Count > 0 Then strSQL += " WHERE " + Join(aclsCriteria.ToArray, " AND ")
 
-            strSQL += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
         Try
             Dim strSQL As String = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
                                     " WHERE [fldSystemIssuesStateID] = @fldSystemIssuesStateID" + _
-                                    " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection)
                 cmdCommand.CommandTimeout = 30
@@ -589,7 +589,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
             Dim strSQL As String
 
             strSQL = "SELECT [fldSystemIssuesStateID], [fldSystemIssuesStateDescription], [fldSystemIssuesStateActive] FROM [SystemIssuesState]" + _
-                        " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' The transaction is passed for the same reason as in Fill. The connection must be the
             ' one the transaction was started on.

@@ -40,10 +40,10 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       ' "[fldSystemIssuesStateDescription] DESC, fldSystemIssuesStateID" passes, while a quote,
       ' semicolon or dash is rejected. The text goes into the SQL as written, so it must name
       ' columns the SELECT returns.
-      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30
@@ -139,10 +139,10 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
       Next
       If lstrQueryWhere.Count > 0 Then strSQLString &= " WHERE " & Join(lstrQueryWhere.ToArray, " AND ")
       ' Same sort-order character check as FillSort; the text is placed in the SQL as written.
-      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSQLString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQLString &= " ORDER BY " & OrderByTerm(strOrderBy)
       'Setup SQL Transaction
       Using cmdSelect As New SqlClient.SqlCommand(strSQLString, scConnection, stTransaction)
         cmdSelect.CommandTimeout = 30

@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
             ' strOrderBy goes into the SQL text as it is, so it must be a valid ORDER BY list such
             ' as "[fldTradePackageDescription] DESC".
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
             ' When stTransaction is set, it must belong to scConnection. When scConnection has an
             ' open local transaction, stTransaction must be that transaction. Otherwise SqlCommand
             ' throws before it runs the query.
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 End If
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdData As New SqlCommand(strSql, scConnection, stTransaction)
                 cmdData.CommandTimeout = 30
                 cmdData.Parameters.AddRange(aspParams)
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
         Try
             Dim strSql As String
             strSql = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage]" &
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 lstWhere.Add(("[" + spParam.ParameterName.Trim("@"c) + "] = ") & spParam.ParameterName)
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 End If
             Next
             If lstWhere.Count > 0 Then strSql += (" WHERE " & Join(lstWhere.ToArray(), " AND "))
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
             Dim strSql As String
             strSql = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage]" & _
                      " WHERE [fldTradePackageCode] = @fldTradePackageCode" & _
-                     " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)
                 scConnection.Open()
                 Using cmdData As New SqlCommand(strSql, scConnection)

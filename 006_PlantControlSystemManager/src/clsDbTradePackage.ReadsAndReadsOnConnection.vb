@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageButtonSet], " & _
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -222,7 +222,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 
 			' strOrderBy is appended exactly as given after the WHERE clause, so it must be a
 			' complete ORDER BY list such as "[fldTradePackageDescription] DESC".
-			strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 				strSelectCmd &= " WHERE " & Join(aryWhereList.ToArray, " AND ")
 			End If
 
-			strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
 					"WHERE [fldTradePackageCode] = @fldTradePackageCode" & _
-					" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" ORDER BY " & OrderByTerm(strOrderBy)
 
 			' get a configured DbCommand object
 			Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -1234,7 +1234,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
 							 "[fldTradePackageButtonSet], " & _
 							 "[fldTradePackageActive] " & _
 					"FROM [TradePackage] " & _
-					"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					"ORDER BY " & OrderByTerm(strOrderBy)
 
 			' get a configured DbCommand object
 			Using cmCommand As New SqlCommand(strSelectCmd, scConnection)

@@ -308,14 +308,14 @@ Partial Friend NotInheritable Class clsDbTradePackage
             ' optional ASC or DESC, are accepted. "[fldTradePackageDescription] DESC,
             ' fldTradePackageCode" passes, while any text with a quote, semicolon, hyphen or
             ' parenthesis is rejected.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This throw is inside the Try, so the caller receives it as the InnerException of
                 ' an ApplicationException. A Nothing strOrderBy makes Regex.IsMatch throw
                 ' ArgumentNullException, which is wrapped the same way.
                 Throw New System.ArgumentException("Invalid sort expression.")
             End If
 
-            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.Transaction = stTransaction
@@ -406,11 +406,11 @@ Partial Friend NotInheritable Class clsDbTradePackage
 
             ' The sort check runs before any command is created, so a rejected expression never
             ' reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New System.ArgumentException("Invalid sort expression.")
             End If
 
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.Transaction = stTransaction
@@ -508,11 +508,11 @@ Partial Friend NotInheritable Class clsDbTradePackage
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
 
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New System.ArgumentException("Invalid sort expression.")
             End If
 
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.Transaction = stTransaction
@@ -576,11 +576,11 @@ Partial Friend NotInheritable Class clsDbTradePackage
         Dim dtTradePackage As clsDtTradePackage
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New System.ArgumentException("Invalid sort expression.")
             End If
 
-            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] WHERE [fldTradePackageCode] = @fldTradePackageCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] WHERE [fldTradePackageCode] = @fldTradePackageCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.Transaction = stTransaction
@@ -643,11 +643,11 @@ Partial Friend NotInheritable Class clsDbTradePackage
         Dim dsTradePackage As clsDsTradePackage
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New System.ArgumentException("Invalid sort expression.")
             End If
 
-            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [fldTradePackageCode], [fldTradePackageDescription], [fldTradePackageButtonSet], [fldTradePackageActive] FROM [TradePackage] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = scConnection.CreateCommand
                 cmdToExecute.Transaction = stTransaction

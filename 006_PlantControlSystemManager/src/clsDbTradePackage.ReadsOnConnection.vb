@@ -775,10 +775,10 @@ Partial Friend NotInheritable Class clsDbTradePackage
         ''' rows unsorted.
         ''' </summary>
         Private Shared Function SafeTradePackageOrderBy(ByVal strOrderBy As String) As String
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
-            Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Return OrderByTerm(strOrderBy)
         End Function
 
     End Class

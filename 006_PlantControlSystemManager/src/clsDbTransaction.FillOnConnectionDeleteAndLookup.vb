@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 		Try
 			Const strSQL As String = "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction] WHERE [fldTransactionID] = @fldTransactionID ORDER BY "
 
-			Using cmdSelect As New SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection)
+			Using cmdSelect As New SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection)
 
 				cmdSelect.CommandTimeout = 30
 				cmdSelect.Parameters.AddWithValue("@fldTransactionID", lngfldTransactionID)
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 		Try
 			Const strSQL As String = "SELECT [fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] FROM [Transaction] ORDER BY "
 
-			Using cmdSelect As New SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+			Using cmdSelect As New SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection, stTransaction)
 
 				cmdSelect.CommandTimeout = 30
 
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 
 			' strOrderBy is appended verbatim as SQL text, for example "[fldTransactionDateTime]
 			' DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbTransaction
 
 			If aryWhereClause.Count > 0 Then strSQL &= " WHERE " & Join(aryWhereClause.ToArray, " AND ")
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 

@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         ' with a quote, semicolon, hyphen or parenthesis fails, so functions, literals and comment
         ' markers cannot reach the query. Column names are not checked against the table: an
         ' unknown name passes here and fails at the server.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
 

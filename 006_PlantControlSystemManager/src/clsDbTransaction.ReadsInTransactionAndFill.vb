@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsDbTransaction
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
              "FROM [Transaction] " + _
              "WHERE [fldTransactionID] = @fldTransactionID " + _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             Dim strSQL As String = "SELECT " + _
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
              "FROM [Transaction] " + _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             ' Example: strOrderBy "[fldTransactionDateTime] DESC" with one parameter @fldBatchID
             ' gives "... FROM [Transaction] WHERE [fldBatchID] = @fldBatchID ORDER BY
             ' [fldTransactionDateTime] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             If strCriteria.Count > 0 Then strSQL &= " WHERE " & Join(strCriteria.ToArray(), " AND ")
             ' ORDER BY is added even when there are no parameters, so the whole table then comes
             ' back sorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Enclose the select statement in using blocks to ensure that all resources are
             ' released.
@@ -937,7 +937,7 @@ Partial Friend NotInheritable Class clsDbTransaction
             ' Form the SQL statement.
             Dim strSQL As String = "SELECT " + _
              "[fldTransactionID], [fldProductCode], [fldGradeCode], [fldTransactionFresh], [fldPackageCode], [fldTransactionDateTime], [fldTransactionExpiryOffset], [fldTransactionExpiryDate], [fldTransactionPieces], [fldTransactionNetWeight], [fldTransactionExport], [fldOperatorCode], [fldTransactionCarton], [fldProductEAN], [fldTransactionStateID], [fldTransactionSold], [fldTransactionPC], [fldBatchID], [fldTrasnactionMark], [fldTrasnactionNote], [fldTransactionSupplier], [fldTransactionPrice], [fldTransactionCustomer], [fldTransactionTareWeight], [fldExternalSerial] " + _
-             "FROM [Transaction] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "FROM [Transaction] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new SqlConnection object.
             Using scConnection As New SqlConnection(Connection.PcsConnectionString)

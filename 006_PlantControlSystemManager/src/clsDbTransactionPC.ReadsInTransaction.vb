@@ -14,8 +14,8 @@ Partial Friend NotInheritable Class clsDbTransactionPC
 		' because this text is pasted into the SQL rather than sent as a parameter.
 		' "[fldTransactionPCName] DESC, fldTransactionPC" passes; text holding a semicolon, quote,
 		' dash or parenthesis throws below. Nothing or blank text leaves the rows unsorted.
-		If strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
-			Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		If strOrderBy Is Nothing OrElse Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
+			Return OrderByTerm(strOrderBy)
 		End If
 		Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 	End Function

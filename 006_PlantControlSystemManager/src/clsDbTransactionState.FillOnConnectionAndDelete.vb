@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
             Dim strSQL As String = "" & _
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 
             ' ORDER BY has to follow the WHERE clause, so this step must stay after the filter is
             ' built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
                 "WHERE [fldTransactionStateID] = @fldTransactionStateID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 30
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
             Dim strSQL As String = "" & _
                 "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] " & _
                 "FROM [TransactionState] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -511,7 +511,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
                 strSQL &= " WHERE " & Join(aWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 30

@@ -879,7 +879,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
         End If
         ' The text is returned unchanged once every item has matched, so the caller's exact
         ' spelling and spacing reach the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 #End Region

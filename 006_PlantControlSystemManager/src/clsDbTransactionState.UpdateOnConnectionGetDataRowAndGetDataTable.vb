@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 			
 			' strOrderBy is appended verbatim, so it must be the body of an ORDER BY clause such
 			' as "fldTransactionStateDescription DESC".
-			Dim strSql As String = "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] FROM [TransactionState] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [fldTransactionStateID], [fldTransactionStateDescription], [fldTransactionStateActive] FROM [TransactionState] ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 			End If
 
 			' ORDER BY has to follow WHERE, so this append must stay after the filter is built.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()
@@ -675,7 +675,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
 			End If
 			
 			' Same ordering rule: ORDER BY is appended only after the WHERE clause.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnConnection As New SqlConnection(Connection.PcsConnectionString)
 				cnConnection.Open()

@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             ' semicolons, parentheses or dashes is rejected before it reaches the SQL. An empty
             ' string passes and leaves the rows unsorted. A Nothing argument makes Regex.IsMatch
             ' throw, and the general catch below wraps that exception.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This is thrown inside the Try, so callers receive it as the InnerException of
                 ' the ApplicationException built in the general catch, not as the outer exception.
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             ' The sort text is concatenated into the statement, not parameterized. The character
             ' check above is the only gate on it and must stay ahead of this line.
             Dim strSql As String = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " &
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' The thirty seconds covers the whole Fill. When it runs out, a SqlException is
                 ' raised and then wrapped by the general catch.
@@ -155,11 +155,11 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             End If
             ' This check runs after the WHERE text is built but before anything reaches the
             ' server, using the same character rule as the unfiltered sort overload.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
             ' The sort text is concatenated, so the check above must stay before this line.
-            strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSqlString,
                                                    scConnection,
                                                    stTransaction)
@@ -286,10 +286,10 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             End If
             ' The sort text is validated before it is concatenated below, with the same character
             ' rule as the other sort overloads; an empty string still passes.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
-            strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSqlString,
                                                    scConnection,
                                                    stTransaction)
@@ -364,12 +364,12 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
         Try
             ' The sort text is checked before the statement is built because it is concatenated
             ' after the fixed WHERE clause.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
             ' The key stays parameterized; only the ORDER BY text is spliced in.
             Dim strSql As String = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] WHERE " &
-                "[fldUnitMeasure] = @fldUnitMeasure ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[fldUnitMeasure] = @fldUnitMeasure ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmdSqlCommand.CommandTimeout = 30
                 ' A Nothing key fails at execution as in the unsorted overload, because the
@@ -440,11 +440,11 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
         Try
             ' This uses the same character rule as the DataTable sort overloads. The check is
             ' inside the Try, so a rejection surfaces as the InnerException of the wrapper.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
             Dim strSql As String = "SELECT [fldUnitMeasure], [fldUnitMeasureActive] FROM [UnitMeasure] ORDER BY " &
-                If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scmdSqlCommand.CommandTimeout = 30
                 Using sdaSqlDataAdapter As New SqlDataAdapter(scmdSqlCommand)
@@ -551,10 +551,10 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             End If
             ' The sort text is checked only after the WHERE clause is built but before the command
             ' is created.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
-            strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSqlString,
                                                    scConnection,
                                                    stTransaction)
@@ -679,10 +679,10 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
             End If
             ' The sort text is concatenated below, so this check must stay ahead of it; an empty
             ' string passes the check.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid characters in order by clause. Order by: " & strOrderBy)
             End If
-            strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdSqlCommand As New SqlCommand(strSqlString,
                                                    scConnection,
                                                    stTransaction)

@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbVouchers
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
       ' strOrderBy is inserted as SQL text, not as a parameter, so it must be a valid ORDER BY
       ' list such as "[DateIssued] DESC, [Number]".
-      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using conMain As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         conMain.Open()
         Using cmdMain As New SqlCommand(sbSql, conMain)
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     Try
       Dim sbSql As String
       ' strOrderBy follows the WHERE clause verbatim and must be a valid ORDER BY list.
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
       Using conMain As New SqlConnection(modGlobals.Connection.PcsConnectionString)
         conMain.Open()
         Using cmdMain As New SqlCommand(sbSql, conMain)
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         Using adpMain As New SqlDataAdapter(cmdMain)
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         aParams.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         End If
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal intID As Integer)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] WHERE [ID] = @ID ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddWithValue("@ID", intID)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbVouchers
   Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
     Try
       Dim sbSql As String
-      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql = "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] FROM [Vouchers] ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection, stTransaction)
         cmdMain.CommandTimeout = 30
         Using adpMain As New SqlDataAdapter(cmdMain)
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         aParams.Add("[" & spParam.ParameterName.Trim(New Char() {CChar("@")}) & "] = " & spParam.ParameterName)
       Next
       If aParams.Count > 0 Then sbSql &= " WHERE " & Join(aParams.ToArray, " AND ")
-      sbSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      sbSql &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdMain As New SqlCommand(sbSql, scConnection, stTransaction)
         cmdMain.CommandTimeout = 30
         cmdMain.Parameters.AddRange(aspParams)

@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsDbVouchers
 
             If lstCriteria.Count > 0 Then strSQL &= " WHERE " & Join(lstCriteria.ToArray, " AND ")
             ' strOrderBy goes into the SQL text as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 30

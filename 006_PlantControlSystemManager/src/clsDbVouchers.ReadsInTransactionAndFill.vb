@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Notes] " & _
                 "FROM [Vouchers] " & _
                 "WHERE [ID] = @ID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 '30 seconds command timeout
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Value], " & _
                 "[Notes] " & _
                 "FROM [Vouchers]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 '30 seconds command timeout
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbVouchers
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
             ' ORDER BY has to follow WHERE in the statement.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Define a new SqlCommand, assign parameters
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbVouchers
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
             ' Appended after WHERE.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Define a new SqlCommand, assign parameters
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsDbVouchers
                 "[Value], " & _
                 "[Notes] " & _
                 "FROM [Vouchers]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new connection
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)
@@ -902,7 +902,7 @@ Partial Friend NotInheritable Class clsDbVouchers
             If asWhereClause.Count > 0 _
                 Then strSQL &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
             ' Must come after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a new connection
             Using scConnection As New SqlConnection(modGlobals.Connection.PcsConnectionString)

@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbVouchers
       Dim strSQL As String =
         "SELECT [ID], [Number], [DateCreated], [DateIssued], [DateExpires], [CreatedBy], [IssuedBy], [IssuedTo], [Exported], [Issued], [Used], [DateUsed], [SaleID], [Inactive], [Value], [Notes] " & _
         "FROM [Vouchers] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         strSQL = strSQL & " WHERE " & Join(lstFields.ToArray, " AND ")
       End If
       ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is built.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()
@@ -633,7 +633,7 @@ Partial Friend NotInheritable Class clsDbVouchers
         strSQL = strSQL & " WHERE " & Join(lstFields.ToArray, " AND ")
       End If
       ' This must come after the WHERE clause.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlClient.SqlConnection(Connection.PcsConnectionString)
         cnConnection.Open()

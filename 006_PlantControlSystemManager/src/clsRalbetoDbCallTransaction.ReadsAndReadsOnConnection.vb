@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			Dim strSelect As String = _
 				"SELECT" & _
 				" [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID]" & _
-				" FROM [CallTransaction] WHERE [CallTransactionID] = @CallTransactionID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" FROM [CallTransaction] WHERE [CallTransactionID] = @CallTransactionID ORDER BY " + OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			Dim strSelect As String = _
 				"SELECT" & _
 				" [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID]" & _
-				" FROM [CallTransaction] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" FROM [CallTransaction] ORDER BY " + OrderByTerm(strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			End If
 
 			' Add ORDER BY to select statement
-			strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)
@@ -881,7 +881,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 			End If
 
 			' Add ORDER BY to select statement
-			strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
 			' Execute select to current SqlDataReader
 			Using cmdSelect As New SqlClient.SqlCommand(strSelect, scConnection)

@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
             ' [CallOrder]" is accepted, while quotes, semicolons, dashes and parentheses are
             ' rejected. Nothing checks that the words name real columns, so an unknown name
             ' fails at SQL Server.
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 ' This throw sits inside the Try, so callers receive it wrapped again by the
                 ' general Catch, with the method prefix placed before this message.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -113,7 +113,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                 "SELECT [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID] " & _
                 "FROM [CallTransaction] " & _
                 "WHERE [CallTransactionID] = @CallTransactionID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command and its parameters.
 
@@ -222,14 +222,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
         Try
 
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
             Dim strCommand As String = _
                 "SELECT [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID] " & _
                 "FROM [CallTransaction] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlCommand(strCommand, scConnection)
 
@@ -379,11 +379,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
             ' The sort is checked after the filter loop, so a bad parameter name is reported
             ' before a bad sort expression.
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlCommand(strCommand, scConnection)
 
@@ -534,11 +534,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
             End If
 
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlCommand(strCommand, scConnection)
 
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
 
         Try
 
-            If Not Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
 
@@ -664,7 +664,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
                 "SELECT [CallTransactionID], [CallDate], [CallCompleted], [CallNote], [CallOrder], [EmployeeID], [CompanyContactID] " & _
                 "FROM [CallTransaction] " & _
                 "WHERE [CallTransactionID] = @CallTransactionID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command and its parameters.
 

@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             Dim sSql As String
             ' strOrderBy is appended as SQL text, not as a parameter, so it must be a valid
             ' ORDER BY list of these columns, such as "[Supplier], [Identifier] DESC".
-            sSql = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(sSql, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scCommand)
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             End If
             ' T-SQL requires ORDER BY to come after the WHERE clause, so it is appended only
             ' once the filters are joined.
-            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = sSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(sSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -454,7 +454,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             End If
             ' The sort is appended after the WHERE clause for the same reason as in
             ' GetDataTableSort.
-            sSql = sSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = sSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(sSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intProcessedFileID As Integer) As clsRalbetoDtCaterCareProcessedFile
         Try
             Dim sSql As String
-            sSql = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] WHERE [ProcessedFileID] = @ProcessedFileID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSql = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] WHERE [ProcessedFileID] = @ProcessedFileID" & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(sSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@ProcessedFileID", intProcessedFileID)

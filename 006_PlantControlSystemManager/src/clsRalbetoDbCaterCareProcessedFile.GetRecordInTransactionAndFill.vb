@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
-            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all the
             ' conditions.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             If asWheres.Count > 0 Then
                 strCommand &= " WHERE " & Join(asWheres.ToArray, " AND ")
             End If
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal intProcessedFileID As Integer)
         Try
-            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] WHERE [ProcessedFileID] = @ProcessedFileID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] WHERE [ProcessedFileID] = @ProcessedFileID ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection)
         Try
-            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaData As New SqlClient.SqlDataAdapter(scCommand)
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             If asWheres.Count > 0 Then
                 strCommand &= " WHERE " & Join(asWheres.ToArray, " AND ")
             End If
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
             If asWheres.Count > 0 Then
                 strCommand &= " WHERE " & Join(asWheres.ToArray, " AND ")
             End If
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

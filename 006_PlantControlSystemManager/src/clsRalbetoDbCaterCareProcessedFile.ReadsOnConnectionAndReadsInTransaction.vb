@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 
 		Try
 			' Get records from database
-			strSelect = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(strSelect, scConnection)
 				' CommandTimeout is in seconds. A query running past 15 seconds fails with a
 				' SqlException, which reaches the caller wrapped in an ApplicationException.
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 			End If
 
 			' ADd the ORDER BY Clause
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records from database
 			Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -230,7 +230,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 			End If
 
 			' ADd the ORDER BY Clause
-			strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records from database
 			Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -297,7 +297,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 			' Get records from database
 			strSelect = "SELECT [ProcessedFileID], [FileType], [Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] " & _
 				"WHERE [ProcessedFileID] = @ProcessedFileID " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlCommand(strSelect, scConnection)
 				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddWithValue("@ProcessedFileID", intProcessedFileID)

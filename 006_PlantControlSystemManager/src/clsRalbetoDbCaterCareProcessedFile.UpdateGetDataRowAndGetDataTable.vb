@@ -767,7 +767,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
 		' strOrderBy is placed after ORDER BY exactly as given; an empty one leaves the rows
 		' unsorted. Example value: "[Supplier], [Identifier] DESC".
 		Dim strSQL As String = "SELECT [ProcessedFileID], [FileType], " & _
-		"[Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		"[Supplier], [Identifier], [Disposition] FROM [CaterCareProcessedFile] ORDER BY " & OrderByTerm(strOrderBy)
 
 		Try
 			' open the connection.

@@ -211,8 +211,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -427,8 +427,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
             ' The sort text goes into the SQL as it stands. The same column-list check is made
             ' here, and the ArgumentException reaches the caller wrapped by the catch below.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' This check runs before the SQL is built and makes the same column-list check as the
             ' parameter overloads. It is still inside the Try, so the caller sees an
             ' ApplicationException rather than the ArgumentException.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
             strSQL = "SELECT " & _
                 "[CompanyID], " & _
                 "[SuburbID], " & _
@@ -609,7 +609,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                         "[CompanyABN] " & _
                     "FROM [Company] " & _
                         "WHERE [CompanyID] = @CompanyID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create Connection & Adaptors
             Using objConnection As New SqlConnection(Connection.RalbetoConnectionString)

@@ -190,7 +190,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyConsumerSecret], " &
                  "[CompanyABN] " &
                  "FROM [Company] " &
-                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnnDatabase As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
          End If
 
          ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria.
-         strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -716,7 +716,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
          End If
 
          ' Appended after the WHERE clause, as SQL requires.
-         strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -919,7 +919,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyABN] " &
                  "FROM [Company] " &
                  "WHERE [CompanyID] = @CompanyID " &
-                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnnDatabase As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -1124,7 +1124,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
                  "[CompanyConsumerSecret], " &
                  "[CompanyABN] " &
                  "FROM [Company] " &
-                 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 "ORDER BY " & OrderByTerm(strOrderBy)
 
          Using cnnDatabase As New SqlConnection(Connection.RalbetoConnectionString)
 

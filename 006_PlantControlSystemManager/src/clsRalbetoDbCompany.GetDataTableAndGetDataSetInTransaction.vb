@@ -103,7 +103,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
 		' strOrderBy is appended verbatim after any WHERE clause, so it must be a complete SQL
 		' sort list such as "[CompanyName] DESC".
-		strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 		Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 			cmdSelect.CommandTimeout = 15
 			cmdSelect.Parameters.AddRange(aspParams)
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
 		If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
-		strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 		Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
 			cmdSelect.CommandTimeout = 15
 			cmdSelect.Parameters.AddRange(aspParams)
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 		' changes the result when more than one row shares this CompanyID.
 		Try
 		strSQL = "SELECT [CompanyID], [SuburbID], [CompanyName], [CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], [CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], [CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], [CompanyStatus], [CompanyEditDate], [CompanyRebate], [GroupID], [CompanyCreditDays], [CompanyRequiresOrderNo], [CompanyEmailAddress], [CompanyFax], [CompanyTel], [CompanyCustomText3], [CompanyCustomText2], [CompanyCustomText1], [CompanyCustomText5], [CompanyCustomText4], [CompanyStandingOrderNoDate], [CompanyStandingOrderNo], [CompanyNote], [CompanyIsSynch], [CompanyIsEnableCarton], [HQID], [CompanyReferenceCode], [HooksOnLoan], [CompanyDiscount], [CompanyOrderNote], [CompanySalesNote], [CompanyEntity], [CompanyPostcode], [CompanyContact], [CountryID], [ExcludeExport], [CompanyNotifyBackOrder], [CompanyReqCtnPacking], [SiteID], [CompanyModified], [CompanyEmailOnExport], [CompanyMargin], [CompanyExoAccNo], [CompanyConsumerKey], [CompanyConsumerSecret], [CompanyABN]" & _
-		" FROM [Company] WHERE [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		" FROM [Company] WHERE [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
 
 
 		Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 		' Loads the whole table into the typed dataset, sorted by strOrderBy.
 		Try
 		strSQL = "SELECT [CompanyID], [SuburbID], [CompanyName], [CompanyAddress], [StateID], [CompanyPricingLevel], [CompanyInactive], [CompanyWebsite], [CompanyTruckRunNo], [CompanyDeliveryPriority], [CompanyTerminalNo], [CompanyTypeID], [CompanyCode], [CompanyPostalAddress], [CompanyStatus], [CompanyEditDate], [CompanyRebate], [GroupID], [CompanyCreditDays], [CompanyRequiresOrderNo], [CompanyEmailAddress], [CompanyFax], [CompanyTel], [CompanyCustomText3], [CompanyCustomText2], [CompanyCustomText1], [CompanyCustomText5], [CompanyCustomText4], [CompanyStandingOrderNoDate], [CompanyStandingOrderNo], [CompanyNote], [CompanyIsSynch], [CompanyIsEnableCarton], [HQID], [CompanyReferenceCode], [HooksOnLoan], [CompanyDiscount], [CompanyOrderNote], [CompanySalesNote], [CompanyEntity], [CompanyPostcode], [CompanyContact], [CountryID], [ExcludeExport], [CompanyNotifyBackOrder], [CompanyReqCtnPacking], [SiteID], [CompanyModified], [CompanyEmailOnExport], [CompanyMargin], [CompanyExoAccNo], [CompanyConsumerKey], [CompanyConsumerSecret], [CompanyABN]" & _
-		" FROM [Company] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		" FROM [Company] ORDER BY " & OrderByTerm(strOrderBy)
 
 
 		Using sqlCmd As New SqlCommand(strSQL, scConnection, stTransaction)

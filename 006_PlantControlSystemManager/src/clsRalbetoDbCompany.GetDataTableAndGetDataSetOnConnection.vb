@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' rejected. An empty string fails because the pattern needs at least one character,
             ' and Nothing makes Regex.IsMatch throw ArgumentNullException, which is also wrapped
             ' below.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' This is thrown inside the Try, so the general Catch wraps it again. The caller
                 ' sees "clsRalbetoDbCompany.GetDataTable: Error retrieving data from table "Company":
                 ' Invalid ORDER BY clause: ..." with this exception as InnerException.
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Try
             ' Same character check as in the other sorted overloads, because strOrderBy is
             ' concatenated into the SQL text.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The order of clauses is fixed by SQL: FROM, then WHERE, then ORDER BY. Each appended
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim strSQLSelect As String
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim listWhere As New List(Of String)
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _
@@ -911,7 +911,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         Dim listWhere As New List(Of String)
 
         Try
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLSelect = "SELECT [CompanyID], " & _

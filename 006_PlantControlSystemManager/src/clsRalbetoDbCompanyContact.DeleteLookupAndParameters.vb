@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Only allow column names, brackets, dots, commas and sort directions in the sort order
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' The pattern admits only column names, each with an optional ASC or DESC.
 				' "[CompanyContactLastName] DESC, CompanyContactFirstName" passes, but anything
 				' holding a quote, semicolon, dash or parenthesis is rejected before it reaches
@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Add the SORT ORDER to the sql 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Setup SELECT command.
 			Using cmd As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

@@ -646,13 +646,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
     ''' <summary>Rejects ORDER BY clauses that are not a list of column names, each with an optional ASC or DESC.</summary>
     ''' <param name="strOrderBy">The sort to be checked.</param>
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The accepted text is returned exactly as given, so DESC and comma-separated column lists
         ' survive. Whether the names are real columns is left to the server, which fails the query
         ' otherwise.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

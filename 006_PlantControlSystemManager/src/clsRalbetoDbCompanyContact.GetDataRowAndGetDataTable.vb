@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                  "[CompanyContactCallTime], " & _
                  "[CompanyContactMobile] " & _
                 "FROM [CompanyContact] " & _
-				 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 			' ORDER BY is appended only after the optional WHERE clause, because SQL requires it
 			' to come last.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -710,7 +710,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 			' ORDER BY is appended after the WHERE clause for the same reason as in
 			' GetDataTableSort, and strOrderBy follows the same rules.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -835,7 +835,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			"FROM [CompanyContact] " & _
 			"WHERE " & _
 			"[CompanyContactID] = @CompanyContactID " & _
-			 "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			 "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Get records
 			Using cnRalbeto As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)

@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' strOrderBy goes into the SQL text exactly as written. It must be a list of column
 				' names, each with an optional ASC or DESC, so a plain list such as
 				' "[CompanyContactLastName], [CompanyContactFirstName] DESC" passes.
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create command objects
 			Using cmdSelect As New SqlCommand(sSql, scConnection, stTransaction)
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
 		Try
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' strOrderBy is placed into the SQL text as written. Only column names, each with
 				' an optional ASC or DESC, pass.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 				", [CompanyContactSaturday], [CompanyContactCompleted], [CompanyContactWednesday], [CompanyContactAnotherCallDateTime]" & _
 				", [CompanyContactCallTime], [CompanyContactMobile]" & _
 				" FROM [CompanyContact]" & _
-				" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				" ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _
@@ -711,14 +711,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' The sort text is placed into the SQL as written, and only a list of column names,
 				' each with an optional ASC or DESC, passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _
@@ -874,14 +874,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 			End If
 
 			' Check sort expression
-			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				' The sort text goes into the SQL as written. Only a list of column names, each
 				' with an optional ASC or DESC, passes.
 				Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 			End If
 
 			' Add order by clause
-			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create connection
 			Using cnConnection As New SqlConnection( _

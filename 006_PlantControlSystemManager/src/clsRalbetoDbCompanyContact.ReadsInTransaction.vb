@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactCallTime], " & _
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
                      "WHERE [CompanyContactID] = @CompanyContactID " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -741,7 +741,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                             "[CompanyContactCallTime], " & _
                             "[CompanyContactMobile] " & _
                      "FROM [CompanyContact] " & _
-                     "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                     "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
             End If
 
             ' Add the ORDER BY clause.
-            strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object and assign any parameters.
             Using hdSqlCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
             ' strOrderBy is appended exactly as given, so it must be a valid SQL Server ORDER BY
             ' list, such as "[CompanyContactLastName], [CompanyContactFirstName]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 
             ' strOrderBy is appended exactly as given and must be a valid ORDER BY list. An empty
             ' string leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15
@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
                         "[CompanyContactMobile] " & _
                         "FROM [CompanyContact] " & _
                         "WHERE [CompanyContactID] = @CompanyContactID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdTemp As New SqlCommand(strSQL, scConnection)
                 scmdTemp.CommandTimeout = 15

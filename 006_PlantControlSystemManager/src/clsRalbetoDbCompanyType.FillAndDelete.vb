@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
   "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlSelect As String = _
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection)
                 scCommand.CommandTimeout = 15
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
   "WHERE [CompanyTypeID] = @CompanyTypeID " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection)
                 '..Set command timeout
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSqlSelect As String = _
   "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] " & _
   "FROM [CompanyType] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelect, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -500,7 +500,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             Dim strSqlCommand As String = strSqlSelect
             If lstWhereClause.Count > 0 Then strSqlCommand &= " WHERE " & Join(lstWhereClause.ToArray, " AND ")
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             ' Only column names, each with an optional ASC or DESC, pass. "[CompanyTypeDesc]
             ' DESC, [CompanyTypeID]" is accepted; any text with a quote, semicolon, dash or
             ' parenthesis is rejected here.
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' ORDER BY cannot take a parameter, so the sort text is appended as raw SQL. The
@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Dim strSQL As String = "SELECT [CompanyTypeID], " & _
                 "[CompanyTypeDesc], " & _
                 "[CompanyTypeInactive] " & _
-                "FROM [CompanyType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [CompanyType] ORDER BY " & OrderByTerm(strOrderBy)
             ' If the connection has a pending local transaction, SqlClient requires that same
             ' transaction on the command. Nothing is valid only when no transaction is open.
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -177,12 +177,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             End If
 
             ' Add ORDERBY
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended only after all criteria.
             ' strOrderBy was checked against the pattern just above.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Parameters added below must be new objects; one already owned by another command's
             ' collection makes AddRange throw.
@@ -336,12 +336,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             End If
 
             ' Add ORDERBY
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' Appended after the WHERE clause, as SQL requires, and only once strOrderBy has
             ' passed the check above.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -649,14 +649,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
         Try
             ' Same sort pattern as the other sort methods; it must run before strOrderBy reaches
             ' the SQL text.
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' Standard SELECT statement
             Dim strSQL As String = "SELECT [CompanyTypeID], " & _
                 "[CompanyTypeDesc], " & _
                 "[CompanyTypeInactive] " & _
-                "FROM [CompanyType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [CompanyType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDB As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDB.Open()
@@ -787,11 +787,11 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             End If
 
             ' Add sorting
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' Must follow the WHERE clause; strOrderBy has already passed the pattern check.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDB As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDB.Open()
@@ -934,12 +934,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             End If
 
             ' Add sorting
-            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
             ' Appended after the criteria, as SQL requires, and only once the sort text has passed
             ' the check.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnDB As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnDB.Open()

@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 
         Try
             '  Set up the SQL SELECT statement
-            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & OrderByTerm(strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY must come after any WHERE clause, so it is appended last. strOrderBy goes
             ' in as written, for example "[CompanyTypeDesc] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             Next
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY is added after the WHERE clause, which SQL requires.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -811,7 +811,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 
         Try
             '  Set up the SQL SELECT statement
-            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] WHERE [CompanyTypeID] = @CompanyTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] WHERE [CompanyTypeID] = @CompanyTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             '  Set up the Command, DataAdapter and DataTable objects, then run the SELECT statement
             Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

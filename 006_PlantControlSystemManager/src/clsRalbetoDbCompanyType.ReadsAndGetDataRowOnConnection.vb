@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             ' optionally dotted, each optionally followed by ASC or DESC. "[CompanyTypeDesc] DESC,
             ' CompanyTypeID" passes. Nothing, an empty string, other words, or text with quotes,
             ' semicolons, dashes or parentheses is refused before any connection is opened.
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' This exception is raised inside the Try, so the general Catch below wraps it in
                 ' a second ApplicationException. Callers see the table error message with "Invalid
                 ' ORDER BY clause" appended, and this exception as the InnerException.
@@ -140,7 +140,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
         Try
             ' Same ORDER BY check as in GetDataTableSort. It runs before the connection is opened,
             ' so bad input costs no round trip.
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSql = "SELECT " & _
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
                 strSql &= " WHERE " & Join(aryWhere.ToArray(), " AND ")
             End If
             ' Add the ORDER BY condition.
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended last. The check above runs
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
                 strSql &= " WHERE " & Join(aryWhere.ToArray(), " AND ")
             End If
             ' Add the ORDER BY condition.
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' Same ORDER BY check as the other sorted methods. It is raised inside the Try and
                 ' wrapped by the Catch below.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
         Dim strSql As String
         ' Build the SQL string.
         Try
-            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSql = "SELECT " & _

@@ -355,7 +355,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             ' Example: "[CompanyTypeDesc] DESC, CompanyTypeID" passes the check and is appended as
             ' is.
-            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [CompanyTypeID], [CompanyTypeDesc], [CompanyTypeInactive] FROM [CompanyType] ORDER BY " & OrderByTerm(strOrderBy)
             Using scoConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
             scoConnection.Open()
             Using scmdSQL As SqlCommand = New SqlCommand(strSql, scoConnection)
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             ' The sort text is checked after the WHERE clause is built, but still before the
             ' server is contacted.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scoConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
             scoConnection.Open()
             Using scmdSQL As SqlCommand = New SqlCommand(strSql, scoConnection)
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 
             If alsSql.Count > 0 Then strSql &= " WHERE " & Join(alsSql.ToArray, " AND ")
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scoConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
             scoConnection.Open()
             Using scmdSQL As SqlCommand = New SqlCommand(strSql, scoConnection)
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
             If Not (Char.IsLetterOrDigit(chrItem) OrElse Char.IsWhiteSpace(chrItem) OrElse "_,[].".IndexOf(chrItem) >= 0) Then Return False
         Next
         ' Each comma-separated item must be one column reference, optionally followed by ASC or DESC.
-        Return Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 #End Region

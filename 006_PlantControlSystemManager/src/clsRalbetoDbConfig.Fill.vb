@@ -13,7 +13,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
         ' example, "[fldConfigKey] DESC, fldConfigValue" passes, while "fldConfigKey; x" fails. The
         ' names are not checked against the columns of Config, so an unknown column is reported
         ' by the server when the query runs.
-        If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If String.IsNullOrEmpty(strOrderBy) OrElse Regex.IsMatch(strOrderBy, SortListPattern) Then
             Return If(String.IsNullOrEmpty(strOrderBy), "(SELECT NULL)", strOrderBy)
         End If
         ' The overloads in this file call this inside their Try blocks, so their callers receive

@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 		' \w covers letters, digits and underscore in names; only ASC or DESC may follow a name.
 		' Quotes, semicolons, parentheses and hyphens fail. Nothing, "" and a value of only
 		' spaces all throw, because each item needs a column name.
-		If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+		If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 		Return strOrderBy

@@ -976,7 +976,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         ' The pattern allows column names, each with an optional ASC or DESC, and nothing else.
         ' "[ProductID] DESC, CreditLineID" passes. Anything with a semicolon, quote, hyphen or
         ' parenthesis, such as "ProductID; DELETE", fails.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
 

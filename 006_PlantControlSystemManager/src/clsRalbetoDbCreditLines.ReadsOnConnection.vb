@@ -1187,7 +1187,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditLines
         ' "CreditID;", "CreditID-1" and anything holding quotes, parentheses or "@" fail. An
         ' empty string fails because "+" needs at least one character. \w follows .NET
         ' rules, so it also takes Unicode letters, digits and the underscore.
-        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern)
     End Function
 
 

@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                    "[CreditReasonActive] " & _
               "FROM [CreditReason] " & _
              "WHERE [CreditReasonID] = @CreditReasonID " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                    "[CreditReasonDescription], " & _
                    "[CreditReasonActive] " & _
               "FROM [CreditReason] " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                 strSelectCommand &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             'ORDER BY
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                 strSelectCommand &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             'ORDER BY
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                    "[CreditReasonActive] " & _
               "FROM [CreditReason] " & _
              "WHERE [CreditReasonID] = @CreditReasonID " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using scCommand As New SqlCommand(strSelectCommand, scConnection)
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                    "[CreditReasonDescription], " & _
                    "[CreditReasonActive] " & _
               "FROM [CreditReason] " & _
-          "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "ORDER BY " & OrderByTerm(strOrderBy)
 
         Try
             Using scCommand As New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                 strSelectCommand &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             'ORDER BY
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelectCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                 strSelectCommand &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             'ORDER BY
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelectCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

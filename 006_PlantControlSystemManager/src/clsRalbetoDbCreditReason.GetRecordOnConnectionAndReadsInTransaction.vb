@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             ' strOrderBy is inserted into the SQL text as given, not sent as a parameter. It
             ' must be a valid ORDER BY list over the selected columns, such as
             ' "[CreditReasonDescription] ASC".
-            Dim strSqlCmd As String = "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive] FROM [CreditReason] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCmd As String = "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive] FROM [CreditReason] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSql As SqlCommand = New SqlCommand(strSqlCmd, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 15
                 Using daAdapter As SqlDataAdapter = New SqlDataAdapter(cmdSql)
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             End If
             ' ORDER BY is appended only after the WHERE clause because SQL grammar requires
             ' that order.
-            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSql As SqlCommand = New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
                 cmdSql.CommandTimeout = 15
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
             If lstrComparsionStatments.Count > 0 Then
                 strSqlCmd &= " WHERE " & Join(lstrComparsionStatments.ToArray, " AND ")
             End If
-            strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSql As SqlCommand = New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
                                             ByVal intCreditReasonID As Integer) As clsRalbetoDtCreditReason
         Try
 
-            Dim strSqlCmd As String = "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive] FROM [CreditReason] WHERE [CreditReasonID] = @CreditReasonID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlCmd As String = "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive] FROM [CreditReason] WHERE [CreditReasonID] = @CreditReasonID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdSql As SqlCommand = New SqlCommand(strSqlCmd, scConnection, stTransaction)
 
                 cmdSql.CommandTimeout = 15

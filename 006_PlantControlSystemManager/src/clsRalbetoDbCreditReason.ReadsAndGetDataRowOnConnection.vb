@@ -22,13 +22,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
       ' "[CreditReasonDescription] DESC, CreditReasonID" passes, but anything with a quote,
       ' semicolon, parenthesis or dash is rejected. Nothing makes IsMatch throw. Both cases end
       ' up wrapped by the catch below.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
       Dim strSQL As String =
             "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive]" +
             " FROM [CreditReason]" +
             " WHERE [CreditReasonID] = @CreditReasonID" +
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scSQL As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
         scSQL.Open()
@@ -119,12 +119,12 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
     Try
       ' Same sort expression check: the value is pasted into the SQL after ORDER BY.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
       Dim strSQL As String =
             "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive]" +
             " FROM [CreditReason]" +
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scSQL As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
         scSQL.Open()
@@ -245,9 +245,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
       ' The sort expression is checked after the WHERE text is built but still before the
       ' connection opens, so an invalid sort expression never reaches the server.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       ' ORDER BY must follow WHERE in the statement, so it is appended last.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scSQL As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
         scSQL.Open()
@@ -366,9 +366,9 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
 
       ' The same check as in the other sort overloads. It runs after the LIKE and "=" clauses are
       ' built and before anything is sent to the server.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
       ' Appended after the WHERE clause, as the statement requires.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scSQL As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
         scSQL.Open()
@@ -454,13 +454,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
     Try
       ' Checked before the statement is built. A rejected value throws before any connection is
       ' opened.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+      If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
       Dim strSQL As String =
             "SELECT [CreditReasonID], [CreditReasonDescription], [CreditReasonActive]" +
             " FROM [CreditReason]" +
             " WHERE [CreditReasonID] = @CreditReasonID" +
-            " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scSQL As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
         scSQL.Open()

@@ -1032,14 +1032,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
         'Outputs:       sort order unchanged
 
         If strOrderBy IsNot Nothing AndAlso _
-         Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+         Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its own Try block, so the caller sees this exception
             ' wrapped as the InnerException of that method's ApplicationException.
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
         ' The text is returned exactly as given, with no brackets or quoting added. An empty
         ' string or Nothing also passes and leaves the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 

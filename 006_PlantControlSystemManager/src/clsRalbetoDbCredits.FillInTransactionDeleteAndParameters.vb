@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         Try
             ' strOrderBy is appended as is and must be valid ORDER BY text, such as
             ' "[RequestedDate] DESC".
-            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & OrderByTerm(strOrderBy)
             ' When scConnection has a pending transaction, stTransaction must be that
             ' transaction, or SqlClient rejects the command.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
 
             'Sort
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create SqlCommand
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
 
             'Sort
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create SqlCommand
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)

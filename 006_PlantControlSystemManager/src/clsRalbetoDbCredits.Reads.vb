@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Add the WHERE clause from the paramters.
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' Add sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             ' Add sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Initialize and fill dataset.
             ' Define select command.
             Dim strSql As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], " & _
-            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Initialize and fill dataset.
             ' Define select command.
             Dim strSql As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], " & _
-            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -447,7 +447,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             ' Add sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -565,7 +565,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             If lstrWhere.Count > 0 Then strSql &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
 
             ' Add sort order.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()
@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Initialize and fill dataset.
             ' Define select command.
             Dim strSql As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], " & _
-            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "[Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scn.Open()

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim listWhere As List(Of String) = New List(Of String)
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This is thrown inside the Try, so the general handler below wraps it and callers
                 ' see it as the InnerException. The pattern allows only column names, each with an
                 ' optional ASC or DESC. For example, "[RequestedDate] DESC, CreditID" passes,
@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
             ' ORDER BY is appended only after the optional WHERE, because T-SQL requires that
             ' order of clauses.
-            strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object and add parameters.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim listWhere As List(Of String) = New List(Of String)
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The general handler rewraps this. Callers find this message in InnerException.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
             End If
@@ -232,7 +232,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
             ' The sort text is concatenated, not parameterised, so the pattern check above is the
             ' only thing that restricts it.
-            strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object and add parameters.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)
@@ -319,14 +319,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim strSelect As String
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This message is rewrapped by the general handler and reported under the
                 ' "GetDataTable" prefix.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
             End If
 
             ' Write the SQL select statement.
-            strSelect = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] WHERE [CreditID] = @CreditID ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object and add parameters.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)
@@ -409,13 +409,13 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim strSelect As String
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This message is rewrapped with the "GetDataSet" prefix by the handler below.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
             End If
 
             ' Write the SQL select statement.
-            strSelect = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim listWhere As List(Of String) = New List(Of String)
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This is rewrapped by the handler below, so callers see the "GetDataSet" prefix
                 ' with this message inside.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             End If
             ' The sort follows the optional WHERE clause. With no parameters, the statement is
             ' just the SELECT followed by ORDER BY.
-            strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object and add parameters.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)
@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             Dim listWhere As List(Of String) = New List(Of String)
 
             ' Allow only column names and sort keywords in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This is rewrapped by the handler below.
                 Throw New ApplicationException("Invalid order by clause: " + strOrderBy)
             End If
@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
                 strSelect = strSelect + " WHERE " + Join(listWhere.ToArray, " AND ")
             End If
             ' Only the pattern check above limits what the concatenated sort text can contain.
-            strSelect += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " + OrderByTerm(strOrderBy)
 
             ' Initialise the command object and add parameters.
             Using cmdSelect = New SqlCommand(strSelect, scConnection, stTransaction)

@@ -1016,14 +1016,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         ' "[RequestedDate] DESC, CreditID" is accepted, while any text with parentheses, quotes,
         ' semicolons or hyphens is rejected. Nothing and the empty string skip or match the test
         ' and leave the rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Thrown before any SQL runs, but the calling method's Try block wraps it again in its
             ' own "Error retrieving data" exception.
             Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
         ' The text is returned unchanged and placed in the SQL as written. Column names are not
         ' checked, so an unknown column fails at the server.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -9,10 +9,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
     ''' </summary>
     Private Shared Function CheckOrderBy(strOrderBy As String) As String
         If strOrderBy IsNot Nothing AndAlso _
-           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause.")
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function 'CheckOrderBy
 
     ''' <summary>

@@ -391,8 +391,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
             ' Only column names, each with an optional ASC or DESC, are allowed. For
             ' example, "[RequestedDate] DESC, CreditID" passes, while parentheses, quotes,
             ' semicolons and hyphens are rejected. Nothing is checked as an empty string.
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            Dim strSQL As String = "SELECT [CreditID], [CustomerID], [RequestedDate], [CustomerReference], [OrderID], [CreditReasonID], [Comment], [Imported], [CompanyID], [CreditApproved], [ApprovedByID] FROM [Credits] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using cmdTemp As New SqlCommand(strSQL, scConnection)

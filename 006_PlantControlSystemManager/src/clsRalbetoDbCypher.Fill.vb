@@ -1039,7 +1039,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 		' followed by an optional ASC or DESC. Example: "[CyhperType] DESC, Id" passes, but
 		' "LEN(CyhperType)" fails on the parentheses. Quotes, semicolons and hyphens also fail, so
 		' the text cannot end the statement or open a string or comment.
-		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			' Raised inside the callers' Try blocks, so it reaches them wrapped in their
 			' ApplicationException, with this one as InnerException.
 			Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)

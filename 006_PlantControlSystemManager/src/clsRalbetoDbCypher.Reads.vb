@@ -88,10 +88,10 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             ' such as "[CyhperType] DESC" or "Cypher.CyhperType ASC" passes, while
             ' parentheses, quotes, semicolons and dashes are refused. A Nothing value makes
             ' IsMatch throw, and that error is wrapped below.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' ORDER BY must come after the WHERE clause, so the sort text is appended only after
             ' the filter has been built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -192,8 +192,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             If aspWhere.Count > 0 Then strSql &= " WHERE " & Join(aspWhere.ToArray, " AND ")
             ' The same sort-text check as GetDataTableSort applies here, and it runs before the
             ' text is joined to the statement.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -275,8 +275,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             Dim strSql As String
             ' The sort text is checked before it becomes part of the statement. A failed check
             ' throws before any connection is opened.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -356,8 +356,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             Dim strSql As String
             ' No WHERE clause is built here, so the checked sort text follows the FROM clause
             ' directly.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -448,8 +448,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 aspWhere.Add("[" & sp.ParameterName.Trim("@"c) & "] = " & sp.ParameterName)
             Next
             If aspWhere.Count > 0 Then strSql &= " WHERE " & Join(aspWhere.ToArray, " AND ")
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -545,8 +545,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 End If
             Next
             If aspWhere.Count > 0 Then strSql &= " WHERE " & Join(aspWhere.ToArray, " AND ")
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()
@@ -625,8 +625,8 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             Dim strSql As String
             ' The sort text must pass the same pattern as the other Sort methods before it is
             ' concatenated.
-            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strSql = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            strSql = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & OrderByTerm(strOrderBy)
 
             Using conn As New SqlConnection(Connection.RalbetoConnectionString)
                 conn.Open()

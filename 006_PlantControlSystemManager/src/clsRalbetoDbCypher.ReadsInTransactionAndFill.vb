@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 strCommandText = strCommandText & " WHERE " & Join(aListWheres.ToArray(), " AND ")
             End If
             ' Build the ORDER BY clause
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             End If
             ' The ORDER BY must come after the WHERE, so it is added only once the conditions are
             ' in place.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
                 strCommandText &= " WHERE " & Join(listWheres.ToArray(), " AND ")
             End If
             ' Build the ORDER BY clause
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the command object.
             Using cmdCommand As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
         Try
             ' Define the SQL command text.
-            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the connection object.
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -807,7 +807,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
             End If
 
             ' Append the sorted clause
-            strCommandText = strCommandText & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText = strCommandText & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Initialize the connection object.
             Using scConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)

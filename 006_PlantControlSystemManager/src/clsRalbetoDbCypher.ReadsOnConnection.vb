@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     Try
       ' strOrderBy is inserted into the SQL text exactly as given and must be a valid ORDER BY
       ' list, for example "[CyhperType] DESC".
-      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & OrderByTerm(strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         Using sqlDataAdapter As New SqlDataAdapter(sqlCommand)
@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       End If
       ' ORDER BY must come after the WHERE clause, so it is appended last. Example: "SELECT ...
       ' WHERE [CyhperType] = @CyhperType ORDER BY [CyhperType]".
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
@@ -480,7 +480,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
         strSQL &= " WHERE " & Join(alsWhereConditions.ToArray, " AND ")
       End If
       ' strOrderBy goes in as given and must be a valid ORDER BY list.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       As clsRalbetoDtCypher
     Try
       ' The order text comes after the fixed WHERE clause and is used exactly as given.
-      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [CyhperType] FROM [Cypher] WHERE [CyhperType] = @CyhperType ORDER BY " & OrderByTerm(strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         sqlCommand.Parameters.AddWithValue("@CyhperType", strCyhperType)
@@ -608,7 +608,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       Dim strSQL As String
       ' strOrderBy is appended unchanged. Empty text leaves the rows unsorted; text that is not a
       ' valid ORDER BY list makes the query fail.
-      strSQL = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = "SELECT [CyhperType] FROM [Cypher] ORDER BY " & OrderByTerm(strOrderBy)
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15
         Using sqlDataAdapter As New SqlDataAdapter(sqlCommand)
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
       End If
       ' Appended after the WHERE clause, as SQL requires. strOrderBy must be a valid ORDER BY
       ' list.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using sqlCommand As New SqlCommand(strSQL, scConnection)
         sqlCommand.CommandTimeout = 15

@@ -4,14 +4,14 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
 
     Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
         ' Allow only column names, brackets, commas and sort directions in an ORDER BY clause
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Only column names, each with an optional ASC or DESC, pass this pattern.
             ' "[CyhperType] DESC" passes, while any text containing ';', a quote, '-' or '(' is
             ' rejected before it reaches the command text.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' Nothing and an empty string skip the test and leave the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
     ''' <summary>

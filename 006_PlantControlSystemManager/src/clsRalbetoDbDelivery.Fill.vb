@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
 
       ' strOrderBy is appended as SQL text after the WHERE clause, so it must be a valid ORDER BY
       ' list.
-      strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
         cnConnection.Open()
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       End If
 
       ' ORDER BY must come after the WHERE clause built above.
-      strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
         cnConnection.Open()
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       strSqlString = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] " _
                    & "FROM [Delivery] " _
                    & "WHERE [DeliveryID] = @DeliveryID " _
-                   & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   & "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
         cnConnection.Open()
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       ' that order.
       strSqlString = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] " _
                    & "FROM [Delivery] " _
-                   & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   & "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmCommand As New SqlCommand(strSqlString, scConnection)
         cmCommand.CommandTimeout = 15 ' seconds
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       End If
 
       ' ORDER BY must follow the WHERE clause, and strOrderBy is inserted as SQL text.
-      strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmCommand As New SqlCommand(strSqlString, scConnection)
         cmCommand.CommandTimeout = 15 ' seconds
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       End If
 
       ' strOrderBy must be a valid ORDER BY list, inserted after the LIKE and = conditions.
-      strSqlString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmCommand As New SqlCommand(strSqlString, scConnection)
         cmCommand.CommandTimeout = 15 ' seconds
@@ -695,7 +695,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
       strSqlString = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] " _
                    & "FROM [Delivery] " _
                    & "WHERE [DeliveryID] = @DeliveryID " _
-                   & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   & "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' strOrderBy is placed after the fixed DeliveryID filter on the caller's connection.
       Using cmCommand As New SqlCommand(strSqlString, scConnection)
@@ -771,7 +771,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
 
       strSqlString = "SELECT [DeliveryID], [VehicleID], [EmployeeID], [DeliveryDate], [DeliveryInactive] " _
                    & "FROM [Delivery] " _
-                   & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                   & "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' strOrderBy must be a valid ORDER BY list. The command runs inside stTransaction on
       ' scConnection.

@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
                 strSqlCommand &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
 
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create and fill the DataTable
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDelivery
                 strSqlCommand &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
             End If
 
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create and fill the DataTable
             Using scCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)

@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
             ' strOrderBy goes into the SQL text as it is, not as a parameter, so it must be a
             ' valid ORDER BY list such as "[DeliveryPriority] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand to run the query with.
             Using scmd As New SqlCommand(strSql, scConnection, stTransaction)
@@ -202,7 +202,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
                 strSql &= " WHERE " & Join(ilstParams.ToArray(), " AND ")
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the SqlCommand to run the query with.
             Using scmd As New SqlCommand(strSql, scConnection, stTransaction)

@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 			End If
 			' strOrderBy is inserted as raw SQL text, not as a parameter, so it must be a valid
 			' ORDER BY list such as "[Updated] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 		Try
 			' The sort only has an effect when the key pair matches more than one row. strOrderBy
 			' is raw SQL text, as in GetDataTableLikeSort.
-			Dim strSQL As String = "SELECT [DeliveryID], [OrderID], [DeliveryPriority], [DeliveryInstructions], [Uploaded], [DeliveryDetailsID], [Updated] FROM [DeliveryDetails] WHERE [DeliveryID] = @DeliveryID AND [OrderID] = @OrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [DeliveryID], [OrderID], [DeliveryPriority], [DeliveryInstructions], [Uploaded], [DeliveryDetailsID], [Updated] FROM [DeliveryDetails] WHERE [DeliveryID] = @DeliveryID AND [OrderID] = @OrderID ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				cmdToExecute.Parameters.AddWithValue("@DeliveryID", intDeliveryID)
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 	''' </exception>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsDeliveryDetails
 		Try
-			Dim strSQL As String = "SELECT [DeliveryID], [OrderID], [DeliveryPriority], [DeliveryInstructions], [Uploaded], [DeliveryDetailsID], [Updated] FROM [DeliveryDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [DeliveryID], [OrderID], [DeliveryPriority], [DeliveryInstructions], [Uploaded], [DeliveryDetailsID], [Updated] FROM [DeliveryDetails] ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				Using daToFill As SqlDataAdapter = New SqlDataAdapter(cmdToExecute)
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
 			' strOrderBy is raw SQL text here too, appended after any WHERE clause.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 			If (lstWhere.Count > 0) Then
 				strSQL &= " WHERE " & Join(lstWhere.ToArray(), " AND ")
 			End If
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15

@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] FROM [DeliveryEvent] ORDER BY "
             ' The sort clause is appended exactly as given and must be a valid column list; an
             ' empty one leaves the rows unsorted.
-            Dim strSQL As String = strSQLbase & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = strSQLbase & OrderByTerm(strOrderBy)
 
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 strSQLbase &= " WHERE " & Join(aconditions.ToArray(), " AND ")
             End If
             ' The sort clause is appended as given after any WHERE clause.
-            Dim strSQL As String = strSQLbase & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = strSQLbase & " ORDER BY " & OrderByTerm(strOrderBy)
             
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
                 strSQLbase &= " WHERE " & Join(aconditions.ToArray(), " AND ")
             End If
             ' The sort clause is appended as given after any WHERE clause.
-            Dim strSQL As String = strSQLbase & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = strSQLbase & " ORDER BY " & OrderByTerm(strOrderBy)
             
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15

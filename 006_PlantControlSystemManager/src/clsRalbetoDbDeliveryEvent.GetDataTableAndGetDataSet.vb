@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
         End If
         ' Null or empty skips the check and leaves the rows unsorted. Non-empty text is only
         ' returned when the whole string matched.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #Region "Get - DataTable"

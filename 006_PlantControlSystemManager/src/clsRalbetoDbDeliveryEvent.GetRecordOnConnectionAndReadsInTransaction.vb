@@ -439,7 +439,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
             ' Allows only column names, each with an optional ASC or DESC, e.g.
             ' "[PaymentAmount] DESC, [DeliveryID]". Quotes, semicolons, parentheses and dashes
             ' are rejected before the text reaches the query.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -458,7 +458,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
                 "[GpsLongitude], " & _
                 "[GpsLatitude], " & _
                 "[DeviceID] " & _
-                "FROM [DeliveryEvent] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [DeliveryEvent] ORDER BY " & OrderByTerm(strOrderBy)
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)
                 scSelect.CommandTimeout = 15
 
@@ -543,7 +543,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
         Try
             ' The check runs before any SQL is built, so an invalid clause fails without a
             ' database round trip.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -571,7 +571,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
             If astrWheres.Count > 0 Then strSelect &= " WHERE " & Join(astrWheres.ToArray, " AND ")
             ' The sort text goes after the WHERE clause because ORDER BY must come last. It is
             ' appended as text because column names cannot be passed as parameters.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)
@@ -661,7 +661,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
     Friend Shared Function GetDataTableLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Dim dtOutput As clsRalbetoDbDeliveryEvent.clsRalbetoDtDeliveryEvent
         Try
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             Dim strSelect As String
             strSelect = "SELECT [DeliveryEventID], " & _
@@ -691,7 +691,7 @@ Partial Friend Class clsRalbetoDbDeliveryEvent
                 End If
             Next
             If astrWheres.Count > 0 Then strSelect &= " WHERE " & Join(astrWheres.ToArray, " AND ")
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scSelect As New SqlCommand(strSelect, scConnection, stTransaction)

@@ -82,7 +82,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
   Try
 
    ' check sort expression
-   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
    ' define query
    Dim strQuery As String
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " & _
     "FROM [DeliveryEvent] " & _
     "WHERE [DeliveryEventID] = @DeliveryEventID " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
    ' get data
    Using cmdSelect As SqlCommand = New SqlCommand(strQuery, scConnection, stTransaction)
@@ -178,14 +178,14 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
   Try
 
    ' check sort expression
-   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
    ' define query
    Dim strQuery As String
    strQuery = _
     "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " & _
     "FROM [DeliveryEvent] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
    ' get data
    Using cmdSelect As SqlCommand = New SqlCommand(strQuery, scConnection, stTransaction)
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
   Try
 
    ' check sort expression
-   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
    ' define query
    Dim strQuery As String
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
    End If
 
    ' append order by
-   strQuery += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strQuery += " ORDER BY " & OrderByTerm(strOrderBy)
 
    ' get data
    Using cmdSelect As SqlCommand = New SqlCommand(strQuery, scConnection, stTransaction)
@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
   Try
 
    ' check sort expression
-   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
    ' define query
    Dim strQuery As String
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
    End If
 
    ' append order by
-   strQuery += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strQuery += " ORDER BY " & OrderByTerm(strOrderBy)
 
    ' get data
    Using cmdSelect As SqlCommand = New SqlCommand(strQuery, scConnection, stTransaction)
@@ -737,14 +737,14 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
   Try
 
    ' check sort expression
-   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+   If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 
    ' define query
    Dim strQuery As String
    strQuery = _
     "SELECT [DeliveryEventID], [DeliveryID], [OrderID], [DeliveryAcceptPerson], [DeliveryAcceptSignature], [PaymentType], [PaymentAmount], [DeliveryAcceptTimestamp], [DeliverEmployeeID], [DeliveredCartonCount], [DeliveredHookCount], [HooksUsed], [HooksReturned], [GpsLongitude], [GpsLatitude], [DeviceID] " & _
     "FROM [DeliveryEvent] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
    ' open connection to database
    Using cnDatabase As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)

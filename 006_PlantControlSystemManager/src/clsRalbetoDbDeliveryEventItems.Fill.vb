@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			' strOrderBy is appended verbatim after the WHERE clause, so it must be a valid ORDER
 			' BY list such as "[ItemIdentifier] DESC".
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			' This must follow the WHERE clause, because SQL Server rejects ORDER BY placed before
 			' WHERE.
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 	''' </summary>
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, intDeliveryEventItemID As Int32)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection, intDeliveryEventItemID As Int32)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection)
 				scCommand.CommandTimeout = 15
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 	Friend Shared Sub FillSort(dsDataSet As DataSet, strOrderBy As String, scConnection As SqlConnection, stTransaction As SqlTransaction)
 		Try
-			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlCmd As String = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
 
 			If aWhere.Count > 0 Then strSqlCmd &= " WHERE " & Join(aWhere.ToArray(), " AND ")
 
-			strSqlCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New SqlCommand(strSqlCmd, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15

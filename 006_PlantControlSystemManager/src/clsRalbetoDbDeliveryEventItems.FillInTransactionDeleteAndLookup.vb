@@ -158,7 +158,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       End If
 
       ' It goes into the SQL text as written, not as a parameter.
-      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create SqlCommand to select records
       Using cmSelect As New SqlCommand(strSelectCmd, scConnection, stTransaction)

@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         strSql &= " WHERE " & Microsoft.VisualBasic.Join(lstWhere.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' This command carries no transaction, so it fails if the connection already has a pending
       ' local transaction. Use the overloads that take stTransaction in that case.
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       ' The ORDER BY only orders rows that share the given DeliveryEventItemID. strOrderBy follows
       ' the same rules as in GetDataSetLikeSort.
       strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] WHERE [DeliveryEventItemID] = @DeliveryEventItemID" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       Dim strSql As String
 
       ' ORDER BY comes straight after the FROM clause because there is no filter.
-      strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
@@ -768,7 +768,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is appended only after the conditions.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSql, _
           scConnection, _

@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
         Try
 
             ' Build the sql
-            strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [DeliveryEventItemID], [DeliveryEventID], [ItemIdentifier] FROM [DeliveryEventItems] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -889,7 +889,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             End If
             ' ORDER BY has to come after the optional WHERE, because SQL Server requires the
             ' clauses in that order. It is appended even when no filter was added.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -1084,7 +1084,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
             End If
             ' The sort is appended after the WHERE, for example " WHERE [ItemIdentifier] LIKE
             ' @ItemIdentifier ORDER BY [ItemIdentifier]".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the connection
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             End If
 
             ' strOrderBy is appended exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             End If
 
             ' strOrderBy is appended as given, and an empty string leaves the rows unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 

@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
 
             'add sort expression
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'get the data
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         Try
             'create the command object
             Dim strSQL As String
-            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] WHERE [DeltaID] = @DeltaID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] WHERE [DeltaID] = @DeltaID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         Try
             'create the command object
             Dim strSQL As String
-            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
 
             'add sort expression
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'get the data
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
 
             'add sort expression
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'get the data
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
             Dim strSQL As String
             ' The sort applies only to rows loaded by this query; rows already in the dataset keep
             ' their place.
-            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [DeltaID], [UpdatedTable], [PrimaryKey], [Operation] FROM [DeltaUpdates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()

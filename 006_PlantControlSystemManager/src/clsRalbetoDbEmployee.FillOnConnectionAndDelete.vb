@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strSql now ends with ORDER BY followed by strOrderBy as given. It must be a complete
             ' sort list such as "[EmployeeLastName], [EmployeeFirstName]".
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             ' strOrderBy follows the fixed ID filter and is appended unchanged, as in the other
             ' sort overloads.
-            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -327,7 +327,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             Dim strSql As String
 
             ' strOrderBy is appended unchanged and must be a complete sort list.
-            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' At this point the statement ends with "ORDER BY " followed by strOrderBy as
             ' supplied.
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             'add sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The statement has the form SELECT ... WHERE ... ORDER BY strOrderBy, and the command
             ' is enlisted in stTransaction.

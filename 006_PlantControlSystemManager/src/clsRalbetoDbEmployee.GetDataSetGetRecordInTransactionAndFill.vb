@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 			Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
 		End If
 
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 
 	''' <summary>

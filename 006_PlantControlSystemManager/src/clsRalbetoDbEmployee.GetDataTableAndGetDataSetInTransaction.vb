@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                     " [EmployeePositionID], [EmployeeNote]," & _
                     " [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID]," & _
                     " [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters.
             ' strOrderBy goes in as raw SQL text, e.g. "[EmployeeLastName], [EmployeeFirstName]".
             ' An empty string leaves the rows unsorted.
-            stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             ' ORDER BY is appended after the WHERE clause because SQL requires that order.
             ' strOrderBy is used as raw text.
-            stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                     " [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID]," & _
                     " [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee]" &
                     " WHERE [EmployeeID] = @EmployeeID" &
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                     " [EmployeePositionID], [EmployeeNote]," & _
                     " [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID]," & _
                     " [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             ' The sort text is appended only after the WHERE clause so the statement stays valid.
-            stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)
@@ -830,7 +830,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
 
             ' ORDER BY comes after the optional WHERE clause. strOrderBy is used as raw text.
-            stSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create command.
             Using scCommand As New SqlCommand(stSQL, scConnection, stTransaction)

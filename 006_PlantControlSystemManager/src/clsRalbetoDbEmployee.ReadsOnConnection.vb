@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                 "[EmployeeCode], " & _
                 "[EmployeePassword] " & _
             "FROM [Employee] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Next, execute the command and fill a strongtyped datatable
             ' (based on the Employee table using the SqlAdapter).
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' With no parameters the statement is the whole table sorted by strOrderBy. An empty
             ' strOrderBy leaves the rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -876,7 +876,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If asWhere.Count > 0 Then strSql &= " WHERE " & Join(asWhere.ToArray, " AND ")
             ' Appended after WHERE because SQL requires ORDER BY last. An empty strOrderBy leaves
             ' the rows unsorted.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -991,7 +991,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
                 "[EmployeePasswordSalt], " & _
                 "[EmployeeCode], " & _
                 "[EmployeePassword] " & _
-            "FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "FROM [Employee] WHERE [EmployeeID] = @EmployeeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15

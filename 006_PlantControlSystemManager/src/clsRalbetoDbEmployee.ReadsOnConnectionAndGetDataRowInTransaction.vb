@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             'prepare command string
             strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " _
-                & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & OrderByTerm(strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the
             ' filters are in place. strOrderBy is raw SQL text here, as in the unfiltered
             ' overload.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             End If
             ' Appended after the WHERE clause, with strOrderBy taken as SQL text rather than a
             ' parameter.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 
             'prepare command string
             strSql = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] WHERE [EmployeeID] = @EmployeeID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'execute query
             Using scComm As New SqlCommand(strSql, scConnection)

@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            Dim strSql As String = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [EmployeeID], [EmployeeFirstName], [EmployeeLastName], [EmployeePhone], [EmployeePositionID], [EmployeeNote], [EmployeeInactive], [EmployeeDomainUser], [EmployeeMaster], [SecurityLevelID], [EmployeePasswordHash], [EmployeePasswordSalt], [EmployeeCode], [EmployeePassword] FROM [Employee] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnRalbeto As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnRalbeto.Open()
                 Using cmdSelect As New SqlCommand(strSql, cnRalbeto)
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnRalbeto As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnRalbeto.Open()
                 Using cmdSelect As New SqlCommand(strSql, cnRalbeto)
@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
         If strOrderBy Is Nothing Then Return True
         ' In .NET, \w covers Unicode letters, digits and underscore. Quotes, semicolons, hyphens
         ' and parentheses fail, which rules out "--" comments and function calls.
-        Return Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 #End Region

@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
       ' strOrderBy is pasted into the SQL as text, not sent as a parameter. It must be a valid
       ' ORDER BY list such as "[EmployeePosition] DESC".
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
                " WHERE [EmployeePositionID] = @EmployeePositionID" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePosition], " & _
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -584,7 +584,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -708,7 +708,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         strSql &= " WHERE " & Join(astrWheres.ToArray, " AND ")
       End If
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -797,7 +797,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
                " WHERE [EmployeePositionID] = @EmployeePositionID" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection)
         scCommand.CommandTimeout = 15
@@ -884,7 +884,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                "[EmployeePosition], " & _
                "[EmployeePositionIsAllowPriceChange] " & _
                "FROM [EmployeePosition]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15

@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
             ' strOrderBy is appended as SQL text, not as a parameter, so it must be an ORDER BY
             ' list the server accepts, such as "[EmployeePosition] DESC".
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -99,7 +99,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal intEmployeePositionID As Int32) As clsRalbetoDtEmployeePosition
         Try
             ' Only strOrderBy is inserted as text. The ID still goes through @EmployeePositionID.
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsEmployeePosition
         Try
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -237,7 +237,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
             ' The sort is appended after the WHERE clause, so it must be the last part of the
             ' statement.
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -325,7 +325,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             If lstWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
-            strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ''' </summary>
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intEmployeePositionID As Int32) As clsRalbetoDsEmployeePosition
         Try
-            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)

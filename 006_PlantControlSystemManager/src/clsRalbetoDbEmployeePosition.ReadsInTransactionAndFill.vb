@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
             ' strOrderBy is placed into the SQL text unchanged, so it must be a valid ORDER BY
             ' list such as "[EmployeePosition] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ) As clsRalbetoDtEmployeePosition
 
         Try
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
     ) As clsRalbetoDsEmployeePosition
 
         Try
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -433,7 +433,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             If aList.Count > 0 Then
                 strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmRalbetoCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmRalbetoCommand.CommandTimeout = 15
@@ -666,7 +666,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' strOrderBy is appended unchanged, so it must be a valid ORDER BY list.
-            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scnConnection.Open()

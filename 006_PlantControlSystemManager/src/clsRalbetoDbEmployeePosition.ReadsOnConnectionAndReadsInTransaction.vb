@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The clause is pasted into the command text rather than passed as a parameter.
                 ' Only column names, each with an optional ASC or DESC, pass, so a quote,
                 ' semicolon, hyphen, parenthesis or further word is rejected before any SQL is
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
 
             ' Add the order by clause.
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command.
             Using scCommand As New SqlClient.SqlCommand(strSqlSelect, scConnection)
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The clause becomes part of the command text, so only column names, each
                 ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Create a select command.
             Dim strSqlSelect As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition] WHERE [EmployeePositionID] = @EmployeePositionID" & _
-                                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command.
             Using scCommand As New SqlClient.SqlCommand(strSqlSelect, scConnection)
@@ -766,7 +766,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The clause becomes part of the command text, so only column names, each
                 ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
@@ -774,7 +774,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 
             ' Create a select command.
             Dim strSqlSelect As String = "SELECT [EmployeePositionID], [EmployeePosition], [EmployeePositionIsAllowPriceChange] FROM [EmployeePosition]" & _
-                                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                 " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command.
             Using scCommand As New SqlClient.SqlCommand(strSqlSelect, scConnection, stTransaction)
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
         Try
 
             ' Only allow column names, brackets, commas and sort directions in the order by clause.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' The clause becomes part of the command text, so only column names, each
                 ' with an optional ASC or DESC, are accepted.
                 Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
@@ -922,7 +922,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
             End If
 
             ' Add the order by clause.
-            strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command.
             Using scCommand As New SqlClient.SqlCommand(strSqlSelect, scConnection, stTransaction)

@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                         "SELECT " & _
                                 "[FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] " & _
                         "FROM [FreightCompany] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
                 ' ORDER BY has to follow the WHERE clause, so it is appended only after the
                 ' filters.
-                strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
                 ' Appended after the WHERE clause, which SQL requires. strOrderBy goes into the
                 ' SQL text as given.
-                strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15
@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
                                 "[FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] " & _
                         "FROM [FreightCompany] " & _
                         "WHERE [FreightCompanyID] = @FreightCompanyID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
                 Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                     scCommand.CommandTimeout = 15

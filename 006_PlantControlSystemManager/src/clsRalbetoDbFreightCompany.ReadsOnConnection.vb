@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         Try
             ' strOrderBy is appended verbatim and must be a bare sort list without the ORDER
             ' BY keywords.
-            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
             ' such as "[FreightCompanyDescription] DESC", without the ORDER BY keywords. An
             ' empty value leaves the rows unsorted. A malformed value makes the server reject the
             ' whole statement, and that SqlException is rewrapped.
-            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
             ' The sort text follows the WHERE clause verbatim and must be a valid column list
             ' without the ORDER BY keywords.
-            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         Try
             ' Even when at most one row is expected, strOrderBy must still be valid SQL, or
             ' the whole query fails.
-            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -510,7 +510,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         Dim dsDataSet As clsRalbetoDsFreightCompany
 
         Try
-            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -616,7 +616,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
             End If
 
             ' The sort text is appended as given.
-            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 
             ' The sort text follows the WHERE clause verbatim, so it must be a bare column
             ' list.
-            strCommand += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15
@@ -807,7 +807,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         Try
             ' The sort text must be valid even though the key filter is expected to return at
             ' most one row.
-            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] WHERE [FreightCompanyID] = @FreightCompanyID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strCommand, scConnection)
                 scCommand.CommandTimeout = 15

@@ -444,11 +444,11 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
       ' Only column names, each with an optional ASC or DESC, pass. For example,
       ' "[FreightCompanyDescription] DESC, FreightCompanyID" is accepted, while a semicolon,
       ' quote, hyphen or parenthesis is rejected.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
       ' Nothing skips the check and an empty string matches it.
-      strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = "SELECT [FreightCompanyID], [FreightCompanyDescription], [FreightCompanyActive] FROM [FreightCompany] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -551,11 +551,11 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         strSql &= " WHERE " & Join(arlParamList.ToArray, " AND ")
       End If
       ' Checked before the sort text is appended, so a rejected sort never reaches the statement.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
       ' The sort always follows the WHERE clause, so this order of appending must be kept.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -666,10 +666,10 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
         strSql &= " WHERE " & Join(arlParamList.ToArray, " AND ")
       End If
       ' Same column-list rule as GetDataTableSort; Nothing and empty strings pass here too.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid sort order: " & strOrderBy)
       End If
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()

@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			End If
 			' ORDER BY has to follow the WHERE clause, so it is appended last. strOrderBy is
 			' inserted as raw SQL text, for example "[TimeStampUTC] DESC, [GpsID]".
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
 				sqlConn.Open()
 				Using sqlCmd As New SqlCommand(strSql, sqlConn)
@@ -293,7 +293,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" FROM [Gps] ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				Using sqlDA As New SqlDataAdapter(sqlCmd)
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddRange(aspParams)
@@ -434,7 +434,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			If (liParamInfo.Count > 0) Then
 				strSql &= " WHERE " & Join(liParamInfo.ToArray, " AND ")
 			End If
-			strSql += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql += " ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddRange(aspParams)
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection)
 				sqlCmd.CommandTimeout = 15
 				sqlCmd.Parameters.AddWithValue("@GpsID", intGpsID)
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			Dim strSql As String
 			strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-					" FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+					" FROM [Gps] ORDER BY " & OrderByTerm(strOrderBy)
 			Using sqlCmd As New SqlCommand(strSql, scConnection, stTransaction)
 				sqlCmd.CommandTimeout = 15
 				Using sqlDA As New SqlDataAdapter(sqlCmd)

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
             End If
 
             ' strOrderBy is appended as written, for example "[TimeStampUTC] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -159,7 +159,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
                 strSQL &= " WHERE " & Join(astrConditions.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       ' DESC, [GpsID]" but rejects quotes, parentheses and semicolons before the text is joined
       ' into the SQL. An empty or Nothing sort string also fails here and reaches the caller
       ' wrapped in an ApplicationException.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
       ' The sort text is concatenated rather than parameterised, because ORDER BY cannot take
@@ -375,7 +375,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
       ' The sort check runs before the command is created, so a rejected expression causes no
       ' database round trip.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
       ' ORDER BY must follow the WHERE clause, so it is appended only after the filters.
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
       ' The same sort-expression rule as in GetDataTableSort applies, checked before anything is
       ' sent to the server.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
       strSql &= String.Concat(" ORDER BY ", strOrderBy)
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
     Try
       ' An invalid sort expression is rejected before the GpsID filter is applied or any query
       ' runs.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & strOrderBy
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
     Try
       ' The sort expression is checked before the query text is built, so an invalid expression
       ' never reaches SQL Server.
-      If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+      If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
         Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
       End If
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] ORDER BY " & strOrderBy

@@ -30,7 +30,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 
 			' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy goes in as
 			' written and must be a valid sort list such as "[TimeStampUTC] DESC".
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 
 			' The sort goes after the pattern conditions. strOrderBy must be a valid sort list, as
 			' in GetDataTableSort.
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		Try
 			' GpsID is passed as a parameter, but strOrderBy is joined in as text and must be a
 			' valid sort list.
-			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsGps
 		Try
-			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 				strSqlSelect &= " WHERE " & Join(lstConditions.ToArray(), " AND ")
 			End If
 
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 			End If
 
 			' Appended after the conditions because SQL needs WHERE before ORDER BY.
-			strSqlSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSqlSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intGpsID As Integer) As clsRalbetoDsGps
 		Try
-			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSqlSelect As String = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude] FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnRalbetoServer As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
 				cnRalbetoServer.Open()

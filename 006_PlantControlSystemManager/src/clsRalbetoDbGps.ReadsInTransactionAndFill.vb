@@ -17,10 +17,10 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
 		' they leave the rows unsorted. Only column names, each with an optional ASC or DESC, are
 		' allowed. So "[TimeStampUTC] DESC, DeviceName" passes, while "Latitude -- x" fails on the
 		' hyphens.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 		End If
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 	End Function
 
 	'Get the datatable with a WHERE clause. Uses LIKE for all string comparisons.

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       ' An empty value leaves the rows unsorted. A malformed value fails at Fill and comes back
       ' as the ApplicationException below. It is appended after the WHERE clause because SQL
       ' requires that order.
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
 
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       Dim strSql As String     ' The SQL statement to be used
 
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-         " FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         " FROM [Gps] WHERE [GpsID] = @GpsID ORDER BY " & OrderByTerm(strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection)
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       Dim strSql As String
 
       strSql = "SELECT [GpsID], [DeviceName], [EmployeeID], [TimeStampUTC], [Latitude], [Longitude]" & _
-         " FROM [Gps] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         " FROM [Gps] ORDER BY " & OrderByTerm(strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
       End If
 
 
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Setup the command
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)

@@ -56,7 +56,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             ' throws is inside the Try, so callers receive it wrapped by the outer Catch like any
             ' other error.
             ValidateGroupOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 ' Fifteen seconds, half the SqlCommand default of 30. A slower query ends in a
@@ -348,7 +348,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         Try
 
             ValidateGroupOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 oConnection.Open()
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
 
             If asCriteria.Count > 0 Then strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             ValidateGroupOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 oConnection.Open()
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
 
             If asCriteria.Count > 0 Then strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             ValidateGroupOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 oConnection.Open()
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         Try
 
             ValidateGroupOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] WHERE [GroupID] = @GroupID" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group] WHERE [GroupID] = @GroupID" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 oConnection.Open()
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         Try
 
             ValidateGroupOrderBy(strOrderBy)
-            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GroupID], [GroupName], [GroupActive] FROM [Group]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSql, scConnection)
                 oCommand.CommandTimeout = 15
@@ -832,7 +832,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
             If asCriteria.Count > 0 Then strSql &= " WHERE " & Join(asCriteria.ToArray, " AND ")
             ' Runs after the WHERE clause is built but before the sort text is appended.
             ValidateGroupOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSql, scConnection)
                 oCommand.CommandTimeout = 15

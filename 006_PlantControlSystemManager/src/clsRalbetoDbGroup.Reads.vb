@@ -514,12 +514,12 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         ' GroupID" passes, while any text with a semicolon, quote, dash or parenthesis is
         ' rejected. The names are not checked against the table, so an unknown column is only
         ' caught by SQL Server when the query runs.
-        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         ' Callers append this text straight after ORDER BY, so the pattern above is the only check
         ' on it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -14,13 +14,13 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
     ' Nothing leaves the rows unsorted. Column names, each with an optional ASC or DESC, are
     ' allowed, so "GroupName DESC, [GroupID]" passes, while quotes, semicolons, dashes and
     ' parentheses are rejected.
-    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       ' Callers build their SQL inside a Try before opening a connection. This is raised before
       ' any connection is opened and reaches the caller wrapped in that method's
       ' ApplicationException.
       Throw New ApplicationException("Invalid sort order: " & strOrderBy)
     End If
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
   ''' <summary>

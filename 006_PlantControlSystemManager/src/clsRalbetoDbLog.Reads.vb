@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' The sort clause goes into the text rather than into a parameter because SQL Server
             ' does not take a variable in place of a column name in ORDER BY. IsSafeOrderBy is
             ' what limits which characters can reach this point.
-            strQueryString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQueryString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
               "[fldLogDescription], " & _
               "[EmployeeID] " & _
               "FROM [Log] " & _
-              "WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' The sort clause is checked before the connection opens, so a rejected clause never
             ' reaches the server.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strQueryString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQueryString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' The sort clause is appended after the WHERE text because ORDER BY must come last in
             ' the statement.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strQueryString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQueryString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' The check comes after the WHERE text is built, and any failure is wrapped by the
             ' handler below like every other error.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strQueryString &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQueryString &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
               "[fldLogDescription], " & _
               "[EmployeeID] " & _
               "FROM [Log] " & _
-              "WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy)
 
             'Open the database connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -1035,7 +1035,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
         ' semicolon, dash, parenthesis or any other word after a name fails. Only the form is
         ' checked, not whether the names are columns of Log. An unknown name fails
         ' at SQL Server and comes back wrapped by the caller's handler.
-        Return Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 #End Region

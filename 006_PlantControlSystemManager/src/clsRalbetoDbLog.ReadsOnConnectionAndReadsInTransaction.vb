@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             End If
 
             ' SQL Server requires ORDER BY to come after WHERE, which is why it is appended last.
-            strSql &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSql &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Create the command
             Using cmdSql As New SqlClient.SqlCommand(strSql, scConnection)
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             CheckOrderBy(strOrderBy)
 
             ' Build SQL to retrieve the record with the given key, and Sorted by setting
-            Dim strSql As String = ("SELECT [fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            Dim strSql As String = ("SELECT [fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID] FROM [Log] WHERE [fldLogID] = @fldLogID ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Create the command
             Using cmdSql As New SqlClient.SqlCommand(strSql, scConnection)
@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             Dim strSql As String
             ' Without a WHERE clause, ORDER BY follows the table name directly.
             strSql = ("SELECT [fldLogID], [fldLogDateTime], [fldLogTypeID], [fldLogDescription], [EmployeeID] FROM [Log]" _
-                       & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+                       & " ORDER BY " & OrderByTerm(strOrderBy))
             ' Create the command
             Using cmdSql As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdSql.CommandTimeout = 15
@@ -774,7 +774,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             End If
 
             ' ORDER BY must follow the WHERE clause, so it is appended after the filter.
-            strSql &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSql &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Create the command
             Using cmdSql As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -906,7 +906,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             End If
 
             ' ORDER BY goes last, after WHERE, as SQL Server requires.
-            strSql &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSql &= (" ORDER BY " & OrderByTerm(strOrderBy))
 
             ' Create the command
             Using cmdSql As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)

@@ -485,9 +485,9 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' parameter. The pattern admits only a comma-separated list of column names, each
             ' optionally followed by ASC or DESC. For example, "[fldLogDateTime] DESC, [fldLogID]"
             ' passes, while anything containing quotes, semicolons, hyphens or further words throws.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             strSqlCommand = "SELECT [fldLogID], [fldLogDateTime], [fldLogTypeID], " & _
-                            "[fldLogDescription], [EmployeeID] FROM [Log] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "[fldLogDescription], [EmployeeID] FROM [Log] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnRalbeto As New SqlConnection(Connection.RalbetoConnectionString)
                 cnRalbeto.Open()
@@ -570,8 +570,8 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
             ' The sort text is checked with the same pattern as the unfiltered sort overload. The
             ' check runs before any connection is opened, so a rejected sort never reaches the
             ' server.
-            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid sort order: " & strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnRalbeto As New SqlConnection(Connection.RalbetoConnectionString)
                 cnRalbeto.Open()

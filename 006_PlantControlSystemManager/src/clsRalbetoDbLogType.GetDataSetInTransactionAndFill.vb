@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' The sort text is appended exactly as given, so it has to be valid ORDER BY syntax,
             ' e.g. "[fldLogTypeDescription], [fldLogTypeID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' ORDER BY is appended only after the WHERE clause, because SQL Server requires WHERE
             ' to come first.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], " & _
                 "[fldLogTypeActive] FROM [LogType]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As New SqlCommand(strSQL, cnMain)
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             Next
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
             ' Appended after the WHERE clause, which SQL Server requires to come first.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                         spParam.ParameterName)
             Next
             If lstrWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstrWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -684,7 +684,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], " & _
                 "[fldLogTypeActive] FROM [LogType] WHERE [fldLogTypeID] = @fldLogTypeID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnMain As New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As New SqlCommand(strSQL, cnMain)

@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' An empty string, Nothing, or text holding a semicolon, quote, dash or parenthesis
         ' throws here. Names are not checked against the table, so an unknown column name still
         ' passes and fails later at the server.
-        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' Returned unchanged because the callers append it straight into the SQL text. Column

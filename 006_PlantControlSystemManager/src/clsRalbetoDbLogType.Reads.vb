@@ -29,7 +29,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 
         ' The expression is returned unchanged, not normalised, so it goes into the SQL text
         ' exactly as the caller wrote it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -827,12 +827,12 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         ' names, each with an optional ASC or DESC, pass. "[fldLogTypeDescription] DESC,
         ' fldLogTypeID" passes; any quote, semicolon, parenthesis or dash fails. Nothing skips the
         ' check and leaves the rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
         End If
         ' The text is returned unchanged and holds only column names, each with an optional ASC
         ' or DESC; Nothing or blank text becomes (SELECT NULL).
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
         Try
             Dim strSQL As String = "SELECT [fldLogTypeID], [fldLogTypeDescription], [fldLogTypeActive] " & _
                                    "FROM [LogType] " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using adoSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
             If aList.Count > 0 Then strSQL += " WHERE " & Join(aList.ToArray, " AND ")
             ' ORDER BY must come after the optional WHERE clause, so this append has to stay after
             ' the filter is built.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using adoSelect As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -535,7 +535,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
                 End If
             Next p
             If aList.Count > 0 Then strSQL += " WHERE " & Join(aList.ToArray, " AND ")
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using adoSelect As New SqlClient.SqlCommand(strSQL, scConnection)

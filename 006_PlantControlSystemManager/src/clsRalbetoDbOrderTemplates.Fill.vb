@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             ' strOrderBy goes into the SQL text as it is and must follow the WHERE clause,
             ' e.g. "[OrderTemplateDescription] DESC". The caller then receives that error
             ' wrapped below.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cn.Open()
                 Using cm As New SqlClient.SqlCommand(strSQL, cn)
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' The ORDER BY must come after the WHERE clause built above, so it is appended
             ' last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cn.Open()
                 Using cm As New SqlClient.SqlCommand(strSQL, cn)
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             Dim strSQL As String
             ' At most one row comes back, so the order only matters for the SQL text.
             strSQL = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] " & _
-                "FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & OrderByTerm(strOrderBy)
             Using cn As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cn.Open()
                 Using cm As New SqlClient.SqlCommand(strSQL, cn)
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Try
             Dim strSQL As String
             strSQL = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] " & _
-                "FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
             Using cm As New SqlClient.SqlCommand(strSQL, scConnection)
                 cm.CommandTimeout = 15
                 Using da As New SqlClient.SqlDataAdapter(cm)
@@ -329,7 +329,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 lstWhere.Add("[" & spParameter.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParameter.ParameterName)
             Next ' spParameter
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cm As New SqlClient.SqlCommand(strSQL, scConnection)
                 cm.CommandTimeout = 15
                 cm.Parameters.AddRange(aspParams)
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 End If
             Next ' spParameter
             If lstWhere.Count > 0 Then strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cm As New SqlClient.SqlCommand(strSQL, scConnection)
                 cm.CommandTimeout = 15
                 cm.Parameters.AddRange(aspParams)
@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Try
             Dim strSQL As String
             strSQL = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] " & _
-                "FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & OrderByTerm(strOrderBy)
             Using cm As New SqlClient.SqlCommand(strSQL, scConnection)
                 cm.CommandTimeout = 15
                 cm.Parameters.AddWithValue("@OrderTemplateID", intOrderTemplateID)
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Try
             Dim strSQL As String
             strSQL = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] " & _
-                "FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
             Using cm As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cm.CommandTimeout = 15
                 Using da As New SqlClient.SqlDataAdapter(cm)

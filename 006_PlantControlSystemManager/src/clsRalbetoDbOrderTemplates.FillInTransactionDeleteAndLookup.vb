@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strSQL &= " WHERE " & Join(alstrWhere.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15

@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             ' ORDER BY must come after WHERE, so this step stays last. strOrderBy goes into the
             ' SQL text as written and must be a valid ORDER BY list, such as
             ' "[OrderTemplateDescription] ASC".
-            cmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            cmdSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdExecute As New SqlCommand(cmdSelect, scConnection, stTransaction)
                 cmdExecute.CommandTimeout = 15
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Try
 
             ' The sort is applied after the key filter, and strOrderBy is inserted as written.
-            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdExecute As New SqlCommand(cmdSelect, scConnection, stTransaction)
                 cmdExecute.CommandTimeout = 15
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Try
 
             ' strOrderBy is appended as written and must be a valid ORDER BY list.
-            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdExecute As New SqlCommand(cmdSelect, scConnection, stTransaction)
                 cmdExecute.CommandTimeout = 15
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             Next
             If aWhereParams.Count > 0 Then cmdSelect = String.Concat(cmdSelect, " WHERE ", Join(aWhereParams.ToArray, " AND "))
             ' strOrderBy is inserted as written and must come after the WHERE clause.
-            cmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            cmdSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdExecute As New SqlCommand(cmdSelect, scConnection, stTransaction)
                 cmdExecute.CommandTimeout = 15
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 End If
             Next
             If aWhereParams.Count > 0 Then cmdSelect = String.Concat(cmdSelect, " WHERE ", Join(aWhereParams.ToArray, " AND "))
-            cmdSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            cmdSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdExecute As New SqlCommand(cmdSelect, scConnection, stTransaction)
                 cmdExecute.CommandTimeout = 15
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         ' and must be a valid ORDER BY list.
         Try
 
-            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim cmdSelect As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()

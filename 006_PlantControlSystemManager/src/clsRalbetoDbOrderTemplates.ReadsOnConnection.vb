@@ -213,7 +213,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
 
         Try
             Dim strSql As String
-            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             End If
 
             'Add sort
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Get data into data table
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             End If
 
             'Add sort
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Get data into data table
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             'See comment on overload above
             Dim strSql As String
             ' The ORDER BY text goes after the fixed WHERE clause, unchanged.
-            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
 
         Try
             Dim strSql As String
-            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             End If
 
             'Add sort
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Get data into data set
             Using cmdCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)

@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             If lstWhere.Count > 0 Then strSqlStatement &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             'Add order by clause
-            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strOrderBy is appended unchanged after the WHERE clause and must be a valid sort
             ' list such as "[OrderTemplateDescription] DESC".
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             'Return dataset
             'SELECT [columnname] FROM [table] WHERE [columnname] = @param
 
-            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] WHERE [OrderTemplateID] = @OrderTemplateID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlStatement, scConnection)
                 scCommand.CommandTimeout = 15
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDbOrderTemplates.clsRalbetoDtOrderTemplates
 
         Try
-            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlStatement As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using scCommand As New SqlCommand(strSqlStatement, scConnection, stTransaction)
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
             If lstWhere.Count > 0 Then strSqlStatement &= " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             'Add order by clause
-            strSqlStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlStatement, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

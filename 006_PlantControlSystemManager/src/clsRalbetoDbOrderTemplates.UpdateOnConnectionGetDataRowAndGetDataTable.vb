@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strOrderBy = FormatSortExpression(strOrderBy)
             End If
 
-            Dim strCommand As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strCommand As String = "SELECT [OrderTemplateID], [OrderTemplateActive], [OrderTemplateDescription], [CompanyID] FROM [OrderTemplates] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 cnConnection.Open()
                 Using cmdCommand As SqlCommand = New SqlCommand(strCommand, cnConnection)
@@ -522,7 +522,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
                 strOrderBy = FormatSortExpression(strOrderBy)
             End If
 
-            strCommand = strCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = strCommand & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 cnConnection.Open()

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             End If
             ' strOrderBy is appended as SQL text, not bound as a parameter, so it must be a valid
             ' ORDER BY list such as "[ProductID] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdData As New SqlCommand(strSQL, scConnection)
                 ' Fifteen seconds, half the ADO.NET default of 30. Every command in this class
@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
 
             ' The key values stay parameters; only the sort text is concatenated into the
             ' statement.
-            strSQL = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdData As New SqlCommand(strSQL, scConnection)
                 cmdData.CommandTimeout = 15
                 cmdData.Parameters.AddWithValue("@OrderTemplateID", intOrderTemplateID)
@@ -138,7 +138,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdData As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdData.CommandTimeout = 15
                 Using adpData As New SqlDataAdapter(cmdData)
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdData As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdData.CommandTimeout = 15
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             If aryWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aryWhere.ToArray(), " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdData As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdData.CommandTimeout = 15

@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
 
             ' strOrderBy is appended as SQL text and must be a valid ORDER BY list. There is no
             ' WHERE clause, so all rows are sorted.
-            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             End If
             ' strOrderBy is appended as SQL text after the WHERE clause, so it must be a valid
             ' ORDER BY list such as "[ProductID] DESC".
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
                 strCommand &= " WHERE " & String.Join(" AND ", lstParam.ToArray)
             End If
             ' The sort comes after the WHERE clause and follows the same rules as in FillSort.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             Dim strCommand As String
 
             ' Both keys are fixed in the WHERE clause, and strOrderBy follows as SQL text.
-            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         Try
             Dim strCommand As String
 
-            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand = "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] FROM [OrderTemplatesDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strCommand, scConnection)
                 cmdCommand.CommandTimeout = 15
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             If lstParam.Count > 0 Then
                 strCommand &= " WHERE " & String.Join(" AND ", lstParam.ToArray)
             End If
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strCommand, scConnection)
                 cmdCommand.CommandTimeout = 15

@@ -198,7 +198,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             ' SELECT
             Dim strSelect = _
                "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] " & _
-               "FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "FROM [OrderTemplatesDetails] ORDER BY " & OrderByTerm(strOrderBy)
             ' process SELECT
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             CheckOrderByClause(strOrderBy)
             ' Example: "[ProductID] DESC" gives "... WHERE [OrderTemplateID] = @OrderTemplateID
             ' ORDER BY [ProductID] DESC".
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' process SELECT
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             ' Checked only after the WHERE loop, so a bad parameter name is reported ahead of a
             ' bad sort expression.
             CheckOrderByClause(strOrderBy)
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' process SELECT
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -436,7 +436,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             Dim strSelect = _
                "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] " & _
                "FROM [OrderTemplatesDetails] " & _
-               "WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "WHERE [OrderTemplateID] = @OrderTemplateID AND [ProductID] = @ProductID ORDER BY " & OrderByTerm(strOrderBy)
             ' process SELECT
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
             ' SELECT
             Dim strSelect = _
                "SELECT [OrderTemplateID], [ProductID], [OrderTemplateQty], [OrderTemplatePrice], [OrderTemplateNote], [OrderTemplateItemType] " & _
-               "FROM [OrderTemplatesDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "FROM [OrderTemplatesDetails] ORDER BY " & OrderByTerm(strOrderBy)
             ' process SELECT
             Using cmdSelect As New SqlCommand(strSelect, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         ' Allows letters, digits, underscore, brackets, dots, commas and whitespace. "[ProductID]
         ' DESC, OrderTemplateID" passes, while anything with a quote, semicolon, dash or
         ' parenthesis is rejected. An empty string and Nothing both pass.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Raised inside the callers' Try blocks, so it reaches callers wrapped in the
             ' retrieval ApplicationException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)

@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Place optional ORDER BY clause at the end of the SELECT command
-         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create the data adapter using the SQL SELECT command and database connection
          Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Place optional ORDER BY clause at the end of the SELECT command
-         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create the data adapter using the SQL SELECT command and database connection
          Using scmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
                   "[OrderSource], [OrderTotalInc], [OrderCreditID], [OrderFreshCarton], [OrderFrozenCarton], " & _
                   "[OrderPalletCount], [OrderIsFromStore] " & _
                   "FROM [Orders] " & _
-                  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                  "ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create the data connection using the SQL connection string
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
          End If
 
          ' Add optional ORDER BY clause to the SQL SELECT command
-         strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Create the data connection using the SQL connection string
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)

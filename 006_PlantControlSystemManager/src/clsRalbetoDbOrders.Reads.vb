@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 				strSQL &= " WHERE " & Join(aslstWhere.ToArray, " AND ")
 			End If
 			' ORDER BY follows the WHERE clause. With no parameters the whole table is sorted.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and access the database
 			Using sqlcnTmp As New SqlConnection(Connection.RalbetoConnectionString)
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
 			  "[OrderPalletCount], [OrderIsFromStore] " & _
 			  "FROM [Orders] " & _
 			  "WHERE [OrderID] = @OrderID " & _
-			  "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			  "ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create and access the database
 			Using sqlcnTmp As New SqlConnection(Connection.RalbetoConnectionString)

@@ -64,7 +64,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             ' The sort text is appended as given and must be a valid ORDER BY list, such as
             ' "[OrderID], [ProductID] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -207,7 +207,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 " FROM [OrdersDetails]" & _
                 " WHERE [OrderID] = @OrderID" & _
                 " AND [ProductID] = @ProductID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ", [OrderItemStatusCode]" & _
                 ", [OrderItemReady]" & _
                 " FROM [OrdersDetails]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -695,7 +695,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 " FROM [OrdersDetails]" & _
                 " WHERE [OrderID] = @OrderID" & _
                 " AND [ProductID] = @ProductID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -803,7 +803,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ", [OrderItemStatusCode]" & _
                 ", [OrderItemReady]" & _
                 " FROM [OrdersDetails]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -930,7 +930,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If (asWhereClause.Count > 0) Then strSql &= " WHERE " & Join(asWhereClause.ToArray(), " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             End If
 
             ' ORDER BY has to come after the WHERE clause, so it is appended last.
-            strSql += " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql += " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

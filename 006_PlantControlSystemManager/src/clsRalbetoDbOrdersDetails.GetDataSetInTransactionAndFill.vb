@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' names. Each may carry one table prefix and ASC or DESC in any case. For example,
             ' "OrderID DESC, [ProductID]" passes, but "LEN(OrderItemNote)" or "OrderID + 1" is
             ' rejected. The check runs before the text is appended.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query and return the results.
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, _
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 Throw New ApplicationException("Invalid sort order: " & strOrderBy)
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the query and return the results.
             Using cmdCommand As New SqlClient.SqlCommand(strSQL, _
@@ -872,7 +872,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                  "[OrderItemPickInfo], " & _
                  "[OrderItemStatusCode], " & _
                     "[OrderItemReady] " & _
-                    "FROM [OrdersDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "FROM [OrdersDetails] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnRALBETO As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnRALBETO.Open()
@@ -1047,7 +1047,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             End If
 
             'Add the required sort order to the SQL statement
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnRALBETO As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 cnRALBETO.Open()

@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                               "[OrderItemStatusCode], " & _
                               "[OrderItemReady] " & _
                            "FROM [OrdersDetails] " & _
-                           "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                           "ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -748,7 +748,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
       ' If we have something, add it to the SQL.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' Add the 'order by' clause
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
       ' If we have something, add it to the SQL.
       If strWhere.Count > 0 Then strSql &= " WHERE " & Join(strWhere.ToArray, " AND ")
       ' Add the order by
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create a new SQL command
       Using cmdCommand As New SqlCommand(strSql, scConnection)

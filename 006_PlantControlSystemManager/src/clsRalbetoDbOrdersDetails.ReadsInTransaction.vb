@@ -16,14 +16,14 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	Private Shared Function CheckOrderByClause(ByVal strOrderBy As String) As String
 
 		' Only allow column names, brackets, dots, commas and sort keywords.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			' This is raised inside the caller's Try block, so it reaches the caller wrapped in
 			' the caller's own ApplicationException, with this message appended.
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 
 		' Nothing and an empty string, which also matches the pattern, leave the rows unsorted.
-		Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+		Return OrderByTerm(strOrderBy)
 
 	End Function
 

@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String) As clsRalbetoDtOrdersDetails
         Dim dtReturn As clsRalbetoDtOrdersDetails
         Try
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, String.Empty), SortListOrBlankPattern) Then
                 ' This ArgumentException is caught below and reaches the caller wrapped in an
                 ' ApplicationException, with the ArgumentException as InnerException.
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                         & ", [OrderItemNote], [OrderItemQuantity]" _
                         & ", [OrderDetailsID], [OrderItemPickInfo]" _
                         & ", [OrderItemStatusCode], [OrderItemReady]" _
-                        & " FROM [OrdersDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        & " FROM [OrdersDetails] ORDER BY " & OrderByTerm(strOrderBy)
             Using cnMain As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 cnMain.Open()
                 Using cmMain As SqlCommand = New SqlCommand(strCommand, cnMain)

@@ -109,7 +109,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             If astrWhere.Count > 0 Then strSelect &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause. strOrderBy goes into the SQL text exactly
             ' as given, so it must be a valid sort list such as "[OrderID] DESC".
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelect, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                         "[OrderSource] " & _
                         "FROM [OrdersExtension] " & _
                         "WHERE [OrderExtensionID] = @OrderExtensionID " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' strOrderBy is part of the SQL text built above and is not a parameter.
             Using scCommand As New SqlCommand(strSelect, scConnection)
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                         "[OrderID], " & _
                         "[OrderSource] " & _
                         "FROM [OrdersExtension] " & _
-                        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSelect, _
                     scConnection, _
@@ -352,7 +352,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             Next
             If astrWhere.Count > 0 Then strSelect &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY has to come after the WHERE clause built above.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelect, _
                     scConnection, _
                     stTransaction)
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 End If
             Next
             If astrWhere.Count > 0 Then strSelect &= " WHERE " & Join(astrWhere.ToArray, " AND ")
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSelect, _
                     scConnection, _
                     stTransaction)

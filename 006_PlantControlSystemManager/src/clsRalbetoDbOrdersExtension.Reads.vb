@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
             ' strOrderBy is appended verbatim and must be a valid ORDER BY list, such as
             ' "[OrderID] DESC".
-            strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria are
             ' joined.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 strSelect = strSelect & " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
 
             strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension]" & _
                         " WHERE [OrderExtensionID] = @OrderExtensionID" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -558,7 +558,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
             Dim strSelect As String
 
             strSelect = "SELECT [OrderExtensionID], [OrderID], [OrderSource] FROM [OrdersExtension]" & _
-                        " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                        " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()
@@ -660,7 +660,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
                 strSelect = strSelect & " WHERE " & Join(asCriteria.ToArray, " AND ")
             End If
 
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlConnection.Open()

@@ -21,12 +21,12 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersExtension
         ' or DESC, is allowed. So "[OrderID] DESC, OrderSource ASC" passes, and any other word,
         ' quote, semicolon, dash or parenthesis throws. This string is pasted into the SQL text
         ' as is, and this check is the only test it gets before that.
-        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Callers call this inside their own Try, so this exception reaches their caller
             ' wrapped in a second ApplicationException that carries the retrieval message.
             Throw New ApplicationException("Invalid character in sort expression: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function 'ValidateOrderBy
 
     ''' <summary>

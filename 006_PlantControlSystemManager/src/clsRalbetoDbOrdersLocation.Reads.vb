@@ -11,8 +11,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 			' column. It is first checked to hold only column names, each with an optional ASC or
 			' DESC. For example "[OrdersLocationDescription] DESC, OrdersLocationID" passes. Any
 			' quote, semicolon, dash or parenthesis throws before a connection is opened.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] WHERE [OrdersLocationID] = @OrdersLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] WHERE [OrdersLocationID] = @OrdersLocationID ORDER BY " & OrderByTerm(strOrderBy)
 			' Using closes the connection even when Fill throws; the explicit Close below runs
 			' only on success.
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -74,8 +74,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String) As clsRalbetoDsOrdersLocation
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)
@@ -145,9 +145,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 				alstrWhere.Add("[" & spParam.ParameterName.Trim("@"c) & "] = " & spParam.ParameterName)
 			Next
 			If alstrWhere.Count > 0 Then strSql &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
 			' ORDER BY must follow the WHERE clause, so it is appended after the filter is built.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)
@@ -225,8 +225,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 			If alstrWhere.Count > 0 Then strSql &= " WHERE " & Join(alstrWhere.ToArray, " AND ")
 			' The same character check as the other sort overloads applies before the text is
 			' appended.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)
@@ -277,10 +277,10 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 	''' </summary>
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intOrdersLocationID As Integer) As clsRalbetoDsOrdersLocation
 		Try
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New System.ArgumentException("Invalid sort expression.", "strOrderBy")
 			' The ID filter comes before ORDER BY, which SQL requires. With a single ID the sort
 			' matters only when the ID is not unique.
-			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] WHERE [OrdersLocationID] = @OrdersLocationID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] WHERE [OrdersLocationID] = @OrdersLocationID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
 				scConnection.Open()
 				Using scCommand As New SqlCommand(strSql, scConnection)

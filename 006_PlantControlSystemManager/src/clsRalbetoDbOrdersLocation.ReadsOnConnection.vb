@@ -533,13 +533,13 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
         ' semicolons, quotes, dashes, parentheses, '@' and other words are rejected, so the
         ' appended text cannot end the statement, open a comment or name a variable. For example,
         ' "[OrdersLocationDescription] DESC, OrdersLocationID" is accepted.
-        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this check inside its Try block, so callers see this error
             ' wrapped in an ApplicationException.
             Throw New System.ArgumentException("Invalid character in sort expression: " & strOrderBy)
         End If
         ' Nothing and an empty string leave the rows unsorted.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

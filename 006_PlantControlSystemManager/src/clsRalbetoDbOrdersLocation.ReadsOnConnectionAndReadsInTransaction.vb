@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                     "[OrdersLocationActive] " & _
                 "FROM [OrdersLocation] " & _
                 "WHERE [OrdersLocationID] = @OrdersLocationID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' No transaction is passed here, so the command cannot run while the connection has a
             ' pending local transaction. The overloads taking stTransaction cover that case.
@@ -460,7 +460,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
                     "[OrdersLocationDescription], " & _
                     "[OrdersLocationActive] " & _
                 "FROM [OrdersLocation] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDatabase As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDatabase.CommandTimeout = 15
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             ' ORDER BY must follow the WHERE clause, so it is appended only after the criteria are
             ' built. strOrderBy must be a valid ORDER BY list as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdDatabase As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDatabase.CommandTimeout = 15
 
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
             End If
 
             ' ORDER BY must come after the WHERE clause; strOrderBy is used exactly as given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdDatabase As New System.Data.SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDatabase.CommandTimeout = 15
 

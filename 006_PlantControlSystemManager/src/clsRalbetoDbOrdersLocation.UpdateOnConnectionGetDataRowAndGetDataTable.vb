@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             ' strOrderBy is inserted verbatim after ORDER BY, so it must be a valid sort list such
             ' as "[OrdersLocationDescription] DESC". An empty string leaves the rows unsorted.
-            strCmd = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd = "SELECT [OrdersLocationID], [OrdersLocationDescription], [OrdersLocationActive] FROM [OrdersLocation] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
 
             ' Appended after the WHERE clause for the same reason; strOrderBy goes in verbatim, as
             ' in GetDataTableSort.
-            strCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()

@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
         ' "PackSizeDescription DESC, [PackSizeID]" passes, while any clause containing a
         ' semicolon, quote, dash or parenthesis is refused. Nothing and the empty string also
         ' fail, because the pattern needs at least one character.
-        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If strOrderBy Is Nothing OrElse Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
             Throw New ApplicationException("Invalid order by clause: " & strOrderBy)
         End If
         ' The clause is returned unchanged, so the caller's spacing, brackets and sort directions

@@ -443,7 +443,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
     Try
       ' Base SQL statement
-      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
       ' ORDER BY is appended after the optional WHERE clause, because SQL requires WHERE to come
       ' first. Reordering these two steps would produce invalid SQL.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
@@ -710,7 +710,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
       ' strOrderBy follows the WHERE clause. The empty and Nothing rules given for
       ' GetDataTableSort apply here too.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
     Try
       ' Base SQL statement
-      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] WHERE [PackSizeID] = @PackSizeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] WHERE [PackSizeID] = @PackSizeID ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
     Try
       ' Base SQL statement
-      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 				", [PackSizeEnabled]" & _
 				 " FROM [PackSize]" & _
 				 " WHERE [PackSizeID] = @PackSizeID" & _
-				 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				 " ORDER BY " & OrderByTerm(strOrderBy)
 
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 			", [PackSizeDescription]" & _
 			", [PackSizeEnabled]" & _
 			" FROM [PackSize]" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 			Try
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 				' ORDER BY must come after the WHERE clause. strOrderBy is placed in the statement
 				' as given and must be a valid ORDER BY list, such as "[PackSizeDescription]
 				' DESC".
-				strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 					cnConnection.Open()
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 				End If
 
 				' Appended last so the ORDER BY follows any WHERE clause.
-				strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 				Using cnConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 					cnConnection.Open()
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 			", [PackSizeEnabled]" & _
 			" FROM [PackSize]" & _
 			" WHERE [PackSizeID] = @PackSizeID" & _
-			" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			" ORDER BY " & OrderByTerm(strOrderBy)
 
 
 			Try

@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                    "[PackSizeDescription]" & ", " &
                    "[PackSizeEnabled]" &
           " FROM [PackSize]" &
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -191,7 +191,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
       ' Checked after the WHERE clause is built but before the command exists, so a rejected sort
       ' order sends nothing to the server.
       CheckOrderBy(strOrderBy)
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
       End If
       ' Checked after the WHERE clause is built and before anything is sent.
       CheckOrderBy(strOrderBy)
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                    "[PackSizeEnabled]" &
           " FROM [PackSize]" &
          " WHERE " & "[PackSizeID]" & " = @PackSizeID" &
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                    "[PackSizeDescription]" & ", " &
                    "[PackSizeEnabled]" &
           " FROM [PackSize]" &
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
       End If
       ' The check runs after the filter is built. Nothing reaches the server until both are valid.
       CheckOrderBy(strOrderBy)
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
       End If
       ' The sort text is validated after the filter and before the command is created.
       CheckOrderBy(strOrderBy)
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15
@@ -785,7 +785,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
                    "[PackSizeEnabled]" &
           " FROM [PackSize]" &
          " WHERE " & "[PackSizeID]" & " = @PackSizeID" &
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
         scCommand.CommandTimeout = 15

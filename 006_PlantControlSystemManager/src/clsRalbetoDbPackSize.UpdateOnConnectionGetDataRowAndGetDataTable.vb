@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 			' strOrderBy is appended as SQL text, not as a parameter. It must be a valid ORDER BY
 			' list such as "[PackSizeDescription], [PackSizeID] DESC".
-			strSql = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [PackSizeID], [PackSizeDescription], [PackSizeEnabled] FROM [PackSize] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 			' ORDER BY must follow the WHERE clause, so it is appended only after the filters. The
 			' same text rules apply as in the unfiltered GetDataTableSort.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()
@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 
 			' Appended after the LIKE filters for the same reason, and with the same text rules
 			' for strOrderBy.
-			strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
 				scConnection.Open()

@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             ' the "+", and Nothing makes IsMatch throw; both come back wrapped by the catch below.
             ' The pattern does not check that the columns exist, so an unknown name fails at the
             ' server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             End If
             ' This is the same pattern check as the other sort routines. It runs before any
             ' command is created, so a rejected order string never reaches the server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql &= " ORDER BY " & strOrderBy
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             End If
             ' The order string is checked only after the WHERE clause is built. Either check can
             ' still reject the call before the query runs.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql &= " ORDER BY " & strOrderBy
@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         Try
             Dim strSql As String
             ' Sorting applies only among the rows that carry this one ID.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType]" & _
@@ -732,7 +732,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
             Dim strSql As String
             ' This is the same order-string rule as GetDataTableSort: column names, each with an
             ' optional ASC or DESC.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
             End If
             strSql = "SELECT [PaymentTypeID], [PaymentName] FROM [PaymentType] ORDER BY " & strOrderBy

@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
       ' caller as the InnerException of that method's wrapped ApplicationException.
       Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
     End If
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
 #End Region

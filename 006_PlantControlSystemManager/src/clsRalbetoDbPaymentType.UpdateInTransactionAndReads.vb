@@ -630,8 +630,8 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
         ' Only column names, each with an optional ASC or DESC, pass, so "PaymentName DESC,
         ' [PaymentTypeID]" is accepted and returned as is, while text holding a semicolon, quote,
         ' dash or parenthesis throws before any query is built. An empty string also matches.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 #End Region

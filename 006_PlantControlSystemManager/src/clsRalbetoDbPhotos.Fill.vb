@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
             ' strOrderBy is pasted into the SQL text as-is and must be a valid ORDER BY list such
             ' as "[TimeStamp] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -137,7 +137,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -198,7 +198,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
                           & " WHERE [PhotoID] = @PhotoID" _
-                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                          & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSql, scConnection)
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         Try
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
-                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                          & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 lstrFields.Add("[" & parm.ParameterName.Trim(New Char() {"@"c}) & "] = " & parm.ParameterName)
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
                           & " WHERE [PhotoID] = @PhotoID" _
-                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                          & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@PhotoID", intPhotoID)
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         Try
             Dim strSql As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName]" _
                           & " FROM [Photos]" _
-                          & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                          & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 lstrFields.Add("[" & parm.ParameterName.Trim(New Char() {"@"c}) & "] = " & parm.ParameterName)
             Next
             If (lstrFields.Count > 0) Then strSql &= " WHERE " & Join(lstrFields.ToArray, " AND ")
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

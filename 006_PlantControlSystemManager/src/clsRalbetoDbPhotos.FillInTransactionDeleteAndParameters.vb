@@ -126,13 +126,13 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             If (aiCriteria.Count > 0) Then strSQL &= " WHERE " & Join(aiCriteria.ToArray, " AND ")
 
             ' Reject ORDER BY text that is not a list of column names, each with an optional ASC or DESC
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' ORDER BY must follow WHERE in the statement. The check above runs first, so a
             ' rejected clause never reaches the server.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' Create the command object
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
 

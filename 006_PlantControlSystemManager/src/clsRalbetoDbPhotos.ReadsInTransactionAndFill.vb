@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' strOrderBy is appended as raw SQL text, not as a parameter, so it must be a valid
             ' column list such as "[TimeStamp] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' stTransaction may be Nothing. When it is given, it must belong to scConnection and
             ' that connection must be open, or executing the command throws
             ' InvalidOperationException.
@@ -174,7 +174,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[CompanyName] " & _
                                    "FROM [Photos] " & _
                                    "WHERE [PhotoID] = @PhotoID " & _
-                                   "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 ' An ID with no row returns an empty table, not Nothing.
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[ReturnID], " & _
                                         "[CompanyName] " & _
                                     "FROM [Photos] " & _
-                                    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 Using sdaFill As New SqlDataAdapter(scmdFill)
@@ -366,7 +366,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
             ' The sort text is added after the WHERE clause. It is raw SQL and must name valid
             ' columns.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 scmdFill.Parameters.AddRange(aspParams)
@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                 End If
             Next
             If alParams.Count > 0 Then strSQL &= " WHERE " & Join(alParams.ToArray, " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdFill As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdFill.CommandTimeout = 15
                 scmdFill.Parameters.AddRange(aspParams)
@@ -752,7 +752,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
                                         "[ReturnID], " & _
                                         "[CompanyName] " & _
                                     "FROM [Photos]" & _
-                                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                    " ORDER BY " & OrderByTerm(strOrderBy)
             ' This is a separate connection that is not tied to any caller transaction.
             Using scnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scnConnection.Open()

@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             ' strOrderBy is appended as raw SQL text after the WHERE clause. It must be a valid
             ' ORDER BY list such as "[TimeStamp] DESC"; an empty string leaves the rows
             ' unsorted.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
                 ' A query that runs longer than 15 seconds raises a SqlException, which the catch
@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSQL As String = _
                 "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName] " & _
                 "FROM [Photos] WHERE [PhotoID] = @PhotoID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection)
                 cmdSelect.CommandTimeout = 15
@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
             Dim strSQL As String = _
                 "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], [DeliveryEventID], [ReturnID], [CompanyName] " & _
                 "FROM [Photos]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
 
             ' ORDER BY must follow the WHERE clause in the statement, so this append stays after
             ' the filter is built.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdSelect As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmdSelect.CommandTimeout = 15

@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
       ' as "[TimeStamp] DESC".
       Dim strSQLStatement As String = "SELECT [PhotoID], [VehicleID], [EmployeeID], [Source], [InvoiceNo], [TimeStamp], [Image], " & _
                          "[DeliveryEventID], [ReturnID], [CompanyName] " & _
-                         "FROM [Photos] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         "FROM [Photos] ORDER BY " & OrderByTerm(strOrderBy)
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         scConnection.Open()
         Using cmdSelect As New SqlCommand(strSQLStatement, scConnection)
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
       End If
       ' ORDER BY is appended after WHERE, and strOrderBy is taken verbatim, as in the overload
       ' without filters.
-      strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQLStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         scConnection.Open()
         Using cmdSelect As New SqlCommand(strSQLStatement, scConnection)
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
       If strWhereClause.Count > 0 Then
         strSQLStatement &= " WHERE " & Join(strWhereClause.ToArray, " AND ")
       End If
-      strSQLStatement &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQLStatement &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         scConnection.Open()
         Using cmdSelect As New SqlCommand(strSQLStatement, scConnection)

@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
             ' strOrderBy is inserted as SQL text, so it must be a complete ORDER BY list such as
             ' "[DeviceName] ASC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] " & _
                 "FROM [PoDDevice] " & _
                 "WHERE [DeviceID] = @DeviceID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
@@ -152,7 +152,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
             Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] " & _
                 "FROM [PoDDevice] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If (aList.Count > 0) Then
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If (aList.Count > 0) Then
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -343,7 +343,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] " & _
                 "FROM [PoDDevice] " & _
                 "WHERE [DeviceID] = @DeviceID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@DeviceID", intDeviceID)
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
             Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] " & _
                 "FROM [PoDDevice] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -456,7 +456,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             If (aList.Count > 0) Then
                 strSQL &= " WHERE " & Join(aList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
             ' ORDER BY must come after WHERE, so it is appended only once every filter has been
             ' joined.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

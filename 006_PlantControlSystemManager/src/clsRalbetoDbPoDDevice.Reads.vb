@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
     ' through unwrapped.
     Try
       '-- Build the SQL SELECT statement.
-      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & OrderByTerm(strOrderBy)
 
       '-- Open a connection to the database, and get the data.
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 
     Try
       '-- Build the SQL SELECT statement.
-      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & OrderByTerm(strOrderBy)
 
       '-- Open a connection to the database, and get the data.
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
       End If
 
       ' ORDER BY must follow the WHERE clause, so it is appended last.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       '-- Open a connection to the database, and get the data.
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
       End If
 
       ' Appended after the WHERE clause, which ORDER BY must follow.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       '-- Open a connection to the database, and get the data.
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -450,7 +450,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 
     Try
       '-- Build the SQL SELECT statement.
-      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim strSQL As String = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] WHERE [DeviceID] = @DeviceID ORDER BY " & OrderByTerm(strOrderBy)
 
       '-- Open a connection to the database, and get the data.
       Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)

@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLatitude] " & _
     "FROM [PoDDevice] " & _
     "WHERE [DeviceID] = @DeviceID " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand(sSQLstring, scConnection, stTransaction)
@@ -175,7 +175,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLongitude], " & _
         "[LastLatitude] " & _
     "FROM [PoDDevice] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQLstring &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQLstring &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create a SqlCommand for SELECT, using the connection and transaction passed in
             Using scCommand As New SqlClient.SqlCommand( _
@@ -999,7 +999,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         "[LastLongitude], " & _
         "[LastLatitude] " & _
 "FROM [PoDDevice] " & _
-    "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using scConnection As New SqlClient.SqlConnection( _
@@ -1180,7 +1180,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
 
             ' Add ORDER BY clause
-            sSQLstring &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            sSQLstring &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create and open a connection
             Using scConnection As New SqlClient.SqlConnection( _

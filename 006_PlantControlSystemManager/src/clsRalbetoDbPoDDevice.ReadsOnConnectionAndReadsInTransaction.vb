@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             ' The sort text is spliced into the SQL, so it may hold only column names, each with
             ' an optional ASC or DESC. "[DeviceName] DESC, [DeviceID]" passes, while text with a
             ' semicolon, quote, hyphen or parenthesis is rejected, and so is an empty string.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' This throw is inside the Try, so the caller receives it wrapped in a second
                 ' ApplicationException by the general handler below.
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
         Try
             Dim strSQL As String
 
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice]" & _
@@ -466,7 +466,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
             End If
             ' The sort text is checked after the WHERE clause is built but before anything is sent
             ' to the server.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = strSQL & " ORDER BY " & strOrderBy
@@ -561,7 +561,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
                 strWhereClause = Join(lstrConditions.ToArray, " AND ")
                 strSQL = strSQL & " WHERE " & strWhereClause
             End If
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             End If
             strSQL = strSQL & " ORDER BY " & strOrderBy

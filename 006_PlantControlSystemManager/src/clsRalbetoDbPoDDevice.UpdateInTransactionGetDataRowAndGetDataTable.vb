@@ -390,10 +390,10 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 			' Only column names, each with an optional ASC or DESC, may appear, because the text
 			' is joined into the SQL rather than passed as a parameter. "[DeviceName] DESC,
 			' DeviceID" passes, while quotes, semicolons, parentheses and "--" are rejected.
-			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, SortListOrBlankPattern) = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			' This sort runs over the whole table, because no WHERE clause is added here.
-			strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL = "SELECT [DeviceID], [DeviceName], [LastTimestampUTC], [LastLongitude], [LastLatitude] FROM [PoDDevice] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDB As New SqlConnection(Connection.RalbetoConnectionString)
 				cnDB.Open()
@@ -484,11 +484,11 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 
 			' The sort text is checked with the same pattern as in the unfiltered sort, because it
 			' is joined into the SQL rather than passed as a parameter.
-			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, SortListOrBlankPattern) = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the filters
 			' are joined.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDB As New SqlConnection(Connection.RalbetoConnectionString)
 				cnDB.Open()
@@ -588,9 +588,9 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 
 			' The sort text is checked with the same pattern after the filters are built, and
 			' ORDER BY is then appended after the WHERE clause.
-			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+			If strOrderBy IsNot Nothing AndAlso Regex.IsMatch(strOrderBy, SortListOrBlankPattern) = False Then Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cnDB As New SqlConnection(Connection.RalbetoConnectionString)
 				cnDB.Open()

@@ -11,7 +11,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
         ' and the pattern allows zero characters. ASC and DESC pass as ordinary words. For
         ' example, "[TimestampUTC] DESC, DeviceID" passes, but "DeviceID;" fails on the semicolon
         ' and "DeviceID --" fails on the hyphens.
-        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller throws this inside its own Try, so callers receive it wrapped in a
             ' second ApplicationException, with this one as the InnerException.
             Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scSqlConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scSqlConnection.Open()
                 Using scmCommand As New SqlClient.SqlCommand(strSql, scSqlConnection)
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
                 strSql &= " WHERE " & Join(lstParamCols.ToArray, " AND ")
             End If
             ' This is appended after the WHERE clause, as SQL requires.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scSqlConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scSqlConnection.Open()
                 Using scmCommand As New SqlClient.SqlCommand(strSql, scSqlConnection)
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             CheckOrderByPoDGpsData(strOrderBy)
             ' WHERE comes before ORDER BY inside the single literal. With at most one row matching
             ' the key, the sort only decides the column order of a tie.
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " & OrderByTerm(strOrderBy)
             Using scSqlConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scSqlConnection.Open()
                 Using scmCommand As New SqlClient.SqlCommand(strSql, scSqlConnection)
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
         Try
             CheckOrderByPoDGpsData(strOrderBy)
             ' There is no WHERE here, so the whole table is returned in the requested order.
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
             If lstParamCols.Count > 0 Then
                 strSql &= " WHERE " & Join(lstParamCols.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
                 ' in SQL.
                 strSql &= " WHERE " & Join(lstParamCols.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal intGpsDataID As Int32)
         Try
             CheckOrderByPoDGpsData(strOrderBy)
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 ' The key travels as an int parameter, just like the self-connected key lookup.
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
         Try
             ' The sort string is checked before it is concatenated into the literal below.
             CheckOrderByPoDGpsData(strOrderBy)
-            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCommand)

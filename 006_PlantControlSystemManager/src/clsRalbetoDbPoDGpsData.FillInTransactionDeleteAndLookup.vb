@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 			' With no parameters there is no WHERE clause, so every row of the table is loaded.
 			If aslWhere.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", aslWhere.ToArray)
 			' strOrderBy is appended as written, so it must be a complete ORDER BY expression.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create SQL command
 			Using cmData As New SqlCommand(strSql, scConnection, stTransaction)
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
 				End If
 			Next spParam
 			If aslWhere.Count > 0 Then strSql &= " WHERE " & String.Join(" AND ", aslWhere.ToArray)
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Create SQL command
 			Using cmData As New SqlCommand(strSql, scConnection, stTransaction)

@@ -111,7 +111,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
 
             ' The sort text is appended verbatim and must come after the WHERE clause. It must be
             ' a valid sort list such as "[TimestampUTC] DESC".
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -174,7 +174,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
 
             ' The sort text follows the key filter verbatim; the same rules for strOrderBy apply
             ' as in the filtered variants.
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -237,7 +237,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
 
             ' With no filter, the whole table is sorted on the server and loaded into memory.
             ' Nothing or an empty strOrderBy leaves the rows unsorted.
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -322,7 +322,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             If astrParamEntries.Count > 0 Then strSQL &= " WHERE " & Join(astrParamEntries.ToArray, " AND ")
             ' The sort must follow the WHERE clause, so it is appended only after the filter is
             ' complete.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -413,7 +413,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
             If astrParamEntries.Count > 0 Then strSQL &= " WHERE " & Join(astrParamEntries.ToArray, " AND ")
 
             ' The sort text is appended verbatim after the optional WHERE clause.
-            strSQL &= " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()
@@ -472,7 +472,7 @@ Partial NotInheritable Class clsRalbetoDbPoDGpsData
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID ORDER BY " + OrderByTerm(strOrderBy)
 
             Using cnMain As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnMain.Open()

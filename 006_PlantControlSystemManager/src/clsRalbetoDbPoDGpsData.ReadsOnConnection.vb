@@ -234,7 +234,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    ' ApplicationException wrapping the ArgumentException.
    ValidateOrderByClause(strOrderBy)
    Dim strSql As String = _
-       "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+       "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + OrderByTerm(strOrderBy)
    Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
     sqlQuery.CommandTimeout = 15
     Using daAdapter As New SqlClient.SqlDataAdapter(sqlQuery)
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    If slstQueryParams.Count > 0 Then strSql = strSql + " WHERE " + Join(slstQueryParams.ToArray, " AND ")
    ' ORDER BY must follow WHERE, so it is appended only after all filter conditions are in place.
    ValidateOrderByClause(strOrderBy)
-   strSql = strSql + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strSql = strSql + " ORDER BY " + OrderByTerm(strOrderBy)
    Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
     sqlQuery.CommandTimeout = 15
     sqlQuery.Parameters.AddRange(aspParams)
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    Next
    If slstQueryParams.Count > 0 Then strSql = strSql + " WHERE " + Join(slstQueryParams.ToArray, " AND ")
    ValidateOrderByClause(strOrderBy)
-   strSql = strSql + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strSql = strSql + " ORDER BY " + OrderByTerm(strOrderBy)
    Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
     sqlQuery.CommandTimeout = 15
     sqlQuery.Parameters.AddRange(aspParams)
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
   Try
    ValidateOrderByClause(strOrderBy)
    Dim strSql As String = _
-       "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID" + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+       "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] WHERE [GpsDataID] = @GpsDataID" + " ORDER BY " + OrderByTerm(strOrderBy)
    Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
     sqlQuery.CommandTimeout = 15
     sqlQuery.Parameters.AddWithValue("@GpsDataID", intGpsDataID)
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    Try
        ValidateOrderByClause(strOrderBy)
        Dim strSql As String = _
-          "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          "SELECT [GpsDataID], [DeviceID], [TimestampUTC], [Longitude], [Latitude] FROM [PoDGpsData] ORDER BY " + OrderByTerm(strOrderBy)
        Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
            sqlQuery.CommandTimeout = 15
            Using daAdapter As New SqlClient.SqlDataAdapter(sqlQuery)
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
    Next
    If slstQueryParams.Count > 0 Then strSql = strSql + " WHERE " + Join(slstQueryParams.ToArray, " AND ")
    ValidateOrderByClause(strOrderBy)
-   strSql = strSql + " ORDER BY " + If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+   strSql = strSql + " ORDER BY " + OrderByTerm(strOrderBy)
    Using sqlQuery As New SqlClient.SqlCommand(strSql, scConnection)
     sqlQuery.CommandTimeout = 15
     sqlQuery.Parameters.AddRange(aspParams)
@@ -621,7 +621,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDGpsData
  Private Shared Sub ValidateOrderByClause(ByVal strOrderBy As String)
   ' The pattern admits column names, each with an optional ASC or DESC, and also the empty
   ' string. A semicolon, quote, hyphen or parenthesis fails it. A Nothing value skips the check.
-  If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+  If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
    Throw New ArgumentException("Invalid ORDER BY clause: " + strOrderBy)
   End If
  End Sub

@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                             "[PriceLvl24], [PriceLvl25], [PriceLvl26], [PriceLvl27], [PriceLvl28], [PriceLvl29], " & _
                             "[PriceLvl30], [ProductCustomText3], [ProductCustomText4], [ProductCustomText5], " & _
                             "[ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] FROM [Product] " & _
-                            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cnDb As New Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         cnDb.Open()
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
       ' requested order.
       If lstCriteria.Count > 0 Then strSelectCmd &= " WHERE " & Join(lstCriteria.ToArray(), " AND ")
       ' ORDER BY has to follow the WHERE clause, so it is appended only after the criteria.
-      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnDb As New Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         cnDb.Open()
         Using cmdSelect As New Data.SqlClient.SqlCommand(strSelectCmd, cnDb)
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
       If lstCriteria.Count > 0 Then strSelectCmd &= " WHERE " & Join(lstCriteria.ToArray(), " AND ")
       ' ORDER BY has to follow the WHERE clause, so it is appended only after the criteria. The
       ' sort text goes in as it is, not as a parameter.
-      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cnDb As New Data.SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         cnDb.Open()
         Using cmdSelect As New Data.SqlClient.SqlCommand(strSelectCmd, cnDb)

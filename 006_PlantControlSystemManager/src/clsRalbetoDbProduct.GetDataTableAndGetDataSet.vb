@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' semicolon, quote, dash or parenthesis is refused. An empty string fails because the
             ' pattern needs at least one character, and Nothing makes Regex.IsMatch throw. Either
             ' way the caller gets the ApplicationException below, not an ArgumentException.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             Dim sql As String = "SELECT [ProductID], [ProductPLUCode], [ProductTypeID], [ProductDescription], [ProductPackagingID], [ProductPrice], [PriceLvl1], [PriceLvl2], [PriceLvl3], [PriceLvl4], [PriceLvl5], [PriceLvl6], [PriceLvl7], [PriceLvl8], [PriceLvl9], [PriceLvl10], [PriceLvl11], [PriceLvl12], [PriceLvl13], [PriceLvl14], [PriceLvl15], [PriceLvl16], [PriceLvl17], [PriceLvl18], [PriceLvl19], [PriceLvl20], [ProductInactive], [ProductWeightBased], [ProductEANBarcode], [CyhperType], [CompanyTypeID], [ProductAccountingCode], [ProductTax], [ProductLocationID], [ProductWeight], [ProductTypeOrder], [SpecieCode], [ProductAreaID], [ProductGroupID], [ProductCost], [ProductOrderWarn], [ProductCustomText1], [ProductCustomText2], [ProductCustomerCode], [ProductIsSynch], [PackSizeID], [ProductLastSyncBL], [ProductLastSyncBN], [ProductLastSyncFS], [ProductBrandName], [UnitOfMeasureID], [ProductCurrentQTY], [ProductCurrentWeight], [PriceLvl21], [PriceLvl22], [PriceLvl23], [PriceLvl24], [PriceLvl25], [PriceLvl26], [PriceLvl27], [PriceLvl28], [PriceLvl29], [PriceLvl30], [ProductCustomText3], [ProductCustomText4], [ProductCustomText5], [ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] FROM [Product] WHERE [ProductID] = @ProductID ORDER BY " & strOrderBy
 
             Using RalbetoConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Try
             ' The sort is validated before connecting, so a rejected expression costs no database
             ' round trip.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             Dim sql As String = "SELECT [ProductID], [ProductPLUCode], [ProductTypeID], [ProductDescription], [ProductPackagingID], [ProductPrice], [PriceLvl1], [PriceLvl2], [PriceLvl3], [PriceLvl4], [PriceLvl5], [PriceLvl6], [PriceLvl7], [PriceLvl8], [PriceLvl9], [PriceLvl10], [PriceLvl11], [PriceLvl12], [PriceLvl13], [PriceLvl14], [PriceLvl15], [PriceLvl16], [PriceLvl17], [PriceLvl18], [PriceLvl19], [PriceLvl20], [ProductInactive], [ProductWeightBased], [ProductEANBarcode], [CyhperType], [CompanyTypeID], [ProductAccountingCode], [ProductTax], [ProductLocationID], [ProductWeight], [ProductTypeOrder], [SpecieCode], [ProductAreaID], [ProductGroupID], [ProductCost], [ProductOrderWarn], [ProductCustomText1], [ProductCustomText2], [ProductCustomerCode], [ProductIsSynch], [PackSizeID], [ProductLastSyncBL], [ProductLastSyncBN], [ProductLastSyncFS], [ProductBrandName], [UnitOfMeasureID], [ProductCurrentQTY], [ProductCurrentWeight], [PriceLvl21], [PriceLvl22], [PriceLvl23], [PriceLvl24], [PriceLvl25], [PriceLvl26], [PriceLvl27], [PriceLvl28], [PriceLvl29], [PriceLvl30], [ProductCustomText3], [ProductCustomText4], [ProductCustomText5], [ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] FROM [Product] ORDER BY " & strOrderBy
 
             Using RalbetoConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             End If
             ' The sort is checked after the parameter names, so a bad name is reported before a
             ' bad sort. Both checks run before any connection is opened.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             sql &= " ORDER BY " & strOrderBy
 
             Using RalbetoConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             End If
             ' The sort is checked after the parameter names and before any connection is opened.
             ' The same character rule applies as in GetDataTableSort.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression.", "strOrderBy")
             sql &= " ORDER BY " & strOrderBy
 
             Using RalbetoConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)

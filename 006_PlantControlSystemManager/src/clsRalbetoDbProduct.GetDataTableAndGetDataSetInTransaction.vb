@@ -99,7 +99,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' The ORDER BY must come after the WHERE clause, so it is appended only once the
             ' filter is built. strOrderBy is inserted as given and must be a valid list such as
             ' "ProductDescription, ProductID DESC".
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Disposing the command and adapter does not close or dispose scConnection; the caller
             ' keeps ownership of the connection and transaction.
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     "[ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] " & _
                     "FROM [Product] " & _
                     "WHERE [ProductID] = @ProductID" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
                     "[ProductCustomText3], [ProductCustomText4], [ProductCustomText5], " & _
                     "[ProductReplacementCode1], [ProductReplacementCode2], [ProductMinPrice] " & _
                 "FROM [Product]" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' The sort is appended after the WHERE clause. Adding it before the filter loop would
             ' put WHERE after ORDER BY and break the statement.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' The ORDER BY is appended only after the WHERE clause is complete, because the server
             ' requires that order.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdToExecute As SqlCommand = New SqlCommand(strCommandText, scConnection, stTransaction)
 

@@ -657,7 +657,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' optional ASC or DESC, is allowed. "ProductDescription, [ProductPrice] DESC" passes,
             ' while other words or any text containing a quote, semicolon, dash or parenthesis are
             ' rejected. A Nothing value is checked as an empty string.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
               Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Same column list as the other methods. ORDER BY is appended directly after FROM
@@ -733,7 +733,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
              "[ProductReplacementCode2], " & _
              "[ProductMinPrice] " & _
             "FROM [Product] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Same connection rules as Fill: a connection of its own, outside any caller
             ' transaction, closed by the Using block even on failure.
@@ -902,7 +902,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' The same check as the other FillSort. It runs before any SQL is built, so a rejected
             ' sort order never reaches the server. The exception is caught below and rethrown as
             ' ApplicationException with the method prefix.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then _
+            If Not System.Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then _
               Throw New ApplicationException("Invalid sort order: " & strOrderBy)
 
             ' Same column list. Filters come first and the validated ORDER BY is appended last.
@@ -992,7 +992,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
 
             ' ORDER BY has to follow the WHERE clause, so it is appended only after all filter
             ' conditions have been added.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()

@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 ' Only column names, each with an optional ASC or DESC, pass. Empty text, quotes,
                 ' semicolons, parentheses and operators are rejected. A Nothing strOrderBy makes
                 ' Regex.IsMatch throw ArgumentNullException, which is wrapped the same way.
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Appended after the WHERE clause. Example: "ProductAreaSortOrder" sorts by that
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & strOrderBy
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & strOrderBy
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement &= " ORDER BY " & strOrderBy
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
                 strSQLStatement &= " WHERE " & Join(strWhereParameters.ToArray, " AND ")
             End If
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement &= " ORDER BY " & strOrderBy
@@ -610,7 +610,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & strOrderBy
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         Try
             Dim strSQLStatement As String
             ' Only allow column names, brackets, commas and sort directions in the ORDER BY clause
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQLStatement = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & strOrderBy

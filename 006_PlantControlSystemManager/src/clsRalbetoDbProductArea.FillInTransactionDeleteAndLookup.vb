@@ -54,7 +54,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
       End If
       '
       'add order by
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         cmdTemp.CommandTimeout = 15
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
         strSql &= " WHERE " & Join(astrFields.ToArray(), " AND ")
       End If
       'add sort order
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdTemp As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
         cmdTemp.CommandTimeout = 15

@@ -100,7 +100,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             End If
 
             ' Add the required ORDER BY clause.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' </summary>
     Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal intProductAreaID As Integer) As clsRalbetoDtProductArea
         Try
-            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] WHERE [ProductAreaID] = @ProductAreaID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
 
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsRalbetoDsProductArea
         Try
-            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             End If
 
             ' Add the required ORDER BY clause.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
             End If
 
             ' Add the required ORDER BY clause.
-            strCommandText &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommandText &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdCommand As New SqlCommand(strCommandText, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ''' </summary>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String)
         Try
-            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], [ProductAreaSortOrder] FROM [ProductArea] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using cmdCommand As New SqlCommand(strSQL, scConnection)

@@ -424,13 +424,13 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     Dim dt As clsRalbetoDtProductArea
 
     Try
-      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
       strSql = "SELECT [ProductAreaID], [ProductAreaDescription], [ProductAreaActive], " &
        "[ProductAreaSortOrder] " &
        "FROM [ProductArea] " &
-       "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+       "ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()
@@ -506,10 +506,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
       If aWhereSqlList.Count > 0 Then strSql &= " WHERE " & Join(aWhereSqlList.ToArray, " AND ")
       ' The ORDER BY text gets the same column-list check as in the parameterless overload. It is
       ' appended after the WHERE clause so the clauses stay in SQL order.
-      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
         scConnection.Open()

@@ -142,7 +142,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
          If astrWhere.Count > 0 Then strSQL &= " WHERE " & Join(astrWhere.ToArray(), " AND ")
          ' strOrderBy is appended as it stands and must be a valid ORDER BY list, such as
          ' "[CompanyID], [ProductID]".
-         strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
          Using scmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
             ' After fifteen seconds the command times out, and the timeout surfaces as an

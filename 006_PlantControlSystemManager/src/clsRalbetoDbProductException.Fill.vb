@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The connection is disposed at End Using even when Open or Fill throws.
             Using myConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns the matching records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 myConnection.Open()
@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns all records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns the matching records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection)
                 myCommand.CommandTimeout = 15
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' This SELECT statement returns all records from the "ProductException" table.  These are the columns 
             ' that will be selected; modify this statement as needed (this should be the only change required).
-            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 myCommand.CommandTimeout = 15
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             If lstWhere.Count > 0 Then strSelect += " WHERE " & Join(lstWhere.ToArray, " AND ")
 
             ' Add the ORDER BY
-            strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using myCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 myCommand.CommandTimeout = 15

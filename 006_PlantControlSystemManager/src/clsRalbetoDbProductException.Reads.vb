@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             ' The Nothing test comes first because Regex.IsMatch throws on Nothing. The pattern
             ' allows only column names, each with an optional ASC or DESC. "[CompanyID] DESC,
             ' ProductID" passes, while quotes, semicolons, hyphens and parentheses fail.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 ' This throw sits inside the Try, so the general Catch below wraps it again.
                 ' Callers receive an ApplicationException whose InnerException is this one.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -32,7 +32,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             ' For strOrderBy "ExceptionStartDate DESC" the statement ends "... AND [CompanyID] =
             ' @CompanyID ORDER BY ExceptionStartDate DESC".
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " _
-            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & OrderByTerm(strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -133,11 +133,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
 
             ' Same ORDER BY rule as GetDataTableSort: Nothing is rejected, and an empty string
             ' leaves the rows unsorted.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " _
-            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & OrderByTerm(strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -275,12 +275,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             End If
             ' This check runs after the WHERE text is built, so a bad parameter name is reported
             ' before a bad sort clause.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' Example: strOrderBy "CompanyID, ProductID" with one parameter "@ProductID" gives
             ' "... WHERE [ProductID] = @ProductID ORDER BY CompanyID, ProductID".
-            strSQL = String.Concat(strSQL, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL = String.Concat(strSQL, " ORDER BY ", OrderByTerm(strOrderBy))
 
             ' execute
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
@@ -419,10 +419,10 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
                 strSQL = String.Concat(strSQL, " WHERE ", Join(liConditions.ToArray, " AND "))
             End If
             ' Checked after the WHERE text is built, as in GetDataSetSort.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSQL = String.Concat(strSQL, " ORDER BY ", If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSQL = String.Concat(strSQL, " ORDER BY ", OrderByTerm(strOrderBy))
 
             ' execute
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
@@ -522,11 +522,11 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
         Try
 
             ' The sort is applied only to the rows matching both keys.
-            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If strOrderBy Is Nothing OrElse Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             strSQL = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] WHERE [ProductID] = @ProductID AND [CompanyID] = @CompanyID ORDER BY " _
-            & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            & OrderByTerm(strOrderBy)
             Using scConnection As SqlConnection = New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 

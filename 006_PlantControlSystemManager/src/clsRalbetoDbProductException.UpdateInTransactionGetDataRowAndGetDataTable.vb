@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             'Only allow column names, sort directions and separators in the sort order
             ValidateProductExceptionOrderBy(strOrderBy)
             'Assign the Sql Statement to read the records
-            strSql = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [ProductID], [CompanyID], [ExceptionPrice], [ExceptionStartDate], [ExceptionEndDate], [ExceptionDateRequired], [ExceptionActive] FROM [ProductException] ORDER BY " & OrderByTerm(strOrderBy)
             'Create and fill the DataTable
             Using sqlConn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConn.Open()
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             ValidateProductExceptionOrderBy(strOrderBy)
             ' strOrderBy is inserted as text, not as a parameter, so only the character check
             ' above restricts it; column names in it must exist in ProductException.
-            strSql &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSql &= (" ORDER BY " & OrderByTerm(strOrderBy))
             'Create and fill the DataTable
             Using sqlConn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConn.Open()
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
             End If
             'Add the sort order to the sql statement
             ValidateProductExceptionOrderBy(strOrderBy)
-            strSql &= (" ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy))
+            strSql &= (" ORDER BY " & OrderByTerm(strOrderBy))
             'Create and fill the DataTable
             Using sqlConn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sqlConn.Open()
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductException
     Private Shared Sub ValidateProductExceptionOrderBy(ByVal strOrderBy As String)
         ' Nothing skips the check entirely, and an empty string matches because the pattern uses
         ' '*'.
-        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)
         End If
     End Sub

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          strSql = _
             "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] " & _
             "FROM [ProductGroup] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -217,7 +217,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          End If
 
          ' T-SQL requires ORDER BY after WHERE, so it is appended only after the filters.
-         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          End If
 
          ' The ORDER BY must come after the WHERE clause.
-         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
          'Create new SqlCommand object for the select command.
          Using cmdSelect As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -847,7 +847,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
          strSql = _
             "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] " & _
             "FROM [ProductGroup] " & _
-            "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            "ORDER BY " & OrderByTerm(strOrderBy)
 
          ' Disposing the connection at End Using closes it on every path, including failures
          ' inside Fill.
@@ -1022,7 +1022,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
 
          ' ORDER BY has to follow WHERE. strOrderBy is inserted verbatim, so it must be a valid
          ' sort list and not empty.
-         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' The connection belongs only to this call and is closed by disposal even when Fill
          ' throws.
@@ -1208,7 +1208,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             strSql = strSql & " WHERE " & Join(strTempList, " AND ")
          End If
 
-         strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+         strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
          ' End Using closes the connection on every path, so a failed Fill leaves nothing open.
          Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)

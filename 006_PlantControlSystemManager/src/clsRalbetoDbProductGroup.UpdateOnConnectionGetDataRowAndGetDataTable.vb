@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
         Try
             Dim strSql As String
 
-            strSql = "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] FROM [ProductGroup] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [ProductGroupID], [ProductGroupDescription], [ProductGroupActive] FROM [ProductGroup] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection
             Using cn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             If lstParamSql.Count > 0 Then strSql &= " WHERE " & Join(lstParamSql.ToArray, " AND ")
 
             ' ORDER BY must come after WHERE, so it is appended only once the filter is built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection
             Using cn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -703,7 +703,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             'Add SQL for WHERE clause
             If lstParamSql.Count > 0 Then strSql &= " WHERE " & Join(lstParamSql.ToArray, " AND ")
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create connection
             Using cn As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)

@@ -816,12 +816,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
         ' optionally dotted, each optionally followed by ASC or DESC.
         ' "[ProductLocationDescription] DESC, ProductLocationID" passes. Anything else, including
         ' ';', quotes, parentheses, '-' or extra words, is rejected. Nothing is not checked.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
         End If
         ' The text is returned unchanged, not rebuilt or escaped, and is concatenated straight
         ' into the SQL.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 
 End Class

@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
       ' strOrderBy is appended as given, after any WHERE clause.
-      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strProc = strProc & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strProc = strProc & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                         " [ProductPackaging]" + _
                 " FROM [ProductPackaging]" + _
                 " WHERE [ProductPackagingID] = @ProductPackagingID" + _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddWithValue("@ProductPackagingID", intProductPackagingID)
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                         " [ProductPackagingID]," + _
                         " [ProductPackaging]" + _
                 " FROM [ProductPackaging]" + _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         Using sdaAdapter As New SqlDataAdapter(cmdCommand)
@@ -380,7 +380,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strProc = strProc & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
       If strParams.Count > 0 Then
         strProc = strProc & " WHERE " & Join(strParams.ToArray, " AND ")
       End If
-      strProc = strProc & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strProc = strProc & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using cmdCommand As New SqlCommand(strProc, scConnection, stTransaction) With {.CommandTimeout = 15}
         cmdCommand.Parameters.AddRange(aspParams)

@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             ' The sort text is appended verbatim, not passed as a parameter, so it must be a
             ' complete ORDER BY list such as "[ProductPackaging] DESC". An empty string leaves the
             ' rows unsorted.
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Pass Nothing for stTransaction only when scConnection has no pending local
             ' transaction. Otherwise the command fails to execute. A transaction that is passed
@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 strCommand &= " WHERE " & Join(aliParams.ToArray, " AND ")
             End If
 
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDatabase As New SqlCommand( _
                     strCommand, scConnection, stTransaction)
@@ -495,7 +495,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             strCommand = "SELECT" _
                 & " [ProductPackagingID], [ProductPackaging]" _
                 & " FROM [ProductPackaging]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection( _
                     Connection.RalbetoConnectionString)
@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 strCommand &= " WHERE " & Join(aliParams.ToArray, " AND ")
             End If
 
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection( _
                     Connection.RalbetoConnectionString)
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 strCommand &= " WHERE " & Join(aliParams.ToArray, " AND ")
             End If
 
-            strCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection( _
                     Connection.RalbetoConnectionString)
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 & " [ProductPackagingID], [ProductPackaging]" _
                 & " FROM [ProductPackaging]" _
                 & " WHERE [ProductPackagingID] = @ProductPackagingID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection( _
                     Connection.RalbetoConnectionString)
@@ -883,7 +883,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             strCommand = "SELECT" _
                 & " [ProductPackagingID], [ProductPackaging]" _
                 & " FROM [ProductPackaging]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDatabase As New SqlCommand( _
                     strCommand, scConnection)

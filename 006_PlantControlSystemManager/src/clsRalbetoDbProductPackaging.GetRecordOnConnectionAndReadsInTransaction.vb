@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             ' ProductPackagingID" passes. An empty string, quotes, parentheses, semicolons
             ' and hyphens fail. A Nothing value makes IsMatch throw, and that is wrapped
             ' below.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' This check runs after the parameter loop, so a parameter missing its @ is
             ' reported before a bad ORDER BY text.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' ORDER BY has to follow WHERE in SQL, so this append must stay after the WHERE
@@ -770,7 +770,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' Same character check as the other sort variants. It runs after the WHERE clause
             ' is built, so a bad parameter name is reported first.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
             ' The rows sort after LIKE filtering, and the order applies to the whole filtered
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' The check comes before any SQL is built, so a rejected ORDER BY text never
             ' reaches the server.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
@@ -1003,7 +1003,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
             ' Same column-list check as the other sort variants. A failure here becomes the
             ' wrapped ApplicationException below, not an ArgumentException.
-            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+            If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListPattern) Then
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 

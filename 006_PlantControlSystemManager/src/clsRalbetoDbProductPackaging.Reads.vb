@@ -20,7 +20,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
         ' the clause cannot hold a further statement, string literals, SQL comments, function
         ' calls or parameter references. Example: "[ProductPackaging] DESC,
         ' ProductPackagingID" passes, but "LEN(ProductPackaging)" throws.
-        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid character in ORDER BY clause: " & strOrderBy)
         End If
 
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If sbWhere.Count > 0 Then strQuery &= " WHERE " & Join(sbWhere.ToArray, " AND ")
             ' Appended after the WHERE clause because SQL requires ORDER BY to come last. A filter
             ' that matches nothing still gives an empty, sorted table.
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Next
 
             If sbWhere.Count > 0 Then strQuery &= " WHERE " & Join(sbWhere.ToArray, " AND ")
-            strQuery &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -362,7 +362,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             CheckOrderByClause(strOrderBy)
 
             Dim strQuery As String
-            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] WHERE [ProductPackagingID] = @ProductPackagingID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cnConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 cnConnection.Open()
@@ -809,7 +809,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             CheckOrderByClause(strOrderBy)
 
             Dim strQuery As String
-            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strQuery = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmCommand As New SqlCommand(strQuery, scConnection)
                 cmCommand.CommandTimeout = 15

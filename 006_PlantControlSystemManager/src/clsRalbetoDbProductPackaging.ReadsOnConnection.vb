@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
             ' strOrderBy is appended as written, so it must be a complete ORDER BY list such as
             ' "[ProductPackaging] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             "FROM [ProductPackaging] " & _
             "WHERE " & _
                 "[ProductPackagingID] = @ProductPackagingID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -315,7 +315,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
                 "[ProductPackagingID], " & _
                 "[ProductPackaging] " & _
             "FROM [ProductPackaging]" & " " & _
-               "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             If listWhere.Count > 0 Then
                 strSql &= " WHERE " & Join(listWhere.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             "FROM [ProductPackaging] " & _
             "WHERE " & _
                 "[ProductPackagingID] = @ProductPackagingID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmdSelect As SqlCommand = New SqlCommand(strSql, scConnection)
                 scmdSelect.CommandTimeout = 15

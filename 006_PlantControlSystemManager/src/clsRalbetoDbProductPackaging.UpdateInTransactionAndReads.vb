@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
         Try
             'Define the SQL command:
-            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
 
             'Add the ORDER BY clause:
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -742,7 +742,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             End If
 
             'Add the ORDER BY clause:
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -852,7 +852,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
             Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] " & _
                 "FROM [ProductPackaging] " & _
                 "WHERE [ProductPackagingID] = @ProductPackagingID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)
@@ -957,7 +957,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 
         Try
             'Define the SQL command:
-            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [ProductPackagingID], [ProductPackaging] FROM [ProductPackaging] ORDER BY " & OrderByTerm(strOrderBy)
 
             'Create a data connection:
             Using conData As New SqlConnection(Connection.RalbetoConnectionString)

@@ -76,7 +76,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             End If
             ' strOrderBy is inserted as raw SQL text and must be a valid ORDER BY list such as
             ' "[ProductType] DESC".
-            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lsSql = lsSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection)
                 ' This is 15 seconds instead of the SqlClient default of 30. A slower query raises
                 ' a timeout SqlException, which is wrapped below.
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             lsSql = "SELECT [ProductTypeID], [ProductType] " & _
                 "FROM [ProductType] " & _
                 "WHERE [ProductTypeID] = @ProductTypeID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters to the select statement.
@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             Dim lsSql As String
             lsSql = "SELECT [ProductTypeID], [ProductType] " & _
                 "FROM [ProductType] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 Using sdaDataAdapter As New SqlDataAdapter(scmCommand)
@@ -396,7 +396,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             End If
             ' The sort text is appended after the WHERE clause, so it applies to the filtered
             ' rows. Nothing or an empty string leaves the rows unsorted.
-            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lsSql = lsSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             If lsSqlWhere.Count > 0 Then
                 lsSql = lsSql & " WHERE " & Join(lsSqlWhere.ToArray, " AND ")
             End If
-            lsSql = lsSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            lsSql = lsSql & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(lsSql, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
                 ' Add parameters

@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             ' The sort string is validated first, so a rejected clause throws before a connection
             ' is opened.
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
             If aliClauses.Count > 0 Then strSQL &= " WHERE " & Join(aliClauses.ToArray(), " AND ")
             ' ORDER BY must follow WHERE in the SQL text. strOrderBy was already validated at the
             ' top, before any text was built.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -397,7 +397,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                 End If
             Next
             If aliClauses.Count > 0 Then strSQL &= " WHERE " & Join(aliClauses.ToArray(), " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 
         Try
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] WHERE [ProductTypeID] = @ProductTypeID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] WHERE [ProductTypeID] = @ProductTypeID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
 
         Try
             CheckOrderBy(strOrderBy)
-            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [ProductTypeID], [ProductType] FROM [ProductType] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
                 aliClauses.Add("[" & spParam.ParameterName.Trim(New Char() {"@"c}) & "] = " & spParam.ParameterName)
             Next
             If aliClauses.Count > 0 Then strSQL &= " WHERE " & Join(aliClauses.ToArray(), " AND ")
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15

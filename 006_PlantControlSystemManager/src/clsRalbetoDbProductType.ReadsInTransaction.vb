@@ -950,12 +950,12 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
         ' The pattern allows column names, each with an optional ASC or DESC. "[ProductType]
         ' DESC, ProductTypeID" passes, while quotes, semicolons, hyphens and parentheses are
         ' rejected. Nothing and an empty string pass the check and leave the rows unsorted.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its Try block, so this exception reaches the caller's
             ' caller wrapped in a second ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
     End Function
 #End Region
 

@@ -32,7 +32,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
                                              ", [ReturnTemplateText]" & _
                                          " FROM [ReturnTemplates]" & _
                                          " WHERE [ReturnTemplateID] = @ReturnTemplateID" & _
-                                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                         " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a connection and open it
             Using CN As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -161,7 +161,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
                                              " [ReturnTemplateID]" & _
                                              ", [ReturnTemplateText]" & _
                                          " FROM [ReturnTemplates]" & _
-                                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                         " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection
             Using CM As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -365,7 +365,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
             End If
             '
             ' Append the ORDER BY clause to the SQL statement
-            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection
             Using CM As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -594,7 +594,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
             End If
             '
             ' Append the ORDER BY clause to the SQL statement
-            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection
             Using CM As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -721,7 +721,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
                                              ", [ReturnTemplateText]" & _
                                          " FROM [ReturnTemplates]" & _
                                          " WHERE [ReturnTemplateID] = @ReturnTemplateID" & _
-                                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                         " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection
             Using CM As New SqlClient.SqlCommand(strSelectCmd, scConnection)
@@ -850,7 +850,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
                                              " [ReturnTemplateID]" & _
                                              ", [ReturnTemplateText]" & _
                                          " FROM [ReturnTemplates]" & _
-                                         " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                         " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection and Transaction
             Using CM As New SqlClient.SqlCommand( _
@@ -1047,7 +1047,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
             End If
             '
             ' Append the ORDER BY clause to the SQL statement
-            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection and Transaction
             Using CM As New SqlClient.SqlCommand( _
@@ -1275,7 +1275,7 @@ Partial Friend Class clsRalbetoDbReturnTemplates
             End If
             '
             ' Append the ORDER BY clause to the SQL statement
-            strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
             '
             ' Create a Command object from the Connection and Transaction
             Using CM As New SqlClient.SqlCommand( _

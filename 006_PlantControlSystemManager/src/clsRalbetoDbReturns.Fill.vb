@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             ' strOrderBy becomes the ORDER BY clause as-is and must be a valid column list
             ' such as "[TimeStamp] DESC".
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
             ' Appended after the WHERE clause, because SQL requires ORDER BY to follow WHERE.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -459,7 +459,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             Dim strSQL As String
 
-            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], [CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], [CompanyName] FROM [Returns] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -652,7 +652,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
             If astrParamStrings.Count > 0 Then strSQL = strSQL & " WHERE " & Join(astrParamStrings.ToArray, " AND ")
 
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 			End If
 			' strOrderBy goes in as SQL text, not as a parameter, and is appended even when empty.
 			' It must be a column list valid for Returns, e.g. "[TimeStamp] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15

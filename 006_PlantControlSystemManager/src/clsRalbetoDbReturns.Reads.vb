@@ -12,12 +12,12 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
     ' optionally followed by ASC or DESC, passes, so "[TimeStamp] DESC, [ReturnID]" is accepted
     ' while any other words, quotes, semicolons, dashes and parentheses throw. An empty string
     ' matches because the list is optional. Nothing skips the check. Both leave the rows unsorted.
-    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+    If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
       ' Every caller builds its SQL inside its own Try, so this exception reaches the caller
       ' wrapped in a second ApplicationException, with this one as InnerException.
       Throw New ApplicationException("Invalid ORDER BY clause: " + strOrderBy)
     End If
-    Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+    Return OrderByTerm(strOrderBy)
   End Function
 
   ''' <summary>

@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
         ' names, each with an optional ASC or DESC. For example, "[TimeStamp] DESC, ReturnID"
         ' passes, while "ReturnID;" or "ReturnID)" throws.
         If strOrderBy IsNot Nothing AndAlso _
-                Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+                Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this inside its own Try, so the caller sees this exception as the
             ' inner exception of a second ApplicationException.
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
@@ -101,7 +101,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' ORDER BY must follow the WHERE clause, so it is appended only after the filters are
             ' joined.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             ' When scConnection has a pending local transaction, SqlClient requires the command to
             ' carry it. So stTransaction must be that same transaction, and Nothing works only
             ' when none is pending.
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             strSql = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], " & _
                 "[CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], " & _
                 "[CompanyName] " & _
-                "FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Returns] WHERE [ReturnID] = @ReturnID ORDER BY " & OrderByTerm(strOrderBy)
             ' Add parameters to query
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -295,7 +295,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             strSql = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], " & _
                 "[CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], " & _
                 "[CompanyName] " & _
-                "FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Returns] ORDER BY " & OrderByTerm(strOrderBy)
             ' Add parameters to query
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             Next       ' aspParameter
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Appended after the WHERE clause, which SQL requires.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
                 cmdCommand.Parameters.AddRange(aspParams)
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             Next       ' aspParameter
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Added only after the WHERE clause is complete, because ORDER BY must come last.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmdCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdCommand.CommandTimeout = 15
                 cmdCommand.Parameters.AddRange(aspParams)
@@ -902,7 +902,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
             strSql = "SELECT [ReturnID], [VehicleID], [EmployeeID], [InvoiceNo], [TimeStamp], " & _
                 "[CartonCount], [HookCount], [Notes], [Emailed], [FailureReason], " & _
                 "[CompanyName] " & _
-                "FROM [Returns] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [Returns] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlClient.SqlConnection( _
                     Connection.RalbetoConnectionString)
                 scConnection.Open()

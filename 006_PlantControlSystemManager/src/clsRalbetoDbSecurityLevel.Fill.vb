@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 
 			' strOrderBy goes into the SQL text unchanged, so it must be a valid ORDER BY list
 			' such as "[SecurityLevelDescription] DESC".
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the connection
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 			' strOrderBy is placed after the WHERE clause exactly as given. It must be a valid
 			' ORDER BY list, as in FillLikeSort.
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Open the connection
 			Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 
 			' The ORDER BY must follow the WHERE clause, so it is appended only after all
 			' conditions are joined.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		Try
 
 			' Prepare the command object
-			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -697,7 +697,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 				strSQL &= " WHERE " & Join(astrConditions.ToArray, " AND ")
 			End If
 
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			' Fill dataset
 			Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)

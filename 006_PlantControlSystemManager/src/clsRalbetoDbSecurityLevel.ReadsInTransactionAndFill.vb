@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             CheckOrderBy(strOrderBy)
 
             Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel]" &
-                                   " WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                                   " WHERE [SecurityLevelID] = @SecurityLevelID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' If stTransaction is given, it must belong to scConnection, which must already be
             ' open. If it is Nothing and the connection is closed, Fill opens the connection
@@ -93,7 +93,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             ' Build select query
             Dim strSQL As String =
                 "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel]" &
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDataAdapter As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDataAdapter.CommandTimeout = 15
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 
             ' ORDER BY must come after the WHERE clause, so it is appended only once the
             ' filter is complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDataAdapter As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDataAdapter.CommandTimeout = 15
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             End If
 
             ' ORDER BY is appended after the WHERE clause is complete.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdDataAdapter As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdDataAdapter.CommandTimeout = 15
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
         Try
             CheckOrderBy(strOrderBy)
 
-            Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [SecurityLevelID], [SecurityLevelDescription], [SecurityLevelActive] FROM [SecurityLevel] ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
 
@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
             End If
 
             ' ORDER BY is appended last, after the WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
     ''' </summary>
     Private Shared Sub CheckOrderBy(ByVal strOrderBy As String)
         ' Nothing skips the check and an empty string matches the pattern, so both pass here.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
     End Sub

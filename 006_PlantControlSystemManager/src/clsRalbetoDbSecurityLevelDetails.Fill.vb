@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             ' strOrderBy is inserted into the SQL text unchanged and must be a valid ORDER BY
             ' list, such as "[SecurityLevelForm], [SecurityLevelID] DESC". It comes after the
             ' WHERE clause because SQL requires that order.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 ' Because the connection is already open, Fill leaves it open until Close. Using
                 ' disposes it even when Fill throws.
@@ -173,7 +173,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' strOrderBy is inserted unchanged.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
                             "FROM [SecurityLevelDetails] " & _
-                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & OrderByTerm(strOrderBy)
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
                 Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelID], " & _
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
-                            "FROM [SecurityLevelDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [SecurityLevelDetails] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaDataAdapter As New SqlDataAdapter(scCommand)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' ORDER BY must follow WHERE, so it is appended after the conditions.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
             Next
             If aliWhereParams.Count > 0 Then strSQL &= " WHERE " & Join(aliWhereParams.ToArray, " AND ")
             ' strOrderBy is inserted unchanged after the WHERE clause.
-            strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
                             "FROM [SecurityLevelDetails] " & _
-                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "WHERE [SecurityLevelID] = @SecurityLevelID AND [SecurityLevelForm] = @SecurityLevelForm AND [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@SecurityLevelID", intSecurityLevelID)
@@ -646,7 +646,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
                             "[SecurityLevelID], " & _
                             "[SecurityLevelForm], " & _
                             "[SecurityLevelFieldsEnabled] " & _
-                            "FROM [SecurityLevelDetails] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                            "FROM [SecurityLevelDetails] ORDER BY " & OrderByTerm(strOrderBy)
             ' The transaction must belong to scConnection, or SqlCommand rejects it.
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

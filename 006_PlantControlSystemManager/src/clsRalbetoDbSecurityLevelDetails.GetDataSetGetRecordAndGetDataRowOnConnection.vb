@@ -102,11 +102,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
       ' "[SecurityLevelForm] DESC, [SecurityLevelID]". A quote, semicolon, dash or parenthesis
       ' throws. The ArgumentException is raised inside the Try, so the caller receives it wrapped
       ' in ApplicationException.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
       End If
       ' ORDER BY is appended after the WHERE clause, as SQL Server requires.
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Execute SQL statement.
       Using clsConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -216,10 +216,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
       If strWhereClauses.Count > 0 Then strSQL &= " WHERE " & Join(strWhereClauses.ToArray, " AND ")
       ' Same check as GetDataSetSort. The check runs after the WHERE clause is built
       ' but before anything is sent to the server.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
       End If
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Execute SQL statement.
       Using clsConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -292,7 +292,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
   Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal intSecurityLevelID As Integer, ByVal strSecurityLevelForm As String, ByVal strSecurityLevelFieldsEnabled As String) As clsRalbetoDsSecurityLevelDetails
     Try
       ' Checked before the SQL text is built, with the same check as GetDataSetSort.
-      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
         Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
       End If
       Dim strSQL As String = ""
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
       " [SecurityLevelID] = @SecurityLevelID AND" &
       " [SecurityLevelForm] = @SecurityLevelForm AND" &
       " [SecurityLevelFieldsEnabled] = @SecurityLevelFieldsEnabled" &
-      " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      " ORDER BY " & OrderByTerm(strOrderBy)
       ' Execute SQL statement.
       Using clsConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         clsConnection.Open()

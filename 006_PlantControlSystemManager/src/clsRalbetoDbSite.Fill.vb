@@ -49,7 +49,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If astrParamStrings.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", astrParamStrings.ToArray)
 
             ' add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -177,7 +177,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 "[Enabled] " & _
                 "FROM [Site] " & _
                 "WHERE [SiteID] = @SiteID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 "[WebOrderUploadPassword], " & _
                 "[Enabled] " & _
                 "FROM [Site] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If astrParamStrings.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", astrParamStrings.ToArray)
 
             ' add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If astrParamStrings.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", astrParamStrings.ToArray)
 
             ' add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 "[Enabled] " & _
                 "FROM [Site] " & _
                 "WHERE [SiteID] = @SiteID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 "[WebOrderUploadPassword], " & _
                 "[Enabled] " & _
                 "FROM [Site] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -863,7 +863,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If astrParamStrings.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", astrParamStrings.ToArray)
 
             ' add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
@@ -998,7 +998,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If astrParamStrings.Count > 0 Then strSQL &= " WHERE " & String.Join(" AND ", astrParamStrings.ToArray)
 
             ' add order by clause
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)

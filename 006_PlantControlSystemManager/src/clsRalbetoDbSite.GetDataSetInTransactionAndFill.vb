@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     Try
       ' strOrderBy is appended to the SQL text verbatim, not bound as a parameter, so it must be a
       ' valid T-SQL sort list such as "[Name] ASC, [SiteID]".
-      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & OrderByTerm(strOrderBy)
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(QUERY_TEXT, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
@@ -285,7 +285,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create command
       Using scCommand As New SqlClient.SqlCommand(strQuery, scConnection, stTransaction)
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     ' the rows unsorted. End Using closes the connection even when Fill throws, so the error
     ' path also releases it.
     Try
-      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      Dim QUERY_TEXT As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] FROM [Site] ORDER BY " & OrderByTerm(strOrderBy)
       ' Create connection.
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)
         ' Open connection.
@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
       End If
 
       ' Add sort order
-      strQuery = strQuery & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strQuery = strQuery & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Create connection.
       Using scConnection As New SqlClient.SqlConnection(modGlobals.Connection.RalbetoConnectionString)

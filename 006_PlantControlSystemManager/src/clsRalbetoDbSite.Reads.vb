@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             Dim strSql As String = _
                 "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " & _
                 "FROM [Site] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Initialize the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             End If
 
             'Add the sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Initialize the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             End If
 
             'Add the sort order
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Initialize the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " & _
                 "FROM [Site] " & _
                 "WHERE [SiteID] = @SiteID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             'Initialize the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)

@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             ' complete column list such as "[Name], [SiteID] DESC".
             Dim strSQL As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " _
                 & "FROM [Site] " _
-                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmSelect)
@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
                 strSQL &= " WHERE " & Join(leWhere.ToArray, " AND ")
             End If
             ' ORDER BY must follow WHERE, so it is appended only after the conditions.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
@@ -756,7 +756,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             If leWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(leWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
@@ -849,7 +849,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
             Dim strSQL As String = "SELECT [SiteID], [Name], [SpotlessOrderUploadEndpoint], [SpotlessOrderUploadPassword], [WebOrderUploadEndpoint], [WebOrderUploadPassword], [Enabled] " _
                 & "FROM [Site] " _
                 & "WHERE [SiteID] = @SiteID " _
-                & "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & "ORDER BY " & OrderByTerm(strOrderBy)
             Using scmSelect As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmSelect.CommandTimeout = 15
                 ' @SiteID is bound after the text is built; the name must match the

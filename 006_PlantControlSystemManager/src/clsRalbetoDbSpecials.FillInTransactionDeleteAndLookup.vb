@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       ' SQL statement and SQL command
       strSelect = "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] " & _
         "FROM [Specials] " & _
-        "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        "ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdCommand As New SqlCommand(strSelect, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
 
@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
       Next
       If aList.Count > 0 Then strSelect &= " WHERE " & Join(aList.ToArray(), " AND ")
       ' ORDER BY must follow the WHERE clause, so it is appended last.
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdCommand As New SqlCommand(strSelect, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
 
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
         End If
       Next
       If aList.Count > 0 Then strSelect &= " WHERE " & Join(aList.ToArray(), " AND ")
-      strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
       Using cmdCommand As New SqlCommand(strSelect, scConnection, stTransaction)
         cmdCommand.CommandTimeout = 15
 

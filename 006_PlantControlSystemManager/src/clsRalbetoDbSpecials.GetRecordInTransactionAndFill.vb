@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                 "[SpecialActive], " & _
                 "[SpecialAllLevels] " & _
                 "FROM [Specials] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlconConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlconConnection.Open()
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             End If
             ' ORDER BY must follow WHERE in the SQL. It is appended only after the parameter
             ' loop has built the filter.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlconConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlconConnection.Open()
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             End If
             ' Appended after the optional WHERE clause. With no parameters the SQL is "...
             ' FROM [Specials] ORDER BY ...".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlconConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlconConnection.Open()
@@ -505,7 +505,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                 "FROM [Specials] " & _
                 "WHERE [SpecialID] = " & _
                     "@SpecialID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using sqlconConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 sqlconConnection.Open()
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                 "[SpecialActive], " & _
                 "[SpecialAllLevels] " & _
                 "FROM [Specials] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             If strList.Count > 0 Then
                 strSQL &= " WHERE " & Join(strList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -824,7 +824,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             If strList.Count > 0 Then
                 strSQL &= " WHERE " & Join(strList.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -908,7 +908,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
                 "FROM [Specials] " & _
                 "WHERE [SpecialID] = " & _
                     "@SpecialID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSQL, scConnection)
                 scmCommand.CommandTimeout = 15

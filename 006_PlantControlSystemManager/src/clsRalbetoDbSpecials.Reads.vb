@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             Dim strSQL As String = _
              "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] " & _
              "FROM [Specials] " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCommand)
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             ' The sort text is checked before it is appended. Only the ORDER BY part is
             ' unparameterised, so this is the only piece that needs the pattern check.
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -474,7 +474,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
             Next
             If strFilter.Count > 0 Then strSQL &= " WHERE " & Join(strFilter.ToArray, " AND ")
             If Not IsSafeOrderBy(strOrderBy) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
              "SELECT [SpecialID], [SpecialDescription], [SpecialStartDate], [SpecialEndDate], [SpecialActive], [SpecialAllLevels] " & _
              "FROM [Specials] " & _
              "WHERE [SpecialID] = @SpecialID " & _
-             "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             "ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddWithValue("@SpecialID", intSpecialID)

@@ -34,7 +34,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 ' The conditions are joined with AND, so each extra parameter narrows the result.
                 strSQL &= " WHERE " & Join(aclWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 ' After fifteen seconds, half the ADO.NET default of 30, the query stops with a
                 ' timeout error.
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection)
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddWithValue("@SpecialID", intSpecialID)
@@ -133,7 +133,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             Dim strSQL As String
 
-            strSQL = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmdCommand)
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             If aclWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aclWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddRange(aspParams)
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             If aclWhere.Count > 0 Then
                 strSQL &= " WHERE " & Join(aclWhere.ToArray, " AND ")
             End If
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scmdCommand.CommandTimeout = 15
                 scmdCommand.Parameters.AddRange(aspParams)

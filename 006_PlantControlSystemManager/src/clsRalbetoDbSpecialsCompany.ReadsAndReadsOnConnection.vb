@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         ' below is the only thing in this method that limits what that text may contain.
         Try
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' Reached when strOrderBy holds anything other than column names, each with an
                 ' optional ASC or DESC. For example, "[CompanyID] DESC, SpecialID" passes, while
                 ' a semicolon, quote, dash or parenthesis fails. Nothing is treated as empty
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 & " FROM [SpecialsCompany]" _
                 & " WHERE [SpecialID] = @SpecialID" _
                 & " AND [CompanyID] = @CompanyID" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Get a connection.
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -798,7 +798,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         ' exists, so a rejected strOrderBy never reaches the server.
         Try
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' The general Catch below wraps this throw, so the message reads
                 ' "clsRalbetoDbSpecialsCompany.GetDataTable: Error retrieving data from table
                 ' "SpecialsCompany": Invalid ORDER BY clause: ...".
@@ -812,7 +812,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
                 & "[SpecialID]" _
                 & ", [CompanyID]" _
                 & " FROM [SpecialsCompany]" _
-                & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                & " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -958,7 +958,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' Checked after the WHERE clause is built but before the command is created, so a
                 ' rejected strOrderBy sends nothing to the server. Nothing is treated as empty
                 ' text, so it passes the pattern.
@@ -966,7 +966,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' ORDER_BY
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)
@@ -1124,14 +1124,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             End If
 
             ' Only allow column names, brackets, commas and sort keywords in the ORDER BY clause
-            If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' Reached for anything other than column names, each with an optional ASC or
                 ' DESC. It is wrapped below with the GetDataTable prefix.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
             ' ORDER_BY
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Set up the command object used to execute the SELECT statement
             Using sqlCommand As New SqlCommand(strSelect, scConnection)

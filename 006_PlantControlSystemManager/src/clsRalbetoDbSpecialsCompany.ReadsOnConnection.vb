@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
         Try
             ' strOrderBy is appended as given after ORDER BY, so it must be a valid sort list
             ' such as "[CompanyID] DESC".
-            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddWithValue("@SpecialID", intSpecialID)
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ) As clsRalbetoDsSpecialsCompany
         ' Loads every row, sorted by the caller's ORDER BY list.
         Try
-            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scmCommand)
@@ -200,7 +200,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' ORDER BY has to follow the optional WHERE clause, so it is appended only after
             ' the filter has been built.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
             If astrWhere.Count > 0 Then strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             ' As in the other sorted loaders, ORDER BY goes after the WHERE clause, and
             ' strOrderBy must be a valid sort list.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddRange(aspParams)
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsCompany
     ) As clsRalbetoDsSpecialsCompany
         ' Key lookup as above with the caller's sort appended after the WHERE clause.
         Try
-            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [SpecialID], [CompanyID] FROM [SpecialsCompany] WHERE [SpecialID] = @SpecialID AND [CompanyID] = @CompanyID ORDER BY " & OrderByTerm(strOrderBy)
             Using scmCommand As New SqlCommand(strSql, scConnection)
                 scmCommand.CommandTimeout = 15
                 scmCommand.Parameters.AddWithValue("@SpecialID", intSpecialID)

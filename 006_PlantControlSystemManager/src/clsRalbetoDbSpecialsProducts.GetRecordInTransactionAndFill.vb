@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection, stTransaction)
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -856,7 +856,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] WHERE [SpecialID] = @SpecialID AND [ProductID] = @ProductID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] WHERE [SpecialID] = @SpecialID AND [ProductID] = @ProductID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlConnection object
             Using sqlConn As New SqlConnection(Connection.RalbetoConnectionString)
@@ -959,7 +959,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
 
         Try
             ' Specify the SQL SELECT command and create a new SqlDataAdapter object
-            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand = "SELECT [SpecialID], [ProductID], [SpecialPrice] FROM [SpecialsProducts] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection)
@@ -1089,7 +1089,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
             If aiParamList.Count > 0 Then strSqlCommand &= " WHERE " & Join(aiParamList.ToArray, " AND ")
 
             ' add order by clause
-            strSqlCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create an SqlCommand object
             Using sqlComm As New SqlCommand(strSqlCommand, scConnection)

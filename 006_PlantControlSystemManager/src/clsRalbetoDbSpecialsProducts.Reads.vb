@@ -631,7 +631,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecialsProducts
         ' null or empty clause throws too. Only column names, each with an optional ASC or
         ' DESC, may appear: "[ProductID] DESC, SpecialPrice" passes, while any clause holding a
         ' semicolon, quote, dash or parenthesis is refused.
-        If Not Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then
+        If Not Regex.IsMatch(If(strOrderBy, ""), SortListPattern) Then
             Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
         End If
     End Sub

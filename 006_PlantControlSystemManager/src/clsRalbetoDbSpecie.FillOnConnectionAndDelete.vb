@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' The ORDER BY text is added to the query text as is, not as a parameter, which is why
             ' it is checked first. It must use SQL column syntax, e.g. "[SpecieDescription] DESC",
             ' not DataView sort syntax.
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -240,7 +240,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             End If
 
             'Query the database
-            strSelect = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] FROM [Specie] WHERE [SpecieCode] = @SpecieCode ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] FROM [Specie] WHERE [SpecieCode] = @SpecieCode ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection)
                 scmCommand.CommandTimeout = 15
@@ -379,7 +379,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
                 Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
 
-            strSelect = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] FROM [Specie] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] FROM [Specie] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             If Not IsSafeOrderBy(strOrderBy) Then
                 Throw New System.ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             End If
-            strSelect = strSelect & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect = strSelect & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmCommand As New SqlCommand(strSelect, scConnection, stTransaction)
                 scmCommand.CommandTimeout = 15
@@ -874,7 +874,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             Return True
         End If
         ' Quotes, semicolons, hyphens, parentheses, all other symbols and other words are rejected.
-        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$")
+        Return System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern)
     End Function
 
 End Class

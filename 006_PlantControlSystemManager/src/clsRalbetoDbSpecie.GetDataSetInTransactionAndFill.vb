@@ -1006,7 +1006,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 		' "[SpecieDescription] DESC, SpecieCode" passes. Anything with a semicolon, quote, dash
 		' or parenthesis throws. Column names are not checked here, so an unknown name fails at
 		' SQL Server.
-		If (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$")) Then
+		If (Not Regex.IsMatch(strOrderBy, SortListPattern)) Then
 			' Callers build the ORDER BY inside their own Try blocks. This exception therefore
 			' reaches their caller wrapped in their ApplicationException.
 			Throw New ApplicationException("Invalid sort expression: " & strOrderBy)

@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
       'Store SQL command statement
       Dim strSelectCmd As String = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive]" & _
           " FROM [Specie]" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create the select command 
       Using cmdSelect As SqlCommand = New SqlCommand(strSelectCmd, scConnection, stTransaction)
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
       End If
       ' ORDER BY must follow the WHERE clause in SQL, so this append has to stay after the
       ' qualifier loop.
-      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create the select command and set its parameters
       Using cmdSelect As SqlCommand = New SqlCommand(strSelectCmd, scConnection, stTransaction)
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         strSelectCmd &= " WHERE " & Join(sQualifiers.ToArray, " AND ")
       End If
       ' Must come after the WHERE clause for the statement to be valid SQL.
-      strSelectCmd &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSelectCmd &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create the select command and set its parameters
       Using cmdSelect As SqlCommand = New SqlCommand(strSelectCmd, scConnection, stTransaction)
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
       Dim strSelectCmd As String = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive]" & _
           " FROM [Specie]" & _
           " WHERE [SpecieCode] = @SpecieCode" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create the select command 
       Using cmdSelect As SqlCommand = New SqlCommand(strSelectCmd, scConnection, stTransaction)
@@ -750,7 +750,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
       'Store SQL command statement
       Dim strSelectCmd As String = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive]" & _
           " FROM [Specie]" & _
-          " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+          " ORDER BY " & OrderByTerm(strOrderBy)
 
       'Create the select command 
       Using cmdSelect As SqlCommand = New SqlCommand(strSelectCmd, scConnection, stTransaction)

@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' generate SQL statement
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
-                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -154,7 +154,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             End If
 
             ' ORDER BY goes after the WHERE clause, as SQL requires, so it is appended last.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -290,7 +290,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
 
             ' The sort is appended after the optional WHERE clause, so it also applies when no
             ' parameters are given.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
                          "WHERE [SpecieCode] = @SpecieCode " & _
-                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create connection
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -844,7 +844,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
             ' generate SQL statement
             Dim strSQL = "SELECT [SpecieCode], [SpecieDescription], [SpecieActive] " & _
                          "FROM [Specie] " & _
-                         "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' create command and associate it with scConnection
             Using scCommand As New SqlCommand(strSQL, scConnection)
@@ -875,7 +875,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         ' Each comma-separated item must be one column name, optionally followed by ASC or DESC.
         ' Other words, quotes, semicolons, dashes and parentheses fail, so "SpecieCode DESC"
         ' passes and "SpecieCode--" does not.
-        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' The whole clause is put in the message, so the caller can see which sort text
             ' was refused.
             Throw New ApplicationException("Invalid character in ORDER BY clause: " & strOrderBy)

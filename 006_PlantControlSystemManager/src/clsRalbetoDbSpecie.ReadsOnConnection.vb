@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
         ' followed by ASC or DESC. For example, "[SpecieDescription] DESC,
         ' SpecieCode" is accepted, but "LEN(SpecieDescription)" is rejected because of the
         ' parentheses.
-        If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             Throw New ApplicationException("Invalid sort order: " + strOrderBy)
         End If
         Return strOrderBy

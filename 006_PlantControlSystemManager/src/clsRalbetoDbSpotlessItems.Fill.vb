@@ -99,12 +99,12 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			' strOrderBy must hold at least one sort expression, e.g. "DeliveryDate DESC,
 			' Quantity". It is appended exactly as written.
-			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL_d += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -227,10 +227,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			End If
 			' This is checked only after the WHERE clause is built, but it still runs before any
 			' connection is opened.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL_d += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -316,14 +316,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' The clause is checked before the statement text is built, because strOrderBy is
 			' concatenated straight into the string below.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the SELECT SQL statement to get records		
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using conn_d As New SqlConnection(Connection.RalbetoConnectionString)
 				conn_d.Open()
@@ -402,14 +402,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' With no WHERE clause, the ORDER BY directly follows the table name, so the whole
 			' table is returned sorted.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the select SQL string.
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"ORDER BY " & OrderByTerm(strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -503,10 +503,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL_d += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -609,10 +609,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			If aspColumns.Count > 0 Then
 				strSQL_d += " WHERE " & String.Join(" AND ", aspColumns.ToArray)
 			End If
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
-			strSQL_d += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL_d += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)
@@ -684,14 +684,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 		Try
 			' The clause is checked before the statement text is built, because strOrderBy is
 			' concatenated straight into the string below.
-			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+			If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 				Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 			End If
 			'	Define the SELECT SQL statement to get records		
 			Dim strSQL_d As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], " & _
 				"[UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], " & _
 				"[PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] " & _
-				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+				"WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & OrderByTerm(strOrderBy)
 
 			'	Create the command object and set parameters
 			Using cmd_d As New SqlCommand(strSQL_d, scConnection)

@@ -19,7 +19,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
     ''' <remarks>This method will select all records (unfiltered) from the table and fill the data table.</remarks>
     Friend Shared Sub FillSort(ByVal dsDataSet As DataSet, ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction)
         Try
-            Dim strSqlSelectCommand As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSqlSelectCommand As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSqlSelectCommand, scConnection, stTransaction)
                 ' Fifteen seconds is half the SqlCommand default of 30. A slower query fails with
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 
             ' The sort goes after the WHERE clause. strOrderBy is used verbatim, as in the
             ' unfiltered overload.
-            strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSqlSelectCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
 
             ' The sort is appended after the filter, so it orders only the matching rows.
-            strSqlSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCommand As New SqlCommand(strSqlSelectCommand, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
                 scCommand.Parameters.AddRange(aspParams)

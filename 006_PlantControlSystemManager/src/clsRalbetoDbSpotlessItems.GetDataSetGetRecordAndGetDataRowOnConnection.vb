@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 
             ' strOrderBy is appended as given, so it must be valid ORDER BY text such as
             ' "[DeliveryDate] DESC".
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 
             ' strOrderBy follows the same rules as in GetDataSetSort and comes after the WHERE
             ' clause.
-            strSelect &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelect &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters
@@ -330,7 +330,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
              "[Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], " & _
              "[BuyerPartID], [SpotlessRequestID], [Created]" & _
              " FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID" & _
-             " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+             " ORDER BY " & OrderByTerm(strOrderBy)
 
             'There are no TEXT/NTEXT/IMAGE fields
             'Fill dataset by executing SELECT statement with parameters

@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[BuyerPartID], " & _
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
-              "FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "FROM [SpotlessItems] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
             ' are joined.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
             ' Appended last, so the sort applies to the filtered rows. strOrderBy must be valid
             ' ORDER BY text.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
               "FROM [SpotlessItems] " & _
-                    "WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    "WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -606,7 +606,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                     "[BuyerPartID], " & _
                     "[SpotlessRequestID], " & _
                     "[Created] " & _
-              "FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+              "FROM [SpotlessItems] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -747,7 +747,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
                 strSQL += " WHERE " & Join(strWhere.ToArray, " AND ")
             End If
             ' Must stay after the WHERE clause is added, or the SQL is invalid.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -898,7 +898,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
             End If
             ' The sort is appended after the filter, and an empty strOrderBy leaves the rows
             ' unsorted.
-            strSQL += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL += " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15

@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal guidSpotlessItemID As System.Guid) As clsRalbetoDsSpotlessItems
 		Try
 			' The sort list is appended verbatim after the WHERE clause.
-			Dim strSql As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection)
 				scCommand.CommandTimeout = 15
@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsRalbetoDtSpotlessItems
 		Try
 			' There is no WHERE clause here, so the sort list follows the FROM clause directly.
-			Dim strSql As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSql As String = "SELECT [SpotlessItemID], [DeliveryDate], [SupplierPartID], [Quantity], [UnitPrice], [Description], [UnitOfMeasure], [Domain], [ItemAction], [ItemCategory], [PriceUnit], [ItemValue], [BuyerPartID], [SpotlessRequestID], [Created] FROM [SpotlessItems] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
 			' ORDER BY must follow the WHERE clause, so it is appended last. strOrderBy holds only
 			' the sort list, for example "[DeliveryDate] DESC, [Created]", without the words ORDER
 			' BY.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scCommand As New System.Data.SqlClient.SqlCommand(strSql, scConnection, stTransaction)
 				scCommand.CommandTimeout = 15

@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
                 "WHERE [SpotlessOrderID] = @SpotlessOrderID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' This is the only overload that opens and disposes its own connection, from
             ' Connection.RalbetoConnectionString. For that reason it cannot join a caller's
@@ -151,7 +151,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Sender_UserAgent], " & _
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             End If
             ' ORDER BY is added only after the optional WHERE clause, since SQL requires WHERE
             ' first.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 strSQL &= " WHERE " & Join(astrClauses.ToArray, " AND ")
             End If
             ' The sort follows the optional WHERE clause.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
                 "WHERE [SpotlessOrderID] = @SpotlessOrderID " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[Sender_UserAgent], " & _
                 "[Created] " & _
                 "FROM [SpotlessProcessedOrders] " & _
-                "ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "ORDER BY " & OrderByTerm(strOrderBy)
 
             ' The command has to carry stTransaction, or it cannot run while that transaction
             ' is pending on scConnection.
@@ -761,7 +761,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             End If
             ' ORDER BY must come after the optional WHERE clause. strOrderBy is used as
             ' written.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15

@@ -68,7 +68,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 			End If
 
 			' strOrderBy is appended verbatim.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdSql As New SqlCommand(strSql, scConnection, stTransaction)
 				' 15 seconds, half the SqlCommand default of 30. A longer query fails with a

@@ -404,7 +404,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             ' semicolons, dashes and parentheses are rejected. An empty string fails the
             ' pattern, and Nothing makes IsMatch throw. Both end up wrapped in the
             ' ApplicationException below.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSql As String = _
                 "SELECT " & _
@@ -570,7 +570,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             ' The sort expression is checked before the connection opens, so a rejected value
             ' never reaches the server. The failure is then wrapped again by the Catch, so the
             ' caller sees this message inside the outer one.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             strSql &= " ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -724,7 +724,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             ' As in the other LIKE reads, conditions are joined with AND, so every pattern
             ' must match on the same row.
             If lstWhere.Count > 0 Then strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
             strSql &= " ORDER BY " & strOrderBy
 
             Using sqlConnection As New SqlConnection(Connection.RalbetoConnectionString)
@@ -825,7 +825,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
             ' The same sort pattern as the other sorted reads. Anything outside it throws
             ' before a connection is opened.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ApplicationException("Invalid sort expression: " & strOrderBy)
 
             Dim strSql As String = _
                 "SELECT " & _

@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             If lstWhereClauses.Count > 0 Then strCMD &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             ' strOrderBy is inserted as SQL text after the WHERE clause, so it must be a valid
             ' ORDER BY list such as "[Created] DESC".
-            strCMD &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCMD &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scmdGetData As SqlCommand = _
                   New SqlCommand(strCMD, scConnection, stTransaction)
                 scmdGetData.CommandTimeout = 15
@@ -309,7 +309,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                       ", [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID]" & _
                       ", [Sender_MincomAxisTPID], [Sender_UserAgent], [Created]" & _
                  " FROM [SpotlessProcessedOrders]" & _
-                 " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                 " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 cnConnection.Open()
 
@@ -392,7 +392,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             Next
             If lstWhereClauses.Count > 0 Then strCMD &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             ' strOrderBy is inserted as SQL text, so it must be a valid ORDER BY list.
-            strCMD &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCMD &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 cnConnection.Open()
 
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             Next
             If lstWhereClauses.Count > 0 Then strCMD &= " WHERE " & Join(lstWhereClauses.ToArray, " AND ")
             ' Appended after the WHERE clause.
-            strCMD &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strCMD &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cnConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 cnConnection.Open()
 

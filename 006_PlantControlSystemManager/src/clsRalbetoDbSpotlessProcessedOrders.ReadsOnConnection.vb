@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Try
 			' strOrderBy is appended as SQL text, so it must be a complete ORDER BY list such as
 			' "[Created] DESC, [OrderID]".
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
 				Using daAdapter As New SqlClient.SqlDataAdapter(scCommand)
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 			If asClauses.Count > 0 Then strSQL &= " WHERE " & Join(asClauses.ToArray, " AND ")
 			' ORDER BY must follow the WHERE clause, so it is appended only after the conditions
 			' are added.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
@@ -374,7 +374,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 			If asClauses.Count > 0 Then strSQL &= " WHERE " & Join(asClauses.ToArray, " AND ")
 			' Appended last because ORDER BY has to come after WHERE. The text is inserted as
 			' given.
-			strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddRange(aspParams)
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Try
 			' Sorting a primary key match affects order only when more than one row could match.
 			' The sort text follows the fixed WHERE clause.
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] WHERE [SpotlessOrderID] = @SpotlessOrderID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] WHERE [SpotlessOrderID] = @SpotlessOrderID ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
 				scCommand.Parameters.AddWithValue("@SpotlessOrderID", guidSpotlessOrderID)
@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Try
 			' strOrderBy is appended as SQL text and must hold a valid ORDER BY list. An empty
 			' value leaves the rows unsorted.
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessOrderID], [From_SpotlessBranchID], [From_SupplierCustNo], [From_MincomAxis], [To_SpotlessSAPSupplierID], [To_SpotlessSupplierID], [To_MincomAxis], [Sender_SpotlessBranchID], [Sender_MincomAxisTPID], [Sender_UserAgent], [Created] FROM [SpotlessProcessedOrders] ORDER BY " & OrderByTerm(strOrderBy)
 			Using scCommand As New SqlClient.SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15
 				Using daAdapter As New SqlClient.SqlDataAdapter(scCommand)

@@ -43,7 +43,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
       If asWhereConditions.Count > 0 Then strSqlCommand = strSqlCommand & " WHERE " & Join(asWhereConditions.ToArray, " AND ")
 
       ' Add ORDER BY clause to command 
-      strSqlCommand = strSqlCommand & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSqlCommand = strSqlCommand & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' Run command
       Using cmdCommand As New SqlCommand(strSqlCommand, scConnection, stTransaction)

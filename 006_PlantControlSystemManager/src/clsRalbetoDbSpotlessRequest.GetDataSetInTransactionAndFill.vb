@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
             ' strOrderBy goes into the SQL text as written, not as a parameter. It must be a
             ' complete ORDER BY list, such as "[RequestDate] DESC, [RequestOrderID]".
-            strSqlStmt &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStmt &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' stTransaction must be Nothing or a transaction on scConnection. If scConnection has
             ' a pending local transaction, SqlClient refuses to run a command that is not given
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
             End If
 
             ' Appended as written; the caller supplies the whole ORDER BY list.
-            strSqlStmt &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStmt &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scmSqlCommand As SqlCommand = New SqlCommand(strSqlStmt, scConnection, stTransaction)
                 scmSqlCommand.CommandTimeout = 15
@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
                 "[ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], " & _
                 "[ShipToState], [ShipToPostalCode], [ShipToCountry], " & _
                 "[BillToName], [PaymentTerm], [CompanyCode], " & _
-                "[SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "[SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnSqlConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scnSqlConnection.Open()
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
                 strSqlStmt &= " WHERE " & Join(lstrsWhereConditions.ToArray(), " AND ")
             End If
             ' Added after the WHERE clause; SQL requires ORDER BY to come last.
-            strSqlStmt &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStmt &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnSqlConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scnSqlConnection.Open()
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
                 strSqlStmt &= " WHERE " & Join(lstrsWhereConditions.ToArray(), " AND ")
             End If
             ' Must stay after the WHERE clause; ORDER BY is the last clause of the statement.
-            strSqlStmt &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSqlStmt &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scnSqlConnection As SqlConnection = New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
                 scnSqlConnection.Open()

@@ -185,14 +185,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
       ' Only column names, each with an optional ASC or DESC, pass, e.g. "[RequestDate]
       ' DESC, [ShipToName]". Quotes, semicolons, dashes and parentheses fail.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
 
       'set up SQL command 
       strSQL = "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] " & _
                "FROM [SpotlessRequest]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 15
@@ -300,10 +300,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
       ' This is the same pattern as the other sort methods. It runs after the WHERE clause is
       ' built but before the command is created, so a rejected expression never reaches the
       ' server.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 15
@@ -417,10 +417,10 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
       End If
       ' This is the same ORDER BY pattern check. It must run before the expression is appended,
       ' since strOrderBy goes into the SQL text as is.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
-      strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 15
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
       Dim strSQL As String
 
       ' The expression is checked before any SQL is built.
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
 
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
       strSQL = "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] " & _
                "FROM [SpotlessRequest] " & _
                "WHERE [SpotlessRequestID] = @SpotlessRequestID" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 15
@@ -576,14 +576,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
     Try
       Dim strSQL As String
 
-      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+      If Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy & "", SortListOrBlankPattern) Then
         Throw New ApplicationException("Invalid ORDER BY expression.")
       End If
 
       'set up SQL command 
       strSQL = "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] " & _
                "FROM [SpotlessRequest]" & _
-               " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+               " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scmCommand As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
         scmCommand.CommandTimeout = 15

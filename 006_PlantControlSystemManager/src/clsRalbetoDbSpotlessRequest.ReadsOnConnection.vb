@@ -41,7 +41,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
     Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDsSpotlessRequest
         Try
             Dim strSql As String = _
-                "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & OrderByTerm(strOrderBy)
             Using scCmd As New SqlCommand(strSql, scConnection)
                 scCmd.CommandTimeout = 15
                 Using sdaAdapter As New SqlDataAdapter(scCmd)
@@ -119,7 +119,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
             End If
             ' strOrderBy is appended to the query as raw SQL text, not as a parameter, so it must
             ' already be a valid ORDER BY list such as "[RequestDate] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCmd As New SqlCommand(strSql, scConnection)
                 scCmd.CommandTimeout = 15
                 scCmd.Parameters.AddRange(aspParams)
@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
             If lstColumns.Count > 0 Then
                 strSql &= " WHERE " & Join(lstColumns.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using scCmd As New SqlCommand(strSql, scConnection)
                 scCmd.CommandTimeout = 15
                 scCmd.Parameters.AddRange(aspParams)
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
         ByVal guidSpotlessRequestID As Guid) As clsRalbetoDsSpotlessRequest
         Try
             Dim strSql As String = _
-                "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] WHERE [SpotlessRequestID] = @SpotlessRequestID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] WHERE [SpotlessRequestID] = @SpotlessRequestID ORDER BY " & OrderByTerm(strOrderBy)
             Using scCmd As New SqlCommand(strSql, scConnection)
                 scCmd.CommandTimeout = 15
                 scCmd.Parameters.AddWithValue("@SpotlessRequestID", guidSpotlessRequestID)

@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
 		Try
 
-			strSql = "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql = "SELECT [SpotlessRequestID], [RequestType], [RequestDate], [RequestOrderID], [RequestTotal], [ShipToName], [ShipToDeliverTo], [ShipToStreet], [ShipToCity], [ShipToState], [ShipToPostalCode], [ShipToCountry], [BillToName], [PaymentTerm], [CompanyCode], [SpotlessOrderID], [Created] FROM [SpotlessRequest] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
 
 			' ORDER BY has to follow the WHERE clause, so it is appended only after the conditions
 			' are added.
-			strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using scConnection = New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
 

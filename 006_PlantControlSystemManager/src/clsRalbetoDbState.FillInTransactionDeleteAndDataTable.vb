@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         Try
             ' strOrderBy is inserted into the SQL text as given. It must be a valid ORDER BY list
             ' for [State], e.g. "[StateName] DESC".
-            Dim strSQL As String = "SELECT [StateID], [StateName] FROM [State] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [StateID], [StateName] FROM [State] ORDER BY " & OrderByTerm(strOrderBy)
 
 
             Using cm As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
@@ -117,7 +117,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cm As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cm.CommandTimeout = 15
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(astrWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cm As SqlCommand = New SqlCommand(strSQL, scConnection, stTransaction)
                 cm.CommandTimeout = 15

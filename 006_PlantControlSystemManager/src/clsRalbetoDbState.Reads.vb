@@ -18,7 +18,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         ' pattern allows zero characters. Both come back as "(SELECT NULL)", which callers append
         ' after "ORDER BY ", so the rows are left unsorted.
         If strOrderBy IsNot Nothing AndAlso _
-           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+           Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' Every caller runs this check inside its own Try block. The ArgumentException
             ' therefore reaches their callers as the InnerException of an ApplicationException.
             Throw New ArgumentException("Invalid ORDER BY clause: " & strOrderBy)
@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
         ' Any other clause goes into the SQL text exactly as given; this check only rejects and
         ' never rewrites it.
-        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Return OrderByTerm(strOrderBy)
 
     End Function
 #End Region

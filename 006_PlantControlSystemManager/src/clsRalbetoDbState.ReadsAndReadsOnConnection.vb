@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
             End If
             ' strOrderBy is appended verbatim, so it must be a complete sort expression such as
             ' "[StateName] DESC".
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -150,7 +150,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         Try
             Dim strSql As String
 
-            strSql = "SELECT [StateID], [StateName] FROM [State] WHERE [StateID] = @StateID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [StateID], [StateName] FROM [State] WHERE [StateID] = @StateID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scConnection As New SqlConnection(Connection.RalbetoConnectionString)
                 scConnection.Open()
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         Try
             Dim strSql As String
 
-            strSql = "SELECT [StateID], [StateName] FROM [State]" & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql = "SELECT [StateID], [StateName] FROM [State]" & " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15
@@ -534,7 +534,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
             ' Appended after the WHERE clause because SQL requires ORDER BY to follow it.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSql, scConnection)
                 scCommand.CommandTimeout = 15

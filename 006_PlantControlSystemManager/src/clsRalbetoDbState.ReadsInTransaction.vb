@@ -88,7 +88,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
             ' strOrderBy is appended as it stands and must be a valid sort list such as
             ' "[StateName] DESC".
-            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+            Using cmData As New SqlClient.SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
                     Dim dtReturn As New clsRalbetoDtState
@@ -182,7 +182,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
             ' ORDER BY has to come after the WHERE clause. strOrderBy is appended as it stands and
             ' must be a valid sort list such as "[StateName] DESC".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddRange(aspParams)
@@ -276,7 +276,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
@@ -331,7 +331,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
             ' strOrderBy follows the StateID filter and is appended as it stands. It must be a
             ' valid sort list, and an empty string leaves the rows unsorted.
-            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+            Using cmData As New SqlClient.SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddWithValue("@StateID", intStateID)
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
 
             ' strOrderBy is appended as it stands and must be a valid sort list. An empty string
             ' leaves the rows unsorted.
-            Using cmData As New SqlClient.SqlCommand(strSQL & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy), scConnection, stTransaction)
+            Using cmData As New SqlClient.SqlCommand(strSQL & OrderByTerm(strOrderBy), scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 Using daData As New SqlClient.SqlDataAdapter(cmData)
                     Dim dsReturn As New clsRalbetoDsState
@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15
                 cmData.Parameters.AddRange(aspParams)
@@ -553,7 +553,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
                 strSQL &= " WHERE " & Join(lstFragments.ToArray(), " AND ")
             End If
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmData As New SqlClient.SqlCommand(strSQL, scConnection, stTransaction)
                 cmData.CommandTimeout = 15

@@ -50,13 +50,13 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
             ' strOrderBy is pasted into the SQL text rather than passed as a parameter, so it may
             ' only contain column names, each with an optional ASC or DESC. "[SuburbName] DESC,
             ' SuburbPostcode" passes, but "SuburbName;" fails on the semicolon.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 ' This is thrown inside the Try, so the caller receives an ApplicationException
                 ' with this ArgumentException as its InnerException.
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] WHERE [SuburbID] = @SuburbID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection)
                 cmdQuery.CommandTimeout = 15
@@ -373,11 +373,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction as SqlTransaction) As clsRalbetoDtSuburb
         Try
 
-        If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
             Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
         End If
 
-        Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+        Dim strSql As String = "SELECT [SuburbID], [SuburbName], [SuburbPostcode], [SuburbState] FROM [Suburb] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
@@ -450,11 +450,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
 
             ' Here the sort is validated after the WHERE clause is built, but still before any SQL
             ' is sent.
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15
@@ -534,11 +534,11 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
                 strSql &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+            If Not Text.RegularExpressions.Regex.IsMatch(If(strOrderBy, ""), SortListOrBlankPattern) Then
                 Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             End If
 
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using cmdQuery As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
                 cmdQuery.CommandTimeout = 15

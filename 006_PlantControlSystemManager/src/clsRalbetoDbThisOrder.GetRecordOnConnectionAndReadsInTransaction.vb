@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 		Dim dt As clsRalbetoDtThisOrder
 
 		Try
-			Dim sSql As String = "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			Dim sSql As String = "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] FROM [ThisOrder] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			' ORDER BY is appended only after the WHERE clause, as SQL requires that order.
-			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 			End If
 
 			' The sort follows the WHERE clause because the SQL text must end with ORDER BY.
-			sSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			sSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 			Using cmdToExecute As SqlCommand = New SqlCommand(sSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 				cmdToExecute.Parameters.AddRange(aspParams)

@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             ValidateOrderBy(strOrderBy)
             ' ORDER BY has to come after the WHERE clause. strOrderBy is validated first because
             ' it is appended as raw text.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
 
             ' Include the sort order
             ValidateOrderBy(strOrderBy)
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Open the connection
             Using scConnection As New SqlConnection(modGlobals.Connection.RalbetoConnectionString)
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             ' Define the SQL statement to execute
             Dim strSql As String = _
                 "SELECT [bfqty], [bfcomment], [bfhalfqty], [bfhalfcomment], [tloinqty], [tloincomment], [tloinhalfqty], [tloinhalfcomment], [dsqty], [dscomment], [dshalfqty], [dshalfcomment], [wqty], [wcomment], [whalfqty], [whalfcomment], [saqty], [sacomment], [sahalfqty], [sahalfcomment], [thfqty], [thfcomment], [thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], [dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], [birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] " & _
-                "FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ThisOrder] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Create the command object
             Using cmdToExecute As New SqlCommand(strSql, scConnection)
@@ -687,7 +687,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         ' throws here. The text goes into the SQL as raw text rather than as a parameter, so this
         ' pattern is what keeps quotes, semicolons, parentheses and dashes out of it. "bfqty DESC,
         ' [wqty]" passes, while "bfqty'" fails on the quote.
-        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+        If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
             ' This is raised inside each caller's Try, so the caller sees it wrapped a second time
             ' with the retrieval message.
             Throw New ApplicationException("Invalid sort order: " & strOrderBy)

@@ -157,7 +157,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSql = stSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -332,7 +332,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSql = stSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -430,7 +430,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
                 "[thfhalfqty], [thfhalfcomment], [dicedqty], [dicedcomment], [dicedhalfqty], " & _
                 "[dicehalfcomment], [birdqty], [birdcomment], [birdhalfqty], [birdhalfcomment], " & _
                 "[birdsqty], [birdscomment], [birdshalfqty], [birdshalfcomment], [plucodes] " & _
-                "FROM [ThisOrder] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                "FROM [ThisOrder] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' No parameters are attached, so the statement must not contain any "@" names.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSql = stSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)
@@ -760,7 +760,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             End If
 
             'Add the ORDER BY statement.
-            stSql = stSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            stSql = stSql & " ORDER BY " & OrderByTerm(strOrderBy)
 
             'Execute the embedded SELECT statement and return the results.
             Using scCommand As New System.Data.SqlClient.SqlCommand(stSql, scConnection)

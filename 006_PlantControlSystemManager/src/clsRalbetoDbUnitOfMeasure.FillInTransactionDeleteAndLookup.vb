@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
       End If
       ' strOrderBy is added to the statement exactly as given. It must be a valid ORDER BY list of
       ' column names, such as "[UnitOfMeasureDescription] DESC".
-      strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
         scCommand.Parameters.AddRange(aspParams)
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
       If lstWhere.Count > 0 Then
         strSql = strSql & " WHERE " & Join(lstWhere.ToArray(), " AND ")
       End If
-      strSql = strSql & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSql = strSql & " ORDER BY " & OrderByTerm(strOrderBy)
       Using scCommand As New SqlCommand(strSql, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
         scCommand.Parameters.AddRange(aspParams)

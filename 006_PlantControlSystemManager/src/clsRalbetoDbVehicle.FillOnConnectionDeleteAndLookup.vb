@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
       ' strOrderBy goes into the SQL text as given, so it must be a valid ORDER BY list such as
       ' "[CarPlate] DESC".
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       ' No transaction is attached here. If the connection has a pending local transaction,
       ' SqlCommand refuses to execute, so use a transaction overload in that case.
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             Dim strSQL As String
             ' strOrderBy is appended to the SQL text as is and must be a valid ORDER BY list.
             strSQL = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle]" & _
-                         " WHERE [VehicleID] = @VehicleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                         " WHERE [VehicleID] = @VehicleID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection)
                 scCommand.CommandTimeout = 15
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
 
             Dim strSQL As String
 
-            strSQL = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 scCommand.CommandTimeout = 15
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
       End If
 
       ' The ORDER BY is appended after the WHERE clause, as SQL requires.
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 15
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
         strSQL &= " WHERE " & VB.Join(strWheres.ToArray(), " AND ")
       End If
 
-      strSQL = strSQL & " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+      strSQL = strSQL & " ORDER BY " & OrderByTerm(strOrderBy)
 
       Using scCommand As New SqlCommand(strSQL, scConnection, stTransaction)
         scCommand.CommandTimeout = 15

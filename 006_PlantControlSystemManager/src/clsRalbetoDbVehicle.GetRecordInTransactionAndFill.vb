@@ -210,7 +210,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                         "[VehicleCapacity], " & _
                         "[Modified] " & _
                     "FROM [Vehicle]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -306,7 +306,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
             ' ORDER BY must follow the WHERE clause, so this append stays after the filter block.
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If astrSql.Count > 0 Then
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                     "[VehicleCapacity], " & _
                     "[Modified] " & _
                 "FROM [Vehicle] WHERE [VehicleID] = @VehicleID" & _
-                " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccConnection As New SqlClient.SqlConnection(Connection.RalbetoConnectionString)
                 sccConnection.Open()
                 Using sccCommand As New SqlClient.SqlCommand(strSql, sccConnection)
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
                         "[VehicleCapacity], " & _
                         "[Modified] " & _
                     "FROM [Vehicle]" & _
-                    " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+                    " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 sccCommand.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(sccCommand)
@@ -643,7 +643,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If astrSql.Count > 0 Then
                 strSql &= " WHERE " & Join(astrSql.ToArray, " AND ")
             End If
-            strSql &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSql &= " ORDER BY " & OrderByTerm(strOrderBy)
             Using sccCommand As New SqlClient.SqlCommand(strSql, scConnection)
                 sccCommand.CommandTimeout = 15
                 sccCommand.Parameters.AddRange(aspParams)

@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' DESC, VehicleID" passes, while a quote, semicolon, parenthesis or empty string
             ' fails. The ArgumentException is raised inside the Try, so callers receive it wrapped
             ' in an ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
@@ -376,7 +376,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
         Try
             ' Same character rule for the sort text as in GetDataSetSort. A rejected or Nothing
             ' sort text reaches the caller wrapped in an ApplicationException.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             Dim strSql As String = _
                 "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], " & _
                 "[VehicleInactive], [VehicleCapacity], [Modified] " & _
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             ' The sort check runs after the WHERE clause is built, so a parameter name without '@'
             ' is reported before a bad sort text. ORDER BY must follow WHERE in the SQL, so this
             ' append stays last.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             strSql += " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle
             If lstWhere.Count > 0 Then strSql += " WHERE " & Join(lstWhere.ToArray, " AND ")
             ' Same sort rule as GetDataTableSort. The ORDER BY is appended only after the WHERE
             ' clause.
-            If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$") Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
+            If Not Regex.IsMatch(strOrderBy, SortListPattern) Then Throw New ArgumentException("Invalid sort expression: " & strOrderBy)
             strSql += " ORDER BY " & strOrderBy
 
             Using scCommand As New SqlClient.SqlCommand(strSql, scConnection)

@@ -114,7 +114,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Try
             ' strOrderBy is inserted unchanged and must be a complete ORDER BY list, e.g.
             ' "[VehicleModel], [CarPlate]". An empty string leaves the rows unsorted.
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -221,7 +221,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
             ' The sort clause is appended after the WHERE clause so the statement keeps the
             ' order SELECT, WHERE, ORDER BY. strOrderBy is inserted unchanged and must be a
             ' complete ORDER BY list, e.g. "[CarPlate] DESC, [VehicleID]".
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -334,7 +334,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
             ' The sort clause must come after the WHERE clause, and strOrderBy must be a valid
             ' ORDER BY list.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -404,7 +404,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Dim dtVehicle As clsRalbetoDtVehicle
 
         Try
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] WHERE [VehicleID] = @VehicleID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] WHERE [VehicleID] = @VehicleID ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -474,7 +474,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
         Dim dsVehicle As clsRalbetoDsVehicle
 
         Try
-            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            Dim strSQL As String = "SELECT [VehicleID], [CarPlate], [VehicleModel], [VehicleNote], [VehicleInactive], [VehicleCapacity], [Modified] FROM [Vehicle] ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -563,7 +563,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
             Next
             If aslConditions.Count > 0 Then strSQL &= " WHERE " & Join(aslConditions.ToArray(), " AND ")
 
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15
@@ -666,7 +666,7 @@ Friend Partial NotInheritable Class clsRalbetoDbVehicle
 
             ' The sort clause follows the WHERE clause, and an empty strOrderBy leaves the rows
             ' unsorted.
-            strSQL &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSQL &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             Using oCommand As New SqlCommand(strSQL, scConnection, stTransaction)
                 oCommand.CommandTimeout = 15

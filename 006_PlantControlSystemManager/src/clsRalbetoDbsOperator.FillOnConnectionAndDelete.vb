@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 			ValidateOrderByClause(strOrderBy)
 			' strOrderBy is joined into the SQL text as is rather than sent as a parameter, so the
 			' validation call above must stay ahead of this line.
-			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -170,7 +170,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 			' Specify the SELECT command.
 			ValidateOrderByClause(strOrderBy)
-			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection)
 				selectCommand.CommandTimeout = 15
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
 			' Specify the SELECT command.
 			ValidateOrderByClause(strOrderBy)
-			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -428,7 +428,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 				strSelect += " WHERE " & Join(aQueryFields.ToArray, " AND ")
 			End If
 			ValidateOrderByClause(strOrderBy)
-			strSelect += " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+			strSelect += " ORDER BY " & OrderByTerm(strOrderBy)
 
 			Using selectCommand As New SqlCommand(strSelect, scConnection, stTransaction)
 				selectCommand.CommandTimeout = 15
@@ -625,7 +625,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 		' Nothing and the empty string both pass this check. The pattern admits only column
 		' names, each with an optional ASC or DESC, so "[EmployeeID] DESC, OperatorCreated"
 		' passes, while any text with a quote, semicolon, dash or parenthesis is refused.
-		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$") Then
+		If strOrderBy IsNot Nothing AndAlso Not Regex.IsMatch(strOrderBy, SortListOrBlankPattern) Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 	End Sub

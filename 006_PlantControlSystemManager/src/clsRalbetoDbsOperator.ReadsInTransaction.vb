@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -339,7 +339,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' ORDER BY must follow the WHERE clause in SQL, so this append has to stay after the
             ' filters are added.
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' Must stay after the WHERE clause is added, because SQL requires ORDER BY to come
             ' last.
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] WHERE [OperatorID] = @OperatorID ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute and fill into a DTS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
             Dim strSelectCommand As String
 
             ' Let's get the SELECT command
-            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand = "SELECT [OperatorID], [EmployeeID], [OperatorPassword], [OperatorIsActive], [OperatorCreated], [OperatorModified] FROM [sOperator] ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)
@@ -689,7 +689,7 @@ Partial Friend NotInheritable Class clsRalbetoDbsOperator
 
             ' Appended after the optional WHERE clause, so it works both with filters and with an
             ' empty parameter list.
-            strSelectCommand &= " ORDER BY " & If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+            strSelectCommand &= " ORDER BY " & OrderByTerm(strOrderBy)
 
             ' Let's execute and fill into a DSS
             Using scmdCommand As SqlCommand = New SqlCommand(strSelectCommand, scConnection, stTransaction)

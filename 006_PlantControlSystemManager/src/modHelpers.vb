@@ -227,6 +227,28 @@ Module modHelpers
 
     End Function
 
+    ''' <summary>
+    ''' A sort expression: one or more columns, each a name or [bracketed name], optionally qualified
+    ''' (t.a), with ASC or DESC, separated by commas. Nothing else passes, so the text can go into an
+    ''' ORDER BY clause.
+    ''' </summary>
+    Public Const SortListPattern As String = "(?i)^\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*\s*$"
+
+    ''' <summary>
+    ''' As <see cref="SortListPattern"/>, or text that is empty or only white space.
+    ''' </summary>
+    Public Const SortListOrBlankPattern As String = "(?i)^\s*(?:(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?(?:\s*,\s*(?:\[[\w\s]+\]|\w+)(?:\.(?:\[[\w\s]+\]|\w+))*(?:\s+(?:ASC|DESC))?)*)?\s*$"
+
+    ''' <summary>
+    ''' The ORDER BY term for a checked sort expression: the expression itself, or (SELECT NULL), which
+    ''' leaves the rows unsorted, when it is Nothing, empty or white space.
+    ''' </summary>
+    Public Function OrderByTerm(ByVal strOrderBy As String) As String
+
+        Return If(String.IsNullOrWhiteSpace(strOrderBy), "(SELECT NULL)", strOrderBy)
+
+    End Function
+
     <DebuggerStepThrough()>
     Public Function GetReportFile(ByVal strReportFile As String) As String
 
