@@ -420,7 +420,7 @@ Partial Friend NotInheritable Class clsDbAccess
         spaValue.ParameterName = "@fldAccessDescription"
         spaValue.SqlDbType = SqlDbType.VarChar
         ' The value is wrapped for a contains match, so 50% becomes %50[%]%.
-        spaValue.Value = "%" & strfldAccessDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spaValue.Value = "%" & EscapeLikeWildcards(strfldAccessDescription) & "%"
         Return spaValue
     End Function
 

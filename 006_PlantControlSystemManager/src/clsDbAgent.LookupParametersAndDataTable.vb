@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsDbAgent
         spParam.SqlDbType = SqlDbType.VarChar
         ' The value is wrapped in '%' so it matches anywhere in the field. A '%', '_' or '[' typed
         ' by the user becomes '[%]', '[_]' or '[[]' and matches literally, e.g. 5% becomes %5[%]%.
-        spParam.Value = "%" & strfldAgentCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentCode) & "%"
 
         Return spParam
     End Function
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentName"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentName) & "%"
 
         Return spParam
     End Function
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentAddress"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentAddress) & "%"
 
         Return spParam
     End Function
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentCity"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentCity) & "%"
 
         Return spParam
     End Function
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentState"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentState) & "%"
 
         Return spParam
     End Function
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentPostcode"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentPostcode) & "%"
 
         Return spParam
     End Function
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentTel"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentTel) & "%"
 
         Return spParam
     End Function
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentFax"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentFax) & "%"
 
         Return spParam
     End Function
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentEmail"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentEmail) & "%"
 
         Return spParam
     End Function
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentWeb"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentWeb) & "%"
 
         Return spParam
     End Function
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentABN"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentABN) & "%"
 
         Return spParam
     End Function
@@ -541,7 +541,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentContact1"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentContact1) & "%"
 
         Return spParam
     End Function
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsDbAgent
 
         spParam.ParameterName = "@fldAgentContact2"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strfldAgentContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentContact2) & "%"
 
         Return spParam
     End Function
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbAgent
         spParam.SqlDbType = SqlDbType.VarChar
         ' Unlike ParamfldAgentAttacheCode, a Nothing argument is not mapped to DBNull here and
         ' throws instead.
-        spParam.Value = "%" & strfldAgentAttacheCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldAgentAttacheCode) & "%"
 
         Return spParam
     End Function

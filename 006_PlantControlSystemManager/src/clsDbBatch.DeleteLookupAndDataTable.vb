@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbBatch
         ' so "10%" gives "%10[%]%". The wildcards act only in SQL that compares with LIKE. Delete
         ' and the Lookup functions use '=', where the pattern is matched as literal text. A
         ' Nothing argument throws on Replace.
-        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchDescription", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldBatchDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchDescription", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldBatchComment(ByVal strfldBatchComment As System.String) As System.Data.SqlClient.SqlParameter
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbBatch
     Friend Shared Function LikeParamfldBatchComment(ByVal strfldBatchComment As System.String) As System.Data.SqlClient.SqlParameter
         ' The same pattern rules apply as in LikeParamfldBatchDescription, and a Nothing argument
         ' throws.
-        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchComment", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldBatchComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchComment", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchComment) & "%"}
     End Function
 
     Friend Shared Function ParamfldBatchService(ByVal blnfldBatchService As System.Boolean) As System.Data.SqlClient.SqlParameter
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbBatch
     Friend Shared Function LikeParamfldBatchOperator(ByVal strfldBatchOperator As System.String) As System.Data.SqlClient.SqlParameter
         ' The same pattern rules apply here. Unlike ParamfldBatchOperator, Nothing is not mapped
         ' to DBNull here; it throws on Replace.
-        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchOperator", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldBatchOperator.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldBatchOperator", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchOperator) & "%"}
     End Function
 
     Friend Shared Function ParamfldBatchOverheads(ByVal decfldBatchOverheads As System.Nullable(Of System.Decimal)) As System.Data.SqlClient.SqlParameter

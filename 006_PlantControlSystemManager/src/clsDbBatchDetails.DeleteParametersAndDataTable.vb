@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsDbBatchDetails
         Return New SqlParameter With { _
             .ParameterName = "@BatchDetailsStatus", _
             .SqlDbType = SqlDbType.NVarChar, _
-            .Value = "%" & strBatchDetailsStatus.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+            .Value = "%" & EscapeLikeWildcards(strBatchDetailsStatus) & "%" _
         }
     End Function
     

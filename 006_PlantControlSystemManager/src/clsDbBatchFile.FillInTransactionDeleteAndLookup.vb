@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 	Friend Shared Function LikeParamfldBatchFileName(ByVal strfldBatchFileName As String) As System.Data.SqlClient.SqlParameter
 		' Wraps the text in '%' for a contains match and brackets any '%' inside so it matches
 		' literally: "5%" becomes "%5[%]%". A Nothing argument fails on Replace.
-		Return New System.Data.SqlClient.SqlParameter() With {.ParameterName = "@fldBatchFileName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldBatchFileName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New System.Data.SqlClient.SqlParameter() With {.ParameterName = "@fldBatchFileName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchFileName) & "%"}
 	End Function
 
 	Friend Shared Function ParamfldBatchFileActive(ByVal blnfldBatchFileActive As Boolean) As System.Data.SqlClient.SqlParameter
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbBatchFile
 
 	Friend Shared Function LikeParamfldBatchFileDescription(ByVal strfldBatchFileDescription As String) As System.Data.SqlClient.SqlParameter
 		' Same wrapping as LikeParamfldBatchFileName.
-		Return New System.Data.SqlClient.SqlParameter() With {.ParameterName = "@fldBatchFileDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldBatchFileDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New System.Data.SqlClient.SqlParameter() With {.ParameterName = "@fldBatchFileDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchFileDescription) & "%"}
 	End Function
 
 #End Region ' Param...

@@ -221,7 +221,7 @@ Partial Friend NotInheritable Class clsDbBatchLocation
   Friend Shared Function LikeParamfldBatchLocationDescription(ByVal strfldBatchLocationDescription As String) As SqlParameter
     ' Wraps the text for a contains-match and brackets each "%" so it matches a literal percent
     ' sign. For example, "50%" becomes "%50[%]%".
-    Return New SqlParameter() With {.ParameterName = "@fldBatchLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldBatchLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldBatchLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchLocationDescription) & "%"}
   End Function
 
   Friend Shared Function ParamfldBatchLocationActive(ByVal blnfldBatchLocationActive As Boolean) As SqlParameter

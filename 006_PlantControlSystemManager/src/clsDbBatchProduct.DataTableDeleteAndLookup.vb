@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
         ' input is bracketed so it matches literally. For example, "A%1" becomes "%A[%]1%".
         ' Only a statement using LIKE gives this meaning; the Delete and Lookup methods here
         ' compare with "=", so they match the pattern text literally.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldBatchProductQuantity(ByVal decfldBatchProductQuantity As Decimal) As SqlParameter
@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbBatchProduct
     Friend Shared Function LikeParamfldBatchProductBatchNo(ByVal strfldBatchProductBatchNo As String) As SqlParameter
         ' The same wrapping applies as for LikeParamfldProductCode. For example, "B%2" becomes
         ' "%B[%]2%", which is only meaningful with LIKE.
-        Return New SqlParameter With {.ParameterName = "@fldBatchProductBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldBatchProductBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldBatchProductBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldBatchProductBatchNo) & "%"}
     End Function
 
     Friend Shared Function ParamfldBatchProductUsedBy(ByVal dtfldBatchProductUsedBy As Date) As SqlParameter

@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         ' The value is wrapped in % for a contains-match, and each literal %, _ or [ is escaped
         ' as [%], [_] or [[]. For example "10%" becomes "%10[%]%". A Nothing argument throws on
         ' Replace.
-        prmParam.Value = "%" & strfldBatchProductTemplateName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParam.Value = "%" & EscapeLikeWildcards(strfldBatchProductTemplateName) & "%"
 
         Return prmParam
 
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplate
         prmParam = New SqlClient.SqlParameter()
         prmParam.ParameterName = "@fldBatchProductTemplateProductCode"
         prmParam.SqlDbType = SqlDbType.VarChar
-        prmParam.Value = "%" & strfldBatchProductTemplateProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParam.Value = "%" & EscapeLikeWildcards(strfldBatchProductTemplateProductCode) & "%"
 
         Return prmParam
 

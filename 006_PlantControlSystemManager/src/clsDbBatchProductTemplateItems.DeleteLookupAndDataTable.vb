@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbBatchProductTemplateItems
         ' called on it. The parameter shares its name with ParamfldProductCode, so the two cannot
         ' go into one command. The Delete overloads compare with "=", so this value only works in
         ' SQL that uses LIKE.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
 
     ''' <summary>

@@ -655,7 +655,7 @@ Partial Friend NotInheritable Class clsDbBoningEntry
         Return New SqlParameter With { _
                     .ParameterName = "@fldBoningEntryBodyNumber", _
                     .SqlDbType = Data.SqlDbType.VarChar, _
-                    .Value = "%" + strfldBoningEntryBodyNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%" _
+                    .Value = "%" + EscapeLikeWildcards(strfldBoningEntryBodyNumber) + "%" _
                 }
     End Function
 

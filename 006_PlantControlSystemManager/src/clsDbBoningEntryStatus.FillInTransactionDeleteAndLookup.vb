@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbBoningEntryStatus
 		spParam.SqlDbType = SqlDbType.VarChar
 		' A literal %, _ or [ is escaped as [%], [_] or [[] before the value is wrapped in
 		' wildcards, so "50%" becomes "%50[%]%" and matches any description that contains "50%".
-		spParam.Value = "%" & strfldBoningEntryStatusDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		spParam.Value = "%" & EscapeLikeWildcards(strfldBoningEntryStatusDescription) & "%"
 
 		Return spParam
 	End Function

@@ -184,7 +184,7 @@ Partial Friend NotInheritable Class clsDbCalendar
     Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
         ' Escapes "%", "_" and "[" as "[%]", "[_]" and "[[]" so they match literally; "50%"
         ' becomes "%50[%]%". A Nothing strName throws at Replace.
-        Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strName) & "%"}
     End Function
 
     Friend Shared Function ParamIsPublicHoliday(ByVal blnIsPublicHoliday As Boolean) As SqlParameter

@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbConfig
         ' Wraps the text in '%' for a substring match and escapes '%', '_' and '[' as '[%]', '[_]'
         ' and '[[]'. For example, "50%" becomes "%50[%]%". The argument must not be Nothing,
         ' because Replace is called on it.
-        Return New SqlParameter() With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldConfigKey) & "%"}
     End Function
 
     Friend Shared Function ParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbConfig
     Friend Shared Function LikeParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
         ' Uses the same wrapping and escaping as LikeParamfldConfigKey, and likewise needs a
         ' non-Nothing argument.
-        Return New SqlParameter() With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigValue.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldConfigValue) & "%"}
     End Function
 
     Friend Shared Function ParamConfigDescription(ByVal strConfigDescription As String) As SqlParameter
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbConfig
     End Function
 
     Friend Shared Function LikeParamConfigDescription(ByVal strConfigDescription As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@ConfigDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strConfigDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ConfigDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strConfigDescription) & "%"}
     End Function
 
 #End Region

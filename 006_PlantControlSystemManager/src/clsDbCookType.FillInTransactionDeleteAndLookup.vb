@@ -706,7 +706,7 @@ Partial Friend NotInheritable Class clsDbCookType
         ' becomes "%50[%]%", where the brackets make the inner % literal. A Nothing argument
         ' fails on Replace before any parameter is made.
         Return New SqlParameter() With _
-                {.ParameterName = "@fldCookTypeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCookTypeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                {.ParameterName = "@fldCookTypeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCookTypeCode) & "%"}
     End Function
 
     ''' <summary>
@@ -727,7 +727,7 @@ Partial Friend NotInheritable Class clsDbCookType
         ' This follows the same wrapping and %, _ and [ escaping as LikeParamfldCookTypeCode.
         ' A Nothing argument fails on Replace.
         Return New SqlParameter() With _
-                {.ParameterName = "@fldCookTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCookTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                {.ParameterName = "@fldCookTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCookTypeDescription) & "%"}
     End Function
 
     ''' <summary>

@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerCode"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerCode) & "%"
         Return spParameter
     End Function
 
@@ -386,7 +386,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerName"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerName) & "%"
         Return spParameter
     End Function
 
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerAddress"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerAddress) & "%"
         Return spParameter
     End Function
 
@@ -432,7 +432,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerCity"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerCity) & "%"
         Return spParameter
     End Function
 
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerState"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerState) & "%"
         Return spParameter
     End Function
 
@@ -472,7 +472,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerPostcode"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerPostcode) & "%"
         Return spParameter
     End Function
 
@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerTel"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerTel) & "%"
         Return spParameter
     End Function
 
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerFax"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerFax) & "%"
         Return spParameter
     End Function
 
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerEmail"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerEmail) & "%"
         Return spParameter
     End Function
 
@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerWeb"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerWeb) & "%"
         Return spParameter
     End Function
 
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerABN"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerABN) & "%"
         Return spParameter
     End Function
 
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerContact1"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerContact1) & "%"
         Return spParameter
     End Function
 
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsDbCustomer
         Dim spParameter As New SqlParameter
         spParameter.ParameterName = "@fldCustomerContact2"
         spParameter.SqlDbType = SqlDbType.VarChar
-        spParameter.Value = "%" & strfldCustomerContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParameter.Value = "%" & EscapeLikeWildcards(strfldCustomerContact2) & "%"
         Return spParameter
     End Function
 

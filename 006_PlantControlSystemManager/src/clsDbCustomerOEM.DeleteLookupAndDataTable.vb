@@ -344,7 +344,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEM
         ' Wraps the text in % for a contains match. A literal %, _ or [ becomes [%], [_] or [[]
         ' so it matches only itself. For example, "10%" becomes "%10[%]%". The name is the same
         ' as the exact parameter, so FillLikeSort chooses LIKE from the string value alone.
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCustomerOEMDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMActive(ByVal blnfldCustomerOEMActive As Boolean) As SqlParameter

@@ -349,7 +349,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
         ' The value is wrapped in % for a contains match, and %, _ and [ are escaped as [%], [_]
         ' and [[] so they are not wildcards: "10%" becomes "%10[%]%". Nothing is not accepted
         ' and throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMProductPrice(ByVal decfldCustomerOEMProductPrice As Decimal) As SqlParameter
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     End Function
 
     Friend Shared Function LikeParamfldCustomerOEMProductLabel1Name(ByVal strfldCustomerOEMProductLabel1Name As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel1Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMProductLabel1Name.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel1Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCustomerOEMProductLabel1Name) & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMProductLabel2(ByVal blnfldCustomerOEMProductLabel2 As Boolean) As SqlParameter
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     End Function
 
     Friend Shared Function LikeParamfldCustomerOEMProductLabel2Name(ByVal strfldCustomerOEMProductLabel2Name As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel2Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMProductLabel2Name.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel2Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCustomerOEMProductLabel2Name) & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMProductLabel3(ByVal blnfldCustomerOEMProductLabel3 As Boolean) As SqlParameter
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     End Function
 
     Friend Shared Function LikeParamfldCustomerOEMProductLabel3Name(ByVal strfldCustomerOEMProductLabel3Name As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel3Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMProductLabel3Name.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductLabel3Name", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCustomerOEMProductLabel3Name) & "%"}
     End Function
 
     Friend Shared Function ParamfldCustomerOEMProductAltDescription(ByVal strfldCustomerOEMProductAltDescription As String) As SqlParameter
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbCustomerOEMProduct
     End Function
 
     Friend Shared Function LikeParamfldCustomerOEMProductAltDescription(ByVal strfldCustomerOEMProductAltDescription As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductAltDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldCustomerOEMProductAltDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldCustomerOEMProductAltDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldCustomerOEMProductAltDescription) & "%"}
     End Function
 
     Partial Friend Class clsDtCustomerOEMProduct

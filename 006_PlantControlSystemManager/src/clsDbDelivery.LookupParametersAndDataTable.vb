@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 		' Wraps the value for a contains match and escapes a literal '%', '_' or '[' as
 		' '[%]', '[_]' or '[[]' for SQL Server LIKE, so "AB%1" becomes "%AB[%]1%". A Nothing
 		' argument throws from Replace.
-		objParameter.Value = "%" & strfldDeliveryTruckRegNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		objParameter.Value = "%" & EscapeLikeWildcards(strfldDeliveryTruckRegNo) & "%"
 
 		Return objParameter
 	End Function
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbDelivery
 
 		objParameter.ParameterName = "@fldDeliveryNote"
 		objParameter.SqlDbType = SqlDbType.VarChar
-		objParameter.Value = "%" & strfldDeliveryNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		objParameter.Value = "%" & EscapeLikeWildcards(strfldDeliveryNote) & "%"
 
 		Return objParameter
 	End Function

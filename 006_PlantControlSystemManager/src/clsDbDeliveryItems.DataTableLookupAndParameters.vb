@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbDeliveryItems
 		' Wraps the text for a contains match and writes %, _ and [ as [%], [_] and [[] so they
 		' match literally: "L%" becomes "%L[%]%". strfldSide must not be Nothing. The name is
 		' the same as in ParamfldSide, so a query can use @fldSide with either.
-		Return New SqlParameter With {.ParameterName = "@fldSide", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSide.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldSide", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSide) & "%"}
 	End Function
 
 	Friend Shared Function ParamfldDeliveryPrice( _

@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbDiscountReason
         spParam.SqlDbType = SqlDbType.VarChar
         ' Wraps the text for a substring match and escapes literal percent signs, underscores
         ' and brackets; "50%" becomes "%50[%]%". Passing Nothing throws here.
-        spParam.Value = "%" & strfldDiscountResonDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldDiscountResonDescription) & "%"
         Return spParam
     End Function
 

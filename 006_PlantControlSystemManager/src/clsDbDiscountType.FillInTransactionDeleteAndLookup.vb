@@ -813,7 +813,7 @@ Partial Friend NotInheritable Class clsDbDiscountType
 	Friend Shared Function LikeParamfldDiscountTypeDescription(ByVal strfldDiscountTypeDescription As String) As SqlClient.SqlParameter
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldDiscountTypeDescription", _
 		 .SqlDbType = SqlDbType.VarChar, _
-		 .Value = "%" & strfldDiscountTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		 .Value = "%" & EscapeLikeWildcards(strfldDiscountTypeDescription) & "%"}
 	End Function
 
 	Friend Shared Function ParamfldDiscountTypeActive(ByVal blnfldDiscountTypeActive As Boolean) As SqlClient.SqlParameter

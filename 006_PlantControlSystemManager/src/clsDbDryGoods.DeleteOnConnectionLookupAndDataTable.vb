@@ -320,7 +320,7 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 		Return New SqlParameter With _
 		{.ParameterName = "@fldDryGoodCode", _
 		 .SqlDbType = SqlDbType.VarChar, _
-		 .Value = "%" & strfldDryGoodCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		 .Value = "%" & EscapeLikeWildcards(strfldDryGoodCode) & "%"}
 	End Function
 
 	'------------------------------------------------------------------------
@@ -342,7 +342,7 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 		Return New SqlParameter With _
 		{.ParameterName = "@fldDryGoodDescription", _
 		 .SqlDbType = SqlDbType.VarChar, _
-		 .Value = "%" & strfldDryGoodDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		 .Value = "%" & EscapeLikeWildcards(strfldDryGoodDescription) & "%"}
 	End Function
 
 	'------------------------------------------------------------------------
@@ -421,7 +421,7 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 		Return New SqlParameter With _
 		{.ParameterName = "@fldUnitMeasure", _
 		 .SqlDbType = SqlDbType.VarChar, _
-		 .Value = "%" & strfldUnitMeasure.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		 .Value = "%" & EscapeLikeWildcards(strfldUnitMeasure) & "%"}
 	End Function
 
 	'------------------------------------------------------------------------
@@ -443,7 +443,7 @@ LookupDataTableFromTable(ByVal dtTable As clsDtDryGoods, _
 		Return New SqlParameter With _
 		{.ParameterName = "@fldSupplierCode", _
 		 .SqlDbType = SqlDbType.VarChar, _
-		 .Value = "%" & strfldSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		 .Value = "%" & EscapeLikeWildcards(strfldSupplierCode) & "%"}
 	End Function
 
 	'------------------------------------------------------------------------

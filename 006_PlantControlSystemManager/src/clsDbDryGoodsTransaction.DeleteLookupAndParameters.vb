@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         prmParam.SqlDbType = SqlDbType.VarChar
         ' Wraps the value for a contains match: "A%1" becomes "%A[%]1%". Under SQL LIKE the
         ' brackets make the '%' typed by the user literal. A Nothing argument fails at Replace.
-        prmParam.Value = "%" & strfldDryGoodCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParam.Value = "%" & EscapeLikeWildcards(strfldDryGoodCode) & "%"
         Return prmParam
     End Function
 
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class clsDbDryGoodsTransaction
         prmParam.ParameterName = "@fldDryGoodsTransactionOrderNo"
         prmParam.SqlDbType = SqlDbType.VarChar
         ' Same contains pattern as LikeParamfldDryGoodCode: "B%7" becomes "%B[%]7%".
-        prmParam.Value = "%" & strfldDryGoodsTransactionOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParam.Value = "%" & EscapeLikeWildcards(strfldDryGoodsTransactionOrderNo) & "%"
         Return prmParam
     End Function
 

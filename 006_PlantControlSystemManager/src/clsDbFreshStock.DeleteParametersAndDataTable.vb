@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         ' The value is wrapped in '%' to match anywhere in the column. Its own '%', '_' and
         ' '[' characters are bracketed so they match literally: "A%1" becomes "%A[%]1%".
         ' Passing Nothing fails on Replace.
-        paCurrent.Value = "%" & strfldFreshStockBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paCurrent.Value = "%" & EscapeLikeWildcards(strfldFreshStockBarcode) & "%"
         Return paCurrent
     End Function
 
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbFreshStock
         paCurrent.ParameterName = "@fldProductCode"
         paCurrent.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamfldFreshStockBarcode: "X%" becomes "%X[%]%".
-        paCurrent.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paCurrent.Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"
         Return paCurrent
     End Function
 

@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbFreshStockType
 		' is bracketed: "50%" becomes "%50[%]%". The name is the same as the exact-match
 		' parameter's, so only one of the two can be in a command. The Delete overloads here build
 		' '=' terms, so this value suits only SQL that compares with LIKE.
-		spParameter.Value = "%" & strfldFreshStockTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		spParameter.Value = "%" & EscapeLikeWildcards(strfldFreshStockTypeDescription) & "%"
 
 		Return spParameter
 	End Function

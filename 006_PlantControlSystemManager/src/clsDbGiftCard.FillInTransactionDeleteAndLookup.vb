@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsDbGiftCard
         Return New SqlParameter() With { _
             .ParameterName = "@Code", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+            .Value = "%" & EscapeLikeWildcards(strCode) & "%" _
             }
     End Function
 

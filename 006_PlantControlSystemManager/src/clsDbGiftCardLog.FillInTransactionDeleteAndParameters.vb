@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
     ''' Creates a SqlClient.Parameter for the [Operation] column in the [GiftCardLog] table.
     ''' </summary>
     ''' <returns>A default SqlClient.Parameter with its value set to:
-    '''  "%" + strOperation.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%".
+    '''  "%" + EscapeLikeWildcards(strOperation) + "%".
     '''  This forces the value to be escaped.
     '''  This is useful if you want to filter the value on a Like statement.</returns>
     Friend Shared Function LikeParamOperation(ByVal strOperation As String) As System.Data.SqlClient.SqlParameter
@@ -809,7 +809,7 @@ Partial Friend NotInheritable Class clsDbGiftCardLog
         ' value match anywhere in the column. Example: "10%" becomes "%10[%]%", matching any
         ' Operation that contains "10%". Nothing for strOperation throws a NullReferenceException
         ' from Replace.
-        sqlParam.Value = "%" + strOperation.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        sqlParam.Value = "%" + EscapeLikeWildcards(strOperation) + "%"
         Return sqlParam
 
     End Function

@@ -439,7 +439,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 		' The value is shaped for a SQL LIKE, where brackets make a "%" in the input match
 		' literally: 50% becomes %50[%]%. A Nothing argument throws on Replace; the same applies
 		' to the other two Like builders.
-		aspNewParam.Value = "%" & strfldGoodsDespatchedOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		aspNewParam.Value = "%" & EscapeLikeWildcards(strfldGoodsDespatchedOrderNo) & "%"
 		Return aspNewParam
 	End Function
 
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 		Dim aspNewParam As New SqlParameter
 		aspNewParam.ParameterName = "@fldGoodsDespatchedCustomerName"
 		aspNewParam.SqlDbType = SqlDbType.VarChar
-		aspNewParam.Value = "%" & strfldGoodsDespatchedCustomerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		aspNewParam.Value = "%" & EscapeLikeWildcards(strfldGoodsDespatchedCustomerName) & "%"
 		Return aspNewParam
 	End Function
 
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatched
 		Dim aspNewParam As New SqlParameter
 		aspNewParam.ParameterName = "@fldGoodsDespatchedNote"
 		aspNewParam.SqlDbType = SqlDbType.VarChar
-		aspNewParam.Value = "%" & strfldGoodsDespatchedNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		aspNewParam.Value = "%" & EscapeLikeWildcards(strfldGoodsDespatchedNote) & "%"
 		Return aspNewParam
 	End Function
 

@@ -473,7 +473,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
         ' or [[] so it matches itself; for example, "10%" becomes "%10[%]%". A Nothing argument
         ' throws from Replace. This parameter only makes sense in a LIKE query, because the
         ' Delete methods would compare the wrapped text with "=".
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
     ''' -----------------------------------------------------------------------------
     ''' <summary>
@@ -506,7 +506,7 @@ Partial Friend NotInheritable Class clsDbGoodsDespatchedDetails
              ByVal strfldGoodsDespatchedType As String) As SqlParameter
         ' Same wrapping as LikeParamfldProductCode. For example, "A%" becomes "%A[%]%", and a
         ' Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@fldGoodsDespatchedType", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldGoodsDespatchedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldGoodsDespatchedType", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGoodsDespatchedType) & "%"}
     End Function
     ''' -----------------------------------------------------------------------------
     ''' <summary>

@@ -168,7 +168,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
             .ParameterName = "@fldGoodsReceivedNote"
             .SqlDbType = SqlDbType.VarChar
             ' There is no Nothing check here, and the Note column does not allow nulls.
-            .Value = "%" & strfldGoodsReceivedNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedNote) & "%"
         End With ' LikeParamfldGoodsReceivedNote
 	End Function
 
@@ -199,7 +199,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         With LikeParamfldGoodsReceivedSupplierName
             .ParameterName = "@fldGoodsReceivedSupplierName"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strfldGoodsReceivedSupplierName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedSupplierName) & "%"
         End With ' LikeParamfldGoodsReceivedSupplierName
 	End Function
 
@@ -229,7 +229,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceived
         With LikeParamfldGoodsReceivedOrderNo
             .ParameterName = "@fldGoodsReceivedOrderNo"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strfldGoodsReceivedOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedOrderNo) & "%"
         End With ' LikeParamfldGoodsReceivedOrderNo
 	End Function
 

@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
         ' Wraps the value in % for a contains match and escapes %, _ and [ as [%], [_] and
         ' [[] so each matches itself, e.g. "10%" becomes "%10[%]%". A Nothing argument throws
         ' at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
 
     ''' <summary>
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldGoodsReceivedType(ByVal strfldGoodsReceivedType As String) As SqlClient.SqlParameter
         ' Contains match with %, _ and [ escaped as [%], [_] and [[], as for the product code. A
         ' Nothing argument throws at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedType) & "%"}
     End Function
 
     ''' <summary>
@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldGoodsReceivedBatchNo(ByVal strfldGoodsReceivedBatchNo As String) As SqlClient.SqlParameter
         ' Contains match with %, _ and [ escaped as [%], [_] and [[]. A Nothing argument
         ' throws at Replace, so use ParamfldGoodsReceivedBatchNo for DBNull.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedBatchNo) & "%"}
     End Function
 
     ''' <summary>
@@ -694,7 +694,7 @@ Partial Friend NotInheritable Class clsDbGoodsReceivedDetails
     Friend Shared Function LikeParamfldGoodsReceivedItemNote(ByVal strfldGoodsReceivedItemNote As String) As SqlClient.SqlParameter
         ' Contains match with %, _ and [ escaped as [%], [_] and [[]. A Nothing
         ' argument throws at Replace.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGoodsReceivedItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldGoodsReceivedItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGoodsReceivedItemNote) & "%"}
     End Function
 
 #End Region

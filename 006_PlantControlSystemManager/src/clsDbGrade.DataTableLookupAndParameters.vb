@@ -598,7 +598,7 @@ Partial Friend NotInheritable Class clsDbGrade
         ' A literal '%', '_' or '[' is escaped as [%], [_] or [[] and the whole value is
         ' wrapped in wildcards, so "5%" becomes "%5[%]%". Passing Nothing throws, because
         ' Replace is called on it.
-        sqlParam.Value = "%" & strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strfldGradeCode) & "%"
 
         Return sqlParam
 
@@ -626,7 +626,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
         ' Same wrapping as LikeParamfldGradeCode: '%', '_' and '[' in the text are matched
         ' literally, and Nothing is not accepted.
-        sqlParam.Value = "%" & strfldGradeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strfldGradeDescription) & "%"
 
         Return sqlParam
 
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.VarChar
         ' Unlike ParamfldSexCode, Nothing is not mapped to DBNull here, so Replace throws on
         ' it.
-        sqlParam.Value = "%" & strfldSexCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strfldSexCode) & "%"
 
         Return sqlParam
 
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsDbGrade
         sqlParam.SqlDbType = System.Data.SqlDbType.NVarChar
         ' Same wrapping as the other Like parameters, but typed NVarChar to match
         ' ParamfldGRADEBarcode.
-        sqlParam.Value = "%" & strfldGRADEBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strfldGRADEBarcode) & "%"
 
         Return sqlParam
 

@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldGradeFedCode", _
                                                         .SqlDbType = SqlDbType.VarChar, _
-                                                        .Value = "%" & strfldGradeFedCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                                        .Value = "%" & EscapeLikeWildcards(strfldGradeFedCode) & "%"}
 
     End Function
 
@@ -91,7 +91,7 @@ Partial Friend NotInheritable Class clsDbGradeFed
 
         Return New SqlClient.SqlParameter With {.ParameterName = "@fldGradeFedDescription", _
                                                         .SqlDbType = SqlDbType.VarChar, _
-                                                        .Value = "%" & strfldGradeFedDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                                        .Value = "%" & EscapeLikeWildcards(strfldGradeFedDescription) & "%"}
 
     End Function
 

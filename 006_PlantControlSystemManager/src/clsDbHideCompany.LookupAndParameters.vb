@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
   ''' signs included, would be compared as plain text.
   ''' </summary>
   Friend Shared Function LikeParamfldHideCompanyCode(ByVal strfldHideCompanyCode As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyCode) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyName"
@@ -105,7 +105,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyName", .SqlDbType = SqlDbType.VarChar, .Value = strfldHideCompanyName}
   End Function
   Friend Shared Function LikeParamfldHideCompanyName(ByVal strfldHideCompanyName As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyName) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyAddress"
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyAddress(ByVal strfldHideCompanyAddress As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyAddress) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyCity"
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyCity(ByVal strfldHideCompanyCity As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyCity) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyState"
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyState(ByVal strfldHideCompanyState As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyState) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyPostcode"
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyPostcode(ByVal strfldHideCompanyPostcode As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyPostcode) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyTel"
@@ -187,7 +187,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyTel(ByVal strfldHideCompanyTel As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyTel) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyFax"
@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyFax(ByVal strfldHideCompanyFax As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyFax) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyEmail"
@@ -219,7 +219,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyEmail(ByVal strfldHideCompanyEmail As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyEmail) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyWeb"
@@ -235,7 +235,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyWeb(ByVal strfldHideCompanyWeb As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyWeb) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyABN"
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyABN(ByVal strfldHideCompanyABN As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyABN) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyContact1"
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyContact1(ByVal strfldHideCompanyContact1 As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyContact1) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyContact2"
@@ -283,7 +283,7 @@ Partial Friend NotInheritable Class clsDbHideCompany
     Return oParam
   End Function
   Friend Shared Function LikeParamfldHideCompanyContact2(ByVal strfldHideCompanyContact2 As String) As SqlClient.SqlParameter
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldHideCompanyContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldHideCompanyContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldHideCompanyContact2) & "%"}
   End Function
 #End Region
 #Region "Param fldHideCompanyActive"

@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbIdentity
 	''' it.
 	''' </summary>
 	Friend Shared Function LikeParamfldIdentityTable(ByVal strfldIdentityTable As String) As SqlClient.SqlParameter
-		Return New SqlClient.SqlParameter() With {.ParameterName = "@fldIdentityTable", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldIdentityTable.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter() With {.ParameterName = "@fldIdentityTable", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldIdentityTable) & "%"}
 	End Function
 
 	''' <summary>

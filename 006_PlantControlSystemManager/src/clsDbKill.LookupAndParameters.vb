@@ -193,7 +193,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillNLISNo"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillNLISNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillNLISNo) + "%"
 
         Return spParam
     End Function
@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldRFID"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldRFID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldRFID) + "%"
 
         Return spParam
     End Function
@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldGradeCode"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldGradeCode) + "%"
 
         Return spParam
     End Function
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldBruiseRight"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldBruiseRight.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldBruiseRight) + "%"
 
         Return spParam
     End Function
@@ -425,7 +425,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldBruiseLeft"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldBruiseLeft.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldBruiseLeft) + "%"
 
         Return spParam
     End Function
@@ -545,7 +545,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldMSADNABarcode"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldMSADNABarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldMSADNABarcode) + "%"
 
         Return spParam
     End Function
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldMSAMeatColour"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldMSAMeatColour.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldMSAMeatColour) + "%"
 
         Return spParam
     End Function
@@ -727,7 +727,7 @@ Partial Friend NotInheritable Class clsDbKill
         ' characters as the column.
         spParam.SqlDbType = SqlDbType.NVarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillNote) + "%"
 
         Return spParam
     End Function
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldMuscleScore"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldMuscleScore.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldMuscleScore) + "%"
 
         Return spParam
     End Function
@@ -888,7 +888,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldMSABoningGroup"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldMSABoningGroup.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldMSABoningGroup) + "%"
 
         Return spParam
     End Function
@@ -925,7 +925,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldEarTag"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldEarTag.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldEarTag) + "%"
 
         Return spParam
     End Function
@@ -962,7 +962,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillNLISUploadNo"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillNLISUploadNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillNLISUploadNo) + "%"
 
         Return spParam
     End Function
@@ -999,7 +999,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillLeftCondemedReason"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillLeftCondemedReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillLeftCondemedReason) + "%"
 
         Return spParam
     End Function
@@ -1036,7 +1036,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillLeftCondemed"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillLeftCondemed.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillLeftCondemed) + "%"
 
         Return spParam
     End Function
@@ -1073,7 +1073,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillRightCondemedReason"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillRightCondemedReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillRightCondemedReason) + "%"
 
         Return spParam
     End Function
@@ -1110,7 +1110,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillRightCondemed"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillRightCondemed.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillRightCondemed) + "%"
 
         Return spParam
     End Function
@@ -1147,7 +1147,7 @@ Partial Friend NotInheritable Class clsDbKill
         spParam.ParameterName = "@fldKillTailtag"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Escape special characters for the LIKE clause
-        spParam.Value = "%" + strfldKillTailtag.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParam.Value = "%" + EscapeLikeWildcards(strfldKillTailtag) + "%"
 
         Return spParam
     End Function

@@ -94,7 +94,7 @@ Partial Friend NotInheritable Class clsDbKill
         ' the column. Each %, _ or [ typed by the user becomes [%], [_] or [[] and matches only
         ' itself. Example: "50%" is sent as "%50[%]%". A Nothing argument throws here, because
         ' there is no DBNull branch as in ParamfldMSAGrader.
-        Param.Value = "%" & strfldMSAGrader.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldMSAGrader) & "%"
         Return Param
     End Function
     Friend Shared Function ParamfldKillSex(ByVal strfldKillSex As String) As SqlParameter
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbKill
         Param.SqlDbType = SqlDbType.VarChar
         ' This uses the same contains-match escaping as LikeParamfldMSAGrader. Example: "S"
         ' becomes "%S%", so it matches any sex code that contains S. A Nothing argument throws.
-        Param.Value = "%" & strfldKillSex.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldKillSex) & "%"
         Return Param
     End Function
     ''' <summary>
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsDbKill
         Dim Param As New SqlParameter
         Param.ParameterName = "@fldMSAButtShape"
         Param.SqlDbType = SqlDbType.VarChar
-        Param.Value = "%" & strfldMSAButtShape.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldMSAButtShape) & "%"
         Return Param
     End Function
     Friend Shared Function ParamfldMSAWeightClass(ByVal intfldMSAWeightClass As Int32?) As SqlParameter
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbKill
         Dim Param As New SqlParameter
         Param.ParameterName = "@fldMSAFatClass"
         Param.SqlDbType = SqlDbType.VarChar
-        Param.Value = "%" & strfldMSAFatClass.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldMSAFatClass) & "%"
         Return Param
     End Function
     Friend Shared Function ParamfldKillDamageNote(ByVal strfldKillDamageNote As String) As SqlParameter
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsDbKill
         Dim Param As New SqlParameter
         Param.ParameterName = "@fldKillDamageNote"
         Param.SqlDbType = SqlDbType.VarChar
-        Param.Value = "%" & strfldKillDamageNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldKillDamageNote) & "%"
         Return Param
     End Function
 	Friend Shared Function ParamfldKillDestinationID(ByVal lngfldKillDestinationID As Int64?) As SqlParameter
@@ -279,7 +279,7 @@ Partial Friend NotInheritable Class clsDbKill
         Param.SqlDbType = SqlDbType.NVarChar
         ' NVarChar keeps the tag text in Unicode. The %, _ and [ escaping and the Nothing rule are
         ' the same as for the VarChar wildcard builders.
-        Param.Value = "%" & strKillRFIDRight.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strKillRFIDRight) & "%"
         Return Param
     End Function
     Friend Shared Function ParamKillRFIDLeft(ByVal strKillRFIDLeft As String) As SqlParameter
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbKill
         Dim Param As New SqlParameter
         Param.ParameterName = "@KillRFIDLeft"
         Param.SqlDbType = SqlDbType.NVarChar
-        Param.Value = "%" & strKillRFIDLeft.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strKillRFIDLeft) & "%"
         Return Param
     End Function
     ''' <summary>
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsDbKill
         Param.SqlDbType = SqlDbType.NVarChar
         ' The escaping is the same as the other wildcard builders: [, % and _ are bracketed, and a
         ' Nothing argument throws.
-        Param.Value = "%" & strfldKillGroupCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldKillGroupCode) & "%"
         Return Param
     End Function
 

@@ -224,7 +224,7 @@ Partial Friend NotInheritable Class clsDbKillDamage
 		' The value is wrapped in "%" for a contains-match in SQL LIKE, and a literal "%",
 		' "_" or "[" is bracketed; "5%" becomes "%5[%]%". It shares the parameter name of
 		' the exact-match version.
-		Return New SqlClient.SqlParameter With {.ParameterName = "@fldKillDamageDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldKillDamageDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter With {.ParameterName = "@fldKillDamageDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldKillDamageDescription) & "%"}
 	End Function
 
 	Friend Shared Function ParamfldKillDamageActive(ByVal blnfldKillDamageActive As Boolean) As SqlClient.SqlParameter

@@ -448,7 +448,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 		' way. A Nothing argument throws at Replace.
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationCode", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationCode) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationName(ByVal strfldKillDestinationName As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationName", _
@@ -458,7 +458,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationName(ByVal strfldKillDestinationName As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationName", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationName) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationAddress(ByVal strfldKillDestinationAddress As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationAddress", _
@@ -468,7 +468,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationAddress(ByVal strfldKillDestinationAddress As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationAddress", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationAddress) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationCity(ByVal strfldKillDestinationCity As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationCity", _
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationCity(ByVal strfldKillDestinationCity As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationCity", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationCity) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationState(ByVal strfldKillDestinationState As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationState", _
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationState(ByVal strfldKillDestinationState As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationState", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationState) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationPostcode(ByVal strfldKillDestinationPostcode As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationPostcode", _
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationPostcode(ByVal strfldKillDestinationPostcode As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationPostcode", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationPostcode) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationTel(ByVal strfldKillDestinationTel As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationTel", _
@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationTel(ByVal strfldKillDestinationTel As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationTel", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationTel) & "%"}
 	End Function
 	''' <summary>
 	''' Bit parameter; FillLikeSort and the lookups compare it with "=", never LIKE.
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationFax(ByVal strfldKillDestinationFax As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationFax", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationFax) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationEmail(ByVal strfldKillDestinationEmail As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationEmail", _
@@ -536,7 +536,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationEmail(ByVal strfldKillDestinationEmail As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationEmail", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationEmail) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationWeb(ByVal strfldKillDestinationWeb As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationWeb", _
@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationWeb(ByVal strfldKillDestinationWeb As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationWeb", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationWeb) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationABN(ByVal strfldKillDestinationABN As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationABN", _
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationABN(ByVal strfldKillDestinationABN As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationABN", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationABN) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationContact1(ByVal strfldKillDestinationContact1 As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationContact1", _
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationContact1(ByVal strfldKillDestinationContact1 As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationContact1", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationContact1) & "%"}
 	End Function
 	Friend Shared Function ParamfldKillDestinationContact2(ByVal strfldKillDestinationContact2 As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationContact2", _
@@ -576,7 +576,7 @@ Partial Friend NotInheritable Class clsDbKillDestination
 	Friend Shared Function LikeParamfldKillDestinationContact2(ByVal strfldKillDestinationContact2 As String) As SqlParameter
 		Return New SqlParameter() With {.ParameterName = "@fldKillDestinationContact2", _
 																		.SqlDbType = SqlDbType.VarChar, _
-																		.Value = "%" & strfldKillDestinationContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+																		.Value = "%" & EscapeLikeWildcards(strfldKillDestinationContact2) & "%"}
 	End Function
 
 #End Region

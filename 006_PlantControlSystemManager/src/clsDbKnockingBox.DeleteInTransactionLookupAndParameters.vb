@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldKnockingBoxRFID(ByVal strfldKnockingBoxRFID As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldKnockingBoxRFID", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldKnockingBoxRFID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldKnockingBoxRFID) & "%"}
     End Function
 
     ''' <summary>
@@ -313,7 +313,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldKnockingBoxSex(ByVal strfldKnockingBoxSex As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldKnockingBoxSex", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldKnockingBoxSex.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldKnockingBoxSex) & "%"}
     End Function
 
     ''' <summary>
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldKnockingBoxEarTag(ByVal strfldKnockingBoxEarTag As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldKnockingBoxEarTag", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldKnockingBoxEarTag.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldKnockingBoxEarTag) & "%"}
     End Function
 
     Friend Shared Function ParamfldKnockingBoxNotes(ByVal strfldKnockingBoxNotes As String) As SqlParameter
@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldKnockingBoxNotes(ByVal strfldKnockingBoxNotes As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldKnockingBoxNotes", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldKnockingBoxNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldKnockingBoxNotes) & "%"}
     End Function
 
     ''' <summary>
@@ -391,7 +391,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldNLISException(ByVal strfldNLISException As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldNLISException", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldNLISException.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldNLISException) & "%"}
     End Function
 
     Friend Shared Function ParamfldNLISTestingAction(ByVal strfldNLISTestingAction As String) As SqlParameter
@@ -409,7 +409,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldNLISTestingAction(ByVal strfldNLISTestingAction As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldNLISTestingAction", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldNLISTestingAction.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldNLISTestingAction) & "%"}
     End Function
 
     Friend Shared Function ParamfldNLISTestingInstructions(ByVal strfldNLISTestingInstructions As String) As SqlParameter
@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamfldNLISTestingInstructions(ByVal strfldNLISTestingInstructions As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldNLISTestingInstructions", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strfldNLISTestingInstructions.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strfldNLISTestingInstructions) & "%"}
     End Function
 
     ''' <summary>
@@ -479,7 +479,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamRFIDRightHook(ByVal strRFIDRightHook As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@RFIDRightHook", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strRFIDRightHook.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strRFIDRightHook) & "%"}
     End Function
 
     Friend Shared Function ParamRFIDLeftHook(ByVal strRFIDLeftHook As String) As SqlParameter
@@ -497,7 +497,7 @@ Partial Friend NotInheritable Class clsDbKnockingBox
     Friend Shared Function LikeParamRFIDLeftHook(ByVal strRFIDLeftHook As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@RFIDLeftHook", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strRFIDLeftHook.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strRFIDLeftHook) & "%"}
     End Function
 
 #End Region

@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsDbLog
     Friend Shared Function LikeParamfldLogDescription(ByVal strfldLogDescription As String) As SqlParameter
         ' Wraps the text in % for a contains match and escapes [, % and _ as [[], [%] and [_], so "50%" becomes
         ' "%50[%]%". This only acts as a pattern in FillLikeSort. The text must not be Nothing.
-        Return New SqlParameter With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldLogDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strfldLogDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldLogTypeID(ByVal lngfldLogTypeID As Long) As SqlParameter

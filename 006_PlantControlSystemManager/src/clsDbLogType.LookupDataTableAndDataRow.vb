@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbLogType
     Friend Shared Function LikeParamfldLogTypeDescription(ByVal strfldLogTypeDescription As String) As SqlParameter
         ' The % on each side turns the value into a contains-match for LIKE, and a literal %, _
         ' or [ is wrapped as [%], [_] or [[] so it matches itself, e.g. 50% becomes %50[%]%.
-        Return New SqlParameter With {.ParameterName = "@fldLogTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLogTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldLogTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldLogTypeDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldLogTypeActive(ByVal blnfldLogTypeActive As Boolean) As SqlParameter

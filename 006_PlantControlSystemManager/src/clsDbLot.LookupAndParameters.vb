@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldPen.SqlDbType = SqlDbType.VarChar
         ' strfldPen must not be Nothing, because Replace is called on it. There is no DBNull
         ' mapping in the Like functions.
-        LikeParamfldPen.Value = "%" & strfldPen.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldPen.Value = "%" & EscapeLikeWildcards(strfldPen) & "%"
     End Function
 
 
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldGradeFedCode = New SqlClient.SqlParameter()
         LikeParamfldGradeFedCode.ParameterName = "@fldGradeFedCode"
         LikeParamfldGradeFedCode.SqlDbType = SqlDbType.VarChar
-        LikeParamfldGradeFedCode.Value = "%" & strfldGradeFedCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldGradeFedCode.Value = "%" & EscapeLikeWildcards(strfldGradeFedCode) & "%"
     End Function
 
 
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldTailtag = New SqlClient.SqlParameter()
         LikeParamfldTailtag.ParameterName = "@fldTailtag"
         LikeParamfldTailtag.SqlDbType = SqlDbType.VarChar
-        LikeParamfldTailtag.Value = "%" & strfldTailtag.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldTailtag.Value = "%" & EscapeLikeWildcards(strfldTailtag) & "%"
     End Function
 
 
@@ -354,7 +354,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldNote = New SqlClient.SqlParameter()
         LikeParamfldNote.ParameterName = "@fldNote"
         LikeParamfldNote.SqlDbType = SqlDbType.VarChar
-        LikeParamfldNote.Value = "%" & strfldNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldNote.Value = "%" & EscapeLikeWildcards(strfldNote) & "%"
     End Function
 
 
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldMSANo = New SqlClient.SqlParameter()
         LikeParamfldMSANo.ParameterName = "@fldMSANo"
         LikeParamfldMSANo.SqlDbType = SqlDbType.VarChar
-        LikeParamfldMSANo.Value = "%" & strfldMSANo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldMSANo.Value = "%" & EscapeLikeWildcards(strfldMSANo) & "%"
     End Function
 
 
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldMSAHungMethod = New SqlClient.SqlParameter()
         LikeParamfldMSAHungMethod.ParameterName = "@fldMSAHungMethod"
         LikeParamfldMSAHungMethod.SqlDbType = SqlDbType.VarChar
-        LikeParamfldMSAHungMethod.Value = "%" & strfldMSAHungMethod.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldMSAHungMethod.Value = "%" & EscapeLikeWildcards(strfldMSAHungMethod) & "%"
     End Function
 
 
@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldTest = New SqlClient.SqlParameter()
         LikeParamfldTest.ParameterName = "@fldTest"
         LikeParamfldTest.SqlDbType = SqlDbType.VarChar
-        LikeParamfldTest.Value = "%" & strfldTest.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldTest.Value = "%" & EscapeLikeWildcards(strfldTest) & "%"
     End Function
 
 
@@ -590,7 +590,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldComment = New SqlClient.SqlParameter()
         LikeParamfldComment.ParameterName = "@fldComment"
         LikeParamfldComment.SqlDbType = SqlDbType.VarChar
-        LikeParamfldComment.Value = "%" & strfldComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldComment.Value = "%" & EscapeLikeWildcards(strfldComment) & "%"
     End Function
 
 
@@ -686,7 +686,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldLotOrganicRegistrtionNo = New SqlClient.SqlParameter()
         LikeParamfldLotOrganicRegistrtionNo.ParameterName = "@fldLotOrganicRegistrtionNo"
         LikeParamfldLotOrganicRegistrtionNo.SqlDbType = SqlDbType.VarChar
-        LikeParamfldLotOrganicRegistrtionNo.Value = "%" & strfldLotOrganicRegistrtionNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldLotOrganicRegistrtionNo.Value = "%" & EscapeLikeWildcards(strfldLotOrganicRegistrtionNo) & "%"
     End Function
 
 
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldLotOrderNo = New SqlClient.SqlParameter()
         LikeParamfldLotOrderNo.ParameterName = "@fldLotOrderNo"
         LikeParamfldLotOrderNo.SqlDbType = SqlDbType.VarChar
-        LikeParamfldLotOrderNo.Value = "%" & strfldLotOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldLotOrderNo.Value = "%" & EscapeLikeWildcards(strfldLotOrderNo) & "%"
     End Function
 
 
@@ -746,7 +746,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldLotAdjustmentNote = New SqlClient.SqlParameter()
         LikeParamfldLotAdjustmentNote.ParameterName = "@fldLotAdjustmentNote"
         LikeParamfldLotAdjustmentNote.SqlDbType = SqlDbType.VarChar
-        LikeParamfldLotAdjustmentNote.Value = "%" & strfldLotAdjustmentNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldLotAdjustmentNote.Value = "%" & EscapeLikeWildcards(strfldLotAdjustmentNote) & "%"
     End Function
 
 
@@ -794,7 +794,7 @@ Partial Friend NotInheritable Class clsDbLot
         LikeParamfldPricingCode = New SqlClient.SqlParameter()
         LikeParamfldPricingCode.ParameterName = "@fldPricingCode"
         LikeParamfldPricingCode.SqlDbType = SqlDbType.VarChar
-        LikeParamfldPricingCode.Value = "%" & strfldPricingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldPricingCode.Value = "%" & EscapeLikeWildcards(strfldPricingCode) & "%"
     End Function
 
 End Class

@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsDbLot
         ' character rather than a wildcard. For example, "10%" becomes "%10[%]%". _ and [ are
         ' bracketed the same way. An empty string becomes "%%",
         ' which matches every non-NULL value.
-        rparam.Value = "%" + strfldLotFileMSA.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldLotFileMSA) + "%"
         Return rparam
     End Function
 
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotFileNVD"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotFileNVD.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldLotFileNVD) + "%"
         Return rparam
     End Function
 
@@ -63,7 +63,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotFileOrganic"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotFileOrganic.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldLotFileOrganic) + "%"
         Return rparam
     End Function
 
@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotTimeOwned"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotTimeOwned.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldLotTimeOwned) + "%"
         Return rparam
     End Function
 
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldLotBrand"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldLotBrand.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldLotBrand) + "%"
         Return rparam
     End Function
 
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldMSAFeedType"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldMSAFeedType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldMSAFeedType) + "%"
         Return rparam
     End Function
 
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsDbLot
         Dim rparam As SqlClient.SqlParameter = New SqlClient.SqlParameter
         rparam.ParameterName = "@fldMSANVDSNPrefix"
         rparam.SqlDbType = SqlDbType.VarChar
-        rparam.Value = "%" + strfldMSANVDSNPrefix.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        rparam.Value = "%" + EscapeLikeWildcards(strfldMSANVDSNPrefix) + "%"
         Return rparam
     End Function
 

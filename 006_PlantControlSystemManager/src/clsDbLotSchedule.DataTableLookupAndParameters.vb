@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
         ' Wraps the text in % for a contains match under SQL Server LIKE, and turns a literal
         ' %, _ or [ into [%], [_] or [[]; "50%" becomes "%50[%]%". A Nothing argument throws on
         ' Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldLotScheduleNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLotScheduleNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldLotScheduleNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldLotScheduleNote) & "%"}
     End Function
 
     Friend Shared Function ParamfldLotScheduleCount(ByVal intfldLotScheduleCount As Integer) As SqlParameter
@@ -470,7 +470,7 @@ Partial Friend NotInheritable Class clsDbLotSchedule
     Friend Shared Function LikeParamfldGradeFedCode(ByVal strfldGradeFedCode As String) As SqlParameter
         ' Same pattern rule as LikeParamfldLotScheduleNote; "A%" becomes "%A[%]%". A Nothing
         ' argument throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldGradeFedCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeFedCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeFedCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGradeFedCode) & "%"}
     End Function
 
 #End Region

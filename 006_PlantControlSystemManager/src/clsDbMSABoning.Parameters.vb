@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
     ''' NullReferenceException from Replace.
     ''' </summary>
     Friend Shared Function LikeParamfldMSABoningGroupDescription(ByVal strfldMSABoningGroupDescription As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldMSABoningGroupDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + EscapeLikeWildcards(strfldMSABoningGroupDescription) + "%"}
     End Function
     Friend Shared Function ParamfldMSABoningGroupLoinTempMin(ByVal decfldMSABoningGroupLoinTempMin As Decimal) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupLoinTempMin", .SqlDbType = SqlDbType.Money, .Value = decfldMSABoningGroupLoinTempMin}
@@ -62,7 +62,7 @@ Partial Friend NotInheritable Class clsDbMSABoning
     ''' Same wrapping and escaping as the description search, so "A1%" becomes "%A1[%]%".
     ''' </summary>
     Friend Shared Function LikeParamfldMSABoningGroupNo(ByVal strfldMSABoningGroupNo As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldMSABoningGroupNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" + EscapeLikeWildcards(strfldMSABoningGroupNo) + "%"}
     End Function
     Friend Shared Function ParamfldMSABoningGroupBrand(ByVal blnfldMSABoningGroupBrand As Boolean) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldMSABoningGroupBrand", .SqlDbType = SqlDbType.Bit, .Value = blnfldMSABoningGroupBrand}

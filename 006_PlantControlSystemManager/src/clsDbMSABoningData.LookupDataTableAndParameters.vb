@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
         ' Wraps the text in "%" for a contains match, and brackets any "%" in the input so it is
         ' matched literally, e.g. "10%" becomes "%10[%]%". An empty string gives "%%", which
         ' matches any non-null value. The argument must not be Nothing.
-        Return New SqlParameter() With {.ParameterName = "@fldMSAMuscleCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldMSAMuscleCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldMSAMuscleCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldMSAMuscleCode) & "%"}
     End Function
 
     ''' <summary>Create a SqlParameter for Table MSABoningData column fldMSAMuscleHangType.</summary>
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbMSABoningData
     Friend Shared Function LikeParamfldMSAMuscleHangType(ByVal strfldMSAMuscleHangType As String) As SqlParameter
         ' Same contains pattern as for the muscle code, e.g. "A%" becomes "%A[%]%". The argument
         ' must not be Nothing.
-        Return New SqlParameter() With {.ParameterName = "@fldMSAMuscleHangType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldMSAMuscleHangType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldMSAMuscleHangType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldMSAMuscleHangType) & "%"}
     End Function
 
     ''' <summary>Create a SqlParameter for Table MSABoningData column fldMSABoningDataMuscleGRL.</summary>

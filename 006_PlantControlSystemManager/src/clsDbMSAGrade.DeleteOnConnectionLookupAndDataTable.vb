@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbMSAGrade
         Return New SqlParameter With { _
             .ParameterName = "@fldMSAGradeDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strfldMSAGradeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strfldMSAGradeDescription) & "%"}
     End Function
 
 #End Region

@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
 		' A literal '%' is escaped as '[%]', so 'A%1' becomes '%A[%]1%'. '_' and '[' are
 		' bracketed the same way. Nothing throws here because Replace is called on
 		' it.
-		aspParam.Value = "%" & strBoningGroup.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		aspParam.Value = "%" & EscapeLikeWildcards(strBoningGroup) & "%"
 		Return aspParam
 	End Function
 

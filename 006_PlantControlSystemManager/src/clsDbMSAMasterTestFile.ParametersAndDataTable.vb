@@ -22,7 +22,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' raises NullReferenceException and callers must pass a string. An empty string gives
         ' "%%", which matches every non-null value.
         Return New SqlClient.SqlParameter("@RMP131SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strRMP131SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strRMP131SC) & "%"
         }
 
     End Function
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' pattern, brackets included, is compared as plain text. A Nothing argument raises
         ' NullReferenceException here, while ParamRMP087SC maps it to SQL NULL.
         Return New SqlClient.SqlParameter("@RMP087SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strRMP087SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strRMP087SC) & "%"
         }
 
     End Function
@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @CHK068SC, e.g. "10%" becomes "%10[%]%", so the typed percent sign
         ' must appear in the stored text. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@CHK068SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strCHK068SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCHK068SC) & "%"
         }
 
     End Function
@@ -172,7 +172,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' "b" also matches depends on the collation of the compared column. The argument must not
         ' be Nothing.
         Return New SqlClient.SqlParameter("@CHK074SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strCHK074SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCHK074SC) & "%"
         }
 
     End Function
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @CHK081SC. "%" alone becomes "%[%]%", which matches only values that
         ' contain a percent sign, not every row. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@CHK081SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strCHK081SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCHK081SC) & "%"
         }
 
     End Function
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @TFL052SC, e.g. "2" becomes "%2%" and matches "12" and "21". The
         ' argument must not be Nothing, and "" matches every non-null value.
         Return New SqlClient.SqlParameter("@TFL052SC", SqlDbType.NVarChar) With {
-            .Value = "%" & strTFL052SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strTFL052SC) & "%"
         }
 
     End Function
@@ -313,7 +313,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @NLIS. A partial entry such as "123" becomes "%123%" and matches any
         ' value holding those characters anywhere. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@NLIS", SqlDbType.NVarChar) With {
-            .Value = "%" & strNLIS.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strNLIS) & "%"
         }
 
     End Function
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @Yield. If the column holds numbers, LIKE compares their text form, so
         ' "5" becomes "%5%" and also matches 15 and 52.5. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@Yield", SqlDbType.NVarChar) With {
-            .Value = "%" & strYield.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strYield) & "%"
         }
 
     End Function
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @GradeMethod, e.g. "M" becomes "%M%". The argument must not be
         ' Nothing.
         Return New SqlClient.SqlParameter("@GradeMethod", SqlDbType.NVarChar) With {
-            .Value = "%" & strGradeMethod.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strGradeMethod) & "%"
         }
 
     End Function
@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @HumpHot. "1" becomes "%1%", which matches any value whose text
         ' contains a 1, such as 10 or 21. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@HumpHot", SqlDbType.NVarChar) With {
-            .Value = "%" & strHumpHot.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strHumpHot) & "%"
         }
 
     End Function
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @OSSHot, e.g. "2" becomes "%2%" and matches 120 and 250 in their text
         ' form. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@OSSHot", SqlDbType.NVarChar) With {
-            .Value = "%" & strOSSHot.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOSSHot) & "%"
         }
 
     End Function
@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @RFTHot, e.g. "0" becomes "%0%". A single digit can therefore match
         ' many values. The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@RFTHot", SqlDbType.NVarChar) With {
-            .Value = "%" & strRFTHot.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strRFTHot) & "%"
         }
 
     End Function
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     Friend Shared Function LikeParamOUT005GRL(ByVal strOUT005GRL As String) As SqlClient.SqlParameter
         ' Contains match on @OUT005GRL, e.g. "A" becomes "%A%". The argument must not be Nothing.
         Return New SqlClient.SqlParameter("@OUT005GRL", SqlDbType.NVarChar) With {
-            .Value = "%" & strOUT005GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOUT005GRL) & "%"
         }
 
     End Function
@@ -617,7 +617,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Contains match on @RMP005RST, e.g. "3%" becomes "%3[%]%". The argument must not be
         ' Nothing.
         Return New SqlClient.SqlParameter("@RMP005RST", SqlDbType.NVarChar) With {
-            .Value = "%" & strRMP005RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strRMP005RST) & "%"
         }
 
     End Function

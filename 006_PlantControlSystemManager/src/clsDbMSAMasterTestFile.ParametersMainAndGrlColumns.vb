@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' sign, and the outer % signs make this a contains-match. For example, "10%" becomes
         ' "%10[%]%". The input must not be Nothing, because Replace is called on it directly. An
         ' empty string gives "%%", which matches every non-NULL value.
-        LikeParamGrader.Value = "%" & strGrader.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamGrader.Value = "%" & EscapeLikeWildcards(strGrader) & "%"
     End Function
     ''' <summary>
     ''' Nothing maps to SQL NULL. Any value, including 0, is sent as-is, so 0 and no value stay
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         LikeParamHang = New SqlParameter("@Hang", SqlDbType.NVarChar)
         ' The same escaping and wrapping rules as LikeParamGrader apply. Nothing here throws
         ' NullReferenceException.
-        LikeParamHang.Value = "%" & strHang.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamHang.Value = "%" & EscapeLikeWildcards(strHang) & "%"
     End Function
     Friend Shared Function ParamHGP(ByVal strHGP As String) As SqlParameter
         ParamHGP = New SqlParameter("@HGP", SqlDbType.NVarChar)
@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamHGP(ByVal strHGP As String) As SqlParameter
         LikeParamHGP = New SqlParameter("@HGP", SqlDbType.NVarChar)
-        LikeParamHGP.Value = "%" & strHGP.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamHGP.Value = "%" & EscapeLikeWildcards(strHGP) & "%"
     End Function
     Friend Shared Function ParamSex(ByVal strSex As String) As SqlParameter
         ParamSex = New SqlParameter("@Sex", SqlDbType.NVarChar)
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamSex(ByVal strSex As String) As SqlParameter
         LikeParamSex = New SqlParameter("@Sex", SqlDbType.NVarChar)
-        LikeParamSex.Value = "%" & strSex.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSex.Value = "%" & EscapeLikeWildcards(strSex) & "%"
     End Function
     Friend Shared Function ParamDent(ByVal dblDent As Nullable(Of Double)) As SqlParameter
         ParamDent = New SqlParameter("@Dent", SqlDbType.Float)
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' </summary>
     Friend Shared Function LikeParamDest(ByVal strDest As String) As SqlParameter
         LikeParamDest = New SqlParameter("@Dest", SqlDbType.NVarChar)
-        LikeParamDest.Value = "%" & strDest.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamDest.Value = "%" & EscapeLikeWildcards(strDest) & "%"
     End Function
     ''' <summary>
     ''' The version number travels as a float like the other numeric fields. Nothing passed here
@@ -204,7 +204,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamTBC(ByVal strTBC As String) As SqlParameter
         LikeParamTBC = New SqlParameter("@TBC", SqlDbType.NVarChar)
-        LikeParamTBC.Value = "%" & strTBC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamTBC.Value = "%" & EscapeLikeWildcards(strTBC) & "%"
     End Function
     Friend Shared Function ParamHumpCold(ByVal dblHumpCold As Nullable(Of Double)) As SqlParameter
         ParamHumpCold = New SqlParameter("@HumpCold", SqlDbType.Float)
@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamMC(ByVal strMC As String) As SqlParameter
         LikeParamMC = New SqlParameter("@MC", SqlDbType.NVarChar)
-        LikeParamMC.Value = "%" & strMC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamMC.Value = "%" & EscapeLikeWildcards(strMC) & "%"
     End Function
     Friend Shared Function ParamFC(ByVal dblFC As Nullable(Of Double)) As SqlParameter
         ParamFC = New SqlParameter("@FC", SqlDbType.Float)
@@ -304,7 +304,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamMFV(ByVal strMFV As String) As SqlParameter
         LikeParamMFV = New SqlParameter("@MFV", SqlDbType.NVarChar)
-        LikeParamMFV.Value = "%" & strMFV.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamMFV.Value = "%" & EscapeLikeWildcards(strMFV) & "%"
     End Function
     Friend Shared Function ParamRinse(ByVal strRinse As String) As SqlParameter
         ParamRinse = New SqlParameter("@Rinse", SqlDbType.NVarChar)
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamRinse(ByVal strRinse As String) As SqlParameter
         LikeParamRinse = New SqlParameter("@Rinse", SqlDbType.NVarChar)
-        LikeParamRinse.Value = "%" & strRinse.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamRinse.Value = "%" & EscapeLikeWildcards(strRinse) & "%"
     End Function
     Friend Shared Function ParamSaleYard(ByVal strSaleYard As String) As SqlParameter
         ParamSaleYard = New SqlParameter("@SaleYard", SqlDbType.NVarChar)
@@ -328,7 +328,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamSaleYard(ByVal strSaleYard As String) As SqlParameter
         LikeParamSaleYard = New SqlParameter("@SaleYard", SqlDbType.NVarChar)
-        LikeParamSaleYard.Value = "%" & strSaleYard.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSaleYard.Value = "%" & EscapeLikeWildcards(strSaleYard) & "%"
     End Function
     Friend Shared Function ParamRIB(ByVal dblRIB As Nullable(Of Double)) As SqlParameter
         ParamRIB = New SqlParameter("@RIB", SqlDbType.Float)
@@ -369,7 +369,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' </summary>
     Friend Shared Function LikeParamSPN081GRL(ByVal strSPN081GRL As String) As SqlParameter
         LikeParamSPN081GRL = New SqlParameter("@SPN081GRL", SqlDbType.NVarChar)
-        LikeParamSPN081GRL.Value = "%" & strSPN081GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSPN081GRL.Value = "%" & EscapeLikeWildcards(strSPN081GRL) & "%"
     End Function
     Friend Shared Function ParamTDR062GRL(ByVal strTDR062GRL As String) As SqlParameter
         ParamTDR062GRL = New SqlParameter("@TDR062GRL", SqlDbType.NVarChar)
@@ -381,7 +381,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamTDR062GRL(ByVal strTDR062GRL As String) As SqlParameter
         LikeParamTDR062GRL = New SqlParameter("@TDR062GRL", SqlDbType.NVarChar)
-        LikeParamTDR062GRL.Value = "%" & strTDR062GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamTDR062GRL.Value = "%" & EscapeLikeWildcards(strTDR062GRL) & "%"
     End Function
     Friend Shared Function ParamCUB045GRL(ByVal strCUB045GRL As String) As SqlParameter
         ParamCUB045GRL = New SqlParameter("@CUB045GRL", SqlDbType.NVarChar)
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamCUB045GRL(ByVal strCUB045GRL As String) As SqlParameter
         LikeParamCUB045GRL = New SqlParameter("@CUB045GRL", SqlDbType.NVarChar)
-        LikeParamCUB045GRL.Value = "%" & strCUB045GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamCUB045GRL.Value = "%" & EscapeLikeWildcards(strCUB045GRL) & "%"
     End Function
     Friend Shared Function ParamSTA045GRL(ByVal strSTA045GRL As String) As SqlParameter
         ParamSTA045GRL = New SqlParameter("@STA045GRL", SqlDbType.NVarChar)
@@ -405,7 +405,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamSTA045GRL(ByVal strSTA045GRL As String) As SqlParameter
         LikeParamSTA045GRL = New SqlParameter("@STA045GRL", SqlDbType.NVarChar)
-        LikeParamSTA045GRL.Value = "%" & strSTA045GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSTA045GRL.Value = "%" & EscapeLikeWildcards(strSTA045GRL) & "%"
     End Function
     Friend Shared Function ParamSTP045GRL(ByVal strSTP045GRL As String) As SqlParameter
         ParamSTP045GRL = New SqlParameter("@STP045GRL", SqlDbType.NVarChar)
@@ -417,7 +417,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamSTP045GRL(ByVal strSTP045GRL As String) As SqlParameter
         LikeParamSTP045GRL = New SqlParameter("@STP045GRL", SqlDbType.NVarChar)
-        LikeParamSTP045GRL.Value = "%" & strSTP045GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSTP045GRL.Value = "%" & EscapeLikeWildcards(strSTP045GRL) & "%"
     End Function
     Friend Shared Function ParamOYS036GRL(ByVal strOYS036GRL As String) As SqlParameter
         ParamOYS036GRL = New SqlParameter("@OYS036GRL", SqlDbType.NVarChar)
@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamOYS036GRL(ByVal strOYS036GRL As String) As SqlParameter
         LikeParamOYS036GRL = New SqlParameter("@OYS036GRL", SqlDbType.NVarChar)
-        LikeParamOYS036GRL.Value = "%" & strOYS036GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamOYS036GRL.Value = "%" & EscapeLikeWildcards(strOYS036GRL) & "%"
     End Function
     Friend Shared Function ParamBLD096GRL(ByVal strBLD096GRL As String) As SqlParameter
         ParamBLD096GRL = New SqlParameter("@BLD096GRL", SqlDbType.NVarChar)
@@ -441,7 +441,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamBLD096GRL(ByVal strBLD096GRL As String) As SqlParameter
         LikeParamBLD096GRL = New SqlParameter("@BLD096GRL", SqlDbType.NVarChar)
-        LikeParamBLD096GRL.Value = "%" & strBLD096GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamBLD096GRL.Value = "%" & EscapeLikeWildcards(strBLD096GRL) & "%"
     End Function
     Friend Shared Function ParamRMP131GRL(ByVal strRMP131GRL As String) As SqlParameter
         ParamRMP131GRL = New SqlParameter("@RMP131GRL", SqlDbType.NVarChar)
@@ -453,7 +453,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamRMP131GRL(ByVal strRMP131GRL As String) As SqlParameter
         LikeParamRMP131GRL = New SqlParameter("@RMP131GRL", SqlDbType.NVarChar)
-        LikeParamRMP131GRL.Value = "%" & strRMP131GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamRMP131GRL.Value = "%" & EscapeLikeWildcards(strRMP131GRL) & "%"
     End Function
     Friend Shared Function ParamRMP231GRL(ByVal strRMP231GRL As String) As SqlParameter
         ParamRMP231GRL = New SqlParameter("@RMP231GRL", SqlDbType.NVarChar)
@@ -465,7 +465,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamRMP231GRL(ByVal strRMP231GRL As String) As SqlParameter
         LikeParamRMP231GRL = New SqlParameter("@RMP231GRL", SqlDbType.NVarChar)
-        LikeParamRMP231GRL.Value = "%" & strRMP231GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamRMP231GRL.Value = "%" & EscapeLikeWildcards(strRMP231GRL) & "%"
     End Function
     Friend Shared Function ParamKNU066GRL(ByVal strKNU066GRL As String) As SqlParameter
         ParamKNU066GRL = New SqlParameter("@KNU066GRL", SqlDbType.NVarChar)
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamKNU066GRL(ByVal strKNU066GRL As String) As SqlParameter
         LikeParamKNU066GRL = New SqlParameter("@KNU066GRL", SqlDbType.NVarChar)
-        LikeParamKNU066GRL.Value = "%" & strKNU066GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamKNU066GRL.Value = "%" & EscapeLikeWildcards(strKNU066GRL) & "%"
     End Function
     Friend Shared Function ParamKNU099GRL(ByVal strKNU099GRL As String) As SqlParameter
         ParamKNU099GRL = New SqlParameter("@KNU099GRL", SqlDbType.NVarChar)
@@ -489,7 +489,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamKNU099GRL(ByVal strKNU099GRL As String) As SqlParameter
         LikeParamKNU099GRL = New SqlParameter("@KNU099GRL", SqlDbType.NVarChar)
-        LikeParamKNU099GRL.Value = "%" & strKNU099GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamKNU099GRL.Value = "%" & EscapeLikeWildcards(strKNU099GRL) & "%"
     End Function
     Friend Shared Function ParamEYE075GRL(ByVal strEYE075GRL As String) As SqlParameter
         ParamEYE075GRL = New SqlParameter("@EYE075GRL", SqlDbType.NVarChar)
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamEYE075GRL(ByVal strEYE075GRL As String) As SqlParameter
         LikeParamEYE075GRL = New SqlParameter("@EYE075GRL", SqlDbType.NVarChar)
-        LikeParamEYE075GRL.Value = "%" & strEYE075GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamEYE075GRL.Value = "%" & EscapeLikeWildcards(strEYE075GRL) & "%"
     End Function
 
     ''' <summary>
@@ -518,7 +518,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamTOP001GRL(ByVal strTOP001GRL As String) As SqlParameter
         LikeParamTOP001GRL = New SqlParameter("@TOP001GRL", SqlDbType.NVarChar)
-        LikeParamTOP001GRL.Value = "%" & strTOP001GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamTOP001GRL.Value = "%" & EscapeLikeWildcards(strTOP001GRL) & "%"
     End Function
     Friend Shared Function ParamTOP033GRL(ByVal strTOP033GRL As String) As SqlParameter
         ParamTOP033GRL = New SqlParameter("@TOP033GRL", SqlDbType.NVarChar)
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamTOP033GRL(ByVal strTOP033GRL As String) As SqlParameter
         LikeParamTOP033GRL = New SqlParameter("@TOP033GRL", SqlDbType.NVarChar)
-        LikeParamTOP033GRL.Value = "%" & strTOP033GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamTOP033GRL.Value = "%" & EscapeLikeWildcards(strTOP033GRL) & "%"
     End Function
     Friend Shared Function ParamTOP073GRL(ByVal strTOP073GRL As String) As SqlParameter
         ParamTOP073GRL = New SqlParameter("@TOP073GRL", SqlDbType.NVarChar)
@@ -542,7 +542,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
     Friend Shared Function LikeParamTOP073GRL(ByVal strTOP073GRL As String) As SqlParameter
         LikeParamTOP073GRL = New SqlParameter("@TOP073GRL", SqlDbType.NVarChar)
-        LikeParamTOP073GRL.Value = "%" & strTOP073GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamTOP073GRL.Value = "%" & EscapeLikeWildcards(strTOP073GRL) & "%"
     End Function
     ''' <summary>
     ''' This field uses the same NULL and LIKE rules as the grading fields above.
@@ -560,7 +560,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' </summary>
     Friend Shared Function LikeParamSPN081RST(ByVal strSPN081RST As String) As SqlParameter
         LikeParamSPN081RST = New SqlParameter("@SPN081RST", SqlDbType.NVarChar)
-        LikeParamSPN081RST.Value = "%" & strSPN081RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamSPN081RST.Value = "%" & EscapeLikeWildcards(strSPN081RST) & "%"
     End Function
 
 #End Region

@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' example, "5%" becomes "%5[%]%" and finds only values that contain "5%". Underscore
         ' and an opening square bracket in the argument are bracketed the same way. The pattern is two characters longer than the argument, plus two
         ' more for each of these characters: the 2-character "5%" becomes 6 characters.
-        Return New SqlParameter() With {.ParameterName = "@TDR062RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TDR062RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strTDR062RST) + "%"}
     End Function
 
     Friend Shared Function ParamCUB045RST(ByVal strCUB045RST As String) As SqlParameter
@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCUB045RST(ByVal strCUB045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CUB045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CUB045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strCUB045RST) + "%"}
     End Function
 
     Friend Shared Function ParamSTA045RST(ByVal strSTA045RST As String) As SqlParameter
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTA045RST(ByVal strSTA045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STA045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STA045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strSTA045RST) + "%"}
     End Function
 
     Friend Shared Function ParamSTP045RST(ByVal strSTP045RST As String) As SqlParameter
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTP045RST(ByVal strSTP045RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STP045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STP045RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strSTP045RST) + "%"}
     End Function
 
     Friend Shared Function ParamOYS036RST(ByVal strOYS036RST As String) As SqlParameter
@@ -95,7 +95,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOYS036RST(ByVal strOYS036RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OYS036RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OYS036RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strOYS036RST) + "%"}
     End Function
 
     Friend Shared Function ParamBLD096RST(ByVal strBLD096RST As String) As SqlParameter
@@ -112,7 +112,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD096RST(ByVal strBLD096RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD096RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD096RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strBLD096RST) + "%"}
     End Function
 
     Friend Shared Function ParamCTR085RST(ByVal strCTR085RST As String) As SqlParameter
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCTR085RST(ByVal strCTR085RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CTR085RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CTR085RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strCTR085RST) + "%"}
     End Function
 
     Friend Shared Function ParamRMP131RST(ByVal strRMP131RST As String) As SqlParameter
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP131RST(ByVal strRMP131RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP131RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP131RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP131RST) + "%"}
     End Function
 
     Friend Shared Function ParamRMP231RST(ByVal strRMP231RST As String) As SqlParameter
@@ -163,7 +163,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP231RST(ByVal strRMP231RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP231RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP231RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP231RST) + "%"}
     End Function
 
     Friend Shared Function ParamKNU066RST(ByVal strKNU066RST As String) As SqlParameter
@@ -180,7 +180,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU066RST(ByVal strKNU066RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU066RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU066RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU066RST) + "%"}
     End Function
 
     Friend Shared Function ParamKNU099RST(ByVal strKNU099RST As String) As SqlParameter
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU099RST(ByVal strKNU099RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU099RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU099RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU099RST) + "%"}
     End Function
 
     Friend Shared Function ParamOUT005RST(ByVal strOUT005RST As String) As SqlParameter
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005RST(ByVal strOUT005RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT005RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT005RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strOUT005RST) + "%"}
     End Function
 
     Friend Shared Function ParamEYE075RST(ByVal strEYE075RST As String) As SqlParameter
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075RST(ByVal strEYE075RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@EYE075RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@EYE075RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strEYE075RST) + "%"}
     End Function
 
     Friend Shared Function ParamTOP073RST(ByVal strTOP073RST As String) As SqlParameter
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP073RST(ByVal strTOP073RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TOP073RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP073RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TOP073RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strTOP073RST) + "%"}
     End Function
 
     Friend Shared Function ParamCHK078RST(ByVal strCHK078RST As String) As SqlParameter
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK078RST(ByVal strCHK078RST As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CHK078RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCHK078RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CHK078RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strCHK078RST) + "%"}
     End Function
 
     Friend Shared Function ParamSPN081SFR(ByVal strSPN081SFR As String) As SqlParameter
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSPN081SFR(ByVal strSPN081SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@SPN081SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSPN081SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@SPN081SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strSPN081SFR) + "%"}
     End Function
 
     Friend Shared Function ParamTDR034SFR(ByVal strTDR034SFR As String) As SqlParameter
@@ -299,7 +299,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR034SFR(ByVal strTDR034SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TDR034SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR034SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TDR034SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strTDR034SFR) + "%"}
     End Function
 
     Friend Shared Function ParamTDR062SFR(ByVal strTDR062SFR As String) As SqlParameter
@@ -316,7 +316,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR062SFR(ByVal strTDR062SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TDR062SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTDR062SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TDR062SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strTDR062SFR) + "%"}
     End Function
 
     Friend Shared Function ParamCUB045SFR(ByVal strCUB045SFR As String) As SqlParameter
@@ -333,7 +333,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCUB045SFR(ByVal strCUB045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CUB045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCUB045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CUB045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strCUB045SFR) + "%"}
     End Function
 
     Friend Shared Function ParamSTA045SFR(ByVal strSTA045SFR As String) As SqlParameter
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTA045SFR(ByVal strSTA045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STA045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTA045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STA045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strSTA045SFR) + "%"}
     End Function
 
     Friend Shared Function ParamSTP045SFR(ByVal strSTP045SFR As String) As SqlParameter
@@ -367,7 +367,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamSTP045SFR(ByVal strSTP045SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@STP045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strSTP045SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@STP045SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strSTP045SFR) + "%"}
     End Function
 
     Friend Shared Function ParamOYS036SFR(ByVal strOYS036SFR As String) As SqlParameter
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOYS036SFR(ByVal strOYS036SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OYS036SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOYS036SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OYS036SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strOYS036SFR) + "%"}
     End Function
 
     Friend Shared Function ParamBLD095SFR(ByVal strBLD095SFR As String) As SqlParameter
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD095SFR(ByVal strBLD095SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD095SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD095SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD095SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strBLD095SFR) + "%"}
     End Function
 
     Friend Shared Function ParamBLD096SFR(ByVal strBLD096SFR As String) As SqlParameter
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD096SFR(ByVal strBLD096SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BLD096SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strBLD096SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@BLD096SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strBLD096SFR) + "%"}
     End Function
 
     Friend Shared Function ParamCTR085SFR(ByVal strCTR085SFR As String) As SqlParameter
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCTR085SFR(ByVal strCTR085SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@CTR085SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strCTR085SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@CTR085SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strCTR085SFR) + "%"}
     End Function
 
     Friend Shared Function ParamRMP131SFR(ByVal strRMP131SFR As String) As SqlParameter
@@ -452,7 +452,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP131SFR(ByVal strRMP131SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP131SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP131SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP131SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP131SFR) + "%"}
     End Function
 
     Friend Shared Function ParamRMP231SFR(ByVal strRMP231SFR As String) As SqlParameter
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP231SFR(ByVal strRMP231SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP231SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP231SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP231SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP231SFR) + "%"}
     End Function
 
     Friend Shared Function ParamRMP005SFR(ByVal strRMP005SFR As String) As SqlParameter
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP005SFR(ByVal strRMP005SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP005SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP005SFR) + "%"}
     End Function
 
     Friend Shared Function ParamRMP032SFR(ByVal strRMP032SFR As String) As SqlParameter
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP032SFR(ByVal strRMP032SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP032SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP032SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP032SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP032SFR) + "%"}
     End Function
 
     Friend Shared Function ParamRMP087SFR(ByVal strRMP087SFR As String) As SqlParameter
@@ -520,7 +520,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP087SFR(ByVal strRMP087SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@RMP087SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strRMP087SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@RMP087SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strRMP087SFR) + "%"}
     End Function
 
     Friend Shared Function ParamKNU066SFR(ByVal strKNU066SFR As String) As SqlParameter
@@ -537,7 +537,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU066SFR(ByVal strKNU066SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU066SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU066SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU066SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU066SFR) + "%"}
     End Function
 
     Friend Shared Function ParamKNU098SFR(ByVal strKNU098SFR As String) As SqlParameter
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU098SFR(ByVal strKNU098SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU098SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU098SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU098SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU098SFR) + "%"}
     End Function
 
     Friend Shared Function ParamKNU099SFR(ByVal strKNU099SFR As String) As SqlParameter
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU099SFR(ByVal strKNU099SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU099SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU099SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU099SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU099SFR) + "%"}
     End Function
 
     Friend Shared Function ParamKNU100SFR(ByVal strKNU100SFR As String) As SqlParameter
@@ -588,7 +588,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU100SFR(ByVal strKNU100SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@KNU100SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strKNU100SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@KNU100SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strKNU100SFR) + "%"}
     End Function
 
     Friend Shared Function ParamOUT005SFR(ByVal strOUT005SFR As String) As SqlParameter
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005SFR(ByVal strOUT005SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT005SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT005SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strOUT005SFR) + "%"}
     End Function
 
     Friend Shared Function ParamOUT029SFR(ByVal strOUT029SFR As String) As SqlParameter
@@ -622,7 +622,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT029SFR(ByVal strOUT029SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@OUT029SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strOUT029SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@OUT029SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strOUT029SFR) + "%"}
     End Function
 
     Friend Shared Function ParamEYE075SFR(ByVal strEYE075SFR As String) As SqlParameter
@@ -639,7 +639,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075SFR(ByVal strEYE075SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@EYE075SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strEYE075SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@EYE075SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strEYE075SFR) + "%"}
     End Function
 
     Friend Shared Function ParamTOP001SFR(ByVal strTOP001SFR As String) As SqlParameter
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP001SFR(ByVal strTOP001SFR As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@TOP001SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strTOP001SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@TOP001SFR", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strTOP001SFR) + "%"}
     End Function
 
 End Class

@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' The brackets make a literal % match in a T-SQL LIKE pattern, and the outer % signs allow
         ' any text on either side. Example: "12%" becomes "%12[%]%", which matches "A12%B" but not
         ' "A125B".
-        paramTOP033SFR.Value = "%" & strTOP033SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTOP033SFR.Value = "%" & EscapeLikeWildcards(strTOP033SFR) & "%"
 
         Return paramTOP033SFR
     End Function
@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' Replace runs on the bare argument before the outer % signs are added. Run on the wrapped
         ' text, it would bracket them too: "12" would become "[%]12[%]" and match only the literal
         ' text "%12%".
-        paramTOP073SFR.Value = "%" & strTOP073SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTOP073SFR.Value = "%" & EscapeLikeWildcards(strTOP073SFR) & "%"
 
         Return paramTOP073SFR
     End Function
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         paramCHK068SFR.SqlDbType = SqlDbType.NVarChar
         ' An empty argument gives "%%", which matches every non-NULL value, so an empty search
         ' string filters out only rows whose column is NULL.
-        paramCHK068SFR.Value = "%" & strCHK068SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK068SFR.Value = "%" & EscapeLikeWildcards(strCHK068SFR) & "%"
 
         Return paramCHK068SFR
     End Function
@@ -104,7 +104,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK074SFR As New SqlParameter
         paramCHK074SFR.ParameterName = "@CHK074SFR"
         paramCHK074SFR.SqlDbType = SqlDbType.NVarChar
-        paramCHK074SFR.Value = "%" & strCHK074SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK074SFR.Value = "%" & EscapeLikeWildcards(strCHK074SFR) & "%"
 
         Return paramCHK074SFR
     End Function
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK078SFR As New SqlParameter
         paramCHK078SFR.ParameterName = "@CHK078SFR"
         paramCHK078SFR.SqlDbType = SqlDbType.NVarChar
-        paramCHK078SFR.Value = "%" & strCHK078SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK078SFR.Value = "%" & EscapeLikeWildcards(strCHK078SFR) & "%"
 
         Return paramCHK078SFR
     End Function
@@ -146,7 +146,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK081SFR As New SqlParameter
         paramCHK081SFR.ParameterName = "@CHK081SFR"
         paramCHK081SFR.SqlDbType = SqlDbType.NVarChar
-        paramCHK081SFR.Value = "%" & strCHK081SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK081SFR.Value = "%" & EscapeLikeWildcards(strCHK081SFR) & "%"
 
         Return paramCHK081SFR
     End Function
@@ -167,7 +167,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK082SFR As New SqlParameter
         paramCHK082SFR.ParameterName = "@CHK082SFR"
         paramCHK082SFR.SqlDbType = SqlDbType.NVarChar
-        paramCHK082SFR.Value = "%" & strCHK082SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK082SFR.Value = "%" & EscapeLikeWildcards(strCHK082SFR) & "%"
 
         Return paramCHK082SFR
     End Function
@@ -188,7 +188,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTFL051SFR As New SqlParameter
         paramTFL051SFR.ParameterName = "@TFL051SFR"
         paramTFL051SFR.SqlDbType = SqlDbType.NVarChar
-        paramTFL051SFR.Value = "%" & strTFL051SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTFL051SFR.Value = "%" & EscapeLikeWildcards(strTFL051SFR) & "%"
 
         Return paramTFL051SFR
     End Function
@@ -209,7 +209,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTFL052SFR As New SqlParameter
         paramTFL052SFR.ParameterName = "@TFL052SFR"
         paramTFL052SFR.SqlDbType = SqlDbType.NVarChar
-        paramTFL052SFR.Value = "%" & strTFL052SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTFL052SFR.Value = "%" & EscapeLikeWildcards(strTFL052SFR) & "%"
 
         Return paramTFL052SFR
     End Function
@@ -230,7 +230,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTFL064SFR As New SqlParameter
         paramTFL064SFR.ParameterName = "@TFL064SFR"
         paramTFL064SFR.SqlDbType = SqlDbType.NVarChar
-        paramTFL064SFR.Value = "%" & strTFL064SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTFL064SFR.Value = "%" & EscapeLikeWildcards(strTFL064SFR) & "%"
 
         Return paramTFL064SFR
     End Function
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramRIB041SFR As New SqlParameter
         paramRIB041SFR.ParameterName = "@RIB041SFR"
         paramRIB041SFR.SqlDbType = SqlDbType.NVarChar
-        paramRIB041SFR.Value = "%" & strRIB041SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramRIB041SFR.Value = "%" & EscapeLikeWildcards(strRIB041SFR) & "%"
 
         Return paramRIB041SFR
     End Function
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramBRI056SFR As New SqlParameter
         paramBRI056SFR.ParameterName = "@BRI056SFR"
         paramBRI056SFR.SqlDbType = SqlDbType.NVarChar
-        paramBRI056SFR.Value = "%" & strBRI056SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramBRI056SFR.Value = "%" & EscapeLikeWildcards(strBRI056SFR) & "%"
 
         Return paramBRI056SFR
     End Function
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramBRI057SFR As New SqlParameter
         paramBRI057SFR.ParameterName = "@BRI057SFR"
         paramBRI057SFR.SqlDbType = SqlDbType.NVarChar
-        paramBRI057SFR.Value = "%" & strBRI057SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramBRI057SFR.Value = "%" & EscapeLikeWildcards(strBRI057SFR) & "%"
 
         Return paramBRI057SFR
     End Function
@@ -317,7 +317,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramINT037SFR As New SqlParameter
         paramINT037SFR.ParameterName = "@INT037SFR"
         paramINT037SFR.SqlDbType = SqlDbType.NVarChar
-        paramINT037SFR.Value = "%" & strINT037SFR.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramINT037SFR.Value = "%" & EscapeLikeWildcards(strINT037SFR) & "%"
 
         Return paramINT037SFR
     End Function
@@ -340,7 +340,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramSPN081TSL As New SqlParameter
         paramSPN081TSL.ParameterName = "@SPN081TSL"
         paramSPN081TSL.SqlDbType = SqlDbType.NVarChar
-        paramSPN081TSL.Value = "%" & strSPN081TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramSPN081TSL.Value = "%" & EscapeLikeWildcards(strSPN081TSL) & "%"
 
         Return paramSPN081TSL
     End Function
@@ -361,7 +361,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCUB045TSL As New SqlParameter
         paramCUB045TSL.ParameterName = "@CUB045TSL"
         paramCUB045TSL.SqlDbType = SqlDbType.NVarChar
-        paramCUB045TSL.Value = "%" & strCUB045TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCUB045TSL.Value = "%" & EscapeLikeWildcards(strCUB045TSL) & "%"
 
         Return paramCUB045TSL
     End Function
@@ -382,7 +382,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramSTA045TSL As New SqlParameter
         paramSTA045TSL.ParameterName = "@STA045TSL"
         paramSTA045TSL.SqlDbType = SqlDbType.NVarChar
-        paramSTA045TSL.Value = "%" & strSTA045TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramSTA045TSL.Value = "%" & EscapeLikeWildcards(strSTA045TSL) & "%"
 
         Return paramSTA045TSL
     End Function
@@ -403,7 +403,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramSTP045TSL As New SqlParameter
         paramSTP045TSL.ParameterName = "@STP045TSL"
         paramSTP045TSL.SqlDbType = SqlDbType.NVarChar
-        paramSTP045TSL.Value = "%" & strSTP045TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramSTP045TSL.Value = "%" & EscapeLikeWildcards(strSTP045TSL) & "%"
 
         Return paramSTP045TSL
     End Function
@@ -424,7 +424,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramOYS036TSL As New SqlParameter
         paramOYS036TSL.ParameterName = "@OYS036TSL"
         paramOYS036TSL.SqlDbType = SqlDbType.NVarChar
-        paramOYS036TSL.Value = "%" & strOYS036TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramOYS036TSL.Value = "%" & EscapeLikeWildcards(strOYS036TSL) & "%"
 
         Return paramOYS036TSL
     End Function
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramBLD096TSL As New SqlParameter
         paramBLD096TSL.ParameterName = "@BLD096TSL"
         paramBLD096TSL.SqlDbType = SqlDbType.NVarChar
-        paramBLD096TSL.Value = "%" & strBLD096TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramBLD096TSL.Value = "%" & EscapeLikeWildcards(strBLD096TSL) & "%"
 
         Return paramBLD096TSL
     End Function
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCTR085TSL As New SqlParameter
         paramCTR085TSL.ParameterName = "@CTR085TSL"
         paramCTR085TSL.SqlDbType = SqlDbType.NVarChar
-        paramCTR085TSL.Value = "%" & strCTR085TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCTR085TSL.Value = "%" & EscapeLikeWildcards(strCTR085TSL) & "%"
 
         Return paramCTR085TSL
     End Function
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramRMP131TSL As New SqlParameter
         paramRMP131TSL.ParameterName = "@RMP131TSL"
         paramRMP131TSL.SqlDbType = SqlDbType.NVarChar
-        paramRMP131TSL.Value = "%" & strRMP131TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramRMP131TSL.Value = "%" & EscapeLikeWildcards(strRMP131TSL) & "%"
 
         Return paramRMP131TSL
     End Function
@@ -509,7 +509,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramRMP231TSL As New SqlParameter
         paramRMP231TSL.ParameterName = "@RMP231TSL"
         paramRMP231TSL.SqlDbType = SqlDbType.NVarChar
-        paramRMP231TSL.Value = "%" & strRMP231TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramRMP231TSL.Value = "%" & EscapeLikeWildcards(strRMP231TSL) & "%"
 
         Return paramRMP231TSL
     End Function
@@ -530,7 +530,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramRMP005TSL As New SqlParameter
         paramRMP005TSL.ParameterName = "@RMP005TSL"
         paramRMP005TSL.SqlDbType = SqlDbType.NVarChar
-        paramRMP005TSL.Value = "%" & strRMP005TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramRMP005TSL.Value = "%" & EscapeLikeWildcards(strRMP005TSL) & "%"
 
         Return paramRMP005TSL
     End Function
@@ -551,7 +551,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramKNU066TSL As New SqlParameter
         paramKNU066TSL.ParameterName = "@KNU066TSL"
         paramKNU066TSL.SqlDbType = SqlDbType.NVarChar
-        paramKNU066TSL.Value = "%" & strKNU066TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramKNU066TSL.Value = "%" & EscapeLikeWildcards(strKNU066TSL) & "%"
 
         Return paramKNU066TSL
     End Function
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramKNU098TSL As New SqlParameter
         paramKNU098TSL.ParameterName = "@KNU098TSL"
         paramKNU098TSL.SqlDbType = SqlDbType.NVarChar
-        paramKNU098TSL.Value = "%" & strKNU098TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramKNU098TSL.Value = "%" & EscapeLikeWildcards(strKNU098TSL) & "%"
 
         Return paramKNU098TSL
     End Function
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramKNU099TSL As New SqlParameter
         paramKNU099TSL.ParameterName = "@KNU099TSL"
         paramKNU099TSL.SqlDbType = SqlDbType.NVarChar
-        paramKNU099TSL.Value = "%" & strKNU099TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramKNU099TSL.Value = "%" & EscapeLikeWildcards(strKNU099TSL) & "%"
 
         Return paramKNU099TSL
     End Function
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramKNU100TSL As New SqlParameter
         paramKNU100TSL.ParameterName = "@KNU100TSL"
         paramKNU100TSL.SqlDbType = SqlDbType.NVarChar
-        paramKNU100TSL.Value = "%" & strKNU100TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramKNU100TSL.Value = "%" & EscapeLikeWildcards(strKNU100TSL) & "%"
 
         Return paramKNU100TSL
     End Function
@@ -635,7 +635,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramOUT005TSL As New SqlParameter
         paramOUT005TSL.ParameterName = "@OUT005TSL"
         paramOUT005TSL.SqlDbType = SqlDbType.NVarChar
-        paramOUT005TSL.Value = "%" & strOUT005TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramOUT005TSL.Value = "%" & EscapeLikeWildcards(strOUT005TSL) & "%"
 
         Return paramOUT005TSL
     End Function
@@ -656,7 +656,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramOUT029TSL As New SqlParameter
         paramOUT029TSL.ParameterName = "@OUT029TSL"
         paramOUT029TSL.SqlDbType = SqlDbType.NVarChar
-        paramOUT029TSL.Value = "%" & strOUT029TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramOUT029TSL.Value = "%" & EscapeLikeWildcards(strOUT029TSL) & "%"
 
         Return paramOUT029TSL
     End Function
@@ -679,7 +679,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramEYE075TSL As New SqlParameter
         paramEYE075TSL.ParameterName = "@EYE075TSL"
         paramEYE075TSL.SqlDbType = SqlDbType.NVarChar
-        paramEYE075TSL.Value = "%" & strEYE075TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramEYE075TSL.Value = "%" & EscapeLikeWildcards(strEYE075TSL) & "%"
 
         Return paramEYE075TSL
     End Function
@@ -700,7 +700,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTOP001TSL As New SqlParameter
         paramTOP001TSL.ParameterName = "@TOP001TSL"
         paramTOP001TSL.SqlDbType = SqlDbType.NVarChar
-        paramTOP001TSL.Value = "%" & strTOP001TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTOP001TSL.Value = "%" & EscapeLikeWildcards(strTOP001TSL) & "%"
 
         Return paramTOP001TSL
     End Function
@@ -722,7 +722,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTOP033TSL As New SqlParameter
         paramTOP033TSL.ParameterName = "@TOP033TSL"
         paramTOP033TSL.SqlDbType = SqlDbType.NVarChar
-        paramTOP033TSL.Value = "%" & strTOP033TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTOP033TSL.Value = "%" & EscapeLikeWildcards(strTOP033TSL) & "%"
 
         Return paramTOP033TSL
     End Function
@@ -744,7 +744,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramTOP073TSL As New SqlParameter
         paramTOP073TSL.ParameterName = "@TOP073TSL"
         paramTOP073TSL.SqlDbType = SqlDbType.NVarChar
-        paramTOP073TSL.Value = "%" & strTOP073TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramTOP073TSL.Value = "%" & EscapeLikeWildcards(strTOP073TSL) & "%"
 
         Return paramTOP073TSL
     End Function
@@ -765,7 +765,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK068TSL As New SqlParameter
         paramCHK068TSL.ParameterName = "@CHK068TSL"
         paramCHK068TSL.SqlDbType = SqlDbType.NVarChar
-        paramCHK068TSL.Value = "%" & strCHK068TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK068TSL.Value = "%" & EscapeLikeWildcards(strCHK068TSL) & "%"
 
         Return paramCHK068TSL
     End Function
@@ -787,7 +787,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK074TSL As New SqlParameter
         paramCHK074TSL.ParameterName = "@CHK074TSL"
         paramCHK074TSL.SqlDbType = SqlDbType.NVarChar
-        paramCHK074TSL.Value = "%" & strCHK074TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK074TSL.Value = "%" & EscapeLikeWildcards(strCHK074TSL) & "%"
 
         Return paramCHK074TSL
     End Function
@@ -808,7 +808,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         Dim paramCHK078TSL As New SqlParameter
         paramCHK078TSL.ParameterName = "@CHK078TSL"
         paramCHK078TSL.SqlDbType = SqlDbType.NVarChar
-        paramCHK078TSL.Value = "%" & strCHK078TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        paramCHK078TSL.Value = "%" & EscapeLikeWildcards(strCHK078TSL) & "%"
 
         Return paramCHK078TSL
     End Function

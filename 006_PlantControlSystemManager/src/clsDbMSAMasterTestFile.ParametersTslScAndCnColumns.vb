@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
         ' the outer percent signs let the text match anywhere in the column. For example, "50%"
         ' becomes "%50[%]%". An empty string gives "%%", which matches every non-null value.
         ' Passing Nothing throws NullReferenceException at Replace, so callers must pass a string.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI056TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBRI056TSL) & "%"}
     End Function
 
 
@@ -35,7 +35,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     ''' is compared with "=" or LIKE. Nothing and empty input behave as in LikeParamBRI056TSL.
     ''' </summary>
     Friend Shared Function LikeParamBRI057TSL(ByVal strBRI057TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI057TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI057TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI057TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBRI057TSL) & "%"}
     End Function
 
 
@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBLD096SC(ByVal strBLD096SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BLD096SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBLD096SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BLD096SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBLD096SC) & "%"}
     End Function
 
 
@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCTR085SC(ByVal strCTR085SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CTR085SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCTR085SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CTR085SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCTR085SC) & "%"}
     End Function
 
 
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU066SC(ByVal strKNU066SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU066SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strKNU066SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU066SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strKNU066SC) & "%"}
     End Function
 
 
@@ -107,7 +107,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU098SC(ByVal strKNU098SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU098SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strKNU098SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU098SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strKNU098SC) & "%"}
     End Function
 
 
@@ -125,7 +125,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU099SC(ByVal strKNU099SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU099SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strKNU099SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU099SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strKNU099SC) & "%"}
     End Function
 
 
@@ -143,7 +143,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamKNU100SC(ByVal strKNU100SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU100SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strKNU100SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@KNU100SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strKNU100SC) & "%"}
     End Function
 
 
@@ -161,7 +161,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005SC(ByVal strOUT005SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT005SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOUT005SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT005SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strOUT005SC) & "%"}
     End Function
 
 
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT029SC(ByVal strOUT029SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT029SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOUT029SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT029SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strOUT029SC) & "%"}
     End Function
 
 
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075SC(ByVal strEYE075SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@EYE075SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strEYE075SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@EYE075SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strEYE075SC) & "%"}
     End Function
 
 
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP001SC(ByVal strTOP001SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP001SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTOP001SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP001SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTOP001SC) & "%"}
     End Function
 
 
@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP033SC(ByVal strTOP033SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP033SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTOP033SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP033SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTOP033SC) & "%"}
     End Function
 
 
@@ -251,7 +251,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTOP073SC(ByVal strTOP073SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP073SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTOP073SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TOP073SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTOP073SC) & "%"}
     End Function
 
 
@@ -269,7 +269,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK078SC(ByVal strCHK078SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK078SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK078SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK078SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK078SC) & "%"}
     End Function
 
 
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTFL051SC(ByVal strTFL051SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL051SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTFL051SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL051SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTFL051SC) & "%"}
     End Function
 
 
@@ -305,7 +305,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTFL064SC(ByVal strTFL064SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL064SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTFL064SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL064SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTFL064SC) & "%"}
     End Function
 
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBRI056SC(ByVal strBRI056SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI056SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBRI056SC) & "%"}
     End Function
 
 
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBRI057SC(ByVal strBRI057SC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI057SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI057SC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI057SC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBRI057SC) & "%"}
     End Function
 
 
@@ -359,7 +359,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamFQshinSC(ByVal strFQshinSC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@FQshinSC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strFQshinSC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@FQshinSC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strFQshinSC) & "%"}
     End Function
 
 
@@ -377,7 +377,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamHQshinSC(ByVal strHQshinSC As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@HQshinSC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strHQshinSC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@HQshinSC", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strHQshinSC) & "%"}
     End Function
 
 
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamOUT005CN(ByVal strOUT005CN As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT005CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOUT005CN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@OUT005CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strOUT005CN) & "%"}
     End Function
 
 
@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamEYE075CN(ByVal strEYE075CN As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@EYE075CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strEYE075CN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@EYE075CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strEYE075CN) & "%"}
     End Function
 
 
@@ -431,7 +431,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamBRI056CN(ByVal strBRI056CN As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBRI056CN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@BRI056CN", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBRI056CN) & "%"}
     End Function
 
 
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR034GRL(ByVal strTDR034GRL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR034GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTDR034GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR034GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTDR034GRL) & "%"}
     End Function
 
 
@@ -467,7 +467,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR063GRL(ByVal strTDR063GRL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR063GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTDR063GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR063GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTDR063GRL) & "%"}
     End Function
 
 
@@ -485,7 +485,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP005GRL(ByVal strRMP005GRL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP005GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRMP005GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP005GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRMP005GRL) & "%"}
     End Function
 
 
@@ -503,7 +503,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK074GRL(ByVal strCHK074GRL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK074GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK074GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK074GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK074GRL) & "%"}
     End Function
 
 
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK078GRL(ByVal strCHK078GRL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK078GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK078GRL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK078GRL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK078GRL) & "%"}
     End Function
 
 
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP087RST(ByVal strRMP087RST As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP087RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRMP087RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP087RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRMP087RST) & "%"}
     End Function
 
 
@@ -557,7 +557,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK074RST(ByVal strCHK074RST As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK074RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK074RST.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK074RST", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK074RST) & "%"}
     End Function
 
 
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTDR062TSL(ByVal strTDR062TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR062TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTDR062TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TDR062TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTDR062TSL) & "%"}
     End Function
 
 
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP032TSL(ByVal strRMP032TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP032TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRMP032TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP032TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRMP032TSL) & "%"}
     End Function
 
 
@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamRMP087TSL(ByVal strRMP087TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP087TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRMP087TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@RMP087TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRMP087TSL) & "%"}
     End Function
 
 
@@ -629,7 +629,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK081TSL(ByVal strCHK081TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK081TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK081TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK081TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK081TSL) & "%"}
     End Function
 
 
@@ -647,7 +647,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamCHK082TSL(ByVal strCHK082TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK082TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCHK082TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@CHK082TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCHK082TSL) & "%"}
     End Function
 
 
@@ -665,7 +665,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTFL052TSL(ByVal strTFL052TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL052TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTFL052TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL052TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTFL052TSL) & "%"}
     End Function
 
 
@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsDbMSAMasterTestFile
     End Function
 
     Friend Shared Function LikeParamTFL064TSL(ByVal strTFL064TSL As String) As SqlClient.SqlParameter
-        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL064TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTFL064TSL.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@TFL064TSL", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTFL064TSL) & "%"}
     End Function
 
 

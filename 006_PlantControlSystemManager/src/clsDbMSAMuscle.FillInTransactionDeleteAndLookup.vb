@@ -604,7 +604,7 @@ Partial Friend NotInheritable Class clsDbMSAMuscle
     Return New SqlParameter() With { _
         .ParameterName = "@fldMSAMuscleCode", _
         .SqlDbType = SqlDbType.VarChar, _
-        .Value = "%" & strfldMSAMuscleCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        .Value = "%" & EscapeLikeWildcards(strfldMSAMuscleCode) & "%"}
   End Function
 
   ''' <summary>

@@ -464,7 +464,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionType",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldNLISExceptionType) & "%"
         }
     End Function
 
@@ -480,7 +480,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionNLISID",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionNLISID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldNLISExceptionNLISID) & "%"
         }
     End Function
 
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionRFID",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionRFID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldNLISExceptionRFID) & "%"
         }
     End Function
 
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionStatusCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionStatusCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldNLISExceptionStatusCode) & "%"
         }
     End Function
 
@@ -528,7 +528,7 @@ Partial Friend NotInheritable Class clsDbNLISExceptions
         Return New SqlParameter() With {
             .ParameterName = "@fldNLISExceptionProgramCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldNLISExceptionProgramCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldNLISExceptionProgramCode) & "%"
         }
     End Function
 

@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ' LIKE; with "=" the wildcards are compared as plain text.
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingType", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingType) & "%"}
 
   End Function
 
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
     ' LikeParamfldNLISTestingType, and the input must not be Nothing.
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingProgram", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingProgram.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingProgram) & "%"}
 
   End Function
 
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingstatusCode", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingstatusCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingstatusCode) & "%"}
 
   End Function
 
@@ -294,7 +294,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingStateCode", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingStateCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingStateCode) & "%"}
 
   End Function
 
@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingProcessorType", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingProcessorType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingProcessorType) & "%"}
 
   End Function
 
@@ -326,7 +326,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingRegim", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingRegim.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingRegim) & "%"}
 
   End Function
 
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingBasis", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingBasis.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingBasis) & "%"}
 
   End Function
 
@@ -385,7 +385,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingAction", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingAction.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingAction) & "%"}
 
   End Function
 
@@ -401,7 +401,7 @@ Partial Friend NotInheritable Class clsDbNLISTesting
 
     Return New SqlParameter With {.ParameterName = "@fldNLISTestingInstructions", _
                                   .SqlDbType = SqlDbType.VarChar, _
-                                  .Value = "%" & strfldNLISTestingInstructions.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                  .Value = "%" & EscapeLikeWildcards(strfldNLISTestingInstructions) & "%"}
 
   End Function
 

@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbOperator
       ' Wraps the text in '%' so it matches anywhere in the column, and brackets each '%' in the
       ' input so it matches a literal percent: "50%" becomes "%50[%]%". '_' and '[' are bracketed
       ' the same way. A Nothing argument fails at Replace.
-      Return New SqlParameter() With {.ParameterName = "@" & FieldNamefldOperatorName, .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldOperatorName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      Return New SqlParameter() With {.ParameterName = "@" & FieldNamefldOperatorName, .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldOperatorName) & "%"}
    End Function
 
    ''' <summary>
@@ -693,7 +693,7 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function LikeParamfldOperatorPassword(ByVal strfldOperatorPassword As String) As SqlParameter
       ' Same pattern rules as LikeParamfldOperatorName; Nothing fails at Replace.
-      Return New SqlParameter() With {.ParameterName = "@fldOperatorPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldOperatorPassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      Return New SqlParameter() With {.ParameterName = "@fldOperatorPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldOperatorPassword) & "%"}
    End Function
 
    ''' <summary>
@@ -742,7 +742,7 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function LikeParamfldOperatorDomainUser(ByVal strfldOperatorDomainUser As String) As SqlParameter
       ' Same pattern rules as LikeParamfldOperatorName; Nothing fails at Replace.
-      Return New SqlParameter() With {.ParameterName = "@fldOperatorDomainUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldOperatorDomainUser.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      Return New SqlParameter() With {.ParameterName = "@fldOperatorDomainUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldOperatorDomainUser) & "%"}
    End Function
 
    ''' <summary>
@@ -773,7 +773,7 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function LikeParamfldOperatorMSAGraderCode(ByVal strfldOperatorMSAGraderCode As String) As SqlParameter
       ' Same pattern rules as LikeParamfldOperatorName; Nothing fails at Replace.
-      Return New SqlParameter() With {.ParameterName = "@fldOperatorMSAGraderCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldOperatorMSAGraderCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      Return New SqlParameter() With {.ParameterName = "@fldOperatorMSAGraderCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldOperatorMSAGraderCode) & "%"}
    End Function
 
    ''' <summary>
@@ -804,7 +804,7 @@ Partial Friend NotInheritable Class clsDbOperator
    ''' <returns>SqlParameter  guaranteed to be properly configured.</returns>
    Friend Shared Function LikeParamfldOperatorDomainIdentifier(ByVal strfldOperatorDomainIdentifier As String) As SqlParameter
       ' Same pattern rules as LikeParamfldOperatorName; Nothing fails at Replace.
-      Return New SqlParameter() With {.ParameterName = "@fldOperatorDomainIdentifier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldOperatorDomainIdentifier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      Return New SqlParameter() With {.ParameterName = "@fldOperatorDomainIdentifier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldOperatorDomainIdentifier) & "%"}
    End Function
 
    ''' <summary>

@@ -1064,7 +1064,7 @@ Partial Friend NotInheritable Class clsDbOrder
         With spParam
             .ParameterName = "@OrderNote"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strOrderNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderNote) & "%"
 
         End With
 
@@ -1174,7 +1174,7 @@ Partial Friend NotInheritable Class clsDbOrder
         With spParam
             .ParameterName = "@SupplierCode"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strSupplierCode) & "%"
 
         End With
 
@@ -1208,7 +1208,7 @@ Partial Friend NotInheritable Class clsDbOrder
         With spParam
             .ParameterName = "@OrderNumber"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strOrderNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderNumber) & "%"
 
         End With
 
@@ -1242,7 +1242,7 @@ Partial Friend NotInheritable Class clsDbOrder
         With spParam
             .ParameterName = "@OrderInvoiceNumber"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strOrderInvoiceNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderInvoiceNumber) & "%"
 
         End With
 
@@ -1276,7 +1276,7 @@ Partial Friend NotInheritable Class clsDbOrder
         With spParam
             .ParameterName = "@OrderBillTo"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strOrderBillTo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderBillTo) & "%"
 
         End With
 

@@ -40,7 +40,7 @@ Partial Friend NotInheritable Class clsDbOrder
             ' becomes "%50[%]%". An empty string gives "%%", which matches every non-NULL value.
             ' This method has no Nothing branch, so the caller must pass a string, because calling
             ' Replace on Nothing throws.
-            .Value = "%" & strOrderShipTo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderShipTo) & "%"
 
         End With
     End Function
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Same contains pattern as the ship-to search: "a%b" becomes "%a[%]b%". The caller
             ' must pass a string here, because Nothing makes Replace throw.
-            .Value = "%" & strOrderInternalNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderInternalNote) & "%"
 
         End With
     End Function
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderShipTo1) & "%"
 
         End With
     End Function
@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderShipTo2) & "%"
 
         End With
     End Function
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class clsDbOrder
 
             ' Contains pattern with escaped percent signs. The caller must pass a string, not
             ' Nothing.
-            .Value = "%" & strOrderShipTo3.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderShipTo3) & "%"
 
         End With
     End Function

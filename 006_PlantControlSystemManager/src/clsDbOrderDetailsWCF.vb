@@ -971,7 +971,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldProductCode", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+             .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>
@@ -1046,7 +1046,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemNote", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldOrderDetailsItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+             .Value = "%" & EscapeLikeWildcards(strfldOrderDetailsItemNote) & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>
@@ -1118,7 +1118,7 @@ Partial Friend NotInheritable Class clsDbOrderDetails
         Return New SqlClient.SqlParameter With _
             {.ParameterName = "@fldOrderDetailsItemType", _
              .SqlDbType = SqlDbType.VarChar, _
-             .Value = "%" & strfldOrderDetailsItemType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+             .Value = "%" & EscapeLikeWildcards(strfldOrderDetailsItemType) & "%"}
     End Function
     ' ********************************************************************************
     ''' <summary>

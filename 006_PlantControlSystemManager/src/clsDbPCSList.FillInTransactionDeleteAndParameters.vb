@@ -792,7 +792,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		' 50%. An empty string gives "%%", which matches every non-null value. '_' and '['
 		' are escaped the same way.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerCode) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -858,7 +858,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		' The same shape as the fldProducerCode LIKE value. The input must not be Nothing, and
 		' '[', '%' and '_' are escaped.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerName) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -922,7 +922,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerAddress"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerAddress) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -986,7 +986,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerCity"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerCity) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1050,7 +1050,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerState"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerState) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1118,7 +1118,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProcucerPostcode"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProcucerPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProcucerPostcode) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1182,7 +1182,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerTel"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerTel) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1246,7 +1246,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerFax"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerFax) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1314,7 +1314,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldPRoducerEmail"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldPRoducerEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldPRoducerEmail) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1378,7 +1378,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerWeb"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerWeb) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1442,7 +1442,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerContact1"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerContact1) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1506,7 +1506,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		prmParameter.ParameterName = "@fldProducerContact2"
 		prmParameter.SqlDbType = SqlDbType.NVarChar
 		prmParameter.Value = _
-		 CType("%" & strfldProducerContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerContact2) & "%", String)
 
 		Return prmParameter
 	End Function
@@ -1611,7 +1611,7 @@ Partial Friend NotInheritable Class clsDbPCSList
 		' The input must not be Nothing. Example: "12 3" becomes "%12 3%", matching any value
 		' containing that text.
 		prmParameter.Value = _
-		 CType("%" & strfldProducerABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%", String)
+		 CType("%" & EscapeLikeWildcards(strfldProducerABN) & "%", String)
 
 		Return prmParameter
 	End Function

@@ -32,7 +32,7 @@ Partial Class clsDbPCSList
         ' Unlike the exact-match builder, Nothing is not mapped to DBNull here; calling Replace on
         ' Nothing throws NullReferenceException, so callers must pass a string.
         prmParam.Value = "%" & _
-                         strfldProducerAttacheCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & _
+                         EscapeLikeWildcards(strfldProducerAttacheCode) & _
                          "%"
         Return prmParam
     End Function

@@ -546,7 +546,7 @@ Partial Friend NotInheritable Class clsDbPIC
         Return New SqlParameter With { _
                 .ParameterName = "@fldPICCode", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldPICCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                .Value = "%" & EscapeLikeWildcards(strfldPICCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldPICName(ByVal strfldPICName As String) As SqlParameter
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbPIC
         Return New SqlParameter With { _
                 .ParameterName = "@fldPICName", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldPICName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                .Value = "%" & EscapeLikeWildcards(strfldPICName) & "%"}
     End Function
 
 #End Region

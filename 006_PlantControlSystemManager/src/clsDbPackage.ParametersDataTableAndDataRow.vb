@@ -97,7 +97,7 @@ Partial Friend NotInheritable Class clsDbPackage
         objParam.SqlDbType = SqlDbType.VarChar
         ' Surrounds the text with % for a contains match and turns a literal %, _ or [ into
         ' [%], [_] or [[] so SQL Server LIKE treats it as a character, so 10% becomes %10[%]%.
-        objParam.Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        objParam.Value = "%" & EscapeLikeWildcards(strfldPackageCode) & "%"
 
         Return objParam
     End Function
@@ -118,7 +118,7 @@ Partial Friend NotInheritable Class clsDbPackage
         objParam.ParameterName = "@fldPackageDescription"
         objParam.SqlDbType = SqlDbType.VarChar
         ' Same pattern as the code version, so A%B becomes %A[%]B%.
-        objParam.Value = "%" & strfldPackageDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        objParam.Value = "%" & EscapeLikeWildcards(strfldPackageDescription) & "%"
 
         Return objParam
     End Function

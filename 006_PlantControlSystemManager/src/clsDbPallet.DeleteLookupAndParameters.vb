@@ -484,7 +484,7 @@ Partial Friend NotInheritable Class clsDbPallet
         ' is written as "[%]", "[_]" or "[[]" so it matches literally. For example, "10%"
         ' becomes "%10[%]%". Nothing as input throws when Replace is called. The pattern only
         ' works with FillLikeSort, since Delete compares with "=".
-        Return New SqlParameter With {.ParameterName = "@fldPalletProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPalletProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPalletProductCode) & "%"}
     End Function
     Friend Shared Function ParamfldPalletBatchNo(ByVal strfldPalletBatchNo As String) As SqlParameter
 
@@ -501,7 +501,7 @@ Partial Friend NotInheritable Class clsDbPallet
     End Function
     Friend Shared Function LikeParamfldPalletBatchNo(ByVal strfldPalletBatchNo As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@fldPalletBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPalletBatchNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPalletBatchNo) & "%"}
     End Function
     Friend Shared Function ParamfldPalletUsedBy(ByVal dtfldPalletUsedBy As DateTime?) As SqlParameter
 
@@ -533,7 +533,7 @@ Partial Friend NotInheritable Class clsDbPallet
     End Function
     Friend Shared Function LikeParamfldPalletBayCode(ByVal strfldPalletBayCode As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@fldPalletBayCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletBayCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPalletBayCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPalletBayCode) & "%"}
     End Function
     Friend Shared Function ParamfldPalletLocationID(ByVal lngfldPalletLocationID As Long?) As SqlParameter
 
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsDbPallet
     End Function
     Friend Shared Function LikeParamfldPalletNote(ByVal strfldPalletNote As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@fldPalletNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPalletNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPalletNote) & "%"}
     End Function
     Friend Shared Function ParamfldPalletCompleted(ByVal blnfldPalletCompleted As Boolean?) As SqlParameter
 
@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbPallet
     End Function
     Friend Shared Function LikeParamfldPalletProductDescription(ByVal strfldPalletProductDescription As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@fldPalletProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPalletProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPalletProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPalletProductDescription) & "%"}
     End Function
     Friend Shared Function ParamPalletTotalQty(ByVal intPalletTotalQty As Int32?) As SqlParameter
 

@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsDbPalletLocation
     spParam.SqlDbType = SqlDbType.VarChar
     ' The text is matched anywhere in the description, and '%' is escaped so it matches literally,
     ' e.g. "50%" becomes "%50[%]%". '_' and '[' are bracketed the same way.
-    spParam.Value = "%" & strfldPalletLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    spParam.Value = "%" & EscapeLikeWildcards(strfldPalletLocationDescription) & "%"
 
     ' Return completed parameter to the caller.
     Return spParam

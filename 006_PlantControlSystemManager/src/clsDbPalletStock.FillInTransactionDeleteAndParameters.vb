@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
         ' "%AB[%]1%". The argument must not be Nothing, because Replace is called on it.
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockProductCode", _
                                         .SqlDbType = SqlDbType.VarChar, _
-                                        .Value = "%" & strfldPalletStockProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                        .Value = "%" & EscapeLikeWildcards(strfldPalletStockProductCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldPalletStockProductDescription(ByVal strfldPalletStockProductDescription As String) As SqlParameter
@@ -449,7 +449,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Friend Shared Function LikeParamfldPalletStockProductDescription(ByVal strfldPalletStockProductDescription As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockProductDescription", _
                                         .SqlDbType = SqlDbType.VarChar, _
-                                        .Value = "%" & strfldPalletStockProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                        .Value = "%" & EscapeLikeWildcards(strfldPalletStockProductDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldPalletStockQuantity(ByVal decfldPalletStockQuantity As Decimal) As SqlParameter
@@ -486,7 +486,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Friend Shared Function LikeParamfldPalletStockBatchNo(ByVal strfldPalletStockBatchNo As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockBatchNo", _
                                         .SqlDbType = SqlDbType.VarChar, _
-                                        .Value = "%" & strfldPalletStockBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                        .Value = "%" & EscapeLikeWildcards(strfldPalletStockBatchNo) & "%"}
     End Function
 
     Friend Shared Function ParamfldPalletStockState(ByVal blnfldPalletStockState As Boolean) As SqlParameter
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Friend Shared Function LikeParamfldPalletStockBayCode(ByVal strfldPalletStockBayCode As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockBayCode", _
                                         .SqlDbType = SqlDbType.VarChar, _
-                                        .Value = "%" & strfldPalletStockBayCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                        .Value = "%" & EscapeLikeWildcards(strfldPalletStockBayCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldOperatorCode(ByVal shtfldOperatorCode As Short) As SqlParameter
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsDbPalletStock
     Friend Shared Function LikeParamfldPalletStockNote(ByVal strfldPalletStockNote As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldPalletStockNote", _
                                         .SqlDbType = SqlDbType.VarChar, _
-                                        .Value = "%" & strfldPalletStockNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                        .Value = "%" & EscapeLikeWildcards(strfldPalletStockNote) & "%"}
     End Function
 
     #End Region

@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbPayments
         ' _ and [ are escaped the same way. A Nothing argument throws on
         ' Replace. The Delete methods compare with "=", so this pattern is matched there as
         ' literal text.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPaymentDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPaymentDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPaymentDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPaymentDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldPaymentActive(ByVal blnfldPaymentActive As Boolean) As SqlClient.SqlParameter
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbPayments
 
     Friend Shared Function LikeParamfldPaymentProcess(ByVal strfldPaymentProcess As String) As SqlClient.SqlParameter
         ' Same wrapping and escaping as LikeParamfldPaymentDescription; Nothing throws here too.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPaymentProcess", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPaymentProcess.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPaymentProcess", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPaymentProcess) & "%"}
     End Function
 
 

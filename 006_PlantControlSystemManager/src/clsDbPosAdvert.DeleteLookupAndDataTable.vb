@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsDbPosAdvert
     Friend Shared Function LikeParamAdvertFileName(ByVal strAdvertFileName As String) As SqlClient.SqlParameter
         ' The value is wrapped for a match anywhere in the name, and a literal %, _ or [ is
         ' bracketed so LIKE treats it as text, e.g. "50%" becomes "%50[%]%".
-        Return New SqlParameter With {.ParameterName = "@AdvertFileName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strAdvertFileName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@AdvertFileName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strAdvertFileName) & "%"}
     End Function
 
     Friend Shared Function ParamAdvertEnabled(ByVal blnAdvertEnabled As Boolean) As SqlClient.SqlParameter

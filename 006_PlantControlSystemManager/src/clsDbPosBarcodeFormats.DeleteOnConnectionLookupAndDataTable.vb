@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
     Friend Shared Function LikeParamPrefixMatch(ByVal strPrefixMatch As String) As SqlParameter
         ' Wraps the text in % for a LIKE match and escapes any %, _ or [ in it as [%], [_] or
         ' [[], so "10%" becomes "%10[%]%". strPrefixMatch must not be Nothing.
-        Return New SqlParameter With {.ParameterName = "@PrefixMatch", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPrefixMatch.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@PrefixMatch", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strPrefixMatch) & "%"}
     End Function
 
     Friend Shared Function ParamDataFormat(ByVal strDataFormat As String) As SqlParameter
@@ -255,7 +255,7 @@ Partial Friend NotInheritable Class clsDbPosBarcodeFormats
 
     Friend Shared Function LikeParamDataFormat(ByVal strDataFormat As String) As SqlParameter
         ' Same wrapping and escaping as LikeParamPrefixMatch. strDataFormat must not be Nothing.
-        Return New SqlParameter With {.ParameterName = "@DataFormat", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strDataFormat.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@DataFormat", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strDataFormat) & "%"}
     End Function
 
 #End Region

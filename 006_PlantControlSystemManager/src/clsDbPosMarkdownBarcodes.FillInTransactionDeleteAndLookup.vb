@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdownBarcodes
   Friend Shared Function LikeParamBarcode(ByVal strBarcode As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Barcode", _
                                       .SqlDbType = SqlDbType.VarChar, _
-                                      .Value = "%" & strBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strBarcode) & "%"}
   End Function
   ''' <summary>
   ''' No precision or scale is set, so both are taken from the value passed in.

@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsDbPosMarkdowns
         ' into [%], [_] or [[] so it is not read as a wildcard. For example, "10%" becomes
         ' "%10[%]%". An empty name gives "%%", which matches every name. Passing Nothing throws a
         ' NullReferenceException because Replace is called on it.
-        sParam.Value = "%" & strPOSMarkdownName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sParam.Value = "%" & EscapeLikeWildcards(strPOSMarkdownName) & "%"
         Return sParam
     End Function
 

@@ -92,7 +92,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
     Friend Shared Function LikeParamProductCode(strProductCode As String) As SqlParameter
         ' Wraps the code in % wildcards for a contains match. A literal %, _ or [ is
         ' bracketed so it matches itself, e.g. "10%" becomes "%10[%]%".
-        Return New SqlParameter With {.ParameterName = "@ProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@ProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductCode) & "%"}
     End Function
 
     Friend Shared Function ParamDateStart(dtDateStart As Date?) As SqlParameter

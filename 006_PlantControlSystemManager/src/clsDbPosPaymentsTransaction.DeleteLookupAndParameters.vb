@@ -427,7 +427,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Dim spReturn As New SqlParameter
         spReturn.ParameterName = "@TransactonReceipt"
         spReturn.SqlDbType = SqlDbType.VarChar
-        spReturn.Value = "%" & strTransactonReceipt.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spReturn.Value = "%" & EscapeLikeWildcards(strTransactonReceipt) & "%"
         Return spReturn
     End Function
 
@@ -451,7 +451,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Dim spReturn As New SqlParameter
         spReturn.ParameterName = "@TransactionRef"
         spReturn.SqlDbType = SqlDbType.VarChar
-        spReturn.Value = "%" & strTransactionRef.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spReturn.Value = "%" & EscapeLikeWildcards(strTransactionRef) & "%"
         Return spReturn
     End Function
 
@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsDbPosPaymentsTransaction
         Dim spReturn As New SqlParameter
         spReturn.ParameterName = "@TransactionAuthNo"
         spReturn.SqlDbType = SqlDbType.VarChar
-        spReturn.Value = "%" & strTransactionAuthNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spReturn.Value = "%" & EscapeLikeWildcards(strTransactionAuthNo) & "%"
         Return spReturn
     End Function
 

@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamName(ByVal strName As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Name", _
           .SqlDbType = SqlDbType.NVarChar, _
-          .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+          .Value = "%" & EscapeLikeWildcards(strName) & "%"}
   End Function
 
   Friend Shared Function ParamCategoryID(ByVal intCategoryID As System.Nullable(Of Integer)) As SqlParameter
@@ -739,7 +739,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamGrade(ByVal strGrade As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Grade", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strGrade.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+          .Value = "%" & EscapeLikeWildcards(strGrade) & "%"}
   End Function
 
   Friend Shared Function ParamPackage(ByVal strPackage As String) As SqlParameter
@@ -757,7 +757,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamPackage(ByVal strPackage As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@Package", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+          .Value = "%" & EscapeLikeWildcards(strPackage) & "%"}
   End Function
 
   Friend Shared Function ParamShelfSize(ByVal intShelfSize As System.Nullable(Of Integer)) As SqlParameter
@@ -805,7 +805,7 @@ Partial Friend NotInheritable Class clsDbPosPriceBreak
   Friend Shared Function LikeParamAvailableDays(ByVal strAvailableDays As String) As SqlParameter
     Return New SqlParameter With {.ParameterName = "@AvailableDays", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strAvailableDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+          .Value = "%" & EscapeLikeWildcards(strAvailableDays) & "%"}
   End Function
 
   Friend Shared Function ParamActive(ByVal blnActive As Boolean) As SqlParameter

@@ -499,7 +499,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
         ' literal percent sign. strProductMenuText must not be Nothing, since Replace is called on
         ' it. The name is the same as ParamProductMenuText's, so passed to Delete or the Lookup
         ' methods it is compared with '=' and the % signs are taken literally.
-        Return New SqlParameter() With {.ParameterName = "@ProductMenuText", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strProductMenuText.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ProductMenuText", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strProductMenuText) & "%"}
     End Function
 
     ''' <summary>
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
      Friend Shared Function LikeParamProductMenuProductCode(ByVal strProductMenuProductCode As String) As SqlParameter
         ' Same wrapping as LikeParamProductMenuText: "A%" becomes "%A[%]%". The argument must not
         ' be Nothing.
-        Return New SqlParameter() With {.ParameterName = "@ProductMenuProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductMenuProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ProductMenuProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductMenuProductCode) & "%"}
     End Function
 
     ''' <summary>
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsDbPosProductMenu
      Friend Shared Function LikeParamProductMenuFont(ByVal strProductMenuFont As String) As SqlParameter
         ' Same wrapping as LikeParamProductMenuText: "A%" becomes "%A[%]%". The argument must not
         ' be Nothing.
-        Return New SqlParameter() With {.ParameterName = "@ProductMenuFont", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductMenuFont.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ProductMenuFont", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductMenuFont) & "%"}
     End Function
 
     ''' <summary>

@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     Dim spParameter As New SqlClient.SqlParameter
     spParameter.ParameterName = "@ReceiptName"
     spParameter.SqlDbType = SqlDbType.VarChar
-    spParameter.Value = "%" & strReceiptName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    spParameter.Value = "%" & EscapeLikeWildcards(strReceiptName) & "%"
     Return spParameter
   End Function
 
@@ -437,7 +437,7 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     Dim spParameter As New SqlClient.SqlParameter
     spParameter.ParameterName = "@ReceiptOptionName"
     spParameter.SqlDbType = SqlDbType.VarChar
-    spParameter.Value = "%" & strReceiptOptionName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    spParameter.Value = "%" & EscapeLikeWildcards(strReceiptOptionName) & "%"
     Return spParameter
   End Function
 

@@ -106,7 +106,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     spParamReceiptName.SqlDbType = SqlDbType.VarChar
     ' Builds a "contains" match with '%', '_' and '[' taken literally, e.g. "50%"
     ' becomes "%50[%]%". strReceiptName must not be Nothing.
-    spParamReceiptName.Value = "%" + strReceiptName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+    spParamReceiptName.Value = "%" + EscapeLikeWildcards(strReceiptName) + "%"
     Return spParamReceiptName
   End Function
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsDbPosReceipts
     spParamReceiptXslt.ParameterName = "@ReceiptXslt"
     spParamReceiptXslt.SqlDbType = SqlDbType.VarChar
     ' Same wrapping as LikeParamReceiptName, e.g. "a%b" becomes "%a[%]b%".
-    spParamReceiptXslt.Value = "%" + strReceiptXslt.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+    spParamReceiptXslt.Value = "%" + EscapeLikeWildcards(strReceiptXslt) + "%"
     Return spParamReceiptXslt
   End Function
 

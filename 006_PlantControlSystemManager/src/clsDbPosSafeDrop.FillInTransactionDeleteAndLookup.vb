@@ -632,7 +632,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
         ' Wraps the value in % so it matches anywhere in the column, and escapes any %, _ or
         ' [ in the value as [%], [_] or [[] so it matches literally. For example, "50%"
         ' becomes "%50[%]%". A Nothing argument throws a NullReferenceException from Replace.
-        Return New SqlParameter With {.ParameterName = "@SafeDropUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropUser.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SafeDropUser", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSafeDropUser) & "%"}
     End Function ' LikeParamSafeDropUser
 
     ' ParamSafeDropTerminal Function
@@ -644,7 +644,7 @@ Partial Friend NotInheritable Class clsDbPosSafeDrop
     Friend Shared Function LikeParamSafeDropTerminal(ByVal strSafeDropTerminal As String) As SqlParameter
         ' Same contains-match wrapping and %, _ and [ escaping as
         ' LikeParamSafeDropUser.
-        Return New SqlParameter With {.ParameterName = "@SafeDropTerminal", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSafeDropTerminal.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SafeDropTerminal", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSafeDropTerminal) & "%"}
     End Function ' LikeParamSafeDropTerminal
 
     ' ParamSafeDropAmount Function

@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsDbPosSaleNotesTemplates
         ' The text is wrapped in % signs and each literal %, _ or [ is bracketed so SQL LIKE
         ' matches it as a character, e.g. "50%" becomes "%50[%]%" and matches any text containing
         ' "50%". strSaleNotesTemplateText must not be Nothing, or Replace throws.
-        Return New SqlParameter() With {.ParameterName = "@SaleNotesTemplateText", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSaleNotesTemplateText.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@SaleNotesTemplateText", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strSaleNotesTemplateText) & "%"}
     End Function
 
 #End Region

@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbPosSpecialProducts
     sqlParam.SqlDbType = SqlDbType.VarChar
     ' Wraps the code for a contains match and brackets each % so it matches a literal percent
     ' sign, e.g. "AB%1" becomes "%AB[%]1%". The code must not be Nothing.
-    sqlParam.Value = "%" & strSpecialProductProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    sqlParam.Value = "%" & EscapeLikeWildcards(strSpecialProductProductCode) & "%"
     Return sqlParam
   End Function
 

@@ -387,7 +387,7 @@ Partial Friend NotInheritable Class clsDbPosSpecials
         Return New SqlParameter With { _
             .ParameterName = "@SpecialName", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strSpecialName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strSpecialName) & "%"}
     End Function
 
     Friend Shared Function ParamSpecialTotal(ByVal decSpecialTotal As Decimal) As SqlParameter

@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsDbPosTillCountDenominations
 		' The search text is wrapped in '%' for a contains match, and literal '%', '_' and '['
 		' signs are escaped as "[%]", "[_]" and "[[]". For example, "50%" becomes "%50[%]%".
 		' strName must not be Nothing.
-		Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+		Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" + EscapeLikeWildcards(strName) + "%"}
 	End Function
 
 	Friend Shared Function ParamValue(ByVal decValue As Decimal) As SqlParameter

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbPricing
         ' in the input becomes "[%]", "[_]" or "[[]" so LIKE matches it as a character and not
         ' as a wildcard. For example, "A%1" becomes "%A[%]1%". An empty string becomes "%%",
         ' which matches every non-null code.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPricingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPricingCode) & "%"}
     End Function
     ''' <summary>
     ''' Exact-match parameter for the pricing name, with no wildcards added. This builder, unlike
@@ -24,7 +24,7 @@ Partial Friend NotInheritable Class clsDbPricing
     Friend Shared Function LikeParamfldPricingName(ByVal strfldPricingName As String) As SqlClient.SqlParameter
         ' Same wildcard wrapping and "%", "_" and "[" escaping as the code search. For
         ' example, "Grade 5%" becomes "%Grade 5[%]%".
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPricingName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldPricingName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPricingName) & "%"}
     End Function
     ''' <summary>
     ''' All the nullable builders follow one pattern. The function name acts as the return variable,

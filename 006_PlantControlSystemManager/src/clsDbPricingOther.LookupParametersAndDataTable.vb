@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         Return New SqlClient.SqlParameter() With {
             .ParameterName = "@fldPricingOtherCode",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldPricingOtherCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldPricingOtherCode) & "%"
         }
     End Function
 
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbPricingOther
         Return New SqlClient.SqlParameter() With {
             .ParameterName = "@fldPricingOtherDescription",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strfldPricingOtherDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldPricingOtherDescription) & "%"
         }
     End Function
 

@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsDbPricingOtherData
 		Dim spParameter As New SqlParameter
 		spParameter.ParameterName = "@fldPricingOtherCode"
 		spParameter.SqlDbType = SqlDbType.VarChar
-		spParameter.Value = "%" & strfldPricingOtherCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		spParameter.Value = "%" & EscapeLikeWildcards(strfldPricingOtherCode) & "%"
 		Return spParameter
 	End Function
 

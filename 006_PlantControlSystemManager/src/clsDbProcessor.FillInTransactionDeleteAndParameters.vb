@@ -721,7 +721,7 @@ Partial Friend NotInheritable Class clsDbProcessor
         ' or [ as [%], [_] or [[] so it matches itself instead of acting as a wildcard. For
         ' example, "50%" becomes "%50[%]%". A Nothing argument throws here because Replace is
         ' called on it.
-        prmParameter.Value = "%" & strfldProcessorCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParameter.Value = "%" & EscapeLikeWildcards(strfldProcessorCode) & "%"
 
         Return prmParameter
 
@@ -745,7 +745,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorName"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParameter.Value = "%" & EscapeLikeWildcards(strfldProcessorName) & "%"
 
         Return prmParameter
 
@@ -769,7 +769,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorAddress"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParameter.Value = "%" & EscapeLikeWildcards(strfldProcessorAddress) & "%"
 
         Return prmParameter
 
@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsDbProcessor
 
         prmParameter.ParameterName = "@fldProcessorCity"
         prmParameter.SqlDbType = SqlDbType.VarChar
-        prmParameter.Value = "%" & strfldProcessorCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        prmParameter.Value = "%" & EscapeLikeWildcards(strfldProcessorCity) & "%"
 
         Return prmParameter
 

@@ -12,7 +12,7 @@ Partial Friend NotInheritable Class clsDbProcessor
     ''' it. Empty input gives "%%", which matches every non-null value.
     ''' </summary>
     Friend Shared Function LikeParamfldProcessorState(ByVal strfldProcessorState As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorState", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorState", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorState) & "%")}
     End Function
     ''' <summary>
     ''' Exact-match counterpart of the LIKE builder below. The value is passed unchanged, so % and [
@@ -27,56 +27,56 @@ Partial Friend NotInheritable Class clsDbProcessor
     ''' the two for this field.
     ''' </summary>
     Friend Shared Function LikeParamfldProcessorPostcode(ByVal strfldProcessorPostcode As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorPostcode", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorPostcode", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorPostcode) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorTel(ByVal strfldProcessorTel As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorTel", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorTel}
     End Function
 
     Friend Shared Function LikeParamfldProcessorTel(ByVal strfldProcessorTel As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorTel", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorTel", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorTel) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorFax(ByVal strfldProcessorFax As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorFax", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorFax}
     End Function
 
     Friend Shared Function LikeParamfldProcessorFax(ByVal strfldProcessorFax As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorFax", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorFax", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorFax) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorEmail(ByVal strfldProcessorEmail As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorEmail", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorEmail}
     End Function
 
     Friend Shared Function LikeParamfldProcessorEmail(ByVal strfldProcessorEmail As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorEmail", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorEmail", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorEmail) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorWeb(ByVal strfldProcessorWeb As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorWeb", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorWeb}
     End Function
 
     Friend Shared Function LikeParamfldProcessorWeb(ByVal strfldProcessorWeb As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorWeb", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorWeb", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorWeb) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorABN(ByVal strfldProcessorABN As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorABN", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorABN}
     End Function
 
     Friend Shared Function LikeParamfldProcessorABN(ByVal strfldProcessorABN As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorABN", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorABN", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorABN) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorContact1(ByVal strfldProcessorContact1 As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorContact1", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorContact1}
     End Function
 
     Friend Shared Function LikeParamfldProcessorContact1(ByVal strfldProcessorContact1 As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorContact1", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorContact1", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorContact1) & "%")}
     End Function
     Friend Shared Function ParamfldProcessorContact2(ByVal strfldProcessorContact2 As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldProcessorContact2", .SqlDbType = SqlDbType.VarChar, .Value = strfldProcessorContact2}
     End Function
 
     Friend Shared Function LikeParamfldProcessorContact2(ByVal strfldProcessorContact2 As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldProcessorContact2", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strfldProcessorContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+        Return New SqlParameter() With {.ParameterName = "@fldProcessorContact2", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strfldProcessorContact2) & "%")}
     End Function
     ''' <summary>
     ''' Passed as Bit, so the query compares against 0 or 1 rather than text.

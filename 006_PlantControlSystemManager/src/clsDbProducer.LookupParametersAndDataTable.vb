@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsDbProducer
         ' Builds a contains-search value for LIKE. A literal '%', '_' or '[' is escaped as "[%]",
         ' "[_]" or "[[]" so it matches only itself. For example, "10%" becomes "%10[%]%". The
         ' argument must not be Nothing, because Replace is called on it.
-        Return New SqlParameter With {.ParameterName = "@fldProducerCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerCode) & "%"}
     End Function
     Friend Shared Function ParamfldProducerName(ByVal strfldProducerName As String) As SqlParameter
         ' Unlike ParamfldProducerCode, a Nothing argument is stored as the value without being
@@ -138,62 +138,62 @@ Partial Friend NotInheritable Class clsDbProducer
         Return New SqlParameter With {.ParameterName = "@fldProducerName", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerName}
     End Function
     Friend Shared Function LikeParamfldProducerName(ByVal strfldProducerName As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerName) & "%"}
     End Function
     Friend Shared Function ParamfldProducerAddress(ByVal strfldProducerAddress As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerAddress", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerAddress}
     End Function
     Friend Shared Function LikeParamfldProducerAddress(ByVal strfldProducerAddress As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerAddress) & "%"}
     End Function
     Friend Shared Function ParamfldProducerCity(ByVal strfldProducerCity As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerCity", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerCity}
     End Function
     Friend Shared Function LikeParamfldProducerCity(ByVal strfldProducerCity As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerCity) & "%"}
     End Function
     Friend Shared Function ParamfldProducerState(ByVal strfldProducerState As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerState", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerState}
     End Function
     Friend Shared Function LikeParamfldProducerState(ByVal strfldProducerState As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerState) & "%"}
     End Function
     Friend Shared Function ParamfldProducerTel(ByVal strfldProducerTel As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerTel", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerTel}
     End Function
     Friend Shared Function LikeParamfldProducerTel(ByVal strfldProducerTel As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerTel) & "%"}
     End Function
     Friend Shared Function ParamfldProducerFax(ByVal strfldProducerFax As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerFax", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerFax}
     End Function
     Friend Shared Function LikeParamfldProducerFax(ByVal strfldProducerFax As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerFax) & "%"}
     End Function
     Friend Shared Function ParamfldPRoducerEmail(ByVal strfldPRoducerEmail As String) As SqlParameter
         ' The name keeps the "PRoducer" spelling to match the column field fldPRoducerEmail.
         Return New SqlParameter With {.ParameterName = "@fldPRoducerEmail", .SqlDbType = SqlDbType.VarChar, .Value = strfldPRoducerEmail}
     End Function
     Friend Shared Function LikeParamfldPRoducerEmail(ByVal strfldPRoducerEmail As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldPRoducerEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPRoducerEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPRoducerEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPRoducerEmail) & "%"}
     End Function
     Friend Shared Function ParamfldProducerWeb(ByVal strfldProducerWeb As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerWeb", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerWeb}
     End Function
     Friend Shared Function LikeParamfldProducerWeb(ByVal strfldProducerWeb As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerWeb) & "%"}
     End Function
     Friend Shared Function ParamfldProducerContact1(ByVal strfldProducerContact1 As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerContact1", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerContact1}
     End Function
     Friend Shared Function LikeParamfldProducerContact1(ByVal strfldProducerContact1 As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerContact1) & "%"}
     End Function
     Friend Shared Function ParamfldProducerContact2(ByVal strfldProducerContact2 As String) As SqlParameter
         Return New SqlParameter With {.ParameterName = "@fldProducerContact2", .SqlDbType = SqlDbType.VarChar, .Value = strfldProducerContact2}
     End Function
     Friend Shared Function LikeParamfldProducerContact2(ByVal strfldProducerContact2 As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerContact2) & "%"}
     End Function
     ''' <summary>
     ''' Takes a plain Boolean, so this field cannot be given NULL from here, unlike the nullable
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerABN(ByVal strfldProducerABN As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerABN) & "%"}
     End Function
     Friend Shared Function ParamfldProducerAttacheCode(ByVal strfldProducerAttacheCode As String) As SqlParameter
         Dim sp As New SqlParameter
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerAttacheCode(ByVal strfldProducerAttacheCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerAttacheCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerAttacheCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerAttacheCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerAttacheCode) & "%"}
     End Function
     Friend Shared Function ParamfldProducerMSALicenseNumber(ByVal strfldProducerMSALicenseNumber As String) As SqlParameter
         Dim sp As New SqlParameter
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerMSALicenseNumber(ByVal strfldProducerMSALicenseNumber As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerMSALicenseNumber", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerMSALicenseNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerMSALicenseNumber", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerMSALicenseNumber) & "%"}
     End Function
     Friend Shared Function ParamfldProducerPostcode(ByVal strfldProducerPostcode As String) As SqlParameter
         Dim sp As New SqlParameter
@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerPostcode(ByVal strfldProducerPostcode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerPostcode) & "%"}
     End Function
     Friend Shared Function ParamfldProducerPICCode(ByVal strfldProducerPICCode As String) As SqlParameter
         Dim sp As New SqlParameter
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerPICCode(ByVal strfldProducerPICCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerPICCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerPICCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerPICCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerPICCode) & "%"}
     End Function
     ''' <summary>
     ''' Three states: True, False, or Nothing, which is sent as SQL NULL.
@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbProducer
         Return sp
     End Function
     Friend Shared Function LikeParamfldProducerFile(ByVal strfldProducerFile As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProducerFile", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProducerFile.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProducerFile", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProducerFile) & "%"}
     End Function
     ''' <summary>
     ''' Nullable like the tax flag: Nothing is sent as SQL NULL, not as False.

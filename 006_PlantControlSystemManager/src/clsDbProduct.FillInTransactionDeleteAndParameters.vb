@@ -630,7 +630,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' literally.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+												.Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%" _
 												}
 	End Function
 
@@ -696,7 +696,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' Same wrapping as LikeParamfldProductCode; the value must not be Nothing.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductGeneralStatement", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductGeneralStatement.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+												.Value = "%" & EscapeLikeWildcards(strfldProductGeneralStatement) & "%" _
 												}
 	End Function
 
@@ -740,7 +740,7 @@ Partial Friend NotInheritable Class clsDbProduct
 		' Same wrapping as LikeParamfldProductCode; the value must not be Nothing.
 		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductDescription", _
 												.SqlDbType = SqlDbType.VarChar, _
-												.Value = "%" & strfldProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+												.Value = "%" & EscapeLikeWildcards(strfldProductDescription) & "%" _
 												}
 	End Function
 

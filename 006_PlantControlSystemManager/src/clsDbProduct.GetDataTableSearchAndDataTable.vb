@@ -34,12 +34,12 @@ Partial Friend NotInheritable Class clsDbProduct
                     ' LIKE, so those rows are left out even then. If the argument is Nothing,
                     ' Replace throws inside the Try, and the caller receives the wrapped
                     ' ApplicationException.
-                    cmDb.Parameters.AddWithValue("@fldProductEANBarcode", "%" & strBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")
+                    cmDb.Parameters.AddWithValue("@fldProductEANBarcode", "%" & EscapeLikeWildcards(strBarcode) & "%")
                     ' The description gets the same wrapping as the barcode, so a row with a NULL
                     ' description is also excluded. Both texts must be found for a product to be
                     ' returned. Passing an empty string for one of them filters on the other
                     ' alone.
-                    cmDb.Parameters.AddWithValue("@fldProductDescription", "%" & strDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")
+                    cmDb.Parameters.AddWithValue("@fldProductDescription", "%" & EscapeLikeWildcards(strDescription) & "%")
 
                     Using daDb As New SqlClient.SqlDataAdapter(cmDb)
 

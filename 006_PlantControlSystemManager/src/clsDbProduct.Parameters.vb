@@ -96,7 +96,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductHungStyle.SqlDbType = SqlDbType.VarChar
         ' There is no Nothing check here, and Replace is called directly on the argument, so the
         ' caller must pass a string. An empty string gives "%%", which matches every non-null row.
-        LikeParamfldProductHungStyle.Value = "%" & strfldProductHungStyle.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductHungStyle.Value = "%" & EscapeLikeWildcards(strfldProductHungStyle) & "%"
     End Function
 
     ''' <summary>
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductPackage = New SqlParameter
         LikeParamfldProductPackage.ParameterName = "@fldProductPackage"
         LikeParamfldProductPackage.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductPackage.Value = "%" & strfldProductPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductPackage.Value = "%" & EscapeLikeWildcards(strfldProductPackage) & "%"
     End Function
 
     ''' <summary>
@@ -311,7 +311,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductGrade = New SqlParameter
         LikeParamfldProductGrade.ParameterName = "@fldProductGrade"
         LikeParamfldProductGrade.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductGrade.Value = "%" & strfldProductGrade.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductGrade.Value = "%" & EscapeLikeWildcards(strfldProductGrade) & "%"
     End Function
 
     ''' <summary>
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductAccountingCode = New SqlParameter
         LikeParamfldProductAccountingCode.ParameterName = "@fldProductAccountingCode"
         LikeParamfldProductAccountingCode.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductAccountingCode.Value = "%" & strfldProductAccountingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductAccountingCode.Value = "%" & EscapeLikeWildcards(strfldProductAccountingCode) & "%"
     End Function
 
     ''' <summary>
@@ -438,7 +438,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductLevelDays = New SqlParameter
         LikeParamfldProductLevelDays.ParameterName = "@fldProductLevelDays"
         LikeParamfldProductLevelDays.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductLevelDays.Value = "%" & strfldProductLevelDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductLevelDays.Value = "%" & EscapeLikeWildcards(strfldProductLevelDays) & "%"
     End Function
 
     ''' <summary>
@@ -463,7 +463,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductLevelDays2 = New SqlParameter
         LikeParamfldProductLevelDays2.ParameterName = "@fldProductLevelDays2"
         LikeParamfldProductLevelDays2.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductLevelDays2.Value = "%" & strfldProductLevelDays2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductLevelDays2.Value = "%" & EscapeLikeWildcards(strfldProductLevelDays2) & "%"
     End Function
 
     ''' <summary>
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductCustCode = New SqlParameter
         LikeParamfldProductCustCode.ParameterName = "@fldProductCustCode"
         LikeParamfldProductCustCode.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductCustCode.Value = "%" & strfldProductCustCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductCustCode.Value = "%" & EscapeLikeWildcards(strfldProductCustCode) & "%"
     End Function
 
     ''' <summary>
@@ -701,7 +701,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductNutritionAllergens = New SqlParameter
         LikeParamfldProductNutritionAllergens.ParameterName = "@fldProductNutritionAllergens"
         LikeParamfldProductNutritionAllergens.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductNutritionAllergens.Value = "%" & strfldProductNutritionAllergens.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductNutritionAllergens.Value = "%" & EscapeLikeWildcards(strfldProductNutritionAllergens) & "%"
     End Function
 
     ''' <summary>
@@ -726,7 +726,7 @@ Partial Friend NotInheritable Class clsDbProduct
         LikeParamfldProductNutritionIngredients = New SqlParameter
         LikeParamfldProductNutritionIngredients.ParameterName = "@fldProductNutritionIngredients"
         LikeParamfldProductNutritionIngredients.SqlDbType = SqlDbType.VarChar
-        LikeParamfldProductNutritionIngredients.Value = "%" & strfldProductNutritionIngredients.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldProductNutritionIngredients.Value = "%" & EscapeLikeWildcards(strfldProductNutritionIngredients) & "%"
     End Function
 
     ''' <summary>

@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class clsDbProduct
         ' percent signs match any text around the value. For example, "50%" becomes "%50[%]%",
         ' which finds any value containing the text 50%. An empty string gives "%%", which matches
         ' every non-null value.
-        pmParam.Value = "%" & strfldProductCustom1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustom1) & "%"
 
         Return pmParam
     End Function
@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustom2"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustom2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustom2) & "%"
 
         Return pmParam
     End Function
@@ -102,7 +102,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustom3"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustom3.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustom3) & "%"
 
         Return pmParam
     End Function
@@ -123,7 +123,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustomText1"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustomText1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustomText1) & "%"
 
         Return pmParam
     End Function
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustomText2"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustomText2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustomText2) & "%"
 
         Return pmParam
     End Function
@@ -165,7 +165,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductRetailReadyPackage"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductRetailReadyPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductRetailReadyPackage) & "%"
 
         Return pmParam
     End Function
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductRetailReadyDescription"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductRetailReadyDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductRetailReadyDescription) & "%"
 
         Return pmParam
     End Function
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustom4"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustom4.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustom4) & "%"
 
         Return pmParam
     End Function
@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@fldProductCustom5"
         pmParam.SqlDbType = SqlDbType.VarChar
-        pmParam.Value = "%" & strfldProductCustom5.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strfldProductCustom5) & "%"
 
         Return pmParam
     End Function
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@ProductLabel"
         pmParam.SqlDbType = SqlDbType.NVarChar
-        pmParam.Value = "%" & strProductLabel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strProductLabel) & "%"
 
         Return pmParam
     End Function
@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@ProductPosForeColor"
         pmParam.SqlDbType = SqlDbType.Char
-        pmParam.Value = "%" & strProductPosForeColor.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strProductPosForeColor) & "%"
 
         Return pmParam
     End Function
@@ -577,7 +577,7 @@ Partial Friend NotInheritable Class clsDbProduct
 
         pmParam.ParameterName = "@ProductPosBackColor"
         pmParam.SqlDbType = SqlDbType.Char
-        pmParam.Value = "%" & strProductPosBackColor.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        pmParam.Value = "%" & EscapeLikeWildcards(strProductPosBackColor) & "%"
 
         Return pmParam
     End Function

@@ -483,7 +483,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
     ' Wraps the value for a contains match and brackets '%' so it matches literally. For example,
     ' "50%" becomes "%50[%]%". A value of Nothing throws on Replace.
-    Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
 
   End Function
 
@@ -513,7 +513,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
   ''' </summary>
   Friend Shared Function LikeParamfldProductAltSupplier(ByVal strfldProductAltSupplier As String) As SqlParameter
 
-    Return New SqlParameter() With {.ParameterName = "@fldProductAltSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductAltSupplier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldProductAltSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductAltSupplier) & "%"}
 
   End Function
 
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsDbProductBarcodes
 
     ' NVarChar to match ParamfldProductAltSupplierCode. Escaping works as in
     ' LikeParamfldProductCode.
-    Return New SqlParameter() With {.ParameterName = "@fldProductAltSupplierCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldProductAltSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldProductAltSupplierCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strfldProductAltSupplierCode) & "%"}
 
   End Function
 

@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         ' argument must not be Nothing, or Replace raises.
         Return New SqlParameter With {.ParameterName = "@fldProductCategoryDescription", _
                                      .SqlDbType = SqlDbType.VarChar, _
-                                     .Value = "%" & strfldProductCategoryDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                     .Value = "%" & EscapeLikeWildcards(strfldProductCategoryDescription) & "%"}
     End Function
 
     ''' Parameter fld with a boolean, not null
@@ -353,7 +353,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         Dim param As New SqlParameter
         param.ParameterName = "@ProductCategoryForeColor"
         param.SqlDbType = SqlDbType.Char
-        param.Value = "%" & strProductCategoryForeColor.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        param.Value = "%" & EscapeLikeWildcards(strProductCategoryForeColor) & "%"
         Return param
     End Function
 
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         Dim param As New SqlParameter
         param.ParameterName = "@ProductCategoryBackColor"
         param.SqlDbType = SqlDbType.Char
-        param.Value = "%" & strProductCategoryBackColor.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        param.Value = "%" & EscapeLikeWildcards(strProductCategoryBackColor) & "%"
         Return param
     End Function
 
@@ -407,7 +407,7 @@ Partial Friend NotInheritable Class clsDbProductCategory
         Dim param As New SqlParameter
         param.ParameterName = "@ProductCategoryDescription"
         param.SqlDbType = SqlDbType.NVarChar
-        param.Value = "%" & strProductCategoryDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        param.Value = "%" & EscapeLikeWildcards(strProductCategoryDescription) & "%"
         Return param
     End Function
 

@@ -290,7 +290,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	        ' not a wildcard; e.g. "10%" becomes "%10[%]%". strfldProductCode must not be
 	        ' Nothing. The name matches the equality parameter, so the Delete overloads would
 	        ' compare with '=' and match the wildcard text literally.
-	        Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+	        Return New SqlParameter() With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
 	    End Function
 
 	    Friend Shared Function ParamfldProductFresh(ByVal blnfldProductFresh As Boolean) As SqlParameter
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbProductExpiry
 	    Friend Shared Function LikeParamfldPackageCode(ByVal strfldPackageCode As String) As SqlParameter
 	        ' A literal '%', '_' or '[' is escaped as [%], [_] or [[]; e.g. "A%" becomes
 	        ' "%A[%]%". strfldPackageCode must not be Nothing.
-	        Return New SqlParameter() With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+	        Return New SqlParameter() With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPackageCode) & "%"}
 	    End Function
 
 	    Friend Shared Function ParamfldProductBestBeforeOffset(ByVal intfldProductBestBeforeOffset As Integer) As SqlParameter

@@ -517,7 +517,7 @@ Partial Friend NotInheritable Class clsDbProductLevels
     ' [_] or [[], so "5%" becomes "%5[%]%". The parameter has the same name as
     ' ParamfldProductCode, but the Delete and lookup methods here build "=" comparisons, so
     ' there the padded value is compared literally. A Nothing code throws on Replace.
-    Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
   End Function
   ''' <summary>
   ''' Create a clsDbProductLevels.<b>fldProductLevelsQty</b> (SqlDbType.Money) SqlParameter object for this table's <b>fldProductLevelsQty</b> column.

@@ -233,7 +233,7 @@ Partial Friend NotInheritable Class clsDbProductLocation
     Friend Shared Function LikeParamfldProductLocationDescription(ByVal strfldProductLocationDescription As String) As SqlParameter
         ' Wraps the text for a LIKE match and brackets any "%" so it matches literally. For
         ' example, "50%" becomes "%50[%]%". A Nothing argument throws here.
-        Return New SqlParameter With {.ParameterName = "@fldProductLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductLocationDescription) & "%"}
     End Function
 
 

@@ -552,7 +552,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 		Return New SqlParameter() With { _
 			.ParameterName = "@fldProductCode", _
 			.SqlDbType = SqlDbType.VarChar, _
-			.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+			.Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%" _
 		}
 	End Function
 
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsDbProductProduction
 		Return New SqlParameter() With { _
 			.ParameterName = "@fldProductProductionMachine", _
 			.SqlDbType = SqlDbType.VarChar, _
-			.Value = "%" & strfldProductProductionMachine.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+			.Value = "%" & EscapeLikeWildcards(strfldProductProductionMachine) & "%" _
 		}
 	End Function
 

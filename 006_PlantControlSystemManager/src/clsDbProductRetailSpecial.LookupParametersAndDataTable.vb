@@ -136,7 +136,7 @@ Partial Friend NotInheritable Class clsDbProductRetailSpecial
         ' Builds a contains-match value for a SQL LIKE. A literal '%', '_' or '[' is written
         ' as '[%]', '[_]' or '[[]' so SQL Server does not treat it as a wildcard, e.g. "10%"
         ' becomes "%10[%]%". strfldProductCode must not be Nothing.
-        Param.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        Param.Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"
 
         Return Param
     End Function

@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
         spParam.SqlDbType = SqlDbType.VarChar
         ' Each %, _ or [ is bracketed so it matches literally, and the value is wrapped in % for
         ' a contains match. For example, "50%" becomes "%50[%]%".
-        spParam.Value = "%" & strfldProductSelectionCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldProductSelectionCode) & "%"
 
         Return spParam
     End Function
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsDbProductSelection
         spParam.ParameterName = "@fldProductSelectionDescription"
         spParam.SqlDbType = SqlDbType.VarChar
         ' Same escaping and wrapping as the code LIKE parameter.
-        spParam.Value = "%" & strfldProductSelectionDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strfldProductSelectionDescription) & "%"
 
         Return spParam
     End Function

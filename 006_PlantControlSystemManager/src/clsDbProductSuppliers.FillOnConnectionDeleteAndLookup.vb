@@ -804,7 +804,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
 		Return New SqlParameter() With {
 				.ParameterName = "@fldProductCode",
 				.SqlDbType = SqlDbType.NVarChar,
-				.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+				.Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"
 			}
 
 	End Function

@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         ' column. A literal %, _ or [ is escaped as [%], [_] or [[] so it is not read as a
         ' wildcard, e.g. "50%" becomes "%50[%]%". Nothing is not turned into DBNull here, and
         ' Replace on Nothing throws NullReferenceException.
-        objParamInfo.Value = "%" & strfldSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        objParamInfo.Value = "%" & EscapeLikeWildcards(strfldSupplierCode) & "%"
         'END parameter Field ---------------------------------- 
         Return objParamInfo
     End Function
@@ -87,7 +87,7 @@ Partial Friend NotInheritable Class clsDbProductSuppliers
         objParamInfo.SqlDbType = SqlDbType.NVarChar
         ' Same contains pattern as LikeParamfldSupplierCode, e.g. "A%1" becomes "%A[%]1%". A
         ' Nothing argument throws here instead of becoming DBNull.
-        objParamInfo.Value = "%" & strProductSuppliersCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        objParamInfo.Value = "%" & EscapeLikeWildcards(strProductSuppliersCode) & "%"
         'END parameter Field ---------------------------------- 
         Return objParamInfo
     End Function

@@ -203,7 +203,7 @@ Partial Friend NotInheritable Class clsDbProductType
     Friend Shared Function LikeParamfldProductTypeDescription(ByVal strfldProductTypeDescription As String) As SqlClient.SqlParameter
         ' The value is wrapped in % for a contains match, and a literal %, _ or [ is
         ' escaped: "50%" becomes "%50[%]%". Passing Nothing throws here.
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductTypeDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldProductTypeActive(ByVal blnfldProductTypeActive As Boolean) As SqlClient.SqlParameter

@@ -702,7 +702,7 @@ Partial Friend NotInheritable Class clsDbProductionEvents
 		' bracketed so LIKE treats it as text: "5%" becomes "%5[%]%". This acts as a pattern only
 		' in FillLike and FillLikeSort; the other methods compare it with =. A null note throws
 		' on Replace.
-		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductionEventNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductionEventNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter With {.ParameterName = "@fldProductionEventNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductionEventNote) & "%"}
 	End Function
 
 #End Region		' SQL Parameter methods

@@ -645,7 +645,7 @@ Partial Friend NotInheritable Class clsDbSaleProductRefunds
         ' "%10[%]%" so the percent sign matches literally. Only FillLike and FillLikeSort compare
         ' strings with LIKE; the Delete overloads compare the wrapped value with =. A Nothing
         ' argument throws.
-        Return New SqlParameter() With {.ParameterName = "@RefundReason", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRefundReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@RefundReason", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRefundReason) & "%"}
     End Function
 
 #End Region

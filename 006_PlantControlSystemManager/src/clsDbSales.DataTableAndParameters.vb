@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' </summary>
     Friend Shared Function LikeParamfldSaleInvoiceNumber(ByVal strfldSaleInvoiceNumber As String) As SqlParameter
         ' No Size is given, so SqlClient takes the length from the value.
-        Return New SqlParameter("@fldSaleInvoiceNumber", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInvoiceNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@fldSaleInvoiceNumber", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strfldSaleInvoiceNumber) & "%"}
     End Function
     ''' <summary>
     ''' Nothing becomes DBNull.Value because a parameter whose Value is Nothing is not sent as
@@ -307,7 +307,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' added to the same command.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleComputerName(ByVal strfldSaleComputerName As String) As SqlParameter
-        Return New SqlParameter("@fldSaleComputerName", SqlDbType.VarChar) With {.Value = "%" & strfldSaleComputerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@fldSaleComputerName", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strfldSaleComputerName) & "%"}
     End Function
     ''' <summary>
     ''' Long maps to BigInt, so the full Long range fits.
@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' every non-null value.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleHoldComment(ByVal strfldSaleHoldComment As String) As SqlParameter
-        Return New SqlParameter("@fldSaleHoldComment", SqlDbType.VarChar) With {.Value = "%" & strfldSaleHoldComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@fldSaleHoldComment", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strfldSaleHoldComment) & "%"}
     End Function
     ''' <summary>
     ''' Boolean maps to Bit; Nothing is sent as NULL, which is neither True nor False in a WHERE
@@ -393,7 +393,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' other character in the input goes into the pattern as given.
     ''' </summary>
     Friend Shared Function LikeParamfldSalePostcode(ByVal strfldSalePostcode As String) As SqlParameter
-        Return New SqlParameter("@fldSalePostcode", SqlDbType.VarChar) With {.Value = "%" & strfldSalePostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@fldSalePostcode", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strfldSalePostcode) & "%"}
     End Function
     Friend Shared Function ParamfldSaleComplete(ByVal blnfldSaleComplete As Nullable(Of Boolean)) As SqlParameter
         Dim NewParam As New SqlParameter
@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbSales
     ''' NullReferenceException.
     ''' </summary>
     Friend Shared Function LikeParamfldSaleInTender(ByVal strfldSaleInTender As String) As SqlParameter
-        Return New SqlParameter("@fldSaleInTender", SqlDbType.VarChar) With {.Value = "%" & strfldSaleInTender.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@fldSaleInTender", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strfldSaleInTender) & "%"}
     End Function
     Friend Shared Function ParamfldSaleTaxTotal(ByVal decfldSaleTaxTotal As Nullable(Of Decimal)) As SqlParameter
         Dim NewParam As New SqlParameter
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsDbSales
 
         ' The % bracketing means a note search for "10%" becomes "%10[%]%" and finds only
         ' notes that contain the literal text "10%".
-        Return New SqlParameter("@SaleNotes", SqlDbType.VarChar) With {.Value = "%" & strSaleNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter("@SaleNotes", SqlDbType.VarChar) With {.Value = "%" & EscapeLikeWildcards(strSaleNotes) & "%"}
     End Function
 
     ''' <summary>

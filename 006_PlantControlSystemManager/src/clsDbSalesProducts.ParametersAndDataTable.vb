@@ -27,7 +27,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
         ' literally, and the whole value is wrapped in percent signs for a contains match, so
         ' "10%" becomes "%10[%]%". Replace is called on the input, so Nothing is not accepted
         ' here, unlike ParamfldSaleProductCode.
-        Return New SqlParameter() With {.ParameterName = "@fldSaleProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSaleProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldSaleProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSaleProductCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldSaleProductWeight(ByVal decfldSaleProductWeight As Decimal) As SqlParameter
@@ -52,7 +52,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
     Friend Shared Function LikeParamfldSaleProductDescription(ByVal strfldSaleProductDescription As String) As SqlParameter
         ' Same escaping as the code LIKE parameter, so Nothing input is not accepted.
-        Return New SqlParameter() With {.ParameterName = "@fldSaleProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSaleProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldSaleProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSaleProductDescription) & "%"}
     End Function
 
     ''' <summary>
@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
     Friend Shared Function LikeParamScannedBarcode(ByVal strScannedBarcode As String) As SqlParameter
         ' Same escaping as the other LIKE parameters, so Nothing input is not accepted.
-        Return New SqlParameter() With {.ParameterName = "@ScannedBarcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strScannedBarcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ScannedBarcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strScannedBarcode) & "%"}
     End Function
 
     Friend Shared Function ParamIsWeightCalculated(ByVal blnIsWeightCalculated As Nullable(Of Boolean)) As SqlParameter
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
     Friend Shared Function LikeParamNotes(ByVal strNotes As String) As SqlParameter
         ' Same percent escaping as the other LIKE parameters, on an NVarChar value.
-        Return New SqlParameter() With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strNotes) & "%"}
     End Function
 
     Friend Shared Function ParamIsSpecial(ByVal blnIsSpecial As Nullable(Of Boolean)) As SqlParameter
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsDbSalesProducts
 
     Friend Shared Function LikeParamProductPLU(ByVal strProductPLU As String) As SqlParameter
         ' Same escaping rules as the other LIKE parameters.
-        Return New SqlParameter() With {.ParameterName = "@ProductPLU", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductPLU.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@ProductPLU", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductPLU) & "%"}
     End Function
 
     ''' <summary>

@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
         ' The value is wrapped in '%' for a contains match, and each '%' in the input becomes
         ' "[%]" so it matches a literal percent: "50%" becomes "%50[%]%". '_' and '[' are
         ' escaped the same way. A Nothing argument throws on Replace.
-        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldSalesShiftComputerName", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldSalesShiftComputerName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldSalesShiftComputerName", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSalesShiftComputerName) & "%"}
     End Function
 
     ''' <summary>
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsDbSalesShift
     Friend Shared Function LikeParamfldSalesShiftNote(ByVal strfldSalesShiftNote As String) As System.Data.SqlClient.SqlParameter
         ' The value gets the same wrapping and '%', '_' and '[' escaping as the computer name
         ' LIKE parameter, and a Nothing argument throws here too.
-        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldSalesShiftNote", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & strfldSalesShiftNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldSalesShiftNote", .SqlDbType = System.Data.SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSalesShiftNote) & "%"}
     End Function
 
 #End Region

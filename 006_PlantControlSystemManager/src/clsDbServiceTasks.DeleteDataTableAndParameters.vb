@@ -566,7 +566,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 		' The value is wrapped in % for a contains match. A literal %, _ or [ in the input
 		' is bracketed so it is not a wildcard, so "50%" becomes "%50[%]%". A Nothing
 		' argument throws here.
-		Return New SqlParameter With {.ParameterName = "@fldServiceTasksDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldServiceTasksDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldServiceTasksDescription) & "%"}
 	End Function		' LIKE ParamName for fldServiceTasksDescription
 
 #End Region		' fldServiceTasksDescription
@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 	Friend Shared Function LikeParamfldServiceTasksDays(ByVal strfldServiceTasksDays As String) As SqlParameter
 		' Same contains pattern as LikeParamfldServiceTasksDescription. A Nothing argument
 		' throws here, unlike ParamfldServiceTasksDays, which sends DBNull.
-		Return New SqlParameter With {.ParameterName = "@fldServiceTasksDays", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldServiceTasksDays", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldServiceTasksDays) & "%"}
 	End Function		' LIKE ParamName for fldServiceTasksDays
 
 #End Region		' fldServiceTasksDays
@@ -654,7 +654,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 	Friend Shared Function LikeParamfldServiceTasksNote(ByVal strfldServiceTasksNote As String) As SqlParameter
 		' Same contains pattern as LikeParamfldServiceTasksDescription. A Nothing argument
 		' throws here, unlike ParamfldServiceTasksNote.
-		Return New SqlParameter With {.ParameterName = "@fldServiceTasksNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldServiceTasksNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldServiceTasksNote) & "%"}
 	End Function		' LIKE ParamName for fldServiceTasksNote
 
 #End Region		' fldServiceTasksNote
@@ -678,7 +678,7 @@ Partial Friend NotInheritable Class clsDbServiceTasks
 	Friend Shared Function LikeParamfldServiceTasksParameters(ByVal strfldServiceTasksParameters As String) As SqlParameter
 		' Same contains pattern as LikeParamfldServiceTasksDescription. A Nothing argument
 		' throws here, unlike ParamfldServiceTasksParameters.
-		Return New SqlParameter With {.ParameterName = "@fldServiceTasksParameters", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksParameters.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldServiceTasksParameters", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldServiceTasksParameters) & "%"}
 	End Function		' LIKE ParamName for fldServiceTasksParameters
 
 #End Region		' fldServiceTasksParameters

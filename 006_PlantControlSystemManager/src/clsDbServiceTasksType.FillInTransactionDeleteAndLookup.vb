@@ -413,7 +413,7 @@ Partial Friend NotInheritable Class clsDbServiceTasksType
     ' Wraps the text in '%' so the column matches any description containing it. A literal '%',
     ' '_' or '[' is escaped as "[%]", "[_]" or "[[]": "50%" becomes "%50[%]%". A Nothing argument
     ' throws before a parameter is built.
-    Return New SqlParameter With {.ParameterName = "@fldServiceTasksTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldServiceTasksTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter With {.ParameterName = "@fldServiceTasksTypeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldServiceTasksTypeDescription) & "%"}
   End Function
 
   Friend Shared Function ParamfldServiceTasksTypeActive(ByVal blnfldServiceTasksTypeActive As Boolean) As SqlParameter

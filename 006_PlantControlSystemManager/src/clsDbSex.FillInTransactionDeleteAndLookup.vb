@@ -593,7 +593,7 @@ Partial Friend NotInheritable Class clsDbSex
                     ByVal strfldSexCode As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldSexCode", _
                .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldSexCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                .Value = "%" & EscapeLikeWildcards(strfldSexCode) & "%"}
     End Function
 
     Friend Shared Function ParamfldSexDescription( _
@@ -607,7 +607,7 @@ Partial Friend NotInheritable Class clsDbSex
                     ByVal strfldSexDescription As String) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@fldSexDescription", _
                .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strfldSexDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                .Value = "%" & EscapeLikeWildcards(strfldSexDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldSexActive( _

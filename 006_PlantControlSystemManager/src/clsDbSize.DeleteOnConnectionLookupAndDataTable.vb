@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsDbSize
     ''' be matched as literal text.
     ''' </summary>
     Friend Shared Function LikeParamfldSizeDescription(ByVal strfldSizeDescription As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@fldSizeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSizeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldSizeDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSizeDescription) & "%"}
     End Function
 
     Friend Shared Function ParamfldSizeActive(ByVal blnfldSizeActive As Boolean) As SqlParameter

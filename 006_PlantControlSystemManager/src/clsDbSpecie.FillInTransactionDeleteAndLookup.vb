@@ -662,7 +662,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 		'===============================================================================
 		' Description: Formats a SqlParameter for table field [Specie].[fldSpecieDescription]
 		'===============================================================================
-		Return New SqlClient.SqlParameter With {.ParameterName="@fldSpecieDescription", .SqlDbType=SqlDbType.VarChar, .Value="%" & strfldSpecieDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter With {.ParameterName="@fldSpecieDescription", .SqlDbType=SqlDbType.VarChar, .Value="%" & EscapeLikeWildcards(strfldSpecieDescription) & "%"}
 		
 	End Function
 	
@@ -719,7 +719,7 @@ Partial Friend NotInheritable Class clsDbSpecie
 		'===============================================================================
 		' Description: Formats a SqlParameter for table field [Specie].[fldAdditionCode]
 		'===============================================================================
-		Return New SqlClient.SqlParameter With {.ParameterName="@fldAdditionCode", .SqlDbType=SqlDbType.NVarChar, .Value="%" & strfldAdditionCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter With {.ParameterName="@fldAdditionCode", .SqlDbType=SqlDbType.NVarChar, .Value="%" & EscapeLikeWildcards(strfldAdditionCode) & "%"}
 		
 	End Function
 	

@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsDbSpecieFastGrade
 
         ' Literal %, _ and [ are escaped and the value is wrapped for a contains match, so
         ' "ab%" becomes "%ab[%]%".
-        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" + EscapeLikeWildcards(strfldGradeCode) + "%"}
     End Function
 
 

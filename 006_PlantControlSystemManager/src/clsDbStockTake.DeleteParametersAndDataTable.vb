@@ -307,13 +307,13 @@ Partial Friend NotInheritable Class clsDbStockTake
 		' The text is wrapped in % for a contains-match, and each literal %, _ or [ becomes
 		' [%], [_] or [[]. For example, "50%" becomes "%50[%]%". Passing Nothing throws
 		' NullReferenceException from Replace.
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductDescription) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeProductPackage(strfldStockTakeProductPackage As String) As SqlParameter
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductPackage", .SqlDbType = SqlDbType.VarChar, .Value = strfldStockTakeProductPackage}
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductPackage(strfldStockTakeProductPackage As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductPackage", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductPackage", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductPackage) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeProductWeight(decfldStockTakeProductWeight As Decimal) As SqlParameter
 		' Money keeps four decimal places, so a weight of 1.23456 is sent as 1.2346.
@@ -326,19 +326,19 @@ Partial Friend NotInheritable Class clsDbStockTake
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldStockTakeProductCode}
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductCode(strfldStockTakeProductCode As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductCode) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeProductBarCode(strfldStockTakeProductBarCode As String) As SqlParameter
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductBarCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldStockTakeProductBarCode}
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductBarCode(strfldStockTakeProductBarCode As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductBarCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductBarCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductBarCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductBarCode) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeGrade(strfldStockTakeGrade As String) As SqlParameter
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeGrade", .SqlDbType = SqlDbType.VarChar, .Value = strfldStockTakeGrade}
 	End Function
 	Friend Shared Function LikeParamfldStockTakeGrade(strfldStockTakeGrade As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeGrade", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeGrade.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeGrade", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeGrade) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeBBD(dtfldStockTakeBBD As Date) As SqlParameter
 		Return New SqlParameter With {.ParameterName = "@fldStockTakeBBD", .SqlDbType = SqlDbType.DateTime, .Value = dtfldStockTakeBBD}
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductType(strfldStockTakeProductType As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductType) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeProductQtyCurrent(intfldStockTakeProductQtyCurrent As Integer?) As SqlParameter
 		Dim sp As New SqlParameter
@@ -412,7 +412,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 
 	End Function
 	Friend Shared Function LikeParamfldStockTakeProductSpecie(strfldStockTakeProductSpecie As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductSpecie", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldStockTakeProductSpecie.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@fldStockTakeProductSpecie", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldStockTakeProductSpecie) & "%"}
 	End Function
 	Friend Shared Function ParamfldStockTakeDate(dtfldStockTakeDate As Date?) As SqlParameter
 		Dim sp As New SqlParameter
@@ -461,7 +461,7 @@ Partial Friend NotInheritable Class clsDbStockTake
 		Return sp
 	End Function
 	Friend Shared Function LikeParamStockTakeScannedCode(strStockTakeScannedCode As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@StockTakeScannedCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strStockTakeScannedCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@StockTakeScannedCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strStockTakeScannedCode) & "%"}
 	End Function
 #End Region
 

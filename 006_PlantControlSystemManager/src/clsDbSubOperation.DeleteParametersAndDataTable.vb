@@ -508,7 +508,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
         ' The value gets % on both sides, so it matches anywhere in the column, and a literal %, _
         ' or [ is escaped as [%], [_] or [[]. For example, "5%" becomes "%5[%]%". A Nothing
         ' argument throws here instead of mapping to DBNull.
-        Return New SqlParameter With {.ParameterName = "@fldSubOperationProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSubOperationProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldSubOperationProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSubOperationProductCode) & "%"}
     End Function
 
     ''' <summary>
@@ -536,7 +536,7 @@ Partial Friend NotInheritable Class clsDbSubOperation
         ' The value gets % on both sides, so it matches anywhere in the column, and a literal %, _
         ' or [ is escaped as [%], [_] or [[]. A Nothing argument throws here instead of mapping to
         ' DBNull.
-        Return New SqlParameter With {.ParameterName = "@SubOperationMachineName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSubOperationMachineName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SubOperationMachineName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strSubOperationMachineName) & "%"}
     End Function
 
 #End Region

@@ -179,84 +179,84 @@ Partial Friend NotInheritable Class clsDbSupplier
     ' is matched literally; "5%" becomes "%5[%]%". A Nothing argument throws on Replace. Delete
     ' and the lookups compare with "=", so there this value is matched literally, wildcards
     ' included.
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierCode) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierName(strfldSupplierName As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierName", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierName}
   End Function
 
   Friend Shared Function LikeParamfldSupplierName(strfldSupplierName As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierName) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierAddress(strfldSupplierAddress As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierAddress", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierAddress}
   End Function
 
   Friend Shared Function LikeParamfldSupplierAddress(strfldSupplierAddress As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierAddress) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierCity(strfldSupplierCity As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierCity", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierCity}
   End Function
 
   Friend Shared Function LikeParamfldSupplierCity(strfldSupplierCity As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierCity", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierCity) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierPostCode(strfldSupplierPostCode As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierPostCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierPostCode}
   End Function
 
   Friend Shared Function LikeParamfldSupplierPostCode(strfldSupplierPostCode As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierPostCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierPostCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierPostCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierPostCode) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierTel(strfldSupplierTel As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierTel", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierTel}
   End Function
 
   Friend Shared Function LikeParamfldSupplierTel(strfldSupplierTel As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierTel) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierFax(strfldSupplierFax As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierFax", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierFax}
   End Function
 
   Friend Shared Function LikeParamfldSupplierFax(strfldSupplierFax As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierFax) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierEmail(strfldSupplierEmail As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierEmail", .SqlDbType = SqlDbType.NVarChar, .Value = strfldSupplierEmail}
   End Function
 
   Friend Shared Function LikeParamfldSupplierEmail(strfldSupplierEmail As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierEmail", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldSupplierEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierEmail", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierEmail) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierWeb(strfldSupplierWeb As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierWeb", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierWeb}
   End Function
 
   Friend Shared Function LikeParamfldSupplierWeb(strfldSupplierWeb As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierWeb.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierWeb", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierWeb) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierABN(strfldSupplierABN As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierABN", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierABN}
   End Function
 
   Friend Shared Function LikeParamfldSupplierABN(strfldSupplierABN As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierABN", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierABN) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierContact1(strfldSupplierContact1 As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierContact1", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierContact1}
   End Function
 
   Friend Shared Function LikeParamfldSupplierContact1(strfldSupplierContact1 As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierContact1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierContact1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierContact1) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierContact2(strfldSupplierContact2 As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierContact2", .SqlDbType = SqlDbType.VarChar, .Value = strfldSupplierContact2}
   End Function
 
   Friend Shared Function LikeParamfldSupplierContact2(strfldSupplierContact2 As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierContact2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierContact2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierContact2) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierActive(blnfldSupplierActive As Boolean) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldSupplierActive", .SqlDbType = SqlDbType.Bit, .Value = blnfldSupplierActive}
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsDbSupplier
   End Function
 
   Friend Shared Function LikeParamfldSupplierState(strfldSupplierState As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldSupplierState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierState) & "%"}
   End Function
   Friend Shared Function ParamfldSupplierTerms(strfldSupplierTerms As String) As SqlParameter
     Dim spReturnValue As New SqlParameter
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsDbSupplier
   End Function
 
   Friend Shared Function LikeParamfldSupplierTerms(strfldSupplierTerms As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldSupplierTerms", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldSupplierTerms.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldSupplierTerms", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strfldSupplierTerms) & "%"}
   End Function
 
 Partial Friend Class clsDtSupplier

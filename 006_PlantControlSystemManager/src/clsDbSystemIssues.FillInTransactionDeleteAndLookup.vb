@@ -1094,7 +1094,7 @@ Partial Friend NotInheritable Class clsDbSystemIssues
         ' example, "50%" becomes "%50[%]%". The argument must not be Nothing, or Replace
         ' throws. The parameter keeps the same name as ParamfldSystemIssuesRaisedBy, so
         ' FillLike and FillLikeSort find the column from it.
-        LikeParamfldSystemIssuesRaisedBy.Value = "%" & strfldSystemIssuesRaisedBy.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        LikeParamfldSystemIssuesRaisedBy.Value = "%" & EscapeLikeWildcards(strfldSystemIssuesRaisedBy) & "%"
         Return LikeParamfldSystemIssuesRaisedBy
     End Function
 

@@ -14,7 +14,7 @@ Partial Class clsDbSystemIssues
         Return New System.Data.SqlClient.SqlParameter() With {
            .ParameterName = "@fldSystemIssuesDescription",
            .SqlDbType = Data.SqlDbType.VarChar,
-            .Value = "%" & strfldSystemIssuesDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldSystemIssuesDescription) & "%"
         }
     End Function
 
@@ -45,7 +45,7 @@ Partial Class clsDbSystemIssues
         Return New System.Data.SqlClient.SqlParameter() With {
            .ParameterName = "@fldSystemIssuesComments",
            .SqlDbType = Data.SqlDbType.VarChar,
-            .Value = "%" & strfldSystemIssuesComments.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strfldSystemIssuesComments) & "%"
         }
     End Function
 

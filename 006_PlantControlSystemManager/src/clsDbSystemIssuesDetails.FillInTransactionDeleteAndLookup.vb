@@ -611,7 +611,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesDetails
         ' the input is bracketed so it is matched literally. For example 50% becomes %50[%]%,
         ' which finds comments containing "50%". The input must not be Nothing, because
         ' Replace is called on it.
-        aspParam.Value = "%" + strfldSystemIssuesDetailsComments.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        aspParam.Value = "%" + EscapeLikeWildcards(strfldSystemIssuesDetailsComments) + "%"
 
         Return aspParam
     End Function

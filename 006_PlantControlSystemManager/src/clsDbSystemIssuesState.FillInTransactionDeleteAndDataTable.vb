@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsDbSystemIssuesState
     ' The pattern matches the text anywhere in the field. Each '%' is wrapped in brackets so it is
     ' taken literally, e.g. "50%" becomes "%50[%]%". The argument must not be Nothing, since
     ' Replace is called on it.
-    aParam.Value = "%" & strfldSystemIssuesStateDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    aParam.Value = "%" & EscapeLikeWildcards(strfldSystemIssuesStateDescription) & "%"
     Return aParam
   End Function
 

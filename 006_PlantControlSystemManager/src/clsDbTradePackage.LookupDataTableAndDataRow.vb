@@ -274,7 +274,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
     Friend Shared Function LikeParamfldTradePackageCode(ByVal strfldTradePackageCode As String) As SqlClient.SqlParameter
 
         ' Define the field
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldTradePackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTradePackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldTradePackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTradePackageCode) & "%"}
 
     End Function
 
@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsDbTradePackage
     Friend Shared Function LikeParamfldTradePackageDescription(ByVal strfldTradePackageDescription As String) As SqlClient.SqlParameter
 
         ' Define the field
-        Return New SqlClient.SqlParameter With {.ParameterName = "@fldTradePackageDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTradePackageDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@fldTradePackageDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTradePackageDescription) & "%"}
 
     End Function
 

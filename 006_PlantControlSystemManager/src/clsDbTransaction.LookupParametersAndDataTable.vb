@@ -121,7 +121,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         ' Wraps the value for a contains match and escapes literal percent signs, underscores
         ' and brackets, so "12%" becomes "%12[%]%". The argument must not be Nothing, since
         ' Replace is called on it.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldProductCode) & "%"}
     End Function
 
 
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     ''' Same contains pattern as LikeParamfldProductCode; Nothing input throws.
     ''' </summary>
     Friend Shared Function LikeParamfldGradeCode(ByVal strfldGradeCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldGradeCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldGradeCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldGradeCode) & "%"}
     End Function
 
 
@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = strfldPackageCode}
     End Function
     Friend Shared Function LikeParamfldPackageCode(ByVal strfldPackageCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldPackageCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldPackageCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldPackageCode) & "%"}
     End Function
 
 
@@ -236,7 +236,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     End Function
     Friend Shared Function LikeParamfldTransactionPC(ByVal strfldTransactionPC As String) As SqlParameter
         ' Same contains pattern as the other Like functions; Nothing input throws.
-        Return New SqlParameter With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionPC) & "%"}
     End Function
 
 
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTrasnactionNote(ByVal strfldTrasnactionNote As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTrasnactionNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTrasnactionNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTrasnactionNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTrasnactionNote) & "%"}
     End Function
 
 
@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTransactionSupplier(ByVal strfldTransactionSupplier As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTransactionSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionSupplier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionSupplier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionSupplier) & "%"}
     End Function
 
 
@@ -308,7 +308,7 @@ Partial Friend NotInheritable Class clsDbTransaction
         Return asp
     End Function
     Friend Shared Function LikeParamfldTransactionCustomer(ByVal strfldTransactionCustomer As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldTransactionCustomer", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionCustomer.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldTransactionCustomer", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionCustomer) & "%"}
     End Function
 
 
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsDbTransaction
     End Function
     Friend Shared Function LikeParamfldExternalSerial(ByVal strfldExternalSerial As String) As SqlParameter
         ' Same contains pattern, but typed NVarChar to match ParamfldExternalSerial.
-        Return New SqlParameter With {.ParameterName = "@fldExternalSerial", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strfldExternalSerial.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldExternalSerial", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strfldExternalSerial) & "%"}
     End Function
 
 

@@ -228,13 +228,13 @@ Partial Friend NotInheritable Class clsDbTransactionPC
   Friend Shared Function LikeParamfldTransactionPC(ByVal strfldTransactionPC As String) As SqlParameter
     ' Wraps the value for a contains match and escapes '%', '_' and '[' so they match literally:
     ' "A%1" becomes "%A[%]1%".
-    Return New SqlParameter() With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPC.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldTransactionPC", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionPC) & "%"}
   End Function
   Friend Shared Function ParamfldTransactionPCName(ByVal strfldTransactionPCName As String) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldTransactionPCName", .SqlDbType = SqlDbType.VarChar, .Value = strfldTransactionPCName}
   End Function
   Friend Shared Function LikeParamfldTransactionPCName(ByVal strfldTransactionPCName As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@fldTransactionPCName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionPCName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@fldTransactionPCName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionPCName) & "%"}
   End Function
   Friend Shared Function ParamfldTransactionPCActive(ByVal blnfldTransactionPCActive As Boolean) As SqlParameter
     Return New SqlParameter() With {.ParameterName = "@fldTransactionPCActive", .SqlDbType = SqlDbType.Bit, .Value = blnfldTransactionPCActive}

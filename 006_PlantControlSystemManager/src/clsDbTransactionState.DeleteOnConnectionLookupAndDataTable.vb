@@ -298,7 +298,7 @@ Partial Friend NotInheritable Class clsDbTransactionState
   Friend Shared Function LikeParamfldTransactionStateDescription(ByVal strfldTransactionStateDescription As String) As System.Data.SqlClient.SqlParameter
     ' A literal percent sign, underscore or bracket is bracketed so it is not treated as a
     ' wildcard. For example, "50%" becomes "%50[%]%". A Nothing argument throws at Replace.
-    Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldTransactionStateDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldTransactionStateDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New System.Data.SqlClient.SqlParameter With {.ParameterName = "@fldTransactionStateDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldTransactionStateDescription) & "%"}
   End Function
 
   ''' <summary>

@@ -923,7 +923,7 @@ Partial Friend NotInheritable Class clsDbUnitMeasure
         ' The value is wrapped in "%" on both sides for a contains-match. Each "%", "_" or "[" in
         ' the input is bracketed so it matches literally: "10%" becomes "%10[%]%". Replace is
         ' called on the argument, so Nothing raises NullReferenceException.
-        Return New SqlParameter() With {.ParameterName = "@fldUnitMeasure", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldUnitMeasure.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldUnitMeasure", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldUnitMeasure) & "%"}
     End Function
 
     '''===================================================================================

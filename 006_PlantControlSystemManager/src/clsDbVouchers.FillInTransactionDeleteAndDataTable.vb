@@ -493,7 +493,7 @@ Partial Friend NotInheritable Class clsDbVouchers
     Friend Shared Function LikeParamNotes(ByVal strNotes As String) As SqlClient.SqlParameter
         ' For example, "10%" becomes "%10[%]%", which matches Notes containing "10%" anywhere. A
         ' Nothing argument throws on Replace.
-        Return New SqlClient.SqlParameter() With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter() With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strNotes) & "%"}
     End Function
 
 #End Region

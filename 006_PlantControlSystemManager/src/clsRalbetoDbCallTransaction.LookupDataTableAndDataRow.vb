@@ -272,7 +272,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCallTransaction
     Return New SqlParameter() With { _
       .ParameterName = "@CallNote", _
       .SqlDbType = SqlDbType.VarChar, _
-      .Value = "%" & strCallNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+      .Value = "%" & EscapeLikeWildcards(strCallNote) & "%"}
   End Function
 
   Friend Shared Function ParamCallOrder(ByVal blnCallOrder As Boolean) As SqlParameter

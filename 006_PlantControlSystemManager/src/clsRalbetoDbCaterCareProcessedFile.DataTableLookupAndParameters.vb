@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         ' This wraps the value for a contains search and escapes a literal %, _ or [ as [%], [_]
         ' or [[] for SQL Server LIKE, so "10%" becomes "%10[%]%". strIdentifier must not be
         ' Nothing.
-        aspParam.Value = "%" & strIdentifier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        aspParam.Value = "%" & EscapeLikeWildcards(strIdentifier) & "%"
 
         Return aspParam
     End Function
@@ -370,7 +370,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCaterCareProcessedFile
         aspParam.SqlDbType = SqlDbType.VarChar
         ' This has the same contains wrapping and %, _ and [ escaping as
         ' LikeParamIdentifier, so "5%" becomes "%5[%]%". strDisposition must not be Nothing.
-        aspParam.Value = "%" & strDisposition.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        aspParam.Value = "%" & EscapeLikeWildcards(strDisposition) & "%"
 
         Return aspParam
     End Function

@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         ' Wraps the text in % signs for a contains match and escapes %, _ and [ as [%], [_] and
         ' [[], so each is matched literally. For example, "50%" becomes "%50[%]%". A Nothing
         ' argument throws at Replace. It uses the same parameter name as ParamCompanyName.
-        Return New SqlParameter With {.ParameterName = "@CompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyName) & "%"}
 
     End Function
 
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     Friend Shared Function LikeParamCompanyAddress(ByVal strCompanyAddress As String) As SqlParameter
 
         ' Builds the same contains pattern as LikeParamCompanyName. A Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@CompanyAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyAddress) & "%"}
 
     End Function
 
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     Friend Shared Function LikeParamCompanyWebsite(ByVal strCompanyWebsite As String) As SqlParameter
 
         ' Builds the same contains pattern as LikeParamCompanyName. A Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@CompanyWebsite", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyWebsite.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyWebsite", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyWebsite) & "%"}
 
     End Function
 
@@ -415,7 +415,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     Friend Shared Function LikeParamCompanyCode(ByVal strCompanyCode As String) As SqlParameter
 
         ' Builds the same contains pattern as LikeParamCompanyName. A Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@CompanyCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCode) & "%"}
 
     End Function
 
@@ -440,7 +440,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
         ' Builds the same contains pattern as LikeParamCompanyName. Unlike
         ' ParamCompanyPostalAddress, Nothing is not mapped to DBNull here and throws at Replace.
-        Return New SqlParameter With {.ParameterName = "@CompanyPostalAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyPostalAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyPostalAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyPostalAddress) & "%"}
 
     End Function
 
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     Friend Shared Function LikeParamCompanyCreditDays(ByVal strCompanyCreditDays As String) As SqlParameter
 
         ' Builds the same contains pattern as LikeParamCompanyName. A Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@CompanyCreditDays", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCreditDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCreditDays", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCreditDays) & "%"}
 
     End Function
 
@@ -573,7 +573,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
     Friend Shared Function LikeParamCompanyEmailAddress(ByVal strCompanyEmailAddress As String) As SqlParameter
 
         ' Builds the same contains pattern as LikeParamCompanyName. A Nothing argument throws.
-        Return New SqlParameter With {.ParameterName = "@CompanyEmailAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyEmailAddress.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyEmailAddress", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyEmailAddress) & "%"}
 
     End Function
 
@@ -596,7 +596,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyFax(ByVal strCompanyFax As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyFax.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyFax", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyFax) & "%"}
 
     End Function
 
@@ -619,7 +619,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyTel(ByVal strCompanyTel As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyTel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyTel", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyTel) & "%"}
 
     End Function
 
@@ -641,7 +641,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyCustomText3(ByVal strCompanyCustomText3 As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyCustomText3", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCustomText3.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCustomText3", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCustomText3) & "%"}
 
     End Function
 
@@ -663,7 +663,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyCustomText2(ByVal strCompanyCustomText2 As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyCustomText2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCustomText2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCustomText2", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCustomText2) & "%"}
 
     End Function
 
@@ -685,7 +685,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyCustomText1(ByVal strCompanyCustomText1 As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyCustomText1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCustomText1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCustomText1", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCustomText1) & "%"}
 
     End Function
 
@@ -707,7 +707,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyCustomText5(ByVal strCompanyCustomText5 As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyCustomText5", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCustomText5.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCustomText5", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCustomText5) & "%"}
 
     End Function
 
@@ -729,7 +729,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
 
     Friend Shared Function LikeParamCompanyCustomText4(ByVal strCompanyCustomText4 As String) As SqlParameter
 
-        Return New SqlParameter With {.ParameterName = "@CompanyCustomText4", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyCustomText4.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CompanyCustomText4", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCustomText4) & "%"}
 
     End Function
 

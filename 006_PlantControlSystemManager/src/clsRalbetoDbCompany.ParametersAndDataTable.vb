@@ -44,7 +44,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             ' so it matches itself rather than any run of characters. For example, "10%"
             ' becomes "%10[%]%", and an empty string becomes "%%", which matches every
             ' non-NULL value.
-            .Value = "%" & strCompanyStandingOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyStandingOrderNo) & "%"
         End With
 
         Return sprmParam
@@ -77,7 +77,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
             .ParameterName = "@CompanyNote"
             .SqlDbType = SqlDbType.VarChar
             ' "50% off" becomes "%50[%] off%".
-            .Value = "%" & strCompanyNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyNote) & "%"
         End With
 
         Return sprmParam
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyReferenceCode"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyReferenceCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyReferenceCode) & "%"
         End With
 
         Return sprmParam
@@ -230,7 +230,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyOrderNote"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyOrderNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyOrderNote) & "%"
         End With
 
         Return sprmParam
@@ -258,7 +258,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanySalesNote"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanySalesNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanySalesNote) & "%"
         End With
 
         Return sprmParam
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyEntity"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyEntity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyEntity) & "%"
         End With
 
         Return sprmParam
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyPostcode"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyPostcode) & "%"
         End With
 
         Return sprmParam
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyContact"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" & strCompanyContact.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyContact) & "%"
         End With
 
         Return sprmParam
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyExoAccNo"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyExoAccNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyExoAccNo) & "%"
         End With
 
         Return sprmParam
@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyConsumerKey"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyConsumerKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyConsumerKey) & "%"
         End With
 
         Return sprmParam
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyConsumerSecret"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyConsumerSecret.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyConsumerSecret) & "%"
         End With
 
         Return sprmParam
@@ -612,7 +612,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompany
         With sprmParam
             .ParameterName = "@CompanyABN"
             .SqlDbType = SqlDbType.NVarChar
-            .Value = "%" & strCompanyABN.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strCompanyABN) & "%"
         End With
 
         Return sprmParam

@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 		' Wraps the value in % for a contains match and escapes each % as [%] so it is matched
 		' literally: "50%" becomes "%50[%]%". _ and [ are escaped the same
 		' way. The value must not be Nothing, since Replace is called on it.
-		Return New SqlParameter() With {.ParameterName = "@CompanyContactFirstName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyContactFirstName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyContactFirstName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyContactFirstName) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	Friend Shared Function LikeParamCompanyContactLastName(ByVal strCompanyContactLastName As String) As SqlParameter
 		' Same wrapping and escaping as LikeParamCompanyContactFirstName; Nothing throws on
 		' Replace.
-		Return New SqlParameter() With {.ParameterName = "@CompanyContactLastName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyContactLastName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyContactLastName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyContactLastName) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -692,7 +692,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	Friend Shared Function LikeParamCompanyContactNo(ByVal strCompanyContactNo As String) As SqlParameter
 		' A number such as 555 becomes "%555%" and matches any stored value containing it,
 		' wherever it appears.
-		Return New SqlParameter() With {.ParameterName = "@CompanyContactNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyContactNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyContactNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyContactNo) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -712,7 +712,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' <param name="strCompanyFaxNo">Parameter value.</param>
 	''' -------------------------------------------------------------------
 	Friend Shared Function LikeParamCompanyFaxNo(ByVal strCompanyFaxNo As String) As SqlParameter
-		Return New SqlParameter() With {.ParameterName = "@CompanyFaxNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyFaxNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyFaxNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyFaxNo) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -732,7 +732,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' <param name="strCompanyEmail">Parameter value.</param>
 	''' -------------------------------------------------------------------
 	Friend Shared Function LikeParamCompanyEmail(ByVal strCompanyEmail As String) As SqlParameter
-		Return New SqlParameter() With {.ParameterName = "@CompanyEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyEmail.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyEmail", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyEmail) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -874,7 +874,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	''' <param name="strCompanyContactCallTime">Parameter value.</param>
 	''' -------------------------------------------------------------------
 	Friend Shared Function LikeParamCompanyContactCallTime(ByVal strCompanyContactCallTime As String) As SqlParameter
-		Return New SqlParameter() With {.ParameterName = "@CompanyContactCallTime", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyContactCallTime.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyContactCallTime", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyContactCallTime) & "%"}
 	End Function
 
 	''' -------------------------------------------------------------------
@@ -908,7 +908,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyContact
 	Friend Shared Function LikeParamCompanyContactMobile(ByVal strCompanyContactMobile As String) As SqlParameter
 		' Unlike ParamCompanyContactMobile, Nothing is not mapped to DBNull here; Replace on
 		' Nothing throws.
-		Return New SqlParameter() With {.ParameterName = "@CompanyContactMobile", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyContactMobile.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@CompanyContactMobile", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyContactMobile) & "%"}
 	End Function
 
 #End Region

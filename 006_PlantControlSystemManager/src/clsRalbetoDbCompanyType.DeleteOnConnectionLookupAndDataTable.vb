@@ -211,7 +211,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCompanyType
 	Friend Shared Function LikeParamCompanyTypeDesc(ByVal strCompanyTypeDesc As String) As SqlParameter
 		' A literal %, _ or [ is bracketed so it matches itself: "50%" becomes "%50[%]%", which
 		' matches any description containing "50%".
-		Return New SqlParameter With {.ParameterName = "@CompanyTypeDesc", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyTypeDesc.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@CompanyTypeDesc", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyTypeDesc) & "%"}
 	End Function
 	Friend Shared Function ParamCompanyTypeInactive(ByVal blnCompanyTypeInactive As Boolean) As SqlParameter
 		Return New SqlParameter With {.ParameterName = "@CompanyTypeInactive", .SqlDbType = SqlDbType.Bit, .Value = blnCompanyTypeInactive}

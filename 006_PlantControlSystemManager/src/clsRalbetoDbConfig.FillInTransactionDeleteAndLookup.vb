@@ -586,7 +586,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
         ' Each literal "%", "_" or "[" is bracketed so it matches itself rather than acting as
         ' a wildcard. The value is then wrapped for a contains-match, so "10%" becomes
         ' "%10[%]%".
-        Return New SqlParameter With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigKey.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldConfigKey", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldConfigKey) & "%"}
     End Function
 
     Friend Shared Function ParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
@@ -595,7 +595,7 @@ Partial Friend NotInheritable Class clsRalbetoDbConfig
 
     Friend Shared Function LikeParamfldConfigValue(ByVal strfldConfigValue As String) As SqlParameter
         ' Same wrapping as for the key, so "a%b" becomes "%a[%]b%".
-        Return New SqlParameter With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldConfigValue.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldConfigValue", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldConfigValue) & "%"}
     End Function
 
 

@@ -322,7 +322,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCreditReason
         ' so it matches literally. For example, "50%" becomes "%50[%]%". Nothing here throws
         ' from Replace. The Delete methods build "=" conditions, so this value acts as a
         ' pattern only in SQL that uses LIKE.
-        spParam.Value = "%" & strCreditReasonDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strCreditReasonDescription) & "%"
 
         Return spParam
     End Function

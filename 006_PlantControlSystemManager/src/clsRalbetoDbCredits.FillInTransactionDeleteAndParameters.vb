@@ -705,7 +705,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         sprmParam.SqlDbType = SqlDbType.VarChar
         ' The text is wrapped in % wildcards, and each literal %, _ or [ is bracketed so it
         ' matches only itself: "10%" becomes "%10[%]%". A Nothing argument throws on Replace.
-        sprmParam.Value = "%" & strCustomerReference.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sprmParam.Value = "%" & EscapeLikeWildcards(strCustomerReference) & "%"
 
         Return sprmParam
     End Function
@@ -756,7 +756,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCredits
         sprmParam.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamCustomerReference: "5%" becomes "%5[%]%". A Nothing
         ' argument throws on Replace.
-        sprmParam.Value = "%" & strComment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sprmParam.Value = "%" & EscapeLikeWildcards(strComment) & "%"
 
         Return sprmParam
     End Function

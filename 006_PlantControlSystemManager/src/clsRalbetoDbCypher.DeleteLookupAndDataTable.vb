@@ -357,7 +357,7 @@ Partial Friend NotInheritable Class clsRalbetoDbCypher
     Friend Shared Function LikeParamCyhperType(ByVal strCyhperType As String) As SqlParameter
         ' Each %, _ or [ in the input is bracketed so it matches literally. The value is wrapped
         ' for a contains-match, so "A%B" becomes "%A[%]B%".
-        Return New SqlParameter With {.ParameterName = "@CyhperType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCyhperType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@CyhperType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCyhperType) & "%"}
     End Function
 
 #End Region

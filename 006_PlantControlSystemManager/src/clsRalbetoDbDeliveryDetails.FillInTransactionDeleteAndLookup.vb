@@ -683,7 +683,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryDetails
 
         spParam.ParameterName = "@DeliveryInstructions"
         spParam.SqlDbType = SqlDbType.VarChar
-        spParam.Value = "%" & strDeliveryInstructions.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strDeliveryInstructions) & "%"
 
         Return spParam
     End Function

@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ''' argument must not be Nothing, because Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamDeliveryAcceptPerson(ByVal strDeliveryAcceptPerson As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@DeliveryAcceptPerson", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strDeliveryAcceptPerson.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@DeliveryAcceptPerson", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strDeliveryAcceptPerson) & "%"}
     End Function
 
     Friend Shared Function ParamDeliveryAcceptSignature(ByVal abytDeliveryAcceptSignature() As Byte) As SqlParameter
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEvent
     ''' Nothing.
     ''' </summary>
     Friend Shared Function LikeParamPaymentType(ByVal strPaymentType As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@PaymentType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPaymentType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@PaymentType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strPaymentType) & "%"}
     End Function
 
     Friend Shared Function ParamPaymentAmount(ByVal decPaymentAmount As Decimal) As SqlParameter

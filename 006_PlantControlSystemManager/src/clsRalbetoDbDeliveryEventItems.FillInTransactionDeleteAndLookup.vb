@@ -784,7 +784,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeliveryEventItems
     ' Wraps the value in % for a contains-match and brackets any literal % so LIKE does not treat
     ' it as a wildcard. For example, "10%" becomes "%10[%]%". strItemIdentifier must not be
     ' Nothing, or Replace throws.
-    Return New SqlParameter() With {.ParameterName = "@ItemIdentifier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strItemIdentifier.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ItemIdentifier", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strItemIdentifier) & "%"}
 
   End Function
 

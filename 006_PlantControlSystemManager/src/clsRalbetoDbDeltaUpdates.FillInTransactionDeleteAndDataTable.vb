@@ -736,7 +736,7 @@ Partial Friend NotInheritable Class clsRalbetoDbDeltaUpdates
         Return New SqlParameter() With {
             .ParameterName = "@UpdatedTable",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strUpdatedTable.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strUpdatedTable) & "%"}
     End Function
 
     Friend Shared Function ParamPrimaryKey(ByVal intPrimaryKey As Integer) As SqlParameter

@@ -196,7 +196,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeeFirstName"
 		param.SqlDbType = SqlDbType.VarChar
-		param.Value = "%" & strEmployeeFirstName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeeFirstName) & "%"
 		Return param
 	End Function
 
@@ -212,7 +212,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeeLastName"
 		param.SqlDbType = SqlDbType.VarChar
-		param.Value = "%" & strEmployeeLastName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeeLastName) & "%"
 		Return param
 	End Function
 
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeePhone"
 		param.SqlDbType = SqlDbType.VarChar
-		param.Value = "%" & strEmployeePhone.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeePhone) & "%"
 		Return param
 	End Function
 
@@ -252,7 +252,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeeNote"
 		param.SqlDbType = SqlDbType.VarChar
-		param.Value = "%" & strEmployeeNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeeNote) & "%"
 		Return param
 	End Function
 
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeeDomainUser"
 		param.SqlDbType = SqlDbType.VarChar
-		param.Value = "%" & strEmployeeDomainUser.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeeDomainUser) & "%"
 		Return param
 	End Function
 
@@ -365,7 +365,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployee
 		Dim param As New SqlParameter
 		param.ParameterName = "@EmployeePassword"
 		param.SqlDbType = SqlDbType.NVarChar
-		param.Value = "%" & strEmployeePassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		param.Value = "%" & EscapeLikeWildcards(strEmployeePassword) & "%"
 		Return param
 	End Function
 

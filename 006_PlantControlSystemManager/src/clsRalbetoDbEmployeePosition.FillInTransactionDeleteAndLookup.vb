@@ -429,7 +429,7 @@ Partial Friend NotInheritable Class clsRalbetoDbEmployeePosition
 		' The value is wrapped in '%' for a contains-match, and a literal '%', '_' or '[' is
 		' bracketed so it matches itself. "50%" becomes "%50[%]%". Passing Nothing throws before
 		' any parameter is built.
-		Return New SqlParameter() With {.ParameterName = "@EmployeePosition", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strEmployeePosition.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@EmployeePosition", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strEmployeePosition) & "%"}
 	End Function
 
 	Friend Shared Function ParamEmployeePositionIsAllowPriceChange(ByVal blnEmployeePositionIsAllowPriceChange As Nullable(Of Boolean)) As SqlParameter

@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbFreightCompany
 	Friend Shared Function LikeParamFreightCompanyDescription(ByVal strFreightCompanyDescription As String) As SqlParameter
 		' Wraps the text for a contains match and escapes "[", "%" and "_" so each is matched as a
 		' literal: "10%" becomes "%10[%]%". Passing Nothing throws.
-		Return New SqlParameter With {.ParameterName = "@FreightCompanyDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strFreightCompanyDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@FreightCompanyDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strFreightCompanyDescription) & "%"}
 	End Function
 
 	Friend Shared Function ParamFreightCompanyActive(ByVal blnFreightCompanyActive As Boolean) As SqlParameter

@@ -548,7 +548,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGps
         Return New SqlClient.SqlParameter() With { _
           .ParameterName = "@DeviceName", _
           .SqlDbType = SqlDbType.VarChar, _
-          .Value = "%" & strDeviceName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+          .Value = "%" & EscapeLikeWildcards(strDeviceName) & "%"}
     End Function
 
     Friend Shared Function ParamEmployeeID(ByVal intEmployeeID As Integer) As SqlParameter

@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class clsRalbetoDbGroup
         ' For a SQL LIKE contains-search, a literal '%', '_' or '[' is bracketed for SQL Server,
         ' e.g. "50%" becomes "%50[%]%". LookupDataTableFromTable would compare this text with
         ' '=', wildcards included. A Nothing strGroupName throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@GroupName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strGroupName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@GroupName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strGroupName) & "%"}
     End Function
 
     Friend Shared Function ParamGroupActive(ByVal blnGroupActive As Boolean) As SqlParameter

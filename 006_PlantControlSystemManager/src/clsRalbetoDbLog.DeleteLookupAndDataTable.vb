@@ -356,7 +356,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLog
     Friend Shared Function LikeParamfldLogDescription(ByVal strfldLogDescription As String) As SqlParameter
         ' The text is wrapped in % and each % in it is escaped as [%], so "50%" becomes "%50[%]%".
         ' _ and [ are escaped the same way, and a Nothing argument throws on Replace.
-        Return New SqlParameter() With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldLogDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@fldLogDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strfldLogDescription) & "%"}
     End Function
 
     ''' <summary>Creates a parameter for field EmployeeID</summary>

@@ -475,7 +475,7 @@ Partial Friend NotInheritable Class clsRalbetoDbLogType
 			' Wrapped in % on both sides for a contains-match with LIKE, and any %, _ or [ in the
 			' input is bracketed so it matches literally. Example: "50%" becomes "%50[%]%".
 			' Passing Nothing throws before a parameter is returned.
-			.Value = "%" & strfldLogTypeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+			.Value = "%" & EscapeLikeWildcards(strfldLogTypeDescription) & "%"
 		End With
 		Return prParam
 	End Function

@@ -569,7 +569,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplates
         Return New SqlParameter() With {
             .ParameterName = "@OrderTemplateDescription",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderTemplateDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strOrderTemplateDescription) & "%"
         }
     End Function
 

@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         ' The value is wrapped in % for a contains match, and a literal %, _ or [ is escaped as
         ' [%], [_] or [[] for LIKE, so "10%" becomes "%10[%]%". The argument must not be
         ' Nothing, because Replace is called on it.
-        spParameter.Value = "%" + strOrderTemplateNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParameter.Value = "%" + EscapeLikeWildcards(strOrderTemplateNote) + "%"
         Return spParameter
     End Function
     Friend Shared Function ParamOrderTemplateItemType(strOrderTemplateItemType As String) As SqlParameter
@@ -267,7 +267,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrderTemplatesDetails
         spParameter.SqlDbType = SqlDbType.VarChar
         ' Same contains pattern as LikeParamOrderTemplateNote, and again the argument must not be
         ' Nothing.
-        spParameter.Value = "%" + strOrderTemplateItemType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        spParameter.Value = "%" + EscapeLikeWildcards(strOrderTemplateItemType) + "%"
         Return spParameter
     End Function
 #End Region

@@ -364,7 +364,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@OrderInstructions",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderInstructions.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strOrderInstructions) & "%"}
 
     End Function
 
@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@OrderNo",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strOrderNo) & "%"}
 
     End Function
 
@@ -471,7 +471,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@OrderNote",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strOrderNote) & "%"}
 
     End Function
 
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@OrderAccountID",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strOrderAccountID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strOrderAccountID) & "%"}
 
     End Function
 
@@ -731,7 +731,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@CreditInvoiceNum",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strCreditInvoiceNum.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strCreditInvoiceNum) & "%"}
 
     End Function
 
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@CreditNote",
             .SqlDbType = SqlDbType.VarChar,
-            .Value = "%" & strCreditNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strCreditNote) & "%"}
 
     End Function
 
@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrders
         Return New SqlClient.SqlParameter With {
             .ParameterName = "@OrderSource",
             .SqlDbType = SqlDbType.NVarChar,
-            .Value = "%" & strOrderSource.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strOrderSource) & "%"}
 
     End Function
 

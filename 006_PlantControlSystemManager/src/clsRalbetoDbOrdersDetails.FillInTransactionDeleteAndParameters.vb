@@ -492,7 +492,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
         ' The value is wrapped in '%' for a contains-match, and each literal '%' is bracketed so
         ' it matches only itself: "10%" becomes "%10[%]%". Passing Nothing throws, because Replace
         ' is called on the value.
-        pspParam.Value = "%" + strOrderItemType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        pspParam.Value = "%" + EscapeLikeWildcards(strOrderItemType) + "%"
 
         Return pspParam
     End Function
@@ -554,7 +554,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
         pspParam.ParameterName = "@PriceChangeReason"
         pspParam.SqlDbType = SqlDbType.VarChar
-        pspParam.Value = "%" + strPriceChangeReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        pspParam.Value = "%" + EscapeLikeWildcards(strPriceChangeReason) + "%"
 
         Return pspParam
     End Function
@@ -594,7 +594,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
         pspParam.ParameterName = "@OrderItemNote"
         pspParam.SqlDbType = SqlDbType.VarChar
-        pspParam.Value = "%" + strOrderItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        pspParam.Value = "%" + EscapeLikeWildcards(strOrderItemNote) + "%"
 
         Return pspParam
     End Function
@@ -648,7 +648,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
         pspParam.ParameterName = "@OrderItemPickInfo"
         pspParam.SqlDbType = SqlDbType.VarChar
-        pspParam.Value = "%" + strOrderItemPickInfo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        pspParam.Value = "%" + EscapeLikeWildcards(strOrderItemPickInfo) + "%"
 
         Return pspParam
     End Function
@@ -672,7 +672,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
         pspParam.ParameterName = "@OrderItemStatusCode"
         pspParam.SqlDbType = SqlDbType.VarChar
-        pspParam.Value = "%" + strOrderItemStatusCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+        pspParam.Value = "%" + EscapeLikeWildcards(strOrderItemStatusCode) + "%"
 
         Return pspParam
     End Function

@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersLocation
         ' strOrdersLocationDescription must not be Nothing.
         Return New SqlParameter With {.ParameterName = "@OrdersLocationDescription", _
            .SqlDbType = SqlDbType.VarChar,
-           .Value = "%" & strOrdersLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+           .Value = "%" & EscapeLikeWildcards(strOrdersLocationDescription) & "%"}
 
     End Function
 

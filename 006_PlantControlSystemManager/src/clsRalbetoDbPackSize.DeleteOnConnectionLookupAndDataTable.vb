@@ -238,7 +238,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPackSize
 		Return New SqlClient.SqlParameter With { _
 			.ParameterName = "@PackSizeDescription", _
 			.SqlDbType = SqlDbType.NVarChar, _
-			.Value = "%" & (strPackSizeDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")  _
+			.Value = "%" & (EscapeLikeWildcards(strPackSizeDescription) & "%")  _
 		}
 	End Function
 	Friend Shared Function ParamPackSizeEnabled( blnPackSizeEnabled As Boolean ) As SqlClient.SqlParameter

@@ -181,7 +181,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPaymentType
 	Friend Shared Function LikeParamPaymentName(ByVal strPaymentName As String) As SqlParameter
 		' The value is wrapped in % wildcards, and a literal [, % or _ is bracketed so LIKE treats it
 		' as a character. For example, "50%" becomes "%50[%]%".
-		Return New SqlClient.SqlParameter() With {.ParameterName = "@PaymentName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPaymentName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter() With {.ParameterName = "@PaymentName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strPaymentName) & "%"}
 	End Function
 
 #End Region

@@ -758,7 +758,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         ' escaped as [%], [_] or [[]. For example, "A%1" becomes "%A[%]1%". An empty string gives
         ' "%%", which matches every non-NULL value. strInvoiceNo must not be Nothing, since
         ' Replace is called on it.
-        sqlParam.Value = "%" & strInvoiceNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strInvoiceNo) & "%"
         Return sqlParam
     End Function
 
@@ -858,7 +858,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPhotos
         sqlParam.SqlDbType = SqlDbType.VarChar
         ' Same wrapping as LikeParamInvoiceNo: "A%1" becomes "%A[%]1%" and "" becomes "%%".
         ' strCompanyName must not be Nothing, since Replace is called on it.
-        sqlParam.Value = "%" & strCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlParam.Value = "%" & EscapeLikeWildcards(strCompanyName) & "%"
         Return sqlParam
     End Function
 #End Region

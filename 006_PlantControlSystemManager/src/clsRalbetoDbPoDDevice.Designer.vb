@@ -400,7 +400,7 @@ Partial Friend NotInheritable Class clsRalbetoDbPoDDevice
 	''' <returns>SqlClient.SqlParameter for field DeviceName</returns>
     ''' <remarks></remarks>
     Friend Shared Function LikeParamDeviceName(ByVal strDeviceName As String) As SqlClient.SqlParameter
-		Return New SqlClient.SqlParameter() With {.ParameterName = "@DeviceName", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & strDeviceName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%")}
+		Return New SqlClient.SqlParameter() With {.ParameterName = "@DeviceName", .SqlDbType = SqlDbType.VarChar, .Value = ("%" & EscapeLikeWildcards(strDeviceName) & "%")}
 	End Function
 	
 	''' <summary>

@@ -422,7 +422,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductPLUCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductPLUCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductPLUCode) & "%"}
 
     End Function
 
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductDescription) & "%"}
 
     End Function
 
@@ -759,7 +759,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@CyhperType", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strCyhperType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strCyhperType) & "%"}
 
     End Function
 
@@ -801,7 +801,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductAccountingCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductAccountingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductAccountingCode) & "%"}
 
     End Function
 
@@ -886,7 +886,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductTypeOrder", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductTypeOrder.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductTypeOrder) & "%"}
 
     End Function
 
@@ -993,7 +993,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomText1", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomText1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductCustomText1) & "%"}
 
     End Function
 
@@ -1020,7 +1020,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomText2", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomText2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductCustomText2) & "%"}
 
     End Function
 
@@ -1047,7 +1047,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         Return New SqlClient.SqlParameter With { _
             .ParameterName = "@ProductCustomerCode", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductCustomerCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+            .Value = "%" & EscapeLikeWildcards(strProductCustomerCode) & "%"}
 
     End Function
 

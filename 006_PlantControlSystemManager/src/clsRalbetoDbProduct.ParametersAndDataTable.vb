@@ -85,7 +85,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' as a wildcard. For example, "50% off" is sent as "%50[%] off%". An empty string
             ' becomes "%%", which matches every non-null value. The argument must not be Nothing,
             ' because Replace is called on it without a check.
-            .Value = "%" + strProductBrandName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductBrandName) + "%"
         End With
     End Function
 
@@ -300,7 +300,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' Same escaping and wrapping as the brand name search. A Nothing argument throws, and
             ' an empty one matches every non-null value. The parameter name is shared with
             ' ParamProductCustomText3.
-            .Value = "%" + strProductCustomText3.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductCustomText3) + "%"
         End With
     End Function
 
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         With LikeParamProductCustomText4
             .ParameterName = "@ProductCustomText4"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" + strProductCustomText4.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductCustomText4) + "%"
         End With
     End Function
 
@@ -346,7 +346,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         With LikeParamProductCustomText5
             .ParameterName = "@ProductCustomText5"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" + strProductCustomText5.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductCustomText5) + "%"
         End With
     End Function
 
@@ -372,7 +372,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
             ' Same contains-search rule as the other Like factories. "[[]", "[%]" and "[_]" keep a
             ' literal [, % or _ from acting as a wildcard. The name @ProductReplacementCode1 is
             ' shared with the exact-match factory.
-            .Value = "%" + strProductReplacementCode1.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductReplacementCode1) + "%"
         End With
     End Function
 
@@ -395,7 +395,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProduct
         With LikeParamProductReplacementCode2
             .ParameterName = "@ProductReplacementCode2"
             .SqlDbType = SqlDbType.VarChar
-            .Value = "%" + strProductReplacementCode2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"
+            .Value = "%" + EscapeLikeWildcards(strProductReplacementCode2) + "%"
         End With
     End Function
 

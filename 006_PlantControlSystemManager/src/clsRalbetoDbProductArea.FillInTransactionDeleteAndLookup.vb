@@ -727,7 +727,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductArea
     ' Create the return value (add % chars to top and bottom)
     ' Use [ and ] to escape [, % and _ chars within contents
 
-    Return New SqlClient.SqlParameter With {.ParameterName = "@ProductAreaDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + strProductAreaDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
+    Return New SqlClient.SqlParameter With {.ParameterName = "@ProductAreaDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" + EscapeLikeWildcards(strProductAreaDescription) + "%"}
 
   End Function
 

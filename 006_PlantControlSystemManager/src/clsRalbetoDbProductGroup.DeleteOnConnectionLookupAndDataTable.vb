@@ -256,7 +256,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductGroup
             { _
             .ParameterName = "@ProductGroupDescription", _
             .SqlDbType = SqlDbType.VarChar, _
-            .Value = "%" & strProductGroupDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+            .Value = "%" & EscapeLikeWildcards(strProductGroupDescription) & "%" _
             }
     End Function
 

@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductLocation
 	Friend Overloads Shared Function LikeParamProductLocationDescription(ByVal strProductLocationDescription As String) As SqlClient.SqlParameter
 		' The text is wrapped in "%" to match anywhere in the description, and a literal "%" is
 		' bracketed so LIKE does not treat it as a wildcard. For example, "50%" becomes "%50[%]%".
-		Return New SqlClient.SqlParameter With {.ParameterName = "@ProductLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductLocationDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlClient.SqlParameter With {.ParameterName = "@ProductLocationDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductLocationDescription) & "%"}
 	End Function
 
 	Friend Overloads Shared Function ParamProductLocationActive(ByVal blnProductLocationActive As Boolean) As SqlClient.SqlParameter

@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductPackaging
 	Friend Shared Function LikeParamProductPackaging(strProductPackaging As String) As SqlParameter
 		' Wraps the text for a contains match and escapes a literal percent sign, underscore
 		' or bracket, e.g. "50%" becomes "%50[%]%". Nothing as input throws here.
-		Return New SqlParameter() With {.ParameterName = "@ProductPackaging", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductPackaging.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter() With {.ParameterName = "@ProductPackaging", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductPackaging) & "%"}
 	End Function
 	''' <summary>
 	''' Typed in-memory table of packaging IDs and names.

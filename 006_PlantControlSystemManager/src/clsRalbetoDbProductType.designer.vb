@@ -71,7 +71,7 @@ Partial Friend NotInheritable Class clsRalbetoDbProductType
     ' Replace '%' with '[%]' to ensure contained '%' is treated as a literal, not a wildcard. Wrap whole clause with '%%'.
     Friend Shared Function LikeParamProductType(ByVal strProductType As String) As SqlClient.SqlParameter
 
-        Return New SqlClient.SqlParameter With {.ParameterName = "@ProductType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strProductType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlClient.SqlParameter With {.ParameterName = "@ProductType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strProductType) & "%"}
 
     End Function
 

@@ -603,7 +603,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturnTemplates
             { _
                 .ParameterName = "@ReturnTemplateText", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strReturnTemplateText.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%" _
+                .Value = "%" & EscapeLikeWildcards(strReturnTemplateText) & "%" _
             }
 
     End Function

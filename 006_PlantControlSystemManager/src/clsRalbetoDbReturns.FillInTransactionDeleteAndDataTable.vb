@@ -519,7 +519,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 		' Percent signs, underscores and brackets in the search text are bracketed so they
 		' match literally: "10%" gives "%10[%]%". The text must not be Nothing, or Replace
 		' throws.
-		Return New SqlParameter With {.ParameterName = "@InvoiceNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strInvoiceNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@InvoiceNo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strInvoiceNo) & "%"}
 	End Function
 
 	Friend Shared Function ParamTimeStamp(ByVal dtTimeStamp As Date) As SqlParameter
@@ -540,7 +540,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 
 	Friend Shared Function LikeParamNotes(ByVal strNotes As String) As SqlParameter
 		' Percent signs are bracketed as in LikeParamInvoiceNo; strNotes must not be Nothing.
-		Return New SqlParameter With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strNotes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@Notes", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strNotes) & "%"}
 	End Function
 
 	Friend Shared Function ParamEmailed(ByVal blnEmailed As Boolean) As SqlParameter
@@ -564,7 +564,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 	Friend Shared Function LikeParamFailureReason(ByVal strFailureReason As String) As SqlParameter
 		' Percent signs are bracketed as in LikeParamInvoiceNo. Unlike ParamFailureReason, Nothing
 		' is not mapped to DBNull here and makes Replace throw.
-		Return New SqlParameter With {.ParameterName = "@FailureReason", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strFailureReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@FailureReason", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strFailureReason) & "%"}
 	End Function
 
 	Friend Shared Function ParamCompanyName(ByVal strCompanyName As String) As SqlParameter
@@ -580,7 +580,7 @@ Partial Friend NotInheritable Class clsRalbetoDbReturns
 	End Function
 
 	Friend Shared Function LikeParamCompanyName(ByVal strCompanyName As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@CompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strCompanyName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@CompanyName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strCompanyName) & "%"}
 	End Function
 
 	Partial Friend Class clsRalbetoDtReturns

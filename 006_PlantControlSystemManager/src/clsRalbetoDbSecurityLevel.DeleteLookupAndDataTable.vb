@@ -406,7 +406,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevel
 		prmParameter.SqlDbType = SqlDbType.VarChar
 		' The '%', '_' and '[' characters are bracketed so they match literally, and the value
 		' is wrapped for a contains search, so "50%" becomes "%50[%]%".
-		prmParameter.Value = "%" & strSecurityLevelDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+		prmParameter.Value = "%" & EscapeLikeWildcards(strSecurityLevelDescription) & "%"
 		Return prmParameter
 	End Function
 

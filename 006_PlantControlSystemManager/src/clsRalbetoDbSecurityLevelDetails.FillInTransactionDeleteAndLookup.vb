@@ -614,7 +614,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
         ' The value is wrapped in % so it matches anywhere in the column, and any %, _ or [ in
         ' the input is bracketed so it matches literally: "50%" becomes "%50[%]%". A Nothing
         ' argument fails here, before any query is built.
-        Return New SqlParameter() With {.ParameterName = "@SecurityLevelForm", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSecurityLevelForm.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@SecurityLevelForm", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSecurityLevelForm) & "%"}
 
     End Function
 
@@ -627,7 +627,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSecurityLevelDetails
     Friend Shared Function LikeParamSecurityLevelFieldsEnabled(ByVal strSecurityLevelFieldsEnabled As String) As SqlParameter
 
         ' Same pattern as LikeParamSecurityLevelForm, for the SecurityLevelFieldsEnabled column.
-        Return New SqlParameter() With {.ParameterName = "@SecurityLevelFieldsEnabled", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSecurityLevelFieldsEnabled.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@SecurityLevelFieldsEnabled", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSecurityLevelFieldsEnabled) & "%"}
 
     End Function
 

@@ -284,7 +284,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
     ' literally, e.g. "50%" becomes "%50[%]%". strName must not be Nothing. Delete and the
     ' lookups build "=" comparisons, so a Like parameter passed to them matches the pattern
     ' text itself.
-    Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@Name", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strName) & "%"}
   End Function
 
   Friend Shared Function ParamSpotlessOrderUploadEndpoint(ByVal strSpotlessOrderUploadEndpoint As String) As SqlParameter
@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamSpotlessOrderUploadEndpoint(ByVal strSpotlessOrderUploadEndpoint As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadEndpoint.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSpotlessOrderUploadEndpoint) & "%"}
   End Function
 
   Friend Shared Function ParamSpotlessOrderUploadPassword(ByVal strSpotlessOrderUploadPassword As String) As SqlParameter
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamSpotlessOrderUploadPassword(ByVal strSpotlessOrderUploadPassword As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessOrderUploadPassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@SpotlessOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSpotlessOrderUploadPassword) & "%"}
   End Function
 
   Friend Shared Function ParamWebOrderUploadEndpoint(ByVal strWebOrderUploadEndpoint As String) As SqlParameter
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamWebOrderUploadEndpoint(ByVal strWebOrderUploadEndpoint As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadEndpoint.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadEndpoint", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strWebOrderUploadEndpoint) & "%"}
   End Function
 
   Friend Shared Function ParamWebOrderUploadPassword(ByVal strWebOrderUploadPassword As String) As SqlParameter
@@ -351,7 +351,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSite
   End Function
 
   Friend Shared Function LikeParamWebOrderUploadPassword(ByVal strWebOrderUploadPassword As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strWebOrderUploadPassword.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@WebOrderUploadPassword", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strWebOrderUploadPassword) & "%"}
   End Function
 
   Friend Shared Function ParamEnabled(ByVal blnEnabled As Boolean) As SqlParameter

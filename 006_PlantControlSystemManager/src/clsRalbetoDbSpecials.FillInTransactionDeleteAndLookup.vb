@@ -818,7 +818,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecials
   ''' percent sign. strSpecialDescription must not be Nothing, because Replace is called on it.
   ''' </summary>
   Friend Shared Function LikeParamSpecialDescription(ByVal strSpecialDescription As String) As SqlParameter
-    Return New SqlParameter With {.ParameterName = "@SpecialDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpecialDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter With {.ParameterName = "@SpecialDescription", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSpecialDescription) & "%"}
   End Function
 
   ''' <summary>

@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpecie
     sprmParameter.SqlDbType = SqlDbType.VarChar
     ' The value is wrapped in '%' so it matches anywhere in the description. A literal '%' is
     ' bracketed so it matches only itself, e.g. "50%" becomes "%50[%]%".
-    sprmParameter.Value = "%" & strSpecieDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+    sprmParameter.Value = "%" & EscapeLikeWildcards(strSpecieDescription) & "%"
     Return sprmParameter
   End Function 'LikeParamSpecieDescription
 

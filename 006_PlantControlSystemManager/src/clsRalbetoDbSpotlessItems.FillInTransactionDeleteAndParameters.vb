@@ -793,7 +793,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
         ' Nothing throws NullReferenceException here, outside any handler.
         Return New SqlParameter With {.ParameterName = "@DeliveryDate", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strDeliveryDate.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strDeliveryDate) & "%"}
 
     End Function
 
@@ -825,7 +825,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
         ' throws the same way.
         Return New SqlParameter With {.ParameterName = "@SupplierPartID", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strSupplierPartID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strSupplierPartID) & "%"}
 
     End Function
 
@@ -857,7 +857,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
         ' The substring match is textual, so "5" also matches "15" and "50".
         Return New SqlParameter With {.ParameterName = "@Quantity", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strQuantity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strQuantity) & "%"}
 
     End Function
 
@@ -890,7 +890,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessItems
         ' The substring match runs over the whole text, currency code included.
         Return New SqlParameter With {.ParameterName = "@UnitPrice", _
                                       .SqlDbType = SqlDbType.NVarChar, _
-                                      .Value = "%" & strUnitPrice.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+                                      .Value = "%" & EscapeLikeWildcards(strUnitPrice) & "%"}
 
     End Function
 

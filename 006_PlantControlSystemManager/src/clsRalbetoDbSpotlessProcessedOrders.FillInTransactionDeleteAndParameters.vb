@@ -502,7 +502,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		' A literal '%' is bracketed so it is not a wildcard, and the value is wrapped for a
 		' contains-match. For example, "10%" becomes "%10[%]%", which matches any PayloadID
 		' containing "10%". A null argument throws from Replace.
-		Return New SqlParameter With {.ParameterName = "@PayloadID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPayloadID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@PayloadID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strPayloadID) & "%"}
 	End Function
 
 	''' <summary>
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamBuyerOrderID(strBuyerOrderID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@BuyerOrderID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strBuyerOrderID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@BuyerOrderID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strBuyerOrderID) & "%"}
 	End Function
 
 	''' <summary>
@@ -559,7 +559,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamFrom_SpotlessBranchID(strFrom_SpotlessBranchID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@From_SpotlessBranchID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strFrom_SpotlessBranchID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@From_SpotlessBranchID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strFrom_SpotlessBranchID) & "%"}
 	End Function
 
 	''' <summary>
@@ -582,7 +582,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamFrom_SupplierCustNo(strFrom_SupplierCustNo As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@From_SupplierCustNo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strFrom_SupplierCustNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@From_SupplierCustNo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strFrom_SupplierCustNo) & "%"}
 	End Function
 
 	''' <summary>
@@ -605,7 +605,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamFrom_MincomAxis(strFrom_MincomAxis As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@From_MincomAxis", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strFrom_MincomAxis.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@From_MincomAxis", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strFrom_MincomAxis) & "%"}
 	End Function
 
 	''' <summary>
@@ -628,7 +628,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamTo_SpotlessSAPSupplierID(strTo_SpotlessSAPSupplierID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@To_SpotlessSAPSupplierID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTo_SpotlessSAPSupplierID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@To_SpotlessSAPSupplierID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTo_SpotlessSAPSupplierID) & "%"}
 	End Function
 
 	''' <summary>
@@ -651,7 +651,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamTo_SpotlessSupplierID(strTo_SpotlessSupplierID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@To_SpotlessSupplierID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTo_SpotlessSupplierID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@To_SpotlessSupplierID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTo_SpotlessSupplierID) & "%"}
 	End Function
 
 	''' <summary>
@@ -674,7 +674,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamTo_MincomAxis(strTo_MincomAxis As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@To_MincomAxis", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strTo_MincomAxis.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@To_MincomAxis", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strTo_MincomAxis) & "%"}
 	End Function
 
 	''' <summary>
@@ -697,7 +697,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamSender_SpotlessBranchID(strSender_SpotlessBranchID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@Sender_SpotlessBranchID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSender_SpotlessBranchID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@Sender_SpotlessBranchID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strSender_SpotlessBranchID) & "%"}
 	End Function
 
 	''' <summary>
@@ -720,7 +720,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamSender_MincomAxisTPID(strSender_MincomAxisTPID As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@Sender_MincomAxisTPID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSender_MincomAxisTPID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@Sender_MincomAxisTPID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strSender_MincomAxisTPID) & "%"}
 	End Function
 
 	''' <summary>
@@ -743,7 +743,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' to be suitable for use in a "LIKE" predicate.
 	''' </summary>
 	Friend Shared Function LikeParamSender_UserAgent(strSender_UserAgent As String) As SqlParameter
-		Return New SqlParameter With {.ParameterName = "@Sender_UserAgent", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strSender_UserAgent.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+		Return New SqlParameter With {.ParameterName = "@Sender_UserAgent", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strSender_UserAgent) & "%"}
 	End Function
 
 #End Region

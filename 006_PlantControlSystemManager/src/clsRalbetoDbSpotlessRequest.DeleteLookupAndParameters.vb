@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   ''' and [_]. For example, "10%" becomes "%10[%]%". A Nothing argument throws when Replace is called.
   ''' </summary>
   Friend Shared Function LikeParamRequestType(ByVal strRequestType As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@RequestType", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRequestType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@RequestType", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRequestType) & "%"}
   End Function
 
   ''' <summary>
@@ -488,7 +488,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamRequestDate(ByVal strRequestDate As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@RequestDate", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRequestDate.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@RequestDate", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRequestDate) & "%"}
   End Function
 
   Friend Shared Function ParamRequestOrderID(ByVal strRequestOrderID As String) As SqlParameter
@@ -496,7 +496,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamRequestOrderID(ByVal strRequestOrderID As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@RequestOrderID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRequestOrderID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@RequestOrderID", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRequestOrderID) & "%"}
   End Function
 
   ''' <summary>
@@ -507,7 +507,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamRequestTotal(ByVal strRequestTotal As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@RequestTotal", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strRequestTotal.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@RequestTotal", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strRequestTotal) & "%"}
   End Function
 
   Friend Shared Function ParamShipToName(ByVal strShipToName As String) As SqlParameter
@@ -515,7 +515,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToName(ByVal strShipToName As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToName) & "%"}
   End Function
 
   Friend Shared Function ParamShipToDeliverTo(ByVal strShipToDeliverTo As String) As SqlParameter
@@ -523,7 +523,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToDeliverTo(ByVal strShipToDeliverTo As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToDeliverTo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToDeliverTo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToDeliverTo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToDeliverTo) & "%"}
   End Function
 
   Friend Shared Function ParamShipToStreet(ByVal strShipToStreet As String) As SqlParameter
@@ -531,7 +531,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToStreet(ByVal strShipToStreet As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToStreet", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToStreet.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToStreet", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToStreet) & "%"}
   End Function
 
   Friend Shared Function ParamShipToCity(ByVal strShipToCity As String) As SqlParameter
@@ -539,7 +539,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToCity(ByVal strShipToCity As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToCity", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToCity.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToCity", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToCity) & "%"}
   End Function
 
   Friend Shared Function ParamShipToState(ByVal strShipToState As String) As SqlParameter
@@ -547,7 +547,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToState(ByVal strShipToState As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToState", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToState", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToState) & "%"}
   End Function
 
   Friend Shared Function ParamShipToPostalCode(ByVal strShipToPostalCode As String) As SqlParameter
@@ -555,7 +555,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToPostalCode(ByVal strShipToPostalCode As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToPostalCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToPostalCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToPostalCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToPostalCode) & "%"}
   End Function
 
   Friend Shared Function ParamShipToCountry(ByVal strShipToCountry As String) As SqlParameter
@@ -563,7 +563,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamShipToCountry(ByVal strShipToCountry As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@ShipToCountry", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strShipToCountry.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@ShipToCountry", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strShipToCountry) & "%"}
   End Function
 
   Friend Shared Function ParamBillToName(ByVal strBillToName As String) As SqlParameter
@@ -571,7 +571,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamBillToName(ByVal strBillToName As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@BillToName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strBillToName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@BillToName", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strBillToName) & "%"}
   End Function
 
   Friend Shared Function ParamPaymentTerm(ByVal strPaymentTerm As String) As SqlParameter
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamPaymentTerm(ByVal strPaymentTerm As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@PaymentTerm", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strPaymentTerm.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@PaymentTerm", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strPaymentTerm) & "%"}
   End Function
 
   Friend Shared Function ParamCompanyCode(ByVal strCompanyCode As String) As SqlParameter
@@ -587,7 +587,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessRequest
   End Function
 
   Friend Shared Function LikeParamCompanyCode(ByVal strCompanyCode As String) As SqlParameter
-    Return New SqlParameter() With {.ParameterName = "@CompanyCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strCompanyCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@CompanyCode", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strCompanyCode) & "%"}
   End Function
 
   ''' <summary>

@@ -677,7 +677,7 @@ Partial Friend NotInheritable Class clsRalbetoDbState
         ' The value is wrapped in % so it matches anywhere in the name, and a literal %, _
         ' or [ is bracketed so it is not read as a wildcard, e.g. "50%" becomes "%50[%]%". A
         ' Nothing argument throws on Replace.
-        spParam.Value = "%" & strStateName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        spParam.Value = "%" & EscapeLikeWildcards(strStateName) & "%"
         Return spParam
     End Function
 

@@ -490,7 +490,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     Friend Shared Function LikeParamSuburbName(ByVal strSuburbName As String) As SqlParameter
         ' Wraps the text for a contains match and escapes % as [%], so "10%" becomes "%10[%]%".
         ' Passing Nothing throws at Replace.
-        Return New SqlParameter With {.ParameterName = "@SuburbName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSuburbName.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SuburbName", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSuburbName) & "%"}
     End Function
 
     Friend Shared Function ParamSuburbPostcode(ByVal strSuburbPostcode As String) As SqlParameter
@@ -498,7 +498,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     End Function
 
     Friend Shared Function LikeParamSuburbPostcode(ByVal strSuburbPostcode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@SuburbPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSuburbPostcode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SuburbPostcode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSuburbPostcode) & "%"}
     End Function
 
     Friend Shared Function ParamSuburbState(ByVal strSuburbState As String) As SqlParameter
@@ -516,7 +516,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSuburb
     End Function
 
     Friend Shared Function LikeParamSuburbState(ByVal strSuburbState As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@SuburbState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSuburbState.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@SuburbState", .SqlDbType = SqlDbType.VarChar, .Value = "%" & EscapeLikeWildcards(strSuburbState) & "%"}
     End Function
 #End Region
 

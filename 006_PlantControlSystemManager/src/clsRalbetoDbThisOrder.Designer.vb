@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@sacomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strsacomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strsacomment) + "%"))
         Return parameter
     End Function
 
@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@sahalfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strsahalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strsahalfcomment) + "%"))
         Return parameter
     End Function
 
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@thfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strthfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strthfcomment) + "%"))
         Return parameter
     End Function
 
@@ -116,7 +116,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@thfhalfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strthfhalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strthfhalfcomment) + "%"))
         Return parameter
     End Function
 
@@ -149,7 +149,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@dicedcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strdicedcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strdicedcomment) + "%"))
         Return parameter
     End Function
 
@@ -182,7 +182,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@dicehalfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strdicehalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strdicehalfcomment) + "%"))
         Return parameter
     End Function
 
@@ -215,7 +215,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@birdcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strbirdcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strbirdcomment) + "%"))
         Return parameter
     End Function
 
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@birdhalfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strbirdhalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strbirdhalfcomment) + "%"))
         Return parameter
     End Function
 
@@ -281,7 +281,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@birdscomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strbirdscomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strbirdscomment) + "%"))
         Return parameter
     End Function
 
@@ -314,7 +314,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@birdshalfcomment"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strbirdshalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strbirdshalfcomment) + "%"))
         Return parameter
     End Function
 
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
         parameter.ParameterName = "@plucodes"
         parameter.SqlDbType = Global.System.Data.SqlDbType.VarChar
         parameter.Value = ("%" _
-                    + (strplucodes.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"))
+                    + (EscapeLikeWildcards(strplucodes) + "%"))
         Return parameter
     End Function
 

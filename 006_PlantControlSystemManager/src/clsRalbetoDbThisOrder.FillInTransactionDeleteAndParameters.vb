@@ -556,7 +556,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             ' The value is wrapped in % for a contains-match, and literal % is escaped as [%]:
             ' "50%" becomes "%50[%]%". _ and [ are escaped the same way.
             ' Nothing is not accepted; Replace on it throws.
-            .Value = "%" & strbfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strbfcomment) & "%"
 
         End With
         Return sprmParam
@@ -613,7 +613,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .SqlDbType = SqlDbType.VarChar
 
             ' Same wrapping and escaping as LikeParambfcomment; a Nothing argument throws.
-            .Value = "%" & strbfhalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strbfhalfcomment) & "%"
 
         End With
         Return sprmParam
@@ -670,7 +670,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .SqlDbType = SqlDbType.VarChar
 
             ' Same wrapping and escaping as LikeParambfcomment; a Nothing argument throws.
-            .Value = "%" & strtloincomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strtloincomment) & "%"
 
         End With
         Return sprmParam
@@ -726,7 +726,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .ParameterName = "@tloinhalfcomment"
             .SqlDbType = SqlDbType.VarChar
 
-            .Value = "%" & strtloinhalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strtloinhalfcomment) & "%"
 
         End With
         Return sprmParam
@@ -783,7 +783,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .SqlDbType = SqlDbType.VarChar
 
             ' Same wrapping and escaping as LikeParambfcomment; a Nothing argument throws.
-            .Value = "%" & strdscomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strdscomment) & "%"
 
         End With
         Return sprmParam
@@ -839,7 +839,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .ParameterName = "@dshalfcomment"
             .SqlDbType = SqlDbType.VarChar
 
-            .Value = "%" & strdshalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strdshalfcomment) & "%"
 
         End With
         Return sprmParam
@@ -895,7 +895,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .ParameterName = "@wcomment"
             .SqlDbType = SqlDbType.VarChar
 
-            .Value = "%" & strwcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strwcomment) & "%"
 
         End With
         Return sprmParam
@@ -951,7 +951,7 @@ Partial Friend NotInheritable Class clsRalbetoDbThisOrder
             .ParameterName = "@whalfcomment"
             .SqlDbType = SqlDbType.VarChar
 
-            .Value = "%" & strwhalfcomment.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+            .Value = "%" & EscapeLikeWildcards(strwhalfcomment) & "%"
 
         End With
         Return sprmParam

@@ -414,7 +414,7 @@ Partial Friend NotInheritable Class clsRalbetoDbUnitOfMeasure
     ' The text is wrapped in % on both sides, and each literal % becomes [%] so that it matches
     ' only itself. For example, "50%" becomes "%50[%]%". A description of Nothing throws on
     ' Replace before any parameter is built.
-    Return New SqlParameter() With {.ParameterName = "@UnitOfMeasureDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strUnitOfMeasureDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
+    Return New SqlParameter() With {.ParameterName = "@UnitOfMeasureDescription", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & EscapeLikeWildcards(strUnitOfMeasureDescription) & "%"}
   End Function
 
   Friend Shared Function ParamUnitOfMeasureActive(ByVal blnUnitOfMeasureActive As Boolean) As SqlParameter

@@ -115,7 +115,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         ' Wraps the text in '%' for a contains match and turns a literal '%', '_' or '[' into
         ' '[%]', '[_]' or '[[]', e.g. "AB%1" becomes "%AB[%]1%". A Nothing argument throws on
         ' Replace.
-        sqlPara.Value = "%" & strCarPlate.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlPara.Value = "%" & EscapeLikeWildcards(strCarPlate) & "%"
         Return sqlPara
     End Function
 
@@ -131,7 +131,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         Dim sqlPara As New SqlParameter()
         sqlPara.ParameterName = "@VehicleModel"
         sqlPara.SqlDbType = SqlDbType.VarChar
-        sqlPara.Value = "%" & strVehicleModel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlPara.Value = "%" & EscapeLikeWildcards(strVehicleModel) & "%"
         Return sqlPara
     End Function
 
@@ -147,7 +147,7 @@ Partial Friend NotInheritable Class clsRalbetoDbVehicle  'Database is "RALBETO",
         Dim sqlPara As New SqlParameter()
         sqlPara.ParameterName = "@VehicleNote"
         sqlPara.SqlDbType = SqlDbType.VarChar
-        sqlPara.Value = "%" & strVehicleNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
+        sqlPara.Value = "%" & EscapeLikeWildcards(strVehicleNote) & "%"
         Return sqlPara
     End Function
 

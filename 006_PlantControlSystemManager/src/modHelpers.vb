@@ -249,6 +249,16 @@ Module modHelpers
 
     End Function
 
+    ''' <summary>
+    ''' The text with [, % and _ each put in brackets, so that a LIKE pattern built from it matches
+    ''' them as themselves, not as wildcards.
+    ''' </summary>
+    Public Function EscapeLikeWildcards(ByVal strText As String) As String
+
+        Return strText.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
+
+    End Function
+
     <DebuggerStepThrough()>
     Public Function GetReportFile(ByVal strReportFile As String) As String
 
