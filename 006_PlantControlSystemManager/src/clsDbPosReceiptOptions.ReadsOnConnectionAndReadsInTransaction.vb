@@ -68,6 +68,8 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>A clsDsPosReceiptOptions data set object that contains the requested data.</returns>
     Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
         Try
+            ' Nothing, as the doc allows, reads every row like an empty list.
+            If aspParams Is Nothing Then aspParams = New SqlParameter() {}
             Dim lstWhere As New List(Of String)
             Dim spThis As SqlParameter
             Dim strSql As String
@@ -120,6 +122,8 @@ Partial Friend NotInheritable Class clsDbPosReceiptOptions
     ''' <returns>A clsDsPosReceiptOptions data set object that contains the requested data.</returns>
     Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsDsPosReceiptOptions
         Try
+            ' Nothing, as the doc allows, reads every row like an empty list.
+            If aspParams Is Nothing Then aspParams = New SqlParameter() {}
             Dim lstWhere As New List(Of String)
             Dim spThis As SqlParameter
             Dim strSql As String

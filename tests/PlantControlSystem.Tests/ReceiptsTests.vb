@@ -118,6 +118,15 @@ Public Class ReceiptsTests
     End Sub
 
     <Fact>
+    Public Sub ReceiptOptionsOnACallersConnectionWithNothingForTheFilterReadEveryRow()
+        Using cn As New SqlConnection(Connection.PcsConnectionString)
+            cn.Open()
+            Assert.Equal(2, clsDbPosReceiptOptions.GetRecord(cn, CType(Nothing, SqlParameter())).PosReceiptOptions.Rows.Count)
+            Assert.Equal(2, clsDbPosReceiptOptions.GetRecordLike(cn, CType(Nothing, SqlParameter())).PosReceiptOptions.Rows.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ExportImageSavesThePreviewAsPng()
         Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "receipt-" & Guid.NewGuid().ToString("N") & ".png")
         Try
