@@ -3,8 +3,8 @@ Module modHelpers
     Public Enum WeightUnit
         Gram = 1
         Kilogram = 2
-        Ounce = 1
-        Pound = 2
+        Ounce = 3
+        Pound = 4
     End Enum
 
     Public Function AppPath() As String
@@ -195,6 +195,10 @@ Module modHelpers
                 Return decKilos * 1000
             Case WeightUnit.Kilogram
                 Return decKilos
+            Case WeightUnit.Ounce
+                Return decKilos / 0.028349523125D
+            Case WeightUnit.Pound
+                Return decKilos / 0.45359237D
         End Select
 
     End Function
