@@ -658,7 +658,7 @@ Partial Friend NotInheritable Class clsDbPosOnSpecial
 
 #Region "Row Methods"
 
-    'Returns a single row from the PosOnSpecial table based on the Primary Key fields
+    'Returns the first row of the PosOnSpecial table, unfiltered; the overload taking intID reads one record by its key
     Friend Shared Function GetDataRow(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsDrPosOnSpecial
 
         ' Stays Nothing when no row is found, and that is what the caller receives.
