@@ -344,6 +344,8 @@ Public Class frmPosSaleSearch
                 strJoinsProducts = "INNER JOIN (SELECT [fldSaleID] FROM [SalesProducts] WHERE [fldSaleProductCode] IN (" & String.Join(", ", listEanParams) & ")) sp ON sp.[fldSaleID] = s.[fldSaleID]" & vbNewLine
             Else
                 strJoinsProducts = String.Empty
+                ' No product matches the codes, so no sale may match either.
+                listConditions.Add("1 = 0")
             End If
         Else
             strJoinsProducts = String.Empty

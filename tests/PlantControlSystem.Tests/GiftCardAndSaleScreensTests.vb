@@ -224,6 +224,20 @@ Public Class GiftCardAndSaleScreensTests
     End Sub
 
     <Fact>
+    Public Sub SaleSearchByAProductCodeThatMatchesNoProductShowsNoSales()
+        Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
+            cn.Open()
+            Assert.True(Scalar(cn, "SELECT COUNT(*) FROM [Sales]") > 0)
+        End Using
+        Using frm As New frmPosSaleSearch
+            frm.cbProductCodes.Checked = True
+            frm.txtProductCodes.Text = "NOSUCHCODE"
+            CallPrivate(frm, "butSearch_Click", Nothing, EventArgs.Empty)
+            Assert.Empty(CType(frm.dgvResults.DataSource, DataTable).Rows)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ViewSaleShowsTheCustomerAndChildLinesUnderTheirParent()
         Using frm As New frmPosViewSale
             frm.SaleID = 1
