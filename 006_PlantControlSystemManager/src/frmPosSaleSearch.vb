@@ -341,7 +341,7 @@ Public Class frmPosSaleSearch
                 Next
                 ' Sales are matched on fldSaleProductCode against the EAN barcodes found above,
                 ' not against the codes typed in.
-                strJoinsProducts = "INNER JOIN (SELECT [fldSaleID] FROM [SalesProducts] WHERE [fldSaleProductCode] IN (" & String.Join(", ", listEanParams) & ")) sp ON sp.[fldSaleID] = s.[fldSaleID]" & vbNewLine
+                strJoinsProducts = "INNER JOIN (SELECT DISTINCT [fldSaleID] FROM [SalesProducts] WHERE [fldSaleProductCode] IN (" & String.Join(", ", listEanParams) & ")) sp ON sp.[fldSaleID] = s.[fldSaleID]" & vbNewLine
             Else
                 strJoinsProducts = String.Empty
                 ' No product matches the codes, so no sale may match either.

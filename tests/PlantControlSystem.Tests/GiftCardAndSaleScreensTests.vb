@@ -238,6 +238,26 @@ Public Class GiftCardAndSaleScreensTests
     End Sub
 
     <Fact>
+    Public Sub SaleSearchByAProductCodeShowsASaleOnceWhenItHasTwoLinesOfThatProduct()
+        Dim lngSaleID As Long
+        Using cn As New SqlConnection(modGlobals.Connection.PcsConnectionString)
+            cn.Open()
+            Execute(cn, "INSERT INTO [Sales] ([fldSaleDateTime], [fldOperatorCode], [fldCustomerID], [fldSaleMoneyReceived], [fldSaleDiscount], [fldSaleInvoiceNumber], [fldSaleMarkDown], [fldSaleComputerName], [fldSaleGrandTotalEx], [fldSaleComplete]) VALUES ('2026-12-15 11:20:00', 1, 1, 40, 0, 'INV-4', 0, 'TILL1', 36, 1)")
+            lngSaleID = CLng(Scalar(cn, "SELECT MAX([fldSaleID]) FROM [Sales]"))
+            Execute(cn, "INSERT INTO [Product] ([fldProductCode], [fldProductEANBarcode], [fldProductTax]) VALUES ('P41', 2000041, 1); " &
+                        "INSERT INTO [SalesProducts] ([fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductWeightBased]) VALUES (" & lngSaleID & ", 1, '2000041', 0.9, 18, 1, 'T-bone', 0, 1); " &
+                        "INSERT INTO [SalesProducts] ([fldSaleID], [fldSaleProductID], [fldSaleProductCode], [fldSaleProductWeight], [fldSaleProductPrice], [fldSaleProductQuantity], [fldSaleProductDescription], [fldSaleProductTax], [fldSaleProductWeightBased]) VALUES (" & lngSaleID & ", 2, '2000041', 0.9, 18, 1, 'T-bone', 0, 1)")
+        End Using
+        Using frm As New frmPosSaleSearch
+            frm.cbProductCodes.Checked = True
+            frm.txtProductCodes.Text = "P41"
+            CallPrivate(frm, "butSearch_Click", Nothing, EventArgs.Empty)
+            Dim drSale As DataRow = Assert.Single(CType(frm.dgvResults.DataSource, DataTable).Rows.Cast(Of DataRow)())
+            Assert.Equal(lngSaleID, CLng(drSale("Sale ID")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ViewSaleShowsTheCustomerAndChildLinesUnderTheirParent()
         Using frm As New frmPosViewSale
             frm.SaleID = 1
