@@ -36,7 +36,7 @@ Public Class frmPosGenerateVouchers
                 For i = 0 To nudNumVouchers.Value - 1
                     ' Each voucher is inserted with public number 0, since that number is built
                     ' from the row ID, which only exists after the insert.
-                    intVoucherIDs.Add(clsDbVouchers.Insert(intPublicVoucherNum, dtCreated, Nothing, dtExpires, g_objCurrentUser.OperatorCode, Nothing, Nothing, False, False, False, Nothing, Nothing, False, nudValue.Value, txtNotes.Text))
+                    intVoucherIDs.Add(clsDbVouchers.Insert(SqlConnection1, sqlTrans, intPublicVoucherNum, dtCreated, Nothing, dtExpires, g_objCurrentUser.OperatorCode, Nothing, Nothing, False, False, False, Nothing, Nothing, False, nudValue.Value, txtNotes.Text))
                 Next
 
                 For Each intVoucherID In intVoucherIDs
@@ -45,11 +45,11 @@ Public Class frmPosGenerateVouchers
                     ' only if that scrambling never maps two IDs to one value.
                     intPublicVoucherNum = BitConverter.ToInt32(clsSecurity.ObfuscateByteArray(BitConverter.GetBytes(intVoucherID)), 0)
 
-                    clsDbVouchers.Update(intVoucherID, {CreateSqlParameter("@Number", SqlDbType.Int, intPublicVoucherNum)})
+                    clsDbVouchers.Update(SqlConnection1, sqlTrans, intVoucherID, {CreateSqlParameter("@Number", SqlDbType.Int, intPublicVoucherNum)})
                 Next
 
                 For Each intVoucherID In intVoucherIDs
-                    dt.ImportRow(clsDbVouchers.GetDataRow(intVoucherID))
+                    dt.ImportRow(clsDbVouchers.GetDataRow(SqlConnection1, sqlTrans, intVoucherID))
                 Next
 
                 ' Commit comes last, so an exception in any earlier step leaves the transaction
