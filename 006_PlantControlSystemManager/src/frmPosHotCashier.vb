@@ -71,7 +71,8 @@ Public Class frmPosHotCashier
         Dim dt As clsDbConfig.clsDtConfig = clsDbConfig.GetDataTableLikeSort("fldConfigKey", _
             CreateSqlParameter("@fldConfigKey", SqlDbType.VarChar, "DefaultCounterServiceOperator%"))
 
-        For Each dr As clsDbConfig.clsDrConfig In dt.Rows
+        ' Shorter keys first, so DefaultCounterServiceOperator10 comes after 9, not before 2.
+        For Each dr As clsDbConfig.clsDrConfig In dt.Rows.Cast(Of clsDbConfig.clsDrConfig).OrderBy(Function(r) r.fldConfigKey.Length).ThenBy(Function(r) r.fldConfigKey)
             Dim row As DataRow = m_dtData.NewRow()
             ' Each config value must convert to Int32 for this column.
             row("OperatorCode") = dr.fldConfigValue

@@ -259,6 +259,22 @@ Public Class SimpleScreensTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TenOrMoreHotCashiersReorderedKeepTheirOrderWhenReopened()
+        AddOperators()
+        For i As Integer = 1 To 11
+            If i > 4 Then Pcs("INSERT INTO [Operator] (fldOperatorCode, fldOperatorName, fldOperatorActive, fldOperatorMaster) VALUES (" & i & ", 'Op" & i & "', 1, 0)")
+            clsDbConfig.Insert("DefaultCounterServiceOperator" & i, CStr(i), "")
+        Next
+        Using frm = Shown(New frmPosHotCashier)
+            Activate(frm.ugData, 10)
+            Click(frm, "Move Up")
+        End Using
+        Using frm = Shown(New frmPosHotCashier)
+            Assert.Equal({"Ann", "Bob", "Cy", "Old", "Op5", "Op6", "Op7", "Op8", "Op9", "Op11", "Op10"}, Texts(frm.ugData, "OperatorCode"))
+        End Using
+    End Sub
+
 #End Region
 
 #Region " Sale Notes "
