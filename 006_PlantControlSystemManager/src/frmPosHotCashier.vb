@@ -111,17 +111,17 @@ Public Class frmPosHotCashier
                     Dim val As Integer = CInt(gridRow("OperatorCode"))
 
                     If keyList.Contains(key) Then
-                        clsDbConfig.Update(key, clsDbConfig.ParamfldConfigValue(CStr(val)))
+                        clsDbConfig.Update(SqlConn, SqlTrans, key, clsDbConfig.ParamfldConfigValue(CStr(val)))
                         keyList.Remove(key)
                     Else
-                        clsDbConfig.Insert(key, CStr(val), String.Empty)
+                        clsDbConfig.Insert(SqlConn, SqlTrans, key, CStr(val), String.Empty)
                     End If
 
                     i += 1
                 Next gridRow
 
                 For Each key As String In keyList
-                    clsDbConfig.Delete(key)
+                    clsDbConfig.Delete(SqlConn, SqlTrans, key)
                 Next
                 SqlTrans.Commit()
             End Using
