@@ -194,23 +194,23 @@ Public Class frmPosHotCashier
 
     Private Sub MoveUp()
         If Not ugData.ActiveRow Is Nothing Then
-            If ugData.ActiveRow.Index > 0 Then
-                Dim index As Integer = ugData.ActiveRow.Index
+            If m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row) > 0 Then
+                Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
                 Dim intNewIndex As Integer = index - 1
-                ' Read the value before RemoveAt, because the row is gone afterwards. The grid
-                ' index is used as the table position, so grid rows must be in table order.
+                ' Read the value before RemoveAt, because the row is gone afterwards. The table
+                ' position is the active row's own, since a sorted grid shows rows in another order.
                 Dim val As Integer = CInt(m_dtData.Rows(index)("OperatorCode"))
 
                 m_dtData.Rows.RemoveAt(index)
                 Dim row As DataRow = m_dtData.NewRow()
                 row("OperatorCode") = val
                 m_dtData.Rows.InsertAt(row, intNewIndex)
-                ugData.ActiveRow = ugData.Rows(intNewIndex)
+                ugData.ActiveRow = ugData.Rows.Cast(Of UltraGridRow).First(Function(r) CType(r.ListObject, DataRowView).Row Is row)
 
                 ugData.Selected.Cells.Clear()
                 ugData.Selected.Columns.Clear()
                 ugData.Selected.Rows.Clear()
-                ugData.Selected.Rows.Add(ugData.Rows(intNewIndex))
+                ugData.Selected.Rows.Add(ugData.ActiveRow)
                 SaveGrid()
             End If
         End If
@@ -219,8 +219,8 @@ Public Class frmPosHotCashier
     Private Sub MoveDown()
         If Not ugData.ActiveRow Is Nothing Then
             ' The last row cannot move down, and the first row cannot move up.
-            If ugData.ActiveRow.Index < m_dtData.Rows.Count - 1 Then
-                Dim index As Integer = ugData.ActiveRow.Index
+            If m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row) < m_dtData.Rows.Count - 1 Then
+                Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
                 Dim intNewIndex As Integer = index + 1
                 Dim val As Integer = CInt(m_dtData.Rows(index)("OperatorCode"))
 
@@ -228,12 +228,12 @@ Public Class frmPosHotCashier
                 Dim row As DataRow = m_dtData.NewRow()
                 row("OperatorCode") = val
                 m_dtData.Rows.InsertAt(row, intNewIndex)
-                ugData.ActiveRow = ugData.Rows(intNewIndex)
+                ugData.ActiveRow = ugData.Rows.Cast(Of UltraGridRow).First(Function(r) CType(r.ListObject, DataRowView).Row Is row)
 
                 ugData.Selected.Cells.Clear()
                 ugData.Selected.Columns.Clear()
                 ugData.Selected.Rows.Clear()
-                ugData.Selected.Rows.Add(ugData.Rows(intNewIndex))
+                ugData.Selected.Rows.Add(ugData.ActiveRow)
                 SaveGrid()
             End If
         End If

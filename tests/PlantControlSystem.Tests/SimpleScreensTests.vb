@@ -260,6 +260,24 @@ Public Class SimpleScreensTests
     End Sub
 
     <Fact>
+    Public Sub MoveUpWithTheGridSortedByOperatorMovesTheSelectedCashier()
+        AddOperators()
+        Dim i As Integer = 1
+        For Each strCode As String In {"3", "1", "4", "2"}
+            clsDbConfig.Insert("DefaultCounterServiceOperator" & i, strCode, "")
+            i += 1
+        Next
+        Using frm = Shown(New frmPosHotCashier)
+            Dim dgvGrid As DataGridView = frm.ugData.Controls.OfType(Of DataGridView).Single()
+            dgvGrid.Sort(dgvGrid.Columns("OperatorCode"), System.ComponentModel.ListSortDirection.Ascending)
+            Activate(frm.ugData, 3)
+            Click(frm, "Move Up")
+            Assert.Equal("1=3 2=4 3=1 4=2", HotCashierKeys())
+            Assert.Equal({4}, frm.ugData.Selected.Rows.Cast(Of Infragistics.Win.UltraWinGrid.UltraGridRow).Select(Function(r) CInt(r.Cells("OperatorCode").Value)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TenOrMoreHotCashiersReorderedKeepTheirOrderWhenReopened()
         AddOperators()
         For i As Integer = 1 To 11
