@@ -194,8 +194,8 @@ Public Class frmPosHotCashier
 
     Private Sub MoveUp()
         If Not ugData.ActiveRow Is Nothing Then
-            If m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row) > 0 Then
-                Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
+            Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
+            If index > 0 Then
                 Dim intNewIndex As Integer = index - 1
                 ' Read the value before RemoveAt, because the row is gone afterwards. The table
                 ' position is the active row's own, since a sorted grid shows rows in another order.
@@ -219,8 +219,8 @@ Public Class frmPosHotCashier
     Private Sub MoveDown()
         If Not ugData.ActiveRow Is Nothing Then
             ' The last row cannot move down, and the first row cannot move up.
-            If m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row) < m_dtData.Rows.Count - 1 Then
-                Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
+            Dim index As Integer = m_dtData.Rows.IndexOf(CType(ugData.ActiveRow.ListObject, DataRowView).Row)
+            If index < m_dtData.Rows.Count - 1 Then
                 Dim intNewIndex As Integer = index + 1
                 Dim val As Integer = CInt(m_dtData.Rows(index)("OperatorCode"))
 
