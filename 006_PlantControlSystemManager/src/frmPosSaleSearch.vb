@@ -99,7 +99,7 @@ Public Class frmPosSaleSearch
 
     ''' <summary>
     ''' Also handles cbSaleID.CheckedChanged, so unticking the box clears both the parameter and any
-    ''' error. Zero, negative and non-numeric text show an error and do not set m_intParamSaleID.
+    ''' error. Zero, negative and non-numeric text show an error and reset m_intParamSaleID.
     ''' </summary>
     Private Sub txtSaleID_Validating(sender As Object, e As EventArgs) Handles txtSaleID.Validating, cbSaleID.CheckedChanged
 
@@ -112,6 +112,8 @@ Public Class frmPosSaleSearch
                 ' Clear error
                 epError.SetError(txtSaleID, Nothing)
             Else
+                ' Reset parameter
+                m_intParamSaleID = Nothing
                 ' Set error
                 epError.SetError(txtSaleID, "Value must be an integer, and greater than zero.")
             End If

@@ -220,6 +220,11 @@ Public Class GiftCardAndSaleScreensTests
             ' SQL Server sums a decimal column as decimal: the grid shows it as money.
             Assert.Equal(20D, Assert.IsType(Of Decimal)(drSale("Cash")))
             Assert.Equal(25.5D, CDec(drSale("Card")))
+            ' Text that fails validation drops the sale ID taken before, so the search no longer filters on it.
+            frm.txtSaleID.Text = "abc"
+            CallPrivate(frm, "txtSaleID_Validating", frm.txtSaleID, EventArgs.Empty)
+            CallPrivate(frm, "butSearch_Click", Nothing, EventArgs.Empty)
+            Assert.True(CType(frm.dgvResults.DataSource, DataTable).Rows.Count > 1)
         End Using
     End Sub
 
