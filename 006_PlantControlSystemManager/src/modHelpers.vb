@@ -19,11 +19,11 @@ Module modHelpers
 
         Dim bmpOutput As Bitmap = Nothing
 
-        ' Returns Nothing instead of throwing when the bytes are not a readable image.
+        ' Returns Nothing instead of throwing when the bytes are not a readable image. The stream
+        ' is left open, as the bitmap reads from it for as long as it lives.
         Try
-            Using msImageStream As New System.IO.MemoryStream(abytImage)
-                bmpOutput = New Bitmap(msImageStream)
-            End Using
+            Dim msImageStream As New System.IO.MemoryStream(abytImage)
+            bmpOutput = New Bitmap(msImageStream)
         Catch er As Exception
 
         End Try
